@@ -1,0 +1,8 @@
+Imports Belderio.CAD.Application
+Imports Belderio.Reports
+Imports DevComponents.DotNetBar
+
+Partial Public Class CSASummarySheetReportOptionControl
+    Implements IReportOptionControl
+
+End Class

@@ -1,0 +1,93 @@
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Application
+Imports Belderio.CAD
+
+''' <summary>
+''' Refillets circuits that are selected directly or through one of their selected circuit
+''' vectors, inside one undo transaction.
+''' </summary>
+Public Class CircuitRefilletCommand
+    Implements ICommand
+
+    Public Function CanExecute() As Boolean
+
+        'Ensure that there is a "DocumentWindow" active.  In this way we can avoid the situation where the
+        'user essentially edits a document that is open in an editor window, bypassing the Undo Redo management
+        If App.AW.CurrentDocument IsNot Nothing Then
+            ' Enabled only when the selection holds at least one Circuit or CircuitVector.
+            If App.AW.CurrentDocument.SelectedObjects.FilterByType(GetType(DrawingEntities.Circuit)).Count > 0 Or (App.AW.CurrentDocument.SelectedObjects.FilterByType(GetType(CircuitVector)).Count > 0) Then
+                Return True
+            End If
+        End If
+        Return False
+    End Function
+
+    Public Sub Execute() Implements ICommand.Execute
+        If Not CanExecute() Then Exit Sub
+
+        Dim CC As New CircuitsCollection
+        App.AW.BeginTransaction("Refillet Circuit")
+        ' Any failure ends processing, but the transaction is still committed, keeping the
+        ' circuits already refilleted.
+        Try
+            For Each C As DrawingEntities.Circuit In App.AW.CurrentDocument.SelectedObjects.FilterByType(GetType(DrawingEntities.Circuit))
+                ' The collection is de-duplicated, so a circuit selected both directly and
+                ' through vectors is refilleted only once.
+                If Not CC.Contains(C) Then CC.Add(C)
+            Next
+            For Each Ci As CircuitVector In App.AW.CurrentDocument.SelectedObjects.FilterByType(GetType(CircuitVector))
+                If Not CC.Contains(Ci.Circuit) Then CC.Add(Ci.Circuit)
+            Next
+            For Each C As DrawingEntities.Circuit In CC
+                C.OpenForWrite()
+
+                ' Cleanup failures are swallowed so the refillet still runs on the uncleaned
+                ' polyline.
+                Try
+                    C.Polyline.RemoveSequentialDuplicatePoints()
+                    C.Polyline.RemoveCollinearPoints()
+                Catch
+                End Try
+
+                C.Refillet(App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing)
+                C.Regen()
+            Next
+
+            App.AW.CurrentView.RefreshView()
+        Catch
+
+        End Try
+
+        App.AW.CommitTransaction()
+    End Sub
+
+    Private ReadOnly Property LargeImage As Image Implements ICommand.LargeImage
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Private ReadOnly Property SmallImage As Image Implements ICommand.SmallImage
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    Private ReadOnly Property Text As String Implements ICommand.Text
+        Get
+            Return "Refillet Ends"
+        End Get
+    End Property
+
+    Private ReadOnly Property ToolTipText As String Implements ICommand.ToolTipText
+        Get
+            Return "Refillet circuit bends to the current drawing spacing"
+        End Get
+    End Property
+
+    Private ReadOnly Property Shortcut As DevComponents.DotNetBar.eShortcut Implements ICommand.Shortcut
+        Get
+            Return Nothing
+        End Get
+    End Property
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' User half of the partial form; all layout and window settings live in InitializeComponent.
+''' </summary>
+Public Class LoopCADMainMenu_CalculationMethodsDialog
+
+End Class

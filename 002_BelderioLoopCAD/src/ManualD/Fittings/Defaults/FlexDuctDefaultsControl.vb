@@ -1,0 +1,65 @@
+Imports Belderio.Duct.ManualD.FlexibleDucting
+
+Namespace ManualD.Fittings.Defaults
+Public Class FlexDuctDefaultsControl
+
+
+    Private flexDuctSagCompressionSchemeList_0 As FlexDuctSagCompressionSchemeList = FlexDuctSagCompressionLists.GetFlexDuctUncompressedValues()
+    Private flexDuctSagCompressionSchemeList_1 As FlexDuctSagCompressionSchemeList = FlexDuctSagCompressionLists.GetFlexDuctCompressedValues()
+    Private flexDuctSettings_0 As FlexDuctSettings
+
+    Sub New()
+        InitializeComponent()
+        ' Replaces the designer's "Text". SelectedValue returns the scheme enum bound to the
+        ' settings.
+        Me.SagStyleComboBoxEx.DisplayMember = "Name"
+        Me.SagStyleComboBoxEx.ValueMember = "SchemeType"
+        FlexDuctCompressionIntegerInput.Increment = 10
+    End Sub
+
+    Sub Initialize(ByVal isolatedDefaults As FlexDuctSettings)
+        ' Assigned first because setting the check box below can raise CheckedChanged, whose
+        ' handler writes to these settings.
+        flexDuctSettings_0 = isolatedDefaults
+
+        ' Treated as compressed when the saved scheme is found in the compressed list.
+        Me.IsCompressedCheckBoxX1.Checked = Me.flexDuctSagCompressionSchemeList_1.GetByEnum(isolatedDefaults.SagCompressionScheme) IsNot Nothing
+        SetFlexDuctSagCompressionSourceList()
+
+        Me.FlexDuctCompressionIntegerInput.DataBindings.Clear()
+        Me.FlexDuctCompressionIntegerInput.DataBindings.Add("Value", isolatedDefaults, "CompressionPercent")
+
+        SetCompressionInputVisibility()
+    End Sub
+
+    Private Sub SetCompressionInputVisibility()
+        FlexDuctCompressionIntegerInput.Visible = IsCompressedCheckBoxX1.Checked
+        Me.FlexDuctCompressionLabelX.Visible = IsCompressedCheckBoxX1.Checked
+    End Sub
+
+    Private Function GetCurrentSagCompressionDatasource() As Object
+        If IsCompressedCheckBoxX1.Checked Then Return flexDuctSagCompressionSchemeList_1
+        Return flexDuctSagCompressionSchemeList_0
+    End Function
+
+
+    Private Sub SetFlexDuctSagCompressionSourceList()
+        SagStyleComboBoxEx.DataSource = GetCurrentSagCompressionDatasource()
+        ' Rebound after the data source changes so that SelectedValue follows the new list.
+        SagStyleComboBoxEx.DataBindings.Clear()
+        SagStyleComboBoxEx.DataBindings.Add("SelectedValue", flexDuctSettings_0, "SagCompressionScheme")
+    End Sub
+
+
+    Private Sub IsCompressedCheckBoxX1_CheckedChanged(ByVal sender As DevComponents.DotNetBar.Controls.CheckBoxX, ByVal e As System.EventArgs) Handles IsCompressedCheckBoxX1.CheckedChanged
+
+        SetFlexDuctSagCompressionSourceList()
+        Me.SetCompressionInputVisibility()
+        ' The previous scheme may not exist in the swapped list, so the first entry is selected
+        ' and written back. Each list needs at least one entry.
+        Me.SagStyleComboBoxEx.SelectedIndex = 0
+        flexDuctSettings_0.SagCompressionScheme = Me.SagStyleComboBoxEx.SelectedValue
+
+    End Sub
+End Class
+End Namespace

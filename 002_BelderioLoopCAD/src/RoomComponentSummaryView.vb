@@ -1,0 +1,6 @@
+''' <summary>
+''' Declares no members and no base type, so it holds no data.
+''' </summary>
+Public Class RoomComponentSummaryView
+
+End Class

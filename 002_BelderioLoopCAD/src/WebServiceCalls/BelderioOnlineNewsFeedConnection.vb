@@ -1,0 +1,58 @@
+Imports System.ServiceModel
+Imports Belderio.CAD.Application
+
+Namespace WebServiceCalls
+Public Class BelderioOnlineNewsFeedConnection
+    Implements INewsFeedConnection
+
+#Region "Constants"
+
+    Private Const EndpointAddressString = "http://www.vendor-services.example/WebServices/Belderio/BelderioNewsFeed.svc"
+
+#End Region
+
+#Region "Methods"
+
+    Public Function GetNewsFeed(application As String, oem As String, version As String) As BelderioNewsFeedService.OnlineNewsFeedArticle() Implements INewsFeedConnection.GetNewsFeed
+
+        Dim client As New BelderioNewsFeedService.BelderioNewsFeedServiceClient(Binding(), GetEndpointAddress())
+        client.Endpoint.Contract = ContractDescription()
+        Dim result As BelderioNewsFeedService.OnlineNewsFeedArticle() = client.GetNewsFeedWithExtra(application, oem, version, App.AW.Info.InstallID)
+        client.Close()
+
+        Return result
+
+    End Function
+
+    Public ReadOnly Property EndpointAddress As String Implements INewsFeedConnection.EndpointAddress
+        Get
+            Return BelderioOnlineNewsFeedConnection.EndpointAddressString
+        End Get
+    End Property
+
+    Private Function Binding() As System.ServiceModel.BasicHttpBinding
+        Dim httpBinding As New BasicHttpBinding()
+        With httpBinding
+            .Name = "BasicHttpBinding_IBelderioNewsFeedService"
+            .MaxReceivedMessageSize = 2000000
+        End With
+
+        Return httpBinding
+    End Function
+
+    Private Function GetEndpointAddress() As System.ServiceModel.EndpointAddress
+
+        Return New System.ServiceModel.EndpointAddress(BelderioOnlineNewsFeedConnection.EndpointAddressString)
+
+    End Function
+
+    Private Function ContractDescription() As System.ServiceModel.Description.ContractDescription
+
+        Return System.ServiceModel.Description.ContractDescription.GetContract(GetType(BelderioNewsFeedService.IBelderioNewsFeedService), GetType(BelderioNewsFeedService.BelderioNewsFeedServiceClient))
+
+    End Function
+
+#End Region
+
+End Class
+End Namespace
