@@ -26,7 +26,7 @@ Public Class BelderioOnlineNewsFeedConnection
 
     Public ReadOnly Property EndpointAddress As String Implements INewsFeedConnection.EndpointAddress
         Get
-            Return BelderioOnlineNewsFeedConnection.EndpointAddressString
+            Return My.Settings.NewsFeedEndpointAddress
         End Get
     End Property
 
@@ -42,7 +42,7 @@ Public Class BelderioOnlineNewsFeedConnection
 
     Private Function GetEndpointAddress() As System.ServiceModel.EndpointAddress
 
-        Return New System.ServiceModel.EndpointAddress(BelderioOnlineNewsFeedConnection.EndpointAddressString)
+        Return New System.ServiceModel.EndpointAddress(My.Settings.NewsFeedEndpointAddress)
 
     End Function
 

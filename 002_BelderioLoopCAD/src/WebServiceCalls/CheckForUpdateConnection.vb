@@ -27,7 +27,7 @@ Public Class CheckForUpdateConnection
 
     Public ReadOnly Property EndpointAddress As String Implements ICheckForUpdateConnection.EndpointAddress
         Get
-            Return CheckForUpdateConnection.EndpointAddressString
+            Return My.Settings.CheckForUpdateEndpointAddress
         End Get
     End Property
 
@@ -45,7 +45,7 @@ Public Class CheckForUpdateConnection
 
     Private Function GetEndpointAddress() As System.ServiceModel.EndpointAddress
 
-        Return New System.ServiceModel.EndpointAddress(CheckForUpdateConnection.EndpointAddressString)
+        Return New System.ServiceModel.EndpointAddress(My.Settings.CheckForUpdateEndpointAddress)
 
     End Function
 
