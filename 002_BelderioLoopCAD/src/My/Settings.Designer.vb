@@ -62,28 +62,22 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("http://www.vendor-services.example/WebServices/Belderio/LoopCADCheckForUpdate.svc")>  _
-        Public Property CheckForUpdateEndpointAddress() As String
+        Public ReadOnly Property CheckForUpdateEndpointAddress() As String
             Get
                 Return CType(Me("CheckForUpdateEndpointAddress"),String)
             End Get
-            Set
-                Me("CheckForUpdateEndpointAddress") = value
-            End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("http://www.vendor-services.example/WebServices/Belderio/BelderioNewsFeed.svc")>  _
-        Public Property NewsFeedEndpointAddress() As String
+        Public ReadOnly Property NewsFeedEndpointAddress() As String
             Get
                 Return CType(Me("NewsFeedEndpointAddress"),String)
             End Get
-            Set
-                Me("NewsFeedEndpointAddress") = value
-            End Set
         End Property
     End Class
 End Namespace
