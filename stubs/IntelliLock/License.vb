@@ -1,7 +1,6 @@
 ' Stand-in for the licence object of the IntelliLock licensing SDK, which no registry serves.
 ' It carries the outcome of the stand-in's local check; nothing in it grants a licence by itself.
 
-
 Namespace IntelliLock.Licensing
 
 ''' <summary>
