@@ -9,27 +9,48 @@ Namespace Belderio.Units
     Public MustInherit Class MeasureBase
 
 #Region "Fields"
-        Private ReadOnly m_BaseValue As Double
+        Private ReadOnly m_RawValue As Double
         Private ReadOnly m_Dimension As Dimension
 #End Region
 
 #Region "Constructors"
         ''' <summary>
-        ''' A measure of baseValue SI base units of dimension.
+        ''' A measure of rawValue SI base units of dimension.
         ''' </summary>
-        Protected Sub New(ByVal baseValue As Double, ByVal dimension As Dimension)
-            m_BaseValue = baseValue
+        Protected Sub New(ByVal rawValue As Double, ByVal dimension As Dimension)
+            m_RawValue = rawValue
             m_Dimension = dimension
         End Sub
 #End Region
 
 #Region "Properties"
         ''' <summary>
-        ''' The value in SI base units (K for temperatures).
+        ''' The value in SI base units (K for temperatures and their differences).
         ''' </summary>
-        Public ReadOnly Property BaseValue As Double
+        Public ReadOnly Property RawValue As Double
             Get
-                Return m_BaseValue
+                Return m_RawValue
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The value in SI base units (same as <see cref="RawValue"/>).
+        ''' </summary>
+        Public ReadOnly Property Value As Double
+            Get
+                Return m_RawValue
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The value of a pure number, such as the ratio of two measures of one kind.
+        ''' </summary>
+        Public ReadOnly Property DimensionlessValue As Double
+            Get
+                If Not m_Dimension.IsDimensionless Then
+                    Throw New InvalidOperationException("A measure of dimension " & m_Dimension.ToString() & " is not a pure number.")
+                End If
+                Return m_RawValue
             End Get
         End Property
 
@@ -52,7 +73,14 @@ Namespace Belderio.Units
             If unit.Dimension <> m_Dimension Then
                 Throw New ArgumentException("A measure of dimension " & m_Dimension.ToString() & " can't be expressed in " & unit.Symbol & ".", "unit")
             End If
-            Return unit.FromBase(m_BaseValue)
+            Return unit.FromBase(m_RawValue)
+        End Function
+
+        ''' <summary>
+        ''' True when the measure can be expressed in unit (same dimension).
+        ''' </summary>
+        Public Function CompatibleWithUnits(ByVal unit As Unit) As Boolean
+            Return unit IsNot Nothing AndAlso unit.Dimension = m_Dimension
         End Function
 
         ''' <summary>
@@ -74,8 +102,8 @@ Namespace Belderio.Units
         ''' </summary>
         Public Overrides Function ToString() As String
             Dim dimensionText = m_Dimension.ToString()
-            If dimensionText.Length = 0 Then Return m_BaseValue.ToString()
-            Return m_BaseValue.ToString() & " " & dimensionText
+            If dimensionText.Length = 0 Then Return m_RawValue.ToString()
+            Return m_RawValue.ToString() & " " & dimensionText
         End Function
 
         ''' <summary>
@@ -84,14 +112,14 @@ Namespace Belderio.Units
         Public Overrides Function Equals(ByVal obj As Object) As Boolean
             Dim other = TryCast(obj, MeasureBase)
             If other Is Nothing Then Return False
-            Return other.m_Dimension = m_Dimension AndAlso other.m_BaseValue = m_BaseValue
+            Return other.m_Dimension = m_Dimension AndAlso other.m_RawValue = m_RawValue
         End Function
 
         ''' <summary>
         ''' Hash of value and dimension.
         ''' </summary>
         Public Overrides Function GetHashCode() As Integer
-            Return m_BaseValue.GetHashCode() Xor m_Dimension.GetHashCode()
+            Return m_RawValue.GetHashCode() Xor m_Dimension.GetHashCode()
         End Function
 
         ''' <summary>
@@ -110,7 +138,7 @@ Namespace Belderio.Units
         ''' </summary>
         Public Shared Operator *(ByVal a As MeasureBase, ByVal b As MeasureBase) As Measure(Of UnitGeneric)
             If a Is Nothing OrElse b Is Nothing Then Return Nothing
-            Return New Measure(Of UnitGeneric)(a.m_BaseValue * b.m_BaseValue, a.m_Dimension * b.m_Dimension)
+            Return New Measure(Of UnitGeneric)(a.m_RawValue * b.m_RawValue, a.m_Dimension * b.m_Dimension)
         End Operator
 
         ''' <summary>
@@ -118,7 +146,7 @@ Namespace Belderio.Units
         ''' </summary>
         Public Shared Operator /(ByVal a As MeasureBase, ByVal b As MeasureBase) As Measure(Of UnitGeneric)
             If a Is Nothing OrElse b Is Nothing Then Return Nothing
-            Return New Measure(Of UnitGeneric)(a.m_BaseValue / b.m_BaseValue, a.m_Dimension / b.m_Dimension)
+            Return New Measure(Of UnitGeneric)(a.m_RawValue / b.m_RawValue, a.m_Dimension / b.m_Dimension)
         End Operator
 
         ''' <summary>
@@ -126,7 +154,29 @@ Namespace Belderio.Units
         ''' </summary>
         Public Shared Operator *(ByVal a As MeasureBase, ByVal b As Double) As Measure(Of UnitGeneric)
             If a Is Nothing Then Return Nothing
-            Return New Measure(Of UnitGeneric)(a.m_BaseValue * b, a.m_Dimension)
+            Return New Measure(Of UnitGeneric)(a.m_RawValue * b, a.m_Dimension)
+        End Operator
+
+        ''' <summary>
+        ''' A number times the measure.
+        ''' </summary>
+        Public Shared Operator *(ByVal a As Double, ByVal b As MeasureBase) As Measure(Of UnitGeneric)
+            Return b * a
+        End Operator
+
+        ''' <summary>
+        ''' The measure divided by a number.
+        ''' </summary>
+        Public Shared Operator /(ByVal a As MeasureBase, ByVal b As Double) As Measure(Of UnitGeneric)
+            Return a * (1.0 / b)
+        End Operator
+
+        ''' <summary>
+        ''' The measure raised to a whole power, of the power of its dimension.
+        ''' </summary>
+        Public Shared Operator ^(ByVal a As MeasureBase, ByVal power As Integer) As Measure(Of UnitGeneric)
+            If a Is Nothing Then Return Nothing
+            Return New Measure(Of UnitGeneric)(Math.Pow(a.m_RawValue, power), a.m_Dimension ^ power)
         End Operator
 
         ''' <summary>
@@ -134,7 +184,7 @@ Namespace Belderio.Units
         ''' </summary>
         Public Shared Operator /(ByVal a As Double, ByVal b As MeasureBase) As Measure(Of UnitGeneric)
             If b Is Nothing Then Return Nothing
-            Return New Measure(Of UnitGeneric)(a / b.m_BaseValue, Dimension.None / b.m_Dimension)
+            Return New Measure(Of UnitGeneric)(a / b.m_RawValue, Dimension.None / b.m_Dimension)
         End Operator
 #End Region
 

@@ -19,7 +19,7 @@ Namespace Belderio.Units
         ''' A unit worth factor SI base units (plus offset) of the given dimension.
         ''' </summary>
         Protected Sub New(ByVal name As String, ByVal symbol As String, ByVal factor As Double, ByVal offset As Double, ByVal dimension As Dimension)
-            m_Name = name
+            m_Name = name.Replace("_", " ")
             m_Symbol = symbol
             m_Factor = factor
             m_Offset = offset
@@ -31,7 +31,7 @@ Namespace Belderio.Units
         ''' <summary>
         ''' The unit's name, e.g. "Feet".
         ''' </summary>
-        Public ReadOnly Property Name As String
+        Public ReadOnly Property UnitName As String
             Get
                 Return m_Name
             End Get
@@ -96,6 +96,16 @@ Namespace Belderio.Units
         ''' </summary>
         Public Function FromBase(ByVal baseValue As Double) As Double
             Return (baseValue - m_Offset) / m_Factor
+        End Function
+
+        ''' <summary>
+        ''' value in this unit expressed in toUnit (a unit of the same dimension).
+        ''' </summary>
+        Public Function Convert(ByVal value As Double, ByVal toUnit As Unit) As Double
+            If toUnit.Dimension <> m_Dimension Then
+                Throw New ArgumentException(m_Symbol & " can't be converted to " & toUnit.Symbol & ".", "toUnit")
+            End If
+            Return toUnit.FromBase(ToBase(value))
         End Function
 
         ''' <summary>

@@ -36,6 +36,38 @@ Namespace Belderio.Units
             End Get
         End Property
 
+#Region "Enum"
+        ''' <summary>
+        ''' The length unit named by a UnitLengthEnum value.
+        ''' </summary>
+        Public Shared Function UnitFromEnum(ByVal unit As UnitLengthEnum) As UnitLength
+            Select Case unit
+                Case UnitLengthEnum.Millimeters : Return Millimeters
+                Case UnitLengthEnum.Centimeters : Return Centimeters
+                Case UnitLengthEnum.Meters : Return Meters
+                Case UnitLengthEnum.Inches : Return Inches
+                Case UnitLengthEnum.Feet : Return Feet
+                Case Else : Throw New ArgumentOutOfRangeException("unit")
+            End Select
+        End Function
+#End Region
+
     End Class
+
+    ''' <summary>
+    ''' Length units by name, for settings that store a unit (such as a background drawing's unit).
+    ''' </summary>
+    Public Enum UnitLengthEnum
+        ''' <summary>in</summary>
+        Inches = 0
+        ''' <summary>ft</summary>
+        Feet = 1
+        ''' <summary>mm</summary>
+        Millimeters = 2
+        ''' <summary>cm</summary>
+        Centimeters = 3
+        ''' <summary>m</summary>
+        Meters = 4
+    End Enum
 
 End Namespace
