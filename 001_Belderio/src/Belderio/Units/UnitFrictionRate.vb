@@ -13,6 +13,8 @@ Namespace Belderio.Units
 #End Region
 
 #Region "Units"
+        ''' <summary>Pa/m</summary>
+        Public Shared ReadOnly Pa_per_m As New UnitFrictionRate("Pa_per_m", "Pa/m", 1)
         ''' <summary>in. w.c./100 ft</summary>
         Public Shared ReadOnly IWC_per_100ft As New UnitFrictionRate("IWC_per_100ft", "in. w.c./100 ft", 249.08891 / 30.48)
 #End Region

@@ -13,6 +13,8 @@ Namespace Belderio.Units
 #End Region
 
 #Region "Units"
+        ''' <summary>m³</summary>
+        Public Shared ReadOnly Meters3 As New UnitVolume("Meters3", "m³", 1)
         ''' <summary>L</summary>
         Public Shared ReadOnly Liters As New UnitVolume("Liters", "L", 0.001)
         ''' <summary>ft³</summary>
