@@ -100,6 +100,29 @@ Namespace Belderio.CAD.Geometry
             Next
             Return pc
         End Function
+
+        ''' <summary>The outlines of the area the polygons cover together: overlapping and touching polygons are joined.</summary>
+        Public Function Consolidate() As PolygonCollection
+            Dim edges As New VectorCollection
+            For Each pg As Polygon In Me
+                edges.Add(pg.EdgeVectors)
+            Next
+            Dim all As List(Of Polygon) = Me.ToList
+            Return Polygon.Overlay(edges, Function(p) all.Any(Function(pg) Polygon.FastIsXYInside(p.X, p.Y, pg.EdgeVectors)))
+        End Function
+
+        ''' <summary>True when the polygon overlaps any of these; with includeTouching edges that only touch count too.</summary>
+        Public Function IntersectsWithAny(ByVal polygon As Polygon, Optional ByVal includeTouching As Boolean = False) As Boolean
+            For Each pg As Polygon In Me
+                For Each e As Vector In pg.EdgeVectors
+                    For Each f As Vector In polygon.EdgeVectors
+                        If e.CanVectorsIntersect(f) AndAlso e.IntersectPoint(f, includeTouching) IsNot Nothing Then Return True
+                    Next
+                Next
+                If pg.IsPolygonInside(polygon) OrElse polygon.IsPolygonInside(pg) Then Return True
+            Next
+            Return False
+        End Function
     End Class
 
 End Namespace

@@ -5,7 +5,7 @@ Namespace Belderio.CAD.Geometry
     ''' repeated). Areas are positive for counter-clockwise rings in AreaSigned.
     ''' </summary>
     <Serializable()>
-    Public Class Polygon
+    Partial Public Class Polygon
 
 #Region "Enums"
         ''' <summary>The direction the points run round the polygon.</summary>

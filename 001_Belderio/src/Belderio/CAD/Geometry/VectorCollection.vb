@@ -181,6 +181,10 @@ Namespace Belderio.CAD.Geometry
                 If c Is v OrElse Not c.CanVectorsIntersect(v) Then Continue For
                 Dim p As PointG = v.IntersectPoint(c, True)
                 If p IsNot Nothing AndAlso Not p.IsEqualTo(v.Point1) AndAlso Not p.IsEqualTo(v.Point2) Then cuts.Add(p)
+                ' Ends of the cutter lying on v (T-junctions, overlapping collinear edges) cut it too.
+                For Each e As PointG In {c.Point1, c.Point2}
+                    If v.IsPointOnVector(e) AndAlso Not e.IsEqualTo(v.Point1) AndAlso Not e.IsEqualTo(v.Point2) Then cuts.Add(e)
+                Next
             Next
             Dim ordered = cuts.OrderBy(Function(p) p.DistancePointToPoint(v.Point1)).ToList
             Dim vc As New VectorCollection
