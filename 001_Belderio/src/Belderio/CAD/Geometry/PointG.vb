@@ -256,6 +256,11 @@ Namespace Belderio.CAD.Geometry
             Return best
         End Function
 
+        ''' <summary>X, Y and Z as text.</summary>
+        Public Function Text3D() As String
+            Return String.Format("{0:0.##}, {1:0.##}, {2:0.##}", m_X, m_Y, m_Z)
+        End Function
+
         ''' <summary>The coordinates as text.</summary>
         Public Overrides Function ToString() As String
             Return String.Format("({0}, {1}, {2})", m_X, m_Y, m_Z)

@@ -51,6 +51,12 @@ Namespace Belderio.CAD.Geometry
             m_Point1 = New PointG(x1, y1)
             m_Point2 = New PointG(x2, y2)
         End Sub
+
+        ''' <summary>A vector in space between x1, y1, z1 and x2, y2, z2.</summary>
+        Public Sub New(ByVal x1 As Double, ByVal y1 As Double, ByVal z1 As Double, ByVal x2 As Double, ByVal y2 As Double, ByVal z2 As Double)
+            m_Point1 = New PointG(x1, y1, z1)
+            m_Point2 = New PointG(x2, y2, z2)
+        End Sub
 #End Region
 
 #Region "Properties"
