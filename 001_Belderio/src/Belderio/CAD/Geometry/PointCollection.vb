@@ -282,21 +282,6 @@ Namespace Belderio.CAD.Geometry
             Next
         End Sub
 
-        ''' <summary>Mirrors every point across the line through a vector.</summary>
-        Public Sub Mirror(ByVal axis As Vector)
-            Dim a As Vector = axis.Clone
-            For Each p As PointG In Me.Distinct.ToList
-                p.Mirror(a)
-            Next
-        End Sub
-
-        ''' <summary>Scales every point's distance from a centre by a factor.</summary>
-        Public Sub Scale(ByVal center As PointG, ByVal factor As Double)
-            Dim c As PointG = center.Clone
-            For Each p As PointG In Me.Distinct.ToList
-                p.Scale(c, factor)
-            Next
-        End Sub
 #End Region
 
     End Class

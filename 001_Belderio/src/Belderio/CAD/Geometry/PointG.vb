@@ -190,19 +190,6 @@ Namespace Belderio.CAD.Geometry
             m_Y = center.Y + dx * s + dy * c
         End Sub
 
-        ''' <summary>Mirrors the point across the line through a vector.</summary>
-        Public Sub Mirror(ByVal axis As Vector)
-            Dim f As PointG = axis.PointPerpendicularToPoint(Me)
-            m_X = 2 * f.X - m_X
-            m_Y = 2 * f.Y - m_Y
-        End Sub
-
-        ''' <summary>Scales the point's distance from a centre by a factor.</summary>
-        Public Sub Scale(ByVal center As PointG, ByVal factor As Double)
-            m_X = center.X + (m_X - center.X) * factor
-            m_Y = center.Y + (m_Y - center.Y) * factor
-        End Sub
-
         ''' <summary>A new point moved by dx, dy from this one.</summary>
         Public Function OffsetPoint(ByVal dx As Double, ByVal dy As Double) As PointG
             Dim p As PointG = Clone()

@@ -277,15 +277,6 @@ Namespace Belderio.CAD.Geometry
             m_Points.Rotate(center, angleRadians)
         End Sub
 
-        ''' <summary>Mirrors every point across the line through a vector.</summary>
-        Public Sub Mirror(ByVal axis As Vector)
-            m_Points.Mirror(axis)
-        End Sub
-
-        ''' <summary>Scales every point's distance from a centre.</summary>
-        Public Sub Scale(ByVal center As PointG, ByVal factor As Double)
-            m_Points.Scale(center, factor)
-        End Sub
 #End Region
 
     End Class

@@ -468,17 +468,6 @@ Namespace Belderio.CAD.Geometry
             m_FilletObjects = Nothing
         End Sub
 
-        ''' <summary>Mirrors every point across the line through a vector.</summary>
-        Public Sub Mirror(ByVal axis As Vector)
-            m_Points.Mirror(axis)
-            m_FilletObjects = Nothing
-        End Sub
-
-        ''' <summary>Scales every point's distance from a centre.</summary>
-        Public Sub Scale(ByVal center As PointG, ByVal factor As Double)
-            m_Points.Scale(center, factor)
-            m_FilletObjects = Nothing
-        End Sub
 #End Region
 
     End Class

@@ -355,13 +355,6 @@ Namespace Belderio.CAD.Geometry
             Return Cross(p) > 0
         End Function
 
-        ''' <summary>The side of the line that p lies on (None when on the line).</summary>
-        Public Function SideOfPoint(ByVal p As PointG) As avVectorSide
-            Dim c As Double = Cross(p)
-            If Math.Abs(c) <= PointG.Tolerance * Math.Max(Length, 1.0) Then Return avVectorSide.None
-            Return If(c > 0, avVectorSide.Left, avVectorSide.Right)
-        End Function
-
         Private Function Cross(ByVal p As PointG) As Double
             Return DeltaX * (p.Y - m_Point1.Y) - DeltaY * (p.X - m_Point1.X)
         End Function

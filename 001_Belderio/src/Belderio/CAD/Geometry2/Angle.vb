@@ -37,12 +37,6 @@ Namespace Belderio.CAD.Geometry2
             End Get
         End Property
 
-        ''' <summary>The angle in degrees.</summary>
-        Public ReadOnly Property AsDegrees As Double
-            Get
-                Return m_Radians * 180.0 / Math.PI
-            End Get
-        End Property
 #End Region
 
 #Region "Operators"
@@ -89,7 +83,7 @@ Namespace Belderio.CAD.Geometry2
 
         ''' <summary>The angle in degrees, as text.</summary>
         Public Overrides Function ToString() As String
-            Return AsDegrees.ToString("0.##") & "°"
+            Return (m_Radians * 180.0 / Math.PI).ToString("0.##") & "°"
         End Function
 
     End Structure

@@ -11,22 +11,6 @@ Namespace Belderio.CAD.Geometry.Extensions
             Return points.Select(Function(p) p.ToPointF).ToArray
         End Function
 
-        ''' <summary>A geometry point at a System.Drawing point.</summary>
-        <Extension()>
-        Public Function ToPointG(ByVal p As PointF) As PointG
-            Return New PointG(p)
-        End Function
-
-        ''' <summary>Geometry points at System.Drawing points.</summary>
-        <Extension()>
-        Public Function ToPointCollection(ByVal points As IEnumerable(Of PointF)) As PointCollection
-            Dim pc As New PointCollection
-            For Each p As PointF In points
-                pc.Add(New PointG(p))
-            Next
-            Return pc
-        End Function
-
     End Module
 
 End Namespace
