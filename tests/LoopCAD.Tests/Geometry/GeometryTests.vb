@@ -131,6 +131,30 @@ Namespace Geometry
         End Sub
 
         <Fact>
+        Public Sub PolylineClipAndRouteAlongANetwork()
+            ' A zig-zag crossing the 10 x 10 square twice leaves two pieces inside.
+            Dim zig As New Polyline
+            zig.Points.AddNew(-5, 2)
+            zig.Points.AddNew(15, 2)
+            zig.Points.AddNew(15, 8)
+            zig.Points.AddNew(-5, 8)
+            Dim inside As PolylineCollection = zig.Clip(Square(0, 0, 10))
+            Assert.Equal(2, inside.Count)
+            Assert.All(inside, Sub(pl) Assert.Equal(10.0, pl.Length, 6))
+            ' Route round a square ring from (0,0) to (10,10): 20 along the network.
+            Dim ring As VectorCollection = Square(0, 0, 10).EdgeVectors
+            Dim drawn As New Polyline
+            drawn.Points.AddNew(-1, 0)
+            drawn.Points.AddNew(0, 0)
+            Dim route As Polyline = drawn.FindPathToPoint(ring, New PointG(10, 10), Vector.avVectorSide.None)
+            Assert.Equal(20.0, route.Length, 6)
+            Assert.True(route.EndPoint.IsEqualTo(New PointG(10, 10)))
+            ' Unreachable: the network is two separate pieces.
+            Dim apart As New VectorCollection From {New Vector(0, 0, 1, 0), New Vector(5, 5, 6, 5)}
+            Assert.Null(drawn.FindPathToPoint(apart, New PointG(6, 5), Vector.avVectorSide.None))
+        End Sub
+
+        <Fact>
         Public Sub FilletRoundsCornersWithTheRadiusInThePointTag()
             Dim path As New Polyline
             path.Points.AddNew(0, 0)

@@ -79,6 +79,11 @@ Namespace Belderio.CAD.Geometry
             Return p
         End Function
 
+        ''' <summary>Adds a new point at x, y, z and returns it.</summary>
+        Public Function CreatePoint3D(ByVal x As Double, ByVal y As Double, ByVal z As Double) As PointG
+            Return AddNew(x, y, z)
+        End Function
+
         ''' <summary>Adds every point of another collection (same references).</summary>
         Public Sub AddPoints(ByVal points As IEnumerable(Of PointG))
             If points Is Nothing Then Return

@@ -228,6 +228,14 @@ Namespace Belderio.CAD.Geometry
             Return pts
         End Function
 
+        ''' <summary>Unit vectors from this point along X and along Y (snap directions through the point).</summary>
+        Public Function GetXYUnitVectorsAtPoint() As VectorCollection
+            Dim vc As New VectorCollection
+            vc.Add(New Vector(Clone(), OffsetPoint(1, 0)))
+            vc.Add(New Vector(Clone(), OffsetPoint(0, 1)))
+            Return vc
+        End Function
+
         ''' <summary>The nearest point to this one on the polygon's edges.</summary>
         Public Function ClosestPointOnPolygonEdge(ByVal polygon As Polygon) As PointG
             Dim best As PointG = Nothing

@@ -186,6 +186,126 @@ Namespace Belderio.CAD.Geometry
             Return Vectors.VectorAtPoint(p) IsNot Nothing
         End Function
 
+        ''' <summary>True when p lies on one of the segments in space.</summary>
+        Public Function IsPointOnPolyline3D(ByVal p As PointG) As Boolean
+            Return Vectors.Any(Function(v) v.DistanceToPoint3D(p) <= PointG.Tolerance)
+        End Function
+
+        ''' <summary>The parts of the line that lie inside the polygon, in order.</summary>
+        Public Function Clip(ByVal polygon As Polygon) As PolylineCollection
+            Dim result As New PolylineCollection
+            Dim current As Polyline = Nothing
+            For Each piece As Vector In Vectors.CutVectors(polygon.EdgeVectors)
+                If piece.IsZeroLength Then Continue For
+                If polygon.IsPointInside(piece.GetMidPoint, True) Then
+                    If current Is Nothing OrElse Not current.EndPoint.IsEqualTo(piece.Point1) Then
+                        current = New Polyline
+                        current.Points.Add(piece.Point1)
+                        result.Add(current)
+                    End If
+                    current.Points.Add(piece.Point2)
+                Else
+                    current = Nothing
+                End If
+            Next
+            Return result
+        End Function
+
+        ''' <summary>
+        ''' The corners where the bend cannot reach minRadius (the neighbouring segments are too
+        ''' short for an arc of that radius), joined in order as a polyline.
+        ''' </summary>
+        Public Function TEST_CheckForMinBendRadius(ByVal minRadius As Double) As Polyline
+            Dim tight As New Polyline
+            Dim vc As VectorCollection = Vectors
+            For i As Integer = 1 To vc.Count - 1
+                Dim turn As Double = Math.Abs(vc(i - 1).AngleBetween(vc(i)))
+                If turn < 0.000001 Then Continue For
+                Dim room As Double = Math.Min(vc(i - 1).Length, vc(i).Length) / 2
+                If room / Math.Tan(turn / 2) < minRadius Then tight.Points.Add(vc(i).Point1.Clone)
+            Next
+            Return tight
+        End Function
+
+        ''' <summary>
+        ''' A route from the line's last point to the target along the given vectors: the
+        ''' shortest through the network they form, entered and left at the nearest nodes. With
+        ''' side Left or Right the route must enter the network on that side of the last segment.
+        ''' Nothing when the target cannot be reached.
+        ''' </summary>
+        Public Function FindPathToPoint(ByVal network As VectorCollection, ByVal target As PointG, ByVal side As Vector.avVectorSide) As Polyline
+            If network Is Nothing OrElse m_Points.Count = 0 Then Return Nothing
+            Dim nodes As New List(Of PointG)
+            Dim adj As New List(Of List(Of Integer))
+            Dim nodeOf = Function(p As PointG) As Integer
+                             For i As Integer = 0 To nodes.Count - 1
+                                 If nodes(i).IsEqualTo(p) Then Return i
+                             Next
+                             nodes.Add(p.Clone)
+                             adj.Add(New List(Of Integer))
+                             Return nodes.Count - 1
+                         End Function
+            For Each e As Vector In network.SplitVectors
+                If e.IsZeroLength Then Continue For
+                Dim a As Integer = nodeOf(e.Point1), b As Integer = nodeOf(e.Point2)
+                If a <> b AndAlso Not adj(a).Contains(b) Then
+                    adj(a).Add(b)
+                    adj(b).Add(a)
+                End If
+            Next
+            If nodes.Count = 0 Then Return Nothing
+            Dim start As PointG = EndPoint
+            Dim last As Vector = EndVector
+            Dim allowed = Function(i As Integer) As Boolean
+                              If last Is Nothing OrElse last.IsZeroLength Then Return True
+                              Select Case side
+                                  Case Vector.avVectorSide.Left, Vector.avVectorSide.TurnLeftSide
+                                      Return last.IsLeftTurn(nodes(i))
+                                  Case Vector.avVectorSide.Right, Vector.avVectorSide.TurnRightSide
+                                      Return Not last.IsLeftTurn(nodes(i))
+                                  Case Else
+                                      Return True
+                              End Select
+                          End Function
+            Dim candidates As List(Of Integer) = Enumerable.Range(0, nodes.Count).Where(allowed).ToList
+            If candidates.Count = 0 Then Return Nothing
+            Dim s As Integer = candidates.OrderBy(Function(i) nodes(i).DistancePointToPoint(start)).First
+            Dim t As Integer = Enumerable.Range(0, nodes.Count).OrderBy(Function(i) nodes(i).DistancePointToPoint(target)).First
+            ' Dijkstra over the network.
+            Dim dist(nodes.Count - 1) As Double, prev(nodes.Count - 1) As Integer, done(nodes.Count - 1) As Boolean
+            For i As Integer = 0 To nodes.Count - 1
+                dist(i) = Double.MaxValue
+                prev(i) = -1
+            Next
+            dist(s) = 0
+            Do
+                Dim u As Integer = -1
+                For i As Integer = 0 To nodes.Count - 1
+                    If Not done(i) AndAlso dist(i) < Double.MaxValue AndAlso (u < 0 OrElse dist(i) < dist(u)) Then u = i
+                Next
+                If u < 0 OrElse u = t Then Exit Do
+                done(u) = True
+                For Each w As Integer In adj(u)
+                    Dim d As Double = dist(u) + nodes(u).DistancePointToPoint(nodes(w))
+                    If d < dist(w) Then
+                        dist(w) = d
+                        prev(w) = u
+                    End If
+                Next
+            Loop
+            If dist(t) = Double.MaxValue Then Return Nothing
+            Dim pl As New Polyline
+            Dim k As Integer = t
+            While k >= 0
+                pl.Points.Insert(0, nodes(k).Clone)
+                k = prev(k)
+            End While
+            pl.Points.Insert(0, start.Clone)
+            pl.Points.Add(target.Clone)
+            pl.RemoveSequentialDuplicatePoints()
+            Return pl
+        End Function
+
         ''' <summary>Inserts p into the segment it lies on, unless it is already a point of the line.</summary>
         Public Sub SafeInsertPoint(ByVal p As PointG)
             If m_Points.Includes(p) Then Return

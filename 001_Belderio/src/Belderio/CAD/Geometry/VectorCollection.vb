@@ -113,6 +113,11 @@ Namespace Belderio.CAD.Geometry
             Return Nothing
         End Function
 
+        ''' <summary>The vector nearest to p (distance to the segment), or Nothing when empty.</summary>
+        Public Function NearestVEctor(ByVal p As PointG) As Vector
+            Return Me.OrderBy(Function(v) v.DistanceToPoint(p)).FirstOrDefault
+        End Function
+
         ''' <summary>True when p lies on one of the vectors; with excludeEnds a point at a vector's end does not count.</summary>
         Public Function IsPointOnVectors(ByVal p As PointG, Optional ByVal excludeEnds As Boolean = False, Optional ByVal tol As Double = -1.0) As Boolean
             For Each v As Vector In Me
