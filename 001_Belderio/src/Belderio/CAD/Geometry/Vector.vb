@@ -263,6 +263,12 @@ Namespace Belderio.CAD.Geometry
             Return New Vector(New PointG(0, 0, 0), New PointG(DeltaX / l, DeltaY / l, DeltaZ / l))
         End Function
 
+        ''' <summary>True when both ends match the other vector's ends in space, in order.</summary>
+        Public Function Equals3D(ByVal v As Vector) As Boolean
+            If v Is Nothing Then Return False
+            Return m_Point1.Equals3D(v.Point1) AndAlso m_Point2.Equals3D(v.Point2)
+        End Function
+
         ''' <summary>True when both ends match the other vector's ends, in order.</summary>
         Public Function Equals_Renamed(ByVal v As Vector) As Boolean
             If v Is Nothing Then Return False
@@ -439,44 +445,32 @@ Namespace Belderio.CAD.Geometry
         End Function
 
         ''' <summary>
-        ''' Cuts the vector at the boundary vectors. End: Point2 moves back to the crossing nearest
-        ''' Point1. avMidpoint: both ends move in to the crossings nearest the middle on each side.
-        ''' With ignoreStart a crossing at Point1 itself is not counted.
+        ''' Cuts the vector back where it first meets the boundary vectors, going from Point1:
+        ''' Point2 moves to that crossing (Start: Point1 moves to the last one instead). A crossing
+        ''' at the kept end itself is not counted with ignoreStart, nor ever with avMidpoint,
+        ''' which suits a travel vector whose start may lie on the boundary.
         ''' </summary>
         Public Sub TrimEnd(ByVal bounds As VectorCollection, ByVal which As avVectorPoint, Optional ByVal ignoreStart As Boolean = False)
             If bounds Is Nothing Then Return
-            Dim ts As New List(Of Double)
+            If which = avVectorPoint.avMidpoint Then ignoreStart = True
+            Dim l As Double = Math.Max(Length, PointG.Tolerance)
+            Dim fromEnd As Boolean = (which = avVectorPoint.Start)
+            Dim best As Double = Double.MaxValue
             For Each b As Vector In bounds
                 Dim p As PointG = IntersectPoint(b, True)
-                If p IsNot Nothing Then ts.Add(ParameterOf(p))
+                If p Is Nothing Then Continue For
+                Dim t As Double = ParameterOf(p)
+                ' Distance of the crossing from the end that is kept.
+                Dim d As Double = If(fromEnd, 1 - t, t)
+                If ignoreStart AndAlso d * l <= PointG.Tolerance Then Continue For
+                If d < best Then best = d
             Next
-            Dim l As Double = Math.Max(Length, PointG.Tolerance)
-            Select Case which
-                Case avVectorPoint.End
-                    Dim best As Double = Double.MaxValue
-                    For Each t As Double In ts
-                        If ignoreStart AndAlso t * l <= PointG.Tolerance Then Continue For
-                        If t < best Then best = t
-                    Next
-                    If best <= 1.0 Then m_Point2 = New PointG(X1 + best * DeltaX, Y1 + best * DeltaY)
-                Case avVectorPoint.Start
-                    Dim best As Double = Double.MinValue
-                    For Each t As Double In ts
-                        If ignoreStart AndAlso (1 - t) * l <= PointG.Tolerance Then Continue For
-                        If t > best Then best = t
-                    Next
-                    If best >= 0.0 Then m_Point1 = New PointG(X1 + best * DeltaX, Y1 + best * DeltaY)
-                Case avVectorPoint.avMidpoint
-                    Dim lo As Double = 0.0, hi As Double = 1.0
-                    For Each t As Double In ts
-                        If t < 0.5 AndAlso t > lo Then lo = t
-                        If t >= 0.5 AndAlso t < hi Then hi = t
-                    Next
-                    Dim p1 As New PointG(X1 + lo * DeltaX, Y1 + lo * DeltaY)
-                    Dim p2 As New PointG(X1 + hi * DeltaX, Y1 + hi * DeltaY)
-                    m_Point1 = p1
-                    m_Point2 = p2
-            End Select
+            If best > 1.0 Then Return
+            If fromEnd Then
+                m_Point1 = New PointG(X2 - best * DeltaX, Y2 - best * DeltaY)
+            Else
+                m_Point2 = New PointG(X1 + best * DeltaX, Y1 + best * DeltaY)
+            End If
         End Sub
 #End Region
 

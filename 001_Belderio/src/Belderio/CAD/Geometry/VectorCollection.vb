@@ -118,11 +118,11 @@ Namespace Belderio.CAD.Geometry
             Return Me.OrderBy(Function(v) v.DistanceToPoint(p)).FirstOrDefault
         End Function
 
-        ''' <summary>True when p lies on one of the vectors; with excludeEnds a point at a vector's end does not count.</summary>
-        Public Function IsPointOnVectors(ByVal p As PointG, Optional ByVal excludeEnds As Boolean = False, Optional ByVal tol As Double = -1.0) As Boolean
+        ''' <summary>True when p lies on one of the vectors; without includeEnds a point at a vector's end does not count.</summary>
+        Public Function IsPointOnVectors(ByVal p As PointG, Optional ByVal includeEnds As Boolean = True, Optional ByVal tol As Double = -1.0) As Boolean
             For Each v As Vector In Me
                 If v.IsPointOnVector(p, tol) Then
-                    If Not excludeEnds OrElse Not (v.Point1.IsEqualTo(p, tol) OrElse v.Point2.IsEqualTo(p, tol)) Then Return True
+                    If includeEnds OrElse Not (v.Point1.IsEqualTo(p, tol) OrElse v.Point2.IsEqualTo(p, tol)) Then Return True
                 End If
             Next
             Return False
