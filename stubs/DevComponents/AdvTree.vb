@@ -901,6 +901,7 @@ Namespace DevComponents.AdvTree
         Public Property SelectionBox As Boolean = True
         Public Property SelectionPerCell As Boolean
         Public Property CellEdit As Boolean
+        Public Property AllowUserToResizeColumns As Boolean = True
         Public Property ColumnsBackgroundStyle As New ElementStyle
         Public ReadOnly Property Styles As New ElementStyleCollection
 

@@ -187,6 +187,36 @@ Namespace DevComponents.DotNetBar
 
         ''' <summary>The item with the keyboard focus or last clicked.</summary>
         Public Property SelectedItem As BaseItem
+        Public Property ThemeAware As Boolean
+
+        ''' <summary>Alignment of the row of items: Right puts them at the far side.</summary>
+        Public Property HorizontalItemAlignment As eHorizontalItemsAlignment
+
+        ''' <summary>The checked buttons, searched through containers too.</summary>
+        Public ReadOnly Property SelectedItems As List(Of BaseItem)
+            Get
+                Dim result As New List(Of BaseItem)
+                CollectChecked(Items.Cast(Of BaseItem)(), result)
+                Return result
+            End Get
+        End Property
+
+        Private Shared Sub CollectChecked(items As IEnumerable(Of BaseItem), result As List(Of BaseItem))
+            For Each i In items
+                If TypeOf i Is ButtonItem AndAlso CType(i, ButtonItem).Checked Then result.Add(i)
+                CollectChecked(i.SubItems.Cast(Of BaseItem)(), result)
+            Next
+        End Sub
+
+        Protected Overrides Sub OnItemsShown()
+            If Strip Is Nothing OrElse HorizontalItemAlignment <> eHorizontalItemsAlignment.Right OrElse LayoutOrientation = eOrientation.Vertical Then Return
+            Dim views = Strip.Items.Cast(Of ToolStripItem)().Reverse().ToList()
+            For Each v In views
+                v.Alignment = ToolStripItemAlignment.Right
+            Next
+            Strip.Items.Clear()
+            Strip.Items.AddRange(views.ToArray())
+        End Sub
 
         Public Overrides Sub ItemClicked(item As BaseItem)
             SelectedItem = item

@@ -217,9 +217,8 @@ Namespace DevComponents.DotNetBar
             Dim lines = PlainText.Split({vbCrLf, vbLf}, StringSplitOptions.None)
             Dim lineHeight = Math.Max(1, TextFont().Height)
             Dim row = Math.Max(0, Math.Min(lines.Length - 1, (e.Y - PaddingTop) \ lineHeight))
-            Dim link = links.FirstOrDefault(Function(l) lines(row).Contains(l.Value))
-            If link.Key Is Nothing Then link = links(0)
-            RaiseEvent MarkupLinkClick(Me, New MarkupLinkClickEventArgs(link.Key, link.Key))
+            Dim link = If(links.FirstOrDefault(Function(l) lines(row).Contains(l.Text)), links(0))
+            RaiseEvent MarkupLinkClick(Me, New MarkupLinkClickEventArgs(link.Name, link.HRef))
         End Sub
     End Class
 

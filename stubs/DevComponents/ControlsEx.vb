@@ -89,7 +89,7 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property Images As ImageList
     End Class
 
-    ''' <summary>Arguments of CheckedChangedEx: which box became checked and what caused it.</summary>
+    ''' <summary>Arguments of CheckedChangedEx: the box changed, the box of its radio group checked before, and the cause; Cancel undoes the change.</summary>
     Public Class CheckBoxXChangeEventArgs
         Inherits EventArgs
 
@@ -99,12 +99,14 @@ Namespace DevComponents.DotNetBar.Controls
             Me.EventSource = source
         End Sub
 
-        ''' <summary>The box checked now (of a radio group, the one selected).</summary>
+        ''' <summary>The box whose state changed (read its Checked for the new state).</summary>
         Public ReadOnly Property NewChecked As CheckBoxX
         ''' <summary>Of a radio group, the box that was checked before.</summary>
         Public ReadOnly Property OldChecked As CheckBoxX
         ''' <summary>Mouse or keyboard for the user, Code for a program change.</summary>
         Public ReadOnly Property EventSource As eEventSource
+        ''' <summary>Set to True to undo the change.</summary>
+        Public Property Cancel As Boolean
     End Class
 
     ''' <summary>Delegate of CheckedChangedEx.</summary>
@@ -116,12 +118,10 @@ Namespace DevComponents.DotNetBar.Controls
 
         Private m_Source As eEventSource = eEventSource.Code
         Private m_CheckBoxStyle As eCheckBoxStyle = eCheckBoxStyle.CheckBox
-        Private m_OldChecked As CheckBoxX
+        Private m_Reverting As Boolean
 
-        ''' <summary>Raised after Checked changed, with the box checked and the source of the change.</summary>
+        ''' <summary>Raised after Checked changed, with the box and the source of the change; Cancel undoes it.</summary>
         Public Event CheckedChangedEx As CheckBoxXChangeEventHandler
-        ''' <summary>Raised before Checked changes by the user; Cancel keeps the state.</summary>
-        Public Event CheckedChanging As CheckBoxXChangeEventHandler
         ''' <summary>Raised after CheckValue changed.</summary>
         Public Event CheckValueChanged As EventHandler
 
@@ -164,13 +164,6 @@ Namespace DevComponents.DotNetBar.Controls
             End Set
         End Property
 
-        ''' <summary>The source of the change being raised now.</summary>
-        Public ReadOnly Property EventSource As eEventSource
-            Get
-                Return m_Source
-            End Get
-        End Property
-
         Private Function RadioSiblings() As IEnumerable(Of CheckBoxX)
             If Parent Is Nothing Then Return Enumerable.Empty(Of CheckBoxX)()
             Return Parent.Controls.OfType(Of CheckBoxX)().Where(Function(c) c IsNot Me AndAlso c.CheckBoxStyle = eCheckBoxStyle.RadioButton)
@@ -178,12 +171,8 @@ Namespace DevComponents.DotNetBar.Controls
 
         Protected Overrides Sub OnClick(e As EventArgs)
             Dim wasAuto = AutoCheck
+            ' A checked radio button stays checked when clicked again.
             If m_CheckBoxStyle = eCheckBoxStyle.RadioButton AndAlso Checked Then AutoCheck = False
-            If AutoCheck Then
-                Dim ce As New CheckBoxXChangeEventArgsCancel(Me, Nothing, eEventSource.Mouse)
-                RaiseEvent CheckedChanging(Me, ce)
-                If ce.Cancel Then AutoCheck = False
-            End If
             m_Source = eEventSource.Mouse
             Try
                 MyBase.OnClick(e)
@@ -194,22 +183,26 @@ Namespace DevComponents.DotNetBar.Controls
         End Sub
 
         Protected Overrides Sub OnCheckedChanged(e As EventArgs)
+            If m_Reverting Then Return
             Dim source = m_Source
+            Dim oldChecked As CheckBoxX = Nothing
+            If m_CheckBoxStyle = eCheckBoxStyle.RadioButton AndAlso Checked Then oldChecked = RadioSiblings().FirstOrDefault(Function(c) c.Checked)
+            Dim args As New CheckBoxXChangeEventArgs(Me, oldChecked, source)
+            RaiseEvent CheckedChangedEx(Me, args)
+            If args.Cancel Then
+                m_Reverting = True
+                Checked = Not Checked
+                m_Reverting = False
+                Return
+            End If
             If m_CheckBoxStyle = eCheckBoxStyle.RadioButton AndAlso Checked Then
-                m_OldChecked = Nothing
-                For Each c In RadioSiblings().ToList()
-                    If c.Checked Then
-                        m_OldChecked = c
-                        c.m_Source = source
-                        c.Checked = False
-                        c.m_Source = eEventSource.Code
-                    End If
+                For Each c In RadioSiblings().Where(Function(x) x.Checked).ToList()
+                    c.m_Source = source
+                    c.Checked = False
+                    c.m_Source = eEventSource.Code
                 Next
             End If
             MyBase.OnCheckedChanged(e)
-            Dim newChecked = If(Checked, Me, Nothing)
-            If m_CheckBoxStyle = eCheckBoxStyle.RadioButton AndAlso Not Checked Then newChecked = RadioSiblings().FirstOrDefault(Function(c) c.Checked)
-            RaiseEvent CheckedChangedEx(Me, New CheckBoxXChangeEventArgs(newChecked, If(Checked, m_OldChecked, Me), source))
             RaiseEvent CheckValueChanged(Me, EventArgs.Empty)
         End Sub
 
@@ -227,17 +220,6 @@ Namespace DevComponents.DotNetBar.Controls
         End Sub
     End Class
 
-    ''' <summary>Cancellable CheckedChanging arguments.</summary>
-    Public Class CheckBoxXChangeEventArgsCancel
-        Inherits CheckBoxXChangeEventArgs
-
-        Public Sub New(newChecked As CheckBoxX, oldChecked As CheckBoxX, source As eEventSource)
-            MyBase.New(newChecked, oldChecked, source)
-        End Sub
-
-        Public Property Cancel As Boolean
-    End Class
-
     ''' <summary>A progress bar; Marquee progress type runs continuously.</summary>
     Public Class ProgressBarX
         Inherits ProgressBar
@@ -245,6 +227,8 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property BackgroundStyle As New ElementStyle
         Public Property TextVisible As Boolean
         Public Property ColorTable As Integer
+        Public Property ChunkColor As Color = Color.Empty
+        Public Property ChunkColor2 As Color = Color.Empty
 
         ''' <summary>Standard or marquee progress.</summary>
         Public Property ProgressType As eProgressItemType
@@ -535,6 +519,7 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property ButtonCustom As New InputButtonSettings
         Public Property ButtonDropDown As New InputButtonSettings
         Public Property WatermarkText As String = ""
+        Public Property DisplayControlForCurrentCellOnly As Boolean = True
 
         Protected Overrides Sub OnDataGridViewChanged()
             MyBase.OnDataGridViewChanged()

@@ -124,6 +124,16 @@ Namespace DevComponents.Editors
         Public Property ButtonCustom As New InputButtonSettings
         Public Property ButtonDropDown As New InputButtonSettings
 
+        ''' <summary>Whether typing into the box is refused.</summary>
+        Public Property IsInputReadOnly As Boolean
+            Get
+                Return Me.ReadOnly
+            End Get
+            Set(value As Boolean)
+                Me.ReadOnly = value
+            End Set
+        End Property
+
         ''' <summary>Settings of the free text button.</summary>
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property ButtonFreeText As InputButtonSettings

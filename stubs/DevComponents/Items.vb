@@ -453,6 +453,11 @@ Namespace DevComponents.DotNetBar
         End Function
     End Class
 
+    Public Enum eExplorerBarStockStyle
+        SystemColors
+        Custom
+    End Enum
+
     Public Enum eItemAlignment
         Near
         Center
@@ -495,6 +500,16 @@ Namespace DevComponents.DotNetBar
         Public Property ColorTable As eButtonColor
         Public Property SplitButton As Boolean
         Public Property ShowSubItems As Boolean = True
+        Public Property AutoCollapseOnClick As Boolean = True
+
+        ''' <summary>Raised when a mouse button is released over the item.</summary>
+        Public Event MouseUp As MouseEventHandler
+
+        Protected Overrides Function CreateView(inMenu As Boolean) As ToolStripItem
+            Dim v = MyBase.CreateView(inMenu)
+            AddHandler v.MouseUp, Sub(s, e) RaiseEvent MouseUp(Me, e)
+            Return v
+        End Function
 
         ''' <summary>Raised when Checked changes.</summary>
         Public Event CheckedChanged As EventHandler
@@ -581,9 +596,16 @@ Namespace DevComponents.DotNetBar
         Public Property TextAlignment As StringAlignment
         Public Property Width As Integer
 
+        ''' <summary>Raised when the item's text holds a link and it is clicked.</summary>
+        Public Event MarkupLinkClick As MarkupLinkClickEventHandler
+
         Protected Overrides Function CreateView(inMenu As Boolean) As ToolStripItem
             Dim l As New ToolStripLabel
-            AddHandler l.Click, Sub() OnClick()
+            AddHandler l.Click, Sub()
+                                    OnClick()
+                                    Dim links = Markup.Links(Text)
+                                    If links.Count > 0 Then RaiseEvent MarkupLinkClick(Me, New MarkupLinkClickEventArgs(links(0).Name, links(0).HRef))
+                                End Sub
             Return l
         End Function
 
@@ -595,6 +617,7 @@ Namespace DevComponents.DotNetBar
             If Font IsNot Nothing Then v.Font = Font
             v.Image = Image
             v.Padding = New Padding(PaddingLeft, PaddingTop, PaddingRight, PaddingBottom)
+            If Markup.Links(Text).Count > 0 Then CType(v, ToolStripLabel).IsLink = True
         End Sub
     End Class
 
@@ -647,6 +670,7 @@ Namespace DevComponents.DotNetBar
         Public Property Control As Control
         Public Property AllowItemResize As Boolean
         Public Property MenuVisibility As eMenuVisibility
+        Public Property AutoExpand As Boolean
 
         Protected Overrides Function CreateView(inMenu As Boolean) As ToolStripItem
             If Control Is Nothing Then Return New ToolStripLabel
@@ -741,6 +765,16 @@ Namespace DevComponents.DotNetBar
             End Get
             Set(value As Integer)
                 m_Combo.Width = value
+            End Set
+        End Property
+
+        ''' <summary>Text in the combo box.</summary>
+        Public Property ControlText As String
+            Get
+                Return m_Combo.Text
+            End Get
+            Set(value As String)
+                m_Combo.Text = value
             End Set
         End Property
 
@@ -900,6 +934,13 @@ Namespace DevComponents.DotNetBar
     ''' <summary>A tab of a TabStrip.</summary>
     Public Class TabItem
         Inherits BaseItem
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(container As IContainer)
+            container.Add(Me)
+        End Sub
         Public Property AttachedControl As Control
         Public Property Image As Image
     End Class
@@ -910,6 +951,16 @@ Namespace DevComponents.DotNetBar
 
         Private m_Expanded As Boolean = True
 
+        Public Sub New()
+        End Sub
+
+        Public Sub New(name As String, text As String)
+            Me.Name = name
+            Me.Text = text
+        End Sub
+
+        Public Property AutoExpand As Boolean
+        Public Property StockStyle As eExplorerBarStockStyle
         Public Property BackStyle As New ElementStyle
         Public Property TitleStyle As New ElementStyle
         Public Property TitleHotStyle As New ElementStyle

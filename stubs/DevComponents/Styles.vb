@@ -77,6 +77,7 @@ Namespace DevComponents.DotNetBar
         Public Property WordWrap As Boolean
         Public Property BackgroundImage As Image
         Public Property BackgroundImagePosition As eBackgroundImagePosition
+        Public Property BorderDashStyle As DashStyle
 
         ''' <summary>Paints the background, border and text of the style in a rectangle.</summary>
         Public Sub Paint(g As Graphics, r As Rectangle, text As String, defaultFont As Font, defaultForeColor As Color)
@@ -93,6 +94,7 @@ Namespace DevComponents.DotNetBar
             Dim bc = BorderColor.GetColor()
             If Border <> eBorderType.None AndAlso Not bc.IsEmpty Then
                 Using p As New Pen(bc, Math.Max(1, BorderWidth))
+                    p.DashStyle = BorderDashStyle
                     If Border = eBorderType.DashLineBorder Then p.DashStyle = DashStyle.Dash
                     Dim rr As New Rectangle(r.X, r.Y, r.Width - 1, r.Height - 1)
                     If (BorderSide And eBorderSide.Left) <> 0 Then g.DrawLine(p, rr.Left, rr.Top, rr.Left, rr.Bottom)
@@ -283,19 +285,33 @@ Namespace DevComponents.DotNetBar
             Return s.Replace("&nbsp;", " ").Replace("&lt;", "<").Replace("&gt;", ">").Replace("&amp;", "&").Replace("&quot;", """")
         End Function
 
-        ''' <summary>The links of the markup: name (or href) and link text, in order.</summary>
-        Public Shared Function Links(text As String) As List(Of KeyValuePair(Of String, String))
-            Dim result As New List(Of KeyValuePair(Of String, String))
+        ''' <summary>The links of the markup, in order.</summary>
+        Public Shared Function Links(text As String) As List(Of MarkupLink)
+            Dim result As New List(Of MarkupLink)
             If String.IsNullOrEmpty(text) Then Return result
             For Each m As Match In Regex.Matches(text, "<\s*a\b([^>]*)>(.*?)<\s*/\s*a\s*>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
-                Dim attrs = m.Groups(1).Value
-                Dim nm = Regex.Match(attrs, "(name|href)\s*=\s*(""([^""]*)""|'([^']*)'|(\S+))", RegexOptions.IgnoreCase)
-                Dim key = ""
-                If nm.Success Then key = nm.Groups(3).Value & nm.Groups(4).Value & nm.Groups(5).Value
-                result.Add(New KeyValuePair(Of String, String)(key, PlainText(m.Groups(2).Value)))
+                result.Add(New MarkupLink(Attribute(m.Groups(1).Value, "name"), Attribute(m.Groups(1).Value, "href"), PlainText(m.Groups(2).Value)))
             Next
             Return result
         End Function
+
+        Private Shared Function Attribute(attrs As String, name As String) As String
+            Dim m = Regex.Match(attrs, "\b" & name & "\s*=\s*(""([^""]*)""|'([^']*)'|(\S+))", RegexOptions.IgnoreCase)
+            Return If(m.Success, m.Groups(2).Value & m.Groups(3).Value & m.Groups(4).Value, "")
+        End Function
+    End Class
+
+    ''' <summary>A link of markup text: its name, href and the text shown.</summary>
+    Public Class MarkupLink
+        Public Sub New(name As String, href As String, text As String)
+            Me.Name = name
+            Me.HRef = href
+            Me.Text = text
+        End Sub
+
+        Public ReadOnly Property Name As String
+        Public ReadOnly Property HRef As String
+        Public ReadOnly Property Text As String
     End Class
 
 End Namespace
