@@ -134,6 +134,7 @@ Namespace DevComponents.DotNetBar
         Public Property BackColor As Color = Color.Empty
         Public Property BackColor2 As Color = Color.Empty
         Public Property BackColorGradientAngle As Integer
+        Public Property BackColorGradientType As eGradientType
         Public Property BackColorSchemePart As eColorSchemePart
         Public Property BackColor2SchemePart As eColorSchemePart
         Public Property BackgroundImage As Image
