@@ -26,7 +26,11 @@ Namespace Belderio.HeatLoss
         Private Shared Function All() As List(Of DesignLocation)
             SyncLock s_Lock
                 If s_All Is Nothing Then
-                    Dim rm As New Resources.ResourceManager(GetType(DesignLocationData))
+                    ' The build names the resource after the .resx file, with or without the
+                    ' namespace, so it is looked up by its ending.
+                    Dim asm = GetType(DesignLocationData).Assembly
+                    Dim resName = asm.GetManifestResourceNames().First(Function(n) n.EndsWith("DesignLocationData.resources", StringComparison.Ordinal))
+                    Dim rm As New Resources.ResourceManager(resName.Substring(0, resName.Length - ".resources".Length), asm)
                     s_All = Parse(rm.GetString("Locations", CultureInfo.InvariantCulture))
                 End If
                 Return s_All
@@ -51,7 +55,7 @@ Namespace Belderio.HeatLoss
                 Dim l As New DesignLocation With {
                     .Source = f(0).Trim, .ID = f(1).Trim, .Name = f(2).Trim, .ProvState = f(3).Trim,
                     .Latitude = Number(f(4), lineNo),
-                    .Altitude = Optional(f(5), lineNo, UnitLength.Feet),
+                    .Altitude = OptionalLength(f(5), lineNo),
                     .OutdoorHeatingDesignTemp = Number(f(6), lineNo) * UnitTemperature.Fahernheit,
                     .OutdoorCoolingDesignTemp = OptionalTemp(f(7), lineNo),
                     .WetBulb = OptionalTemp(f(8), lineNo),
@@ -73,9 +77,9 @@ Namespace Belderio.HeatLoss
             Return v
         End Function
 
-        Private Shared Function [Optional](s As String, lineNo As Integer, unit As UnitLength) As Measure(Of UnitLength)
+        Private Shared Function OptionalLength(s As String, lineNo As Integer) As Measure(Of UnitLength)
             If s.Trim.Length = 0 Then Return Nothing
-            Return Number(s, lineNo) * unit
+            Return Number(s, lineNo) * UnitLength.Feet
         End Function
 
         Private Shared Function OptionalTemp(s As String, lineNo As Integer) As Measure(Of UnitTemperature)

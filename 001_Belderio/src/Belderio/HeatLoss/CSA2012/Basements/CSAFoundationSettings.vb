@@ -1,0 +1,69 @@
+Imports Belderio.Units
+
+Namespace Belderio.HeatLoss.CSA2012.Basements
+    ''' <summary>
+    ''' Insulation of a basement or slab foundation: the R values the below grade losses use.
+    ''' </summary>
+    Public Class CSAFoundationSettings
+
+#Region "Fields"
+        Private m_Description As String = ""
+        Private m_WallInsulation As Measure(Of UnitRValue) = 0.0 * UnitRValue.RSI
+        Private m_FloorInsulation As Measure(Of UnitRValue) = 0.0 * UnitRValue.RSI
+        Private m_EdgeInsulation As Measure(Of UnitRValue) = 0.0 * UnitRValue.RSI
+#End Region
+
+        ''' <summary>Description of the foundation.</summary>
+        Public Property Description As String
+            Get
+                Return m_Description
+            End Get
+            Set(value As String)
+                m_Description = value
+            End Set
+        End Property
+
+        ''' <summary>Insulation added to the basement wall.</summary>
+        Public Property WallInsulation As Measure(Of UnitRValue)
+            Get
+                Return m_WallInsulation
+            End Get
+            Set(value As Measure(Of UnitRValue))
+                m_WallInsulation = value
+            End Set
+        End Property
+
+        ''' <summary>Insulation below the floor slab.</summary>
+        Public Property FloorInsulation As Measure(Of UnitRValue)
+            Get
+                Return m_FloorInsulation
+            End Get
+            Set(value As Measure(Of UnitRValue))
+                m_FloorInsulation = value
+            End Set
+        End Property
+
+        ''' <summary>Insulation along the slab edge (perimeter).</summary>
+        Public Property EdgeInsulation As Measure(Of UnitRValue)
+            Get
+                Return m_EdgeInsulation
+            End Get
+            Set(value As Measure(Of UnitRValue))
+                m_EdgeInsulation = value
+            End Set
+        End Property
+
+        ''' <summary>True where the two describe the same insulation (both Nothing counts as equal).</summary>
+        Public Shared Function AreSettingsEqual(a As CSAFoundationSettings, b As CSAFoundationSettings) As Boolean
+            If a Is Nothing OrElse b Is Nothing Then Return a Is b
+            Return Math.Abs(SI.Rsi(a.m_WallInsulation) - SI.Rsi(b.m_WallInsulation)) < 0.000001 AndAlso
+                Math.Abs(SI.Rsi(a.m_FloorInsulation) - SI.Rsi(b.m_FloorInsulation)) < 0.000001 AndAlso
+                Math.Abs(SI.Rsi(a.m_EdgeInsulation) - SI.Rsi(b.m_EdgeInsulation)) < 0.000001
+        End Function
+
+        ''' <summary>A copy of the settings.</summary>
+        Public Function Clone() As CSAFoundationSettings
+            Return DirectCast(MemberwiseClone(), CSAFoundationSettings)
+        End Function
+    End Class
+End Namespace
