@@ -1,0 +1,184 @@
+Imports Belderio.Units
+Imports Belderio.HeatLoss
+Imports Belderio.HeatLoss.CSA2012
+Imports Belderio.HeatLoss.CSA2012.Basements
+
+Namespace HeatLoss
+
+    ''' <summary>A room's CSA F280-12 heat loss computed from inputs whose answer is worked by hand.</summary>
+    Public Class CSA2012HeatlossTests
+
+        ''' <summary>21 °C inside, -29 °C outside: ΔT = 50 K. Soil at 10 °C.</summary>
+        Private Shared Function House() As CSABuilding
+            Dim b As New CSABuilding With {
+                .DesignLocation = New DesignLocation With {
+                    .Name = "Test", .OutdoorHeatingDesignTemp = -29.0 * UnitTemperature.Celcius, .MeanSoilTemp = 10.0 * UnitTemperature.Celcius},
+                .IndoorHeatingTemp = 21.0 * UnitTemperature.Celcius}
+            b.InfiltrationSettings.BuildingAirTightness = AIM2.AIM2Settings.AirTightness.Average
+            b.InfiltrationSettings.NumStories = AIM2.AIM2Settings.NumberOfStories.OneStory
+            Return b
+        End Function
+
+        ''' <summary>A 5 m × 4 m room, 2.5 m high: one 5 m wall (RSI 3) with a 2 m² window (RSI 0.5) and a 2 m² door (RSI 1), a 20 m² ceiling (RSI 7).</summary>
+        Private Shared Function Room() As Room
+            Dim rm As New Room With {.Name = "Living", .Area = 20.0 * UnitArea.Meters2, .AverageHeight = 2.5 * UnitLength.Meters}
+            Dim wall As New AboveGradeWall With {.Length = 5.0 * UnitLength.Meters, .Height = 2.5 * UnitLength.Meters, .Construction = New BuildingRv("Wall", 3.0 * UnitRValue.RSI)}
+            wall.Windows.Add(New Window With {.Area = 2.0 * UnitArea.Meters2, .Construction = New BuildingRv("Window", 0.5 * UnitRValue.RSI)})
+            wall.Doors.Add(New Door With {.Width = 1.0 * UnitLength.Meters, .Height = 2.0 * UnitLength.Meters, .Construction = New BuildingRv("Door", 1.0 * UnitRValue.RSI)})
+            rm.Walls.Add(wall)
+            rm.Ceilings.Add(New Ceiling With {.GrossArea = 20.0 * UnitArea.Meters2, .Construction = New BuildingRv("Roof", 7.0 * UnitRValue.RSI)})
+            Return rm
+        End Function
+
+        Private Shared Function W(m As Measure(Of UnitPower)) As Double
+            Return m.ConvertTo(UnitPower.Watts)
+        End Function
+
+        <Fact>
+        Public Sub RoomLossIsConductionPlusAirLeakage()
+            Dim b = House()
+            Dim rm = Room()
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.Calculate(b)
+
+            ' Wall net 12.5 - 2 - 2 = 8.5 m²: 8.5 × 50 / 3; window 2 × 50 / 0.5; door 2 × 50 / 1; ceiling 20 × 50 / 7.
+            Assert.Equal(141.667, W(rm.HeatLoss.AboveGradeWalls), 2)
+            Assert.Equal(200.0, W(rm.HeatLoss.Windows), 3)
+            Assert.Equal(100.0, W(rm.HeatLoss.Doors), 3)
+            Assert.Equal(142.857, W(rm.HeatLoss.Ceiling), 2)
+            ' 3.57 ACH50 / 18.5 = 0.19297 ACH of 50 m³ = 2.6802 L/s; 1.2 × 1006 × 0.0026802 × 50 = 161.78 W.
+            Assert.Equal(161.78, W(rm.InfiltrationLoss), 1)
+            Assert.Equal(141.667 + 200 + 100 + 142.857 + 161.78, W(rm.HeatLoss.TotalSensible), 0)
+            ' The house total is the sum of its one room.
+            Assert.Equal(W(rm.HeatLoss.TotalSensible), W(b.HeatLoss.TotalSensible), 6)
+            Assert.Equal(0.19297, b.InfiltrationHeatLoss.AirChanges, 4)
+        End Sub
+
+        <Fact>
+        Public Sub PartitionsToConditionedSpaceAndExcludedSurfacesLoseNothing()
+            Dim b = House()
+            Dim rm = Room()
+            rm.Ceilings(0).SpaceAbove = SpaceCondition.ConditionedHeated
+            rm.Walls(0).HeatingOverrideTemp = 11.0 * UnitTemperature.Celcius
+            rm.Floors.Add(New Floor With {.Area = 20.0 * UnitArea.Meters2, .SpaceBelow = SpaceCondition.Conditioned, .Construction = New BuildingRv("Floor", 2.0 * UnitRValue.RSI)})
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.Calculate(b)
+
+            Assert.Equal(0.0, W(rm.HeatLoss.Ceiling), 6)
+            Assert.Equal(0.0, W(rm.HeatLoss.ExposedFloors), 6)
+            ' Wall to an 11 °C space: ΔT 10 K. 8.5 × 10 / 3.
+            Assert.Equal(28.333, W(rm.HeatLoss.AboveGradeWalls), 2)
+            Assert.Equal(40.0, W(rm.HeatLoss.Windows), 3)
+        End Sub
+
+        <Fact>
+        Public Sub RadiantFloorOverCrawlSpaceLosesFromTubingThroughResistanceBelow()
+            Dim b = House()
+            Dim rm = Room()
+            rm.Floors.Add(New Floor With {.Area = 10.0 * UnitArea.Meters2, .SpaceBelow = SpaceCondition.Ventilated, .Construction = New BuildingRv("Floor", 2.0 * UnitRValue.RSI)})
+            rm.Floors.Add(New Floor With {.Area = 10.0 * UnitArea.Meters2, .SpaceBelow = SpaceCondition.Ventilated, .IsRadiantHeated = True,
+                          .RadiantTemperature = 41.0 * UnitTemperature.Celcius, .RvBelowTubing = 3.5 * UnitRValue.RSI, .Construction = New BuildingRv("Panel", 4.0 * UnitRValue.RSI)})
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.Calculate(b)
+
+            ' Plain floor: 10 × 50 / 2 = 250 W. Radiant: 10 × (41 + 29) / 3.5 = 200 W, a back loss out of the house.
+            Assert.Equal(250.0, W(rm.HeatLoss.ExposedFloors), 3)
+            Assert.Equal(200.0, W(rm.HeatLoss.FloorRadiantPanelLossExternal), 3)
+            Assert.Equal(0.0, W(rm.HeatLoss.FloorRadiantPanelLossInternal), 6)
+            ' The back loss is not part of what the room's own heating must make up.
+            Assert.Equal(W(rm.HeatLoss.TotalSensibleForRadiantDesign) + 200.0, W(rm.HeatLoss.TotalSensible), 6)
+        End Sub
+
+        <Fact>
+        Public Sub SlabEdgeLossIsFactorTimesPerimeterTimesDeltaT()
+            Dim b = House()
+            Dim rm As New Room With {.Area = 20.0 * UnitArea.Meters2, .AverageHeight = 2.5 * UnitLength.Meters}
+            rm.SlabFloor = New SlabFloor With {.Area = 20.0 * UnitArea.Meters2, .ExposedLength = 9.0 * UnitLength.Meters,
+                .IsRadiantHeated = True, .HeatedPortion = 0.5, .SlabTemperature = 35.0 * UnitTemperature.Celcius}
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.CalculateFloorLoss(rm, b)
+
+            ' Uninsulated edge F = 1.26 W/m·K. Unheated half: 1.26 × 9 × 0.5 × 50; heated half at 35 °C: 1.26 × 9 × 0.5 × 64.
+            Assert.Equal(283.5, W(rm.SlabFloor.NonHeatedLoss), 3)
+            Assert.Equal(362.88, W(rm.SlabFloor.HeatedPanelBackLoss), 3)
+            Assert.Equal(283.5, W(rm.HeatLoss.Foundation), 3)
+
+            ' Edge insulation of RSI 0.88 brings F to 0.87: the whole unheated slab loses 0.87 × 9 × 50.
+            rm.SlabFloor.IsRadiantHeated = False
+            rm.SlabFloor.SlabSettings = New CSAFoundationSettings With {.EdgeInsulation = 0.88 * UnitRValue.RSI}
+            Calculations.CalculateSlabFloor(rm, b)
+            Assert.Equal(391.5, W(rm.SlabFloor.NonHeatedLoss), 3)
+            Assert.Equal(0.0, W(rm.SlabFloor.HeatedPanelBackLoss), 6)
+        End Sub
+
+        <Fact>
+        Public Sub BasementWallAndFloorLossFollowGroundHeatFlowPaths()
+            ' Wall from grade to 2 m, k = 1.4, R = 0.2/1.4 + 0.12: U = 2·1.4/(2π) · ln((2 + 0.23428)/0.23428) = 1.005 W/m²K.
+            Assert.Equal(1.005, Calculations.BelowGradeWallU(0, 2.0, 1.4, 0.2 / 1.4 + 0.12), 3)
+
+            Dim b = House()
+            Dim rm As New Room With {.Area = 40.0 * UnitArea.Meters2, .AverageHeight = 2.5 * UnitLength.Meters}
+            rm.BasementFloor = New BasementFloor With {.Area = 40.0 * UnitArea.Meters2, .ExposedLength = 10.0 * UnitLength.Meters,
+                .DepthBelowGrade = 2.0 * UnitLength.Meters, .TotalHeight = 2.5 * UnitLength.Meters}
+            b.Floorplans.AddNew("Basement").Rooms.Add(rm)
+
+            Calculations.CalculateFloorLoss(rm, b)
+
+            ' Below grade: 1.005 × (10 × 2) × (21 - 10) = 221.1 W; above grade: 10 × 0.5 × 50 / (0.26286 + 0.03) = 853.7 W.
+            Assert.Equal(221.1 + 853.7, W(rm.BasementFloor.WallLoss), 0)
+            Assert.Equal(W(rm.BasementFloor.WallLoss), W(rm.HeatLoss.BasementWalls), 6)
+            ' Floor width 4 × 40 / 10 = 16 m, R = 0.1/1.4 + 0.16: U = 2·1.4/(16π) · ln((8 + 1 + 0.10298)/(1 + 0.10298)) = 0.1175; × 40 × 11.
+            Assert.Equal(51.7, W(rm.BasementFloor.NonHeatedFloorLoss), 1)
+
+            ' A shallow water table wets the soil under the floor (k = 2.2): the floor loses more.
+            Dim before = W(rm.BasementFloor.NonHeatedFloorLoss)
+            b.WaterTable = WaterTableType.Shallow
+            Calculations.CalculateBasementLoss(rm, b)
+            Assert.True(W(rm.BasementFloor.NonHeatedFloorLoss) > before)
+        End Sub
+
+        <Fact>
+        Public Sub ManualLoadReplacesConductionAndDuctsOutsideAddTheirShare()
+            Dim b = House()
+            Dim manualRoom = Room()
+            manualRoom.ManualHeatLoss = 1000.0 * UnitPower.Watts
+            Dim ducted = Room()
+            ducted.IsAirHeated = True
+            ducted.DuctLocation = DuctLocation.Attic
+            b.Floorplans.AddNew("Main").Rooms.Add(manualRoom)
+            b.Floorplans(0).Rooms.Add(ducted)
+
+            Calculations.Calculate(b)
+
+            Assert.Equal(1000.0, W(manualRoom.HeatLoss.TotalConductiveLessRadiantBackloss), 6)
+            ' Bare ducts in the attic: 15 % of conduction (584.52 W) plus air leakage (161.78 W).
+            Assert.Equal(0.15 * (584.524 + 161.78), W(ducted.HeatLoss.DuctLoad), 1)
+            ducted.DuctInsulation = 1.0 * UnitRValue.RSI
+            Calculations.Calculate(b)
+            Assert.Equal(0.05 * (584.524 + 161.78), W(ducted.HeatLoss.DuctLoad), 1)
+        End Sub
+
+        <Fact>
+        Public Sub HeatRecoveryVentilationLosesTheUnrecoveredShare()
+            Dim b = House()
+            b.VentilationHeating.VentilationMode = CSAVentilationMode.HRV
+            b.VentilationHeating.HRVFlowRate = 30.0 * UnitVolumetricFlowRate.Liters_Per_s
+            b.VentilationHeating.HRVSensibleEffectiveness = 75
+            Dim rm = Room()
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.Calculate(b)
+
+            ' 1.2 × 1006 × 0.030 × 50 × (1 - 0.75) = 452.7 W, all of it on the house's only room.
+            Assert.Equal(452.7, W(b.VentilationHeating.TotalLoad), 1)
+            Assert.Equal(452.7, W(rm.VentilationLoss), 1)
+
+            b.VentilationHeating.HRVSensibleEffectiveness = 150
+            Assert.Throws(Of InvalidOperationException)(Sub() Calculations.Calculate(b))
+        End Sub
+    End Class
+End Namespace

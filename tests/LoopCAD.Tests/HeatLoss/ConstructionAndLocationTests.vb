@@ -1,0 +1,87 @@
+Imports Belderio.Units
+Imports Belderio.HeatLoss
+
+Namespace HeatLoss
+
+    ''' <summary>Constructions built from layers, the shipped design locations, and the CSA F280-90 air losses.</summary>
+    Public Class ConstructionAndLocationTests
+
+        <Fact>
+        Public Sub ConstructionResistanceIsFilmsPlusLayersInSeries()
+            ' 90 mm of k 0.04 insulation (2.25) + 12.7 mm board given as RSI 0.08, films 0.12 and 0.03.
+            Dim insulation As New BuildingLayerMaterial(New BuildingMaterial("Batt", 0.04 * UnitThermalConductivity.k_SI), 90 * UnitLength.mm)
+            Dim board As New BuildingLayerSimple("Gypsum", 12.7 * UnitLength.mm, 0.08 * UnitRValue.RSI)
+            Dim wall As New BuildingConstruction("Wall", StructureConstructionTypes.Wall, 0.12 * UnitRValue.RSI, 0.03 * UnitRValue.RSI, insulation, board)
+
+            Assert.Equal(2.48, wall.Rv.ConvertTo(UnitRValue.RSI), 6)
+            Assert.Equal(1 / 2.48, wall.U_Value.ConvertTo(UnitUValue.USI), 6)
+            ' 10 m² at ΔT 40 K: 10 × 40 / 2.48.
+            Assert.Equal(161.29, wall.Heatloss(10.0 * UnitArea.Meters2, 40.0 * UnitTemperatureDiff.Celcius).ConvertTo(UnitPower.Watts), 2)
+
+            ' A material known by a sample's R: R-5 per inch gives k = 0.0254 m / 0.8806 RSI.
+            Dim foam As New BuildingMaterial("Foam", 5.0 * UnitRValue.R, 1 * UnitLength.Inches)
+            Assert.Equal(10.0, New BuildingLayerMaterial(foam, 2 * UnitLength.Inches).Rv.ConvertTo(UnitRValue.R), 6)
+
+            ' Setting the overall R (as for glazing) drops the layers; a U value sets R = 1 / U.
+            Dim copy = wall.Clone
+            copy.U_Value = 2.0 * UnitUValue.USI
+            Assert.Equal(0.5, copy.Rv.ConvertTo(UnitRValue.RSI), 6)
+            Assert.Equal(0, copy.Layers.Count)
+            Assert.Equal(2.48, wall.Rv.ConvertTo(UnitRValue.RSI), 6)
+            Assert.False(copy.IsEqualTo(wall))
+        End Sub
+
+        <Fact>
+        Public Sub LocationsComeFromTheShippedFileBySource()
+            Dim chicago = Belderio.HeatLoss.ASHRAE.ClimateData.Locations().FilterByCity("chicago")
+            Assert.Equal(1, chicago.Count)
+            Assert.Equal(-4.0, chicago(0).OutdoorHeatingDesignTemp.ConvertTo(UnitTemperature.Fahernheit), 6)
+            Assert.Equal("IL", chicago(0).ProvState)
+            Assert.Equal(673.0, chicago(0).Altitude.ConvertTo(UnitLength.Feet), 6)
+
+            Dim mj = Belderio.HeatLoss.ManualJ.ClimateData2014.Locations()
+            Assert.All(mj, Sub(l) Assert.Equal(Belderio.HeatLoss.ManualJ.ClimateData2014.Source, l.Source))
+            Assert.Equal(Belderio.HeatLoss.ManualJ.DailyRange.High, mj("MJ14-AZ-PHOENIX").MJDailyRange)
+            Assert.Throws(Of KeyNotFoundException)(Function() mj("NOWHERE"))
+            Assert.True(Belderio.HeatLoss.CSA2012.CSA2012Data.Locations().FilterByCity("Yellowknife")(0).Permafrost)
+
+            ' Another source's Denver maps to this list's Denver; a city the list lacks falls back.
+            Dim asDenver = Belderio.HeatLoss.ASHRAE.ClimateData.Locations().FilterByCity("Denver")(0).CreateCustom("User")
+            Assert.True(asDenver.IsCustomLocation)
+            Assert.Equal("MJ14-CO-DENVER", mj.SafeFindEquivalentLocation(asDenver, "Chicago").ID)
+            Dim winnipeg = Belderio.HeatLoss.CSA2012.CSA2012Data.Locations().FilterByCity("Winnipeg")(0)
+            Assert.Equal("MJ14-IL-CHICAGO", mj.SafeFindEquivalentLocation(winnipeg, "Chicago").ID)
+        End Sub
+
+        <Fact>
+        Public Sub LocationLinesAreParsedAndBadLinesRejected()
+            Dim parsed = DesignLocationData.Parse("# comment" & vbLf & "User,U1,Town,ST,45.5,,10,,,L,50,,,0" & vbLf)
+            Assert.Equal(1, parsed.Count)
+            Assert.Null(parsed(0).Altitude)
+            Assert.Null(parsed(0).OutdoorCoolingDesignTemp)
+            Assert.Equal(45.5, parsed(0).Latitude, 6)
+            Assert.Throws(Of FormatException)(Function() DesignLocationData.Parse("User,U1,Town,ST,45.5"))
+            Assert.Throws(Of FormatException)(Function() DesignLocationData.Parse("User,U1,Town,ST,x,,10,,,L,50,,,0"))
+            Assert.Throws(Of FormatException)(Function() DesignLocationData.Parse("User,U1,Town,ST,45,,10,,,Q,50,,,0"))
+        End Sub
+
+        <Fact>
+        Public Sub CSA90AirLeakageAndVentilatorLoss()
+            Dim dt = 40.0 * UnitTemperatureDiff.Celcius
+            ' 100 m² × 2.44 m = 244 m³ at 0.35 ACH = 23.722 L/s; 1.2 × 1006 × 0.023722 × 40 = 1145.5 W.
+            Dim loss = Belderio.HeatLoss.CSA.CSAInfiltration.InfiltrationLoss(100.0 * UnitArea.Meters2,
+                Belderio.HeatLoss.CSA.CSABuildingCategory.Average, Belderio.HeatLoss.CSA.CSAExposureCategory.Normal,
+                Belderio.HeatLoss.CSA.CSAStoreyCategory.One, Belderio.HeatLoss.CSA.CSABuildingType.Detached, dt)
+            Assert.Equal(1145.5, loss.ConvertTo(UnitPower.Watts), 1)
+            ' An exposed two storey row house: 0.35 × 1.2 × 1.1 × 0.7.
+            Assert.Equal(0.3234, Belderio.HeatLoss.CSA.CSAInfiltration.DesignAirChanges(Belderio.HeatLoss.CSA.CSABuildingCategory.Average,
+                Belderio.HeatLoss.CSA.CSAExposureCategory.Exposed, Belderio.HeatLoss.CSA.CSAStoreyCategory.Two, Belderio.HeatLoss.CSA.CSABuildingType.Row), 6)
+
+            ' 50 L/s at 70 % (as a fraction or a percent): 1.2 × 1006 × 0.05 × 40 × 0.3 = 724.3 W.
+            Dim flow = 50.0 * UnitVolumetricFlowRate.Liters_Per_s
+            Assert.Equal(724.32, Belderio.HeatLoss.CSA.CSAInfiltration.MechanicalHeatLoss(flow, dt, 0.7).ConvertTo(UnitPower.Watts), 2)
+            Assert.Equal(724.32, Belderio.HeatLoss.CSA.CSAInfiltration.MechanicalHeatLoss(flow, dt, 70).ConvertTo(UnitPower.Watts), 2)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Function() Belderio.HeatLoss.CSA.CSAInfiltration.MechanicalHeatLoss(flow, dt, 150))
+        End Sub
+    End Class
+End Namespace
