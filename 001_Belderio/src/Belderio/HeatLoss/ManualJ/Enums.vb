@@ -1,0 +1,73 @@
+Imports System.ComponentModel
+
+Namespace Belderio.HeatLoss.ManualJ.Fenestration
+    ''' <summary>Direction a wall or glazing faces.</summary>
+    Public Enum Exposure
+        N = 0
+        NE = 1
+        E = 2
+        SE = 3
+        S = 4
+        SW = 5
+        W = 6
+        NW = 7
+    End Enum
+
+    ''' <summary>Interior shading of glazing.</summary>
+    Public Enum InternalShading
+        <Description("None")> None = 0
+        <Description("Insect screen")> InsectScreen = 1
+        <Description("Blinds")> Blinds = 2
+        <Description("Drapes")> Drapes = 3
+    End Enum
+End Namespace
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>What lies below a floor.</summary>
+    Public Enum JSpaceBelow
+        <Description("None")> None = 0
+        <Description("Not applicable")> NotApplicable = 1
+        <Description("Heated space")> Heated = 2
+        <Description("Exterior")> Exterior = 3
+        <Description("Outdoor")> Outdoor = 4
+        <Description("Open structure")> OpenStructure = 5
+        <Description("Crawl space")> CrawlSpace = 6
+        <Description("Unheated, vented")> UnheatedVented = 7
+        <Description("Unheated, not vented")> UnheatedNotVented = 8
+        <Description("Slab on grade")> SlabOnGrade = 9
+        <Description("Basement")> Basement = 10
+    End Enum
+
+    ''' <summary>Wind shielding of the house.</summary>
+    Public Enum WindShielding
+        <Description("No shielding")> No_Shielding = 0
+        <Description("Very light")> Very_Light = 1
+        <Description("Light")> Light = 2
+        <Description("Moderate")> Moderate = 3
+        <Description("Heavy")> Heavy = 4
+    End Enum
+
+    ''' <summary>Envelope tightness class.</summary>
+    Public Enum ConstructionTightness
+        <Description("Tight")> Tight = 0
+        <Description("Semi-tight")> SemiTight = 1
+        <Description("Average")> Average = 2
+        <Description("Semi-loose")> SemiLoose = 3
+        <Description("Loose")> Loose = 4
+    End Enum
+
+    ''' <summary>Soil around the foundation, by thermal conductivity.</summary>
+    Public Enum JSoilType
+        <Description("Light (sand)")> Light = 0
+        <Description("Average")> Average = 1
+        <Description("Heavy (wet clay)")> Heavy = 2
+    End Enum
+
+    ''' <summary>Scope a set of loads is worked out for.</summary>
+    Public Enum JLoadScope
+        <Description("Room")> Room = 0
+        <Description("Block")> Block = 1
+        <Description("Whole house")> Whole_House = 2
+        <Description("Building")> Building = 3
+    End Enum
+End Namespace

@@ -1,0 +1,846 @@
+Imports Belderio.Units
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>
+    ''' A surface's or room's load in the three seasons Manual J looks at.
+    ''' </summary>
+    Public Class JLoad
+        Private m_Winter As New JWinterLoad
+        Private m_Summer As New JSummerLoad
+        Private m_Fall As New JSummerLoad
+
+        ''' <summary>Heating design condition.</summary>
+        Public ReadOnly Property Winter As JWinterLoad
+            Get
+                Return m_Winter
+            End Get
+        End Property
+
+        ''' <summary>Summer cooling design condition.</summary>
+        Public ReadOnly Property Summer As JSummerLoad
+            Get
+                Return m_Summer
+            End Get
+        End Property
+
+        ''' <summary>Fall (low sun) cooling condition.</summary>
+        Public ReadOnly Property Fall As JSummerLoad
+            Get
+                Return m_Fall
+            End Get
+        End Property
+
+        ''' <summary>Adds another load's values to this one (HTMs are not summed).</summary>
+        Public Sub Add(other As JLoad)
+            m_Winter.Heatloss = SI.Power(SI.W(m_Winter.Heatloss) + SI.W(other.m_Winter.Heatloss))
+            m_Summer.HeatGain = SI.Power(SI.W(m_Summer.HeatGain) + SI.W(other.m_Summer.HeatGain))
+            m_Fall.HeatGain = SI.Power(SI.W(m_Fall.HeatGain) + SI.W(other.m_Fall.HeatGain))
+        End Sub
+    End Class
+
+    ''' <summary>Heating load of a surface: the loss and the loss per square foot (HTM).</summary>
+    Public Class JWinterLoad
+        Private m_Heatloss As Measure(Of UnitPower) = UnitPower.Zero
+        Private m_HTM As Double
+
+        ''' <summary>Heat loss.</summary>
+        Public Property Heatloss As Measure(Of UnitPower)
+            Get
+                Return m_Heatloss
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_Heatloss = value
+            End Set
+        End Property
+
+        ''' <summary>Heat transfer multiplier: loss per square foot, Btu/h·ft².</summary>
+        Public Property HTM As Double
+            Get
+                Return m_HTM
+            End Get
+            Set(value As Double)
+                m_HTM = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>Cooling load of a surface: the sensible gain and the gain per square foot (HTM).</summary>
+    Public Class JSummerLoad
+        Private m_HeatGain As Measure(Of UnitPower) = UnitPower.Zero
+        Private m_HTM As Double
+
+        ''' <summary>Sensible heat gain.</summary>
+        Public Property HeatGain As Measure(Of UnitPower)
+            Get
+                Return m_HeatGain
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_HeatGain = value
+            End Set
+        End Property
+
+        ''' <summary>Heat transfer multiplier: gain per square foot, Btu/h·ft².</summary>
+        Public Property HTM As Double
+            Get
+                Return m_HTM
+            End Get
+            Set(value As Double)
+                m_HTM = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A surface of a room's envelope: its construction and its load.
+    ''' </summary>
+    Public MustInherit Class JSurface
+
+#Region "Fields"
+        Private m_Name As String = ""
+        Private m_SourceObject As Object
+        Private m_Construction As IBuildingConstruction
+        Private m_Load As JLoad = New JLoad
+        Private m_Exposure As Fenestration.Exposure
+        Private m_HeatingOverrideTemp As Measure(Of UnitTemperature)
+        Private m_CoolingOverrideTemp As Measure(Of UnitTemperature)
+        Private m_IncludeHeating As Boolean = True
+        Private m_IncludeCooling As Boolean = True
+        Private m_IsPartition As Boolean
+#End Region
+
+#Region "Properties"
+        ''' <summary>Display name.</summary>
+        Public Property Name As String
+            Get
+                Return m_Name
+            End Get
+            Set(value As String)
+                m_Name = value
+            End Set
+        End Property
+
+        ''' <summary>The drawing object the surface was made from.</summary>
+        Public Property SourceObject As Object
+            Get
+                Return m_SourceObject
+            End Get
+            Set(value As Object)
+                m_SourceObject = value
+            End Set
+        End Property
+
+        ''' <summary>The surface's construction.</summary>
+        Public Property Construction As IBuildingConstruction
+            Get
+                Return m_Construction
+            End Get
+            Set(value As IBuildingConstruction)
+                m_Construction = value
+            End Set
+        End Property
+
+        ''' <summary>Computed load.</summary>
+        Public Property Load As JLoad
+            Get
+                Return m_Load
+            End Get
+            Set(value As JLoad)
+                m_Load = value
+            End Set
+        End Property
+
+        ''' <summary>Direction the surface faces.</summary>
+        Public Property Exposure As Fenestration.Exposure
+            Get
+                Return m_Exposure
+            End Get
+            Set(value As Fenestration.Exposure)
+                m_Exposure = value
+            End Set
+        End Property
+
+        ''' <summary>Temperature on the other side in winter where not outdoors.</summary>
+        Public Property HeatingOverrideTemp As Measure(Of UnitTemperature)
+            Get
+                Return m_HeatingOverrideTemp
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_HeatingOverrideTemp = value
+            End Set
+        End Property
+
+        ''' <summary>Temperature on the other side in summer where not outdoors.</summary>
+        Public Property CoolingOverrideTemp As Measure(Of UnitTemperature)
+            Get
+                Return m_CoolingOverrideTemp
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_CoolingOverrideTemp = value
+            End Set
+        End Property
+
+        ''' <summary>False to leave the surface out of the heat loss.</summary>
+        Public Property IncludeHeating As Boolean
+            Get
+                Return m_IncludeHeating
+            End Get
+            Set(value As Boolean)
+                m_IncludeHeating = value
+            End Set
+        End Property
+
+        ''' <summary>False to leave the surface out of the heat gain.</summary>
+        Public Property IncludeCooling As Boolean
+            Get
+                Return m_IncludeCooling
+            End Get
+            Set(value As Boolean)
+                m_IncludeCooling = value
+            End Set
+        End Property
+
+        ''' <summary>True for a surface shared with an unconditioned room.</summary>
+        Public Property IsPartition As Boolean
+            Get
+                Return m_IsPartition
+            End Get
+            Set(value As Boolean)
+                m_IsPartition = value
+            End Set
+        End Property
+
+#End Region
+
+        ''' <summary>Area the load is worked out on.</summary>
+        Public MustOverride ReadOnly Property NetArea As Measure(Of UnitArea)
+    End Class
+
+    ''' <summary>
+    ''' A window or glazed door.
+    ''' </summary>
+    Public Class JWindow
+        Inherits JSurface
+
+#Region "Fields"
+        Private m_Width As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Height As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_InternalShading As Fenestration.InternalShading
+#End Region
+
+#Region "Properties"
+        ''' <summary>Width.</summary>
+        Public Property Width As Measure(Of UnitLength)
+            Get
+                Return m_Width
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Width = value
+            End Set
+        End Property
+
+        ''' <summary>Height.</summary>
+        Public Property Height As Measure(Of UnitLength)
+            Get
+                Return m_Height
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Height = value
+            End Set
+        End Property
+
+        ''' <summary>Interior shading.</summary>
+        Public Property InternalShading As Fenestration.InternalShading
+            Get
+                Return m_InternalShading
+            End Get
+            Set(value As Fenestration.InternalShading)
+                m_InternalShading = value
+            End Set
+        End Property
+
+#End Region
+
+        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                Return (SI.M(m_Width) * SI.M(m_Height)) * UnitArea.Meters2
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' An opaque door.
+    ''' </summary>
+    Public Class JDoor
+        Inherits JSurface
+
+#Region "Fields"
+        Private m_Width As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Height As Measure(Of UnitLength) = UnitLength.Zero
+#End Region
+
+#Region "Properties"
+        ''' <summary>Width.</summary>
+        Public Property Width As Measure(Of UnitLength)
+            Get
+                Return m_Width
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Width = value
+            End Set
+        End Property
+
+        ''' <summary>Height.</summary>
+        Public Property Height As Measure(Of UnitLength)
+            Get
+                Return m_Height
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Height = value
+            End Set
+        End Property
+
+#End Region
+
+        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                Return (SI.M(m_Width) * SI.M(m_Height)) * UnitArea.Meters2
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A skylight.
+    ''' </summary>
+    Public Class JSkylight
+        Inherits JSurface
+
+#Region "Fields"
+        Private m_Width As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Length As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Tilt As Double
+#End Region
+
+#Region "Properties"
+        ''' <summary>Width.</summary>
+        Public Property Width As Measure(Of UnitLength)
+            Get
+                Return m_Width
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Width = value
+            End Set
+        End Property
+
+        ''' <summary>Length along the slope.</summary>
+        Public Property Length As Measure(Of UnitLength)
+            Get
+                Return m_Length
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Length = value
+            End Set
+        End Property
+
+        ''' <summary>Tilt from horizontal, degrees.</summary>
+        Public Property Tilt As Double
+            Get
+                Return m_Tilt
+            End Get
+            Set(value As Double)
+                m_Tilt = value
+            End Set
+        End Property
+
+#End Region
+
+        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                Return (SI.M(m_Width) * SI.M(m_Length)) * UnitArea.Meters2
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A ceiling under an attic, roof or unconditioned space, with its skylights.
+    ''' </summary>
+    Public Class JCeiling
+        Inherits JSurface
+
+#Region "Fields"
+        Private m_Area As Measure(Of UnitArea) = UnitArea.Zero
+        Private m_SkyLights As JSkylightCollection = New JSkylightCollection
+#End Region
+
+#Region "Properties"
+        ''' <summary>Area including the skylights.</summary>
+        Public Property Area As Measure(Of UnitArea)
+            Get
+                Return m_Area
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_Area = value
+            End Set
+        End Property
+
+        ''' <summary>Skylights in the ceiling.</summary>
+        Public ReadOnly Property SkyLights As JSkylightCollection
+            Get
+                Return m_SkyLights
+            End Get
+        End Property
+
+#End Region
+
+        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                Return Math.Max(0, SI.M2(m_Area) - SI.M2(m_SkyLights.TotalArea)) * UnitArea.Meters2
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A wall above grade with its windows and doors.
+    ''' </summary>
+    Public Class JWall
+        Inherits JSurface
+
+#Region "Fields"
+        Private m_Length As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Height As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_NetAreaOveride As Measure(Of UnitArea)
+        Private m_Windows As JWindowCollection = New JWindowCollection
+        Private m_Doors As JDoorCollection = New JDoorCollection
+#End Region
+
+#Region "Properties"
+        ''' <summary>Exposed length.</summary>
+        Public Property Length As Measure(Of UnitLength)
+            Get
+                Return m_Length
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Length = value
+            End Set
+        End Property
+
+        ''' <summary>Height.</summary>
+        Public Property Height As Measure(Of UnitLength)
+            Get
+                Return m_Height
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Height = value
+            End Set
+        End Property
+
+        ''' <summary>Net area to use instead of the computed one; Nothing to compute it.</summary>
+        Public Property NetAreaOveride As Measure(Of UnitArea)
+            Get
+                Return m_NetAreaOveride
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_NetAreaOveride = value
+            End Set
+        End Property
+
+        ''' <summary>Windows in the wall.</summary>
+        Public ReadOnly Property Windows As JWindowCollection
+            Get
+                Return m_Windows
+            End Get
+        End Property
+
+        ''' <summary>Doors in the wall.</summary>
+        Public ReadOnly Property Doors As JDoorCollection
+            Get
+                Return m_Doors
+            End Get
+        End Property
+
+#End Region
+
+        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                If m_NetAreaOveride IsNot Nothing Then Return m_NetAreaOveride
+                Return Math.Max(0, SI.M(m_Length) * SI.M(m_Height) - SI.M2(m_Windows.TotalArea) - SI.M2(m_Doors.TotalArea)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Same as the construction.</summary>
+        Public Property WallConstruction As IBuildingConstruction
+            Get
+                Return Construction
+            End Get
+            Set(value As IBuildingConstruction)
+                Construction = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A wall below grade: its height is the depth below grade.
+    ''' </summary>
+    Public Class JWallBelowGrade
+        Inherits JSurface
+
+#Region "Fields"
+        Private m_Length As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Height As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_AreaOveride As Measure(Of UnitArea)
+        Private m_NetAreaOveride As Measure(Of UnitArea)
+#End Region
+
+#Region "Properties"
+        ''' <summary>Exposed length.</summary>
+        Public Property Length As Measure(Of UnitLength)
+            Get
+                Return m_Length
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Length = value
+            End Set
+        End Property
+
+        ''' <summary>Depth below grade.</summary>
+        Public Property Height As Measure(Of UnitLength)
+            Get
+                Return m_Height
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Height = value
+            End Set
+        End Property
+
+        ''' <summary>Area to use instead of length × depth; Nothing to compute it.</summary>
+        Public Property AreaOveride As Measure(Of UnitArea)
+            Get
+                Return m_AreaOveride
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_AreaOveride = value
+            End Set
+        End Property
+
+        ''' <summary>Same as the area override.</summary>
+        Public Property NetAreaOveride As Measure(Of UnitArea)
+            Get
+                Return m_NetAreaOveride
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_NetAreaOveride = value
+            End Set
+        End Property
+
+#End Region
+
+        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                If m_AreaOveride IsNot Nothing Then Return m_AreaOveride
+                If m_NetAreaOveride IsNot Nothing Then Return m_NetAreaOveride
+                Return (SI.M(m_Length) * SI.M(m_Height)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Same as the construction.</summary>
+        Public Property WallConstruction As IBuildingConstruction
+            Get
+                Return Construction
+            End Get
+            Set(value As IBuildingConstruction)
+                Construction = value
+            End Set
+        End Property
+
+        ''' <summary>Same as the construction.</summary>
+        Public Property BasementWallConstruction As IBuildingConstruction
+            Get
+                Return Construction
+            End Get
+            Set(value As IBuildingConstruction)
+                Construction = value
+            End Set
+        End Property
+
+        ''' <summary>Same as the source object.</summary>
+        Public Property Source As Object
+            Get
+                Return SourceObject
+            End Get
+            Set(value As Object)
+                SourceObject = value
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A floor over a space below, a slab on grade or a basement floor.
+    ''' </summary>
+    Public Class JFloor
+        Inherits JSurface
+
+#Region "Fields"
+        Private m_Area As Measure(Of UnitArea) = UnitArea.Zero
+        Private m_Perimeter As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_SpaceBelow As JSpaceBelow = JSpaceBelow.None
+        Private m_InternalPartition As Boolean
+        Private m_SlabInsulation As Measure(Of UnitRValue)
+        Private m_SlabInsulationConfig As String = ""
+        Private m_SlabShortestWidth As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_AdditionalPanelInsulation As Measure(Of UnitRValue)
+        Private m_CrawlspaceInsulation As Measure(Of UnitRValue)
+        Private m_IsRadiant As Boolean
+        Private m_RadiantSurfaceTemp As Measure(Of UnitTemperature)
+#End Region
+
+#Region "Properties"
+        ''' <summary>Floor area.</summary>
+        Public Property Area As Measure(Of UnitArea)
+            Get
+                Return m_Area
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_Area = value
+            End Set
+        End Property
+
+        ''' <summary>Exposed edge of a slab or basement floor.</summary>
+        Public Property Perimeter As Measure(Of UnitLength)
+            Get
+                Return m_Perimeter
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Perimeter = value
+            End Set
+        End Property
+
+        ''' <summary>What lies below.</summary>
+        Public Property SpaceBelow As JSpaceBelow
+            Get
+                Return m_SpaceBelow
+            End Get
+            Set(value As JSpaceBelow)
+                m_SpaceBelow = value
+            End Set
+        End Property
+
+        ''' <summary>True for a floor over another room of the house.</summary>
+        Public Property InternalPartition As Boolean
+            Get
+                Return m_InternalPartition
+            End Get
+            Set(value As Boolean)
+                m_InternalPartition = value
+            End Set
+        End Property
+
+        ''' <summary>Edge insulation of a slab, or under-floor insulation of a basement floor.</summary>
+        Public Property SlabInsulation As Measure(Of UnitRValue)
+            Get
+                Return m_SlabInsulation
+            End Get
+            Set(value As Measure(Of UnitRValue))
+                m_SlabInsulation = value
+            End Set
+        End Property
+
+        ''' <summary>Slab insulation configuration code.</summary>
+        Public Property SlabInsulationConfig As String
+            Get
+                Return m_SlabInsulationConfig
+            End Get
+            Set(value As String)
+                m_SlabInsulationConfig = value
+            End Set
+        End Property
+
+        ''' <summary>Shortest width of a basement floor.</summary>
+        Public Property SlabShortestWidth As Measure(Of UnitLength)
+            Get
+                Return m_SlabShortestWidth
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_SlabShortestWidth = value
+            End Set
+        End Property
+
+        ''' <summary>Insulation a radiant panel adds below its tubing.</summary>
+        Public Property AdditionalPanelInsulation As Measure(Of UnitRValue)
+            Get
+                Return m_AdditionalPanelInsulation
+            End Get
+            Set(value As Measure(Of UnitRValue))
+                m_AdditionalPanelInsulation = value
+            End Set
+        End Property
+
+        ''' <summary>Insulation added under a floor over a crawl space or open structure.</summary>
+        Public Property CrawlspaceInsulation As Measure(Of UnitRValue)
+            Get
+                Return m_CrawlspaceInsulation
+            End Get
+            Set(value As Measure(Of UnitRValue))
+                m_CrawlspaceInsulation = value
+            End Set
+        End Property
+
+        ''' <summary>True where tubing heats the floor.</summary>
+        Public Property IsRadiant As Boolean
+            Get
+                Return m_IsRadiant
+            End Get
+            Set(value As Boolean)
+                m_IsRadiant = value
+            End Set
+        End Property
+
+        ''' <summary>Temperature of the radiant floor the loss is worked out from.</summary>
+        Public Property RadiantSurfaceTemp As Measure(Of UnitTemperature)
+            Get
+                Return m_RadiantSurfaceTemp
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_RadiantSurfaceTemp = value
+            End Set
+        End Property
+
+#End Region
+
+        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                Return m_Area
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>A list of surfaces and their summed load.</summary>
+    Public Class JSurfaceCollection(Of T As JSurface)
+        Inherits System.Collections.ObjectModel.Collection(Of T)
+
+        ''' <summary>Sum of the surfaces' loads.</summary>
+        Public ReadOnly Property Load As JLoad
+            Get
+                Dim l As New JLoad
+                For Each s In Me
+                    l.Add(s.Load)
+                Next
+                Return l
+            End Get
+        End Property
+
+        ''' <summary>Same as <see cref="Load"/>.</summary>
+        Public ReadOnly Property TotalLoad As JLoad
+            Get
+                Return Load
+            End Get
+        End Property
+
+        ''' <summary>Sum of the surfaces' net areas.</summary>
+        Public ReadOnly Property TotalArea As Measure(Of UnitArea)
+            Get
+                Dim a As Double = 0
+                For Each s In Me
+                    a += SI.M2(s.NetArea)
+                Next
+                Return a * UnitArea.Meters2
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>Windows.</summary>
+    Public Class JWindowCollection
+        Inherits JSurfaceCollection(Of JWindow)
+    End Class
+
+    ''' <summary>Doors.</summary>
+    Public Class JDoorCollection
+        Inherits JSurfaceCollection(Of JDoor)
+    End Class
+
+    ''' <summary>Skylights.</summary>
+    Public Class JSkylightCollection
+        Inherits JSurfaceCollection(Of JSkylight)
+    End Class
+
+    ''' <summary>Ceilings.</summary>
+    Public Class JCeilingCollection
+        Inherits JSurfaceCollection(Of JCeiling)
+    End Class
+
+    ''' <summary>Walls below grade.</summary>
+    Public Class JWallBelowGradeCollection
+        Inherits JSurfaceCollection(Of JWallBelowGrade)
+    End Class
+
+    ''' <summary>Walls above grade with their openings gathered.</summary>
+    Public Class JWallCollection
+        Inherits JSurfaceCollection(Of JWall)
+
+        ''' <summary>All doors of the walls.</summary>
+        Public ReadOnly Property AllDoors As JDoorCollection
+            Get
+                Dim c As New JDoorCollection
+                For Each w In Me
+                    For Each d In w.Doors
+                        c.Add(d)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>All windows of the walls.</summary>
+        Public ReadOnly Property AllWindows As JWindowCollection
+            Get
+                Dim c As New JWindowCollection
+                For Each w In Me
+                    For Each x In w.Windows
+                        c.Add(x)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>Floors, split the ways the back loss and reports need.</summary>
+    Public Class JFloorCollection
+        Inherits JSurfaceCollection(Of JFloor)
+
+        Private Function Subset(test As Func(Of JFloor, Boolean)) As JFloorCollection
+            Dim c As New JFloorCollection
+            For Each f In Me
+                If test(f) Then c.Add(f)
+            Next
+            Return c
+        End Function
+
+        ''' <summary>Floors losing out of the house (not partitions).</summary>
+        Public ReadOnly Property Exterior As JFloorCollection
+            Get
+                Return Subset(Function(f) Not f.InternalPartition)
+            End Get
+        End Property
+
+        ''' <summary>Floors over other rooms of the house.</summary>
+        Public ReadOnly Property Partitions As JFloorCollection
+            Get
+                Return Subset(Function(f) f.InternalPartition)
+            End Get
+        End Property
+
+        ''' <summary>Floors with no tubing.</summary>
+        Public ReadOnly Property NonHeatedFloors As JFloorCollection
+            Get
+                Return Subset(Function(f) Not f.IsRadiant)
+            End Get
+        End Property
+
+        ''' <summary>Floors with tubing.</summary>
+        Public ReadOnly Property RadiantHeatedFloors As JFloorCollection
+            Get
+                Return Subset(Function(f) f.IsRadiant)
+            End Get
+        End Property
+    End Class
+
+End Namespace
