@@ -1,0 +1,1129 @@
+Imports Belderio.Units
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>
+    ''' Load of outdoor air: sensible, latent and the flow.
+    ''' </summary>
+    Public Class JAirLoad
+
+#Region "Fields"
+        Private m_Sensible As Measure(Of UnitPower) = UnitPower.Zero
+        Private m_Latent As Measure(Of UnitPower) = UnitPower.Zero
+        Private m_NetFlow As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+#End Region
+
+#Region "Properties"
+        ''' <summary>Sensible load.</summary>
+        Public Property Sensible As Measure(Of UnitPower)
+            Get
+                Return m_Sensible
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_Sensible = value
+            End Set
+        End Property
+
+        ''' <summary>Latent load.</summary>
+        Public Property Latent As Measure(Of UnitPower)
+            Get
+                Return m_Latent
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_Latent = value
+            End Set
+        End Property
+
+        ''' <summary>Outdoor air flow.</summary>
+        Public Property NetFlow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return m_NetFlow
+            End Get
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_NetFlow = value
+            End Set
+        End Property
+
+#End Region
+    End Class
+
+    ''' <summary>
+    ''' The heating load of a room or zone by part. Totals are worked out from the parts.
+    ''' </summary>
+    Public Class JZoneWinterLoad
+        Friend Parts As New Dictionary(Of String, Double)
+
+        Private Function Part(name As String) As Measure(Of UnitPower)
+            Dim v As Double
+            Parts.TryGetValue(name, v)
+            Return v * UnitPower.Btu_per_Hour
+        End Function
+
+        Private Sub SetPart(name As String, value As Measure(Of UnitPower))
+            Parts(name) = If(value Is Nothing, 0, value.ConvertTo(UnitPower.Btu_per_Hour))
+        End Sub
+
+        ''' <summary>Walls above grade.</summary>
+        Public Property AboveGradeWalls As Measure(Of UnitPower)
+            Get
+                Return Part("AboveGradeWalls")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("AboveGradeWalls", value)
+            End Set
+        End Property
+
+        ''' <summary>Walls below grade.</summary>
+        Public Property BelowGradeWalls As Measure(Of UnitPower)
+            Get
+                Return Part("BelowGradeWalls")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("BelowGradeWalls", value)
+            End Set
+        End Property
+
+        ''' <summary>Windows.</summary>
+        Public Property Windows As Measure(Of UnitPower)
+            Get
+                Return Part("Windows")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Windows", value)
+            End Set
+        End Property
+
+        ''' <summary>Doors.</summary>
+        Public Property Doors As Measure(Of UnitPower)
+            Get
+                Return Part("Doors")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Doors", value)
+            End Set
+        End Property
+
+        ''' <summary>Skylights.</summary>
+        Public Property Skylights As Measure(Of UnitPower)
+            Get
+                Return Part("Skylights")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Skylights", value)
+            End Set
+        End Property
+
+        ''' <summary>Ceilings.</summary>
+        Public Property Ceilings As Measure(Of UnitPower)
+            Get
+                Return Part("Ceilings")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Ceilings", value)
+            End Set
+        End Property
+
+        ''' <summary>Floors with no tubing.</summary>
+        Public Property Floors As Measure(Of UnitPower)
+            Get
+                Return Part("Floors")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Floors", value)
+            End Set
+        End Property
+
+        ''' <summary>Back loss of radiant floors out of the house.</summary>
+        Public Property RadiantPanelLossExternal As Measure(Of UnitPower)
+            Get
+                Return Part("RadiantPanelLossExternal")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("RadiantPanelLossExternal", value)
+            End Set
+        End Property
+
+        ''' <summary>Back loss of radiant floors into rooms below.</summary>
+        Public Property RadiantPanelLossInternal As Measure(Of UnitPower)
+            Get
+                Return Part("RadiantPanelLossInternal")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("RadiantPanelLossInternal", value)
+            End Set
+        End Property
+
+        ''' <summary>Sensible load of air leakage.</summary>
+        Public Property Infiltration_Sensible As Measure(Of UnitPower)
+            Get
+                Return Part("Infiltration_Sensible")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Infiltration_Sensible", value)
+            End Set
+        End Property
+
+        ''' <summary>Sensible load of ventilation air.</summary>
+        Public Property Ventilation_Sensible As Measure(Of UnitPower)
+            Get
+                Return Part("Ventilation_Sensible")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Ventilation_Sensible", value)
+            End Set
+        End Property
+
+        ''' <summary>Sensible loss of ducts.</summary>
+        Public Property DuctLoad_Sensible As Measure(Of UnitPower)
+            Get
+                Return Part("DuctLoad_Sensible")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("DuctLoad_Sensible", value)
+            End Set
+        End Property
+
+        ''' <summary>Loss of hot water piping.</summary>
+        Public Property PipingLoad As Measure(Of UnitPower)
+            Get
+                Return Part("PipingLoad")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("PipingLoad", value)
+            End Set
+        End Property
+
+        ''' <summary>Load added by the user.</summary>
+        Public Property Other_Sensible As Measure(Of UnitPower)
+            Get
+                Return Part("Other_Sensible")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Other_Sensible", value)
+            End Set
+        End Property
+
+        ''' <summary>Latent load of humidifying the outdoor air.</summary>
+        Public Property Humidity As Measure(Of UnitPower)
+            Get
+                Return Part("Humidity")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Humidity", value)
+            End Set
+        End Property
+
+        ''' <summary>Conduction through the envelope, radiant back losses not included.</summary>
+        Public ReadOnly Property TotalConductiveLoss_LessBackloss As Measure(Of UnitPower)
+            Get
+                Return Sum("AboveGradeWalls", "BelowGradeWalls", "Windows", "Doors", "Skylights", "Ceilings", "Floors")
+            End Get
+        End Property
+
+        ''' <summary>Conduction, air, ducts, piping and the added load: what the room's heating must make up.</summary>
+        Public ReadOnly Property TotalSensibleLessRadiantLoad As Measure(Of UnitPower)
+            Get
+                Return Sum("AboveGradeWalls", "BelowGradeWalls", "Windows", "Doors", "Skylights", "Ceilings", "Floors",
+                           "Infiltration_Sensible", "Ventilation_Sensible", "DuctLoad_Sensible", "PipingLoad", "Other_Sensible")
+            End Get
+        End Property
+
+        ''' <summary>The sensible load including the radiant back loss out of the house.</summary>
+        Public ReadOnly Property TotalSensibleLoad As Measure(Of UnitPower)
+            Get
+                Return (TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour) + Part("RadiantPanelLossExternal").ConvertTo(UnitPower.Btu_per_Hour)) * UnitPower.Btu_per_Hour
+            End Get
+        End Property
+
+        Private Function Sum(ParamArray names As String()) As Measure(Of UnitPower)
+            Dim t As Double = 0
+            For Each n In names
+                Dim v As Double
+                If Parts.TryGetValue(n, v) Then t += v
+            Next
+            Return t * UnitPower.Btu_per_Hour
+        End Function
+
+        Friend Sub Add(other As JZoneWinterLoad)
+            For Each kv In other.Parts
+                Dim v As Double
+                Parts.TryGetValue(kv.Key, v)
+                Parts(kv.Key) = v + kv.Value
+            Next
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' The cooling load of a room or zone: sensible gains by part and the latent gain.
+    ''' </summary>
+    Public Class JZoneSummerLoad
+        Friend Sensible As New Dictionary(Of String, Double)
+        Private m_Latent As Double
+
+        ''' <summary>Sensible gain of one part, Btu/h (Windows, Skylights, AboveGradeWalls, Doors, Ceilings, Floors, Infiltration, Internal).</summary>
+        Public ReadOnly Property Part(name As String) As Measure(Of UnitPower)
+            Get
+                Dim v As Double
+                Sensible.TryGetValue(name, v)
+                Return v * UnitPower.Btu_per_Hour
+            End Get
+        End Property
+
+        ''' <summary>Sum of the sensible gains.</summary>
+        Public ReadOnly Property HeatGain As Measure(Of UnitPower)
+            Get
+                Return Sensible.Values.Sum() * UnitPower.Btu_per_Hour
+            End Get
+        End Property
+
+        ''' <summary>Same as <see cref="HeatGain"/>.</summary>
+        Public ReadOnly Property TotalSensibleLoad As Measure(Of UnitPower)
+            Get
+                Return HeatGain
+            End Get
+        End Property
+
+        ''' <summary>Latent gain of outdoor air and people.</summary>
+        Public Property TotalLatentLoad As Measure(Of UnitPower)
+            Get
+                Return m_Latent * UnitPower.Btu_per_Hour
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_Latent = If(value Is Nothing, 0, value.ConvertTo(UnitPower.Btu_per_Hour))
+            End Set
+        End Property
+
+        ''' <summary>Sensible plus latent in tons of cooling (12,000 Btu/h).</summary>
+        Public ReadOnly Property TotalTons As Double
+            Get
+                Return (Sensible.Values.Sum() + m_Latent) / 12000.0
+            End Get
+        End Property
+
+        Friend Sub AddPart(name As String, btuh As Double)
+            Dim v As Double
+            Sensible.TryGetValue(name, v)
+            Sensible(name) = v + btuh
+        End Sub
+
+        Friend Sub Add(other As JZoneSummerLoad)
+            For Each kv In other.Sensible
+                AddPart(kv.Key, kv.Value)
+            Next
+            m_Latent += other.m_Latent
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' The load of a room or of a group of rooms (a zone, the house) at the heating and cooling conditions.
+    ''' </summary>
+    Public Class JZoneLoad
+        Private m_Rooms As New JRoomCollection
+        Private m_Winter As New JZoneWinterLoad
+        Private m_Summer As New JZoneSummerLoad
+
+        ''' <summary>The rooms the load covers.</summary>
+        Public ReadOnly Property Rooms As JRoomCollection
+            Get
+                Return m_Rooms
+            End Get
+        End Property
+
+        ''' <summary>Heating load.</summary>
+        Public ReadOnly Property Winter As JZoneWinterLoad
+            Get
+                Return m_Winter
+            End Get
+        End Property
+
+        ''' <summary>Cooling load.</summary>
+        Public ReadOnly Property Summer As JZoneSummerLoad
+            Get
+                Return m_Summer
+            End Get
+        End Property
+
+        ''' <summary>Adds a room's or zone's load (and its rooms) to this one.</summary>
+        Public Sub Add(other As JZoneLoad)
+            For Each r In other.m_Rooms
+                m_Rooms.Add(r)
+            Next
+            m_Winter.Add(other.m_Winter)
+            m_Summer.Add(other.m_Summer)
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' A room as Manual J sees it: envelope, air and results.
+    ''' </summary>
+    Public Class JRoom
+
+#Region "Fields"
+        Private m_Name As String = ""
+        Private m_SourceObject As Object
+        Private m_LevelGroup As String = ""
+        Private m_AverageHeight As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Area As Measure(Of UnitArea) = UnitArea.Zero
+        Private m_AverageDepthBelowGrade As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_CoolingZone As String = ""
+        Private m_HeatingZone As String = ""
+        Private m_IsHeated As Boolean = True
+        Private m_IsCooled As Boolean
+        Private m_TempHeating As Measure(Of UnitTemperature)
+        Private m_TempCooling As Measure(Of UnitTemperature)
+        Private m_AdditionalHeatingLoad As Measure(Of UnitPower) = UnitPower.Zero
+        Private m_AirHeated As Boolean
+        Private m_AirCooled As Boolean
+        Private m_Occupants As Double
+        Private m_Walls As JWallCollection = New JWallCollection
+        Private m_BelowGradeWalls As JWallBelowGradeCollection = New JWallBelowGradeCollection
+        Private m_Ceilings As JCeilingCollection = New JCeilingCollection
+        Private m_Floors As JFloorCollection = New JFloorCollection
+        Private m_InfiltrationWinter As JAirLoad = New JAirLoad
+        Private m_InfiltrationSummer As JAirLoad = New JAirLoad
+        Private m_VentilationWinter As JAirLoad = New JAirLoad
+        Private m_ZoneLoad As JZoneLoad = New JZoneLoad
+#End Region
+
+#Region "Properties"
+        ''' <summary>Room name.</summary>
+        Public Property Name As String
+            Get
+                Return m_Name
+            End Get
+            Set(value As String)
+                m_Name = value
+            End Set
+        End Property
+
+        ''' <summary>The drawing object the room was made from.</summary>
+        Public Property SourceObject As Object
+            Get
+                Return m_SourceObject
+            End Get
+            Set(value As Object)
+                m_SourceObject = value
+            End Set
+        End Property
+
+        ''' <summary>Level the room is grouped under.</summary>
+        Public Property LevelGroup As String
+            Get
+                Return m_LevelGroup
+            End Get
+            Set(value As String)
+                m_LevelGroup = value
+            End Set
+        End Property
+
+        ''' <summary>Average ceiling height.</summary>
+        Public Property AverageHeight As Measure(Of UnitLength)
+            Get
+                Return m_AverageHeight
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_AverageHeight = value
+            End Set
+        End Property
+
+        ''' <summary>Floor area.</summary>
+        Public Property Area As Measure(Of UnitArea)
+            Get
+                Return m_Area
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_Area = value
+            End Set
+        End Property
+
+        ''' <summary>Average depth of the floor below grade.</summary>
+        Public Property AverageDepthBelowGrade As Measure(Of UnitLength)
+            Get
+                Return m_AverageDepthBelowGrade
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_AverageDepthBelowGrade = value
+            End Set
+        End Property
+
+        ''' <summary>Cooling zone name.</summary>
+        Public Property CoolingZone As String
+            Get
+                Return m_CoolingZone
+            End Get
+            Set(value As String)
+                m_CoolingZone = value
+            End Set
+        End Property
+
+        ''' <summary>Heating zone name.</summary>
+        Public Property HeatingZone As String
+            Get
+                Return m_HeatingZone
+            End Get
+            Set(value As String)
+                m_HeatingZone = value
+            End Set
+        End Property
+
+        ''' <summary>True where the room is heated.</summary>
+        Public Property IsHeated As Boolean
+            Get
+                Return m_IsHeated
+            End Get
+            Set(value As Boolean)
+                m_IsHeated = value
+            End Set
+        End Property
+
+        ''' <summary>True where the room is cooled.</summary>
+        Public Property IsCooled As Boolean
+            Get
+                Return m_IsCooled
+            End Get
+            Set(value As Boolean)
+                m_IsCooled = value
+            End Set
+        End Property
+
+        ''' <summary>Indoor heating design temperature; Nothing for the house's.</summary>
+        Public Property TempHeating As Measure(Of UnitTemperature)
+            Get
+                Return m_TempHeating
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_TempHeating = value
+            End Set
+        End Property
+
+        ''' <summary>Indoor cooling design temperature; Nothing for the house's.</summary>
+        Public Property TempCooling As Measure(Of UnitTemperature)
+            Get
+                Return m_TempCooling
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_TempCooling = value
+            End Set
+        End Property
+
+        ''' <summary>Load added by the user.</summary>
+        Public Property AdditionalHeatingLoad As Measure(Of UnitPower)
+            Get
+                Return m_AdditionalHeatingLoad
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_AdditionalHeatingLoad = value
+            End Set
+        End Property
+
+        ''' <summary>True where forced air heats the room.</summary>
+        Public Property AirHeated As Boolean
+            Get
+                Return m_AirHeated
+            End Get
+            Set(value As Boolean)
+                m_AirHeated = value
+            End Set
+        End Property
+
+        ''' <summary>True where forced air cools the room.</summary>
+        Public Property AirCooled As Boolean
+            Get
+                Return m_AirCooled
+            End Get
+            Set(value As Boolean)
+                m_AirCooled = value
+            End Set
+        End Property
+
+        ''' <summary>People in the room at the cooling peak.</summary>
+        Public Property Occupants As Double
+            Get
+                Return m_Occupants
+            End Get
+            Set(value As Double)
+                m_Occupants = value
+            End Set
+        End Property
+
+        ''' <summary>Walls above grade.</summary>
+        Public ReadOnly Property Walls As JWallCollection
+            Get
+                Return m_Walls
+            End Get
+        End Property
+
+        ''' <summary>Walls below grade.</summary>
+        Public ReadOnly Property BelowGradeWalls As JWallBelowGradeCollection
+            Get
+                Return m_BelowGradeWalls
+            End Get
+        End Property
+
+        ''' <summary>Ceilings.</summary>
+        Public ReadOnly Property Ceilings As JCeilingCollection
+            Get
+                Return m_Ceilings
+            End Get
+        End Property
+
+        ''' <summary>Floors.</summary>
+        Public ReadOnly Property Floors As JFloorCollection
+            Get
+                Return m_Floors
+            End Get
+        End Property
+
+        ''' <summary>Air leakage at the heating condition (set by the calculation).</summary>
+        Public Property InfiltrationWinter As JAirLoad
+            Get
+                Return m_InfiltrationWinter
+            End Get
+            Set(value As JAirLoad)
+                m_InfiltrationWinter = value
+            End Set
+        End Property
+
+        ''' <summary>Air leakage at the cooling condition (set by the calculation).</summary>
+        Public Property InfiltrationSummer As JAirLoad
+            Get
+                Return m_InfiltrationSummer
+            End Get
+            Set(value As JAirLoad)
+                m_InfiltrationSummer = value
+            End Set
+        End Property
+
+        ''' <summary>Ventilation air at the heating condition.</summary>
+        Public Property VentilationWinter As JAirLoad
+            Get
+                Return m_VentilationWinter
+            End Get
+            Set(value As JAirLoad)
+                m_VentilationWinter = value
+            End Set
+        End Property
+
+        ''' <summary>The room's load (set by the calculation).</summary>
+        Public Property ZoneLoad As JZoneLoad
+            Get
+                Return m_ZoneLoad
+            End Get
+            Set(value As JZoneLoad)
+                m_ZoneLoad = value
+            End Set
+        End Property
+
+#End Region
+
+        ''' <summary>Windows of the room's walls.</summary>
+        Public ReadOnly Property Windows As JWindowCollection
+            Get
+                Return m_Walls.AllWindows
+            End Get
+        End Property
+
+        ''' <summary>Skylights of the room's ceilings.</summary>
+        Public ReadOnly Property Skylights As JSkylightCollection
+            Get
+                Dim c As New JSkylightCollection
+                For Each ce In m_Ceilings
+                    For Each s In ce.SkyLights
+                        c.Add(s)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Floor area times average height.</summary>
+        Public ReadOnly Property Volume As Measure(Of UnitVolume)
+            Get
+                Return (SI.M2(m_Area) * SI.M(m_AverageHeight)) * UnitVolume.Meters3
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>Rooms.</summary>
+    Public Class JRoomCollection
+        Inherits System.Collections.ObjectModel.Collection(Of JRoom)
+
+        ''' <summary>Every wall above grade of the rooms.</summary>
+        Public Function AllWalls() As JWallCollection
+            Dim c As New JWallCollection
+            For Each r In Me
+                For Each w In r.Walls
+                    c.Add(w)
+                Next
+            Next
+            Return c
+        End Function
+    End Class
+
+    ''' <summary>One level of the house and its rooms.</summary>
+    Public Class JFloorplan
+        Private m_Name As String = ""
+        Private m_ID As String = ""
+        Private m_Rooms As New JRoomCollection
+
+        ''' <summary>Name of the level.</summary>
+        Public Property Name As String
+            Get
+                Return m_Name
+            End Get
+            Set(value As String)
+                m_Name = value
+            End Set
+        End Property
+
+        ''' <summary>Key of the drawing the level comes from.</summary>
+        Public Property ID As String
+            Get
+                Return m_ID
+            End Get
+            Set(value As String)
+                m_ID = value
+            End Set
+        End Property
+
+        ''' <summary>Rooms of the level.</summary>
+        Public ReadOnly Property Rooms As JRoomCollection
+            Get
+                Return m_Rooms
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>Levels of the house.</summary>
+    Public Class JFloorplanCollection
+        Inherits System.Collections.ObjectModel.Collection(Of JFloorplan)
+
+        ''' <summary>Adds a new empty level and returns it.</summary>
+        Public Function AddNew(name As String, id As String) As JFloorplan
+            Dim f As New JFloorplan With {.Name = name, .ID = id}
+            Add(f)
+            Return f
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Design weather of the site.
+    ''' </summary>
+    Public Class JLocation
+
+#Region "Fields"
+        Private m_Name As String = ""
+        Private m_HeatingDryBulb As Measure(Of UnitTemperature)
+        Private m_CoolingDryBulb As Measure(Of UnitTemperature)
+        Private m_WebBulb As Measure(Of UnitTemperature)
+        Private m_Latitude As Double
+        Private m_Elevation As Measure(Of UnitLength)
+        Private m_DailyRange As DailyRange = DailyRange.Medium
+#End Region
+
+#Region "Properties"
+        ''' <summary>Name of the place.</summary>
+        Public Property Name As String
+            Get
+                Return m_Name
+            End Get
+            Set(value As String)
+                m_Name = value
+            End Set
+        End Property
+
+        ''' <summary>Outdoor heating design temperature.</summary>
+        Public Property HeatingDryBulb As Measure(Of UnitTemperature)
+            Get
+                Return m_HeatingDryBulb
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_HeatingDryBulb = value
+            End Set
+        End Property
+
+        ''' <summary>Outdoor cooling design temperature.</summary>
+        Public Property CoolingDryBulb As Measure(Of UnitTemperature)
+            Get
+                Return m_CoolingDryBulb
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_CoolingDryBulb = value
+            End Set
+        End Property
+
+        ''' <summary>Coincident wet bulb temperature.</summary>
+        Public Property WebBulb As Measure(Of UnitTemperature)
+            Get
+                Return m_WebBulb
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_WebBulb = value
+            End Set
+        End Property
+
+        ''' <summary>Latitude, degrees north.</summary>
+        Public Property Latitude As Double
+            Get
+                Return m_Latitude
+            End Get
+            Set(value As Double)
+                m_Latitude = value
+            End Set
+        End Property
+
+        ''' <summary>Altitude above sea level.</summary>
+        Public Property Elevation As Measure(Of UnitLength)
+            Get
+                Return m_Elevation
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Elevation = value
+            End Set
+        End Property
+
+        ''' <summary>Summer daily temperature range class.</summary>
+        Public Property DailyRange As DailyRange
+            Get
+                Return m_DailyRange
+            End Get
+            Set(value As DailyRange)
+                m_DailyRange = value
+            End Set
+        End Property
+
+#End Region
+    End Class
+
+    ''' <summary>
+    ''' Air leakage of the house by the Manual J air change method.
+    ''' </summary>
+    Public Class JInfiltration
+
+#Region "Fields"
+        Private m_ConstructionCategory As ConstructionTightness = ConstructionTightness.Average
+        Private m_Storeys As Integer = 1
+        Private m_WindShielding As WindShielding = WindShielding.Light
+        Private m_NumFirePlaces As Integer
+#End Region
+
+#Region "Properties"
+        ''' <summary>Envelope tightness.</summary>
+        Public Property ConstructionCategory As ConstructionTightness
+            Get
+                Return m_ConstructionCategory
+            End Get
+            Set(value As ConstructionTightness)
+                m_ConstructionCategory = value
+            End Set
+        End Property
+
+        ''' <summary>Storeys above grade.</summary>
+        Public Property Storeys As Integer
+            Get
+                Return m_Storeys
+            End Get
+            Set(value As Integer)
+                m_Storeys = value
+            End Set
+        End Property
+
+        ''' <summary>Wind shielding of the house.</summary>
+        Public Property WindShielding As WindShielding
+            Get
+                Return m_WindShielding
+            End Get
+            Set(value As WindShielding)
+                m_WindShielding = value
+            End Set
+        End Property
+
+        ''' <summary>Fireplaces (each adds 20 CFM in winter, 10 in summer).</summary>
+        Public Property NumFirePlaces As Integer
+            Get
+                Return m_NumFirePlaces
+            End Get
+            Set(value As Integer)
+                m_NumFirePlaces = value
+            End Set
+        End Property
+
+#End Region
+
+        ''' <summary>
+        ''' Air changes per hour at the heating condition: the tightness class's rate (0.21 tight to
+        ''' 0.77 loose) scaled for stack height (×1.1 for two storeys, ×1.2 for three or more) and
+        ''' wind shielding (×1.2 unshielded down to ×0.8 heavily shielded).
+        ''' </summary>
+        Public ReadOnly Property WinterACH As Double
+            Get
+                Dim baseAch() As Double = {0.21, 0.35, 0.49, 0.63, 0.77}
+                Return baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor()
+            End Get
+        End Property
+
+        ''' <summary>Air changes per hour at the cooling condition (about half the winter rates: 0.11 to 0.39).</summary>
+        Public ReadOnly Property SummerACH As Double
+            Get
+                Dim baseAch() As Double = {0.11, 0.18, 0.25, 0.32, 0.39}
+                Return baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor()
+            End Get
+        End Property
+
+        Private Function StoreyFactor() As Double
+            If m_Storeys >= 3 Then Return 1.2
+            If m_Storeys = 2 Then Return 1.1
+            Return 1.0
+        End Function
+
+        Private Function ShieldingFactor() As Double
+            Dim f() As Double = {1.2, 1.1, 1.0, 0.9, 0.8}
+            Return f(CInt(m_WindShielding))
+        End Function
+
+        ''' <summary>A copy of the settings.</summary>
+        Public Function Clone() As JInfiltration
+            Return DirectCast(MemberwiseClone(), JInfiltration)
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' The house as the Manual J calculation sees it: site, design conditions, air leakage, levels and rooms.
+    ''' </summary>
+    Public Class JBuilding
+
+#Region "Fields"
+        Private m_ProjectName As String = ""
+        Private m_ProjectNumber As String = ""
+        Private m_ProjectLocation As String = ""
+        Private m_LocationData As JLocation = New JLocation
+        Private m_SoilType As JSoilType = JSoilType.Average
+        Private m_Infiltration As JInfiltration = New JInfiltration
+        Private m_HeatingDesignTemp As Measure(Of UnitTemperature) = 70.0 * UnitTemperature.Fahernheit
+        Private m_CoolingDesignTemp As Measure(Of UnitTemperature) = 75.0 * UnitTemperature.Fahernheit
+        Private m_HeatingHumidity_Per As Double
+        Private m_CoolingHumidity_Per As Double = 50
+        Private m_HeatingGrainsDifference_Winter As Double
+        Private m_CoolingGrainsDifference_Summer As Double
+        Private m_NumOccupants As Integer
+        Private m_AutoRotationForMaxSolarGain As Boolean
+        Private m_Floorplans As JFloorplanCollection = New JFloorplanCollection
+        Private m_InfiltrationWinter As JAirLoad = New JAirLoad
+        Private m_InfiltrationSummer As JAirLoad = New JAirLoad
+#End Region
+
+#Region "Properties"
+        ''' <summary>Project name.</summary>
+        Public Property ProjectName As String
+            Get
+                Return m_ProjectName
+            End Get
+            Set(value As String)
+                m_ProjectName = value
+            End Set
+        End Property
+
+        ''' <summary>Project number.</summary>
+        Public Property ProjectNumber As String
+            Get
+                Return m_ProjectNumber
+            End Get
+            Set(value As String)
+                m_ProjectNumber = value
+            End Set
+        End Property
+
+        ''' <summary>Project address.</summary>
+        Public Property ProjectLocation As String
+            Get
+                Return m_ProjectLocation
+            End Get
+            Set(value As String)
+                m_ProjectLocation = value
+            End Set
+        End Property
+
+        ''' <summary>Design weather of the site.</summary>
+        Public Property LocationData As JLocation
+            Get
+                Return m_LocationData
+            End Get
+            Set(value As JLocation)
+                m_LocationData = value
+            End Set
+        End Property
+
+        ''' <summary>Soil around the foundation.</summary>
+        Public Property SoilType As JSoilType
+            Get
+                Return m_SoilType
+            End Get
+            Set(value As JSoilType)
+                m_SoilType = value
+            End Set
+        End Property
+
+        ''' <summary>Air leakage of the house.</summary>
+        Public Property Infiltration As JInfiltration
+            Get
+                Return m_Infiltration
+            End Get
+            Set(value As JInfiltration)
+                m_Infiltration = value
+            End Set
+        End Property
+
+        ''' <summary>Indoor heating design temperature.</summary>
+        Public Property HeatingDesignTemp As Measure(Of UnitTemperature)
+            Get
+                Return m_HeatingDesignTemp
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_HeatingDesignTemp = value
+            End Set
+        End Property
+
+        ''' <summary>Indoor cooling design temperature.</summary>
+        Public Property CoolingDesignTemp As Measure(Of UnitTemperature)
+            Get
+                Return m_CoolingDesignTemp
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_CoolingDesignTemp = value
+            End Set
+        End Property
+
+        ''' <summary>Indoor relative humidity kept in winter, percent.</summary>
+        Public Property HeatingHumidity_Per As Double
+            Get
+                Return m_HeatingHumidity_Per
+            End Get
+            Set(value As Double)
+                m_HeatingHumidity_Per = value
+            End Set
+        End Property
+
+        ''' <summary>Indoor relative humidity kept in summer, percent.</summary>
+        Public Property CoolingHumidity_Per As Double
+            Get
+                Return m_CoolingHumidity_Per
+            End Get
+            Set(value As Double)
+                m_CoolingHumidity_Per = value
+            End Set
+        End Property
+
+        ''' <summary>Moisture added to winter outdoor air to reach the indoor humidity, grains per pound; 0 with no humidification.</summary>
+        Public Property HeatingGrainsDifference_Winter As Double
+            Get
+                Return m_HeatingGrainsDifference_Winter
+            End Get
+            Set(value As Double)
+                m_HeatingGrainsDifference_Winter = value
+            End Set
+        End Property
+
+        ''' <summary>Moisture removed from summer outdoor air to reach the indoor humidity, grains per pound.</summary>
+        Public Property CoolingGrainsDifference_Summer As Double
+            Get
+                Return m_CoolingGrainsDifference_Summer
+            End Get
+            Set(value As Double)
+                m_CoolingGrainsDifference_Summer = value
+            End Set
+        End Property
+
+        ''' <summary>Occupants; shared between cooled rooms by floor area where rooms give none.</summary>
+        Public Property NumOccupants As Integer
+            Get
+                Return m_NumOccupants
+            End Get
+            Set(value As Integer)
+                m_NumOccupants = value
+            End Set
+        End Property
+
+        ''' <summary>True to turn the house to the orientation with the largest cooling load.</summary>
+        Public Property AutoRotationForMaxSolarGain As Boolean
+            Get
+                Return m_AutoRotationForMaxSolarGain
+            End Get
+            Set(value As Boolean)
+                m_AutoRotationForMaxSolarGain = value
+            End Set
+        End Property
+
+        ''' <summary>Levels of the house.</summary>
+        Public ReadOnly Property Floorplans As JFloorplanCollection
+            Get
+                Return m_Floorplans
+            End Get
+        End Property
+
+        ''' <summary>The house's air leakage at the heating condition (set by the calculation).</summary>
+        Public Property InfiltrationWinter As JAirLoad
+            Get
+                Return m_InfiltrationWinter
+            End Get
+            Set(value As JAirLoad)
+                m_InfiltrationWinter = value
+            End Set
+        End Property
+
+        ''' <summary>The house's air leakage at the cooling condition (set by the calculation).</summary>
+        Public Property InfiltrationSummer As JAirLoad
+            Get
+                Return m_InfiltrationSummer
+            End Get
+            Set(value As JAirLoad)
+                m_InfiltrationSummer = value
+            End Set
+        End Property
+
+#End Region
+
+        ''' <summary>Every room of every level.</summary>
+        Public ReadOnly Property AllRooms As JRoomCollection
+            Get
+                Dim c As New JRoomCollection
+                For Each f In m_Floorplans
+                    For Each r In f.Rooms
+                        c.Add(r)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Same as <see cref="AllRooms"/>.</summary>
+        Public ReadOnly Property Rooms As JRoomCollection
+            Get
+                Return AllRooms
+            End Get
+        End Property
+
+        ''' <summary>Heating temperature difference: indoor minus outdoor design temperature.</summary>
+        Public ReadOnly Property HTD As Measure(Of UnitTemperatureDiff)
+            Get
+                Return (SI.C(m_HeatingDesignTemp) - SI.C(m_LocationData.HeatingDryBulb)) * UnitTemperatureDiff.Celcius
+            End Get
+        End Property
+
+        ''' <summary>Cooling temperature difference: outdoor design minus indoor temperature.</summary>
+        Public ReadOnly Property CTD As Measure(Of UnitTemperatureDiff)
+            Get
+                If m_LocationData.CoolingDryBulb Is Nothing Then Return UnitTemperatureDiff.Zero
+                Return (SI.C(m_LocationData.CoolingDryBulb) - SI.C(m_CoolingDesignTemp)) * UnitTemperatureDiff.Celcius
+            End Get
+        End Property
+
+        ''' <summary>The load of the whole house: every room's load summed.</summary>
+        Public Function ZoneLoad() As JZoneLoad
+            Dim z As New JZoneLoad
+            For Each r In AllRooms
+                If r.ZoneLoad IsNot Nothing Then z.Add(r.ZoneLoad)
+            Next
+            Return z
+        End Function
+    End Class
+
+End Namespace

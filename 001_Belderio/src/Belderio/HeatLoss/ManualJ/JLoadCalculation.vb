@@ -1,0 +1,379 @@
+Imports Belderio.Units
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>
+    ''' Manual J room by room loads, in IP units. Heating: conduction U·A·HTD through walls,
+    ''' openings, ceilings and floors (to the temperature on the other side where it is given);
+    ''' slab edges F·P·HTD; below grade walls and basement floors along the ground heat flow paths;
+    ''' air leakage 1.1·ACF·CFM·HTD plus humidification 0.68·ACF·CFM·Δgr. Cooling: conduction
+    ''' U·A·CTD, glazing solar gain A·SHGC·SHGF·shading, people (230 Btu/h sensible, 200 latent each)
+    ''' and air leakage 1.1·ACF·CFM·CTD sensible and 0.68·ACF·CFM·Δgr latent. ACF is the air
+    ''' density ratio at the site's elevation.
+    ''' </summary>
+    Public NotInheritable Class JLoadCalculation
+        Private Sub New()
+        End Sub
+
+#Region "Constants"
+        ''' <summary>Sensible heat of people, Btu/h each.</summary>
+        Public Const PersonSensible As Double = 230
+        ''' <summary>Latent heat of people, Btu/h each.</summary>
+        Public Const PersonLatent As Double = 200
+        ''' <summary>1 Btu/h·ft·°F in W/m·K.</summary>
+        Private Const EdgeFactorSIPerIP As Double = 1.730735
+
+        ''' <summary>Air density ratio at an elevation (standard atmosphere): (1 − 6.8754e-6·ft)^5.2559.</summary>
+        Public Shared Function AltitudeCorrection(elevation As Measure(Of UnitLength)) As Double
+            If elevation Is Nothing Then Return 1.0
+            Return Math.Pow(1 - 0.0000068754 * elevation.ConvertTo(UnitLength.Feet), 5.2559)
+        End Function
+
+        ''' <summary>Soil conductivity, Btu/h·ft·°F.</summary>
+        Public Shared Function SoilConductivity(soil As JSoilType) As Double
+            Select Case soil
+                Case JSoilType.Light : Return 0.5
+                Case JSoilType.Heavy : Return 1.27
+                Case Else : Return 0.8
+            End Select
+        End Function
+
+        ''' <summary>
+        ''' Peak solar heat gain through clear glass at about 40° N, Btu/h·ft², by the way the glass
+        ''' faces; skylights (near horizontal) take the horizontal value. Fall values are for the low sun.
+        ''' </summary>
+        Public Shared Function SolarHeatGainFactor(exposure As Fenestration.Exposure, horizontal As Boolean, fall As Boolean) As Double
+            If horizontal Then Return If(fall, 200, 246)
+            Dim summer() As Double = {34, 180, 216, 170, 109, 170, 216, 180}
+            Dim autumn() As Double = {25, 110, 185, 210, 200, 210, 185, 110}
+            Return If(fall, autumn, summer)(CInt(exposure))
+        End Function
+
+        ''' <summary>Share of solar gain interior shading lets into the room.</summary>
+        Public Shared Function ShadingFactor(shading As Fenestration.InternalShading) As Double
+            Select Case shading
+                Case Fenestration.InternalShading.InsectScreen : Return 0.8
+                Case Fenestration.InternalShading.Blinds : Return 0.7
+                Case Fenestration.InternalShading.Drapes : Return 0.75
+                Case Else : Return 1.0
+            End Select
+        End Function
+#End Region
+
+#Region "House"
+        ''' <summary>
+        ''' Works out every room's load and the house's air leakage. Where the house may be turned
+        ''' for the largest cooling load, every surface's exposure is turned by the eighth of a turn
+        ''' that gives the largest sensible gain, and that orientation is kept.
+        ''' </summary>
+        Public Shared Sub Calculate(building As JBuilding)
+            If building.LocationData.HeatingDryBulb Is Nothing Then Throw New InvalidOperationException("The site has no heating design temperature.")
+            If building.AutoRotationForMaxSolarGain Then
+                Dim best As Integer = 0
+                Dim bestGain As Double = Double.MinValue
+                For eighth = 0 To 7
+                    Rotate(building, If(eighth = 0, 0, 1))
+                    CalculateRooms(building)
+                    Dim gain = building.ZoneLoad().Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)
+                    If gain > bestGain + 0.000001 Then
+                        bestGain = gain
+                        best = eighth
+                    End If
+                Next
+                ' After eight turns the house faces as it started; turn it to the best one.
+                Rotate(building, 1 + best)
+            End If
+            CalculateRooms(building)
+        End Sub
+
+        Private Shared Sub Rotate(building As JBuilding, eighths As Integer)
+            Dim steps = eighths Mod 8
+            If steps = 0 Then Return
+            For Each r In building.AllRooms
+                For Each w In r.Walls
+                    w.Exposure = Turn(w.Exposure, steps)
+                    For Each x In w.Windows
+                        x.Exposure = Turn(x.Exposure, steps)
+                    Next
+                    For Each x In w.Doors
+                        x.Exposure = Turn(x.Exposure, steps)
+                    Next
+                Next
+                For Each w In r.BelowGradeWalls
+                    w.Exposure = Turn(w.Exposure, steps)
+                Next
+                For Each s In r.Skylights
+                    s.Exposure = Turn(s.Exposure, steps)
+                Next
+            Next
+        End Sub
+
+        Private Shared Function Turn(e As Fenestration.Exposure, steps As Integer) As Fenestration.Exposure
+            Return CType((CInt(e) + steps) Mod 8, Fenestration.Exposure)
+        End Function
+
+        Private Shared Sub CalculateRooms(building As JBuilding)
+            Dim rooms = building.AllRooms
+            Dim cooledArea As Double = 0
+            For Each r In rooms
+                If r.IsCooled Then cooledArea += r.Area.ConvertTo(UnitArea.Feet2)
+            Next
+            Dim winter As New JAirLoad
+            Dim summer As New JAirLoad
+            Dim wS, wL, wF, sS, sL, sF As Double
+            For Each r In rooms
+                Dim people As Double = r.Occupants
+                If people = 0 AndAlso r.IsCooled AndAlso cooledArea > 0 Then people = building.NumOccupants * r.Area.ConvertTo(UnitArea.Feet2) / cooledArea
+                CalculateRoom(r, building, people)
+                wS += r.InfiltrationWinter.Sensible.ConvertTo(UnitPower.Btu_per_Hour)
+                wL += r.InfiltrationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour)
+                wF += r.InfiltrationWinter.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM)
+                sS += r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour)
+                sL += r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour)
+                sF += r.InfiltrationSummer.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM)
+            Next
+            building.InfiltrationWinter = New JAirLoad With {.Sensible = wS * UnitPower.Btu_per_Hour, .Latent = wL * UnitPower.Btu_per_Hour, .NetFlow = wF * UnitVolumetricFlowRate.CFM}
+            building.InfiltrationSummer = New JAirLoad With {.Sensible = sS * UnitPower.Btu_per_Hour, .Latent = sL * UnitPower.Btu_per_Hour, .NetFlow = sF * UnitVolumetricFlowRate.CFM}
+        End Sub
+#End Region
+
+#Region "Room"
+        Private Shared Function F(t As Measure(Of UnitTemperature)) As Double
+            Return t.ConvertTo(UnitTemperature.Fahernheit)
+        End Function
+
+        Private Shared Function Ft2(a As Measure(Of UnitArea)) As Double
+            If a Is Nothing Then Return 0
+            Return a.ConvertTo(UnitArea.Feet2)
+        End Function
+
+        Private Shared Function RIP(c As IBuildingConstruction) As Double
+            If c Is Nothing Then Throw New InvalidOperationException("A surface has no construction.")
+            Dim r = c.Rv.ConvertTo(UnitRValue.R)
+            If r <= 0 Then Throw New InvalidOperationException("Construction '" & c.Name & "' has no R value.")
+            Return r
+        End Function
+
+        Private Shared Function RIP(r As Measure(Of UnitRValue)) As Double
+            If r Is Nothing Then Return 0
+            Return r.ConvertTo(UnitRValue.R)
+        End Function
+
+        Private Shared Function Btuh(v As Double) As Measure(Of UnitPower)
+            Return v * UnitPower.Btu_per_Hour
+        End Function
+
+        Private Shared Function Shgc(c As IBuildingConstruction) As Double
+            Dim bc = TryCast(c, BuildingConstruction)
+            If bc Is Nothing Then Return 0
+            Return bc.SHGC
+        End Function
+
+        ''' <summary>Sets a surface's winter load and its HTM.</summary>
+        Private Shared Sub SetWinter(s As JSurface, btuh As Double)
+            s.Load.Winter.Heatloss = JLoadCalculation.Btuh(btuh)
+            Dim a = Ft2(s.NetArea)
+            s.Load.Winter.HTM = If(a > 0, btuh / a, 0)
+        End Sub
+
+        ''' <summary>Sets a surface's summer and fall gains and the summer HTM.</summary>
+        Private Shared Sub SetSummer(s As JSurface, summerBtuh As Double, fallBtuh As Double)
+            s.Load.Summer.HeatGain = Btuh(summerBtuh)
+            s.Load.Fall.HeatGain = Btuh(fallBtuh)
+            Dim a = Ft2(s.NetArea)
+            s.Load.Summer.HTM = If(a > 0, summerBtuh / a, 0)
+            s.Load.Fall.HTM = If(a > 0, fallBtuh / a, 0)
+        End Sub
+
+        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, people As Double)
+            Dim ti = F(If(r.TempHeating, b.HeatingDesignTemp))
+            Dim tc = F(If(r.TempCooling, b.CoolingDesignTemp))
+            Dim tOut = F(b.LocationData.HeatingDryBulb)
+            Dim tOutSummer = If(b.LocationData.CoolingDryBulb Is Nothing, tc, F(b.LocationData.CoolingDryBulb))
+            Dim acf = AltitudeCorrection(b.LocationData.Elevation)
+            Dim z As New JZoneLoad
+            z.Rooms.Add(r)
+            Dim heat = r.IsHeated
+            Dim cool = r.IsCooled
+
+            ' Walls above grade and their openings.
+            Dim walls, windows, doors As Double
+            For Each w In r.Walls
+                Dim cold = If(w.HeatingOverrideTemp Is Nothing, tOut, F(w.HeatingOverrideTemp))
+                Dim hot = If(w.CoolingOverrideTemp Is Nothing, tOutSummer, F(w.CoolingOverrideTemp))
+                Dim htd = If(heat AndAlso w.IncludeHeating, Math.Max(0, ti - cold), 0)
+                Dim ctd = If(cool AndAlso w.IncludeCooling, Math.Max(0, hot - tc), 0)
+                Dim u = 1 / RIP(w.Construction)
+                SetWinter(w, u * Ft2(w.NetArea) * htd)
+                SetSummer(w, u * Ft2(w.NetArea) * ctd, u * Ft2(w.NetArea) * ctd)
+                walls += u * Ft2(w.NetArea) * htd
+                z.Summer.AddPart("AboveGradeWalls", u * Ft2(w.NetArea) * ctd)
+                For Each x In w.Windows
+                    Dim ux = 1 / RIP(x.Construction)
+                    Dim a = Ft2(x.NetArea)
+                    Dim solar = If(cool AndAlso w.IncludeCooling AndAlso Not w.IsPartition, a * Shgc(x.Construction) * ShadingFactor(x.InternalShading), 0)
+                    SetWinter(x, ux * a * htd)
+                    SetSummer(x, ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, False), ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, True))
+                    windows += ux * a * htd
+                    z.Summer.AddPart("Windows", x.Load.Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
+                Next
+                For Each x In w.Doors
+                    Dim ux = 1 / RIP(x.Construction)
+                    SetWinter(x, ux * Ft2(x.NetArea) * htd)
+                    SetSummer(x, ux * Ft2(x.NetArea) * ctd, ux * Ft2(x.NetArea) * ctd)
+                    doors += ux * Ft2(x.NetArea) * htd
+                    z.Summer.AddPart("Doors", ux * Ft2(x.NetArea) * ctd)
+                Next
+            Next
+
+            ' Walls below grade: mean U along the ground paths over the wall's depth.
+            Dim below As Double
+            Dim k = SoilConductivity(b.SoilType)
+            For Each w In r.BelowGradeWalls
+                Dim depth = w.Height.ConvertTo(UnitLength.Feet)
+                Dim u = CSA2012.Calculations.BelowGradeWallU(0, depth, k, RIP(w.Construction))
+                Dim htd = If(heat AndAlso w.IncludeHeating, Math.Max(0, ti - If(w.HeatingOverrideTemp Is Nothing, tOut, F(w.HeatingOverrideTemp))), 0)
+                SetWinter(w, u * Ft2(w.NetArea) * htd)
+                SetSummer(w, 0, 0)
+                below += u * Ft2(w.NetArea) * htd
+            Next
+
+            ' Ceilings and skylights.
+            Dim ceilings, skylights As Double
+            For Each c In r.Ceilings
+                Dim cold = If(c.HeatingOverrideTemp Is Nothing, tOut, F(c.HeatingOverrideTemp))
+                Dim hot = If(c.CoolingOverrideTemp Is Nothing, tOutSummer, F(c.CoolingOverrideTemp))
+                Dim htd = If(heat AndAlso c.IncludeHeating, Math.Max(0, ti - cold), 0)
+                Dim ctd = If(cool AndAlso c.IncludeCooling, Math.Max(0, hot - tc), 0)
+                Dim u = 1 / RIP(c.Construction)
+                SetWinter(c, u * Ft2(c.NetArea) * htd)
+                SetSummer(c, u * Ft2(c.NetArea) * ctd, u * Ft2(c.NetArea) * ctd)
+                ceilings += u * Ft2(c.NetArea) * htd
+                z.Summer.AddPart("Ceilings", u * Ft2(c.NetArea) * ctd)
+                For Each s In c.SkyLights
+                    Dim us = 1 / RIP(s.Construction)
+                    Dim a = Ft2(s.NetArea)
+                    Dim hdt = If(heat, Math.Max(0, ti - tOut), 0)
+                    Dim cdt = If(cool, Math.Max(0, tOutSummer - tc), 0)
+                    Dim solar = If(cool, a * Shgc(s.Construction), 0)
+                    Dim flat = s.Tilt < 30
+                    SetWinter(s, us * a * hdt)
+                    SetSummer(s, us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, False), us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, True))
+                    skylights += us * a * hdt
+                    z.Summer.AddPart("Skylights", s.Load.Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
+                Next
+            Next
+
+            ' Floors.
+            Dim floors, panelOut, panelIn As Double
+            For Each fl In r.Floors
+                FloorLoss(r, fl, b)
+                Dim loss = fl.Load.Winter.Heatloss.ConvertTo(UnitPower.Btu_per_Hour)
+                If Not fl.IsRadiant Then
+                    floors += loss
+                ElseIf fl.InternalPartition Then
+                    panelIn += loss
+                Else
+                    panelOut += loss
+                End If
+                Dim gain As Double = 0
+                If cool AndAlso fl.IncludeCooling AndAlso (fl.SpaceBelow = JSpaceBelow.Exterior OrElse fl.SpaceBelow = JSpaceBelow.Outdoor OrElse fl.SpaceBelow = JSpaceBelow.OpenStructure) Then
+                    Dim hot = If(fl.CoolingOverrideTemp Is Nothing, tOutSummer, F(fl.CoolingOverrideTemp))
+                    gain = Math.Max(0, hot - tc) * Ft2(fl.Area) / FloorR(fl)
+                End If
+                SetSummer(fl, gain, gain)
+                z.Summer.AddPart("Floors", gain)
+            Next
+
+            ' Air leakage of the room's own volume.
+            Dim volume = r.Volume.ConvertTo(UnitVolume.Feet3)
+            Dim cfmW = If(heat, b.Infiltration.WinterACH * volume / 60.0, 0)
+            Dim cfmS = If(cool, b.Infiltration.SummerACH * volume / 60.0, 0)
+            r.InfiltrationWinter = New JAirLoad With {
+                .NetFlow = cfmW * UnitVolumetricFlowRate.CFM,
+                .Sensible = Btuh(1.1 * acf * cfmW * Math.Max(0, ti - tOut)),
+                .Latent = Btuh(0.68 * acf * cfmW * Math.Max(0, b.HeatingGrainsDifference_Winter))}
+            r.InfiltrationSummer = New JAirLoad With {
+                .NetFlow = cfmS * UnitVolumetricFlowRate.CFM,
+                .Sensible = Btuh(1.1 * acf * cfmS * Math.Max(0, tOutSummer - tc)),
+                .Latent = Btuh(0.68 * acf * cfmS * Math.Max(0, b.CoolingGrainsDifference_Summer))}
+
+            With z.Winter
+                .AboveGradeWalls = Btuh(walls)
+                .BelowGradeWalls = Btuh(below)
+                .Windows = Btuh(windows)
+                .Doors = Btuh(doors)
+                .Skylights = Btuh(skylights)
+                .Ceilings = Btuh(ceilings)
+                .Floors = Btuh(floors)
+                .RadiantPanelLossExternal = Btuh(panelOut)
+                .RadiantPanelLossInternal = Btuh(panelIn)
+                .Infiltration_Sensible = r.InfiltrationWinter.Sensible
+                .Ventilation_Sensible = If(r.VentilationWinter.Sensible, UnitPower.Zero)
+                .Humidity = r.InfiltrationWinter.Latent
+                .Other_Sensible = If(heat, If(r.AdditionalHeatingLoad, UnitPower.Zero), UnitPower.Zero)
+            End With
+            z.Summer.AddPart("Infiltration", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
+            z.Summer.AddPart("Internal", If(cool, people * PersonSensible, 0))
+            z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, people * PersonLatent, 0))
+            r.ZoneLoad = z
+        End Sub
+
+        Private Shared Function FloorR(fl As JFloor) As Double
+            Return RIP(fl.Construction) + RIP(fl.CrawlspaceInsulation)
+        End Function
+
+        ''' <summary>
+        ''' A floor's winter loss. Over a space below: A·(T − Tbelow)/R, T the radiant surface
+        ''' temperature of a heated floor, else the room's. Slab: F·P·(T − Tout) with F for the
+        ''' edge insulation (plus the panel's own for a heated slab). Basement: mean U of the floor
+        ''' for its shortest width and depth, times A·(T − Tout). A floor over a heated space or a
+        ''' partition with no temperature given below loses nothing.
+        ''' </summary>
+        Private Shared Sub FloorLoss(r As JRoom, fl As JFloor, b As JBuilding)
+            Dim ti = F(If(r.TempHeating, b.HeatingDesignTemp))
+            Dim tOut = F(b.LocationData.HeatingDryBulb)
+            Dim warm = If(fl.IsRadiant AndAlso fl.RadiantSurfaceTemp IsNot Nothing, F(fl.RadiantSurfaceTemp), ti)
+            Dim loss As Double = 0
+            If r.IsHeated AndAlso fl.IncludeHeating Then
+                Select Case fl.SpaceBelow
+                    Case JSpaceBelow.SlabOnGrade
+                        Dim edgeRsi = (RIP(fl.SlabInsulation) + If(fl.IsRadiant, RIP(fl.AdditionalPanelInsulation), 0)) * 0.1761102
+                        Dim fIP = CSA2012.Calculations.SlabEdgeFactor(edgeRsi) / EdgeFactorSIPerIP
+                        loss = fIP * fl.Perimeter.ConvertTo(UnitLength.Feet) * Math.Max(0, warm - tOut)
+                    Case JSpaceBelow.Basement
+                        Dim width = fl.SlabShortestWidth.ConvertTo(UnitLength.Feet)
+                        If width <= 0 Then width = Math.Sqrt(Ft2(fl.Area))
+                        Dim u = CSA2012.Calculations.BasementFloorU(width, r.AverageDepthBelowGrade.ConvertTo(UnitLength.Feet), SoilConductivity(b.SoilType), RIP(fl.SlabInsulation) + 0.77)
+                        loss = u * Ft2(fl.Area) * Math.Max(0, warm - tOut)
+                    Case JSpaceBelow.Heated, JSpaceBelow.None, JSpaceBelow.NotApplicable
+                        If fl.HeatingOverrideTemp IsNot Nothing Then
+                            loss = Ft2(fl.Area) * Math.Max(0, warm - F(fl.HeatingOverrideTemp)) / FloorR(fl)
+                        End If
+                    Case Else
+                        Dim cold = If(fl.HeatingOverrideTemp Is Nothing, tOut, F(fl.HeatingOverrideTemp))
+                        loss = Ft2(fl.Area) * Math.Max(0, warm - cold) / FloorR(fl)
+                End Select
+            End If
+            SetWinter(fl, loss)
+        End Sub
+
+        ''' <summary>
+        ''' Works a radiant floor's loss out again from its present surface temperature and puts the
+        ''' change into the room's winter load.
+        ''' </summary>
+        Public Shared Sub UpdateRadiantFloorLoss(room As JRoom, floor As JFloor, building As JBuilding)
+            Dim before = floor.Load.Winter.Heatloss.ConvertTo(UnitPower.Btu_per_Hour)
+            FloorLoss(room, floor, building)
+            Dim change = floor.Load.Winter.Heatloss.ConvertTo(UnitPower.Btu_per_Hour) - before
+            Dim w = room.ZoneLoad.Winter
+            If Not floor.IsRadiant Then
+                w.Floors = Btuh(w.Floors.ConvertTo(UnitPower.Btu_per_Hour) + change)
+            ElseIf floor.InternalPartition Then
+                w.RadiantPanelLossInternal = Btuh(w.RadiantPanelLossInternal.ConvertTo(UnitPower.Btu_per_Hour) + change)
+            Else
+                w.RadiantPanelLossExternal = Btuh(w.RadiantPanelLossExternal.ConvertTo(UnitPower.Btu_per_Hour) + change)
+            End If
+        End Sub
+#End Region
+    End Class
+End Namespace
