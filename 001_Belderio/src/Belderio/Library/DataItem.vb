@@ -27,11 +27,21 @@ Namespace Belderio.Library
             End Get
         End Property
 
-        ''' <summary>The text shown for the entry.</summary>
+        ''' <summary>The text shown for the entry (the same as Text).</summary>
         Public ReadOnly Property Value As String
             Get
                 Return m_Value
             End Get
+        End Property
+
+        ''' <summary>The text shown for the entry.</summary>
+        Public Property Text As String
+            Get
+                Return m_Value
+            End Get
+            Set(value As String)
+                m_Value = value
+            End Set
         End Property
 
         ''' <summary>The object the entry stands for.</summary>
@@ -58,6 +68,13 @@ Namespace Belderio.Library
 
         Protected Overrides Function GetKeyForItem(item As DataItem) As String
             Return item.Key
+        End Function
+
+        ''' <summary>
+        ''' True when an entry has the key.
+        ''' </summary>
+        Public Function Exists(key As String) As Boolean
+            Return key IsNot Nothing AndAlso Contains(key)
         End Function
 
         ''' <summary>
