@@ -60,7 +60,6 @@ Namespace Belderio.CAD.Geometry
             Dim pts As PointCollection = polyline.Points.Clone
             If pts.Count < 2 Then Return New Polyline(pts)
             If IsPointInside(pts.FirstPoint, False) Then
-                Dim outside As PointG = Nothing
                 While pts.Count > 1 AndAlso IsPointInside(pts(1), False)
                     pts.RemoveAt(0)
                 End While

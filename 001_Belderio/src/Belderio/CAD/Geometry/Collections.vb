@@ -25,6 +25,13 @@ Namespace Belderio.CAD.Geometry
             End Get
         End Property
 
+        ''' <summary>The polyline with the least filleted length, or Nothing when empty.</summary>
+        Public ReadOnly Property Shortest As Polyline
+            Get
+                Return Me.OrderBy(Function(pl) pl.FilletedLength).FirstOrDefault
+            End Get
+        End Property
+
         ''' <summary>Where the infinite line through v meets the first segment of each polyline, in order.</summary>
         Public Function LineIntersection(ByVal v As Vector) As PointCollection
             Dim pc As New PointCollection

@@ -133,13 +133,12 @@ Namespace Belderio.CAD.Geometry
         End Function
 
         ''' <summary>
-        ''' A copy offset by distance: side 1 to the right of the point order, side 2 to the left
-        ''' (for a counter-clockwise polygon: outward and inward). With removeCollinear points left
-        ''' on a straight run are dropped.
+        ''' A copy with every edge moved by distance: side 1 outward, side 2 inward (a negative
+        ''' distance goes the other way), corners mitred. With removeCollinear points left on a
+        ''' straight run are dropped.
         ''' </summary>
         Public Function GenerateCongruentPolygon(ByVal distance As Double, ByVal side As Integer, ByVal removeCollinear As Boolean) As Polygon
-            Dim signed As Double = If(side = 1, -distance, distance)
-            Dim pg As New Polygon(Polyline.OffsetPoints(m_Points, signed, True))
+            Dim pg As Polygon = If(side = 1, InflatePolygon(distance), ShrinkPolygon(distance))
             If removeCollinear Then pg.RemoveCollinearPoints()
             Return pg
         End Function

@@ -135,6 +135,22 @@ Namespace Belderio.CAD.Geometry
             Return New Polyline(pc)
         End Function
 
+        ''' <summary>Replaces the points with the given ones (the references are kept).</summary>
+        Public Sub Init(ByVal points As IEnumerable(Of PointG))
+            m_Points = New PointCollection
+            m_Points.AddPoints(points)
+            m_FilletObjects = Nothing
+        End Sub
+
+        ''' <summary>True when no point repeats the one before it and no inner point lies on a straight run between its neighbours.</summary>
+        Public Function Validate() As Boolean
+            For i As Integer = 1 To m_Points.Count - 1
+                If m_Points(i).IsEqualTo(m_Points(i - 1)) Then Return False
+                If i < m_Points.Count - 1 AndAlso New Vector(m_Points(i - 1), m_Points(i + 1)).IsPointOnVector(m_Points(i)) Then Return False
+            Next
+            Return True
+        End Function
+
         ''' <summary>Removes each point at the same plan place as the one before it.</summary>
         Public Sub RemoveSequentialDuplicatePoints()
             m_Points.RemoveSequentialDuplicatePoints()

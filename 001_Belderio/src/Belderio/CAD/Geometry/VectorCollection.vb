@@ -113,6 +113,16 @@ Namespace Belderio.CAD.Geometry
             Return Nothing
         End Function
 
+        ''' <summary>The sum of the vectors' plan lengths.</summary>
+        Public Function TotalLength() As Double
+            Return Length
+        End Function
+
+        ''' <summary>The first vector that x, y lies on (within tol; negative means the default), or Nothing.</summary>
+        Public Function VectorAtXY(ByVal x As Double, ByVal y As Double, Optional ByVal tol As Double = -1.0) As Vector
+            Return VectorAtPoint(New PointG(x, y), tol)
+        End Function
+
         ''' <summary>The vector nearest to p (distance to the segment), or Nothing when empty.</summary>
         Public Function NearestVEctor(ByVal p As PointG) As Vector
             Return Me.OrderBy(Function(v) v.DistanceToPoint(p)).FirstOrDefault
