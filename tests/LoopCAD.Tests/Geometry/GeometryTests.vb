@@ -91,6 +91,7 @@ Namespace Geometry
             Dim c As New Vector(10, 10, 20, 0)
             Assert.Null(a.IntersectPoint(c))
             Assert.True(a.IntersectPoint(c, True).IsEqualTo(New PointG(10, 10)))
+            Assert.True(a.IntersectPoint(New Vector(-5, 5, 0, 0), True).IsEqualTo(PointG.Origin))
             ' Parallel segments never meet; short segments meet only on their lines.
             Assert.Null(a.IntersectPoint(New Vector(1, 0, 11, 10), True))
             Dim d As New Vector(0, 4, 1, 4)
