@@ -31,17 +31,6 @@ Namespace Belderio.CAD.Geometry
                 Return Me.OrderBy(Function(pl) pl.FilletedLength).FirstOrDefault
             End Get
         End Property
-
-        ''' <summary>Where the infinite line through v meets the first segment of each polyline, in order.</summary>
-        Public Function LineIntersection(ByVal v As Vector) As PointCollection
-            Dim pc As New PointCollection
-            For Each pl As Polyline In Me
-                If pl.StartVector Is Nothing Then Continue For
-                Dim p As PointG = v.LineIntersection(pl.StartVector)
-                If p IsNot Nothing Then pc.Add(p)
-            Next
-            Return pc
-        End Function
     End Class
 
     ''' <summary>A list of polygons.</summary>
