@@ -21,6 +21,13 @@ Namespace Belderio.Units
             End Get
         End Property
 
+        ''' <summary>The value as typed, in the template's unit (same as <see cref="Text"/>).</summary>
+        Public ReadOnly Property Value As String
+            Get
+                Return m_Text
+            End Get
+        End Property
+
         ''' <summary>The text.</summary>
         Public Overrides Function ToString() As String
             Return m_Text
@@ -55,6 +62,7 @@ Namespace Belderio.Units
         Private m_Min As Measure(Of TUnit)
         Private m_Max As Measure(Of TUnit)
         Private m_ValueList As New MeasureInputValueItemCollection
+        Private m_RoundLimitsToDisplayFormat As Boolean
 #End Region
 
 #Region "Constructors"
@@ -64,9 +72,29 @@ Namespace Belderio.Units
         Public Sub New(ByVal unit As TUnit, ByVal formatString As String)
             m_MeasureTemplate = New MeasureTemplate(Of TUnit)(unit, formatString)
         End Sub
+
+        ''' <summary>
+        ''' A template typing values in the unit and format of measureTemplate.
+        ''' </summary>
+        Public Sub New(ByVal measureTemplate As MeasureTemplate(Of TUnit))
+            m_MeasureTemplate = New MeasureTemplate(Of TUnit)(measureTemplate.Unit, measureTemplate.FormatString)
+        End Sub
 #End Region
 
 #Region "Properties"
+        ''' <summary>
+        ''' When True, values are checked against the limits as shown in the display format, so a
+        ''' limit of 10.4 ft² shown as "10" accepts a typed 10.
+        ''' </summary>
+        Public Property RoundLimitsToDisplayFormat As Boolean
+            Get
+                Return m_RoundLimitsToDisplayFormat
+            End Get
+            Set(ByVal value As Boolean)
+                m_RoundLimitsToDisplayFormat = value
+            End Set
+        End Property
+
         ''' <summary>The template that shows and reads the values.</summary>
         Public ReadOnly Property MeasureTemplate As MeasureTemplate(Of TUnit)
             Get
@@ -196,9 +224,17 @@ Namespace Belderio.Units
         End Function
 
         Private Function InRange(ByVal value As Measure(Of TUnit)) As Boolean
-            If m_Min IsNot Nothing AndAlso value < m_Min Then Return False
-            If m_Max IsNot Nothing AndAlso value > m_Max Then Return False
+            If m_Min IsNot Nothing AndAlso value < Shown(m_Min) Then Return False
+            If m_Max IsNot Nothing AndAlso value > Shown(m_Max) Then Return False
             Return True
+        End Function
+
+        ''' <summary>
+        ''' The limit as shown in the display format when RoundLimitsToDisplayFormat is set.
+        ''' </summary>
+        Private Function Shown(ByVal limit As Measure(Of TUnit)) As Measure(Of TUnit)
+            If Not m_RoundLimitsToDisplayFormat Then Return limit
+            Return Parse(ValueText(limit))
         End Function
 
         ''' <summary>
@@ -208,6 +244,7 @@ Namespace Belderio.Units
             Dim copy = New MeasureInputTemplate(Of TUnit)(Unit, m_MeasureTemplate.FormatString)
             copy.m_Min = m_Min
             copy.m_Max = m_Max
+            copy.m_RoundLimitsToDisplayFormat = m_RoundLimitsToDisplayFormat
             For Each item In m_ValueList
                 copy.m_ValueList.Add(item)
             Next

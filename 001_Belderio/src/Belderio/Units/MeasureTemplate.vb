@@ -74,7 +74,7 @@ Namespace Belderio.Units
         ''' <summary>
         ''' The value in the template's unit and format followed by the symbol; empty for Nothing.
         ''' </summary>
-        Public Function ValueUnitsText(ByVal measure As Measure(Of TUnit)) As String
+        Public Overridable Function ValueUnitsText(ByVal measure As Measure(Of TUnit)) As String
             If measure Is Nothing Then Return String.Empty
             Return ValueText(measure) & " " & m_Unit.Symbol
         End Function
@@ -141,6 +141,30 @@ Namespace Belderio.Units
             Return Nothing
         End Function
 #End Region
+
+    End Class
+
+    ''' <summary>
+    ''' An R-value template that writes the symbol before the value the way R-values are
+    ''' written: "R-12.0", "RSI-2.11".
+    ''' </summary>
+    Public Class MeasureRvSimpleTemplate
+        Inherits MeasureTemplate(Of UnitRValue)
+
+        ''' <summary>
+        ''' A template showing R-values in unit with formatString.
+        ''' </summary>
+        Public Sub New(ByVal unit As UnitRValue, ByVal formatString As String)
+            MyBase.New(unit, formatString)
+        End Sub
+
+        ''' <summary>
+        ''' The symbol, a dash and the value, e.g. "R-12.0"; empty for Nothing.
+        ''' </summary>
+        Public Overrides Function ValueUnitsText(ByVal measure As Measure(Of UnitRValue)) As String
+            If measure Is Nothing Then Return String.Empty
+            Return Unit.Symbol & "-" & ValueText(measure)
+        End Function
 
     End Class
 
