@@ -274,37 +274,37 @@ Namespace Belderio.Units
         End Operator
 
         ''' <summary>The measure times a number.</summary>
-        Public Shared Operator *(ByVal a As Measure(Of TUnit), ByVal b As Double) As Measure(Of TUnit)
+        Public Shared Overloads Operator *(ByVal a As Measure(Of TUnit), ByVal b As Double) As Measure(Of TUnit)
             Return Make(a.RawValue * b, a.Dimension)
         End Operator
 
         ''' <summary>A number times the measure.</summary>
-        Public Shared Operator *(ByVal a As Double, ByVal b As Measure(Of TUnit)) As Measure(Of TUnit)
+        Public Shared Overloads Operator *(ByVal a As Double, ByVal b As Measure(Of TUnit)) As Measure(Of TUnit)
             Return Make(a * b.RawValue, b.Dimension)
         End Operator
 
         ''' <summary>The measure divided by a number.</summary>
-        Public Shared Operator /(ByVal a As Measure(Of TUnit), ByVal b As Double) As Measure(Of TUnit)
+        Public Shared Overloads Operator /(ByVal a As Measure(Of TUnit), ByVal b As Double) As Measure(Of TUnit)
             Return Make(a.RawValue / b, a.Dimension)
         End Operator
 
         ''' <summary>Product with another measure, of the product dimension.</summary>
-        Public Shared Operator *(ByVal a As Measure(Of TUnit), ByVal b As MeasureBase) As Measure(Of UnitGeneric)
+        Public Shared Overloads Operator *(ByVal a As Measure(Of TUnit), ByVal b As MeasureBase) As Measure(Of UnitGeneric)
             Return CType(a, MeasureBase) * b
         End Operator
 
         ''' <summary>Quotient by another measure, of the quotient dimension (a pure number for two of one kind).</summary>
-        Public Shared Operator /(ByVal a As Measure(Of TUnit), ByVal b As MeasureBase) As Measure(Of UnitGeneric)
+        Public Shared Overloads Operator /(ByVal a As Measure(Of TUnit), ByVal b As MeasureBase) As Measure(Of UnitGeneric)
             Return CType(a, MeasureBase) / b
         End Operator
 
         ''' <summary>A number divided by the measure, of the inverse dimension.</summary>
-        Public Shared Operator /(ByVal a As Double, ByVal b As Measure(Of TUnit)) As Measure(Of UnitGeneric)
+        Public Shared Overloads Operator /(ByVal a As Double, ByVal b As Measure(Of TUnit)) As Measure(Of UnitGeneric)
             Return a / CType(b, MeasureBase)
         End Operator
 
         ''' <summary>The measure raised to a whole power.</summary>
-        Public Shared Operator ^(ByVal a As Measure(Of TUnit), ByVal power As Integer) As Measure(Of UnitGeneric)
+        Public Shared Overloads Operator ^(ByVal a As Measure(Of TUnit), ByVal power As Integer) As Measure(Of UnitGeneric)
             Return CType(a, MeasureBase) ^ power
         End Operator
 

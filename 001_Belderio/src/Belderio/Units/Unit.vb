@@ -157,7 +157,7 @@ Namespace Belderio.Units
         ''' <summary>
         ''' value in unit, e.g. 12 * UnitLength.Inches.
         ''' </summary>
-        Public Shared Operator *(ByVal value As Double, ByVal unit As UnitBase(Of TUnit)) As Measure(Of TUnit)
+        Public Shared Overloads Operator *(ByVal value As Double, ByVal unit As UnitBase(Of TUnit)) As Measure(Of TUnit)
             Return New Measure(Of TUnit)(unit.ToBase(value), unit.Dimension)
         End Operator
 
