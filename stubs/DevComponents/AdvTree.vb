@@ -383,16 +383,20 @@ Namespace DevComponents.AdvTree
 
         Private ReadOnly m_OwnerNode As Node
         Private ReadOnly m_OwnerTree As AdvTree
+        Private ReadOnly m_Owning As Boolean
 
+        ''' <summary>A plain list of nodes that does not own them (selections and the like).</summary>
         Public Sub New()
         End Sub
 
         Friend Sub New(owner As Node)
             m_OwnerNode = owner
+            m_Owning = True
         End Sub
 
         Friend Sub New(owner As AdvTree)
             m_OwnerTree = owner
+            m_Owning = True
         End Sub
 
         ''' <summary>Adds a node.</summary>
@@ -465,12 +469,14 @@ Namespace DevComponents.AdvTree
         End Property
 
         Protected Overrides Sub OnInsert(index As Integer, value As Object)
+            If Not m_Owning Then Return
             Dim n = CType(value, Node)
             ' A node belongs to one collection: it leaves the one it was in.
             If n.m_Collection IsNot Nothing AndAlso n.m_Collection IsNot Me Then n.m_Collection.Remove(n)
         End Sub
 
         Protected Overrides Sub OnInsertComplete(index As Integer, value As Object)
+            If Not m_Owning Then Return
             Dim n = CType(value, Node)
             n.m_Parent = m_OwnerNode
             n.m_Tree = m_OwnerTree
@@ -480,6 +486,7 @@ Namespace DevComponents.AdvTree
         End Sub
 
         Protected Overrides Sub OnRemoveComplete(index As Integer, value As Object)
+            If Not m_Owning Then Return
             Dim n = CType(value, Node)
             Dim t = Tree
             n.m_Parent = Nothing
@@ -492,6 +499,7 @@ Namespace DevComponents.AdvTree
         End Sub
 
         Protected Overrides Sub OnClear()
+            If Not m_Owning Then Return
             For Each n As Node In InnerList
                 n.m_Parent = Nothing
                 n.m_Tree = Nothing
@@ -500,6 +508,7 @@ Namespace DevComponents.AdvTree
         End Sub
 
         Protected Overrides Sub OnClearComplete()
+            If Not m_Owning Then Return
             Dim t = Tree
             If t IsNot Nothing Then
                 t.SelectedNode = Nothing
@@ -816,7 +825,7 @@ Namespace DevComponents.AdvTree
         Private ReadOnly m_View As New TreeView
         Private ReadOnly m_Header As New Panel
         Private ReadOnly m_Images As New ImageList With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(16, 16)}
-        Private ReadOnly m_SelectedNodes As New List(Of Node)
+        Private ReadOnly m_SelectedNodes As New NodeCollection
         Private m_SelectedNode As Node
         Private m_UpdateCount As Integer
         Private m_Dirty As Boolean
@@ -865,6 +874,7 @@ Namespace DevComponents.AdvTree
             AddHandler m_Header.Paint, AddressOf Header_Paint
             AddHandler m_View.DrawNode, AddressOf View_DrawNode
             AddHandler m_View.AfterSelect, AddressOf View_AfterSelect
+            AddHandler m_View.BeforeSelect, AddressOf View_BeforeSelect
             AddHandler m_View.AfterCheck, AddressOf View_AfterCheck
             AddHandler m_View.AfterExpand, Sub(s, e) ViewExpanded(e.Node, True)
             AddHandler m_View.AfterCollapse, Sub(s, e) ViewExpanded(e.Node, False)
@@ -990,7 +1000,7 @@ Namespace DevComponents.AdvTree
         End Property
 
         ''' <summary>The selected nodes.</summary>
-        Public ReadOnly Property SelectedNodes As List(Of Node)
+        Public ReadOnly Property SelectedNodes As NodeCollection
             Get
                 Return m_SelectedNodes
             End Get
@@ -1269,6 +1279,9 @@ Namespace DevComponents.AdvTree
         Private Sub SelectNode(value As Node, action As eTreeAction)
             If value Is m_SelectedNode Then Return
             m_SelectedNode = value
+            For Each old As Node In m_SelectedNodes
+                If old.m_View IsNot Nothing Then old.m_View.BackColor = Color.Empty
+            Next
             m_SelectedNodes.Clear()
             If value IsNot Nothing Then m_SelectedNodes.Add(value)
             If Not m_Building Then
@@ -1285,6 +1298,21 @@ Namespace DevComponents.AdvTree
         Private Sub View_AfterSelect(sender As Object, e As TreeViewEventArgs)
             If m_Building Then Return
             SelectNode(ModelOf(e.Node), If(e.Action = TreeViewAction.ByKeyboard, eTreeAction.Keyboard, If(e.Action = TreeViewAction.ByMouse, eTreeAction.Mouse, eTreeAction.Code)))
+        End Sub
+
+        ''' <summary>Ctrl+click with MultiSelect adds a node to (or takes it out of) the selection.</summary>
+        Private Sub View_BeforeSelect(sender As Object, e As TreeViewCancelEventArgs)
+            If m_Building OrElse Not MultiSelect OrElse e.Action <> TreeViewAction.ByMouse OrElse (ModifierKeys And Keys.Control) <> Keys.Control Then Return
+            Dim n = ModelOf(e.Node)
+            If n Is Nothing OrElse m_SelectedNode Is Nothing OrElse n Is m_SelectedNode Then Return
+            e.Cancel = True
+            If m_SelectedNodes.Contains(n) Then
+                m_SelectedNodes.Remove(n)
+            ElseIf MultiSelectRule = eMultiSelectRule.AnyNode OrElse n.Parent Is m_SelectedNode.Parent Then
+                m_SelectedNodes.Add(n)
+            End If
+            e.Node.BackColor = If(m_SelectedNodes.Contains(n), SystemColors.GradientInactiveCaption, Color.Empty)
+            RaiseEvent AfterNodeSelect(Me, New AdvTreeNodeEventArgs(eTreeAction.Mouse, n))
         End Sub
 
         Private Sub View_AfterCheck(sender As Object, e As TreeViewEventArgs)
@@ -1312,7 +1340,7 @@ Namespace DevComponents.AdvTree
         Private Sub View_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs)
             Dim n = ModelOf(e.Node)
             If n Is Nothing Then Return
-            If e.Button = MouseButtons.Right Then SelectNode(n, eTreeAction.Mouse)
+            If e.Button = MouseButtons.Right AndAlso Not m_SelectedNodes.Contains(n) Then SelectNode(n, eTreeAction.Mouse)
             RaiseEvent NodeClick(Me, New TreeNodeMouseEventArgs(n, e.Button, e.Clicks, e.Delta, e.X, e.Y))
         End Sub
 

@@ -222,12 +222,14 @@ Namespace DevComponents.DotNetBar
         End Sub
     End Class
 
-    ''' <summary>A button with the DotNetBar look: a WinForms button.</summary>
+    ''' <summary>A button with the DotNetBar look: a WinForms button; its sub items pop up below it when clicked.</summary>
     Public Class ButtonX
         Inherits Button
 
+        Private ReadOnly m_Holder As ButtonHolderItem
+
         Public Sub New()
-            SubItems = New SubItemsCollection(CType(Nothing, BaseItem))
+            m_Holder = New ButtonHolderItem(Me)
         End Sub
 
         Public Property ColorTable As eButtonColor
@@ -240,17 +242,47 @@ Namespace DevComponents.DotNetBar
         Public Property Tooltip As String = ""
         Public Property Checked As Boolean
         Public Property ImagePosition As eImagePosition
-        Public Property SubItems As SubItemsCollection
+
+        ''' <summary>Items that pop up below the button when it is clicked.</summary>
+        Public ReadOnly Property SubItems As SubItemsCollection
+            Get
+                Return m_Holder.SubItems
+            End Get
+        End Property
+
+        ''' <summary>Raises PopupOpen; returns False when a handler cancels the popup.</summary>
+        Protected Overridable Function OnPopupOpen() As Boolean
+            Return True
+        End Function
 
         Protected Overrides Sub OnClick(e As EventArgs)
             MyBase.OnClick(e)
-            If SubItems.Count > 0 Then
-                Dim holder As New ButtonItem
-                For Each i As BaseItem In SubItems.ToArray()
-                    holder.SubItems.Add(i)
-                Next
-                holder.Popup(PointToScreen(New Point(0, Height)))
-            End If
+            If SubItems.Count > 0 AndAlso OnPopupOpen() Then m_Holder.Popup(PointToScreen(New Point(0, Height)))
+        End Sub
+    End Class
+
+    ''' <summary>Holds the sub items of a button control and passes picked colours to it.</summary>
+    Friend Class ButtonHolderItem
+        Inherits ButtonItem
+        Implements IColorPicker
+
+        Private ReadOnly m_Owner As Control
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(owner As Control)
+            m_Owner = owner
+        End Sub
+
+        Public Sub ColorPicked(c As Color) Implements IColorPicker.ColorPicked
+            Dim p = TryCast(m_Owner, IColorPicker)
+            If p IsNot Nothing Then p.ColorPicked(c)
+        End Sub
+
+        Public Sub PickMoreColors() Implements IColorPicker.PickMoreColors
+            Dim p = TryCast(m_Owner, IColorPicker)
+            If p IsNot Nothing Then p.PickMoreColors()
         End Sub
     End Class
 
@@ -279,16 +311,21 @@ Namespace DevComponents.DotNetBar
         Public Property BottomRight As Integer
     End Class
 
-    ''' <summary>A button that picks a colour with the colour dialog.</summary>
+    ''' <summary>A button whose popup is a colour palette; picking a colour sets SelectedColor.</summary>
     Public Class ColorPickerButton
         Inherits ButtonX
+        Implements IColorPicker
 
         Private m_SelectedColor As Color = Color.Empty
 
-        ''' <summary>Raised before the colour choice opens.</summary>
+        ''' <summary>Raised before the palette opens; Cancel keeps it closed.</summary>
         Public Event PopupOpen As DotNetBarPopupEventHandler
         ''' <summary>Raised when the user picked a colour.</summary>
         Public Event SelectedColorChanged As EventHandler
+
+        Public Sub New()
+            ColorItem.FillPalette(SubItems, Me)
+        End Sub
 
         Public Property DisplayThemeColors As Boolean = True
         Public Property DisplayStandardColors As Boolean = True
@@ -307,15 +344,21 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
-        Protected Overrides Sub OnClick(e As EventArgs)
-            MyBase.OnClick(e)
-            Dim pe As New PopupOpenEventArgs
-            RaiseEvent PopupOpen(Me, pe)
-            If pe.Cancel Then Return
+        Public Sub ColorPicked(c As Color) Implements IColorPicker.ColorPicked
+            SelectedColor = c
+        End Sub
+
+        Public Sub PickMoreColors() Implements IColorPicker.PickMoreColors
             Using d As New ColorDialog With {.Color = If(m_SelectedColor.IsEmpty, Color.Black, m_SelectedColor), .FullOpen = True}
                 If d.ShowDialog(Me) = DialogResult.OK Then SelectedColor = d.Color
             End Using
         End Sub
+
+        Protected Overrides Function OnPopupOpen() As Boolean
+            Dim pe As New PopupOpenEventArgs
+            RaiseEvent PopupOpen(Me, pe)
+            Return Not pe.Cancel
+        End Function
 
         Protected Overrides Sub OnPaint(pevent As PaintEventArgs)
             MyBase.OnPaint(pevent)

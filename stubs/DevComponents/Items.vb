@@ -440,13 +440,24 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Makes a copy of the item with its sub items.</summary>
         Public Overridable Function Copy() As BaseItem
             Dim c = CType(Activator.CreateInstance(Me.GetType()), BaseItem)
+            c.SubItems.Clear()
             c.Name = Name : c.Text = Text : c.Visible = Visible : c.Enabled = Enabled : c.Tooltip = Tooltip
-            c.Tag = Tag : c.BeginGroup = BeginGroup
+            c.Tag = Tag : c.BeginGroup = BeginGroup : c.GlobalName = GlobalName
+            CopyTo(c)
             For Each si As BaseItem In SubItems
                 c.SubItems.Add(si.Copy())
             Next
             Return c
         End Function
+
+        ''' <summary>Makes a copy of the item with its sub items.</summary>
+        Public Function Clone() As BaseItem
+            Return Copy()
+        End Function
+
+        ''' <summary>Copies what a kind of item adds onto a copy.</summary>
+        Protected Overridable Sub CopyTo(c As BaseItem)
+        End Sub
 
         Public Overrides Function ToString() As String
             Return Text
@@ -547,6 +558,11 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
+        Protected Overrides Sub CopyTo(c As BaseItem)
+            Dim b = CType(c, ButtonItem)
+            b.Image = Image : b.ButtonStyle = ButtonStyle : b.Checked = Checked : b.OptionGroup = OptionGroup : b.AutoCheckOnClick = AutoCheckOnClick
+        End Sub
+
         Protected Overrides Sub OnClick()
             If AutoCheckOnClick Then Checked = If(OptionGroup <> "", True, Not Checked)
             MyBase.OnClick()
@@ -594,7 +610,10 @@ Namespace DevComponents.DotNetBar
         Public Property WordWrap As Boolean
         Public Property Image As Image
         Public Property TextAlignment As StringAlignment
+        Public Property TextLineAlignment As StringAlignment = StringAlignment.Center
+        Public Property ImagePosition As eImagePosition
         Public Property Width As Integer
+        Public Property Height As Integer
 
         ''' <summary>Raised when the item's text holds a link and it is clicked.</summary>
         Public Event MarkupLinkClick As MarkupLinkClickEventHandler
@@ -618,6 +637,11 @@ Namespace DevComponents.DotNetBar
             v.Image = Image
             v.Padding = New Padding(PaddingLeft, PaddingTop, PaddingRight, PaddingBottom)
             If Markup.Links(Text).Count > 0 Then CType(v, ToolStripLabel).IsLink = True
+            If ImagePosition = eImagePosition.Top Then v.TextImageRelation = TextImageRelation.ImageAboveText
+            If Width > 0 OrElse Height > 0 Then
+                v.AutoSize = False
+                v.Size = New Size(If(Width > 0, Width, v.Width), If(Height > 0, Height, v.Height))
+            End If
         End Sub
     End Class
 
@@ -628,6 +652,20 @@ Namespace DevComponents.DotNetBar
         Public Property LayoutOrientation As eOrientation
         Public Property BackgroundStyle As New ElementStyle
         Public Property MinimumSize As Size
+
+        ''' <summary>Same as LayoutOrientation.</summary>
+        Public Property Orientation As eOrientation
+            Get
+                Return LayoutOrientation
+            End Get
+            Set(value As eOrientation)
+                LayoutOrientation = value
+            End Set
+        End Property
+
+        Protected Overrides Sub CopyTo(c As BaseItem)
+            CType(c, ItemContainer).LayoutOrientation = LayoutOrientation
+        End Sub
         Public Property MultiLine As Boolean
         Public Property ItemSpacing As Integer
         Public Property HorizontalItemAlignment As eHorizontalItemsAlignment
@@ -849,14 +887,90 @@ Namespace DevComponents.DotNetBar
         End Sub
     End Class
 
-    ''' <summary>A menu item that picks a colour.</summary>
+    ''' <summary>Something that takes the colour of a clicked ColorItem.</summary>
+    Public Interface IColorPicker
+        ''' <summary>Takes a colour the user picked.</summary>
+        Sub ColorPicked(c As Color)
+        ''' <summary>Asks for any colour with the colour dialog.</summary>
+        Sub PickMoreColors()
+    End Interface
+
+    ''' <summary>A colour swatch of a colour picker's palette; clicking it picks its colour.</summary>
+    Public Class ColorItem
+        Inherits BaseItem
+
+        Private m_Color As Color = Color.Black
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(name As String, color As Color)
+            Me.Name = name
+            m_Color = color
+            Text = color.Name
+        End Sub
+
+        ''' <summary>The colour of the swatch.</summary>
+        Public Property Color As Color
+            Get
+                Return m_Color
+            End Get
+            Set(value As Color)
+                m_Color = value
+                Text = If(value.IsNamedColor, value.Name, "#" & (value.ToArgb() And &HFFFFFF).ToString("X6"))
+            End Set
+        End Property
+
+        Protected Overrides Sub OnClick()
+            MyBase.OnClick()
+            Dim p = Parent
+            Do While p IsNot Nothing AndAlso Not TypeOf p Is IColorPicker
+                p = p.Parent
+            Loop
+            If p IsNot Nothing Then CType(p, IColorPicker).ColorPicked(m_Color)
+        End Sub
+
+        Protected Overrides Sub ApplyTo(v As ToolStripItem)
+            MyBase.ApplyTo(v)
+            Dim swatch As New Bitmap(16, 16)
+            Using g = Graphics.FromImage(swatch), b As New SolidBrush(m_Color)
+                g.FillRectangle(b, 1, 1, 14, 14)
+                g.DrawRectangle(Pens.Gray, 1, 1, 13, 13)
+            End Using
+            v.Image = swatch
+        End Sub
+
+        Protected Overrides Sub CopyTo(c As BaseItem)
+            CType(c, ColorItem).Color = m_Color
+        End Sub
+
+        ''' <summary>The palette a colour picker starts with: a header, a row of standard colours and "More Colors...".</summary>
+        Friend Shared Sub FillPalette(items As SubItemsCollection, picker As IColorPicker)
+            items.Add(New LabelItem("StandardColorsLabel", "Standard Colors"))
+            Dim row As New ItemContainer With {.Name = "StandardColors", .LayoutOrientation = eOrientation.Horizontal}
+            For Each c In {Color.DarkRed, Color.Red, Color.Orange, Color.Yellow, Color.LightGreen, Color.Green, Color.LightBlue, Color.Blue, Color.DarkBlue, Color.Purple}
+                row.SubItems.Add(New ColorItem(c.Name, c))
+            Next
+            items.Add(row)
+            Dim more As New ButtonItem("MoreColors", "More Colors...") With {.BeginGroup = True}
+            AddHandler more.Click, Sub() picker.PickMoreColors()
+            items.Add(more)
+        End Sub
+    End Class
+
+    ''' <summary>A menu item whose drop-down is a colour palette; picking a colour sets SelectedColor.</summary>
     Public Class ColorPickerDropDown
         Inherits ButtonItem
+        Implements IColorPicker
 
         Private m_SelectedColor As Color = Color.Empty
 
         ''' <summary>Raised when the user picked a colour.</summary>
         Public Event SelectedColorChanged As EventHandler
+
+        Public Sub New()
+            ColorItem.FillPalette(SubItems, Me)
+        End Sub
 
         Public Property DisplayThemeColors As Boolean = True
         Public Property DisplayStandardColors As Boolean = True
@@ -874,20 +988,15 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
-        Protected Overrides Sub OnClick()
-            MyBase.OnClick()
-            If Not OnPopupOpen() Then Return
+        Public Sub ColorPicked(c As Color) Implements IColorPicker.ColorPicked
+            SelectedColor = c
+        End Sub
+
+        Public Sub PickMoreColors() Implements IColorPicker.PickMoreColors
             Using d As New ColorDialog With {.Color = If(m_SelectedColor.IsEmpty, Color.Black, m_SelectedColor), .FullOpen = True}
                 If d.ShowDialog() = DialogResult.OK Then SelectedColor = d.Color
             End Using
-            OnPopupClose()
         End Sub
-
-        Protected Overrides Function CreateView(inMenu As Boolean) As ToolStripItem
-            Dim v As ToolStripItem = If(inMenu, CType(New ToolStripMenuItem, ToolStripItem), New ToolStripButton)
-            AddHandler v.Click, Sub() OnClick()
-            Return v
-        End Function
     End Class
 
     ''' <summary>An item of a dock container bar that shows a control.</summary>
