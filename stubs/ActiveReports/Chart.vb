@@ -404,7 +404,8 @@ Namespace DataDynamics.ActiveReports.Chart
         Private m_Properties As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         Public Property Name() As String = String.Empty
         Public Property Type() As ChartType
-        Public Property Line() As Graphics.Line = New Graphics.Line()
+        ''' <summary>The series' pen and colour; Nothing takes a colour of the chart's palette.</summary>
+        Public Property Line() As Graphics.Line
         Public Property Legend() As Legend = New Legend()
         Public Property Marker() As Marker
         Public ReadOnly Property Points() As DataPointCollection
@@ -561,7 +562,7 @@ Namespace DataDynamics.ActiveReports
                         End Using
                     Else
                         Dim pt As New PointF(area.Left + (i + 0.5F) * slot, toY(v))
-                        Using p As New Pen(c, Math.Max(1, s.Line.Weight) * 1.5F)
+                        Using p As New Pen(c, If(s.Line Is Nothing, 1, Math.Max(1, s.Line.Weight)) * 1.5F)
                             If prev.HasValue Then g.DrawLine(p, prev.Value, pt)
                         End Using
                         prev = pt

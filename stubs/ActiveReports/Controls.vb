@@ -199,7 +199,7 @@ Namespace DataDynamics.ActiveReports
             Dim inner As New RectangleF(r.X + pad.Left / 72.0F, r.Y + pad.Top / 72.0F, r.Width - (pad.Left + pad.Right) / 72.0F, r.Height - (pad.Top + pad.Bottom) / 72.0F)
             Dim lh As Single = TextLayout.LineHeight(ts.FontSize) + spacing / 72.0F
             If angle <> 0 Then
-                ' Rotated text is one run turned about the box's bottom left (90 degrees reads upwards).
+                ' Rotated text is one run turned about the box's bottom left, angle in degrees (90 reads upwards).
                 page.Items.Add(New TextItem With {.X = inner.X, .Y = inner.Bottom, .Text = If(text, "").Replace(vbCrLf, " "), .Size = ts.FontSize, .Bold = ts.Bold, .Italic = ts.Italic, .Color = ts.Color, .Angle = angle})
             Else
                 Dim lines = TextLayout.Wrap(text, inner.Width, ts.FontSize, ts.Bold, ts.NoWrap)
@@ -282,7 +282,7 @@ Namespace DataDynamics.ActiveReports
         Public Property Text() As String = String.Empty
         ''' <summary>A link target; printed as plain text here.</summary>
         Public Property HyperLink() As String
-        ''' <summary>Rotation in degrees.</summary>
+        ''' <summary>Rotation in tenths of a degree, counter-clockwise (900 reads upwards).</summary>
         Public Property Angle() As Single
         ''' <summary>Whether the text wraps onto more lines.</summary>
         Public Property MultiLine() As Boolean = True
@@ -300,7 +300,7 @@ Namespace DataDynamics.ActiveReports
         End Sub
 
         Friend Overrides Sub Render(ByVal page As Page, ByVal x As Single, ByVal y As Single, ByVal h As Single)
-            RenderText(page, Text, ResolveStyle(Style, Font), New RectangleF(x, y, Width, h), Padding, 0, Angle)
+            RenderText(page, Text, ResolveStyle(Style, Font), New RectangleF(x, y, Width, h), Padding, 0, Angle / 10)
         End Sub
     End Class
 

@@ -113,10 +113,10 @@ Namespace DataDynamics.ActiveReports.Export.Pdf
                 If TypeOf item Is TextItem Then
                     Dim t As TextItem = CType(item, TextItem)
                     Dim font As Integer = If(t.Bold, 1, 0) + If(t.Italic, 2, 0)
-                    Dim bx As Single = t.X * 72, by As Single = h - (t.Y + t.Ascent) * 72
+                    ' The baseline lies one ascent below the line's top left, turned with the text.
                     Dim rad As Double = t.Angle * Math.PI / 180
+                    Dim bx As Single = CSng((t.X + t.Ascent * Math.Sin(rad)) * 72), by As Single = CSng(h - (t.Y + t.Ascent * Math.Cos(rad)) * 72)
                     sb.Append(Rgb(t.Color, "rg")).Append("BT /F").Append(font).Append(" ").Append(Num(t.Size)).Append(" Tf ")
-                    If t.Angle <> 0 Then bx = t.X * 72 : by = h - t.Y * 72
                     sb.Append(Num(Math.Cos(rad))).Append(" ").Append(Num(Math.Sin(rad))).Append(" ").Append(Num(-Math.Sin(rad))).Append(" ").Append(Num(Math.Cos(rad))).Append(" ").Append(Num(bx)).Append(" ").Append(Num(by)).Append(" Tm (").Append(Escape(t.Text)).Append(") Tj ET").Append(vbLf)
                     If t.Underline Then sb.Append(Num(Math.Max(0.5, t.Size / 18))).Append(" w ").Append(Rgb(t.Color, "RG")).Append(Num(bx)).Append(" ").Append(Num(by - 1.5)).Append(" m ").Append(Num(bx + TextLayout.Measure(t.Text, t.Size, t.Bold) * 72)).Append(" ").Append(Num(by - 1.5)).Append(" l S").Append(vbLf)
                 ElseIf TypeOf item Is LineItem Then
