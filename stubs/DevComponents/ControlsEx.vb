@@ -506,6 +506,30 @@ Namespace DevComponents.DotNetBar.Controls
         End Function
     End Class
 
+    ''' <summary>A combo box column; its editor uses DropDownStyle.</summary>
+    Public Class DataGridViewComboBoxExColumn
+        Inherits DataGridViewComboBoxColumn
+
+        Private m_Grid As DataGridView
+
+        ''' <summary>Style of the combo box that edits a cell.</summary>
+        Public Property DropDownStyle As ComboBoxStyle = ComboBoxStyle.DropDown
+        Public Property WatermarkText As String = ""
+
+        Protected Overrides Sub OnDataGridViewChanged()
+            MyBase.OnDataGridViewChanged()
+            If m_Grid IsNot Nothing Then RemoveHandler m_Grid.EditingControlShowing, AddressOf Grid_EditingControlShowing
+            m_Grid = DataGridView
+            If m_Grid IsNot Nothing Then AddHandler m_Grid.EditingControlShowing, AddressOf Grid_EditingControlShowing
+        End Sub
+
+        Private Sub Grid_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+            Dim combo = TryCast(e.Control, ComboBox)
+            If combo Is Nothing OrElse m_Grid.CurrentCell Is Nothing OrElse m_Grid.CurrentCell.ColumnIndex <> Index Then Return
+            combo.DropDownStyle = DropDownStyle
+        End Sub
+    End Class
+
     ''' <summary>A text column whose editor has a custom button raising ButtonCustomClick.</summary>
     Public Class DataGridViewTextBoxDropDownColumn
         Inherits DataGridViewTextBoxColumn
