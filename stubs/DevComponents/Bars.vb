@@ -124,9 +124,9 @@ Namespace DevComponents.DotNetBar
             m_Strip.ShowItemToolTips = ShowToolTips
             m_Strip.LayoutStyle = If(m_LayoutOrientation = eOrientation.Vertical, ToolStripLayoutStyle.VerticalStackWithOverflow, If(MultiLine, ToolStripLayoutStyle.Flow, ToolStripLayoutStyle.HorizontalStackWithOverflow))
             m_Strip.SuspendLayout()
-            m_Strip.Items.Clear()
+            BaseItem.ReleaseViews(m_Strip.Items)
             For Each item In ItemsForStrip()
-                If item.BeginGroup AndAlso m_Strip.Items.Count > 0 Then m_Strip.Items.Add(New ToolStripSeparator)
+                If item.BeginGroup AndAlso m_Strip.Items.Count > 0 Then m_Strip.Items.Add(item.MakeSeparator())
                 For Each v In item.CreateViews(False)
                     If m_LayoutOrientation = eOrientation.Vertical AndAlso TypeOf v Is ToolStripButton Then
                         v.AutoSize = False

@@ -169,6 +169,7 @@ Namespace DevComponents.DotNetBar
         Private ReadOnly m_SubItems As SubItemsCollection
         ''' <summary>ToolStrip items that show this item now.</summary>
         Protected ReadOnly m_Views As New List(Of ToolStripItem)
+        Private ReadOnly m_Separators As New List(Of ToolStripSeparator)
 #End Region
 
         ''' <summary>Raised when the item is clicked.</summary>
@@ -301,6 +302,30 @@ Namespace DevComponents.DotNetBar
             End Get
         End Property
 
+        ''' <summary>Takes views off a ToolStrip collection: the items stop updating them, and they are disposed
+        ''' except control hosts, whose controls live on with their items.</summary>
+        Friend Shared Sub ReleaseViews(items As ToolStripItemCollection)
+            For Each v In items.Cast(Of ToolStripItem)().ToList()
+                If TypeOf v Is ToolStripDropDownItem Then ReleaseViews(CType(v, ToolStripDropDownItem).DropDownItems)
+                Dim b = TryCast(v.Tag, BaseItem)
+                If b IsNot Nothing Then b.m_Views.Remove(v)
+                items.Remove(v)
+                If TypeOf v Is ToolStripControlHost Then
+                    Dim c = CType(v, ToolStripControlHost).Control
+                    If c IsNot Nothing AndAlso c.Parent IsNot Nothing Then c.Parent.Controls.Remove(c)
+                Else
+                    v.Dispose()
+                End If
+            Next
+        End Sub
+
+        ''' <summary>The control that shows the item's top-level parent.</summary>
+        Friend ReadOnly Property Host As IItemHost
+            Get
+                Return TryCast(ContainerControl, IItemHost)
+            End Get
+        End Property
+
         ''' <summary>Raises Click as if the user clicked the item.</summary>
         Public Overridable Sub RaiseClick()
             OnClick()
@@ -352,7 +377,10 @@ Namespace DevComponents.DotNetBar
             AddHandler menu.Closed, Sub(s, e)
                                         OnPopupClose()
                                         Dim m = CType(s, ContextMenuStrip)
-                                        m.BeginInvoke(New MethodInvoker(AddressOf m.Dispose))
+                                        m.BeginInvoke(New MethodInvoker(Sub()
+                                                                            ReleaseViews(m.Items)
+                                                                            m.Dispose()
+                                                                        End Sub))
                                     End Sub
             If menu.Items.Count > 0 Then menu.Show(p) Else menu.Dispose()
         End Sub
@@ -395,7 +423,7 @@ Namespace DevComponents.DotNetBar
             FillDropDown(v.DropDownItems)
             AddHandler v.DropDownOpening, Sub()
                                               OnPopupOpen()
-                                              v.DropDownItems.Clear()
+                                              ReleaseViews(v.DropDownItems)
                                               FillDropDown(v.DropDownItems)
                                           End Sub
             AddHandler v.DropDownClosed, Sub() OnPopupClose()
@@ -404,7 +432,7 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Adds views of the visible sub items, with separators before groups.</summary>
         Protected Friend Sub FillDropDown(items As ToolStripItemCollection)
             For Each si As BaseItem In SubItems
-                If si.BeginGroup AndAlso items.Count > 0 Then items.Add(New ToolStripSeparator)
+                If si.BeginGroup AndAlso items.Count > 0 Then items.Add(si.MakeSeparator())
                 For Each v In si.CreateViews(True)
                     items.Add(v)
                 Next
@@ -414,16 +442,28 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Called when the sub items changed: views that show them are refilled.</summary>
         Protected Friend Overridable Sub SubItemsChanged()
             For Each v In m_Views.OfType(Of ToolStripDropDownItem)().ToList()
-                v.DropDownItems.Clear()
+                ReleaseViews(v.DropDownItems)
                 FillDropDown(v.DropDownItems)
             Next
-            If m_Parent Is Nothing AndAlso m_Host IsNot Nothing AndAlso m_Views.Count = 0 Then m_Host.ItemsChanged()
+            ' A top-level item shown as a plain button needs a drop-down now: its host shows it again.
+            If m_Parent Is Nothing AndAlso m_Host IsNot Nothing AndAlso (m_Views.Count = 0 OrElse m_Views.Any(Function(v) Not TypeOf v Is ToolStripDropDownItem)) Then m_Host.ItemsChanged()
         End Sub
+
+        ''' <summary>A separator shown before this item (BeginGroup); it is shown while the item is.</summary>
+        Friend Function MakeSeparator() As ToolStripSeparator
+            Dim sep As New ToolStripSeparator With {.Visible = Visible}
+            m_Separators.Add(sep)
+            AddHandler sep.Disposed, Sub() m_Separators.Remove(sep)
+            Return sep
+        End Function
 
         ''' <summary>Copies the item's state onto its views.</summary>
         Protected Sub UpdateViews()
             For Each v In m_Views
                 ApplyTo(v)
+            Next
+            For Each sep In m_Separators
+                sep.Visible = Visible
             Next
         End Sub
 
@@ -675,14 +715,14 @@ Namespace DevComponents.DotNetBar
             Dim result As New List(Of ToolStripItem)
             If Not Visible Then Return result
             For Each si As BaseItem In SubItems
-                If si.BeginGroup AndAlso result.Count > 0 Then result.Add(New ToolStripSeparator)
+                If si.BeginGroup AndAlso result.Count > 0 Then result.Add(si.MakeSeparator())
                 result.AddRange(si.CreateViews(inMenu))
             Next
             Return result
         End Function
 
         Protected Friend Overrides Sub SubItemsChanged()
-            If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+            If Host IsNot Nothing Then Host.ItemsChanged()
         End Sub
     End Class
 
@@ -1024,7 +1064,7 @@ Namespace DevComponents.DotNetBar
             End Get
             Set(value As Control)
                 m_Control = value
-                If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+                If Host IsNot Nothing Then Host.ItemsChanged()
             End Set
         End Property
 
@@ -1035,7 +1075,7 @@ Namespace DevComponents.DotNetBar
             Set(value As Boolean)
                 MyBase.Visible = value
                 If m_Control IsNot Nothing Then m_Control.Visible = value
-                If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+                If Host IsNot Nothing Then Host.ItemsChanged()
             End Set
         End Property
     End Class
@@ -1089,7 +1129,7 @@ Namespace DevComponents.DotNetBar
             End Get
             Set(value As Boolean)
                 m_Expanded = value
-                If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+                If Host IsNot Nothing Then Host.ItemsChanged()
             End Set
         End Property
 
@@ -1112,7 +1152,7 @@ Namespace DevComponents.DotNetBar
         End Function
 
         Protected Friend Overrides Sub SubItemsChanged()
-            If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+            If Host IsNot Nothing Then Host.ItemsChanged()
         End Sub
     End Class
 
