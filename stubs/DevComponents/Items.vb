@@ -141,6 +141,13 @@ Namespace DevComponents.DotNetBar
             Changed()
         End Sub
 
+        Protected Overrides Sub OnClear()
+            For Each item As BaseItem In InnerList
+                item.m_Parent = Nothing
+                item.m_Host = Nothing
+            Next
+        End Sub
+
         Protected Overrides Sub OnClearComplete()
             Changed()
         End Sub
