@@ -1,7 +1,5 @@
 Namespace Belderio.Units
 
-    ' Waits outside the build for Belderio.Library.SortAlphaNum (the Library part); rename to
-    ' ReportTable.SortRows.vb once that part is merged.
     Partial Public Class ReportTable
 
         ''' <summary>
