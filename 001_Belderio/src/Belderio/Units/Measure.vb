@@ -84,6 +84,20 @@ Namespace Belderio.Units
         End Function
 
         ''' <summary>
+        ''' The value in the template's unit and format followed by the symbol, e.g. "36 in".
+        ''' </summary>
+        Public Overloads Function ToString(ByVal template As MeasureTemplate(Of TUnit)) As String
+            Return template.ValueUnitsText(Me)
+        End Function
+
+        ''' <summary>
+        ''' The value in the input template's unit and format followed by the symbol.
+        ''' </summary>
+        Public Overloads Function ToString(ByVal template As MeasureInputTemplate(Of TUnit)) As String
+            Return template.ValueUnitsText(Me)
+        End Function
+
+        ''' <summary>
         ''' The value in the template's unit and format followed by the symbol.
         ''' </summary>
         Public Function toStringWithUnits(ByVal template As MeasureTemplate(Of TUnit)) As String
