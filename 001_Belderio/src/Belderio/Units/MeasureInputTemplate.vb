@@ -74,6 +74,15 @@ Namespace Belderio.Units
         End Sub
 
         ''' <summary>
+        ''' A template typing values in unit, shown with formatString, limited to min and max.
+        ''' </summary>
+        Public Sub New(ByVal unit As TUnit, ByVal formatString As String, ByVal min As Measure(Of TUnit), ByVal max As Measure(Of TUnit))
+            Me.New(unit, formatString)
+            m_Min = min
+            m_Max = max
+        End Sub
+
+        ''' <summary>
         ''' A template typing values in the unit and format of measureTemplate.
         ''' </summary>
         Public Sub New(ByVal measureTemplate As MeasureTemplate(Of TUnit))
