@@ -4,6 +4,7 @@ Namespace Belderio.Units
     ''' The physical dimension of a quantity as exponents of length, mass, time and temperature.
     ''' Measures multiply and divide by adding and subtracting these exponents.
     ''' </summary>
+    <Serializable()>
     Public Structure Dimension
 
 #Region "Fields"

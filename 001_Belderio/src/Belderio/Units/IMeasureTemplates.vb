@@ -15,10 +15,12 @@ Namespace Belderio.Units
     Public Interface IMeasureInputTemplate
         ''' <summary>The measure's value in the template's unit and number format, without the symbol.</summary>
         Function Format(ByVal measure As MeasureBase) As String
-        ''' <summary>True when text reads as a measure within the template's limits.</summary>
-        Function Validate(ByVal text As String) As Boolean
+        ''' <summary>True when value (typed text or a measure) is a measure within the template's limits.</summary>
+        Function Validate(ByVal value As Object) As Boolean
         ''' <summary>What may be typed, for a message when Validate fails.</summary>
         ReadOnly Property ValidationText As String
+        ''' <summary>What may be typed, for an error provider when Validate fails (same as ValidationText).</summary>
+        ReadOnly Property ErrorText As String
         ''' <summary>The measure text stands for (a plain number is in the template's unit).</summary>
         Function ParseMeasure(ByVal text As String) As MeasureBase
         ''' <summary>The unit's symbol.</summary>

@@ -161,7 +161,7 @@ Namespace Belderio.Units
         ''' <summary>
         ''' What may be typed: the range in the template's unit, e.g. "Enter a value from 0.0 to 69.2 ft hd."
         ''' </summary>
-        Public ReadOnly Property ValidationText As String Implements IMeasureInputTemplate.ValidationText
+        Public ReadOnly Property ValidationText As String Implements IMeasureInputTemplate.ValidationText, IMeasureInputTemplate.ErrorText
             Get
                 Dim symbol = m_MeasureTemplate.UnitsText
                 If m_Min IsNot Nothing AndAlso m_Max IsNot Nothing Then
@@ -218,7 +218,7 @@ Namespace Belderio.Units
         ''' <summary>
         ''' True when text reads as a value within Min and Max.
         ''' </summary>
-        Public Function Validate(ByVal text As String) As Boolean Implements IMeasureInputTemplate.Validate
+        Public Function Validate(ByVal text As String) As Boolean
             Dim value As Measure(Of TUnit) = Nothing
             Return TryParse(text, value) AndAlso InRange(value)
         End Function
@@ -226,7 +226,7 @@ Namespace Belderio.Units
         ''' <summary>
         ''' True when value (a measure of this kind, or text) lies within Min and Max.
         ''' </summary>
-        Public Function ValidateValue(ByVal value As Object) As Boolean
+        Public Function ValidateValue(ByVal value As Object) As Boolean Implements IMeasureInputTemplate.Validate
             If TypeOf value Is String Then Return Validate(DirectCast(value, String))
             Dim measure = TryCast(value, Measure(Of TUnit))
             Return measure IsNot Nothing AndAlso InRange(measure)
