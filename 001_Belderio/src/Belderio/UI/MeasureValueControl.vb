@@ -18,6 +18,7 @@ Namespace Belderio.UI
         Private m_Value As Object
         Private m_Template As IMeasureInputTemplate
         Private m_ValueBinding As Binding
+        Private m_NotifyingSource As INotifyPropertyChanged
         Private m_AllowEmpty As Boolean = True
 #End Region
 
@@ -123,13 +124,37 @@ Namespace Belderio.UI
             m_Template = template
             If IsValueBound Then DataBindings.Remove(m_ValueBinding)
             m_ValueBinding = Nothing
+            If m_NotifyingSource IsNot Nothing Then RemoveHandler m_NotifyingSource.PropertyChanged, AddressOf Source_PropertyChanged
+            m_NotifyingSource = Nothing
             If source Is Nothing Then
                 Value = Nothing
                 Return
             End If
             m_ValueBinding = New Binding("Value", source, propertyName, False, DataSourceUpdateMode.Never)
             DataBindings.Add(m_ValueBinding)
+            ' A change the source announces is read at once, whatever the binding engine does.
+            m_NotifyingSource = TryCast(source, INotifyPropertyChanged)
+            If m_NotifyingSource IsNot Nothing Then AddHandler m_NotifyingSource.PropertyChanged, AddressOf Source_PropertyChanged
             ShowValue()
+        End Sub
+
+        Private Sub Source_PropertyChanged(sender As Object, e As PropertyChangedEventArgs)
+            If Not IsValueBound OrElse IsDisposed Then Return
+            If String.IsNullOrEmpty(e.PropertyName) OrElse e.PropertyName = m_ValueBinding.BindingMemberInfo.BindingField Then
+                If InvokeRequired Then
+                    BeginInvoke(New Action(AddressOf Rebind))
+                Else
+                    Rebind()
+                End If
+            End If
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso m_NotifyingSource IsNot Nothing Then
+                RemoveHandler m_NotifyingSource.PropertyChanged, AddressOf Source_PropertyChanged
+                m_NotifyingSource = Nothing
+            End If
+            MyBase.Dispose(disposing)
         End Sub
 
         ''' <summary>
