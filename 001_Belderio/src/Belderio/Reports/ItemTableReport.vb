@@ -1,0 +1,112 @@
+Imports System.Text.RegularExpressions
+Imports DataDynamics.ActiveReports
+
+Namespace Belderio.Reports
+
+    ''' <summary>
+    ''' The rows of an item table: a name, a value and the units text after it.
+    ''' </summary>
+    Public Class ReportItemCollection
+        Inherits Belderio.Units.ReportItemCollection
+
+        ''' <summary>
+        ''' Adds count empty rows, to space groups of rows apart.
+        ''' </summary>
+        Public Overloads Sub AddBlankRow(count As Integer)
+            For i = 1 To count
+                AddBlankRow()
+            Next
+        End Sub
+
+    End Class
+
+    ''' <summary>
+    ''' A three-column table of named values (Name, Value, Units) filled through ReportItems.
+    ''' A value or units text of "&lt;SPAN&gt;" lets the other one run across both columns, and a
+    ''' name written in &lt;b&gt;...&lt;/b&gt; prints bold.
+    ''' </summary>
+    Public Class ItemTableReport
+        Inherits TableReport
+
+#Region "Constants"
+        ''' <summary>The marker of a value or units cell merged with its neighbour.</summary>
+        Public Const SpanMarker As String = "<SPAN>"
+#End Region
+
+        Private m_ReportItems As New ReportItemCollection
+
+        ''' <summary>
+        ''' A table with the given widths (inches) of the name, value and units columns.
+        ''' </summary>
+        Public Sub New(Optional c1Width As Single = 1.5F, Optional c2Width As Single = 1.0F, Optional c3Width As Single = 0.5F)
+            MyBase.New()
+            ShowHeader = False
+            AddColumn("Name", c1Width, "Name", TextAlignment.Left)
+            AddColumn("Value", c2Width, "Value", TextAlignment.Right)
+            AddColumn("Units", c3Width, "Suffix", TextAlignment.Left)
+        End Sub
+
+        ''' <summary>The rows of the table.</summary>
+        Public ReadOnly Property ReportItems As ReportItemCollection
+            Get
+                Return m_ReportItems
+            End Get
+        End Property
+
+        Protected Overrides Function GetRecords() As IList
+            Return m_ReportItems.ToList
+        End Function
+
+        ''' <summary>
+        ''' The text of a name cell without its markup, and whether it is bold.
+        ''' </summary>
+        Public Shared Function PlainText(text As String, ByRef bold As Boolean) As String
+            If text Is Nothing Then Return String.Empty
+            bold = Regex.IsMatch(text, "<b>", RegexOptions.IgnoreCase)
+            Return Regex.Replace(text, "</?[a-zA-Z]+[^>]*>", String.Empty)
+        End Function
+
+        ''' <summary>
+        ''' How a row is printed: the texts of the name, value and units cells, and whether the
+        ''' value cell runs across the units column.
+        ''' </summary>
+        Public Shared Function RowLayout(name As String, value As String, units As String, ByRef spansUnits As Boolean, ByRef bold As Boolean) As String()
+            Dim plainName = PlainText(name, bold)
+            spansUnits = False
+            If String.Equals(units, SpanMarker, StringComparison.OrdinalIgnoreCase) Then
+                spansUnits = True
+                units = String.Empty
+            ElseIf String.Equals(value, SpanMarker, StringComparison.OrdinalIgnoreCase) Then
+                spansUnits = True
+                value = units
+                units = String.Empty
+            End If
+            Return New String() {plainName, If(value, String.Empty), If(units, String.Empty)}
+        End Function
+
+        Public Overrides Function GenerateReport() As ActiveReport
+            Dim report = MyBase.GenerateReport()
+            Dim detail = report.Sections.OfType(Of Detail).First
+            Dim boxes = detail.Controls.OfType(Of TextBox).ToList
+            If boxes.Count <> 3 Then Return report
+            Dim nameBox = boxes(0), valueBox = boxes(1), unitsBox = boxes(2)
+            Dim valueWidth = valueBox.Width
+            Dim regularFont = nameBox.Font
+            Dim boldFont As New Font(regularFont, FontStyle.Bold)
+            AddHandler detail.Format,
+                Sub(sender, e)
+                    Dim spans As Boolean, bold As Boolean
+                    Dim texts = RowLayout(nameBox.Text, valueBox.Text, unitsBox.Text, spans, bold)
+                    nameBox.Text = texts(0)
+                    nameBox.Font = If(bold, boldFont, regularFont)
+                    valueBox.Text = texts(1)
+                    unitsBox.Text = texts(2)
+                    valueBox.Width = If(spans, valueWidth + unitsBox.Width, valueWidth)
+                    unitsBox.Visible = Not spans
+                End Sub
+            Return report
+        End Function
+
+    End Class
+
+End Namespace

@@ -1,0 +1,325 @@
+Imports System.Collections.ObjectModel
+Imports System.ComponentModel
+Imports DataDynamics.ActiveReports
+
+Namespace Belderio.Reports
+
+    ''' <summary>
+    ''' A table printed in a report: columns bound to fields (properties) of the records of its
+    ''' DataSource, with an optional header row and footnote. GenerateReport builds the report
+    ''' that prints it, usually shown in a SubReport control of a larger report.
+    ''' Widths are in inches. A column added without a width is as wide as its widest text,
+    ''' within the minimum and maximum widths; with AutoSizeWidth set the table is stretched or
+    ''' shrunk to that width through its VariableWidthColumn (or all columns in proportion).
+    ''' </summary>
+    Public Class TableReport
+
+#Region "Nested types"
+
+        ''' <summary>
+        ''' One column of the table.
+        ''' </summary>
+        Public Class TableColumn
+
+            Public Sub New(headerText As String, dataField As String, width As Single, alignment As TextAlignment)
+                Me.HeaderText = headerText
+                Me.DataField = dataField
+                Me.Width = width
+                Me.Alignment = alignment
+            End Sub
+
+            ''' <summary>The header text; a line break gives a two-line header.</summary>
+            Public Property HeaderText As String
+            ''' <summary>The field (property path) of the records shown in the column.</summary>
+            Public Property DataField As String
+            ''' <summary>The width in inches; 0 sizes the column to its text.</summary>
+            Public Property Width As Single
+            ''' <summary>The smallest width when sized to its text (0 takes the table's).</summary>
+            Public Property MinimumColumnWidth As Single
+            ''' <summary>The largest width when sized to its text (0 for no limit); longer text wraps.</summary>
+            Public Property MaximumColumnWidth As Single
+            ''' <summary>The alignment of header and cells.</summary>
+            Public Property Alignment As TextAlignment
+            ''' <summary>Whether the column is printed.</summary>
+            Public Property Visible As Boolean = True
+
+        End Class
+
+        ''' <summary>
+        ''' The columns of the table, found by position or by header text.
+        ''' </summary>
+        Public Class TableColumnCollection
+            Inherits Collection(Of TableColumn)
+
+            ''' <summary>The column whose header text (or field) is name, or Nothing.</summary>
+            Default Public Overloads ReadOnly Property Item(name As String) As TableColumn
+                Get
+                    Dim found = Me.FirstOrDefault(Function(c) String.Equals(c.HeaderText, name, StringComparison.OrdinalIgnoreCase))
+                    If found Is Nothing Then found = Me.FirstOrDefault(Function(c) String.Equals(c.DataField, name, StringComparison.OrdinalIgnoreCase))
+                    Return found
+                End Get
+            End Property
+
+        End Class
+
+#End Region
+
+#Region "Constants"
+        ''' <summary>Height of one printed line of cell text, in inches, before it grows.</summary>
+        Private Const RowHeight As Single = 0.2F
+#End Region
+
+#Region "Fields"
+        Private m_Columns As New TableColumnCollection
+        Private m_DefaultCellFont As New Font("Arial", 8.0F, FontStyle.Regular)
+        Private m_DefaultHeaderFont As New Font("Arial", 8.0F, FontStyle.Bold)
+#End Region
+
+#Region "Properties"
+
+        ''' <summary>The columns in printed order.</summary>
+        Public ReadOnly Property Columns As TableColumnCollection
+            Get
+                Return m_Columns
+            End Get
+        End Property
+
+        ''' <summary>The records: a list, array, DataTable or anything enumerable.</summary>
+        Public Property DataSource As Object
+
+        ''' <summary>Whether the header row is printed.</summary>
+        Public Property ShowHeader As Boolean = True
+
+        ''' <summary>Whether the footnote is printed below the table.</summary>
+        Public Property ShowFooter As Boolean = True
+
+        ''' <summary>Text printed below the table; nothing is printed when empty.</summary>
+        Public Property Footnote As String = String.Empty
+
+        ''' <summary>Space left of and right of the text of each cell, in inches.</summary>
+        Public Property HorizontalPadding As Single = 0.05F
+
+        ''' <summary>Extra inner space at the left of each cell, in points.</summary>
+        Public Property CellLeftMargin As Integer = 2
+
+        ''' <summary>Extra inner space at the right of each cell, in points.</summary>
+        Public Property CellRightMargin As Integer = 2
+
+        ''' <summary>The smallest width of a column sized to its text, in inches.</summary>
+        Public Property MinimumColumnWidth As Single = 0.3F
+
+        ''' <summary>The width the whole table is fitted to, in inches; 0 keeps the columns' widths.</summary>
+        Public Property AutoSizeWidth As Single
+
+        ''' <summary>The column that takes up the difference when the table is fitted to AutoSizeWidth.</summary>
+        Public Property VariableWidthColumn As TableColumn
+
+        ''' <summary>The font of the cells.</summary>
+        Public Property DefaultCellFont As Font
+            Get
+                Return m_DefaultCellFont
+            End Get
+            Set(value As Font)
+                If value IsNot Nothing Then m_DefaultCellFont = value
+            End Set
+        End Property
+
+        ''' <summary>The font of the header row.</summary>
+        Public Property DefaultHeaderFont As Font
+            Get
+                Return m_DefaultHeaderFont
+            End Get
+            Set(value As Font)
+                If value IsNot Nothing Then m_DefaultHeaderFont = value
+            End Set
+        End Property
+
+#End Region
+
+#Region "Columns"
+
+        ''' <summary>
+        ''' Adds a column sized to its text.
+        ''' </summary>
+        Public Function AddColumn(headerText As String, dataField As String, Optional alignment As TextAlignment = TextAlignment.Left) As TableColumn
+            Return AddColumn(headerText, 0.0F, dataField, alignment)
+        End Function
+
+        ''' <summary>
+        ''' Adds a column of the given width in inches.
+        ''' </summary>
+        Public Function AddColumn(headerText As String, width As Single, dataField As String, Optional alignment As TextAlignment = TextAlignment.Left) As TableColumn
+            Dim column As New TableColumn(headerText, dataField, width, alignment)
+            m_Columns.Add(column)
+            Return column
+        End Function
+
+#End Region
+
+#Region "Records"
+
+        ''' <summary>
+        ''' The records of the DataSource, in order.
+        ''' </summary>
+        Protected Overridable Function GetRecords() As IList
+            Dim src As Object = DataSource
+            If TypeOf src Is DataSet Then src = If(CType(src, DataSet).Tables.Count > 0, CType(src, DataSet).Tables(0), Nothing)
+            If TypeOf src Is IListSource Then src = CType(src, IListSource).GetList()
+            Dim rows As New ArrayList
+            If TypeOf src Is IEnumerable AndAlso Not TypeOf src Is String Then
+                For Each row In CType(src, IEnumerable)
+                    rows.Add(row)
+                Next
+            End If
+            Return rows
+        End Function
+
+        ''' <summary>
+        ''' The text a record shows in a column: the value of its field (a dotted property path,
+        ''' a DataRow column or a dictionary key).
+        ''' </summary>
+        Public Shared Function CellText(record As Object, dataField As String) As String
+            Dim value As Object = record
+            If String.IsNullOrEmpty(dataField) Then Return String.Empty
+            For Each part In dataField.Split("."c)
+                If value Is Nothing Then Exit For
+                If TypeOf value Is DataRowView Then value = CType(value, DataRowView).Row
+                If TypeOf value Is DataRow Then
+                    Dim dr = CType(value, DataRow)
+                    value = If(dr.Table.Columns.Contains(part), dr(part), Nothing)
+                ElseIf TypeOf value Is IDictionary Then
+                    value = CType(value, IDictionary)(part)
+                Else
+                    Dim pd = TypeDescriptor.GetProperties(value).Find(part, True)
+                    value = If(pd Is Nothing, Nothing, pd.GetValue(value))
+                End If
+            Next
+            If value Is Nothing OrElse value Is DBNull.Value Then Return String.Empty
+            Return value.ToString
+        End Function
+
+#End Region
+
+#Region "Layout"
+
+        ''' <summary>
+        ''' The printed width of each visible column, in inches, in column order.
+        ''' </summary>
+        Public Function ColumnWidths() As IList(Of Single)
+            Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
+            Dim records = GetRecords()
+            Dim widths As New List(Of Single)
+            Using bmp As New Bitmap(1, 1), g = Graphics.FromImage(bmp)
+                g.PageUnit = GraphicsUnit.Inch
+                Dim extra = 2 * HorizontalPadding + (CellLeftMargin + CellRightMargin) / 72.0F
+                For Each column In shown
+                    If column.Width > 0 Then
+                        widths.Add(column.Width)
+                        Continue For
+                    End If
+                    Dim widest As Single = 0
+                    If ShowHeader Then widest = TextWidth(g, column.HeaderText, m_DefaultHeaderFont)
+                    For Each record In records
+                        widest = Math.Max(widest, TextWidth(g, CellText(record, column.DataField), m_DefaultCellFont))
+                    Next
+                    Dim w = widest + extra
+                    Dim min = If(column.MinimumColumnWidth > 0, column.MinimumColumnWidth, MinimumColumnWidth)
+                    w = Math.Max(w, min)
+                    If column.MaximumColumnWidth > 0 Then w = Math.Min(w, column.MaximumColumnWidth)
+                    widths.Add(w)
+                Next
+            End Using
+
+            If AutoSizeWidth > 0 AndAlso widths.Count > 0 Then
+                Dim total = widths.Sum
+                Dim index = If(VariableWidthColumn Is Nothing, -1, shown.IndexOf(VariableWidthColumn))
+                If index >= 0 Then
+                    widths(index) = Math.Max(MinimumColumnWidth, widths(index) + AutoSizeWidth - total)
+                ElseIf total > 0 Then
+                    Dim scale = AutoSizeWidth / total
+                    For i = 0 To widths.Count - 1
+                        widths(i) *= scale
+                    Next
+                End If
+            End If
+            Return widths
+        End Function
+
+        Private Shared Function TextWidth(g As Graphics, text As String, font As Font) As Single
+            If String.IsNullOrEmpty(text) Then Return 0
+            Dim widest As Single = 0
+            For Each line In text.Replace(vbCrLf, vbLf).Split(ChrW(10))
+                widest = Math.Max(widest, g.MeasureString(line, font, PointF.Empty, StringFormat.GenericTypographic).Width)
+            Next
+            Return widest
+        End Function
+
+        Private Shared Function AlignStyle(alignment As TextAlignment) As String
+            Select Case alignment
+                Case TextAlignment.Right : Return "text-align: right;"
+                Case TextAlignment.Center : Return "text-align: center;"
+                Case TextAlignment.Justify : Return "text-align: justify;"
+            End Select
+            Return "text-align: left;"
+        End Function
+
+#End Region
+
+#Region "Report"
+
+        ''' <summary>
+        ''' Builds the report printing the table: a header row (when ShowHeader is set), one
+        ''' detail row per record, and the footnote (when ShowFooter is set and there is one).
+        ''' </summary>
+        Public Overridable Function GenerateReport() As ActiveReport
+            Dim report As New ActiveReport With {.Name = "TableReport"}
+            Dim header As New ReportHeader With {.Name = "TableHeader", .CanGrow = True}
+            Dim detail As New Detail With {.Name = "TableDetail", .CanGrow = True}
+            Dim footer As New ReportFooter With {.Name = "TableFooter", .CanGrow = True}
+            report.Sections.Add(header)
+            report.Sections.Add(detail)
+            report.Sections.Add(footer)
+
+            Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
+            Dim widths = ColumnWidths()
+            Dim padding As New PaddingEx(CellLeftMargin + CInt(HorizontalPadding * 72), 0, CellRightMargin + CInt(HorizontalPadding * 72), 0)
+            Dim x As Single = 0
+            Dim headerHeight As Single = 0
+            For i = 0 To shown.Count - 1
+                Dim column = shown(i)
+                Dim style = AlignStyle(column.Alignment)
+                If ShowHeader Then
+                    Dim lines = If(column.HeaderText, String.Empty).Replace(vbCrLf, vbLf).Split(ChrW(10)).Length
+                    Dim label As New Label With {.Name = "Header" & i, .Text = column.HeaderText, .Left = x, .Top = 0, .Width = widths(i), .Height = RowHeight * lines,
+                        .Font = m_DefaultHeaderFont, .Style = style & " vertical-align: bottom;", .Padding = padding, .MultiLine = True}
+                    header.Controls.Add(label)
+                    headerHeight = Math.Max(headerHeight, label.Height)
+                End If
+                Dim box As New TextBox With {.Name = "Cell" & i, .DataField = column.DataField, .Left = x, .Top = 0, .Width = widths(i), .Height = RowHeight,
+                    .Font = m_DefaultCellFont, .Style = style, .Padding = padding, .CanGrow = True, .MultiLine = True}
+                detail.Controls.Add(box)
+                x += widths(i)
+            Next
+            header.Height = headerHeight
+            header.Visible = ShowHeader AndAlso shown.Count > 0
+            detail.Height = RowHeight
+
+            If ShowFooter AndAlso Not String.IsNullOrEmpty(Footnote) Then
+                footer.Controls.Add(New TextBox With {.Name = "Footnote", .Text = Footnote, .Left = 0, .Top = 0, .Width = Math.Max(x, 1.0F), .Height = RowHeight,
+                    .Font = m_DefaultCellFont, .CanGrow = True, .MultiLine = True})
+                footer.Height = RowHeight
+            Else
+                footer.Height = 0
+                footer.Visible = False
+            End If
+
+            report.PrintWidth = x
+            report.DataSource = GetRecords()
+            Return report
+        End Function
+
+#End Region
+
+    End Class
+
+End Namespace
