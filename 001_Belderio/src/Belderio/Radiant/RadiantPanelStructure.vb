@@ -1,0 +1,251 @@
+Imports System.Collections.ObjectModel
+Imports Belderio.HeatLoss
+Imports Belderio.Units
+
+Namespace Belderio.Radiant
+
+    ''' <summary>
+    ''' The build-up of a radiant panel: its layers (PanelAssembly, top first) with one tubing layer,
+    ''' and how the tubes are attached.
+    ''' </summary>
+    Public Class RadiantPanelStructure
+
+#Region " Types "
+        ''' <summary>
+        ''' Kind of radiant panel.
+        ''' </summary>
+        Public Enum RadiantPanelType
+            Embedded = 0
+            Slab = 1
+            InFloorSlab = 2
+            InFloorTubing = 3
+            GrooveInSlab = 4
+            Overpour = 5
+            PreFabPanel = 6
+            Suspended = 7
+            SuspendedCeiling = 8
+            NoControlConcreteSleeper = 9
+            AuxFurringGroove = 10
+            AuxFurringPanel = 11
+            LooseRadiantMat = 12
+        End Enum
+#End Region
+
+#Region " Properties "
+        ''' <summary>
+        ''' Identifier.
+        ''' </summary>
+        Public Property ID As String = String.Empty
+
+        ''' <summary>
+        ''' Display name.
+        ''' </summary>
+        Public Property Name As String = String.Empty
+
+        ''' <summary>
+        ''' Category (for example Slab, Suspended, Snow Melt).
+        ''' </summary>
+        Public Property Category As String = String.Empty
+
+        ''' <summary>
+        ''' Description.
+        ''' </summary>
+        Public Property Description As String = String.Empty
+
+        ''' <summary>
+        ''' ID of the attachment method of the tubes.
+        ''' </summary>
+        Public Property AttachmentMethod As String = String.Empty
+
+        ''' <summary>
+        ''' ID of the fastener type.
+        ''' </summary>
+        Public Property FastenerTypeID As String = String.Empty
+
+        ''' <summary>
+        ''' Kind of panel.
+        ''' </summary>
+        Public Property PanelType As RadiantPanelType
+
+        ''' <summary>
+        ''' Largest spacing used when working out water temperatures.
+        ''' </summary>
+        Public Property MaxSpacingForWaterTempCalculation As Measure(Of UnitLength)
+
+        ''' <summary>
+        ''' The layers, top (room side) first.
+        ''' </summary>
+        Public Property PanelAssembly As BuildingCompositeLayer = New BuildingCompositeLayer
+
+        ''' <summary>
+        ''' The layer that holds the tubes (Nothing when the assembly has none).
+        ''' </summary>
+        Public ReadOnly Property TubingLayer As TubingLayer
+            Get
+                Return PanelAssembly.Layers.OfType(Of TubingLayer)().FirstOrDefault()
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The tubing layer's spacing.
+        ''' </summary>
+        Public ReadOnly Property DefaultSpacing As Measure(Of UnitLength)
+            Get
+                Return If(TubingLayer Is Nothing, Nothing, TubingLayer.Spacing)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Resistance of the layers above the tubing layer plus the tubing layer's material above
+        ''' the tubes.
+        ''' </summary>
+        Public ReadOnly Property RvAboveTubingLayer As Measure(Of UnitRValue)
+            Get
+                Dim t As TubingLayer = RequireTubingLayer()
+                Return SumRv(LayersAbove(t)) + t.RvAboveTubes
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Resistance of the tubing layer's material below the tubes plus the layers below it.
+        ''' </summary>
+        Public ReadOnly Property RvBelowTubingLayer As Measure(Of UnitRValue)
+            Get
+                Dim t As TubingLayer = RequireTubingLayer()
+                Return SumRv(LayersBelow(t)) + t.RvBelowTubes
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Resistance of the layers below the tubing layer only (the slab that holds the tubes is
+        ''' not counted).
+        ''' </summary>
+        Public ReadOnly Property RvBelowTubingLayer_NotIncludingSlabLayers As Measure(Of UnitRValue)
+            Get
+                Return SumRv(LayersBelow(RequireTubingLayer()))
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The most insulating layer below the tubing layer, or Nothing.
+        ''' </summary>
+        Public ReadOnly Property PrimaryInsulationLayer As InsulationLayer
+            Get
+                Dim t As TubingLayer = TubingLayer
+                If t Is Nothing Then Return Nothing
+                Dim best As BuildingLayer = Nothing
+                For Each l As BuildingLayer In LayersBelow(t)
+                    If best Is Nothing OrElse l.Rv > best.Rv Then best = l
+                Next
+                Return If(best Is Nothing, Nothing, New InsulationLayer(best))
+            End Get
+        End Property
+#End Region
+
+#Region " Methods "
+        ''' <summary>
+        ''' True when other has the same name, attachment, type and thermally equal layers.
+        ''' </summary>
+        Public Function IsEqualTo(ByVal other As RadiantPanelStructure) As Boolean
+            If other Is Nothing Then Return False
+            If other.Name <> Name OrElse other.AttachmentMethod <> AttachmentMethod OrElse other.PanelType <> PanelType Then Return False
+            Dim a As BuildingLayerCollection = PanelAssembly.Layers
+            Dim b As BuildingLayerCollection = other.PanelAssembly.Layers
+            If a.Count <> b.Count Then Return False
+            For i As Integer = 0 To a.Count - 1
+                If a(i).GetType() IsNot b(i).GetType() OrElse Not a(i).Rv.ApproxEqualTo(b(i).Rv) Then Return False
+                If TypeOf a(i) Is TubingLayer AndAlso Not DirectCast(a(i), TubingLayer).ApproxEqualTo(DirectCast(b(i), TubingLayer)) Then Return False
+            Next
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' A copy with copies of the layers.
+        ''' </summary>
+        Public Function Clone() As RadiantPanelStructure
+            Dim c As RadiantPanelStructure = DirectCast(MemberwiseClone(), RadiantPanelStructure)
+            c.PanelAssembly = DirectCast(PanelAssembly.Clone(), BuildingCompositeLayer)
+            Return c
+        End Function
+
+        ''' <summary>
+        ''' The name.
+        ''' </summary>
+        Public Overrides Function ToString() As String
+            Return Name
+        End Function
+
+        Private Function RequireTubingLayer() As TubingLayer
+            Dim t As TubingLayer = TubingLayer
+            If t Is Nothing Then Throw New InvalidOperationException("Panel structure '" & Name & "' has no tubing layer.")
+            Return t
+        End Function
+
+        Private Function LayersAbove(ByVal t As TubingLayer) As IEnumerable(Of BuildingLayer)
+            Return PanelAssembly.Layers.TakeWhile(Function(l) l IsNot t)
+        End Function
+
+        Private Function LayersBelow(ByVal t As TubingLayer) As IEnumerable(Of BuildingLayer)
+            Return PanelAssembly.Layers.SkipWhile(Function(l) l IsNot t).Skip(1)
+        End Function
+
+        Private Shared Function SumRv(ByVal layers As IEnumerable(Of BuildingLayer)) As Measure(Of UnitRValue)
+            Dim rsi As Double = 0
+            For Each l As BuildingLayer In layers
+                rsi += l.Rv.ConvertTo(UnitRValue.RSI)
+            Next
+            Return rsi * UnitRValue.RSI
+        End Function
+#End Region
+
+    End Class
+
+    ''' <summary>
+    ''' Panel structures keyed by ID.
+    ''' </summary>
+    Public Class PanelStructureCollection
+        Inherits KeyedCollection(Of String, RadiantPanelStructure)
+
+        Protected Overrides Function GetKeyForItem(ByVal item As RadiantPanelStructure) As String
+            Return item.ID
+        End Function
+
+        ''' <summary>
+        ''' The structures for slabs on grade.
+        ''' </summary>
+        Public Function FilterSlab() As PanelStructureCollection
+            Return Filter(Function(p) IsSlab(p) AndAlso Not IsSnowMelt(p))
+        End Function
+
+        ''' <summary>
+        ''' The structures for floors above grade (neither slab nor snow melt).
+        ''' </summary>
+        Public Function FilterAboveGrade() As PanelStructureCollection
+            Return Filter(Function(p) Not IsSlab(p) AndAlso Not IsSnowMelt(p))
+        End Function
+
+        ''' <summary>
+        ''' The snow melt structures.
+        ''' </summary>
+        Public Function FilterSnowMelt() As PanelStructureCollection
+            Return Filter(AddressOf IsSnowMelt)
+        End Function
+
+        Private Shared Function IsSlab(ByVal p As RadiantPanelStructure) As Boolean
+            Return p.PanelType = RadiantPanelStructure.RadiantPanelType.Slab OrElse p.PanelType = RadiantPanelStructure.RadiantPanelType.InFloorSlab
+        End Function
+
+        Private Shared Function IsSnowMelt(ByVal p As RadiantPanelStructure) As Boolean
+            Return p.Category IsNot Nothing AndAlso p.Category.IndexOf("snow", StringComparison.OrdinalIgnoreCase) >= 0
+        End Function
+
+        Private Function Filter(ByVal predicate As Func(Of RadiantPanelStructure, Boolean)) As PanelStructureCollection
+            Dim result As New PanelStructureCollection
+            For Each p As RadiantPanelStructure In Me
+                If predicate(p) Then result.Add(p)
+            Next
+            Return result
+        End Function
+    End Class
+
+End Namespace
