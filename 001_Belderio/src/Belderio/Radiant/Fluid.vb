@@ -10,7 +10,7 @@ Namespace Belderio.Radiant
     ''' Water: density from Kell's formula, viscosity from the Vogel equation, specific heat from a
     ''' polynomial fitted to the steam tables (0 to 100 °C). Glycols: pure glycol properties by
     ''' temperature, mixed with water by mass fraction (ideal mixing of volumes for the density, mass
-    ''' weighting for the specific heat and for the logarithm of the viscosity).
+    ''' weighting of the glycol's apparent specific heat in solution and of the logarithm of the viscosity).
     ''' </remarks>
     Public Class Fluid
 
@@ -188,8 +188,9 @@ Namespace Belderio.Radiant
         End Function
 
         Private Function PureGlycolSpecificHeat(ByVal t As Double) As Double
+            ' Apparent specific heat of the glycol in water solution (handbook values near 30 %).
             If m_GlycolType = avGlycolType.Ethylene Then Return 2286.0 + 4.9 * t
-            Return 2450.0 + 4.4 * t
+            Return 3012.0 + 4.4 * t
         End Function
 #End Region
 
