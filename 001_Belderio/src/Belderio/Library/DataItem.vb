@@ -78,6 +78,13 @@ Namespace Belderio.Library
         End Function
 
         ''' <summary>
+        ''' Adds a new entry showing value under key.
+        ''' </summary>
+        Public Overloads Sub Add(key As String, value As String, Optional tag As Object = Nothing)
+            Add(New DataItem(key, value, tag))
+        End Sub
+
+        ''' <summary>
         ''' Adds a new entry and returns it.
         ''' </summary>
         Public Function AddNew(key As String, value As String, Optional tag As Object = Nothing) As DataItem

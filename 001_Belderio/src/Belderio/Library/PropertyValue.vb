@@ -19,7 +19,7 @@ Namespace Belderio.Library
         ReadOnly Property HasMultipleValues As Boolean
 
         ''' <summary>True when a value was set since the objects were read.</summary>
-        ReadOnly Property IsChanged As Boolean
+        ReadOnly Property IsValueChanged As Boolean
 
         ''' <summary>Forgets a set value, so UpdateObjects leaves the objects as they are.</summary>
         Sub ClearIsChangedFlag()
@@ -36,7 +36,15 @@ Namespace Belderio.Library
     Public Class PropertyValue(Of T)
         Implements IPropertyValue
 
+#Region "Types"
+        ''' <summary>
+        ''' Decides whether two values of the objects count as the same value.
+        ''' </summary>
+        Public Delegate Function PropertyEquality(Of TValue)(a As TValue, b As TValue) As Boolean
+#End Region
+
 #Region "Fields"
+        Private m_Equality As PropertyEquality(Of T)
         Private m_Objects As New List(Of Object)
         Private m_PropertyName As String
         Private m_Value As T
@@ -47,10 +55,20 @@ Namespace Belderio.Library
 #Region "Constructors"
 
         ''' <summary>
-        ''' Reads the named property from each object of the list. Objects lacking the property
-        ''' are skipped.
+        ''' Reads the named property from each object of the list. The name may be a dotted path
+        ''' ("FloorRadiantPanel.RadiantPanel.PanelStructure"); objects lacking the property, or
+        ''' with Nothing on the way, are skipped.
         ''' </summary>
         Public Sub New(objects As IEnumerable, propertyName As String)
+            Me.New(objects, propertyName, Nothing)
+        End Sub
+
+        ''' <summary>
+        ''' Reads the named property from each object of the list, comparing the values with
+        ''' equality (Equals when Nothing).
+        ''' </summary>
+        Public Sub New(objects As IEnumerable, propertyName As String, equality As PropertyEquality(Of T))
+            m_Equality = equality
             m_PropertyName = propertyName
             If objects IsNot Nothing Then
                 For Each o In objects
@@ -118,7 +136,7 @@ Namespace Belderio.Library
         ''' <summary>
         ''' True when a value was set since the objects were read.
         ''' </summary>
-        Public ReadOnly Property IsChanged As Boolean Implements IPropertyValue.IsChanged
+        Public ReadOnly Property IsValueChanged As Boolean Implements IPropertyValue.IsValueChanged
             Get
                 Return m_IsChanged
             End Get
@@ -141,8 +159,9 @@ Namespace Belderio.Library
         Public Sub UpdateObjects() Implements IPropertyValue.UpdateObjects
             If Not m_IsChanged Then Return
             For Each o In m_Objects
-                Dim p = FindProperty(o)
-                If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(o, m_Value, Nothing)
+                Dim owner As Object = Nothing
+                Dim p = FindProperty(o, owner)
+                If p IsNot Nothing AndAlso p.CanWrite Then p.SetValue(owner, m_Value, Nothing)
             Next
         End Sub
 
@@ -152,13 +171,14 @@ Namespace Belderio.Library
             m_Value = Nothing
             Dim first As Boolean = True
             For Each o In m_Objects
-                Dim p = FindProperty(o)
+                Dim owner As Object = Nothing
+                Dim p = FindProperty(o, owner)
                 If p Is Nothing OrElse Not p.CanRead Then Continue For
-                Dim v = p.GetValue(o, Nothing)
+                Dim v = CType(p.GetValue(owner, Nothing), T)
                 If first Then
-                    m_Value = CType(v, T)
+                    m_Value = v
                     first = False
-                ElseIf Not Object.Equals(v, CType(m_Value, Object)) Then
+                ElseIf Not AreEqual(v, m_Value) Then
                     m_HasMultipleValues = True
                     m_Value = Nothing
                     Exit For
@@ -166,14 +186,34 @@ Namespace Belderio.Library
             Next
         End Sub
 
-        Private Function FindProperty(o As Object) As PropertyInfo
-            Dim t = o.GetType
+        Private Function AreEqual(a As T, b As T) As Boolean
+            If m_Equality IsNot Nothing Then Return m_Equality(a, b)
+            Return Object.Equals(a, b)
+        End Function
+
+        ''' <summary>
+        ''' The property at the end of the path, and in owner the object that holds it.
+        ''' </summary>
+        Private Function FindProperty(o As Object, ByRef owner As Object) As PropertyInfo
+            Dim parts = m_PropertyName.Split("."c)
+            owner = o
+            For i = 0 To parts.Length - 1
+                If owner Is Nothing Then Return Nothing
+                Dim p = GetProperty(owner.GetType, parts(i))
+                If p Is Nothing Then Return Nothing
+                If i = parts.Length - 1 Then Return p
+                owner = p.GetValue(owner, Nothing)
+            Next
+            Return Nothing
+        End Function
+
+        Private Shared Function GetProperty(t As Type, name As String) As PropertyInfo
             Try
-                Return t.GetProperty(m_PropertyName, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
+                Return t.GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
             Catch ex As AmbiguousMatchException
                 ' A property hidden by a derived class: take the most derived one.
                 Do While t IsNot Nothing
-                    Dim p = t.GetProperty(m_PropertyName, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
+                    Dim p = t.GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
                     If p IsNot Nothing Then Return p
                     t = t.BaseType
                 Loop
@@ -206,7 +246,7 @@ Namespace Belderio.Library
         ''' </summary>
         Public Function HasAnyValueChanged() As Boolean
             For Each v In Me
-                If v IsNot Nothing AndAlso v.IsChanged Then Return True
+                If v IsNot Nothing AndAlso v.IsValueChanged Then Return True
             Next
             Return False
         End Function

@@ -64,21 +64,21 @@ Namespace Belderio.Library
         ''' <summary>
         ''' Sorts the list by the items' text.
         ''' </summary>
-        Public Shared Sub SortByAlphaNum(Of T)(list As IList(Of T))
+        Public Shared Sub SortByAlphaNum(Of T)(list As IEnumerable(Of T))
             SortList(list, Function(x, y) AlphanumComparator.CompareStrings(TextOf(x), TextOf(y)))
         End Sub
 
         ''' <summary>
         ''' Sorts the list by one property, then by the next where the first ranks equal, and so on.
         ''' </summary>
-        Public Shared Sub SortByAlphaNum(Of T)(list As IList(Of T), ParamArray propertyNames As String())
+        Public Shared Sub SortByAlphaNum(Of T)(list As IEnumerable(Of T), ParamArray propertyNames As String())
             SortList(list, Function(x, y) CompareByProperties(x, y, propertyNames))
         End Sub
 
         ''' <summary>
         ''' Sorts the list by one property in the given direction.
         ''' </summary>
-        Public Shared Sub SortByAlphaNum(Of T)(list As IList(Of T), propertyName As String, order As SortOrder)
+        Public Shared Sub SortByAlphaNum(Of T)(list As IEnumerable(Of T), propertyName As String, order As SortOrder)
             Dim sign = If(order = SortOrder.Descending, -1, 1)
             SortList(list, Function(x, y) sign * CompareByProperties(x, y, New String() {propertyName}))
         End Sub
@@ -104,18 +104,22 @@ Namespace Belderio.Library
         End Function
 
         ''' <summary>
-        ''' A stable sort: items that rank equal keep their order.
+        ''' A stable sort: items that rank equal keep their order. The list is sorted in place, so
+        ''' it must be a list (any IList, such as List, Collection or BindingList).
         ''' </summary>
-        Private Shared Sub SortList(Of T)(list As IList(Of T), comparison As Func(Of Object, Object, Integer))
-            If list Is Nothing OrElse list.Count < 2 Then Return
-            Dim sorted = list.Select(Function(item, index) New With {.Item = item, .Index = index}).ToList
+        Private Shared Sub SortList(Of T)(list As IEnumerable(Of T), comparison As Func(Of Object, Object, Integer))
+            If list Is Nothing Then Return
+            Dim target = TryCast(list, IList)
+            If target Is Nothing Then Throw New ArgumentException("Only a list can be sorted in place.", NameOf(list))
+            If target.Count < 2 Then Return
+            Dim sorted = target.Cast(Of Object).Select(Function(item, index) New With {.Item = item, .Index = index}).ToList
             sorted.Sort(Function(a, b)
                             Dim c = comparison(a.Item, b.Item)
                             If c = 0 Then c = a.Index.CompareTo(b.Index)
                             Return c
                         End Function)
             For i = 0 To sorted.Count - 1
-                list(i) = sorted(i).Item
+                target(i) = sorted(i).Item
             Next
         End Sub
 

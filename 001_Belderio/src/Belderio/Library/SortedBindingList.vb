@@ -3,9 +3,12 @@ Imports System.ComponentModel
 Namespace Belderio.Library
 
     ''' <summary>
-    ''' Settings shared by every <see cref="SortedBindingList(Of T)"/>.
+    ''' A binding list that a grid can sort by clicking a column header. While sorting is
+    ''' suspended (for instance while the user types a new row) the list keeps its order; resuming
+    ''' applies the last sort again.
     ''' </summary>
-    Public NotInheritable Class SortedBindingList
+    Public Class SortedBindingList(Of T)
+        Inherits BindingList(Of T)
 
         ''' <summary>
         ''' How text columns are compared.
@@ -17,26 +20,13 @@ Namespace Belderio.Library
             Sort_ByNumber
         End Enum
 
-        Private Sub New()
-        End Sub
-
-    End Class
-
-    ''' <summary>
-    ''' A binding list that a grid can sort by clicking a column header. While sorting is
-    ''' suspended (for instance while the user types a new row) the list keeps its order; resuming
-    ''' applies the last sort again.
-    ''' </summary>
-    Public Class SortedBindingList(Of T)
-        Inherits BindingList(Of T)
-
 #Region "Fields"
         Private m_SortProperty As PropertyDescriptor
         Private m_SortDirection As ListSortDirection = ListSortDirection.Ascending
         Private m_IsSorted As Boolean
         Private m_SortingSuspended As Boolean
         Private m_Sorting As Boolean
-        Private m_StringSortMethod As SortedBindingList.EStringSearchMethod = SortedBindingList.EStringSearchMethod.Sort_ByNumber
+        Private m_StringSortMethod As EStringSearchMethod = EStringSearchMethod.Sort_ByNumber
 #End Region
 
         Public Sub New()
@@ -48,7 +38,7 @@ Namespace Belderio.Library
         ''' <summary>
         ''' Sets how text columns are compared.
         ''' </summary>
-        Public Sub SetStringSortMethod(method As SortedBindingList.EStringSearchMethod)
+        Public Sub SetStringSortMethod(method As EStringSearchMethod)
             m_StringSortMethod = method
         End Sub
 
@@ -139,7 +129,7 @@ Namespace Belderio.Library
             If x Is Nothing Then Return If(y Is Nothing, 0, -1)
             If y Is Nothing Then Return 1
             If TypeOf x Is String OrElse TypeOf y Is String OrElse Not TypeOf x Is IComparable Then
-                If m_StringSortMethod = SortedBindingList.EStringSearchMethod.Sort_ByNumber Then
+                If m_StringSortMethod = EStringSearchMethod.Sort_ByNumber Then
                     Return AlphanumComparator.CompareStrings(x.ToString, y.ToString)
                 End If
                 Return String.Compare(x.ToString, y.ToString, StringComparison.CurrentCultureIgnoreCase)

@@ -10,6 +10,14 @@ Namespace Belderio.Reports
         Inherits Belderio.Units.ReportItemCollection
 
         ''' <summary>
+        ''' Adds a row only when the value has text; returns the row, or Nothing when none was added.
+        ''' </summary>
+        Public Function AddNewIfNotEmpty(name As String, value As Object, Optional suffix As String = "") As Belderio.Units.ReportItem
+            If value Is Nothing OrElse String.IsNullOrWhiteSpace(value.ToString) Then Return Nothing
+            Return AddNew(name, value, suffix)
+        End Function
+
+        ''' <summary>
         ''' Adds count empty rows, to space groups of rows apart.
         ''' </summary>
         Public Overloads Sub AddBlankRow(count As Integer)

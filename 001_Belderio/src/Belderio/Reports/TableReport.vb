@@ -60,6 +60,16 @@ Namespace Belderio.Reports
                 End Get
             End Property
 
+            ''' <summary>True when a column has the header text (or field) name.</summary>
+            Public Overloads Function Contains(name As String) As Boolean
+                Return Item(name) IsNot Nothing
+            End Function
+
+            ''' <summary>The first column showing the field, or Nothing.</summary>
+            Public Function FindByDataFieldName(dataField As String) As TableColumn
+                Return Me.FirstOrDefault(Function(c) String.Equals(c.DataField, dataField, StringComparison.OrdinalIgnoreCase))
+            End Function
+
         End Class
 
 #End Region
