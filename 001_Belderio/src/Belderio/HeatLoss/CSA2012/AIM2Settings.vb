@@ -1,4 +1,5 @@
 Imports System.ComponentModel
+Imports Belderio.Library
 Imports Belderio.Units
 
 Namespace Belderio.HeatLoss.CSA2012.AIM2
@@ -8,6 +9,7 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
     ''' storeys (18.5 for one storey down to 11.5 for four), scaled for the wind shielding of the walls.
     ''' </summary>
     Public Class AIM2Settings
+        Implements IObjectState
 
         ''' <summary>Storeys above grade.</summary>
         Public Enum NumberOfStories
@@ -122,6 +124,26 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
                 Return ACH50 / n
             End Get
         End Property
+
+        ''' <summary>The settings as stored values (ceiling height in metres).</summary>
+        Public Function SaveState() As Storage Implements IObjectState.SaveState
+            Dim st As New Storage
+            st.WriteValue("NumStories", CInt(m_NumStories))
+            st.WriteValue("BuildingAirTightness", CInt(m_BuildingAirTightness))
+            st.WriteValue("ACH", m_ACH)
+            st.WriteValue("WallsShielding", CInt(m_WallsShielding))
+            st.WriteValue("HighestCeilingHeight", SI.M(m_HighestCeilingHeight))
+            Return st
+        End Function
+
+        ''' <summary>Takes the settings from stored values; a missing value keeps the default.</summary>
+        Public Sub RestoreState(storage As Storage) Implements IObjectState.RestoreState
+            m_NumStories = CType(storage.ReadInteger("NumStories", CInt(NumberOfStories.OneStory)), NumberOfStories)
+            m_BuildingAirTightness = CType(storage.ReadInteger("BuildingAirTightness", CInt(AirTightness.Average)), AirTightness)
+            m_ACH = storage.ReadDouble("ACH", 3.57)
+            m_WallsShielding = CType(storage.ReadInteger("WallsShielding", CInt(Shielding.Normal)), Shielding)
+            m_HighestCeilingHeight = storage.ReadDouble("HighestCeilingHeight", 2.44) * UnitLength.Meters
+        End Sub
 
         ''' <summary>A copy of the settings.</summary>
         Public Function Clone() As AIM2Settings

@@ -1,3 +1,4 @@
+Imports Belderio.Library
 Imports Belderio.Units
 
 Namespace Belderio.HeatLoss.CSA2012.Basements
@@ -5,6 +6,7 @@ Namespace Belderio.HeatLoss.CSA2012.Basements
     ''' Insulation of a basement or slab foundation: the R values the below grade losses use.
     ''' </summary>
     Public Class CSAFoundationSettings
+        Implements IObjectState
 
 #Region "Fields"
         Private m_Description As String = ""
@@ -60,6 +62,24 @@ Namespace Belderio.HeatLoss.CSA2012.Basements
                 Math.Abs(SI.Rsi(a.m_FloorInsulation) - SI.Rsi(b.m_FloorInsulation)) < 0.000001 AndAlso
                 Math.Abs(SI.Rsi(a.m_EdgeInsulation) - SI.Rsi(b.m_EdgeInsulation)) < 0.000001
         End Function
+
+        ''' <summary>The settings as stored values (R values in RSI).</summary>
+        Public Function SaveState() As Storage Implements IObjectState.SaveState
+            Dim st As New Storage
+            st.WriteValue("Description", m_Description)
+            st.WriteValue("WallInsulation", SI.Rsi(m_WallInsulation))
+            st.WriteValue("FloorInsulation", SI.Rsi(m_FloorInsulation))
+            st.WriteValue("EdgeInsulation", SI.Rsi(m_EdgeInsulation))
+            Return st
+        End Function
+
+        ''' <summary>Takes the settings from stored values; a missing value reads as none.</summary>
+        Public Sub RestoreState(storage As Storage) Implements IObjectState.RestoreState
+            m_Description = storage.ReadString("Description", "")
+            m_WallInsulation = storage.ReadDouble("WallInsulation", 0) * UnitRValue.RSI
+            m_FloorInsulation = storage.ReadDouble("FloorInsulation", 0) * UnitRValue.RSI
+            m_EdgeInsulation = storage.ReadDouble("EdgeInsulation", 0) * UnitRValue.RSI
+        End Sub
 
         ''' <summary>A copy of the settings.</summary>
         Public Function Clone() As CSAFoundationSettings
