@@ -83,5 +83,24 @@ Namespace HeatLoss
             Assert.Equal(724.32, Belderio.HeatLoss.CSA.CSAInfiltration.MechanicalHeatLoss(flow, dt, 70).ConvertTo(UnitPower.Watts), 2)
             Assert.Throws(Of ArgumentOutOfRangeException)(Function() Belderio.HeatLoss.CSA.CSAInfiltration.MechanicalHeatLoss(flow, dt, 150))
         End Sub
+        <Fact>
+        Public Sub UserConstructionsAreKeptPerKindInTheSettingsFolder()
+            Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "hl-" & Guid.NewGuid.ToString("N"))
+            Try
+                Dim wall As New BuildingRv("My wall", 23.5 * UnitRValue.R) With {.StructureType = StructureConstructionTypes.Wall}
+                Belderio.Heatloss.UI.HeatlossConstructionSelectionControls.SaveUserConstruction(folder, wall)
+
+                Dim walls = Belderio.Heatloss.UI.HeatlossConstructionSelectionControls.LoadUserConstructions(folder, StructureConstructionTypes.Wall)
+                Assert.Equal(1, walls.Count)
+                Assert.Equal("My wall", walls(0).Name)
+                Assert.Equal(23.5, walls(0).Rv.ConvertTo(UnitRValue.R), 9)
+                Assert.Empty(Belderio.Heatloss.UI.HeatlossConstructionSelectionControls.LoadUserConstructions(folder, StructureConstructionTypes.Door))
+                ' Every kind of element has choices of that kind.
+                Dim controls As New Belderio.Heatloss.UI.ManualJHeatlossConstructionSelectionControls
+                Assert.All(controls.GetConstructions(StructureConstructionTypes.Window), Sub(c) Assert.True(c.HasCoolingData AndAlso c.StructureType = StructureConstructionTypes.Window))
+            Finally
+                If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+            End Try
+        End Sub
     End Class
 End Namespace
