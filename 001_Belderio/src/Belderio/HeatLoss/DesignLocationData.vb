@@ -25,16 +25,19 @@ Namespace Belderio.HeatLoss
 
         Private Shared Function All() As List(Of DesignLocation)
             SyncLock s_Lock
-                If s_All Is Nothing Then
-                    ' The build names the resource after the .resx file, with or without the
-                    ' namespace, so it is looked up by its ending.
-                    Dim asm = GetType(DesignLocationData).Assembly
-                    Dim resName = asm.GetManifestResourceNames().First(Function(n) n.EndsWith("DesignLocationData.resources", StringComparison.Ordinal))
-                    Dim rm As New Resources.ResourceManager(resName.Substring(0, resName.Length - ".resources".Length), asm)
-                    s_All = Parse(rm.GetString("Locations", CultureInfo.InvariantCulture))
-                End If
+                If s_All Is Nothing Then s_All = Parse(ResourceText("Locations"))
                 Return s_All
             End SyncLock
+        End Function
+
+        ''' <summary>A text of DesignLocationData.resx.</summary>
+        Friend Shared Function ResourceText(name As String) As String
+            ' The build names the resource after the .resx file, with or without the namespace,
+            ' so it is looked up by its ending.
+            Dim asm = GetType(DesignLocationData).Assembly
+            Dim resName = asm.GetManifestResourceNames().First(Function(n) n.EndsWith("DesignLocationData.resources", StringComparison.Ordinal))
+            Dim rm As New Resources.ResourceManager(resName.Substring(0, resName.Length - ".resources".Length), asm)
+            Return rm.GetString(name, CultureInfo.InvariantCulture)
         End Function
 
         ''' <summary>
