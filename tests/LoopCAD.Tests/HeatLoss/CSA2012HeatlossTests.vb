@@ -180,5 +180,27 @@ Namespace HeatLoss
             b.VentilationHeating.HRVSensibleEffectiveness = 150
             Assert.Throws(Of InvalidOperationException)(Sub() Calculations.Calculate(b))
         End Sub
+        <Fact>
+        Public Sub ReportsSumAreaAndLossByConstructionAndGlazingByExposure()
+            Dim b = House()
+            Dim rm = Room()
+            Dim second As New AboveGradeWall With {.Length = 4.0 * UnitLength.Meters, .Height = 2.5 * UnitLength.Meters, .Construction = rm.Walls(0).Construction}
+            second.Windows.Add(New Window With {.Area = 1.0 * UnitArea.Meters2, .Construction = rm.Walls(0).Windows(0).Construction, .Exposure = Exposure.East})
+            rm.Walls.Add(second)
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.Calculate(b)
+
+            Dim walls = b.Rooms.Walls.ConstructionsSummary
+            Assert.Equal(1, walls.Count)
+            ' 8.5 m² + (10 - 1) m², losing (8.5 + 9) × 50 / 3.
+            Assert.Equal(17.5, walls(0).Area.ConvertTo(UnitArea.Meters2), 6)
+            Assert.Equal(291.667, walls(0).HeatLoss.ConvertTo(UnitPower.Watts), 2)
+            ' One glazing, two ways it faces: two lines.
+            Dim glazing = b.Rooms.Windows.ConstructionsSummary
+            Assert.Equal(2, glazing.Count)
+            Assert.Equal(Exposure.East, CType(glazing(1), BuildingGlazingConstructionSummary).Exposure)
+            Assert.Equal(100.0, glazing(1).HeatLoss.ConvertTo(UnitPower.Watts), 3)
+        End Sub
     End Class
 End Namespace

@@ -242,5 +242,11 @@ Namespace Belderio.HeatLoss.CSA2012
                 m_HeatedFloorBackloss = value
             End Set
         End Property
+        ''' <summary>Walls and floor, both parts.</summary>
+        Public ReadOnly Property TotalHeatLoss As Measure(Of UnitPower)
+            Get
+                Return SI.Power(SI.W(m_WallLoss) + SI.W(m_NonHeatedFloorLoss) + SI.W(m_HeatedFloorBackloss))
+            End Get
+        End Property
     End Class
 End Namespace

@@ -106,6 +106,36 @@ Namespace Belderio.HeatLoss.CSA2012
             End Get
         End Property
 
+        ''' <summary>
+        ''' Area, loss and gain by construction, in first-seen order; glazing is split further by
+        ''' the way it faces.
+        ''' </summary>
+        Public ReadOnly Property ConstructionsSummary As List(Of BuildingConstructionSummary)
+            Get
+                Dim result As New List(Of BuildingConstructionSummary)
+                For Each e In Me
+                    If e.Construction Is Nothing Then Continue For
+                    Dim exposure As Object = Nothing
+                    If TypeOf e Is Window Then exposure = CType(CObj(e), Window).Exposure
+                    If TypeOf e Is Skylight Then exposure = CType(CObj(e), Skylight).Exposure
+                    Dim found As BuildingConstructionSummary = Nothing
+                    For Each s In result
+                        Dim g = TryCast(s, BuildingGlazingConstructionSummary)
+                        If s.Construction Is e.Construction AndAlso (exposure Is Nothing OrElse (g IsNot Nothing AndAlso g.Exposure.Equals(exposure))) Then
+                            found = s
+                            Exit For
+                        End If
+                    Next
+                    If found Is Nothing Then
+                        found = If(exposure Is Nothing, New BuildingConstructionSummary(e.Construction), New BuildingGlazingConstructionSummary(e.Construction, exposure))
+                        result.Add(found)
+                    End If
+                    found.Add(e.NetArea, e.HeatLoss, e.HeatGain)
+                Next
+                Return result
+            End Get
+        End Property
+
         ''' <summary>Each construction once, in first-seen order.</summary>
         Public Function GetUniqueConstructions() As List(Of IBuildingConstruction) Implements IBuildingConstructionCollection.GetUniqueConstructions
             Dim result As New List(Of IBuildingConstruction)
@@ -784,6 +814,28 @@ Namespace Belderio.HeatLoss.CSA2012
     ''' <summary>Floors of one or more rooms.</summary>
     Public Class FloorCollection
         Inherits EnvelopeElementCollection(Of Floor)
+
+        ''' <summary>Floors losing out of the house (not over other rooms).</summary>
+        Public ReadOnly Property Exterior As FloorCollection
+            Get
+                Dim c As New FloorCollection
+                For Each f In Me
+                    If Not f.IsInternalPartition Then c.Add(f)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Floors over other rooms of the house.</summary>
+        Public ReadOnly Property Partitions As FloorCollection
+            Get
+                Dim c As New FloorCollection
+                For Each f In Me
+                    If f.IsInternalPartition Then c.Add(f)
+                Next
+                Return c
+            End Get
+        End Property
 
         ''' <summary>The floors with no tubing.</summary>
         Public ReadOnly Property NonRadiant As FloorCollection

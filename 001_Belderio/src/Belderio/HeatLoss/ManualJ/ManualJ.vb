@@ -26,5 +26,11 @@ Namespace Belderio.HeatLoss.ManualJ
                 Return MethodLogo.Blank(32, 16)
             End Get
         End Property
+        ''' <summary>The constructions a new Manual J project starts from (new objects on each read).</summary>
+        Public Shared ReadOnly Property DefaultConstructions As JDefaultConstructions
+            Get
+                Return New JDefaultConstructions
+            End Get
+        End Property
     End Class
 End Namespace
