@@ -230,7 +230,6 @@ Namespace DataDynamics.ActiveReports
             Dim w As New PageWriter(Me)
             m_Writer = w
             Try
-                w.StartPage()
                 Execute(w)
                 w.EndPage()
             Finally
@@ -250,7 +249,9 @@ Namespace DataDynamics.ActiveReports
             Dim headers = m_Sections.OfType(Of GroupHeader)().ToList()
             Dim footers = m_Sections.OfType(Of GroupFooter)().Reverse().ToList()
             Dim keys(headers.Count - 1) As Object
-            PrintSection(w, m_Sections.OfType(Of ReportHeader)().FirstOrDefault())
+            Dim reportHeader As ReportHeader = m_Sections.OfType(Of ReportHeader)().FirstOrDefault()
+            ' The first page opens with the report header, above the page header.
+            If w.Page Is Nothing Then w.StartPage(Sub() PrintSection(w, reportHeader)) Else PrintSection(w, reportHeader)
             Dim first As Boolean = True
             While NextRecord()
                 ' The outermost group whose field changed closes its inner groups and reopens them.
@@ -448,6 +449,7 @@ Namespace DataDynamics.ActiveReports
         Friend Class PageWriter
             Private m_Root As ActiveReport
             Private m_Pending As Boolean
+            Private m_HasBody As Boolean
 
             Public Sub New(ByVal root As ActiveReport)
                 m_Root = root
@@ -459,13 +461,11 @@ Namespace DataDynamics.ActiveReports
             Public X As Single
             ''' <summary>Where the next section goes, in page inches.</summary>
             Public Y As Single
-            ''' <summary>Top of the body, below the page header.</summary>
-            Public ContentTop As Single
             ''' <summary>Lowest point the body may reach, above the page footer.</summary>
             Public Bottom As Single
 
-            ''' <summary>Opens a new page and prints the page header.</summary>
-            Public Sub StartPage()
+            ''' <summary>Opens a new page and prints the page header, after what lead prints.</summary>
+            Public Sub StartPage(Optional ByVal lead As Action = Nothing)
                 Dim ps As PageSettings = m_Root.PageSettings
                 Dim size As SizeF = ps.PageSize
                 Page = New Document.Page(size.Width, size.Height)
@@ -474,9 +474,10 @@ Namespace DataDynamics.ActiveReports
                 Y = ps.Margins.Top
                 Dim footer As PageFooter = m_Root.Sections.OfType(Of PageFooter)().FirstOrDefault()
                 Bottom = size.Height - ps.Margins.Bottom - If(footer Is Nothing OrElse Not footer.Visible, 0, footer.Height)
+                m_HasBody = False
                 m_Root.OnPageStart()
+                If lead IsNot Nothing Then lead()
                 m_Root.PrintSection(Me, m_Root.Sections.OfType(Of PageHeader)().FirstOrDefault())
-                ContentTop = Y
             End Sub
 
             ''' <summary>Prints the page footer at the bottom of the page.</summary>
@@ -503,14 +504,14 @@ Namespace DataDynamics.ActiveReports
             ''' </summary>
             Public Sub Fit(ByVal h As Single, ByVal pageBand As Boolean)
                 If pageBand Then Return
-                Dim empty As Boolean = Y <= ContentTop + 0.0001F
-                If (m_Pending OrElse Y + h > Bottom + 0.0001F) AndAlso Not empty Then
+                If (m_Pending OrElse Y + h > Bottom + 0.0001F) AndAlso m_HasBody Then
                     Dim saveX As Single = X
                     EndPage()
                     StartPage()
                     X = saveX
                 End If
                 m_Pending = False
+                m_HasBody = True
             End Sub
         End Class
 #End Region

@@ -163,6 +163,7 @@ Namespace DataDynamics.ActiveReports.Chart
         None = 0
         Circle = 1
         Square = 2
+        Labeled = 3
     End Enum
 
     ''' <summary>A fill used by chart areas, legends and points.</summary>
@@ -513,8 +514,8 @@ Namespace DataDynamics.ActiveReports
 
         Private Shared Sub DrawPie(ByVal g As Drawing.Graphics, ByVal plot As RectangleF, ByVal s As Series, ByVal f As Font, ByVal entries As List(Of KeyValuePair(Of String, Color)))
             Dim total As Double = s.Points.Where(Function(p) p IsNot Nothing).Sum(Function(p) Math.Max(0, p.YValues(0)))
-            Dim d As Single = Math.Min(plot.Width * 0.6F, plot.Height)
-            Dim pie As New RectangleF(plot.X, plot.Y + (plot.Height - d) / 2, d, d)
+            Dim d As Single = Math.Min(plot.Width * 0.6F, plot.Height * 0.8F)
+            Dim pie As New RectangleF(plot.X + d * 0.15F, plot.Y + (plot.Height - d) / 2, d, d)
             Dim start As Single = -90, i As Integer = 0
             For Each p As DataPoint In s.Points
                 If p Is Nothing Then Continue For
@@ -524,6 +525,14 @@ Namespace DataDynamics.ActiveReports
                     If sweep > 0 Then g.FillPie(b, pie.X, pie.Y, pie.Width, pie.Height, start, sweep)
                 End Using
                 entries.Add(New KeyValuePair(Of String, Color)(If(p.LegendText <> String.Empty, p.LegendText, CStr(p.XValue)), c))
+                If s.Marker IsNot Nothing AndAlso s.Marker.Label IsNot Nothing AndAlso sweep > 0 Then
+                    ' The marker label ({Name}, {Value}) sits outside the middle of its slice.
+                    Dim text As String = s.Marker.Label.Format.Replace("{Name}", CStr(p.XValue)).Replace("{Value}", p.YValues(0).ToString())
+                    Dim mid As Double = (start + sweep / 2) * Math.PI / 180
+                    Dim size As SizeF = g.MeasureString(text, f)
+                    Dim lx As Single = CSng(pie.X + d / 2 + Math.Cos(mid) * d * 0.56), ly As Single = CSng(pie.Y + d / 2 + Math.Sin(mid) * d * 0.56)
+                    g.DrawString(text, f, Brushes.Black, lx - If(Math.Cos(mid) < 0, size.Width, 0), ly - size.Height / 2)
+                End If
                 start += sweep : i += 1
             Next
             If s.Type = ChartType.Doughnut Then
