@@ -129,12 +129,6 @@ Namespace DataDynamics.ActiveReports
         Public Event DataInitialize As EventHandler
         ''' <summary>Raised for each record; set EOF to end the data.</summary>
         Public Event FetchData As FetchEventHandler
-        ''' <summary>Raised when the report has finished.</summary>
-        Public Event ReportEnd As EventHandler
-        ''' <summary>Raised when a new page starts.</summary>
-        Public Event PageStart As EventHandler
-        ''' <summary>Raised when a page is finished.</summary>
-        Public Event PageEnd As EventHandler
 
         ''' <summary>Handler of FetchData.</summary>
         Public Delegate Sub FetchEventHandler(ByVal sender As Object, ByVal eArgs As FetchEventArgs)
@@ -192,10 +186,8 @@ Namespace DataDynamics.ActiveReports
         End Property
         ''' <summary>The report that runs this one as a subreport.</summary>
         Public Property ParentReport() As ActiveReport
-        ''' <summary>Records: a list, array, DataTable, DataView, DataSet or anything enumerable.</summary>
+        ''' <summary>Records: a list, array, DataTable, DataView or anything enumerable.</summary>
         Public Property DataSource() As Object
-        ''' <summary>The table of a DataSet data source.</summary>
-        Public Property DataMember() As String = String.Empty
         ''' <summary>Printable width in inches.</summary>
         Public Property PrintWidth() As Single = 6.5
         ''' <summary>Whether this is a master report of the designer.</summary>
@@ -280,25 +272,13 @@ Namespace DataDynamics.ActiveReports
                 Next
             End If
             PrintSection(w, m_Sections.OfType(Of ReportFooter)().FirstOrDefault())
-            RaiseEvent ReportEnd(Me, EventArgs.Empty)
         End Sub
 
-        Friend Sub OnPageStart()
-            RaiseEvent PageStart(Me, EventArgs.Empty)
-        End Sub
-
-        Friend Sub OnPageEnd()
-            RaiseEvent PageEnd(Me, EventArgs.Empty)
-        End Sub
 #End Region
 
 #Region "Data"
         Private Sub OpenData()
             Dim src As Object = DataSource
-            If TypeOf src Is DataSet Then
-                Dim ds As DataSet = CType(src, DataSet)
-                src = If(DataMember <> String.Empty AndAlso ds.Tables.Contains(DataMember), ds.Tables(DataMember), If(ds.Tables.Count > 0, ds.Tables(0), Nothing))
-            End If
             If TypeOf src Is IListSource Then src = CType(src, IListSource).GetList()
             m_Rows = Nothing
             If TypeOf src Is IEnumerable AndAlso Not TypeOf src Is String Then m_Rows = CType(src, IEnumerable).Cast(Of Object)().ToList()
@@ -381,7 +361,7 @@ Namespace DataDynamics.ActiveReports
             sec.CurrentLocation = New PointF(w.X, w.Y)
             sec.OnFormat()
             If Not sec.Visible Then Return
-            If sec.NewPage = NewPage.Before OrElse sec.NewPage = NewPage.BeforeAfter Then w.BreakPage()
+            If sec.NewPage = NewPage.Before Then w.BreakPage()
 
             Dim shown = sec.Controls.Cast(Of ARControl)().Where(Function(c) c.Visible).ToList()
             Dim heights As New Dictionary(Of ARControl, Single)
@@ -400,7 +380,7 @@ Namespace DataDynamics.ActiveReports
             sec.OnBeforePrint()
 
             ' Enabled page breaks cut the section; what lies below a break goes on the next page.
-            Dim cuts = shown.OfType(Of PageBreak)().Where(Function(b) b.Enabled).Select(Function(b) b.Top).OrderBy(Function(t) t).ToList()
+            Dim cuts = shown.OfType(Of PageBreak)().Select(Function(b) b.Top).OrderBy(Function(t) t).ToList()
             cuts.Add(Single.MaxValue)
             Dim segTop As Single = 0
             For Each cut As Single In cuts
@@ -440,7 +420,7 @@ Namespace DataDynamics.ActiveReports
                 segTop = cut
             Next
             sec.OnAfterPrint()
-            If sec.NewPage = NewPage.After OrElse sec.NewPage = NewPage.BeforeAfter Then w.BreakPage()
+            If sec.NewPage = NewPage.After Then w.BreakPage()
         End Sub
 
         ''' <summary>
@@ -475,7 +455,6 @@ Namespace DataDynamics.ActiveReports
                 Dim footer As PageFooter = m_Root.Sections.OfType(Of PageFooter)().FirstOrDefault()
                 Bottom = size.Height - ps.Margins.Bottom - If(footer Is Nothing OrElse Not footer.Visible, 0, footer.Height)
                 m_HasBody = False
-                m_Root.OnPageStart()
                 If lead IsNot Nothing Then lead()
                 m_Root.PrintSection(Me, m_Root.Sections.OfType(Of PageHeader)().FirstOrDefault())
             End Sub
@@ -490,7 +469,6 @@ Namespace DataDynamics.ActiveReports
                 Bottom = Page.Height - ps.Margins.Bottom
                 m_Root.PrintSection(Me, footer)
                 X = saveX
-                m_Root.OnPageEnd()
             End Sub
 
             ''' <summary>Asks for a new page before the next section that prints.</summary>

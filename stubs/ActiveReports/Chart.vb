@@ -9,40 +9,30 @@ Namespace DataDynamics.ActiveReports.Chart.Graphics
     Public Enum LineStyle
         None = 0
         Solid = 1
-        Dash = 2
-        Dot = 3
-        DashDot = 4
     End Enum
 
     Public Enum GradientType
         Vertical = 0
-        Horizontal = 1
     End Enum
 
     Public Enum BackdropStyle
         Transparent = 0
         Solid = 1
         Gradient = 2
-        Pattern = 3
-        Picture = 4
     End Enum
 
     Public Enum PicturePutStyle
         Normal = 0
         Stretched = 1
-        Tiled = 2
     End Enum
 
     Public Enum AntiAliasMode
         None = 0
         Graphics = 1
-        Text = 2
-        All = 3
     End Enum
 
     Public Enum ProjectionType
         Orthogonal = 0
-        Perspective = 1
     End Enum
 
     ''' <summary>
@@ -96,7 +86,7 @@ Namespace DataDynamics.ActiveReports.Chart.Graphics
         ''' <summary>Fills r with the backdrop.</summary>
         Friend Sub Fill(ByVal g As Drawing.Graphics, ByVal r As RectangleF)
             If Style = BackdropStyle.Transparent OrElse r.Width <= 0 OrElse r.Height <= 0 Then Return
-            Using b As Brush = If(Style = BackdropStyle.Gradient, CType(New LinearGradientBrush(r, Color, Color2, If(Gradient = GradientType.Vertical, 90.0F, 0.0F)), Brush), New SolidBrush(Color))
+            Using b As Brush = If(Style = BackdropStyle.Gradient, CType(New LinearGradientBrush(r, Color, Color2, 90.0F), Brush), New SolidBrush(Color))
                 g.FillRectangle(b, r)
             End Using
         End Sub
@@ -119,9 +109,7 @@ Namespace DataDynamics.ActiveReports.Chart
     Public Enum ChartType
         Bar2D = 0
         Line = 1
-        Pie = 2
-        Doughnut = 3
-        Area = 4
+        Doughnut = 2
     End Enum
 
     Public Enum Alignment
@@ -149,9 +137,7 @@ Namespace DataDynamics.ActiveReports.Chart
     End Enum
 
     Public Enum LightType
-        Ambient = 0
-        InfiniteDirectional = 1
-        FiniteDirectional = 2
+        InfiniteDirectional = 0
     End Enum
 
     <Flags()> Public Enum UIOptions
@@ -161,9 +147,7 @@ Namespace DataDynamics.ActiveReports.Chart
 
     Public Enum MarkerStyle
         None = 0
-        Circle = 1
-        Square = 2
-        Labeled = 3
+        Labeled = 1
     End Enum
 
     ''' <summary>A fill used by chart areas, legends and points.</summary>
@@ -492,8 +476,8 @@ Namespace DataDynamics.ActiveReports
                 Dim entries As New List(Of KeyValuePair(Of String, Color))
                 Dim plot As RectangleF = RectangleF.Inflate(r, -0.08F * dpi, -0.08F * dpi)
                 Using f As New Font("Arial", 7 * dpi / 72, GraphicsUnit.Pixel)
-                    If m_Series.Count > 0 AndAlso (m_Series(0).Type = ChartType.Pie OrElse m_Series(0).Type = ChartType.Doughnut) Then
-                        DrawPie(g, plot, m_Series(0), f, entries)
+                    If m_Series.Count > 0 AndAlso m_Series(0).Type = ChartType.Doughnut Then
+                        DrawDoughnut(g, plot, m_Series(0), f, entries)
                     Else
                         DrawBars(g, plot, f, entries)
                     End If
@@ -512,7 +496,7 @@ Namespace DataDynamics.ActiveReports
             page.Items.Add(New ImageItem With {.Bounds = New RectangleF(x, y, Width, h), .Image = bmp})
         End Sub
 
-        Private Shared Sub DrawPie(ByVal g As Drawing.Graphics, ByVal plot As RectangleF, ByVal s As Series, ByVal f As Font, ByVal entries As List(Of KeyValuePair(Of String, Color)))
+        Private Shared Sub DrawDoughnut(ByVal g As Drawing.Graphics, ByVal plot As RectangleF, ByVal s As Series, ByVal f As Font, ByVal entries As List(Of KeyValuePair(Of String, Color)))
             Dim total As Double = s.Points.Where(Function(p) p IsNot Nothing).Sum(Function(p) Math.Max(0, p.YValues(0)))
             Dim d As Single = Math.Min(plot.Width * 0.6F, plot.Height * 0.8F)
             Dim pie As New RectangleF(plot.X + d * 0.15F, plot.Y + (plot.Height - d) / 2, d, d)
@@ -535,10 +519,8 @@ Namespace DataDynamics.ActiveReports
                 End If
                 start += sweep : i += 1
             Next
-            If s.Type = ChartType.Doughnut Then
-                Dim hole As Single = d * CSng(If(s.Properties.ContainsKey("HoleSize"), s.Properties("HoleSize"), 0.3))
-                g.FillEllipse(Brushes.White, pie.X + (d - hole) / 2, pie.Y + (d - hole) / 2, hole, hole)
-            End If
+            Dim hole As Single = d * CSng(If(s.Properties.ContainsKey("HoleSize"), s.Properties("HoleSize"), 0.3))
+            g.FillEllipse(Brushes.White, pie.X + (d - hole) / 2, pie.Y + (d - hole) / 2, hole, hole)
         End Sub
 
         Private Sub DrawBars(ByVal g As Drawing.Graphics, ByVal plot As RectangleF, ByVal f As Font, ByVal entries As List(Of KeyValuePair(Of String, Color)))

@@ -12,20 +12,12 @@ Namespace DataDynamics.ActiveReports
         Left = 0
         Right = 1
         Center = 2
-        Justify = 3
     End Enum
 
     ''' <summary>Style of one side of a control's border.</summary>
     Public Enum BorderLineStyle
         None = 0
         Solid = 1
-        Dash = 2
-        Dot = 3
-        DashDot = 4
-        DashDotDot = 5
-        [Double] = 6
-        ExtraThickSolid = 7
-        ThickSolid = 8
     End Enum
 
     ''' <summary>How a picture fits its box.</summary>
@@ -41,7 +33,6 @@ Namespace DataDynamics.ActiveReports
         TopRight = 1
         Center = 2
         BottomLeft = 3
-        BottomRight = 4
     End Enum
 
     ''' <summary>
@@ -83,8 +74,7 @@ Namespace DataDynamics.ActiveReports
 
         Private Shared Sub Side(ByVal page As Page, ByVal style As BorderLineStyle, ByVal color As Color, ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single)
             If style = BorderLineStyle.None Then Return
-            Dim w As Single = If(style = BorderLineStyle.ExtraThickSolid, 3, If(style = BorderLineStyle.ThickSolid, 2, 1))
-            page.Items.Add(New LineItem With {.X1 = x1, .Y1 = y1, .X2 = x2, .Y2 = y2, .Weight = w, .Color = color})
+            page.Items.Add(New LineItem With {.X1 = x1, .Y1 = y1, .X2 = x2, .Y2 = y2, .Weight = 1, .Color = color})
         End Sub
     End Class
 
@@ -238,16 +228,6 @@ Namespace DataDynamics.ActiveReports
             End Get
         End Property
 
-        ''' <summary>The control of that name, or Nothing.</summary>
-        Default Public ReadOnly Property Item(ByVal name As String) As ARControl
-            Get
-                For Each c As ARControl In List
-                    If String.Equals(c.Name, name, StringComparison.OrdinalIgnoreCase) Then Return c
-                Next
-                Return Nothing
-            End Get
-        End Property
-
         ''' <summary>Adds a control to the section.</summary>
         Public Function Add(ByVal control As ARControl) As Integer
             control.Parent = m_Owner
@@ -259,11 +239,6 @@ Namespace DataDynamics.ActiveReports
             For Each c As ARControl In controls
                 Add(c)
             Next
-        End Sub
-
-        ''' <summary>Removes a control.</summary>
-        Public Sub Remove(ByVal control As ARControl)
-            List.Remove(control)
         End Sub
 
     End Class
@@ -292,15 +267,15 @@ Namespace DataDynamics.ActiveReports
         Public Property Style() As String = String.Empty
         ''' <summary>Font overriding the style's font.</summary>
         Public Property Font() As Font
-        ''' <summary>Alignment, written into the style.</summary>
-        Public Property Alignment() As TextAlignment
 
         Friend Overrides Sub Bind(ByVal value As Object)
             Text = If(value Is Nothing OrElse IsDBNull(value), String.Empty, value.ToString())
         End Sub
 
         Friend Overrides Sub Render(ByVal page As Page, ByVal x As Single, ByVal y As Single, ByVal h As Single)
-            RenderText(page, Text, ResolveStyle(Style, Font), New RectangleF(x, y, Width, h), Padding, 0, Angle / 10)
+            Dim ts As TextStyle = ResolveStyle(Style, Font)
+            ts.NoWrap = ts.NoWrap OrElse Not MultiLine
+            RenderText(page, Text, ts, New RectangleF(x, y, Width, h), Padding, 0, Angle / 10)
         End Sub
     End Class
 
@@ -310,43 +285,23 @@ Namespace DataDynamics.ActiveReports
     Public Class TextBox
         Inherits ARControl
 
-        Private m_Value As Object
-
         ''' <summary>The text printed.</summary>
         Public Property Text() As String = String.Empty
-        ''' <summary>The value; setting it sets the text.</summary>
-        Public Property Value() As Object
-            Get
-                Return If(m_Value, Text)
-            End Get
-            Set(ByVal v As Object)
-                m_Value = v
-                Text = If(v Is Nothing OrElse IsDBNull(v), String.Empty, If(String.IsNullOrEmpty(OutputFormat), v.ToString(), String.Format("{0:" & OutputFormat & "}", v)))
-            End Set
-        End Property
-        ''' <summary>.NET format string applied to the value.</summary>
-        Public Property OutputFormat() As String = String.Empty
         ''' <summary>Extra space between lines, in points.</summary>
         Public Property LineSpacing() As Single
         ''' <summary>Whether the box grows to fit its text.</summary>
         Public Property CanGrow() As Boolean = True
         ''' <summary>Whether the box shrinks to fit its text.</summary>
         Public Property CanShrink() As Boolean
-        ''' <summary>Whether the text wraps.</summary>
-        Public Property MultiLine() As Boolean = True
-        ''' <summary>Inner spacing in points.</summary>
-        Public Property Padding() As PaddingEx
         ''' <summary>CSS-like style.</summary>
         Public Property Style() As String = String.Empty
-        ''' <summary>Font overriding the style's font.</summary>
-        Public Property Font() As Font
 
         Friend Overrides Sub Bind(ByVal value As Object)
-            Me.Value = value
+            Text = If(value Is Nothing OrElse IsDBNull(value), String.Empty, value.ToString())
         End Sub
 
         Friend Overrides Function LayoutHeight() As Single
-            Dim need As Single = TextHeight(Text, ResolveStyle(Style, Font), Width, Padding, LineSpacing)
+            Dim need As Single = TextHeight(Text, ResolveStyle(Style, Nothing), Width, Nothing, LineSpacing)
             If String.IsNullOrEmpty(Text) Then need = 0
             If need > Height AndAlso CanGrow Then Return need
             If need < Height AndAlso CanShrink Then Return need
@@ -354,7 +309,7 @@ Namespace DataDynamics.ActiveReports
         End Function
 
         Friend Overrides Sub Render(ByVal page As Page, ByVal x As Single, ByVal y As Single, ByVal h As Single)
-            RenderText(page, Text, ResolveStyle(Style, Font), New RectangleF(x, y, Width, h), Padding, LineSpacing, 0)
+            RenderText(page, Text, ResolveStyle(Style, Nothing), New RectangleF(x, y, Width, h), Nothing, LineSpacing, 0)
         End Sub
     End Class
 
@@ -367,10 +322,7 @@ Namespace DataDynamics.ActiveReports
         Private m_Text As String = String.Empty
 
         ''' <summary>The document as RTF; setting it keeps its plain text.</summary>
-        Public Property RTF() As String
-            Get
-                Return "{\rtf1\ansi " & m_Text.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}").Replace(vbCrLf, "\par ") & "}"
-            End Get
+        Public WriteOnly Property RTF() As String
             Set(ByVal value As String)
                 m_Text = TextLayout.RtfToText(value)
             End Set
@@ -441,13 +393,11 @@ Namespace DataDynamics.ActiveReports
         Public Property Y2() As Single
         ''' <summary>Width in points.</summary>
         Public Property LineWeight() As Single = 1
-        ''' <summary>Colour.</summary>
-        Public Property LineColor() As Color = Color.Black
 
         Friend Overrides Sub Render(ByVal page As Page, ByVal x As Single, ByVal y As Single, ByVal h As Single)
             ' x, y place the section; the line's own points are section coordinates.
             Dim ox As Single = x - Left, oy As Single = y - Top
-            page.Items.Add(New LineItem With {.X1 = ox + X1, .Y1 = oy + Y1, .X2 = ox + X2, .Y2 = oy + Y2, .Weight = LineWeight, .Color = LineColor})
+            page.Items.Add(New LineItem With {.X1 = ox + X1, .Y1 = oy + Y1, .X2 = ox + X2, .Y2 = oy + Y2, .Weight = LineWeight})
         End Sub
     End Class
 
@@ -467,8 +417,6 @@ Namespace DataDynamics.ActiveReports
         Public Property BackColor() As Color = Color.Transparent
         ''' <summary>A link target; unused in print.</summary>
         Public Property HyperLink() As String
-        ''' <summary>Outline width in points.</summary>
-        Public Property LineWeight() As Single = 1
 
         ''' <summary>The picture's encoded bytes; setting it loads the image.</summary>
         Public Property ImageData() As IO.Stream
@@ -506,7 +454,6 @@ Namespace DataDynamics.ActiveReports
                     Case PictureAlignment.Center : px = x + (Width - iw) / 2 : py = y + (h - ih) / 2
                     Case PictureAlignment.TopRight : px = x + Width - iw
                     Case PictureAlignment.BottomLeft : py = y + h - ih
-                    Case PictureAlignment.BottomRight : px = x + Width - iw : py = y + h - ih
                 End Select
                 r = New RectangleF(px, py, iw, ih)
             End If
@@ -520,9 +467,6 @@ Namespace DataDynamics.ActiveReports
     ''' </summary>
     Public Class PageBreak
         Inherits ARControl
-
-        ''' <summary>Whether the break is taken.</summary>
-        Public Property Enabled() As Boolean = True
 
         Friend Overrides Sub Render(ByVal page As Page, ByVal x As Single, ByVal y As Single, ByVal h As Single)
         End Sub

@@ -9,7 +9,6 @@ Namespace DataDynamics.ActiveReports
         None = 0
         Before = 1
         After = 2
-        BeforeAfter = 3
     End Enum
 
     ''' <summary>How much of a group is kept on one page.</summary>
@@ -139,13 +138,6 @@ Namespace DataDynamics.ActiveReports
         Default Public ReadOnly Property Item(ByVal index As Integer) As Section
             Get
                 Return CType(List(index), Section)
-            End Get
-        End Property
-
-        ''' <summary>The section of that name, or Nothing.</summary>
-        Default Public ReadOnly Property Item(ByVal name As String) As Section
-            Get
-                Return List.Cast(Of Section)().FirstOrDefault(Function(s) String.Equals(s.Name, name, StringComparison.OrdinalIgnoreCase))
             End Get
         End Property
 
