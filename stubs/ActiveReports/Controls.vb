@@ -289,10 +289,6 @@ Namespace DataDynamics.ActiveReports
         Public Property Text() As String = String.Empty
         ''' <summary>Extra space between lines, in points.</summary>
         Public Property LineSpacing() As Single
-        ''' <summary>Whether the box grows to fit its text.</summary>
-        Public Property CanGrow() As Boolean = True
-        ''' <summary>Whether the box shrinks to fit its text.</summary>
-        Public Property CanShrink() As Boolean
         ''' <summary>CSS-like style.</summary>
         Public Property Style() As String = String.Empty
 
@@ -301,11 +297,9 @@ Namespace DataDynamics.ActiveReports
         End Sub
 
         Friend Overrides Function LayoutHeight() As Single
-            Dim need As Single = TextHeight(Text, ResolveStyle(Style, Nothing), Width, Nothing, LineSpacing)
-            If String.IsNullOrEmpty(Text) Then need = 0
-            If need > Height AndAlso CanGrow Then Return need
-            If need < Height AndAlso CanShrink Then Return need
-            Return Height
+            ' The box grows downwards to fit its text.
+            If String.IsNullOrEmpty(Text) Then Return Height
+            Return Math.Max(Height, TextHeight(Text, ResolveStyle(Style, Nothing), Width, Nothing, LineSpacing))
         End Function
 
         Friend Overrides Sub Render(ByVal page As Page, ByVal x As Single, ByVal y As Single, ByVal h As Single)
@@ -484,8 +478,6 @@ Namespace DataDynamics.ActiveReports
         Public Property ReportName() As String = String.Empty
         ''' <summary>Whether the border closes at page breaks.</summary>
         Public Property CloseBorder() As Boolean
-        ''' <summary>Whether the control grows to fit the report.</summary>
-        Public Property CanGrow() As Boolean = True
         ''' <summary>Whether the control shrinks to fit the report.</summary>
         Public Property CanShrink() As Boolean = True
 
