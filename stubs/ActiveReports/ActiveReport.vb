@@ -371,7 +371,7 @@ Namespace DataDynamics.ActiveReports
                 content = Math.Max(content, c.Top + heights(c))
             Next
             Dim h As Single = sec.Height
-            If content > h Then h = content
+            If sec.CanGrow AndAlso content > h Then h = content
             If sec.CanShrink AndAlso content < h Then h = content
 
             w.Fit(h, TypeOf sec Is PageHeader OrElse TypeOf sec Is PageFooter)

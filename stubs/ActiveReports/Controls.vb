@@ -12,6 +12,7 @@ Namespace DataDynamics.ActiveReports
         Left = 0
         Right = 1
         Center = 2
+        Justify = 3
     End Enum
 
     ''' <summary>Style of one side of a control's border.</summary>
@@ -291,19 +292,32 @@ Namespace DataDynamics.ActiveReports
         Public Property LineSpacing() As Single
         ''' <summary>CSS-like style.</summary>
         Public Property Style() As String = String.Empty
+        ''' <summary>Font overriding the style's font.</summary>
+        Public Property Font() As Font
+        ''' <summary>Inner spacing in points.</summary>
+        Public Property Padding() As PaddingEx
+        ''' <summary>Whether the text wraps onto more lines.</summary>
+        Public Property MultiLine() As Boolean = True
+        ''' <summary>Whether the box grows downwards to fit its text.</summary>
+        Public Property CanGrow() As Boolean = True
 
         Friend Overrides Sub Bind(ByVal value As Object)
             Text = If(value Is Nothing OrElse IsDBNull(value), String.Empty, value.ToString())
         End Sub
 
+        Private Function PrintStyle() As TextStyle
+            Dim ts As TextStyle = ResolveStyle(Style, Font)
+            ts.NoWrap = ts.NoWrap OrElse Not MultiLine
+            Return ts
+        End Function
+
         Friend Overrides Function LayoutHeight() As Single
-            ' The box grows downwards to fit its text.
-            If String.IsNullOrEmpty(Text) Then Return Height
-            Return Math.Max(Height, TextHeight(Text, ResolveStyle(Style, Nothing), Width, Nothing, LineSpacing))
+            If Not CanGrow OrElse String.IsNullOrEmpty(Text) Then Return Height
+            Return Math.Max(Height, TextHeight(Text, PrintStyle(), Width, Padding, LineSpacing))
         End Function
 
         Friend Overrides Sub Render(ByVal page As Page, ByVal x As Single, ByVal y As Single, ByVal h As Single)
-            RenderText(page, Text, ResolveStyle(Style, Nothing), New RectangleF(x, y, Width, h), Nothing, LineSpacing, 0)
+            RenderText(page, Text, PrintStyle(), New RectangleF(x, y, Width, h), Padding, LineSpacing, 0)
         End Sub
     End Class
 

@@ -50,6 +50,8 @@ Namespace DataDynamics.ActiveReports
         Public Property Height() As Single
         ''' <summary>Whether the section prints.</summary>
         Public Property Visible() As Boolean = True
+        ''' <summary>Whether the section grows with its controls.</summary>
+        Public Property CanGrow() As Boolean = True
         ''' <summary>Whether the section shrinks to its controls.</summary>
         Public Property CanShrink() As Boolean
         ''' <summary>Whether the section is kept on one page.</summary>
