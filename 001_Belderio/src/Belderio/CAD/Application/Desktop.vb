@@ -1,0 +1,364 @@
+Namespace Belderio.CAD.Application
+
+    ''' <summary>
+    ''' The main window: the menus and tool bar steps and add-ons put their commands on, the step
+    ''' list with Back and Next, the main panel showing the current view, the side bar of
+    ''' properties and the status bar.
+    ''' </summary>
+    Partial Public Class Desktop
+
+#Region "Designer fields"
+        Private components As System.ComponentModel.IContainer
+        Friend WithEvents GalleryGroup1 As DevComponents.DotNetBar.GalleryGroup
+        Friend WithEvents GalleryGroup2 As DevComponents.DotNetBar.GalleryGroup
+        Friend WithEvents GalleryGroup3 As DevComponents.DotNetBar.GalleryGroup
+        Friend WithEvents GalleryGroup4 As DevComponents.DotNetBar.GalleryGroup
+        Friend WithEvents DockContainerItem1 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem2 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DotNetBarManager1 As DevComponents.DotNetBar.DotNetBarManager
+        Friend WithEvents StatusBarDockSite As DevComponents.DotNetBar.DockSite
+        Friend WithEvents StatusBar As DevComponents.DotNetBar.Bar
+        Friend WithEvents MainDockSite As DevComponents.DotNetBar.DockSite
+        Friend WithEvents MainPanelBar As DevComponents.DotNetBar.Bar
+        Friend WithEvents MainDockContainer As DevComponents.DotNetBar.PanelDockContainer
+        Friend WithEvents MainPanel As System.Windows.Forms.Panel
+        Friend WithEvents ContextMenuBar1 As DevComponents.DotNetBar.ContextMenuBar
+        Friend WithEvents ButtonItem5 As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ColorPickerDropDown1 As DevComponents.DotNetBar.ColorPickerDropDown
+        Friend WithEvents ControlContainerItem1 As DevComponents.DotNetBar.ControlContainerItem
+        Friend WithEvents GalleryContainer1 As DevComponents.DotNetBar.GalleryContainer
+        Friend WithEvents ContextMenuBar As DevComponents.DotNetBar.ContextMenuBar
+        Friend WithEvents ContextPopUp As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents DockContainerItem15 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockSite1 As DevComponents.DotNetBar.DockSite
+        Friend WithEvents DockSite2 As DevComponents.DotNetBar.DockSite
+        Friend WithEvents DockSite8 As DevComponents.DotNetBar.DockSite
+        Friend WithEvents DockSite5 As DevComponents.DotNetBar.DockSite
+        Friend WithEvents DockSite6 As DevComponents.DotNetBar.DockSite
+        Friend WithEvents DockSite7 As DevComponents.DotNetBar.DockSite
+        Friend WithEvents MainMenuBar As DevComponents.DotNetBar.Bar
+        Friend WithEvents FileMenu As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents NewProjectButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents OpenProjectButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents CloseProjectButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents SaveButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents SaveAsButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ExportButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents PrintButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents RecentFilesButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ButtonItem2 As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ExitButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents EditMenu As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents UndoMenuItem As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents RedoMenuItem As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents CutMenuItem As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents CopyMenuItem As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents PasteMenuItem As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents AdvancedButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents PropertiesMenuItem As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ViewMenuButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents DrawMenu As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ToolsMenuButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents AddInManagerButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents OptionsMenuButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents HelpMenu As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ContentsButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents TutorialButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents WhatsNewMenu As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents WhatsNewButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents WhatsNewOEMButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ActivationButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents PrintLicenseInfoButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents DiagnosticsButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents CheckForUpdatesButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents AboutButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents TestingMenu As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ToolBar As DevComponents.DotNetBar.Bar
+        Friend WithEvents NewTool As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents OpenProjectTool As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents SaveTool As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents PrintToolBarButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents UndoButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents Bar1 As DevComponents.DotNetBar.Bar
+        Friend WithEvents CloseButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents NavigationDockSite As DevComponents.DotNetBar.DockSite
+        Friend WithEvents NavigationBar As DevComponents.DotNetBar.Bar
+        Friend WithEvents NavigationDockContainer As DevComponents.DotNetBar.PanelDockContainer
+        Friend WithEvents NavigationPanel As DevComponents.DotNetBar.PanelEx
+        Friend WithEvents StepListPanel As DevComponents.DotNetBar.ItemPanel
+        Friend WithEvents ButtonItem1 As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ButtonItem3 As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ButtonItem4 As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents StepPictureBox As System.Windows.Forms.PictureBox
+        Friend WithEvents NavigationButtons As DevComponents.DotNetBar.ItemPanel
+        Friend WithEvents GetHelpButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents BackButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents NextButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents StepTitleLabel As DevComponents.DotNetBar.LabelX
+        Friend WithEvents ViewStylePanel As DevComponents.DotNetBar.ItemPanel
+        Friend WithEvents PlanViewButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents SplitViewButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents View3DButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ViewsButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents DataViewButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents BuildingDataButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents ManifoldDataButton As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents DockContainerItem14 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem13 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem6 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem3 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem5 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem7 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem8 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem9 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem10 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem11 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem12 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents DockContainerItem4 As DevComponents.DotNetBar.DockContainerItem
+        Friend WithEvents OpenFileDialog As System.Windows.Forms.OpenFileDialog
+        Friend WithEvents Bar2 As DevComponents.DotNetBar.Bar
+        Friend WithEvents ProgressBar As DevComponents.DotNetBar.Controls.ProgressBarX
+        Friend WithEvents StatusProgressBar As DevComponents.DotNetBar.Controls.ProgressBarX
+        Friend WithEvents StatusLabel As DevComponents.DotNetBar.LabelItem
+        Friend WithEvents ButtonItem6 As DevComponents.DotNetBar.ButtonItem
+        Friend WithEvents BelderioHelpProvider1 As Belderio.UI.BelderioHelpProvider
+#End Region
+
+#Region "Fields"
+        Private ReadOnly m_Views As New ViewCollection
+        Private ReadOnly m_StepButtons As New Dictionary(Of IViewInterface, DevComponents.DotNetBar.ButtonItem)
+        Private m_CurrentView As IViewInterface
+        Private m_MenuSites As MenuSites
+        Private m_UpdateUIDepth As Integer
+        Private m_PropertiesSideBar As Control
+#End Region
+
+#Region "Construction"
+        Public Sub New()
+            InitializeComponent()
+            m_MenuSites = New MenuSites(New MenuSite(Me.ToolBar.Items), New MenuSite(Me.ToolsMenuButton.SubItems),
+                                        New MenuSite(Me.EditMenu.SubItems), New MenuSite(Me.AdvancedButton.SubItems))
+            ' The designer's placeholder steps are replaced by the views the add-on adds.
+            Me.StepListPanel.Items.Clear()
+        End Sub
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso components IsNot Nothing Then components.Dispose()
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Registers the window with the workspace and starts the main add-on, which adds its views
+        ''' and commands; then shows the first view.
+        ''' </summary>
+        Private Sub Desktop_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+            App.AW.MainForm = Me
+            If App.AW.MainAddOn IsNot Nothing Then
+                Me.Text = App.AW.AppName
+                App.AW.MainAddOn.Start()
+            End If
+            If m_CurrentView Is Nothing Then
+                Dim first = NextView(-1, 1)
+                If first IsNot Nothing Then ShowView(first)
+            End If
+            UpdateUI()
+        End Sub
+#End Region
+
+#Region "Menu sites"
+        ''' <summary>The menus and tool bar commands are added to.</summary>
+        Public ReadOnly Property MenuSites As MenuSites
+            Get
+                Return m_MenuSites
+            End Get
+        End Property
+#End Region
+
+#Region "Views"
+        ''' <summary>The views of the step list, in order.</summary>
+        Public ReadOnly Property Views As ViewCollection
+            Get
+                Return m_Views
+            End Get
+        End Property
+
+        ''' <summary>Adds view to the end of the step list.</summary>
+        Public Sub AddView(ByVal view As IViewInterface)
+            m_Views.Add(view)
+            Dim button As New DevComponents.DotNetBar.ButtonItem
+            button.Text = view.Title
+            button.Image = view.Image
+            button.Tag = view
+            AddHandler button.Click, AddressOf StepButton_Click
+            m_StepButtons.Add(view, button)
+            Me.StepListPanel.Items.Add(button)
+        End Sub
+
+        ''' <summary>Takes view off the step list; a view shown now is left first.</summary>
+        Public Sub RemoveView(ByVal view As IViewInterface)
+            If view Is m_CurrentView Then
+                view.LeaveStep()
+                view.HideStep()
+                Me.MainPanel.Controls.Remove(view.Control)
+                m_CurrentView = Nothing
+            End If
+            Dim button As DevComponents.DotNetBar.ButtonItem = Nothing
+            If m_StepButtons.TryGetValue(view, button) Then
+                Me.StepListPanel.Items.Remove(button)
+                m_StepButtons.Remove(view)
+            End If
+            m_Views.Remove(view)
+        End Sub
+
+        ''' <summary>The view shown in the main panel, or Nothing.</summary>
+        Public ReadOnly Property CurrentView As IViewInterface
+            Get
+                Return m_CurrentView
+            End Get
+        End Property
+
+        ''' <summary>Shows the view whose ID is id; False when there is none or it cannot be shown.</summary>
+        Public Function ShowViewByName(ByVal id As String) As Boolean
+            Dim view = m_Views.FindByID(id)
+            If view Is Nothing Then Return False
+            Return ShowView(view)
+        End Function
+
+        ''' <summary>
+        ''' Makes view the current one. The view shown now must validate first (False keeps it);
+        ''' it is then left and its control taken out of the main panel. A hidden or disabled view
+        ''' is not shown.
+        ''' </summary>
+        Public Function ShowView(ByVal view As IViewInterface) As Boolean
+            If view Is Nothing OrElse Not view.IsVisible OrElse Not view.IsEnabled Then Return False
+            If view Is m_CurrentView Then
+                view.RefreshView()
+                Return True
+            End If
+            If m_CurrentView IsNot Nothing Then
+                If Not m_CurrentView.ValidateStep() Then Return False
+                m_CurrentView.LeaveStep()
+                If m_CurrentView.Control IsNot Nothing Then Me.MainPanel.Controls.Remove(m_CurrentView.Control)
+            End If
+            m_CurrentView = view
+            Dim ctrl = view.Control
+            If ctrl IsNot Nothing Then
+                ctrl.Dock = DockStyle.Fill
+                Me.MainPanel.Controls.Add(ctrl)
+            End If
+            Me.StepTitleLabel.Text = view.Title
+            Me.StepPictureBox.Image = view.Image
+            Me.BelderioHelpProvider1.SetHelpKeyword(Me, App.AW.RootHelpTopic & view.HelpTopicID)
+            view.ShowStep()
+            UpdateUI()
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' The first view from index start + step onwards, going by step, that is visible and
+        ''' enabled; Nothing when there is none.
+        ''' </summary>
+        Private Function NextView(ByVal start As Integer, ByVal stepBy As Integer) As IViewInterface
+            Dim i As Integer = start + stepBy
+            While i >= 0 AndAlso i < m_Views.Count
+                If m_Views(i).IsVisible AndAlso m_Views(i).IsEnabled Then Return m_Views(i)
+                i += stepBy
+            End While
+            Return Nothing
+        End Function
+
+        Private Sub StepButton_Click(ByVal sender As Object, ByVal e As EventArgs)
+            ShowView(CType(CType(sender, DevComponents.DotNetBar.BaseItem).Tag, IViewInterface))
+        End Sub
+
+        Private Sub BackButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BackButton.Click
+            ShowView(NextView(m_Views.IndexOf(m_CurrentView), -1))
+        End Sub
+
+        Private Sub NextButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles NextButton.Click
+            ShowView(NextView(m_Views.IndexOf(m_CurrentView), 1))
+        End Sub
+
+        Private Sub GetHelpButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GetHelpButton.Click, ContentsButton.Click
+            If m_CurrentView IsNot Nothing AndAlso Not String.IsNullOrEmpty(m_CurrentView.HelpTopicID) AndAlso sender Is Me.GetHelpButton Then
+                App.AW.ShowHelpTopic(m_CurrentView.HelpTopicID)
+            Else
+                System.Windows.Forms.Help.ShowHelp(Me, Belderio.UI.BelderioHelpProvider.DefaultHelpFile(), HelpNavigator.TableOfContents)
+            End If
+        End Sub
+#End Region
+
+#Region "User interface state"
+        ''' <summary>Holds UpdateUI off until the matching EndUpdateUI.</summary>
+        Public Sub BeginUpdateUI()
+            m_UpdateUIDepth += 1
+        End Sub
+
+        ''' <summary>Ends a BeginUpdateUI; the last one brings the window up to date.</summary>
+        Public Sub EndUpdateUI()
+            If m_UpdateUIDepth > 0 Then m_UpdateUIDepth -= 1
+            If m_UpdateUIDepth = 0 Then UpdateUI()
+        End Sub
+
+        ''' <summary>
+        ''' Brings the step list and the navigation buttons up to date with the views: a view that
+        ''' is not visible is not listed, one that is not enabled is greyed, the current one is
+        ''' checked; Back and Next are enabled only when there is a view to go to.
+        ''' </summary>
+        Public Overridable Sub UpdateUI()
+            If m_UpdateUIDepth > 0 Then Exit Sub
+            For Each pair In m_StepButtons
+                pair.Value.Visible = pair.Key.IsVisible
+                pair.Value.Enabled = pair.Key.IsEnabled
+                pair.Value.Checked = pair.Key Is m_CurrentView
+            Next
+            Dim index = m_Views.IndexOf(m_CurrentView)
+            Me.BackButton.Enabled = NextView(index, -1) IsNot Nothing
+            Me.NextButton.Enabled = NextView(index, 1) IsNot Nothing
+        End Sub
+
+        ''' <summary>The text of the status bar.</summary>
+        Public Property StatusText As String
+            Get
+                Return Me.StatusLabel.Text
+            End Get
+            Set(ByVal value As String)
+                Me.StatusLabel.Text = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Shows control in the properties side bar, replacing what it showed; Nothing empties and
+        ''' hides the side bar.
+        ''' </summary>
+        Public Sub ShowPropertiesSideBar(ByVal control As Control)
+            If m_PropertiesSideBar IsNot Nothing Then Me.NavigationPanel.Controls.Remove(m_PropertiesSideBar)
+            m_PropertiesSideBar = control
+            If control IsNot Nothing Then
+                control.Dock = DockStyle.Bottom
+                Me.NavigationPanel.Controls.Add(control)
+            End If
+        End Sub
+
+        ''' <summary>The control the properties side bar shows, or Nothing.</summary>
+        Public ReadOnly Property PropertiesSideBar As Control
+            Get
+                Return m_PropertiesSideBar
+            End Get
+        End Property
+
+        Private Sub Desktop_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+            Splash.CloseAll()
+        End Sub
+
+        Private Sub ExitButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitButton.Click
+            Me.Close()
+        End Sub
+#End Region
+
+    End Class
+
+End Namespace
