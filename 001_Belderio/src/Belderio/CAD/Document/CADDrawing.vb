@@ -1,0 +1,386 @@
+Imports System.Collections.ObjectModel
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Geometry
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>The settings of the background file shown under a drawing.</summary>
+    <Serializable()>
+    Public Class BackgroundSettings
+
+        Private m_FileName As String = ""
+        Private m_HiddenLayers As New List(Of String)
+
+        ''' <summary>The background file, or an empty string for none.</summary>
+        Public Property FileName As String
+            Get
+                Return m_FileName
+            End Get
+            Set(value As String)
+                m_FileName = value
+            End Set
+        End Property
+
+        ''' <summary>The names of the background's layers that are not shown.</summary>
+        Public ReadOnly Property HiddenLayers As List(Of String)
+            Get
+                Return m_HiddenLayers
+            End Get
+        End Property
+
+    End Class
+
+    ''' <summary>
+    ''' A drawing of a document: its entities in world coordinates (inches) and its background.
+    ''' </summary>
+    <Serializable()>
+    Public Class CADDrawing
+
+#Region "Fields"
+        Protected m_ID As Guid = Guid.NewGuid()
+        Protected m_Name As String = ""
+        Protected m_Document As CADDocument
+        Protected m_Entities As EntityCollection
+        Protected m_BackgroundSettings As New BackgroundSettings
+#End Region
+
+        ''' <summary>Makes an empty drawing.</summary>
+        Public Sub New()
+            m_Entities = New EntityCollection(Me)
+        End Sub
+
+#Region "Properties"
+        ''' <summary>The identity of the drawing.</summary>
+        Public ReadOnly Property ID As Guid
+            Get
+                Return m_ID
+            End Get
+        End Property
+
+        ''' <summary>The drawing's name.</summary>
+        Public Property Name As String
+            Get
+                Return m_Name
+            End Get
+            Set(value As String)
+                m_Name = value
+            End Set
+        End Property
+
+        ''' <summary>The document that holds the drawing.</summary>
+        Public Property Document As CADDocument
+            Get
+                Return m_Document
+            End Get
+            Set(value As CADDocument)
+                m_Document = value
+            End Set
+        End Property
+
+        ''' <summary>The entities on the drawing.</summary>
+        Public ReadOnly Property Entities As EntityCollection
+            Get
+                Return m_Entities
+            End Get
+        End Property
+
+        ''' <summary>The background file settings.</summary>
+        Public ReadOnly Property BackgroundSettings As BackgroundSettings
+            Get
+                Return m_BackgroundSettings
+            End Get
+        End Property
+
+        ''' <summary>Forgets the background file.</summary>
+        Public Sub ClearBackgroundFile()
+            m_BackgroundSettings.FileName = ""
+            m_BackgroundSettings.HiddenLayers.Clear()
+        End Sub
+#End Region
+
+#Region "World units"
+        ''' <summary>A real length as a drawing length (world units are inches).</summary>
+        Public Function ConvertToWorld(ByVal length As Measure(Of UnitLength)) As Double
+            Return length.ConvertTo(UnitLength.Inches)
+        End Function
+
+        ''' <summary>A drawing length (inches) as a real length.</summary>
+        Public Function ConvertFromWorld(ByVal worldLength As Double) As Measure(Of UnitLength)
+            Return worldLength * UnitLength.Inches
+        End Function
+
+        ''' <summary>A drawing area (square inches) as a real area.</summary>
+        Public Function ConvertAreaFromWorld(ByVal worldArea As Double) As Measure(Of UnitArea)
+            Return worldArea * UnitArea.Inches2
+        End Function
+
+        ''' <summary>A real area as a drawing area (square inches).</summary>
+        Public Function ConvertAreaToWorld(ByVal area As Measure(Of UnitArea)) As Double
+            Return area.ConvertTo(UnitArea.Inches2)
+        End Function
+#End Region
+
+#Region "Entities by kind"
+        ''' <summary>The rooms on the drawing.</summary>
+        Public ReadOnly Property Rooms As Building.RoomCollection
+            Get
+                Return New Building.RoomCollection(m_Entities.OfType(Of Room)())
+            End Get
+        End Property
+
+        ''' <summary>The circuits on the drawing.</summary>
+        Public ReadOnly Property Circuits As CircuitsCollection
+            Get
+                Return New CircuitsCollection(m_Entities.OfType(Of Circuit)())
+            End Get
+        End Property
+
+        ''' <summary>The manifolds on the drawing.</summary>
+        Public ReadOnly Property Manifolds As ManifoldCollection
+            Get
+                Dim result As New ManifoldCollection
+                For Each m In m_Entities.OfType(Of Manifold)()
+                    result.Add(m)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The walls on the drawing.</summary>
+        Public ReadOnly Property Walls As List(Of Wall)
+            Get
+                Return m_Entities.OfType(Of Wall)().ToList()
+            End Get
+        End Property
+
+        ''' <summary>The pipes on the drawing.</summary>
+        Public ReadOnly Property AllPipes As List(Of Pipe)
+            Get
+                Return m_Entities.OfType(Of Pipe)().ToList()
+            End Get
+        End Property
+#End Region
+
+        ''' <summary>The drawing's name.</summary>
+        Public Overrides Function ToString() As String
+            Return m_Name
+        End Function
+
+    End Class
+
+    ''' <summary>The building settings of one floorplan (level).</summary>
+    <Serializable()>
+    Public Class FloorplanSettings
+
+        Private m_WallHeight As Double = 96
+        Private m_FloorThickness As Double = 12
+        Private m_WallThickness As Double = 6
+
+        ''' <summary>The height of the walls of this level.</summary>
+        Public Property WallHeight As Measure(Of UnitLength)
+            Get
+                Return m_WallHeight * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_WallHeight = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The thickness of the floor between this level and the one below.</summary>
+        Public Property FloorThickness As Measure(Of UnitLength)
+            Get
+                Return m_FloorThickness * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_FloorThickness = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The thickness of the walls drawn on this level.</summary>
+        Public Property WallThickness As Measure(Of UnitLength)
+            Get
+                Return m_WallThickness * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_WallThickness = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+    End Class
+
+    ''' <summary>A floorplan: one level of the building, with its rooms, circuits and manifolds.</summary>
+    <Serializable()>
+    Public Class FloorplanDrawing
+        Inherits CADDrawing
+
+        Private m_Settings As New FloorplanSettings
+        Private m_LevelNumber As Integer
+
+        ''' <summary>Makes an empty floorplan.</summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>Makes an empty named floorplan.</summary>
+        Public Sub New(ByVal name As String)
+            m_Name = name
+        End Sub
+
+        ''' <summary>The building settings of this level.</summary>
+        Public ReadOnly Property Settings As FloorplanSettings
+            Get
+                Return m_Settings
+            End Get
+        End Property
+
+        ''' <summary>The level's number from the bottom, 0 being the lowest.</summary>
+        Public Property LevelNumber As Integer
+            Get
+                Return m_LevelNumber
+            End Get
+            Set(value As Integer)
+                m_LevelNumber = value
+            End Set
+        End Property
+
+        ''' <summary>The height of this level's floor above the lowest floor: the sum of the wall heights and floor thicknesses below.</summary>
+        Public ReadOnly Property ElevationWorld As Double
+            Get
+                Dim below = FloorplanBelow
+                If below Is Nothing Then Return 0
+                Return below.ElevationWorld + ConvertToWorld(below.Settings.WallHeight) + ConvertToWorld(m_Settings.FloorThickness)
+            End Get
+        End Property
+
+        ''' <summary>The floorplan right below this one in the document, or Nothing.</summary>
+        Public ReadOnly Property FloorplanBelow As FloorplanDrawing
+            Get
+                If m_Document Is Nothing Then Return Nothing
+                Dim i = m_Document.Floorplans.IndexOf(Me)
+                If i <= 0 Then Return Nothing
+                Return m_Document.Floorplans(i - 1)
+            End Get
+        End Property
+
+        ''' <summary>The floorplan right above this one in the document, or Nothing.</summary>
+        Public ReadOnly Property FloorplanAbove As FloorplanDrawing
+            Get
+                If m_Document Is Nothing Then Return Nothing
+                Dim i = m_Document.Floorplans.IndexOf(Me)
+                If i < 0 OrElse i >= m_Document.Floorplans.Count - 1 Then Return Nothing
+                Return m_Document.Floorplans(i + 1)
+            End Get
+        End Property
+
+        ''' <summary>Adds a wall between two points (world coordinates) and returns it.</summary>
+        Public Function AddWall(ByVal p1 As PointG, ByVal p2 As PointG) As Wall
+            Dim w As New Wall(New Vector(p1, p2))
+            m_Entities.Add(w)
+            Return w
+        End Function
+
+    End Class
+
+    ''' <summary>The floorplans of a document, from the lowest level up.</summary>
+    <Serializable()>
+    Public Class DocumentFloorplanCollection
+        Inherits Collection(Of FloorplanDrawing)
+
+        Private m_Document As CADDocument
+
+        ''' <summary>Makes the floorplan list of a document.</summary>
+        Public Sub New(ByVal document As CADDocument)
+            m_Document = document
+        End Sub
+
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As FloorplanDrawing)
+            MyBase.InsertItem(index, item)
+            item.Document = m_Document
+        End Sub
+
+        ''' <summary>The floorplan with the given ID (as text) or name, or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal key As String) As FloorplanDrawing
+            Get
+                For Each fp In Me
+                    If fp.ID.ToString() = key Then Return fp
+                Next
+                Return FindByName(key)
+            End Get
+        End Property
+
+        ''' <summary>The floorplan with the given name (ignoring case), or Nothing.</summary>
+        Public Function FindByName(ByVal name As String) As FloorplanDrawing
+            Return Me.FirstOrDefault(Function(fp) String.Equals(fp.Name, name, StringComparison.CurrentCultureIgnoreCase))
+        End Function
+
+        ''' <summary>Adds a new empty floorplan with the given name on top and returns it.</summary>
+        Public Function CreateFloorplan(ByVal name As String) As FloorplanDrawing
+            Dim fp As New FloorplanDrawing(name)
+            fp.LevelNumber = Count
+            Add(fp)
+            Return fp
+        End Function
+
+        ''' <summary>Adds the given floorplan under a new name.</summary>
+        Public Sub AddNew(ByVal name As String, ByVal floorplan As FloorplanDrawing)
+            floorplan.Name = name
+            Add(floorplan)
+        End Sub
+
+        ''' <summary>The lowest floorplan, or Nothing.</summary>
+        Public ReadOnly Property BottomFloorplan As FloorplanDrawing
+            Get
+                If Count = 0 Then Return Nothing
+                Return Me(0)
+            End Get
+        End Property
+
+        ''' <summary>The highest floorplan, or Nothing.</summary>
+        Public ReadOnly Property HighestFloorplan As FloorplanDrawing
+            Get
+                If Count = 0 Then Return Nothing
+                Return Me(Count - 1)
+            End Get
+        End Property
+
+        ''' <summary>The number of levels.</summary>
+        Public ReadOnly Property HighestLevelCount As Integer
+            Get
+                Return Count
+            End Get
+        End Property
+
+        ''' <summary>The rooms of every floorplan.</summary>
+        Public ReadOnly Property Rooms As Building.RoomCollection
+            Get
+                Dim result As New Building.RoomCollection
+                For Each fp In Me
+                    For Each r In fp.Rooms
+                        result.Add(r)
+                    Next
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The entities of every floorplan, as a plain list.</summary>
+        Public ReadOnly Property Entities As EntityCollection
+            Get
+                Dim result As New EntityCollection
+                For Each fp In Me
+                    For Each e In fp.Entities
+                        result.Add(e)
+                    Next
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>Orders the floorplans by their level number.</summary>
+        Public Sub SortByElevation()
+            DirectCast(Me.Items, List(Of FloorplanDrawing)).Sort(Function(a, b) a.LevelNumber.CompareTo(b.LevelNumber))
+        End Sub
+
+    End Class
+
+End Namespace

@@ -1,0 +1,98 @@
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Geometry
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>
+    ''' Where the circuits of a room enter it: a line on the room's edge, the room, and the circuits
+    ''' laid out from it.
+    ''' </summary>
+    <Serializable()>
+    Public Class CircuitEntry
+        Inherits CADEntity
+
+        Private m_Vector As Vector
+        Private m_Room As Room
+        Private m_NumCircuits As Integer = 1
+        Private m_GeneratedCircuits As New List(Of Circuit)
+
+        ''' <summary>Makes an entry with no line and no room.</summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>The entry line, in world coordinates.</summary>
+        Public Property Vector As Vector
+            Get
+                Return m_Vector
+            End Get
+            Set(value As Vector)
+                m_Vector = value
+            End Set
+        End Property
+
+        ''' <summary>The room the circuits enter.</summary>
+        Public Property Room As Room
+            Get
+                Return m_Room
+            End Get
+            Set(value As Room)
+                m_Room = value
+            End Set
+        End Property
+
+        ''' <summary>How many circuits enter through this entry.</summary>
+        Public Property NumCircuits As Integer
+            Get
+                Return m_NumCircuits
+            End Get
+            Set(value As Integer)
+                m_NumCircuits = value
+            End Set
+        End Property
+
+        ''' <summary>The circuits laid out from this entry.</summary>
+        Public ReadOnly Property GeneratedCircuits As List(Of Circuit)
+            Get
+                Return m_GeneratedCircuits
+            End Get
+        End Property
+
+        ''' <summary>True when circuits have been laid out from this entry.</summary>
+        Public ReadOnly Property HasCircuits As Boolean
+            Get
+                Return m_GeneratedCircuits.Count > 0
+            End Get
+        End Property
+
+        ''' <summary>Deletes the circuits laid out from this entry.</summary>
+        Public Sub ClearMyCircuits()
+            For Each c In m_GeneratedCircuits.ToList()
+                c.Delete()
+            Next
+            m_GeneratedCircuits.Clear()
+        End Sub
+
+        ''' <summary>
+        ''' The points where the circuits enter: supply and return of each circuit, spaced evenly along
+        ''' the entry line (2 x NumCircuits points, the first and last at the line's ends' quarter spacing).
+        ''' </summary>
+        Public Function GetEntryPoints() As PointCollection
+            Dim result As New PointCollection
+            If m_Vector Is Nothing OrElse m_NumCircuits <= 0 Then Return result
+            Dim n = 2 * m_NumCircuits
+            For i = 0 To n - 1
+                Dim t = (i + 0.5) / n
+                result.Add(New PointG(m_Vector.X1 + t * m_Vector.DeltaX, m_Vector.Y1 + t * m_Vector.DeltaY))
+            Next
+            Return result
+        End Function
+
+        ''' <summary>Moves the entry line.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            If m_Vector Is Nothing Then Return
+            m_Vector = New Vector(m_Vector.X1 + dx, m_Vector.Y1 + dy, m_Vector.X2 + dx, m_Vector.Y2 + dy)
+        End Sub
+
+    End Class
+
+End Namespace

@@ -1,0 +1,303 @@
+Imports Belderio.CAD.Geometry
+Imports Belderio.Units
+Imports Belderio.CAD.Document.Building
+
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    ''' <summary>
+    ''' A tubing circuit: the path its tube follows on the floorplan, the manifold it runs from and its
+    ''' number there. Its length comes from its path.
+    ''' </summary>
+    <Serializable()>
+    Public Class Circuit
+        Inherits CADEntity
+
+#Region "Fields"
+        Private m_Polyline As Polyline
+        Private m_Manifold As Manifold
+        Private m_Number As Integer
+        Private m_Zone As Zone
+        Private m_Color As Color = Color.Blue
+        Private m_ReverseFlow As Boolean
+        Private m_LeaderLength As Double
+#End Region
+
+        ''' <summary>Makes a circuit with an empty path.</summary>
+        Public Sub New()
+            m_Polyline = New Polyline()
+        End Sub
+
+        ''' <summary>Makes a circuit along the given path (world coordinates).</summary>
+        Public Sub New(ByVal path As Polyline)
+            m_Polyline = path
+        End Sub
+
+        ''' <summary>Makes a circuit through the given points (world coordinates).</summary>
+        Public Sub New(ByVal points As IEnumerable(Of PointG))
+            m_Polyline = New Polyline(points)
+        End Sub
+
+#Region "Path"
+        ''' <summary>The path of the tube, in world coordinates.</summary>
+        Public Property Polyline As Polyline
+            Get
+                Return m_Polyline
+            End Get
+            Set(value As Polyline)
+                m_Polyline = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The extra tube run to and from the manifold that the path does not draw (world units), added
+        ''' twice to the length: once for supply, once for return.
+        ''' </summary>
+        Public Property LeaderLength As Double
+            Get
+                Return m_LeaderLength
+            End Get
+            Set(value As Double)
+                m_LeaderLength = value
+            End Set
+        End Property
+
+        ''' <summary>The drawn length of the path.</summary>
+        Public ReadOnly Property LengthInPanel As Measure(Of UnitLength)
+            Get
+                Return FromWorld(m_Polyline.Length)
+            End Get
+        End Property
+
+        ''' <summary>The tube length: the path plus the leader run both ways.</summary>
+        Public ReadOnly Property Length As Measure(Of UnitLength)
+            Get
+                Return FromWorld(m_Polyline.Length + 2 * m_LeaderLength)
+            End Get
+        End Property
+
+        ''' <summary>Moves the circuit's path.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            For Each p In m_Polyline.Points
+                p.X += dx
+                p.Y += dy
+            Next
+        End Sub
+
+        ''' <summary>Reverses the direction of flow: the path is walked from its other end.</summary>
+        Public Sub ReverseFlowDirection()
+            m_Polyline = m_Polyline.ReversePoints()
+            m_ReverseFlow = Not m_ReverseFlow
+        End Sub
+
+        ''' <summary>True when the flow runs against the order the path was drawn in.</summary>
+        Public ReadOnly Property ReverseFlow As Boolean
+            Get
+                Return m_ReverseFlow
+            End Get
+        End Property
+
+        ''' <summary>A copy with its own path, on no drawing.</summary>
+        Public Overrides Function Clone() As CADEntity
+            Dim c = DirectCast(MyBase.Clone(), Circuit)
+            c.m_Polyline = m_Polyline.Clone()
+            Return c
+        End Function
+#End Region
+
+#Region "Manifold"
+        ''' <summary>The manifold the circuit runs from, or Nothing.</summary>
+        Public Property Manifold As Manifold
+            Get
+                Return m_Manifold
+            End Get
+            Set(value As Manifold)
+                m_Manifold = value
+            End Set
+        End Property
+
+        ''' <summary>The ID of the manifold, or Guid.Empty when the circuit has none.</summary>
+        Public ReadOnly Property ManifoldID As Guid
+            Get
+                If m_Manifold Is Nothing Then Return Guid.Empty
+                Return m_Manifold.ID
+            End Get
+        End Property
+
+        ''' <summary>True when the circuit is connected to a manifold.</summary>
+        Public ReadOnly Property IsManifoldConnected As Boolean
+            Get
+                Return m_Manifold IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>Disconnects the circuit from its manifold.</summary>
+        Public Sub DisconnectManifold()
+            m_Manifold = Nothing
+        End Sub
+
+        ''' <summary>The circuit's number at its manifold.</summary>
+        Public Property Number As Integer
+            Get
+                Return m_Number
+            End Get
+            Set(value As Integer)
+                m_Number = value
+            End Set
+        End Property
+
+        ''' <summary>The manifold's name and the circuit's number, as "M1-3"; the number alone with no manifold.</summary>
+        Public ReadOnly Property FullNumber As String
+            Get
+                If m_Manifold Is Nothing Then Return m_Number.ToString()
+                Return m_Manifold.Name & "-" & m_Number.ToString()
+            End Get
+        End Property
+
+        ''' <summary>The zone the circuit belongs to, or Nothing.</summary>
+        Public Property Zone As Zone
+            Get
+                Return m_Zone
+            End Get
+            Set(value As Zone)
+                m_Zone = value
+            End Set
+        End Property
+
+        ''' <summary>The colour the circuit is drawn in.</summary>
+        Public Property Color As Color
+            Get
+                Return m_Color
+            End Get
+            Set(value As Color)
+                m_Color = value
+            End Set
+        End Property
+
+        ''' <summary>The rooms of the floorplan that the circuit's path runs through.</summary>
+        Public ReadOnly Property RoomsServed As RoomCollection
+            Get
+                Dim result As New RoomCollection
+                If Floorplan Is Nothing Then Return result
+                For Each r As Room In Floorplan.Rooms
+                    If r.Polygon.AnyPointsInside(m_Polyline.Points) Then result.Add(r)
+                Next
+                Return result
+            End Get
+        End Property
+#End Region
+
+        Private Function FromWorld(ByVal worldLength As Double) As Measure(Of UnitLength)
+            If Floorplan IsNot Nothing Then Return Floorplan.ConvertFromWorld(worldLength)
+            Return worldLength * UnitLength.Inches
+        End Function
+
+    End Class
+
+    ''' <summary>A manifold: the point on the floorplan where circuits start and end.</summary>
+    <Serializable()>
+    Public Class Manifold
+        Inherits CADEntity
+
+#Region "Fields"
+        Private m_Point As PointG = New PointG(0, 0)
+        Private m_Rotation As Double
+        Private m_Number As Integer
+        Private m_WaterTemperatureSupply As WaterTemperatureSupply
+#End Region
+
+        ''' <summary>Makes a manifold at the origin.</summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>Makes a named manifold at the given point (world coordinates).</summary>
+        Public Sub New(ByVal name As String, ByVal point As PointG)
+            m_Name = name
+            m_Point = point
+        End Sub
+
+#Region "Properties"
+        ''' <summary>Where the manifold is, in world coordinates.</summary>
+        Public Property Point As PointG
+            Get
+                Return m_Point
+            End Get
+            Set(value As PointG)
+                m_Point = value
+            End Set
+        End Property
+
+        ''' <summary>The rotation of the manifold's symbol, in degrees.</summary>
+        Public Property Rotation As Double
+            Get
+                Return m_Rotation
+            End Get
+            Set(value As Double)
+                m_Rotation = value
+            End Set
+        End Property
+
+        ''' <summary>The manifold's number in the project.</summary>
+        Public Property Number As Integer
+            Get
+                Return m_Number
+            End Get
+            Set(value As Integer)
+                m_Number = value
+            End Set
+        End Property
+
+        ''' <summary>The water temperature supply feeding this manifold, or Nothing.</summary>
+        Public Property WaterTemperatureSupply As WaterTemperatureSupply
+            Get
+                Return m_WaterTemperatureSupply
+            End Get
+            Set(value As WaterTemperatureSupply)
+                m_WaterTemperatureSupply = value
+            End Set
+        End Property
+
+        ''' <summary>The ID of the supply feeding this manifold, or Guid.Empty.</summary>
+        Public ReadOnly Property WaterTempID As Guid
+            Get
+                If m_WaterTemperatureSupply Is Nothing Then Return Guid.Empty
+                Return m_WaterTemperatureSupply.ID
+            End Get
+        End Property
+
+        ''' <summary>The circuits of the document connected to this manifold, by number.</summary>
+        Public ReadOnly Property Circuits As CircuitsCollection
+            Get
+                Dim result As New CircuitsCollection
+                Dim doc = Document
+                If doc Is Nothing Then Return result
+                For Each c As Circuit In doc.CircuitsAll
+                    If c.Manifold Is Me Then result.Add(c)
+                Next
+                result.SortByNumber()
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>How many circuits are connected to this manifold.</summary>
+        Public ReadOnly Property NumberOfCircuits As Integer
+            Get
+                Return Circuits.Count
+            End Get
+        End Property
+
+        ''' <summary>The total tube length of the connected circuits.</summary>
+        Public ReadOnly Property TotalLengthOfCircuits As Measure(Of UnitLength)
+            Get
+                Return Circuits.TotalLength
+            End Get
+        End Property
+#End Region
+
+        ''' <summary>Moves the manifold.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
+        End Sub
+
+    End Class
+
+End Namespace

@@ -1,0 +1,240 @@
+Imports Belderio.CAD.Geometry
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    ''' <summary>
+    ''' The outline of a room: its interior polygon and the gross polygon that reaches the middle of
+    ''' the walls around it.
+    ''' </summary>
+    <Serializable()>
+    Public Class RoomBoundary
+
+#Region "Fields"
+        Private m_Polygon As Polygon
+        Private m_WallThickness As Double
+#End Region
+
+        ''' <summary>Makes a boundary from an interior outline and the thickness of its walls (world units).</summary>
+        Public Sub New(ByVal polygon As Polygon, ByVal wallThickness As Double)
+            m_Polygon = polygon
+            m_WallThickness = wallThickness
+        End Sub
+
+#Region "Properties"
+        ''' <summary>The interior outline of the room, in world coordinates.</summary>
+        Public Property Polygon As Polygon
+            Get
+                Return m_Polygon
+            End Get
+            Set(value As Polygon)
+                m_Polygon = value
+            End Set
+        End Property
+
+        ''' <summary>The thickness of the walls around the room, in world units.</summary>
+        Public Property WallThickness As Double
+            Get
+                Return m_WallThickness
+            End Get
+            Set(value As Double)
+                m_WallThickness = value
+            End Set
+        End Property
+
+        ''' <summary>The outline grown by half the wall thickness: to the middle of the walls.</summary>
+        Public ReadOnly Property GrossAreaPolygon As Polygon
+            Get
+                If m_Polygon Is Nothing Then Return Nothing
+                If m_WallThickness <= 0 Then Return m_Polygon.Clone()
+                Return m_Polygon.InflatePolygon(m_WallThickness / 2)
+            End Get
+        End Property
+#End Region
+
+    End Class
+
+    ''' <summary>
+    ''' A room of a floorplan: its outline, and the values worked out from it (area, perimeter,
+    ''' volume) in real units through the floorplan's scale.
+    ''' </summary>
+    <Serializable()>
+    Public Class Room
+        Inherits CADEntity
+
+#Region "Fields"
+        Private m_RoomBoundary As RoomBoundary
+        Private m_Zone As Zone
+        Private m_CeilingHeight As Double = 96
+        Private m_IsHeated As Boolean = True
+        Private m_IsCooled As Boolean
+        Private m_CircuitEntry As CircuitEntry
+#End Region
+
+        ''' <summary>Makes a room with no outline.</summary>
+        Public Sub New()
+            m_RoomBoundary = New RoomBoundary(New Polygon(), 0)
+        End Sub
+
+        ''' <summary>Makes a named room with the given interior outline (world coordinates).</summary>
+        Public Sub New(ByVal name As String, ByVal outline As Polygon)
+            m_Name = name
+            m_RoomBoundary = New RoomBoundary(outline, 0)
+        End Sub
+
+#Region "Geometry"
+        ''' <summary>The room's outline.</summary>
+        Public Property RoomBoundary As RoomBoundary
+            Get
+                Return m_RoomBoundary
+            End Get
+            Set(value As RoomBoundary)
+                m_RoomBoundary = value
+            End Set
+        End Property
+
+        ''' <summary>The room's interior outline, in world coordinates.</summary>
+        Public Property Polygon As Polygon
+            Get
+                Return m_RoomBoundary.Polygon
+            End Get
+            Set(value As Polygon)
+                m_RoomBoundary.Polygon = value
+            End Set
+        End Property
+
+        ''' <summary>The floor area inside the room's outline.</summary>
+        Public ReadOnly Property InteriorArea As Measure(Of UnitArea)
+            Get
+                Return AreaFromWorld(m_RoomBoundary.Polygon.Area)
+            End Get
+        End Property
+
+        ''' <summary>The floor area inside the room's outline (same as <see cref="InteriorArea"/>).</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return InteriorArea
+            End Get
+        End Property
+
+        ''' <summary>The area to the middle of the walls around the room.</summary>
+        Public ReadOnly Property GrossArea As Measure(Of UnitArea)
+            Get
+                Return AreaFromWorld(m_RoomBoundary.GrossAreaPolygon.Area)
+            End Get
+        End Property
+
+        ''' <summary>The length of the room's interior outline.</summary>
+        Public ReadOnly Property Perimeter As Measure(Of UnitLength)
+            Get
+                Return LengthFromWorld(m_RoomBoundary.Polygon.Permimeter)
+            End Get
+        End Property
+
+        ''' <summary>The length of the outline through the middle of the walls.</summary>
+        Public ReadOnly Property GrossPerimeter As Measure(Of UnitLength)
+            Get
+                Return LengthFromWorld(m_RoomBoundary.GrossAreaPolygon.Permimeter)
+            End Get
+        End Property
+
+        ''' <summary>The height from floor to ceiling.</summary>
+        Public Property CeilingHeight As Measure(Of UnitLength)
+            Get
+                Return m_CeilingHeight * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_CeilingHeight = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The room's air volume: interior area times ceiling height.</summary>
+        Public ReadOnly Property Volume As Measure(Of UnitVolume)
+            Get
+                Return New Measure(Of UnitVolume)(InteriorArea.RawValue * CeilingHeight.RawValue, UnitVolume.Meters3)
+            End Get
+        End Property
+
+        ''' <summary>Moves the room's outline.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            For Each p In m_RoomBoundary.Polygon.Points
+                p.X += dx
+                p.Y += dy
+            Next
+        End Sub
+
+        ''' <summary>True when the point (world coordinates) is inside the room's outline.</summary>
+        Public Function IsPointInside(ByVal p As PointG) As Boolean
+            Return m_RoomBoundary.Polygon.IsPointInside(p)
+        End Function
+#End Region
+
+#Region "Design"
+        ''' <summary>The zone the room belongs to, or Nothing.</summary>
+        Public Property Zone As Zone
+            Get
+                Return m_Zone
+            End Get
+            Set(value As Zone)
+                m_Zone = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the room is heated.</summary>
+        Public Property IsHeated As Boolean
+            Get
+                Return m_IsHeated
+            End Get
+            Set(value As Boolean)
+                m_IsHeated = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the room is cooled.</summary>
+        Public Property IsCooled As Boolean
+            Get
+                Return m_IsCooled
+            End Get
+            Set(value As Boolean)
+                m_IsCooled = value
+            End Set
+        End Property
+
+        ''' <summary>The circuit entry (where the circuits of this room enter it), or Nothing.</summary>
+        Public Property CircuitEntry As CircuitEntry
+            Get
+                Return m_CircuitEntry
+            End Get
+            Set(value As CircuitEntry)
+                m_CircuitEntry = value
+            End Set
+        End Property
+
+        ''' <summary>The circuits on this room's floorplan whose path runs inside the room.</summary>
+        Public ReadOnly Property Circuits As CircuitsCollection
+            Get
+                Dim result As New CircuitsCollection
+                If Floorplan Is Nothing Then Return result
+                For Each c As Circuit In Floorplan.Circuits
+                    If c.Polyline IsNot Nothing AndAlso m_RoomBoundary.Polygon.AnyPointsInside(c.Polyline.Points) Then result.Add(c)
+                Next
+                Return result
+            End Get
+        End Property
+#End Region
+
+#Region "Helpers"
+        Private Function AreaFromWorld(ByVal worldArea As Double) As Measure(Of UnitArea)
+            If Floorplan IsNot Nothing Then Return Floorplan.ConvertAreaFromWorld(worldArea)
+            Return worldArea * UnitArea.Inches2
+        End Function
+
+        Private Function LengthFromWorld(ByVal worldLength As Double) As Measure(Of UnitLength)
+            If Floorplan IsNot Nothing Then Return Floorplan.ConvertFromWorld(worldLength)
+            Return worldLength * UnitLength.Inches
+        End Function
+#End Region
+
+    End Class
+
+End Namespace

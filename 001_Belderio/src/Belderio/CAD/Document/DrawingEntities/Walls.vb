@@ -1,0 +1,238 @@
+Imports Belderio.CAD.Geometry
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    ''' <summary>An edge drawn on a floorplan: a straight line between two points.</summary>
+    <Serializable()>
+    Public MustInherit Class EdgeBase
+        Inherits CADEntity
+
+        Protected m_Vector As Vector
+
+        ''' <summary>Makes an edge along the given line (world coordinates).</summary>
+        Protected Sub New(ByVal vector As Vector)
+            m_Vector = vector
+        End Sub
+
+        ''' <summary>The line of the edge, in world coordinates.</summary>
+        Public Property Vector As Vector
+            Get
+                Return m_Vector
+            End Get
+            Set(value As Vector)
+                m_Vector = value
+            End Set
+        End Property
+
+        ''' <summary>The length of the edge.</summary>
+        Public ReadOnly Property Length As Measure(Of UnitLength)
+            Get
+                If Floorplan IsNot Nothing Then Return Floorplan.ConvertFromWorld(m_Vector.Length)
+                Return m_Vector.Length * UnitLength.Inches
+            End Get
+        End Property
+
+        ''' <summary>Moves the edge.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            m_Vector = New Vector(m_Vector.X1 + dx, m_Vector.Y1 + dy, m_Vector.X2 + dx, m_Vector.Y2 + dy)
+        End Sub
+
+    End Class
+
+    ''' <summary>
+    ''' A wall between two points. The rooms on its two sides are the rooms of its floorplan whose
+    ''' outline runs along it; a wall with a room on one side only is exposed to the outside.
+    ''' </summary>
+    <Serializable()>
+    Public Class Wall
+        Inherits EdgeBase
+
+        Private m_Height As Double
+        Private m_Thickness As Double = 6
+
+        ''' <summary>Makes a wall along the given line (world coordinates).</summary>
+        Public Sub New(ByVal vector As Vector)
+            MyBase.New(vector)
+        End Sub
+
+        ''' <summary>The wall's height; the floorplan's wall height unless set.</summary>
+        Public Property Height As Measure(Of UnitLength)
+            Get
+                If m_Height <= 0 AndAlso Floorplan IsNot Nothing Then Return Floorplan.Settings.WallHeight
+                Return m_Height * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Height = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The wall's thickness.</summary>
+        Public Property Thickness As Measure(Of UnitLength)
+            Get
+                Return m_Thickness * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Thickness = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The gross area of the wall: length times height.</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return New Measure(Of UnitArea)(Length.RawValue * Height.RawValue, UnitArea.Meters2)
+            End Get
+        End Property
+
+        ''' <summary>The wall's area less its windows and doors.</summary>
+        Public ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                Dim result = Area
+                For Each w In Windows
+                    result = result - w.Area
+                Next
+                For Each d In Doors
+                    result = result - d.Area
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The room on the left of the wall (walking from its first point to its second), or Nothing.</summary>
+        Public ReadOnly Property LeftRoom As Room
+            Get
+                Return RoomOnSide(1)
+            End Get
+        End Property
+
+        ''' <summary>The room on the right of the wall, or Nothing.</summary>
+        Public ReadOnly Property RightRoom As Room
+            Get
+                Return RoomOnSide(-1)
+            End Get
+        End Property
+
+        ''' <summary>True when a room lies on one side of the wall only.</summary>
+        Public ReadOnly Property IsExposed As Boolean
+            Get
+                Return (LeftRoom Is Nothing) Xor (RightRoom Is Nothing)
+            End Get
+        End Property
+
+        ''' <summary>The windows placed in this wall.</summary>
+        Public ReadOnly Property Windows As List(Of Window)
+            Get
+                If ParentDrawing Is Nothing Then Return New List(Of Window)
+                Return ParentDrawing.Entities.OfType(Of Window)().Where(Function(w) w.ParentWall Is Me).ToList()
+            End Get
+        End Property
+
+        ''' <summary>The doors placed in this wall.</summary>
+        Public ReadOnly Property Doors As List(Of Door)
+            Get
+                If ParentDrawing Is Nothing Then Return New List(Of Door)
+                Return ParentDrawing.Entities.OfType(Of Door)().Where(Function(d) d.ParentWall Is Me).ToList()
+            End Get
+        End Property
+
+        ' The room whose outline holds a point a little off the wall's middle on the given side
+        ' (1 left, -1 right).
+        Private Function RoomOnSide(ByVal side As Integer) As Room
+            If ParentDrawing Is Nothing OrElse m_Vector.Length = 0 Then Return Nothing
+            Dim mx = (m_Vector.X1 + m_Vector.X2) / 2, my = (m_Vector.Y1 + m_Vector.Y2) / 2
+            Dim nx = -m_Vector.DeltaY / m_Vector.Length, ny = m_Vector.DeltaX / m_Vector.Length
+            Dim off = Math.Max(m_Thickness, 1)
+            Dim p As New PointG(mx + side * nx * off, my + side * ny * off)
+            Return ParentDrawing.Rooms.FindRoomAtPoint(p)
+        End Function
+
+    End Class
+
+    ''' <summary>An opening in a wall (window or door): its width and height.</summary>
+    <Serializable()>
+    Public MustInherit Class WallOpeningBase
+        Inherits CADEntity
+
+        Protected m_ParentWall As Wall
+        Protected m_Width As Double
+        Protected m_Height As Double
+        Protected m_HeightAboveFloor As Double
+
+        ''' <summary>The wall the opening is in.</summary>
+        Public Property ParentWall As Wall
+            Get
+                Return m_ParentWall
+            End Get
+            Set(value As Wall)
+                m_ParentWall = value
+            End Set
+        End Property
+
+        ''' <summary>The opening's width.</summary>
+        Public Property Width As Measure(Of UnitLength)
+            Get
+                Return m_Width * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Width = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The opening's height.</summary>
+        Public Property Height As Measure(Of UnitLength)
+            Get
+                Return m_Height * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Height = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The height of the opening's bottom above the floor.</summary>
+        Public Property HeightAboveFloor As Measure(Of UnitLength)
+            Get
+                Return m_HeightAboveFloor * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_HeightAboveFloor = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The opening's area: width times height.</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return New Measure(Of UnitArea)(Width.RawValue * Height.RawValue, UnitArea.Meters2)
+            End Get
+        End Property
+
+    End Class
+
+    ''' <summary>A window in a wall.</summary>
+    <Serializable()>
+    Public Class Window
+        Inherits WallOpeningBase
+
+        ''' <summary>Makes a window of the given size in a wall.</summary>
+        Public Sub New(ByVal wall As Wall, ByVal width As Measure(Of UnitLength), ByVal height As Measure(Of UnitLength))
+            m_ParentWall = wall
+            Me.Width = width
+            Me.Height = height
+        End Sub
+
+    End Class
+
+    ''' <summary>A door in a wall.</summary>
+    <Serializable()>
+    Public Class Door
+        Inherits WallOpeningBase
+
+        ''' <summary>Makes a door of the given size in a wall.</summary>
+        Public Sub New(ByVal wall As Wall, ByVal width As Measure(Of UnitLength), ByVal height As Measure(Of UnitLength))
+            m_ParentWall = wall
+            Me.Width = width
+            Me.Height = height
+        End Sub
+
+    End Class
+
+End Namespace
