@@ -141,6 +141,13 @@ Namespace DevComponents.DotNetBar
             Changed()
         End Sub
 
+        Protected Overrides Sub OnClear()
+            For Each item As BaseItem In InnerList
+                item.m_Parent = Nothing
+                item.m_Host = Nothing
+            Next
+        End Sub
+
         Protected Overrides Sub OnClearComplete()
             Changed()
         End Sub
@@ -169,6 +176,7 @@ Namespace DevComponents.DotNetBar
         Private ReadOnly m_SubItems As SubItemsCollection
         ''' <summary>ToolStrip items that show this item now.</summary>
         Protected ReadOnly m_Views As New List(Of ToolStripItem)
+        Private ReadOnly m_Separators As New List(Of ToolStripSeparator)
 #End Region
 
         ''' <summary>Raised when the item is clicked.</summary>
@@ -301,6 +309,30 @@ Namespace DevComponents.DotNetBar
             End Get
         End Property
 
+        ''' <summary>Takes views off a ToolStrip collection: the items stop updating them, and they are disposed
+        ''' except control hosts, whose controls live on with their items.</summary>
+        Friend Shared Sub ReleaseViews(items As ToolStripItemCollection)
+            For Each v In items.Cast(Of ToolStripItem)().ToList()
+                If TypeOf v Is ToolStripDropDownItem Then ReleaseViews(CType(v, ToolStripDropDownItem).DropDownItems)
+                Dim b = TryCast(v.Tag, BaseItem)
+                If b IsNot Nothing Then b.m_Views.Remove(v)
+                items.Remove(v)
+                If TypeOf v Is ToolStripControlHost Then
+                    Dim c = CType(v, ToolStripControlHost).Control
+                    If c IsNot Nothing AndAlso c.Parent IsNot Nothing Then c.Parent.Controls.Remove(c)
+                Else
+                    v.Dispose()
+                End If
+            Next
+        End Sub
+
+        ''' <summary>The control that shows the item's top-level parent.</summary>
+        Friend ReadOnly Property Host As IItemHost
+            Get
+                Return TryCast(ContainerControl, IItemHost)
+            End Get
+        End Property
+
         ''' <summary>Raises Click as if the user clicked the item.</summary>
         Public Overridable Sub RaiseClick()
             OnClick()
@@ -352,7 +384,10 @@ Namespace DevComponents.DotNetBar
             AddHandler menu.Closed, Sub(s, e)
                                         OnPopupClose()
                                         Dim m = CType(s, ContextMenuStrip)
-                                        m.BeginInvoke(New MethodInvoker(AddressOf m.Dispose))
+                                        m.BeginInvoke(New MethodInvoker(Sub()
+                                                                            ReleaseViews(m.Items)
+                                                                            m.Dispose()
+                                                                        End Sub))
                                     End Sub
             If menu.Items.Count > 0 Then menu.Show(p) Else menu.Dispose()
         End Sub
@@ -395,7 +430,7 @@ Namespace DevComponents.DotNetBar
             FillDropDown(v.DropDownItems)
             AddHandler v.DropDownOpening, Sub()
                                               OnPopupOpen()
-                                              v.DropDownItems.Clear()
+                                              ReleaseViews(v.DropDownItems)
                                               FillDropDown(v.DropDownItems)
                                           End Sub
             AddHandler v.DropDownClosed, Sub() OnPopupClose()
@@ -404,7 +439,7 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Adds views of the visible sub items, with separators before groups.</summary>
         Protected Friend Sub FillDropDown(items As ToolStripItemCollection)
             For Each si As BaseItem In SubItems
-                If si.BeginGroup AndAlso items.Count > 0 Then items.Add(New ToolStripSeparator)
+                If si.BeginGroup AndAlso items.Count > 0 Then items.Add(si.MakeSeparator())
                 For Each v In si.CreateViews(True)
                     items.Add(v)
                 Next
@@ -414,16 +449,28 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Called when the sub items changed: views that show them are refilled.</summary>
         Protected Friend Overridable Sub SubItemsChanged()
             For Each v In m_Views.OfType(Of ToolStripDropDownItem)().ToList()
-                v.DropDownItems.Clear()
+                ReleaseViews(v.DropDownItems)
                 FillDropDown(v.DropDownItems)
             Next
-            If m_Parent Is Nothing AndAlso m_Host IsNot Nothing AndAlso m_Views.Count = 0 Then m_Host.ItemsChanged()
+            ' A top-level item shown as a plain button needs a drop-down now: its host shows it again.
+            If m_Parent Is Nothing AndAlso m_Host IsNot Nothing AndAlso (m_Views.Count = 0 OrElse m_Views.Any(Function(v) Not TypeOf v Is ToolStripDropDownItem)) Then m_Host.ItemsChanged()
         End Sub
+
+        ''' <summary>A separator shown before this item (BeginGroup); it is shown while the item is.</summary>
+        Friend Function MakeSeparator() As ToolStripSeparator
+            Dim sep As New ToolStripSeparator With {.Visible = Visible}
+            m_Separators.Add(sep)
+            AddHandler sep.Disposed, Sub() m_Separators.Remove(sep)
+            Return sep
+        End Function
 
         ''' <summary>Copies the item's state onto its views.</summary>
         Protected Sub UpdateViews()
             For Each v In m_Views
                 ApplyTo(v)
+            Next
+            For Each sep In m_Separators
+                sep.Visible = Visible
             Next
         End Sub
 
@@ -440,13 +487,24 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Makes a copy of the item with its sub items.</summary>
         Public Overridable Function Copy() As BaseItem
             Dim c = CType(Activator.CreateInstance(Me.GetType()), BaseItem)
+            c.SubItems.Clear()
             c.Name = Name : c.Text = Text : c.Visible = Visible : c.Enabled = Enabled : c.Tooltip = Tooltip
-            c.Tag = Tag : c.BeginGroup = BeginGroup
+            c.Tag = Tag : c.BeginGroup = BeginGroup : c.GlobalName = GlobalName
+            CopyTo(c)
             For Each si As BaseItem In SubItems
                 c.SubItems.Add(si.Copy())
             Next
             Return c
         End Function
+
+        ''' <summary>Makes a copy of the item with its sub items.</summary>
+        Public Function Clone() As BaseItem
+            Return Copy()
+        End Function
+
+        ''' <summary>Copies what a kind of item adds onto a copy.</summary>
+        Protected Overridable Sub CopyTo(c As BaseItem)
+        End Sub
 
         Public Overrides Function ToString() As String
             Return Text
@@ -547,6 +605,11 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
+        Protected Overrides Sub CopyTo(c As BaseItem)
+            Dim b = CType(c, ButtonItem)
+            b.Image = Image : b.ButtonStyle = ButtonStyle : b.Checked = Checked : b.OptionGroup = OptionGroup : b.AutoCheckOnClick = AutoCheckOnClick
+        End Sub
+
         Protected Overrides Sub OnClick()
             If AutoCheckOnClick Then Checked = If(OptionGroup <> "", True, Not Checked)
             MyBase.OnClick()
@@ -594,7 +657,10 @@ Namespace DevComponents.DotNetBar
         Public Property WordWrap As Boolean
         Public Property Image As Image
         Public Property TextAlignment As StringAlignment
+        Public Property TextLineAlignment As StringAlignment = StringAlignment.Center
+        Public Property ImagePosition As eImagePosition
         Public Property Width As Integer
+        Public Property Height As Integer
 
         ''' <summary>Raised when the item's text holds a link and it is clicked.</summary>
         Public Event MarkupLinkClick As MarkupLinkClickEventHandler
@@ -618,6 +684,11 @@ Namespace DevComponents.DotNetBar
             v.Image = Image
             v.Padding = New Padding(PaddingLeft, PaddingTop, PaddingRight, PaddingBottom)
             If Markup.Links(Text).Count > 0 Then CType(v, ToolStripLabel).IsLink = True
+            If ImagePosition = eImagePosition.Top Then v.TextImageRelation = TextImageRelation.ImageAboveText
+            If Width > 0 OrElse Height > 0 Then
+                v.AutoSize = False
+                v.Size = New Size(If(Width > 0, Width, v.Width), If(Height > 0, Height, v.Height))
+            End If
         End Sub
     End Class
 
@@ -628,6 +699,20 @@ Namespace DevComponents.DotNetBar
         Public Property LayoutOrientation As eOrientation
         Public Property BackgroundStyle As New ElementStyle
         Public Property MinimumSize As Size
+
+        ''' <summary>Same as LayoutOrientation.</summary>
+        Public Property Orientation As eOrientation
+            Get
+                Return LayoutOrientation
+            End Get
+            Set(value As eOrientation)
+                LayoutOrientation = value
+            End Set
+        End Property
+
+        Protected Overrides Sub CopyTo(c As BaseItem)
+            CType(c, ItemContainer).LayoutOrientation = LayoutOrientation
+        End Sub
         Public Property MultiLine As Boolean
         Public Property ItemSpacing As Integer
         Public Property HorizontalItemAlignment As eHorizontalItemsAlignment
@@ -637,14 +722,14 @@ Namespace DevComponents.DotNetBar
             Dim result As New List(Of ToolStripItem)
             If Not Visible Then Return result
             For Each si As BaseItem In SubItems
-                If si.BeginGroup AndAlso result.Count > 0 Then result.Add(New ToolStripSeparator)
+                If si.BeginGroup AndAlso result.Count > 0 Then result.Add(si.MakeSeparator())
                 result.AddRange(si.CreateViews(inMenu))
             Next
             Return result
         End Function
 
         Protected Friend Overrides Sub SubItemsChanged()
-            If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+            If Host IsNot Nothing Then Host.ItemsChanged()
         End Sub
     End Class
 
@@ -849,14 +934,90 @@ Namespace DevComponents.DotNetBar
         End Sub
     End Class
 
-    ''' <summary>A menu item that picks a colour.</summary>
+    ''' <summary>Something that takes the colour of a clicked ColorItem.</summary>
+    Public Interface IColorPicker
+        ''' <summary>Takes a colour the user picked.</summary>
+        Sub ColorPicked(c As Color)
+        ''' <summary>Asks for any colour with the colour dialog.</summary>
+        Sub PickMoreColors()
+    End Interface
+
+    ''' <summary>A colour swatch of a colour picker's palette; clicking it picks its colour.</summary>
+    Public Class ColorItem
+        Inherits BaseItem
+
+        Private m_Color As Color = Color.Black
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(name As String, color As Color)
+            Me.Name = name
+            m_Color = color
+            Text = color.Name
+        End Sub
+
+        ''' <summary>The colour of the swatch.</summary>
+        Public Property Color As Color
+            Get
+                Return m_Color
+            End Get
+            Set(value As Color)
+                m_Color = value
+                Text = If(value.IsNamedColor, value.Name, "#" & (value.ToArgb() And &HFFFFFF).ToString("X6"))
+            End Set
+        End Property
+
+        Protected Overrides Sub OnClick()
+            MyBase.OnClick()
+            Dim p = Parent
+            Do While p IsNot Nothing AndAlso Not TypeOf p Is IColorPicker
+                p = p.Parent
+            Loop
+            If p IsNot Nothing Then CType(p, IColorPicker).ColorPicked(m_Color)
+        End Sub
+
+        Protected Overrides Sub ApplyTo(v As ToolStripItem)
+            MyBase.ApplyTo(v)
+            Dim swatch As New Bitmap(16, 16)
+            Using g = Graphics.FromImage(swatch), b As New SolidBrush(m_Color)
+                g.FillRectangle(b, 1, 1, 14, 14)
+                g.DrawRectangle(Pens.Gray, 1, 1, 13, 13)
+            End Using
+            v.Image = swatch
+        End Sub
+
+        Protected Overrides Sub CopyTo(c As BaseItem)
+            CType(c, ColorItem).Color = m_Color
+        End Sub
+
+        ''' <summary>The palette a colour picker starts with: a header, a row of standard colours and "More Colors...".</summary>
+        Friend Shared Sub FillPalette(items As SubItemsCollection, picker As IColorPicker)
+            items.Add(New LabelItem("StandardColorsLabel", "Standard Colors"))
+            Dim row As New ItemContainer With {.Name = "StandardColors", .LayoutOrientation = eOrientation.Horizontal}
+            For Each c In {Color.DarkRed, Color.Red, Color.Orange, Color.Yellow, Color.LightGreen, Color.Green, Color.LightBlue, Color.Blue, Color.DarkBlue, Color.Purple}
+                row.SubItems.Add(New ColorItem(c.Name, c))
+            Next
+            items.Add(row)
+            Dim more As New ButtonItem("MoreColors", "More Colors...") With {.BeginGroup = True}
+            AddHandler more.Click, Sub() picker.PickMoreColors()
+            items.Add(more)
+        End Sub
+    End Class
+
+    ''' <summary>A menu item whose drop-down is a colour palette; picking a colour sets SelectedColor.</summary>
     Public Class ColorPickerDropDown
         Inherits ButtonItem
+        Implements IColorPicker
 
         Private m_SelectedColor As Color = Color.Empty
 
         ''' <summary>Raised when the user picked a colour.</summary>
         Public Event SelectedColorChanged As EventHandler
+
+        Public Sub New()
+            ColorItem.FillPalette(SubItems, Me)
+        End Sub
 
         Public Property DisplayThemeColors As Boolean = True
         Public Property DisplayStandardColors As Boolean = True
@@ -874,20 +1035,15 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
-        Protected Overrides Sub OnClick()
-            MyBase.OnClick()
-            If Not OnPopupOpen() Then Return
+        Public Sub ColorPicked(c As Color) Implements IColorPicker.ColorPicked
+            SelectedColor = c
+        End Sub
+
+        Public Sub PickMoreColors() Implements IColorPicker.PickMoreColors
             Using d As New ColorDialog With {.Color = If(m_SelectedColor.IsEmpty, Color.Black, m_SelectedColor), .FullOpen = True}
                 If d.ShowDialog() = DialogResult.OK Then SelectedColor = d.Color
             End Using
-            OnPopupClose()
         End Sub
-
-        Protected Overrides Function CreateView(inMenu As Boolean) As ToolStripItem
-            Dim v As ToolStripItem = If(inMenu, CType(New ToolStripMenuItem, ToolStripItem), New ToolStripButton)
-            AddHandler v.Click, Sub() OnClick()
-            Return v
-        End Function
     End Class
 
     ''' <summary>An item of a dock container bar that shows a control.</summary>
@@ -915,7 +1071,7 @@ Namespace DevComponents.DotNetBar
             End Get
             Set(value As Control)
                 m_Control = value
-                If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+                If Host IsNot Nothing Then Host.ItemsChanged()
             End Set
         End Property
 
@@ -926,7 +1082,7 @@ Namespace DevComponents.DotNetBar
             Set(value As Boolean)
                 MyBase.Visible = value
                 If m_Control IsNot Nothing Then m_Control.Visible = value
-                If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+                If Host IsNot Nothing Then Host.ItemsChanged()
             End Set
         End Property
     End Class
@@ -980,7 +1136,7 @@ Namespace DevComponents.DotNetBar
             End Get
             Set(value As Boolean)
                 m_Expanded = value
-                If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+                If Host IsNot Nothing Then Host.ItemsChanged()
             End Set
         End Property
 
@@ -1003,7 +1159,7 @@ Namespace DevComponents.DotNetBar
         End Function
 
         Protected Friend Overrides Sub SubItemsChanged()
-            If m_Host IsNot Nothing Then m_Host.ItemsChanged()
+            If Host IsNot Nothing Then Host.ItemsChanged()
         End Sub
     End Class
 
