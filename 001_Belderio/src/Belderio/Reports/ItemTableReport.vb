@@ -92,6 +92,18 @@ Namespace Belderio.Reports
             Return New String() {plainName, If(value, String.Empty), If(units, String.Empty)}
         End Function
 
+        Protected Overrides Sub ArrangeRow(texts As String(), widths As Single(), fonts As Font(), shown As Boolean())
+            If texts.Length <> 3 Then Return
+            Dim spans As Boolean, bold As Boolean
+            Dim laid = RowLayout(texts(0), texts(1), texts(2), spans, bold)
+            Array.Copy(laid, texts, 3)
+            If bold Then fonts(0) = New Font(fonts(0), FontStyle.Bold)
+            If spans Then
+                widths(1) += widths(2)
+                shown(2) = False
+            End If
+        End Sub
+
         Public Overrides Function GenerateReport() As ActiveReport
             Dim report = MyBase.GenerateReport()
             Dim detail = report.Sections.OfType(Of Detail).First

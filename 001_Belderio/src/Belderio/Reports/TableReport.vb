@@ -330,6 +330,78 @@ Namespace Belderio.Reports
 
 #End Region
 
+#Region "Static layout"
+
+        ''' <summary>
+        ''' Lets a derived table change how one row prints: its cell texts, widths, fonts and
+        ''' which cells are shown.
+        ''' </summary>
+        Protected Overridable Sub ArrangeRow(texts As String(), widths As Single(), fonts As Font(), shown As Boolean())
+        End Sub
+
+        ''' <summary>
+        ''' Lays the whole table out as fixed text boxes in a section at (x, y), at most width
+        ''' inches wide (narrower columns are scaled down to fit), and returns its height. Used
+        ''' where tables stand beside other blocks, as in a built report.
+        ''' </summary>
+        Friend Function LayoutStatic(section As Section, x As Single, y As Single, width As Single) As Single
+            Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
+            Dim widths = ColumnWidths().ToArray
+            Dim total = widths.Sum
+            If total > width AndAlso total > 0 Then
+                For i = 0 To widths.Length - 1
+                    widths(i) *= width / total
+                Next
+            End If
+            Dim padding As New PaddingEx(CellLeftMargin + CInt(HorizontalPadding * 72), 0, CellRightMargin + CInt(HorizontalPadding * 72), 0)
+            Dim top = y
+
+            If ShowHeader AndAlso shown.Count > 0 Then
+                Dim h As Single = 0
+                For i = 0 To shown.Count - 1
+                    h = Math.Max(h, ReportLayout.TextHeight(shown(i).HeaderText, m_DefaultHeaderFont, widths(i)))
+                Next
+                Dim left = x
+                For i = 0 To shown.Count - 1
+                    section.Controls.Add(New Label With {.Text = shown(i).HeaderText, .Left = left, .Top = top, .Width = widths(i), .Height = h,
+                        .Font = m_DefaultHeaderFont, .Style = AlignStyle(shown(i).Alignment) & " vertical-align: bottom;", .Padding = padding, .MultiLine = True})
+                    left += widths(i)
+                Next
+                top += h
+            End If
+
+            For Each record In GetRecords()
+                Dim texts = shown.Select(Function(c) CellText(record, c.DataField)).ToArray
+                Dim cellWidths = CType(widths.Clone, Single())
+                Dim fonts = shown.Select(Function(c) m_DefaultCellFont).ToArray
+                Dim visible = shown.Select(Function(c) True).ToArray
+                ArrangeRow(texts, cellWidths, fonts, visible)
+                Dim h As Single = 0
+                For i = 0 To shown.Count - 1
+                    If visible(i) Then h = Math.Max(h, ReportLayout.TextHeight(texts(i), fonts(i), cellWidths(i)))
+                Next
+                Dim left = x
+                For i = 0 To shown.Count - 1
+                    If visible(i) Then
+                        section.Controls.Add(New TextBox With {.Text = texts(i), .Left = left, .Top = top, .Width = cellWidths(i), .Height = h,
+                            .Font = fonts(i), .Style = AlignStyle(shown(i).Alignment), .Padding = padding, .CanGrow = True, .MultiLine = True})
+                    End If
+                    left += widths(i)
+                Next
+                top += h
+            Next
+
+            If ShowFooter AndAlso Not String.IsNullOrEmpty(Footnote) Then
+                Dim h = ReportLayout.TextHeight(Footnote, m_DefaultCellFont, Math.Max(widths.Sum, 1.0F))
+                section.Controls.Add(New TextBox With {.Text = Footnote, .Left = x, .Top = top, .Width = Math.Max(widths.Sum, 1.0F), .Height = h,
+                    .Font = m_DefaultCellFont, .CanGrow = True, .MultiLine = True})
+                top += h
+            End If
+            Return top - y
+        End Function
+
+#End Region
+
     End Class
 
 End Namespace
