@@ -28,6 +28,11 @@ Namespace Belderio.Reports
             End Set
         End Property
 
+        ''' <summary>A copy that can be changed without changing this one.</summary>
+        Public Function Clone() As ReportBorderStyle
+            Return CType(MemberwiseClone(), ReportBorderStyle)
+        End Function
+
         ''' <summary>Sets the sides of an ActiveReports border.</summary>
         Friend Sub ApplyTo(border As Border)
             border.LeftStyle = If(Left, BorderLineStyle.Solid, BorderLineStyle.None)
