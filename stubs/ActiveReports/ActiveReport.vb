@@ -129,12 +129,6 @@ Namespace DataDynamics.ActiveReports
         Public Event DataInitialize As EventHandler
         ''' <summary>Raised for each record; set EOF to end the data.</summary>
         Public Event FetchData As FetchEventHandler
-        ''' <summary>Raised when the report has finished.</summary>
-        Public Event ReportEnd As EventHandler
-        ''' <summary>Raised when a new page starts.</summary>
-        Public Event PageStart As EventHandler
-        ''' <summary>Raised when a page is finished.</summary>
-        Public Event PageEnd As EventHandler
 
         ''' <summary>Handler of FetchData.</summary>
         Public Delegate Sub FetchEventHandler(ByVal sender As Object, ByVal eArgs As FetchEventArgs)
@@ -192,10 +186,8 @@ Namespace DataDynamics.ActiveReports
         End Property
         ''' <summary>The report that runs this one as a subreport.</summary>
         Public Property ParentReport() As ActiveReport
-        ''' <summary>Records: a list, array, DataTable, DataView, DataSet or anything enumerable.</summary>
+        ''' <summary>Records: a list, array, DataTable, DataView or anything enumerable.</summary>
         Public Property DataSource() As Object
-        ''' <summary>The table of a DataSet data source.</summary>
-        Public Property DataMember() As String = String.Empty
         ''' <summary>Printable width in inches.</summary>
         Public Property PrintWidth() As Single = 6.5
         ''' <summary>Whether this is a master report of the designer.</summary>
@@ -230,7 +222,6 @@ Namespace DataDynamics.ActiveReports
             Dim w As New PageWriter(Me)
             m_Writer = w
             Try
-                w.StartPage()
                 Execute(w)
                 w.EndPage()
             Finally
@@ -250,7 +241,9 @@ Namespace DataDynamics.ActiveReports
             Dim headers = m_Sections.OfType(Of GroupHeader)().ToList()
             Dim footers = m_Sections.OfType(Of GroupFooter)().Reverse().ToList()
             Dim keys(headers.Count - 1) As Object
-            PrintSection(w, m_Sections.OfType(Of ReportHeader)().FirstOrDefault())
+            Dim reportHeader As ReportHeader = m_Sections.OfType(Of ReportHeader)().FirstOrDefault()
+            ' The first page opens with the report header, above the page header.
+            If w.Page Is Nothing Then w.StartPage(Sub() PrintSection(w, reportHeader)) Else PrintSection(w, reportHeader)
             Dim first As Boolean = True
             While NextRecord()
                 ' The outermost group whose field changed closes its inner groups and reopens them.
@@ -279,25 +272,13 @@ Namespace DataDynamics.ActiveReports
                 Next
             End If
             PrintSection(w, m_Sections.OfType(Of ReportFooter)().FirstOrDefault())
-            RaiseEvent ReportEnd(Me, EventArgs.Empty)
         End Sub
 
-        Friend Sub OnPageStart()
-            RaiseEvent PageStart(Me, EventArgs.Empty)
-        End Sub
-
-        Friend Sub OnPageEnd()
-            RaiseEvent PageEnd(Me, EventArgs.Empty)
-        End Sub
 #End Region
 
 #Region "Data"
         Private Sub OpenData()
             Dim src As Object = DataSource
-            If TypeOf src Is DataSet Then
-                Dim ds As DataSet = CType(src, DataSet)
-                src = If(DataMember <> String.Empty AndAlso ds.Tables.Contains(DataMember), ds.Tables(DataMember), If(ds.Tables.Count > 0, ds.Tables(0), Nothing))
-            End If
             If TypeOf src Is IListSource Then src = CType(src, IListSource).GetList()
             m_Rows = Nothing
             If TypeOf src Is IEnumerable AndAlso Not TypeOf src Is String Then m_Rows = CType(src, IEnumerable).Cast(Of Object)().ToList()
@@ -380,7 +361,7 @@ Namespace DataDynamics.ActiveReports
             sec.CurrentLocation = New PointF(w.X, w.Y)
             sec.OnFormat()
             If Not sec.Visible Then Return
-            If sec.NewPage = NewPage.Before OrElse sec.NewPage = NewPage.BeforeAfter Then w.BreakPage()
+            If sec.NewPage = NewPage.Before Then w.BreakPage()
 
             Dim shown = sec.Controls.Cast(Of ARControl)().Where(Function(c) c.Visible).ToList()
             Dim heights As New Dictionary(Of ARControl, Single)
@@ -399,7 +380,7 @@ Namespace DataDynamics.ActiveReports
             sec.OnBeforePrint()
 
             ' Enabled page breaks cut the section; what lies below a break goes on the next page.
-            Dim cuts = shown.OfType(Of PageBreak)().Where(Function(b) b.Enabled).Select(Function(b) b.Top).OrderBy(Function(t) t).ToList()
+            Dim cuts = shown.OfType(Of PageBreak)().Select(Function(b) b.Top).OrderBy(Function(t) t).ToList()
             cuts.Add(Single.MaxValue)
             Dim segTop As Single = 0
             For Each cut As Single In cuts
@@ -439,7 +420,7 @@ Namespace DataDynamics.ActiveReports
                 segTop = cut
             Next
             sec.OnAfterPrint()
-            If sec.NewPage = NewPage.After OrElse sec.NewPage = NewPage.BeforeAfter Then w.BreakPage()
+            If sec.NewPage = NewPage.After Then w.BreakPage()
         End Sub
 
         ''' <summary>
@@ -448,6 +429,7 @@ Namespace DataDynamics.ActiveReports
         Friend Class PageWriter
             Private m_Root As ActiveReport
             Private m_Pending As Boolean
+            Private m_HasBody As Boolean
 
             Public Sub New(ByVal root As ActiveReport)
                 m_Root = root
@@ -459,13 +441,11 @@ Namespace DataDynamics.ActiveReports
             Public X As Single
             ''' <summary>Where the next section goes, in page inches.</summary>
             Public Y As Single
-            ''' <summary>Top of the body, below the page header.</summary>
-            Public ContentTop As Single
             ''' <summary>Lowest point the body may reach, above the page footer.</summary>
             Public Bottom As Single
 
-            ''' <summary>Opens a new page and prints the page header.</summary>
-            Public Sub StartPage()
+            ''' <summary>Opens a new page and prints the page header, after what lead prints.</summary>
+            Public Sub StartPage(Optional ByVal lead As Action = Nothing)
                 Dim ps As PageSettings = m_Root.PageSettings
                 Dim size As SizeF = ps.PageSize
                 Page = New Document.Page(size.Width, size.Height)
@@ -474,9 +454,9 @@ Namespace DataDynamics.ActiveReports
                 Y = ps.Margins.Top
                 Dim footer As PageFooter = m_Root.Sections.OfType(Of PageFooter)().FirstOrDefault()
                 Bottom = size.Height - ps.Margins.Bottom - If(footer Is Nothing OrElse Not footer.Visible, 0, footer.Height)
-                m_Root.OnPageStart()
+                m_HasBody = False
+                If lead IsNot Nothing Then lead()
                 m_Root.PrintSection(Me, m_Root.Sections.OfType(Of PageHeader)().FirstOrDefault())
-                ContentTop = Y
             End Sub
 
             ''' <summary>Prints the page footer at the bottom of the page.</summary>
@@ -489,7 +469,6 @@ Namespace DataDynamics.ActiveReports
                 Bottom = Page.Height - ps.Margins.Bottom
                 m_Root.PrintSection(Me, footer)
                 X = saveX
-                m_Root.OnPageEnd()
             End Sub
 
             ''' <summary>Asks for a new page before the next section that prints.</summary>
@@ -503,14 +482,14 @@ Namespace DataDynamics.ActiveReports
             ''' </summary>
             Public Sub Fit(ByVal h As Single, ByVal pageBand As Boolean)
                 If pageBand Then Return
-                Dim empty As Boolean = Y <= ContentTop + 0.0001F
-                If (m_Pending OrElse Y + h > Bottom + 0.0001F) AndAlso Not empty Then
+                If (m_Pending OrElse Y + h > Bottom + 0.0001F) AndAlso m_HasBody Then
                     Dim saveX As Single = X
                     EndPage()
                     StartPage()
                     X = saveX
                 End If
                 m_Pending = False
+                m_HasBody = True
             End Sub
         End Class
 #End Region
