@@ -1,0 +1,127 @@
+Imports System.Collections.ObjectModel
+Imports Belderio.Units
+
+Namespace Belderio.Radiant
+
+    ''' <summary>
+    ''' A manifold model of the catalogue: its settings, how many circuits it takes and the most
+    ''' flow it passes.
+    ''' </summary>
+    Public Class ManifoldType
+
+        ''' <summary>The model's settings.</summary>
+        Public Property ManifoldSettings As New ManifoldSettings
+
+        ''' <summary>ID (the settings' TypeID).</summary>
+        Public ReadOnly Property ID As String
+            Get
+                Return ManifoldSettings.TypeID
+            End Get
+        End Property
+
+        ''' <summary>Most circuits (loops) the model takes.</summary>
+        Public Property MaxLoops As Integer
+
+        ''' <summary>Most flow through the model.</summary>
+        Public Property MaxFlowrate As Measure(Of UnitVolumetricFlowRate)
+
+        ''' <summary>True for snow melt manifolds.</summary>
+        Public Property IsSnowMelt As Boolean
+
+        ''' <summary>True for the default model of its kind.</summary>
+        Public Property IsDefault As Boolean
+
+        ''' <summary>The type name.</summary>
+        Public Overrides Function ToString() As String
+            Return ManifoldSettings.TypeName
+        End Function
+
+    End Class
+
+    ''' <summary>
+    ''' Manifold types keyed by ID.
+    ''' </summary>
+    Public Class ManifoldTypeCollection
+        Inherits KeyedCollection(Of String, ManifoldType)
+
+        Protected Overrides Function GetKeyForItem(ByVal item As ManifoldType) As String
+            Return item.ID
+        End Function
+
+    End Class
+
+    ''' <summary>
+    ''' Recommended circuit lengths for a tube in a panel.
+    ''' </summary>
+    Public Class CircuitLengthLimits
+
+        ''' <summary>The lengths.</summary>
+        Public Sub New(ByVal targetLength As Measure(Of UnitLength), ByVal maxLength As Measure(Of UnitLength))
+            Me.TargetLength = targetLength
+            Me.MaxLength = maxLength
+        End Sub
+
+        ''' <summary>Length to lay circuits out to.</summary>
+        Public ReadOnly Property TargetLength As Measure(Of UnitLength)
+
+        ''' <summary>Longest circuit before a warning.</summary>
+        Public ReadOnly Property MaxLength As Measure(Of UnitLength)
+
+    End Class
+
+    ''' <summary>
+    ''' How tubes are fixed in a panel (stapled, clipped, in a slab ...), with the tube types and
+    ''' spacings it allows.
+    ''' </summary>
+    Public Class AttachmentMethod
+
+        ''' <summary>ID.</summary>
+        Public Property ID As String = String.Empty
+
+        ''' <summary>Name.</summary>
+        Public Property Name As String = String.Empty
+
+        ''' <summary>Hottest water the method allows.</summary>
+        Public Property MaxWaterTemperature As Measure(Of UnitTemperature)
+
+        ''' <summary>Tube types that can be fixed this way.</summary>
+        Public Property CompatibleTubeTypes As New TubeTypeCollection
+
+        ''' <summary>The tube type offered first.</summary>
+        Public ReadOnly Property DefaultTubeType As TubeType
+            Get
+                Return If(CompatibleTubeTypes.Count = 0, Nothing, CompatibleTubeTypes(0))
+            End Get
+        End Property
+
+        ''' <summary>Spacings in metric units.</summary>
+        Public Property SISpacingInputTemplate As IMeasureInputTemplate = New MeasureInputTemplate(Of UnitLength)(UnitLength.mm, "0")
+
+        ''' <summary>Spacings in inches.</summary>
+        Public Property IMPSpacingInputTemplate As IMeasureInputTemplate = New MeasureInputTemplate(Of UnitLength)(UnitLength.Inches, "0.#")
+
+        ''' <summary>True when the tube type can be fixed this way.</summary>
+        Public Function IsCompatibleTubeType(ByVal tubeTypeID As String) As Boolean
+            Return CompatibleTubeTypes.Contains(tubeTypeID)
+        End Function
+
+        ''' <summary>The name.</summary>
+        Public Overrides Function ToString() As String
+            Return Name
+        End Function
+
+    End Class
+
+    ''' <summary>
+    ''' Attachment methods keyed by ID.
+    ''' </summary>
+    Public Class AttachmentMethodCollection
+        Inherits KeyedCollection(Of String, AttachmentMethod)
+
+        Protected Overrides Function GetKeyForItem(ByVal item As AttachmentMethod) As String
+            Return item.ID
+        End Function
+
+    End Class
+
+End Namespace
