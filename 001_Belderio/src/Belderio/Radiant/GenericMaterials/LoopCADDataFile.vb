@@ -1,0 +1,80 @@
+Namespace Belderio.Radiant.GenericMaterials
+
+    ''' <summary>
+    ''' The generic catalogue that ships with the program: fitting groups, tube families and tube
+    ''' types (sizes in inches, circuit lengths in feet), attachment methods, panel structures
+    ''' (layers top first; thickness in inches, conductivity k in W/m·K, R in m²K/W) and manifold
+    ''' types (flow in US gpm). A file LoopCADData.xml of the same form beside the assembly is read
+    ''' instead when present.
+    ''' </summary>
+    Partial Public Class LoopCADData
+
+        Private Shared ReadOnly s_BuiltInData As XElement =
+            <LoopCADData id="GENERIC" name="Generic Materials">
+                <FittingGroups>
+                    <FittingGroup id="PEX" text="PEX"/>
+                    <FittingGroup id="COPPER" text="Copper"/>
+                </FittingGroups>
+                <TubeFamilies>
+                    <TubeFamily id="PEX" name="PEX" material="Pex" fittingGroup="PEX"/>
+                    <TubeFamily id="COPPERL" name="Copper Type L" material="Copper" fittingGroup="COPPER"/>
+                </TubeFamilies>
+                <TubeTypes>
+                    <TubeType id="PEX_3_8" family="PEX" size="3/8" outer="0.500" inner="0.360" radiant="true" sr="false" target="200" max="250" targetCommercial="250" maxCommercial="300"/>
+                    <TubeType id="PEX_1_2" family="PEX" size="1/2" outer="0.625" inner="0.485" radiant="true" sr="true" target="300" max="330" targetCommercial="350" maxCommercial="400"/>
+                    <TubeType id="PEX_5_8" family="PEX" size="5/8" outer="0.750" inner="0.584" radiant="true" sr="true" target="400" max="450" targetCommercial="450" maxCommercial="500"/>
+                    <TubeType id="PEX_3_4" family="PEX" size="3/4" outer="0.875" inner="0.681" radiant="true" sr="true" target="500" max="600" targetCommercial="600" maxCommercial="650"/>
+                    <TubeType id="PEX_1" family="PEX" size="1" outer="1.125" inner="0.875" radiant="true" sr="true" target="700" max="800" targetCommercial="800" maxCommercial="900"/>
+                    <TubeType id="PEX_1_1_4" family="PEX" size="1-1/4" outer="1.375" inner="1.069" radiant="false" sr="true"/>
+                    <TubeType id="PEX_1_1_2" family="PEX" size="1-1/2" outer="1.625" inner="1.263" radiant="false" sr="true"/>
+                    <TubeType id="PEX_2" family="PEX" size="2" outer="2.125" inner="1.653" radiant="false" sr="true"/>
+                    <TubeType id="CUL_1_2" family="COPPERL" size="1/2" outer="0.625" inner="0.545" radiant="false" sr="true"/>
+                    <TubeType id="CUL_3_4" family="COPPERL" size="3/4" outer="0.875" inner="0.785" radiant="false" sr="true"/>
+                    <TubeType id="CUL_1" family="COPPERL" size="1" outer="1.125" inner="1.025" radiant="false" sr="true"/>
+                    <TubeType id="CUL_1_1_4" family="COPPERL" size="1-1/4" outer="1.375" inner="1.265" radiant="false" sr="true"/>
+                    <TubeType id="CUL_1_1_2" family="COPPERL" size="1-1/2" outer="1.625" inner="1.505" radiant="false" sr="true"/>
+                    <TubeType id="CUL_2" family="COPPERL" size="2" outer="2.125" inner="1.985" radiant="false" sr="true"/>
+                    <TubeType id="CUL_2_1_2" family="COPPERL" size="2-1/2" outer="2.625" inner="2.465" radiant="false" sr="true"/>
+                    <TubeType id="CUL_3" family="COPPERL" size="3" outer="3.125" inner="2.945" radiant="false" sr="true"/>
+                </TubeTypes>
+                <AttachmentMethods>
+                    <AttachmentMethod id="ID_EMBEDDED" name="Embedded in concrete" maxWaterF="140" tubes="PEX_3_8 PEX_1_2 PEX_5_8 PEX_3_4 PEX_1"/>
+                    <AttachmentMethod id="ID_STAPLED" name="Stapled under subfloor" maxWaterF="180" tubes="PEX_3_8 PEX_1_2"/>
+                    <AttachmentMethod id="ID_PLATES" name="Heat transfer plates" maxWaterF="160" tubes="PEX_3_8 PEX_1_2"/>
+                    <AttachmentMethod id="ID_SNOWMELT" name="Snow melt slab" maxWaterF="140" tubes="PEX_1_2 PEX_5_8 PEX_3_4"/>
+                </AttachmentMethods>
+                <PanelStructures>
+                    <PanelStructure id="SLAB_ON_GRADE" name="Slab on grade" category="Slab" type="Slab" attachment="ID_EMBEDDED" maxSpacing="24">
+                        <TubingLayer name="Concrete" thickness="4" k="1.44" offset="2" offsetFrom="fromTop" spacing="12" texture="CONCRETE"/>
+                        <MaterialLayer name="Extruded polystyrene" thickness="2" k="0.029" edit="true"/>
+                    </PanelStructure>
+                    <PanelStructure id="THIN_SLAB" name="Thin slab over wood subfloor" category="Suspended" type="Overpour" attachment="ID_EMBEDDED" maxSpacing="12">
+                        <TubingLayer name="Gypsum concrete" thickness="1.5" k="0.72" offset="0.75" offsetFrom="fromTop" spacing="9" texture="CONCRETE"/>
+                        <MaterialLayer name="Plywood subfloor" thickness="0.75" k="0.12"/>
+                        <MaterialLayer name="Fibreglass batt" thickness="6" k="0.04" edit="true"/>
+                    </PanelStructure>
+                    <PanelStructure id="STAPLE_UP" name="Staple-up with plates" category="Suspended" type="PreFabPanel" attachment="ID_PLATES" maxSpacing="8">
+                        <SimpleLayer name="Subfloor" thickness="0.75" rsi="0.11"/>
+                        <TubingLayer name="Aluminium plates" thickness="0.75" k="5.0" offset="0.375" offsetFrom="fromTop" spacing="8"/>
+                        <MaterialLayer name="Fibreglass batt" thickness="6" k="0.04" edit="true"/>
+                    </PanelStructure>
+                    <PanelStructure id="SNOW_MELT" name="Snow melt slab" category="Snow Melt" type="Slab" attachment="ID_SNOWMELT" maxSpacing="12">
+                        <TubingLayer name="Concrete" thickness="4" k="1.44" offset="2" offsetFrom="fromTop" spacing="9" texture="CONCRETE"/>
+                        <MaterialLayer name="Extruded polystyrene" thickness="2" k="0.029" edit="true"/>
+                    </PanelStructure>
+                </PanelStructures>
+                <ManifoldTypes>
+                    <ManifoldType id="MANBRASS" name="Brass manifold with flow meters" maxLoops="12" maxFlow="14" actuators="true" default="radiant" picture="MANBRASS"/>
+                    <ManifoldType id="MANSTAINLESSSTEEL" name="Stainless steel manifold with flow meters" maxLoops="12" maxFlow="14" actuators="true" picture="MANSTAINLESSSTEEL"/>
+                    <ManifoldType id="MANMODULARPLASTIC" name="Modular plastic manifold" maxLoops="12" maxFlow="10" actuators="true" picture="MANMODULARPLASTIC"/>
+                    <ManifoldType id="MANASSEMBLEDPANEL" name="Assembled manifold panel with mixing" maxLoops="12" maxFlow="14" actuators="true" circulator="true" waterTempControl="true" picture="MANASSEMBLEDPANEL"/>
+                    <ManifoldType id="MANCOPPER_1" name="1&quot; copper header" maxLoops="10" maxFlow="12" picture="MANCOPPER"/>
+                    <ManifoldType id="MANCOPPER_1_12" name="1-1/2&quot; copper header" maxLoops="12" maxFlow="25" picture="MANCOPPER"/>
+                    <ManifoldType id="MANCOPPER_2" name="2&quot; copper header" maxLoops="16" maxFlow="45" picture="MANCOPPER"/>
+                    <ManifoldType id="MANHIFLOW" name="High flow manifold" maxLoops="12" maxFlow="30" actuators="true" default="snowmelt" picture="MANHIFLOW"/>
+                </ManifoldTypes>
+            </LoopCADData>
+
+    End Class
+
+End Namespace
