@@ -96,6 +96,15 @@ Namespace Belderio.Radiant
         End Property
 
         ''' <summary>
+        ''' True when the tubes hang in the joist spaces (suspended panels).
+        ''' </summary>
+        Public ReadOnly Property IsTubingInJoists As Boolean
+            Get
+                Return PanelType = RadiantPanelType.Suspended
+            End Get
+        End Property
+
+        ''' <summary>
         ''' Resistance of the layers above the tubing layer plus the tubing layer's material above
         ''' the tubes.
         ''' </summary>
