@@ -202,5 +202,40 @@ Namespace HeatLoss
             Assert.Equal(Exposure.East, CType(glazing(1), BuildingGlazingConstructionSummary).Exposure)
             Assert.Equal(100.0, glazing(1).HeatLoss.ConvertTo(UnitPower.Watts), 3)
         End Sub
+        <Fact>
+        Public Sub CoolingGainsAndZoneAirFlow()
+            Dim b = House()
+            b.DesignLocation.OutdoorCoolingDesignTemp = 31.0 * UnitTemperature.Celcius
+            b.IndoorCoolingTemp = 24.0 * UnitTemperature.Celcius
+            b.NumOfPersons = 2
+            b.LatentGainMultiplier = 1.3
+            b.CalculateAirFlowEnabled = True
+            Dim rm = Room()
+            rm.IsCooled = True
+            rm.IsAirCooled = True
+            rm.IsOccupiedAtPeakCooling = True
+            rm.CoolingZone = "Z1"
+            CType(rm.Walls(0).Windows(0).Construction, BuildingConstruction).SHGC = 0.5
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.Calculate(b)
+            Dim g = rm.HeatGain
+
+            ' ΔT 7 K. North glass: 2 × 7 / 0.5 + 2 m² × 0.5 × 107.26 W/m² of sun.
+            Assert.Equal(28.0 + 107.26, W(g.Windows), 1)
+            Assert.Equal(19.833, W(g.AboveGradeWalls), 2)
+            Assert.Equal(20.0, W(g.Ceiling), 3)
+            ' 2.6802 L/s of leakage at 7 K; two occupants at 75 W.
+            Assert.Equal(22.65, W(g.Infiltration), 1)
+            Assert.Equal(150.0, W(g.InternalLoad), 6)
+            Assert.Equal(361.74, W(g.TotalSensible), 0)
+            ' Latent factor 1.3: 30 % of the sensible gain.
+            Assert.Equal(0.3 * W(g.TotalSensible), W(g.LatentGain), 6)
+            ' Supply air to carry the sensible gain at an 11 K drop: 361.74 / (1207.2 × 11) m³/s.
+            Dim zone = b.CoolingZones(0)
+            Assert.Equal("Z1", zone.Name)
+            Assert.Equal(27.24, zone.CoolingAirFlow.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s), 1)
+            Assert.Equal(W(g.TotalLoad), W(b.LoadResult().HeatGain.TotalLoad), 6)
+        End Sub
     End Class
 End Namespace

@@ -32,8 +32,8 @@ Namespace Belderio.HeatLoss.CSA2012
         Private m_BasementFloor As BasementFloor = New BasementFloor
         Private m_InfiltrationLoss As Measure(Of UnitPower) = UnitPower.Zero
         Private m_VentilationLoss As Measure(Of UnitPower) = UnitPower.Zero
-        Private m_HeatLoss As CSALoadResult = New CSALoadResult
-        Private m_HeatGain As CSALoadResult = New CSALoadResult
+        Private m_HeatLoss As CSALoad = New CSALoad
+        Private m_HeatGain As CSALoad = New CSALoad
 #End Region
 
 #Region "Properties"
@@ -279,21 +279,21 @@ Namespace Belderio.HeatLoss.CSA2012
         End Property
 
         ''' <summary>Heating result by part (set by the calculation).</summary>
-        Public Property HeatLoss As CSALoadResult
+        Public Property HeatLoss As CSALoad
             Get
                 Return m_HeatLoss
             End Get
-            Set(value As CSALoadResult)
+            Set(value As CSALoad)
                 m_HeatLoss = value
             End Set
         End Property
 
         ''' <summary>Cooling result by part (set by the calculation).</summary>
-        Public Property HeatGain As CSALoadResult
+        Public Property HeatGain As CSALoad
             Get
                 Return m_HeatGain
             End Get
-            Set(value As CSALoadResult)
+            Set(value As CSALoad)
                 m_HeatGain = value
             End Set
         End Property
@@ -455,8 +455,11 @@ Namespace Belderio.HeatLoss.CSA2012
         Private m_AutoRotateForMaxCoolingLoad As Boolean
         Private m_Floorplans As FloorplanCollection = New FloorplanCollection
         Private m_InfiltrationHeatLoss As InfiltrationHeatLoss = New InfiltrationHeatLoss
-        Private m_HeatLoss As CSALoadResult = New CSALoadResult
-        Private m_HeatGain As CSALoadResult = New CSALoadResult
+        Private m_HeatLoss As CSALoad = New CSALoad
+        Private m_HeatGain As CSALoad = New CSALoad
+        Private m_LatentGainMultiplier As Double
+        Private m_HeatingAirDeltaT As Measure(Of UnitTemperatureDiff) = 30.0 * UnitTemperatureDiff.Celcius
+        Private m_CoolingAirDeltaT As Measure(Of UnitTemperatureDiff) = 11.0 * UnitTemperatureDiff.Celcius
 #End Region
 
 #Region "Properties"
@@ -618,22 +621,52 @@ Namespace Belderio.HeatLoss.CSA2012
         End Property
 
         ''' <summary>The house's heating result (set by the calculation).</summary>
-        Public Property HeatLoss As CSALoadResult
+        Public Property HeatLoss As CSALoad
             Get
                 Return m_HeatLoss
             End Get
-            Set(value As CSALoadResult)
+            Set(value As CSALoad)
                 m_HeatLoss = value
             End Set
         End Property
 
         ''' <summary>The house's cooling result (set by the calculation).</summary>
-        Public Property HeatGain As CSALoadResult
+        Public Property HeatGain As CSALoad
             Get
                 Return m_HeatGain
             End Get
-            Set(value As CSALoadResult)
+            Set(value As CSALoad)
                 m_HeatGain = value
+            End Set
+        End Property
+
+        ''' <summary>Ratio of total to sensible cooling load (1.3 adds 30 % latent); 0 or 1 for no latent gain.</summary>
+        Public Property LatentGainMultiplier As Double
+            Get
+                Return m_LatentGainMultiplier
+            End Get
+            Set(value As Double)
+                m_LatentGainMultiplier = value
+            End Set
+        End Property
+
+        ''' <summary>Supply air temperature rise the heating air flows are sized with.</summary>
+        Public Property HeatingAirDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_HeatingAirDeltaT
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_HeatingAirDeltaT = value
+            End Set
+        End Property
+
+        ''' <summary>Supply air temperature drop the cooling air flows are sized with.</summary>
+        Public Property CoolingAirDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_CoolingAirDeltaT
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_CoolingAirDeltaT = value
             End Set
         End Property
 
@@ -652,33 +685,74 @@ Namespace Belderio.HeatLoss.CSA2012
             End Get
         End Property
 
+        ''' <summary>The heated rooms grouped by heating zone, with their air flows.</summary>
+        Public ReadOnly Property HeatingZones As CSAZoneCollection
+            Get
+                Return Zones(Function(r) r.IsHeated, Function(r) r.HeatingZone, True)
+            End Get
+        End Property
+
+        ''' <summary>The cooled rooms grouped by cooling zone, with their air flows.</summary>
+        Public ReadOnly Property CoolingZones As CSAZoneCollection
+            Get
+                Return Zones(Function(r) r.IsCooled, Function(r) r.CoolingZone, False)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Groups rooms into zones. A forced air room's supply air is its sensible load over
+        ''' ρ·cp·ΔT of the supply air (rooms with no forced air need none).
+        ''' </summary>
+        Private Function Zones(include As Func(Of Room, Boolean), zoneName As Func(Of Room, String), heating As Boolean) As CSAZoneCollection
+            Dim c As New CSAZoneCollection
+            For Each r In Rooms
+                If Not include(r) Then Continue For
+                Dim z = c.GetOrAdd(If(zoneName(r), ""))
+                z.Rooms.Add(r)
+                Dim forced = If(heating, r.IsAirHeated, r.IsAirCooled)
+                If forced AndAlso m_CalculateAirFlowEnabled Then
+                    Dim dt = SI.K(If(heating, m_HeatingAirDeltaT, m_CoolingAirDeltaT))
+                    Dim load = SI.W(If(heating, r.HeatLoss.TotalSensible, r.HeatGain.TotalSensible))
+                    If dt > 0 Then
+                        Dim ls = load / (HeatTransfer.AirHeatCapacitySI * dt) * 1000.0
+                        If heating Then
+                            z.HeatingAirflow = (SI.Ls(z.HeatingAirflow) + ls) * UnitVolumetricFlowRate.Liters_Per_s
+                        Else
+                            z.CoolingAirFlow = (SI.Ls(z.CoolingAirFlow) + ls) * UnitVolumetricFlowRate.Liters_Per_s
+                        End If
+                    End If
+                End If
+            Next
+            Return c
+        End Function
+
         ''' <summary>The house's heating and cooling results.</summary>
-        Public Function LoadResult() As CSABuildingLoadResult
-            Return New CSABuildingLoadResult(m_HeatLoss, m_HeatGain)
+        Public Function LoadResult() As CSALoadResult
+            Return New CSALoadResult(m_HeatLoss, m_HeatGain)
         End Function
     End Class
 
     ''' <summary>
     ''' The house's heating result and cooling result together.
     ''' </summary>
-    Public Class CSABuildingLoadResult
-        Private ReadOnly m_Heatloss As CSALoadResult
-        Private ReadOnly m_HeatGain As CSALoadResult
+    Public Class CSALoadResult
+        Private ReadOnly m_Heatloss As CSALoad
+        Private ReadOnly m_HeatGain As CSALoad
 
-        Public Sub New(heatloss As CSALoadResult, heatGain As CSALoadResult)
+        Public Sub New(heatloss As CSALoad, heatGain As CSALoad)
             m_Heatloss = heatloss
             m_HeatGain = heatGain
         End Sub
 
         ''' <summary>Heating result.</summary>
-        Public ReadOnly Property Heatloss As CSALoadResult
+        Public ReadOnly Property Heatloss As CSALoad
             Get
                 Return m_Heatloss
             End Get
         End Property
 
         ''' <summary>Cooling result.</summary>
-        Public ReadOnly Property HeatGain As CSALoadResult
+        Public ReadOnly Property HeatGain As CSALoad
             Get
                 Return m_HeatGain
             End Get

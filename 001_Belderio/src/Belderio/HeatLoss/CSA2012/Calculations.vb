@@ -95,11 +95,13 @@ Namespace Belderio.HeatLoss.CSA2012
             Dim houseDeltaT = (indoor - outdoor) * UnitTemperatureDiff.Celcius
             building.VentilationHeating.TotalLoad = building.VentilationHeating.SensibleLoad(houseDeltaT)
 
-            building.HeatLoss = New CSALoadResult
+            building.HeatLoss = New CSALoad
             For Each rm In rooms
                 CalculateRoom(rm, building, If(totalVolume > 0, rm.Volume.ConvertTo(UnitVolume.Meters3) / totalVolume, 0), houseFlowLs)
                 building.HeatLoss.Add(rm.HeatLoss)
             Next
+
+            CalculateCooling(building, rooms, ach)
 
             With building.InfiltrationHeatLoss
                 .Clear()
@@ -110,7 +112,7 @@ Namespace Belderio.HeatLoss.CSA2012
         End Sub
 
         Private Shared Sub CalculateRoom(rm As Room, building As CSABuilding, volumeShare As Double, houseFlowLs As Double)
-            Dim result As New CSALoadResult With {.FloorArea = rm.Area}
+            Dim result As New CSALoad With {.FloorArea = rm.Area}
             rm.HeatLoss = result
             If Not rm.IsHeated Then
                 rm.InfiltrationLoss = UnitPower.Zero
@@ -186,6 +188,108 @@ Namespace Belderio.HeatLoss.CSA2012
         Private Shared Function IsConditioned(space As SpaceCondition) As Boolean
             Return space = SpaceCondition.Conditioned OrElse space = SpaceCondition.ConditionedHeated
         End Function
+#End Region
+
+#Region "Cooling"
+        ''' <summary>Sensible heat of an occupant, W.</summary>
+        Public Const OccupantSensible As Double = 75
+        ''' <summary>1 Btu/h·ft² in W/m².</summary>
+        Private Const FluxSIPerIP As Double = 3.154591
+
+        ''' <summary>Share of solar gain interior shading lets into the room.</summary>
+        Public Shared Function ShadingFactor(shading As GlazingInteriorShading) As Double
+            Select Case shading
+                Case GlazingInteriorShading.Blinds, GlazingInteriorShading.RollerShades : Return 0.7
+                Case GlazingInteriorShading.Drapes : Return 0.75
+                Case Else : Return 1.0
+            End Select
+        End Function
+
+        Private Shared Function Shgc(c As IBuildingConstruction) As Double
+            Dim bc = TryCast(c, BuildingConstruction)
+            Return If(bc Is Nothing, 0, bc.SHGC)
+        End Function
+
+        ''' <summary>
+        ''' Cooling gains of the cooled rooms: conduction A·ΔT/R to the outdoor cooling temperature
+        ''' (or the temperature given on the other side; floors only where one is given), glazing
+        ''' solar gain A·SHGC·SHGF·shading by the way it faces, air leakage and ventilation by room
+        ''' volume, occupants (75 W each, shared by floor area among rooms occupied at the peak) and
+        ''' the latent gain (total/sensible factor − 1) × sensible. With no outdoor cooling
+        ''' temperature the gains are zero.
+        ''' </summary>
+        Private Shared Sub CalculateCooling(building As CSABuilding, rooms As RoomCollection, ach As Double)
+            building.HeatGain = New CSALoad With {.LatentGainMultiplier = building.LatentGainMultiplier, .IsGain = True}
+            Dim tOutM = building.DesignLocation.OutdoorCoolingDesignTemp
+            Dim cooledVolume As Double = 0
+            Dim occupiedArea As Double = 0
+            For Each rm In rooms
+                If rm.IsCooled Then cooledVolume += rm.Volume.ConvertTo(UnitVolume.Meters3)
+                If rm.IsCooled AndAlso rm.IsOccupiedAtPeakCooling Then occupiedArea += SI.M2(rm.Area)
+            Next
+            For Each rm In rooms
+                Dim gain As New CSALoad With {.FloorArea = rm.Area, .LatentGainMultiplier = building.LatentGainMultiplier, .IsGain = True}
+                rm.HeatGain = gain
+                If Not rm.IsCooled OrElse tOutM Is Nothing Then Continue For
+                Dim tOut = SI.C(tOutM)
+                Dim ti = SI.C(If(rm.CoolingDesignTemperature, building.IndoorCoolingTemp))
+                Dim wallsW, windowsW, doorsW, ceilingW, skylightW, floorW As Double
+                For Each w In rm.Walls
+                    Dim hot = If(w.CoolingOverrideTemp Is Nothing, tOut, SI.C(w.CoolingOverrideTemp))
+                    Dim dt = If(w.IncludeCooling, hot - ti, 0)
+                    w.HeatGain = SI.Power(SI.Conduction(SI.M2(w.NetArea), dt, SI.Rsi(w.Construction)))
+                    wallsW += SI.W(w.HeatGain)
+                    For Each x In w.Windows
+                        Dim solar = If(w.IncludeCooling AndAlso Not w.IsPartition, SI.M2(x.Area) * Shgc(x.Construction) * ShadingFactor(x.InternalShading) *
+                            ManualJ.JLoadCalculation.SolarHeatGainFactor(CType(CInt(x.Exposure), ManualJ.Fenestration.Exposure), False, False) * FluxSIPerIP, 0)
+                        x.HeatGain = SI.Power(SI.Conduction(SI.M2(x.Area), dt, SI.Rsi(x.Construction)) + solar)
+                        windowsW += SI.W(x.HeatGain)
+                    Next
+                    For Each x In w.Doors
+                        x.HeatGain = SI.Power(SI.Conduction(SI.M2(x.Area), dt, SI.Rsi(x.Construction)))
+                        doorsW += SI.W(x.HeatGain)
+                    Next
+                Next
+                For Each c In rm.Ceilings
+                    Dim hot = If(c.CoolingOverrideTemp Is Nothing, tOut, SI.C(c.CoolingOverrideTemp))
+                    Dim dt = If(c.IncludeCooling AndAlso Not IsConditioned(c.SpaceAbove), hot - ti, 0)
+                    c.HeatGain = SI.Power(SI.Conduction(SI.M2(c.NetArea), dt, SI.Rsi(c.Construction)))
+                    ceilingW += SI.W(c.HeatGain)
+                    For Each s In c.Skylights
+                        Dim solar = SI.M2(s.Area) * Shgc(s.Construction) * ShadingFactor(s.InternalShading) *
+                            ManualJ.JLoadCalculation.SolarHeatGainFactor(CType(CInt(s.Exposure), ManualJ.Fenestration.Exposure), s.Tilt < 30, False) * FluxSIPerIP
+                        s.HeatGain = SI.Power(SI.Conduction(SI.M2(s.Area), tOut - ti, SI.Rsi(s.Construction)) + solar)
+                        skylightW += SI.W(s.HeatGain)
+                    Next
+                Next
+                For Each f In rm.Floors
+                    Dim watts As Double = 0
+                    If f.IncludeCooling AndAlso f.CoolingOverrideTemp IsNot Nothing Then
+                        watts = SI.Conduction(SI.M2(f.Area), SI.C(f.CoolingOverrideTemp) - ti, SI.Rsi(f.Construction))
+                    End If
+                    f.HeatGain = SI.Power(watts)
+                    floorW += watts
+                Next
+                Dim share = If(cooledVolume > 0, rm.Volume.ConvertTo(UnitVolume.Meters3) / cooledVolume, 0)
+                Dim dtAir = (tOut - ti) * UnitTemperatureDiff.Celcius
+                Dim flow = (cooledVolume * 1000.0 * ach / 3600.0 * share) * UnitVolumetricFlowRate.Liters_Per_s
+                With gain
+                    .AboveGradeWalls = SI.Power(wallsW)
+                    .Windows = SI.Power(windowsW)
+                    .Doors = SI.Power(doorsW)
+                    .Ceiling = SI.Power(ceilingW)
+                    .Skylights = SI.Power(skylightW)
+                    .ExposedFloors = SI.Power(floorW)
+                    .Infiltration = If(tOut > ti, HeatTransfer.AirSensible(flow, dtAir), UnitPower.Zero)
+                    .Ventilation = If(tOut > ti, SI.Power(SI.W(building.VentilationCooling.SensibleLoad(dtAir)) * share), UnitPower.Zero)
+                    If rm.IsOccupiedAtPeakCooling AndAlso occupiedArea > 0 Then
+                        .InternalLoad = SI.Power(OccupantSensible * building.NumOfPersons * SI.M2(rm.Area) / occupiedArea)
+                    End If
+                    If building.LatentGainMultiplier > 1 Then .LatentGain = SI.Power(SI.W(.TotalSensible) * (building.LatentGainMultiplier - 1))
+                End With
+                building.HeatGain.Add(gain)
+            Next
+        End Sub
 #End Region
 
 #Region "Floors"

@@ -114,7 +114,7 @@ Namespace Belderio.HeatLoss.CSA2012
     ''' <summary>
     ''' A room's or the house's load at one design condition, by part.
     ''' </summary>
-    Public Class CSALoadResult
+    Public Class CSALoad
 
 #Region "Fields"
         Private m_AboveGradeWalls As Measure(Of UnitPower) = UnitPower.Zero
@@ -135,6 +135,8 @@ Namespace Belderio.HeatLoss.CSA2012
         Private m_LatentGain As Measure(Of UnitPower) = UnitPower.Zero
         Private m_FloorArea As Measure(Of UnitArea) = UnitArea.Zero
         Private m_ManualLoad As Measure(Of UnitPower)
+        Private m_LatentGainMultiplier As Double
+        Private m_IsGain As Boolean
 #End Region
 
 #Region "Properties"
@@ -318,6 +320,26 @@ Namespace Belderio.HeatLoss.CSA2012
             End Set
         End Property
 
+        ''' <summary>Ratio of total to sensible cooling load the latent gain was worked out with (0 where none).</summary>
+        Public Property LatentGainMultiplier As Double
+            Get
+                Return m_LatentGainMultiplier
+            End Get
+            Set(value As Double)
+                m_LatentGainMultiplier = value
+            End Set
+        End Property
+
+        ''' <summary>True for a cooling result: internal gains add to the load instead of lowering it.</summary>
+        Public Property IsGain As Boolean
+            Get
+                Return m_IsGain
+            End Get
+            Set(value As Boolean)
+                m_IsGain = value
+            End Set
+        End Property
+
 #End Region
 
         ''' <summary>Conduction out through the envelope, radiant back losses not included (the entered load where there is one).</summary>
@@ -335,10 +357,10 @@ Namespace Belderio.HeatLoss.CSA2012
             End Get
         End Property
 
-        ''' <summary>What the room's heating must make up: conduction, air, ducts and added load, less internal gains.</summary>
+        ''' <summary>What the room's heating (or cooling) must make up: conduction, air, ducts and added load, less (for cooling, plus) internal gains.</summary>
         Public ReadOnly Property TotalSensibleForRadiantDesign As Measure(Of UnitPower)
             Get
-                Return SI.Power(SI.W(TotalConductiveLessRadiantBackloss) + SI.W(Sum(m_Infiltration, m_Ventilation, m_DuctLoad, m_OtherLoad)) - SI.W(m_InternalLoad))
+                Return SI.Power(SI.W(TotalConductiveLessRadiantBackloss) + SI.W(Sum(m_Infiltration, m_Ventilation, m_DuctLoad, m_OtherLoad)) + If(m_IsGain, 1, -1) * SI.W(m_InternalLoad))
             End Get
         End Property
 
@@ -357,7 +379,7 @@ Namespace Belderio.HeatLoss.CSA2012
         End Property
 
         ''' <summary>Adds another result's parts to this one.</summary>
-        Public Sub Add(other As CSALoadResult)
+        Public Sub Add(other As CSALoad)
             Dim conduction = SI.W(TotalConductiveLessRadiantBackloss) + SI.W(other.TotalConductiveLessRadiantBackloss)
             Dim anyManual = m_ManualLoad IsNot Nothing OrElse other.m_ManualLoad IsNot Nothing
             m_AboveGradeWalls = Sum(m_AboveGradeWalls, other.m_AboveGradeWalls)
