@@ -107,5 +107,27 @@ Namespace HeatLoss
             Assert.Equal(Fenestration.Exposure.E, r.Walls(0).Exposure)
             Assert.Equal(150 + 15 * 0.4 * 216, Btuh(r.Windows(0).Load.Summer.HeatGain), 3)
         End Sub
+        <Fact>
+        Public Sub VentilationAtTheDefaultRateThroughAHeatRecoveryVentilator()
+            Dim b = House()
+            b.HeatingSystem.Ventilation.UseDefaultVentilation = True
+            b.HeatingSystem.Ventilation.VentilationType = HeatingVentilationType.HRV
+            b.HeatingSystem.Ventilation.SER_Percent = 70
+            b.CoolingSystem.Ventilation.UseDefaultVentilation = True
+            b.CoolingSystem.Ventilation.VentilationType = CoolingVentilationType.Exhaust
+            Dim r = Room()
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+
+            JLoadCalculation.Calculate(b)
+
+            ' 0.01 × 300 ft² + 7.5 × 2 occupants = 18 CFM.
+            Assert.Equal(18.0, b.HeatingSystem.Ventilation.Rate.ConvertTo(UnitVolumetricFlowRate.CFM), 6)
+            ' Heating: 1.1 × 18 × 70 × (1 - 0.7); summer exhaust only: 1.1 × 18 × 20 sensible, 0.68 × 18 × 30 latent.
+            Assert.Equal(415.8, Btuh(b.HeatingSystem.Ventilation.Load.Sensible), 3)
+            Assert.Equal(415.8, Btuh(r.ZoneLoad.Winter.Ventilation_Sensible), 3)
+            Assert.Equal(396.0, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Sensible), 3)
+            Assert.Equal(367.2, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Latent), 3)
+            Assert.Equal(204.0 + 400.0 + 367.2, Btuh(r.ZoneLoad.Summer.TotalLatentLoad), 3)
+        End Sub
     End Class
 End Namespace

@@ -892,6 +892,8 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JBuilding
 
 #Region "Fields"
+        Private m_HeatingSystem As JHeatingSystem = New JHeatingSystem
+        Private m_CoolingSystem As JCoolingSystem = New JCoolingSystem
         Private m_ProjectName As String = ""
         Private m_ProjectNumber As String = ""
         Private m_ProjectLocation As String = ""
@@ -1076,6 +1078,26 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As JAirLoad)
                 m_InfiltrationSummer = value
+            End Set
+        End Property
+
+        ''' <summary>Heating equipment and its ventilation.</summary>
+        Public Property HeatingSystem As JHeatingSystem
+            Get
+                Return m_HeatingSystem
+            End Get
+            Set(value As JHeatingSystem)
+                m_HeatingSystem = value
+            End Set
+        End Property
+
+        ''' <summary>Cooling equipment and its ventilation.</summary>
+        Public Property CoolingSystem As JCoolingSystem
+            Get
+                Return m_CoolingSystem
+            End Get
+            Set(value As JCoolingSystem)
+                m_CoolingSystem = value
             End Set
         End Property
 

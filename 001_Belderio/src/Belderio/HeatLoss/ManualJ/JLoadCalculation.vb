@@ -133,6 +133,45 @@ Namespace Belderio.HeatLoss.ManualJ
             Next
             building.InfiltrationWinter = New JAirLoad With {.Sensible = wS * UnitPower.Btu_per_Hour, .Latent = wL * UnitPower.Btu_per_Hour, .NetFlow = wF * UnitVolumetricFlowRate.CFM}
             building.InfiltrationSummer = New JAirLoad With {.Sensible = sS * UnitPower.Btu_per_Hour, .Latent = sL * UnitPower.Btu_per_Hour, .NetFlow = sF * UnitVolumetricFlowRate.CFM}
+            CalculateVentilation(building)
+        End Sub
+
+        ''' <summary>
+        ''' Ventilation: the default rate is 0.01 CFM per ft² of floor plus 7.5 CFM per occupant
+        ''' (at least one); a ventilation set to use the default runs at it. The heating load of
+        ''' the outdoor air (humidification only where included) is shared among heated rooms and
+        ''' the summer load among cooled rooms, by floor area. The fall condition uses the summer
+        ''' design temperatures.
+        ''' </summary>
+        Private Shared Sub CalculateVentilation(b As JBuilding)
+            Dim rooms = b.AllRooms
+            Dim floorArea = rooms.Sum(Function(r) Ft2(r.Area))
+            Dim defaultRate = (0.01 * floorArea + 7.5 * Math.Max(1, b.NumOccupants)) * UnitVolumetricFlowRate.CFM
+            Dim acf = AltitudeCorrection(b.LocationData.Elevation)
+            Dim hv = b.HeatingSystem.Ventilation
+            Dim cv = b.CoolingSystem.Ventilation
+            hv.DefaultVentilationRate = defaultRate
+            cv.DefaultVentilationRate = defaultRate
+            If hv.UseDefaultVentilation Then hv.Rate = defaultRate
+            If cv.UseDefaultVentilation Then cv.Rate = defaultRate
+            hv.Load = hv.AirLoad(b.HTD.ConvertTo(UnitTemperatureDiff.Fahernheit), If(b.HeatingSystem.IncludeHumidification, b.HeatingGrainsDifference_Winter, 0), acf)
+            cv.LoadSummer = cv.AirLoad(b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit), b.CoolingGrainsDifference_Summer, acf)
+            cv.LoadFall = cv.AirLoad(b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit), b.CoolingGrainsDifference_Summer, acf)
+
+            Dim heatedArea = rooms.Where(Function(r) r.IsHeated).Sum(Function(r) Ft2(r.Area))
+            Dim cooledArea = rooms.Where(Function(r) r.IsCooled).Sum(Function(r) Ft2(r.Area))
+            For Each r In rooms
+                Dim hShare = If(r.IsHeated AndAlso heatedArea > 0, Ft2(r.Area) / heatedArea, 0)
+                Dim cShare = If(r.IsCooled AndAlso cooledArea > 0, Ft2(r.Area) / cooledArea, 0)
+                r.VentilationWinter = New JAirLoad With {
+                    .Sensible = Btuh(hv.Load.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * hShare),
+                    .Latent = Btuh(hv.Load.Latent.ConvertTo(UnitPower.Btu_per_Hour) * hShare),
+                    .NetFlow = (hv.Load.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM) * hShare) * UnitVolumetricFlowRate.CFM}
+                r.ZoneLoad.Winter.Ventilation_Sensible = r.VentilationWinter.Sensible
+                r.ZoneLoad.Winter.Humidity = Btuh(r.ZoneLoad.Winter.Humidity.ConvertTo(UnitPower.Btu_per_Hour) + r.VentilationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour))
+                r.ZoneLoad.Summer.AddPart("Ventilation", cv.LoadSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Summer.TotalLatentLoad = Btuh(r.ZoneLoad.Summer.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+            Next
         End Sub
 #End Region
 
