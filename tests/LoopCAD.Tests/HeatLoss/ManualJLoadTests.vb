@@ -129,5 +129,30 @@ Namespace HeatLoss
             Assert.Equal(367.2, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Latent), 3)
             Assert.Equal(204.0 + 400.0 + 367.2, Btuh(r.ZoneLoad.Summer.TotalLatentLoad), 3)
         End Sub
+        <Fact>
+        Public Sub ZonesPeakSeasonAndHotWaterPiping()
+            Dim b = House()
+            Dim r = Room()
+            r.HeatingZone = "Up"
+            r.CoolingZone = "Up"
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            ' 20 ft of 3/4 in pipe at 140 °F in 40 °F air: insulated 14.17 Btu/h·ft, bare 37.80 Btu/h·ft.
+            b.HotWaterPipes.Add(New JHotWaterPipe With {.Length = 20.0 * UnitLength.Feet, .Insulated = True})
+            b.HotWaterPipes.Add(New JHotWaterPipe With {.Length = 20.0 * UnitLength.Feet, .Insulated = False})
+
+            JLoadCalculation.Calculate(b)
+
+            Assert.Equal(283.41 + 755.9, Btuh(b.ZoneLoad().Winter.PipingLoad), 0)
+            Dim zone = b.HeatingZones.Single
+            Assert.Equal("Up", zone.Name)
+            Assert.Equal(Btuh(r.ZoneLoad.Winter.TotalSensibleLoad), Btuh(zone.ZoneLoad.Winter.TotalSensibleLoad), 6)
+            Assert.Equal(300.0, zone.Rooms.TotalArea.ConvertTo(UnitArea.Feet2), 6)
+            ' South glass gains more under the low fall sun (200 against 109 Btu/h·ft²): fall is the peak.
+            Dim cooling = b.CoolingZones.Single.ZoneLoad
+            Assert.Equal(Fenestration.CoolingSeason.Fall, cooling.PeakCoolingSeason)
+            Assert.Equal(150 + 15 * 0.4 * 200, Btuh(cooling.PeakCoolingSeasonLoad.Windows), 3)
+            cooling.LoadMethod = JLoadMethod.Summer
+            Assert.Equal(804.0, Btuh(cooling.PeakCoolingSeasonLoad.Windows), 3)
+        End Sub
     End Class
 End Namespace

@@ -282,6 +282,99 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>Walls above grade.</summary>
+        Public ReadOnly Property AboveGradeWalls As Measure(Of UnitPower)
+            Get
+                Return Part("AboveGradeWalls")
+            End Get
+        End Property
+
+        ''' <summary>Windows, sun included.</summary>
+        Public ReadOnly Property Windows As Measure(Of UnitPower)
+            Get
+                Return Part("Windows")
+            End Get
+        End Property
+
+        ''' <summary>Doors.</summary>
+        Public ReadOnly Property Doors As Measure(Of UnitPower)
+            Get
+                Return Part("Doors")
+            End Get
+        End Property
+
+        ''' <summary>Skylights, sun included.</summary>
+        Public ReadOnly Property Skylights As Measure(Of UnitPower)
+            Get
+                Return Part("Skylights")
+            End Get
+        End Property
+
+        ''' <summary>Ceilings.</summary>
+        Public ReadOnly Property Ceilings As Measure(Of UnitPower)
+            Get
+                Return Part("Ceilings")
+            End Get
+        End Property
+
+        ''' <summary>Floors.</summary>
+        Public ReadOnly Property Floors As Measure(Of UnitPower)
+            Get
+                Return Part("Floors")
+            End Get
+        End Property
+
+        ''' <summary>Air leakage, sensible.</summary>
+        Public ReadOnly Property Infiltration As Measure(Of UnitPower)
+            Get
+                Return Part("Infiltration")
+            End Get
+        End Property
+
+        ''' <summary>Ventilation, sensible.</summary>
+        Public ReadOnly Property Ventilation As Measure(Of UnitPower)
+            Get
+                Return Part("Ventilation")
+            End Get
+        End Property
+
+        ''' <summary>People, sensible.</summary>
+        Public ReadOnly Property Internal As Measure(Of UnitPower)
+            Get
+                Return Part("Internal")
+            End Get
+        End Property
+
+        ''' <summary>Ducts, sensible.</summary>
+        Public ReadOnly Property DuctLoad As Measure(Of UnitPower)
+            Get
+                Return Part("DuctLoad")
+            End Get
+        End Property
+
+        ''' <summary>Blower motor heat.</summary>
+        Public ReadOnly Property Blower As Measure(Of UnitPower)
+            Get
+                Return Part("Blower")
+            End Get
+        End Property
+
+        ''' <summary>The sensible gain (no radiant panels in cooling).</summary>
+        Public ReadOnly Property TotalSensibleLessRadiantLoad As Measure(Of UnitPower)
+            Get
+                Return HeatGain
+            End Get
+        End Property
+
+        ''' <summary>Sensible heat ratio: sensible over sensible plus latent; 1 with no load.</summary>
+        Public ReadOnly Property SHR As Double
+            Get
+                Dim sens = Sensible.Values.Sum()
+                If sens + m_Latent <= 0 Then Return 1
+                Return sens / (sens + m_Latent)
+            End Get
+        End Property
+
         ''' <summary>Latent gain of outdoor air and people.</summary>
         Public Property TotalLatentLoad As Measure(Of UnitPower)
             Get
@@ -320,6 +413,8 @@ Namespace Belderio.HeatLoss.ManualJ
         Private m_Rooms As New JRoomCollection
         Private m_Winter As New JZoneWinterLoad
         Private m_Summer As New JZoneSummerLoad
+        Private m_Fall As New JZoneSummerLoad
+        Private m_LoadMethod As JLoadMethod = JLoadMethod.Peak
 
         ''' <summary>The rooms the load covers.</summary>
         Public ReadOnly Property Rooms As JRoomCollection
@@ -342,6 +437,42 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>Cooling load at the fall (low sun) condition.</summary>
+        Public ReadOnly Property Fall As JZoneSummerLoad
+            Get
+                Return m_Fall
+            End Get
+        End Property
+
+        ''' <summary>Which cooling load the reports show: Summer, Fall, or Peak (the larger).</summary>
+        Public Property LoadMethod As JLoadMethod
+            Get
+                Return m_LoadMethod
+            End Get
+            Set(value As JLoadMethod)
+                m_LoadMethod = value
+            End Set
+        End Property
+
+        ''' <summary>The season of the larger sensible cooling gain (summer where equal).</summary>
+        Public ReadOnly Property PeakCoolingSeason As Fenestration.CoolingSeason
+            Get
+                If m_Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour) > m_Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour) Then Return Fenestration.CoolingSeason.Fall
+                Return Fenestration.CoolingSeason.Summer
+            End Get
+        End Property
+
+        ''' <summary>The cooling load of the chosen method: summer, fall, or the peak season's.</summary>
+        Public ReadOnly Property PeakCoolingSeasonLoad As JZoneSummerLoad
+            Get
+                Select Case m_LoadMethod
+                    Case JLoadMethod.Summer : Return m_Summer
+                    Case JLoadMethod.Fall : Return m_Fall
+                End Select
+                Return If(PeakCoolingSeason = Fenestration.CoolingSeason.Fall, m_Fall, m_Summer)
+            End Get
+        End Property
+
         ''' <summary>Adds a room's or zone's load (and its rooms) to this one.</summary>
         Public Sub Add(other As JZoneLoad)
             For Each r In other.m_Rooms
@@ -349,6 +480,7 @@ Namespace Belderio.HeatLoss.ManualJ
             Next
             m_Winter.Add(other.m_Winter)
             m_Summer.Add(other.m_Summer)
+            m_Fall.Add(other.m_Fall)
         End Sub
     End Class
 
@@ -647,6 +779,33 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JRoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of JRoom)
 
+        ''' <summary>Sum of the rooms' floor areas.</summary>
+        Public ReadOnly Property TotalArea As Measure(Of UnitArea)
+            Get
+                Return Me.Sum(Function(r) SI.M2(r.Area)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Range of the rooms' heating design temperatures (rooms with one).</summary>
+        Public ReadOnly Property IndoorHeatingTempRange As JTemperatureRange
+            Get
+                Return Range(Me.Select(Function(r) r.TempHeating))
+            End Get
+        End Property
+
+        ''' <summary>Range of the rooms' cooling design temperatures (rooms with one).</summary>
+        Public ReadOnly Property IndoorCoolingTempRange As JTemperatureRange
+            Get
+                Return Range(Me.Select(Function(r) r.TempCooling))
+            End Get
+        End Property
+
+        Private Shared Function Range(temps As IEnumerable(Of Measure(Of UnitTemperature))) As JTemperatureRange
+            Dim list = temps.Where(Function(t) t IsNot Nothing).ToList
+            If list.Count = 0 Then Return New JTemperatureRange(Nothing, Nothing)
+            Return New JTemperatureRange(list.OrderBy(Function(t) SI.C(t)).First, list.OrderBy(Function(t) SI.C(t)).Last)
+        End Function
+
         ''' <summary>Every wall above grade of the rooms.</summary>
         Public Function AllWalls() As JWallCollection
             Dim c As New JWallCollection
@@ -892,6 +1051,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JBuilding
 
 #Region "Fields"
+        Private m_HotWaterPipes As JHotWaterPipingCollection = New JHotWaterPipingCollection
         Private m_HeatingSystem As JHeatingSystem = New JHeatingSystem
         Private m_CoolingSystem As JCoolingSystem = New JCoolingSystem
         Private m_ProjectName As String = ""
@@ -1101,6 +1261,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
+        ''' <summary>Hot water pipe runs outside the conditioned space; their loss is a load on the heating system.</summary>
+        Public Property HotWaterPipes As JHotWaterPipingCollection
+            Get
+                Return m_HotWaterPipes
+            End Get
+            Set(value As JHotWaterPipingCollection)
+                m_HotWaterPipes = value
+            End Set
+        End Property
+
 #End Region
 
         ''' <summary>Every room of every level.</summary>
@@ -1138,12 +1308,27 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
-        ''' <summary>The load of the whole house: every room's load summed.</summary>
+        ''' <summary>Heated rooms grouped by heating zone.</summary>
+        Public ReadOnly Property HeatingZones As JZoneCollection
+            Get
+                Return JZoneCollection.Group(AllRooms.Where(Function(r) r.IsHeated), Function(r) r.HeatingZone)
+            End Get
+        End Property
+
+        ''' <summary>Cooled rooms grouped by cooling zone.</summary>
+        Public ReadOnly Property CoolingZones As JZoneCollection
+            Get
+                Return JZoneCollection.Group(AllRooms.Where(Function(r) r.IsCooled), Function(r) r.CoolingZone)
+            End Get
+        End Property
+
+        ''' <summary>The load of the whole house: every room's load summed, with the hot water piping loss.</summary>
         Public Function ZoneLoad() As JZoneLoad
             Dim z As New JZoneLoad
             For Each r In AllRooms
                 If r.ZoneLoad IsNot Nothing Then z.Add(r.ZoneLoad)
             Next
+            z.Winter.PipingLoad = (z.Winter.PipingLoad.ConvertTo(UnitPower.Btu_per_Hour) + m_HotWaterPipes.TotalHeatLoss.ConvertTo(UnitPower.Btu_per_Hour)) * UnitPower.Btu_per_Hour
             Return z
         End Function
     End Class

@@ -71,3 +71,15 @@ Namespace Belderio.HeatLoss.ManualJ
         <Description("Building")> Building = 3
     End Enum
 End Namespace
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>Which cooling load a zone's figures show.</summary>
+    Public Enum JLoadMethod
+        <Description("Peak season")> Peak = 0
+        <Description("Summer")> Summer = 1
+        <Description("Fall")> Fall = 2
+        <Description("Average")> Average = 3
+        <Description("ASHRAE")> ASHRAE = 4
+        <Description("Total percent")> TotalPercent = 5
+    End Enum
+End Namespace

@@ -171,6 +171,8 @@ Namespace Belderio.HeatLoss.ManualJ
                 r.ZoneLoad.Winter.Humidity = Btuh(r.ZoneLoad.Winter.Humidity.ConvertTo(UnitPower.Btu_per_Hour) + r.VentilationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour))
                 r.ZoneLoad.Summer.AddPart("Ventilation", cv.LoadSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
                 r.ZoneLoad.Summer.TotalLatentLoad = Btuh(r.ZoneLoad.Summer.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Fall.AddPart("Ventilation", cv.LoadFall.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Fall.TotalLatentLoad = Btuh(r.ZoneLoad.Fall.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadFall.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
             Next
         End Sub
 #End Region
@@ -354,6 +356,13 @@ Namespace Belderio.HeatLoss.ManualJ
             z.Summer.AddPart("Infiltration", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
             z.Summer.AddPart("Internal", If(cool, people * PersonSensible, 0))
             z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, people * PersonLatent, 0))
+            ' Fall: the same gains but for the glazing under the low sun.
+            For Each kv In z.Summer.Sensible
+                If kv.Key <> "Windows" AndAlso kv.Key <> "Skylights" Then z.Fall.AddPart(kv.Key, kv.Value)
+            Next
+            z.Fall.AddPart("Windows", r.Windows.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
+            z.Fall.AddPart("Skylights", r.Skylights.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
+            z.Fall.TotalLatentLoad = z.Summer.TotalLatentLoad
             r.ZoneLoad = z
         End Sub
 
