@@ -34,6 +34,24 @@ Namespace Belderio.HeatLoss.CSA2012
             End Select
         End Function
 
+        ''' <summary>The soil's thermal conductivity as a measure.</summary>
+        Public Shared Function GetSoilKValue(soil As SoilType) As Measure(Of UnitThermalConductivity)
+            Return SoilConductivity(soil) * UnitThermalConductivity.k_SI
+        End Function
+
+        ''' <summary>Depth of the water table below grade: 10 m normally, 2 m where shallow.</summary>
+        Public Shared Function GetWaterTableDepth(waterTable As WaterTableType) As Measure(Of UnitLength)
+            Return If(waterTable = WaterTableType.Shallow, 2.0, 10.0) * UnitLength.Meters
+        End Function
+
+        ''' <summary>
+        ''' Works a room's floor, slab and basement losses out again from their present radiant
+        ''' temperatures (after the panel design changed them) and updates the room's back losses.
+        ''' </summary>
+        Public Shared Sub UpdateRoomBackloss(rm As Room, building As CSABuilding)
+            CalculateFloorLoss(rm, building)
+        End Sub
+
         ''' <summary>
         ''' Slab edge loss factor F in W/(m·K) for the edge insulation (RSI): the ASHRAE perimeter
         ''' factors 1.26 uninsulated, 0.87 at RSI 0.88 (R-5), 0.69 at RSI 1.76 (R-10), 0.61 at
