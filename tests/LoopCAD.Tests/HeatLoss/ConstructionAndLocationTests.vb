@@ -102,5 +102,37 @@ Namespace HeatLoss
                 If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
             End Try
         End Sub
+        <Fact>
+        Public Sub CSA90BasementAndSlabLossesAlongGroundPaths()
+            Dim depth = 6.0 * UnitLength.Feet
+            Dim length = 30.0 * UnitLength.Feet
+            Dim soil = 50.0 * UnitTemperature.Fahernheit
+            Dim room = 70.0 * UnitTemperature.Fahernheit
+            Dim Loss = Function(b As Belderio.HeatLoss.CSA.CSABasement) b.CalculateWallLoss(depth, length, soil, room, 1.0).ConvertTo(UnitPower.Btu_per_Hour)
+
+            ' Uninsulated (8A), R 2.03: 2·0.8/π · ln((6 + 1.0339)/1.0339) = 0.9766 Btu/h·ft·°F; × 30 ft × 20 °F.
+            Dim bare As New Belderio.HeatLoss.CSA.CSABasement
+            Assert.Equal(585.9, Loss(bare), 0)
+            ' Inside R-10 full depth (8B): c = 6.1268, 0.3477 Btu/h·ft·°F.
+            Dim full As New Belderio.HeatLoss.CSA.CSABasement With {.BasementTable = Belderio.HeatLoss.CSA.CSABasementTable.FromName("8B"), .WallInsulation = 10.0 * UnitRValue.R}
+            Assert.Equal(208.6, Loss(full), 0)
+            ' R-10 to 0.6 m only (8C): insulated top 1.97 ft plus the bare rest.
+            Dim part As New Belderio.HeatLoss.CSA.CSABasement With {.BasementTable = Belderio.HeatLoss.CSA.CSABasementTable.FromName("8C"), .WallInsulation = 10.0 * UnitRValue.R}
+            Assert.Equal(345.3, Loss(part), 0)
+            ' Insulation given for a configuration without any counts for nothing.
+            Dim ignored As New Belderio.HeatLoss.CSA.CSABasement With {.WallInsulation = 10.0 * UnitRValue.R}
+            Assert.Equal(585.9, Loss(ignored), 0)
+
+            ' 20 × 20 ft slab (9A): U = 2·0.8/(40π) · ln((20 + 0.3361)/0.3361) = 0.05224; × 400 ft² × 20 °F.
+            Dim slab As New Belderio.HeatLoss.CSA.CSASlab
+            Assert.Equal(417.9, slab.CalculateSlabLoss(80.0 * UnitLength.Feet / 2, 400.0 * UnitArea.Feet2, soil, room, 1.0).ConvertTo(UnitPower.Btu_per_Hour), 0)
+            ' Saved and restored, a slab keeps its table and insulation.
+            Dim insulated As New Belderio.HeatLoss.CSA.CSASlab With {.SlabTable = Belderio.HeatLoss.CSA.CSABasementTable.FromName("9C"), .Insulation = 5.0 * UnitRValue.R}
+            Dim copy As New Belderio.HeatLoss.CSA.CSASlab
+            copy.RestoreState(insulated.SaveState)
+            Assert.Equal("9C", copy.SlabTable.TableName)
+            Assert.True(copy.SaveState.IsEqualTo(insulated.SaveState))
+            Assert.False(copy.SaveState.IsEqualTo(slab.SaveState))
+        End Sub
     End Class
 End Namespace

@@ -1,0 +1,117 @@
+Imports Belderio.Units
+Imports Belderio.HeatLoss.CSA
+Imports Belderio.HeatLoss.CSA2012.Basements
+
+Namespace Belderio.HeatLoss
+    ''' <summary>
+    ''' Shows a foundation as a construction for the construction lists: its description as the
+    ''' name and its insulation as the R value.
+    ''' </summary>
+    Public MustInherit Class FoundationConstructionAdapter
+        Implements IBuildingConstruction
+
+        Private m_Name As String
+        Private ReadOnly m_Rv As Measure(Of UnitRValue)
+        Private m_StructureType As StructureConstructionTypes
+
+        Protected Sub New(name As String, rv As Measure(Of UnitRValue), structureType As StructureConstructionTypes)
+            m_Name = name
+            m_Rv = If(rv, 0.0 * UnitRValue.R)
+            m_StructureType = structureType
+        End Sub
+
+        ''' <summary>The foundation's description.</summary>
+        Public Property Name As String Implements IBuildingConstruction.Name
+            Get
+                Return m_Name
+            End Get
+            Set(value As String)
+                m_Name = value
+            End Set
+        End Property
+
+        ''' <summary>The foundation's insulation.</summary>
+        Public ReadOnly Property Rv As Measure(Of UnitRValue) Implements IBuildingConstruction.Rv
+            Get
+                Return m_Rv
+            End Get
+        End Property
+
+        ''' <summary>Slab or basement.</summary>
+        Public Property StructureType As StructureConstructionTypes Implements IBuildingConstruction.StructureType
+            Get
+                Return m_StructureType
+            End Get
+            Set(value As StructureConstructionTypes)
+                m_StructureType = value
+            End Set
+        End Property
+
+        ''' <summary>The kind of foundation as text.</summary>
+        Public MustOverride ReadOnly Property StructureTypeText As String
+
+        Public Overrides Function ToString() As String
+            Return m_Name
+        End Function
+    End Class
+
+    ''' <summary>A CSA F280-M90 slab as a construction.</summary>
+    Public Class SlabConstructionAdapter
+        Inherits FoundationConstructionAdapter
+
+        Public Sub New(slab As CSASlab)
+            MyBase.New(slab.Description, slab.Insulation, StructureConstructionTypes.Floor)
+        End Sub
+
+        Public Overrides ReadOnly Property StructureTypeText As String
+            Get
+                Return "Slab on Grade"
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>A CSA F280-M90 basement as a construction (its wall insulation).</summary>
+    Public Class BasementConstructionAdapter
+        Inherits FoundationConstructionAdapter
+
+        Public Sub New(basement As CSABasement)
+            MyBase.New(basement.Description, basement.WallInsulation, StructureConstructionTypes.BasementConstruction)
+        End Sub
+
+        Public Overrides ReadOnly Property StructureTypeText As String
+            Get
+                Return "Basement"
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>A CSA F280-12 slab foundation as a construction (its edge insulation).</summary>
+    Public Class CSASlabConstructionAdapter
+        Inherits FoundationConstructionAdapter
+
+        Public Sub New(settings As CSAFoundationSettings)
+            MyBase.New(settings.Description, settings.EdgeInsulation, StructureConstructionTypes.Floor)
+        End Sub
+
+        Public Overrides ReadOnly Property StructureTypeText As String
+            Get
+                Return "Slab on Grade"
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>A CSA F280-12 basement foundation as a construction (its wall insulation).</summary>
+    Public Class CSABasementConstructionAdapter
+        Inherits FoundationConstructionAdapter
+
+        Public Sub New(settings As CSAFoundationSettings)
+            MyBase.New(settings.Description, settings.WallInsulation, StructureConstructionTypes.BasementConstruction)
+        End Sub
+
+        Public Overrides ReadOnly Property StructureTypeText As String
+            Get
+                Return "Basement"
+            End Get
+        End Property
+    End Class
+End Namespace
