@@ -385,7 +385,7 @@ Namespace Belderio.HeatLoss.CSA2012
 
         ''' <summary>
         ''' Basement losses. The wall below grade loses U·A·(Ti − Tsoil) with U the ground path
-        ''' mean from grade to the floor depth; the wall above grade loses A·(Ti − Tout)/R. The floor
+        ''' mean from grade to the floor depth (insulated down to the insulation depth, bare below); the wall above grade loses A·(Ti − Tout)/R. The floor
         ''' loses U·A·(T − Tsoil) with U for a width of 4·area/exposed length (a square room's side
         ''' where no edge is exposed), its heated part at the slab temperature. A shallow water table
         ''' wets the soil under the floor (high conductivity).
@@ -411,7 +411,10 @@ Namespace Belderio.HeatLoss.CSA2012
             Dim floorInsulation = If(b.Settings Is Nothing, 0, SI.Rsi(b.Settings.FloorInsulation))
 
             Dim wallRsi = wallInsulation + ConcreteWallRsi + InsideFilmRsi
-            Dim belowW = BelowGradeWallU(0, depth, k, wallRsi) * p * depth * Math.Max(0, ti - tSoil)
+            Dim bareRsi = ConcreteWallRsi + InsideFilmRsi
+            ' The insulation runs from grade to its depth (the full depth where none is given); below it the wall is bare.
+            Dim insulatedTo = If(b.Settings Is Nothing OrElse b.Settings.InsulationDepth Is Nothing, depth, Math.Min(depth, Math.Max(0, SI.M(b.Settings.InsulationDepth))))
+            Dim belowW = (BelowGradeWallU(0, insulatedTo, k, wallRsi) * insulatedTo + BelowGradeWallU(insulatedTo, depth, k, bareRsi) * (depth - insulatedTo)) * p * Math.Max(0, ti - tSoil)
             Dim aboveW = SI.Conduction(p * aboveGrade, ti - tOut, wallRsi + OutsideFilmRsi)
             b.WallLoss = SI.Power(belowW + aboveW)
 
