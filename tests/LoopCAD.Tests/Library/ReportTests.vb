@@ -84,6 +84,7 @@ Namespace Library
             Assert.True(printed.First(Function(t) t.Text = "Total:").Bold)
             Assert.DoesNotContain(printed, Function(t) t.Text.Contains("<"))
             Assert.True(printed.First(Function(t) t.Text = "Summary").Y < area.Y)
+            Assert.Equal(1, report.Document.Pages.Count)
             Assert.Contains(printed, Function(t) t.Text = "Check all values.")
             Assert.Contains(printed, Function(t) t.Text = "Sheet")
         End Sub

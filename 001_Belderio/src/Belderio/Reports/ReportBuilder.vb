@@ -100,12 +100,25 @@ Namespace Belderio.Reports
         ''' <summary>The height, in inches, of text wrapped to width inches.</summary>
         Public Shared Function TextHeight(text As String, font As Font, width As Single) As Single
             Using bmp As New Bitmap(1, 1), g = Graphics.FromImage(bmp)
-                g.PageUnit = GraphicsUnit.Inch
+                g.PageUnit = GraphicsUnit.Pixel
                 Dim probe = If(String.IsNullOrEmpty(text), "X", text)
-                Dim size = g.MeasureString(probe, font, New SizeF(Math.Max(0.1F, width), 1000.0F))
+                Dim size = g.MeasureString(probe, font, New SizeF(Math.Max(0.1F, width) * g.DpiX, 100000.0F))
                 ' A little extra so the printed (separately wrapped) text does not run into the
                 ' next block.
-                Return size.Height * 1.1F + 0.02F
+                Return size.Height / g.DpiY * 1.1F + 0.02F
+            End Using
+        End Function
+
+        ''' <summary>The width, in inches, of the widest line of text.</summary>
+        Public Shared Function TextWidth(text As String, font As Font) As Single
+            If String.IsNullOrEmpty(text) Then Return 0
+            Using bmp As New Bitmap(1, 1), g = Graphics.FromImage(bmp)
+                g.PageUnit = GraphicsUnit.Pixel
+                Dim widest As Single = 0
+                For Each line In text.Replace(vbCrLf, vbLf).Split(ChrW(10))
+                    widest = Math.Max(widest, g.MeasureString(line, font, PointF.Empty, StringFormat.GenericTypographic).Width / g.DpiX)
+                Next
+                Return widest
             End Using
         End Function
 

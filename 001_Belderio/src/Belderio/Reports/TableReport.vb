@@ -219,26 +219,23 @@ Namespace Belderio.Reports
             Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
             Dim records = GetRecords()
             Dim widths As New List(Of Single)
-            Using bmp As New Bitmap(1, 1), g = Graphics.FromImage(bmp)
-                g.PageUnit = GraphicsUnit.Inch
-                Dim extra = 2 * HorizontalPadding + (CellLeftMargin + CellRightMargin) / 72.0F
-                For Each column In shown
-                    If column.Width > 0 Then
-                        widths.Add(column.Width)
-                        Continue For
-                    End If
-                    Dim widest As Single = 0
-                    If ShowHeader Then widest = TextWidth(g, column.HeaderText, m_DefaultHeaderFont)
-                    For Each record In records
-                        widest = Math.Max(widest, TextWidth(g, CellText(record, column.DataField), m_DefaultCellFont))
-                    Next
-                    Dim w = widest + extra
-                    Dim min = If(column.MinimumColumnWidth > 0, column.MinimumColumnWidth, MinimumColumnWidth)
-                    w = Math.Max(w, min)
-                    If column.MaximumColumnWidth > 0 Then w = Math.Min(w, column.MaximumColumnWidth)
-                    widths.Add(w)
+            Dim extra = 2 * HorizontalPadding + (CellLeftMargin + CellRightMargin) / 72.0F
+            For Each column In shown
+                If column.Width > 0 Then
+                    widths.Add(column.Width)
+                    Continue For
+                End If
+                Dim widest As Single = 0
+                If ShowHeader Then widest = ReportLayout.TextWidth(column.HeaderText, m_DefaultHeaderFont)
+                For Each record In records
+                    widest = Math.Max(widest, ReportLayout.TextWidth(CellText(record, column.DataField), m_DefaultCellFont))
                 Next
-            End Using
+                Dim w = widest + extra
+                Dim min = If(column.MinimumColumnWidth > 0, column.MinimumColumnWidth, MinimumColumnWidth)
+                w = Math.Max(w, min)
+                If column.MaximumColumnWidth > 0 Then w = Math.Min(w, column.MaximumColumnWidth)
+                widths.Add(w)
+            Next
 
             If AutoSizeWidth > 0 AndAlso widths.Count > 0 Then
                 Dim total = widths.Sum
@@ -253,15 +250,6 @@ Namespace Belderio.Reports
                 End If
             End If
             Return widths
-        End Function
-
-        Private Shared Function TextWidth(g As Graphics, text As String, font As Font) As Single
-            If String.IsNullOrEmpty(text) Then Return 0
-            Dim widest As Single = 0
-            For Each line In text.Replace(vbCrLf, vbLf).Split(ChrW(10))
-                widest = Math.Max(widest, g.MeasureString(line, font, PointF.Empty, StringFormat.GenericTypographic).Width)
-            Next
-            Return widest
         End Function
 
         Private Shared Function AlignStyle(alignment As TextAlignment) As String
