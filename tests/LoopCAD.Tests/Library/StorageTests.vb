@@ -37,6 +37,7 @@ Namespace Library
             st.WriteValue("Id", New Guid("0f8fad5b-d9cb-469f-a165-70867728950e"))
             st.WriteValue("Severity", ErrorSeverity.Error_HardStop)
             st.WriteValue("Nothing", Nothing)
+            st.WriteValue("Length", 3.0 * Belderio.Units.UnitLength.Feet)
             st.WriteValue("Object", New Sample With {.Name = "outer", .Count = 3, .Child = New Sample With {.Name = "inner", .Count = 7}})
             Return st
         End Function
@@ -54,11 +55,12 @@ Namespace Library
 
                 Assert.True(loaded.IsEqualTo(BuildStorage()))
                 Assert.Equal("Some.Template", loaded.Header("Class"))
-                Assert.Equal(New String() {"Text", "Ratio", "When", "Id", "Severity", "Nothing", "Object"}, loaded.Keys.ToArray)
+                Assert.Equal(New String() {"Text", "Ratio", "When", "Id", "Severity", "Nothing", "Length", "Object"}, loaded.Keys.ToArray)
                 Assert.Equal("a ""quoted"" <value>", loaded.ReadString("Text"))
                 Assert.Equal(0.1 + 0.2, loaded.ReadDouble("Ratio"))
                 Assert.Equal(New DateTime(2024, 2, 29, 13, 5, 0), loaded.ReadValue("When"))
                 Assert.Equal(ErrorSeverity.Error_HardStop, loaded.ReadValue("Severity"))
+                Assert.Equal(36.0, CType(loaded.ReadValue("Length"), Belderio.Units.Measure(Of Belderio.Units.UnitLength)).ConvertTo(Belderio.Units.UnitLength.Inches), 9)
                 Assert.True(loaded.ContainsKey("Nothing"))
                 Assert.Null(loaded.ReadObject("Nothing"))
 
@@ -101,7 +103,7 @@ Namespace Library
             Dim other = BuildStorage()
             other.WriteValue("Ratio", 0.3)
             Assert.False(st.IsEqualTo(other))
-            Assert.Equal(7, other.Keys.Count)
+            Assert.Equal(8, other.Keys.Count)
         End Sub
 
         <Fact>
