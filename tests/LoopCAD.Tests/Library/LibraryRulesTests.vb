@@ -64,6 +64,29 @@ Namespace Library
         End Sub
 
         <Fact>
+        Public Sub SortedBindingListSortsTextByNumberOrAlphabetAndResumesAfterSuspension()
+            Dim list As New SortedBindingList(Of Item)
+            For Each n In {"Room 10", "Room 2", "Room 1"}
+                list.Add(New Item With {.Name = n})
+            Next
+            Dim byName = ComponentModel.TypeDescriptor.GetProperties(GetType(Item))("Name")
+            Dim names = Function() list.Select(Function(i) i.Name).ToArray
+
+            CType(list, ComponentModel.IBindingList).ApplySort(byName, ComponentModel.ListSortDirection.Ascending)
+            Assert.Equal({"Room 1", "Room 2", "Room 10"}, names())
+
+            list.SetStringSortMethod(SortedBindingList(Of Item).EStringSearchMethod.Sort_Alphabetical)
+            CType(list, ComponentModel.IBindingList).ApplySort(byName, ComponentModel.ListSortDirection.Descending)
+            Assert.Equal({"Room 2", "Room 10", "Room 1"}, names())
+
+            list.SortingSuspend()
+            list.Add(New Item With {.Name = "Room 3"})
+            Assert.Equal("Room 3", list(3).Name)
+            list.SortingResume()
+            Assert.Equal({"Room 3", "Room 2", "Room 10", "Room 1"}, names())
+        End Sub
+
+        <Fact>
         Public Sub EnumDescriptionsComeFromTheAttributesOrTheName()
             Assert.Equal("Light grey", Belderio.EnumHelper.EnumHelper.GetDescription(Shade.LightGrey))
             Assert.Equal("Dark", Belderio.EnumHelper.EnumHelper.GetDescription(Shade.Dark))
