@@ -154,5 +154,29 @@ Namespace HeatLoss
             cooling.LoadMethod = JLoadMethod.Summer
             Assert.Equal(804.0, Btuh(cooling.PeakCoolingSeasonLoad.Windows), 3)
         End Sub
+        <Fact>
+        Public Sub BlockInternalGainsAreSharedByFloorArea()
+            Dim b = House()
+            b.InternalLoadsMode = JLoadScope.Block
+            With b.InternalLoadsBlock
+                .NumOccupants = 3
+                .MediumPlants = 1
+                .Scenario = JInternalLoadScenario.Standard
+                .Loads.Add(New JInternalLoadItem("Television", 150, 0))
+            End With
+            Dim big = Room()
+            Dim small As New JRoom With {.Area = 100.0 * UnitArea.Feet2, .AverageHeight = 8.0 * UnitLength.Feet, .IsCooled = True}
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(big)
+            b.Floorplans(0).Rooms.Add(small)
+
+            JLoadCalculation.Calculate(b)
+
+            ' 3 × 230 + 1200 + 150 = 2040 sensible; 3 × 200 + 20 = 620 latent; the 300 ft² room takes 3/4.
+            Assert.Equal(2040.0, Btuh(b.InternalLoadsBlock.TotalSensible), 6)
+            Assert.Equal(1530.0, Btuh(big.ZoneLoad.Summer.Internal), 6)
+            Assert.Equal(510.0, Btuh(small.ZoneLoad.Summer.Internal), 6)
+            ' The small room has no envelope: its latent is its share of the block plus its air leakage (0.68 × 3.33 CFM × 30 gr).
+            Assert.Equal(155.0 + 0.68 * (0.25 * 800 / 60) * 30, Btuh(small.ZoneLoad.Summer.TotalLatentLoad), 3)
+        End Sub
     End Class
 End Namespace

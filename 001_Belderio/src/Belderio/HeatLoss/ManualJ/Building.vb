@@ -490,6 +490,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JRoom
 
 #Region "Fields"
+        Private m_InternalLoads As JInternalLoadsRoomSettings
         Private m_Name As String = ""
         Private m_SourceObject As Object
         Private m_LevelGroup As String = ""
@@ -742,6 +743,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As JZoneLoad)
                 m_ZoneLoad = value
+            End Set
+        End Property
+
+        ''' <summary>The room's own internal gains; Nothing to share the house's occupants.</summary>
+        Public Property InternalLoads As JInternalLoadsRoomSettings
+            Get
+                Return m_InternalLoads
+            End Get
+            Set(value As JInternalLoadsRoomSettings)
+                m_InternalLoads = value
             End Set
         End Property
 
@@ -1051,6 +1062,8 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JBuilding
 
 #Region "Fields"
+        Private m_InternalLoadsMode As JLoadScope = JLoadScope.Room
+        Private m_InternalLoadsBlock As JInternalLoadsBlockSettings = New JInternalLoadsBlockSettings
         Private m_HotWaterPipes As JHotWaterPipingCollection = New JHotWaterPipingCollection
         Private m_HeatingSystem As JHeatingSystem = New JHeatingSystem
         Private m_CoolingSystem As JCoolingSystem = New JCoolingSystem
@@ -1268,6 +1281,26 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As JHotWaterPipingCollection)
                 m_HotWaterPipes = value
+            End Set
+        End Property
+
+        ''' <summary>Block: the house's internal gains are shared among cooled rooms by floor area; otherwise each room's own.</summary>
+        Public Property InternalLoadsMode As JLoadScope
+            Get
+                Return m_InternalLoadsMode
+            End Get
+            Set(value As JLoadScope)
+                m_InternalLoadsMode = value
+            End Set
+        End Property
+
+        ''' <summary>The house's internal gains, used in Block mode.</summary>
+        Public Property InternalLoadsBlock As JInternalLoadsBlockSettings
+            Get
+                Return m_InternalLoadsBlock
+            End Get
+            Set(value As JInternalLoadsBlockSettings)
+                m_InternalLoadsBlock = value
             End Set
         End Property
 

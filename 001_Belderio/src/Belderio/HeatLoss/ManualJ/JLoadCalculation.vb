@@ -6,7 +6,7 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' openings, ceilings and floors (to the temperature on the other side where it is given);
     ''' slab edges F·P·HTD; below grade walls and basement floors along the ground heat flow paths;
     ''' air leakage 1.1·ACF·CFM·HTD plus humidification 0.68·ACF·CFM·Δgr. Cooling: conduction
-    ''' U·A·CTD, glazing solar gain A·SHGC·SHGF·shading, people (230 Btu/h sensible, 200 latent each)
+    ''' U·A·CTD, glazing solar gain A·SHGC·SHGF·shading, internal gains (people 230 Btu/h sensible and 200 latent each, plants, appliances)
     ''' and air leakage 1.1·ACF·CFM·CTD sensible and 0.68·ACF·CFM·Δgr latent. ACF is the air
     ''' density ratio at the site's elevation.
     ''' </summary>
@@ -121,9 +121,22 @@ Namespace Belderio.HeatLoss.ManualJ
             Dim summer As New JAirLoad
             Dim wS, wL, wF, sS, sL, sF As Double
             For Each r In rooms
-                Dim people As Double = r.Occupants
-                If people = 0 AndAlso r.IsCooled AndAlso cooledArea > 0 Then people = building.NumOccupants * r.Area.ConvertTo(UnitArea.Feet2) / cooledArea
-                CalculateRoom(r, building, people)
+                ' Internal gains: the house's block shared by floor area, the room's own, or the
+                ' house's occupants shared by floor area (230 / 200 Btu/h each).
+                Dim share = If(r.IsCooled AndAlso cooledArea > 0, r.Area.ConvertTo(UnitArea.Feet2) / cooledArea, 0)
+                Dim gainS, gainL As Double
+                If building.InternalLoadsMode = JLoadScope.Block Then
+                    gainS = building.InternalLoadsBlock.TotalSensible.ConvertTo(UnitPower.Btu_per_Hour) * share
+                    gainL = building.InternalLoadsBlock.TotalLatent.ConvertTo(UnitPower.Btu_per_Hour) * share
+                ElseIf r.InternalLoads IsNot Nothing Then
+                    gainS = r.InternalLoads.TotalSensible.ConvertTo(UnitPower.Btu_per_Hour)
+                    gainL = r.InternalLoads.TotalLatent.ConvertTo(UnitPower.Btu_per_Hour)
+                Else
+                    Dim people As Double = If(r.Occupants > 0, r.Occupants, building.NumOccupants * share)
+                    gainS = people * PersonSensible
+                    gainL = people * PersonLatent
+                End If
+                CalculateRoom(r, building, gainS, gainL)
                 wS += r.InfiltrationWinter.Sensible.ConvertTo(UnitPower.Btu_per_Hour)
                 wL += r.InfiltrationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour)
                 wF += r.InfiltrationWinter.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM)
@@ -225,7 +238,7 @@ Namespace Belderio.HeatLoss.ManualJ
             s.Load.Fall.HTM = If(a > 0, fallBtuh / a, 0)
         End Sub
 
-        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, people As Double)
+        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, internalSensible As Double, internalLatent As Double)
             Dim ti = F(If(r.TempHeating, b.HeatingDesignTemp))
             Dim tc = F(If(r.TempCooling, b.CoolingDesignTemp))
             Dim tOut = F(b.LocationData.HeatingDryBulb)
@@ -354,8 +367,8 @@ Namespace Belderio.HeatLoss.ManualJ
                 .Other_Sensible = If(heat, If(r.AdditionalHeatingLoad, UnitPower.Zero), UnitPower.Zero)
             End With
             z.Summer.AddPart("Infiltration", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
-            z.Summer.AddPart("Internal", If(cool, people * PersonSensible, 0))
-            z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, people * PersonLatent, 0))
+            z.Summer.AddPart("Internal", If(cool, internalSensible, 0))
+            z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, internalLatent, 0))
             ' Fall: the same gains but for the glazing under the low sun.
             For Each kv In z.Summer.Sensible
                 If kv.Key <> "Windows" AndAlso kv.Key <> "Skylights" Then z.Fall.AddPart(kv.Key, kv.Value)
