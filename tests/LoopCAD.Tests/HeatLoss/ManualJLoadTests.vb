@@ -178,5 +178,28 @@ Namespace HeatLoss
             ' The small room has no envelope: its latent is its share of the block plus its air leakage (0.68 × 3.33 CFM × 30 gr).
             Assert.Equal(155.0 + 0.68 * (0.25 * 800 / 60) * 30, Btuh(small.ZoneLoad.Summer.TotalLatentLoad), 3)
         End Sub
+        <Fact>
+        Public Sub ClearSkySunAndExposureDiversity()
+            ' 21 July at 40° N, solar noon: sin β = cos 19.4° = 0.9432, DN = 1085 / e^(0.207/0.9432) = 871.2 Btu/h·ft².
+            Assert.Equal(871.2 * 0.9432 + 0.136 * 871.2, SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.S, True, False), 0)
+            ' South wall: direct 871.2 cos 70.6° + half the sky diffuse + half of 0.2 ground reflection.
+            Assert.Equal(442.6, SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.S, False, False), 0)
+            ' North wall at noon sees no direct sun.
+            Assert.Equal(153.3, SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.N, False, False), 0)
+            Assert.Equal(0.0, SolarGeometry.Irradiance(40, 3, Fenestration.Exposure.E, False, False), 9)
+
+            ' West glass only: the afternoon peak exceeds 1.3 × the day's average.
+            Dim b = House()
+            Dim r = Room()
+            r.Windows(0).Exposure = Fenestration.Exposure.W
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            JLoadCalculation.Calculate(b)
+            Dim aed = r.ZoneLoad.Summer.AED
+            Assert.False(r.ZoneLoad.Summer.IsAED)
+            Assert.EndsWith("PM", aed.PeakLoadHrText)
+            Assert.Equal(Btuh(aed.PeakLoad) - 1.3 * Btuh(aed.AverageLoad), Btuh(r.ZoneLoad.Summer.AEDLoad), 6)
+            ' The window's own curve is the room's (its only glazing).
+            Assert.Equal(Btuh(aed.HourlyLoad(16)), Btuh(r.Windows(0).Load.Summer.AEDCurve.HourlyLoad(16)), 9)
+        End Sub
     End Class
 End Namespace

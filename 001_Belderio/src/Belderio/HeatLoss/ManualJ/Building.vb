@@ -258,6 +258,28 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JZoneSummerLoad
         Friend Sensible As New Dictionary(Of String, Double)
         Private m_Latent As Double
+        Private m_AED As New JAEDCurve
+
+        ''' <summary>Hourly glazing gain of the rooms.</summary>
+        Public ReadOnly Property AED As JAEDCurve
+            Get
+                Return m_AED
+            End Get
+        End Property
+
+        ''' <summary>True where the glazing gain has adequate exposure diversity.</summary>
+        Public ReadOnly Property IsAED As Boolean
+            Get
+                Return m_AED.IsAED
+            End Get
+        End Property
+
+        ''' <summary>Excursion of the glazing gain above its limit (zero with AED).</summary>
+        Public ReadOnly Property AEDLoad As Measure(Of UnitPower)
+            Get
+                Return m_AED.ExcursionAdjustmentLoad
+            End Get
+        End Property
 
         ''' <summary>Sensible gain of one part, Btu/h (Windows, Skylights, AboveGradeWalls, Doors, Ceilings, Floors, Infiltration, Internal).</summary>
         Public ReadOnly Property Part(name As String) As Measure(Of UnitPower)
@@ -403,6 +425,7 @@ Namespace Belderio.HeatLoss.ManualJ
                 AddPart(kv.Key, kv.Value)
             Next
             m_Latent += other.m_Latent
+            m_AED.Add(other.m_AED)
         End Sub
     End Class
 

@@ -244,6 +244,7 @@ Namespace Belderio.HeatLoss.ManualJ
             Dim tOut = F(b.LocationData.HeatingDryBulb)
             Dim tOutSummer = If(b.LocationData.CoolingDryBulb Is Nothing, tc, F(b.LocationData.CoolingDryBulb))
             Dim acf = AltitudeCorrection(b.LocationData.Elevation)
+            Dim latitude = If(b.LocationData.Latitude = 0, 40.0, b.LocationData.Latitude)
             Dim z As New JZoneLoad
             z.Rooms.Add(r)
             Dim heat = r.IsHeated
@@ -267,6 +268,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     Dim solar = If(cool AndAlso w.IncludeCooling AndAlso Not w.IsPartition, a * Shgc(x.Construction) * ShadingFactor(x.InternalShading), 0)
                     SetWinter(x, ux * a * htd)
                     SetSummer(x, ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, False), ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, True))
+                    HourlyGlazing(x, ux * a * ctd, solar, x.Exposure, False, latitude, z)
                     windows += ux * a * htd
                     z.Summer.AddPart("Windows", x.Load.Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
                 Next
@@ -312,6 +314,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     Dim flat = s.Tilt < 30
                     SetWinter(s, us * a * hdt)
                     SetSummer(s, us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, False), us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, True))
+                    HourlyGlazing(s, us * a * cdt, solar, s.Exposure, flat, latitude, z)
                     skylights += us * a * hdt
                     z.Summer.AddPart("Skylights", s.Load.Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
                 Next
@@ -377,6 +380,22 @@ Namespace Belderio.HeatLoss.ManualJ
             z.Fall.AddPart("Skylights", r.Skylights.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
             z.Fall.TotalLatentLoad = z.Summer.TotalLatentLoad
             r.ZoneLoad = z
+        End Sub
+
+        ''' <summary>
+        ''' A glazing's hourly gain, summer and fall: its conduction plus A·SHGC·shading (the
+        ''' <paramref name="solarArea"/>) times the clear sky irradiance on it each hour; added to
+        ''' the room's curves.
+        ''' </summary>
+        Private Shared Sub HourlyGlazing(s As JSurface, conduction As Double, solarArea As Double, exposure As Fenestration.Exposure, horizontal As Boolean, latitude As Double, z As JZoneLoad)
+            For solarHour As Integer = JAEDCurve.MinHour To JAEDCurve.MaxHour
+                Dim summer = conduction + solarArea * SolarGeometry.Irradiance(latitude, solarHour, exposure, horizontal, False)
+                Dim fall = conduction + solarArea * SolarGeometry.Irradiance(latitude, solarHour, exposure, horizontal, True)
+                s.Load.Summer.AEDCurve.AddAt(solarHour, summer)
+                s.Load.Fall.AEDCurve.AddAt(solarHour, fall)
+                z.Summer.AED.AddAt(solarHour, summer)
+                z.Fall.AED.AddAt(solarHour, fall)
+            Next
         End Sub
 
         Private Shared Function FloorR(fl As JFloor) As Double

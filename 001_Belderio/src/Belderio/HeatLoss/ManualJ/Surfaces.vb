@@ -2,9 +2,10 @@ Imports Belderio.Units
 
 Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>
-    ''' A surface's or room's load in the three seasons Manual J looks at.
+    ''' A load in the three seasons Manual J looks at. Adding two gives a new result holding the
+    ''' sums.
     ''' </summary>
-    Public Class JLoad
+    Public Class JLoadResult
         Private m_Winter As New JWinterLoad
         Private m_Summer As New JSummerLoad
         Private m_Fall As New JSummerLoad
@@ -30,12 +31,24 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
-        ''' <summary>Adds another load's values to this one (HTMs are not summed).</summary>
-        Public Sub Add(other As JLoad)
-            m_Winter.Heatloss = SI.Power(SI.W(m_Winter.Heatloss) + SI.W(other.m_Winter.Heatloss))
-            m_Summer.HeatGain = SI.Power(SI.W(m_Summer.HeatGain) + SI.W(other.m_Summer.HeatGain))
-            m_Fall.HeatGain = SI.Power(SI.W(m_Fall.HeatGain) + SI.W(other.m_Fall.HeatGain))
-        End Sub
+        ''' <summary>A new result holding this one's and <paramref name="other"/>'s values summed (HTMs are not summed).</summary>
+        Public Function Add(other As JLoadResult) As JLoadResult
+            Dim r As New JLoadResult
+            For Each src In {Me, other}
+                If src Is Nothing Then Continue For
+                r.m_Winter.Heatloss = SI.Power(SI.W(r.m_Winter.Heatloss) + SI.W(src.m_Winter.Heatloss))
+                r.m_Summer.HeatGain = SI.Power(SI.W(r.m_Summer.HeatGain) + SI.W(src.m_Summer.HeatGain))
+                r.m_Fall.HeatGain = SI.Power(SI.W(r.m_Fall.HeatGain) + SI.W(src.m_Fall.HeatGain))
+                r.m_Summer.AEDCurve.Add(src.m_Summer.AEDCurve)
+                r.m_Fall.AEDCurve.Add(src.m_Fall.AEDCurve)
+            Next
+            Return r
+        End Function
+    End Class
+
+    ''' <summary>A surface's load in the three seasons.</summary>
+    Public Class JLoad
+        Inherits JLoadResult
     End Class
 
     ''' <summary>Heating load of a surface: the loss and the loss per square foot (HTM).</summary>
@@ -64,10 +77,25 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
     End Class
 
-    ''' <summary>Cooling load of a surface: the sensible gain and the gain per square foot (HTM).</summary>
+    ''' <summary>Cooling load of a surface: the sensible gain, the gain per square foot (HTM) and, for glazing, its hourly curve.</summary>
     Public Class JSummerLoad
         Private m_HeatGain As Measure(Of UnitPower) = UnitPower.Zero
         Private m_HTM As Double
+        Private m_AEDCurve As New JAEDCurve
+
+        ''' <summary>Hourly gain (glazing; flat zero for other surfaces).</summary>
+        Public ReadOnly Property AEDCurve As JAEDCurve
+            Get
+                Return m_AEDCurve
+            End Get
+        End Property
+
+        ''' <summary>The larger of the design gain and the hourly peak.</summary>
+        Public ReadOnly Property HeatGain_Peak As Measure(Of UnitPower)
+            Get
+                Return Math.Max(SI.W(m_HeatGain), SI.W(m_AEDCurve.PeakLoad)) * UnitPower.Watts
+            End Get
+        End Property
 
         ''' <summary>Sensible heat gain.</summary>
         Public Property HeatGain As Measure(Of UnitPower)
@@ -717,18 +745,18 @@ Namespace Belderio.HeatLoss.ManualJ
         Inherits System.Collections.ObjectModel.Collection(Of T)
 
         ''' <summary>Sum of the surfaces' loads.</summary>
-        Public ReadOnly Property Load As JLoad
+        Public ReadOnly Property Load As JLoadResult
             Get
-                Dim l As New JLoad
+                Dim l As New JLoadResult
                 For Each s In Me
-                    l.Add(s.Load)
+                    l = l.Add(s.Load)
                 Next
                 Return l
             End Get
         End Property
 
         ''' <summary>Same as <see cref="Load"/>.</summary>
-        Public ReadOnly Property TotalLoad As JLoad
+        Public ReadOnly Property TotalLoad As JLoadResult
             Get
                 Return Load
             End Get
