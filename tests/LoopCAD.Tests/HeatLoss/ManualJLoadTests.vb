@@ -201,5 +201,31 @@ Namespace HeatLoss
             ' The window's own curve is the room's (its only glazing).
             Assert.Equal(Btuh(aed.HourlyLoad(16)), Btuh(r.Windows(0).Load.Summer.AEDCurve.HourlyLoad(16)), 9)
         End Sub
+        <Fact>
+        Public Sub AtticSupplyDuctsLoseByConductionAndLeakage()
+            Dim b = House()
+            Dim r = Room()
+            r.AirHeated = True
+            r.AirCooled = True
+            Dim level = b.Floorplans.AddNew("Main", "1")
+            level.Rooms.Add(r)
+            Dim settings As New DuctLoads.JDuctLossSettings
+            settings.SupplyDuctPercents.AtticPercent = 100
+            settings.SupplyDuctPercents.ConditionedPercent = 0
+            b.DuctSystems.Add(New JDuctSystem With {.Name = "S1", .PrimaryFloorplan = b.Floorplans("1"), .DuctSettings = settings})
+
+            JLoadCalculation.Calculate(b)
+            Dim ds = b.DuctSystems(0)
+
+            ' 81 ft² of R-6.7 supply duct at 50 + 70 °F: 1450.7; 3548.5 Btu/h at a 50 °F rise is
+            ' 65.71 CFM, 11 % of it leaking at 120 °F: 936.8.
+            Assert.Equal(81.0, ds.WinterResults.SupplySurfaceArea.ConvertTo(UnitArea.Feet2), 6)
+            Assert.Equal(2387.5, Btuh(ds.WinterResults.DuctLoad), 0)
+            Assert.Equal(2387.5, Btuh(r.ZoneLoad.Winter.DuctLoad_Sensible), 0)
+            Assert.Equal(2387.5 / 3548.52, ds.WinterResults.HeatLossFactor, 3)
+            ' Summer: the attic 30 °F above outdoors, 20 °F cold supply: 846.3 by conduction, 737.9 by leakage.
+            Assert.Equal(1584.2, Btuh(r.ZoneLoad.Summer.DuctLoad), 0)
+            Assert.Equal(0.0, Btuh(ds.SummerResults.LatentGain), 9)
+        End Sub
     End Class
 End Namespace

@@ -890,6 +890,21 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JFloorplanCollection
         Inherits System.Collections.ObjectModel.Collection(Of JFloorplan)
 
+        ''' <summary>True where a level has this ID.</summary>
+        Public Overloads Function Contains(id As String) As Boolean
+            Return Me.Any(Function(f) f.ID = id)
+        End Function
+
+        ''' <summary>The level with this ID; throws where there is none.</summary>
+        Default Public Overloads ReadOnly Property Item(id As String) As JFloorplan
+            Get
+                For Each f In Me
+                    If f.ID = id Then Return f
+                Next
+                Throw New KeyNotFoundException("No level with ID '" & id & "'.")
+            End Get
+        End Property
+
         ''' <summary>Adds a new empty level and returns it.</summary>
         Public Function AddNew(name As String, id As String) As JFloorplan
             Dim f As New JFloorplan With {.Name = name, .ID = id}
@@ -1085,6 +1100,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JBuilding
 
 #Region "Fields"
+        Private m_DuctSystems As JDuctSystemCollection = New JDuctSystemCollection
         Private m_InternalLoadsMode As JLoadScope = JLoadScope.Room
         Private m_InternalLoadsBlock As JInternalLoadsBlockSettings = New JInternalLoadsBlockSettings
         Private m_HotWaterPipes As JHotWaterPipingCollection = New JHotWaterPipingCollection
@@ -1324,6 +1340,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As JInternalLoadsBlockSettings)
                 m_InternalLoadsBlock = value
+            End Set
+        End Property
+
+        ''' <summary>Duct systems; their losses are shared among the forced air rooms they serve.</summary>
+        Public Property DuctSystems As JDuctSystemCollection
+            Get
+                Return m_DuctSystems
+            End Get
+            Set(value As JDuctSystemCollection)
+                m_DuctSystems = value
             End Set
         End Property
 

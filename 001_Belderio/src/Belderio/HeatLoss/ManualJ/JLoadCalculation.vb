@@ -1,4 +1,5 @@
 Imports Belderio.Units
+Imports Belderio.HeatLoss.ManualJ.DuctLoads
 
 Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>
@@ -147,6 +148,76 @@ Namespace Belderio.HeatLoss.ManualJ
             building.InfiltrationWinter = New JAirLoad With {.Sensible = wS * UnitPower.Btu_per_Hour, .Latent = wL * UnitPower.Btu_per_Hour, .NetFlow = wF * UnitVolumetricFlowRate.CFM}
             building.InfiltrationSummer = New JAirLoad With {.Sensible = sS * UnitPower.Btu_per_Hour, .Latent = sL * UnitPower.Btu_per_Hour, .NetFlow = sF * UnitVolumetricFlowRate.CFM}
             CalculateVentilation(building)
+            CalculateDucts(building)
+        End Sub
+
+        ''' <summary>
+        ''' Duct losses and gains of each duct system: supply ducts of 27 % and return ducts of 5 %
+        ''' of the floor served (or the areas entered), R = insulation + 0.7 film. The spaces ducts
+        ''' run in sit a share of the design temperature difference from indoors (winter: attic
+        ''' and open crawl 1, closed crawl and under slab 0.5, unconditioned basement 0.25; summer:
+        ''' attic its rise above outdoors plus CTD, open crawl 0.5, closed crawl 0.25 of CTD, below
+        ''' grade 0). Conduction A·ΔT/R and leakage 1.08·f·CFM·ΔT of the supply (at the discharge
+        ''' temperature, 20 °F below indoors in summer) and of the return, with the system air
+        ''' from the load served; the humid air drawn into the return adds 0.68·f·CFM·Δgr. Each
+        ''' forced air room served takes the system's loss as the same share of its own load.
+        ''' </summary>
+        Private Shared Sub CalculateDucts(b As JBuilding)
+            Dim htd = b.HTD.ConvertTo(UnitTemperatureDiff.Fahernheit)
+            Dim ctd = Math.Max(0, b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit))
+            Dim ti = F(b.HeatingDesignTemp)
+            For Each ds In b.DuctSystems
+                Dim st = ds.DuctSettings
+                Dim rooms = ds.Rooms
+                Dim floorArea = rooms.Sum(Function(r) Ft2(r.Area))
+                Dim areaS = If(st.IsSupplyAreaOverridden, Ft2(st.SupplyArea), 0.27 * floorArea)
+                Dim areaR = If(st.IsReturnAreaOverridden, Ft2(st.ReturnArea), 0.05 * floorArea)
+                Dim rDuct = RIP(st.DuctInsulation) + 0.7
+                Dim rise = If(st.AtticConstruction Is Nothing, 0, st.AtticConstruction.SummerTempRise)
+                Dim sp = st.SupplyDuctPercents, rp = st.ReturnDuctPercents
+                Dim WinterShare = Function(p As JDuctPercents) (p.AtticPercent + p.OpenCrawlPercent + 0.5 * p.ClosedCrawlPercent + 0.5 * p.SupplyUnderSlabPercent + 0.25 * p.BasementClosedCrawlPercent) / 100
+                Dim SummerExcess = Function(p As JDuctPercents) (p.AtticPercent * (ctd + rise) + p.OpenCrawlPercent * 0.5 * ctd + p.ClosedCrawlPercent * 0.25 * ctd) / 100
+                Dim Outside = Function(p As JDuctPercents) Math.Max(0, 100 - p.ConditionedPercent) / 100
+                Dim fS = If(st.DuctLeakage Is Nothing, 0, st.DuctLeakage.SupplyFraction)
+                Dim fR = If(st.DuctLeakage Is Nothing, 0, st.DuctLeakage.ReturnFraction)
+
+                ' Winter.
+                Dim heated = rooms.Where(Function(r) r.IsHeated AndAlso r.AirHeated).ToList
+                Dim qHeat = heated.Sum(Function(r) r.ZoneLoad.Winter.TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour))
+                Dim rise_h = Math.Max(1, F(st.HeatingDischargeTemp) - ti)
+                Dim cfmH = qHeat / (1.08 * rise_h)
+                Dim dSupplyW = Outside(sp) * rise_h + WinterShare(sp) * htd
+                Dim dReturnW = WinterShare(rp) * htd
+                Dim lossW = areaS / rDuct * dSupplyW + areaR / rDuct * dReturnW + 1.08 * cfmH * (fS * dSupplyW + fR * dReturnW)
+                ds.WinterResults = New JDuctResults With {.DuctLoad = Btuh(lossW), .HeatLossFactor = If(qHeat > 0, lossW / qHeat, 0),
+                                                          .SupplySurfaceArea = areaS * UnitArea.Feet2, .ReturnSurfaceArea = areaR * UnitArea.Feet2}
+                For Each r In heated
+                    Dim own = r.ZoneLoad.Winter.TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour)
+                    r.ZoneLoad.Winter.DuctLoad_Sensible = Btuh(own * ds.WinterResults.HeatLossFactor)
+                Next
+
+                ' Summer and fall.
+                Dim cooled = rooms.Where(Function(r) r.IsCooled AndAlso r.AirCooled).ToList
+                Dim cooledArea = cooled.Sum(Function(r) Ft2(r.Area))
+                For Each fall In {False, True}
+                    Dim season = Function(r As JRoom) If(fall, r.ZoneLoad.Fall, r.ZoneLoad.Summer)
+                    Dim qCool = cooled.Sum(Function(r) season(r).HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
+                    Dim cfmC = qCool / (1.08 * 20)
+                    Dim dSupplyS = Outside(sp) * 20 + SummerExcess(sp)
+                    Dim dReturnS = SummerExcess(rp)
+                    Dim gain = areaS / rDuct * dSupplyS + areaR / rDuct * dReturnS + 1.08 * cfmC * (fS * dSupplyS + fR * dReturnS)
+                    Dim latent = 0.68 * cfmC * fR * Outside(rp) * Math.Max(0, b.CoolingGrainsDifference_Summer)
+                    Dim res As New JDuctResults With {.DuctLoad = Btuh(gain), .SensibleFactor = If(qCool > 0, gain / qCool, 0), .LatentGain = Btuh(latent),
+                                                      .SupplySurfaceArea = areaS * UnitArea.Feet2, .ReturnSurfaceArea = areaR * UnitArea.Feet2}
+                    If fall Then ds.FallResults = res Else ds.SummerResults = res
+                    For Each r In cooled
+                        Dim z = season(r)
+                        Dim own = z.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)
+                        z.AddPart("DuctLoad", own * res.SensibleFactor)
+                        If cooledArea > 0 Then z.TotalLatentLoad = Btuh(z.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + latent * Ft2(r.Area) / cooledArea)
+                    Next
+                Next
+            Next
         End Sub
 
         ''' <summary>
