@@ -237,5 +237,32 @@ Namespace HeatLoss
             Assert.Equal(27.24, zone.CoolingAirFlow.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s), 1)
             Assert.Equal(W(g.TotalLoad), W(b.LoadResult().HeatGain.TotalLoad), 6)
         End Sub
+        <Fact>
+        Public Sub ConversionFromF280_90AndInputChecks()
+            Dim partDepth As New Belderio.HeatLoss.CSA.CSABasement With {.BasementTable = Belderio.HeatLoss.CSA.CSABasementTable.FromName("8C"), .WallInsulation = 10.0 * UnitRValue.R}
+            Dim converted = CSA2012Converter.BasementSettings(partDepth)
+            Assert.Equal(10.0, converted.WallInsulation.ConvertTo(UnitRValue.R), 6)
+            Assert.Equal(0.6, converted.InsulationDepth.ConvertTo(UnitLength.Meters), 6)
+            Dim wholeSlab As New Belderio.HeatLoss.CSA.CSASlab With {.SlabTable = Belderio.HeatLoss.CSA.CSABasementTable.FromName("9C"), .Insulation = 5.0 * UnitRValue.R}
+            Assert.Equal(5.0, CSA2012Converter.BasementSettings(wholeSlab).FloorInsulation.ConvertTo(UnitRValue.R), 6)
+            Dim aim = CSA2012Converter.InfiltrationSettings(New Belderio.HeatLoss.CSA.CSAInfiltrationSettings With {
+                .BuildingCategory = Belderio.HeatLoss.CSA.CSABuildingCategory.Loose, .StoreyCategory = Belderio.HeatLoss.CSA.CSAStoreyCategory.Two,
+                .ExposureCategory = Belderio.HeatLoss.CSA.CSAExposureCategory.Sheltered})
+            ' Loose two storey sheltered: 4.55 / (14.8 × 1.2).
+            Assert.Equal(4.55 / (14.8 * 1.2), aim.DesignAirChanges, 6)
+
+            Dim b = House()
+            b.DesignLocation.OutdoorCoolingDesignTemp = Nothing
+            Dim rm = Room()
+            rm.IsCooled = True
+            rm.Walls(0).Doors(0).Construction = Nothing
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+            Dim report = CSAValidationReports.ValidationReport(b)
+            Dim problems = report.Items.Select(Function(i) CStr(i.Value)).ToList
+            Assert.Contains("A door has no construction", problems)
+            Assert.Contains("A window has no SHGC for the cooling load", problems)
+            Assert.Contains("Cooled, but the location has no cooling design temperature", problems)
+            Assert.Equal(3, problems.Count)
+        End Sub
     End Class
 End Namespace

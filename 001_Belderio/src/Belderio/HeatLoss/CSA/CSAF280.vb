@@ -135,3 +135,22 @@ Namespace Belderio.HeatLoss.CSA
         End Function
     End Class
 End Namespace
+
+Namespace Belderio.HeatLoss.CSA
+    ''' <summary>The CSA F280-M90 air leakage inputs of a house.</summary>
+    Public Class CSAInfiltrationSettings
+        ''' <summary>Envelope tightness.</summary>
+        Public Property BuildingCategory As CSABuildingCategory = CSABuildingCategory.Average
+        ''' <summary>Wind exposure of the site.</summary>
+        Public Property ExposureCategory As CSAExposureCategory = CSAExposureCategory.Normal
+        ''' <summary>Storeys above grade.</summary>
+        Public Property StoreyCategory As CSAStoreyCategory = CSAStoreyCategory.One
+        ''' <summary>Detached, semi-detached or row.</summary>
+        Public Property BuildingType As CSABuildingType = CSABuildingType.Detached
+
+        ''' <summary>A copy.</summary>
+        Public Function Clone() As CSAInfiltrationSettings
+            Return DirectCast(MemberwiseClone(), CSAInfiltrationSettings)
+        End Function
+    End Class
+End Namespace
