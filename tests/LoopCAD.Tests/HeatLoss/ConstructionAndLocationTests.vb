@@ -134,5 +134,26 @@ Namespace HeatLoss
             Assert.True(copy.SaveState.IsEqualTo(insulated.SaveState))
             Assert.False(copy.SaveState.IsEqualTo(slab.SaveState))
         End Sub
+        <Fact>
+        Public Sub ASHRAELeakageAreaInfiltrationAndItsLoad()
+            Dim average = Belderio.HeatLoss.ASHRAE.UnitLeakage.UnitLeakageAreaItem.Items(1)
+            ' 200 m² × 1.4 cm²/m² = 280 cm²; one storey at ΔT 40 K and 6.7 m/s: √(0.000145 × 40 + 0.000246 × 6.7²) = 0.12978.
+            Dim flow = Belderio.HeatLoss.ASHRAE.ASHRAEInfiltration.InfiltrationFlowRate(200.0 * UnitArea.Meters2, average, 0, 40.0 * UnitTemperatureDiff.Celcius, 2.5 * UnitLength.Meters)
+            Assert.Equal(36.338, flow.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s), 2)
+
+            Dim place As New DesignLocation With {.OutdoorHeatingDesignTemp = -19.0 * UnitTemperature.Celcius}
+            Dim room = 21.0 * UnitTemperature.Celcius
+            Dim plain = Belderio.HeatLoss.ASHRAE.ASHRAEInfiltration.CalculateInfiltration(flow, Nothing, room, 0.4, place)
+            Assert.Equal(1754.7, plain.SensibleHeatloss.ConvertTo(UnitPower.Watts), 0)
+            ' Humidifying to 40 % at 21 °C from saturation at -19 °C: ΔW = 0.005454.
+            Assert.Equal(594.8, plain.LatentHeatloss.ConvertTo(UnitPower.Watts), 0)
+
+            ' A 75 % ventilator of 30 L/s and 20 L/s of plain exhaust: √(36.34² + 20²) + 30 × 0.25 L/s.
+            Dim vent As New MechanicalVentilationData With {.HRVCapacity = 30.0 * UnitVolumetricFlowRate.Liters_Per_s, .HRVSensibleEfficiency = 75,
+                .OtherExhaustAirFlow = 20.0 * UnitVolumetricFlowRate.Liters_Per_s}
+            Dim withVent = Belderio.HeatLoss.ASHRAE.ASHRAEInfiltration.CalculateInfiltration(flow, vent, room, 0.4, place)
+            Assert.Equal(41.478, withVent.InfiltrationFlowRate.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s), 2)
+            Assert.Equal(2365.0, withVent.SensibleHeatloss.ConvertTo(UnitPower.Watts), 0)
+        End Sub
     End Class
 End Namespace
