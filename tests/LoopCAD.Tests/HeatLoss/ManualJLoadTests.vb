@@ -128,6 +128,11 @@ Namespace HeatLoss
             Assert.Equal(396.0, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Sensible), 3)
             Assert.Equal(367.2, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Latent), 3)
             Assert.Equal(204.0 + 400.0 + 367.2, Btuh(r.ZoneLoad.Summer.TotalLatentLoad), 3)
+
+            ' A code asking 0.5 ACH of the 2400 ft³ (20 CFM) raises the default rate.
+            b.CodeFreshAirRequirements.AirChanges = 0.5 * UnitRate.PerHour
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(20.0, b.HeatingSystem.Ventilation.Rate.ConvertTo(UnitVolumetricFlowRate.CFM), 6)
         End Sub
         <Fact>
         Public Sub ZonesPeakSeasonAndHotWaterPiping()

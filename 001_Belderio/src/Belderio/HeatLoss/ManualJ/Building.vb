@@ -1100,6 +1100,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JBuilding
 
 #Region "Fields"
+        Private m_CodeFreshAirRequirements As JCodeFreshAirRequirements = New JCodeFreshAirRequirements
         Private m_DuctSystems As JDuctSystemCollection = New JDuctSystemCollection
         Private m_InternalLoadsMode As JLoadScope = JLoadScope.Room
         Private m_InternalLoadsBlock As JInternalLoadsBlockSettings = New JInternalLoadsBlockSettings
@@ -1350,6 +1351,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As JDuctSystemCollection)
                 m_DuctSystems = value
+            End Set
+        End Property
+
+        ''' <summary>Fresh air the building code requires; the default ventilation rate is at least this.</summary>
+        Public Property CodeFreshAirRequirements As JCodeFreshAirRequirements
+            Get
+                Return m_CodeFreshAirRequirements
+            End Get
+            Set(value As JCodeFreshAirRequirements)
+                m_CodeFreshAirRequirements = value
             End Set
         End Property
 

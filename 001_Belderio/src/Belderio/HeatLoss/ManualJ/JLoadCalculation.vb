@@ -222,7 +222,8 @@ Namespace Belderio.HeatLoss.ManualJ
 
         ''' <summary>
         ''' Ventilation: the default rate is 0.01 CFM per ft² of floor plus 7.5 CFM per occupant
-        ''' (at least one); a ventilation set to use the default runs at it. The heating load of
+        ''' (at least one), or the code's fresh air requirement where larger; a ventilation set to use
+        ''' the default runs at it. The heating load of
         ''' the outdoor air (humidification only where included) is shared among heated rooms and
         ''' the summer load among cooled rooms, by floor area. The fall condition uses the summer
         ''' design temperatures.
@@ -230,7 +231,9 @@ Namespace Belderio.HeatLoss.ManualJ
         Private Shared Sub CalculateVentilation(b As JBuilding)
             Dim rooms = b.AllRooms
             Dim floorArea = rooms.Sum(Function(r) Ft2(r.Area))
-            Dim defaultRate = (0.01 * floorArea + 7.5 * Math.Max(1, b.NumOccupants)) * UnitVolumetricFlowRate.CFM
+            Dim volume = rooms.Sum(Function(r) r.Volume.ConvertTo(UnitVolume.Feet3)) * UnitVolume.Feet3
+            Dim codeRate = b.CodeFreshAirRequirements.RequiredFlow(volume).ConvertTo(UnitVolumetricFlowRate.CFM)
+            Dim defaultRate = Math.Max(0.01 * floorArea + 7.5 * Math.Max(1, b.NumOccupants), codeRate) * UnitVolumetricFlowRate.CFM
             Dim acf = AltitudeCorrection(b.LocationData.Elevation)
             Dim hv = b.HeatingSystem.Ventilation
             Dim cv = b.CoolingSystem.Ventilation

@@ -1,0 +1,34 @@
+Imports System.ComponentModel
+Imports Belderio.Units
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>How a code's fresh air requirement is stated.</summary>
+    Public Enum JFreshAirMode
+        <Description("Air changes per hour")> AirChanges = 0
+        <Description("Air flow")> Flow = 1
+    End Enum
+
+    ''' <summary>
+    ''' The fresh air a building code requires, as air changes of the house volume or as a flow.
+    ''' </summary>
+    Public Class JCodeFreshAirRequirements
+        ''' <summary>How the requirement is stated.</summary>
+        Public Property FreshAirMode As JFreshAirMode = JFreshAirMode.AirChanges
+        ''' <summary>Air changes required.</summary>
+        Public Property AirChanges As Measure(Of UnitRate) = 0.0 * UnitRate.PerHour
+        ''' <summary>Flow required.</summary>
+        Public Property Flow As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+
+        ''' <summary>The flow required for a house of <paramref name="volume"/>: the flow, or the air changes times the volume.</summary>
+        Public Function RequiredFlow(volume As Measure(Of UnitVolume)) As Measure(Of UnitVolumetricFlowRate)
+            If FreshAirMode = JFreshAirMode.Flow Then Return If(Flow, UnitVolumetricFlowRate.Zero)
+            Dim ach = If(AirChanges Is Nothing, 0, AirChanges.ConvertTo(UnitRate.PerHour))
+            Return (ach * volume.ConvertTo(UnitVolume.Feet3) / 60.0) * UnitVolumetricFlowRate.CFM
+        End Function
+
+        ''' <summary>A copy.</summary>
+        Public Function Clone() As JCodeFreshAirRequirements
+            Return DirectCast(MemberwiseClone(), JCodeFreshAirRequirements)
+        End Function
+    End Class
+End Namespace
