@@ -111,6 +111,8 @@ Namespace Document
             doc.Header.Name = "House"
             doc.CreatedUsing = "Tests 1.0"
             doc.Floorplans.CreateFloorplan("Upper").Entities.Add(New Room("Bed", Rect(0, 0, 144, 120)))
+            doc.RadiantDesignDefaults.DrawCircuitSpacing = 9 * UnitLength.Inches
+            doc.ConstructionDefaults.Wall = New Belderio.HeatLoss.BuildingConstruction("2x6", 21 * UnitRValue.R)
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".prj")
             Try
                 doc.Save(file)
@@ -131,6 +133,9 @@ Namespace Document
                 Assert.Same(opened.ManifoldsAll(0), c.Manifold)
                 Assert.Same(opened, c.Document)
                 Assert.Same(opened.Floorplans(1), opened.Floorplans(0).FloorplanAbove)
+                Assert.Equal(9.0, opened.RadiantDesignDefaults.DrawCircuitSpacing.ConvertTo(UnitLength.Inches), 6)
+                Assert.Equal("2x6", opened.ConstructionDefaults.Wall.Name)
+                Assert.Equal(21.0, opened.ConstructionDefaults.Wall.Rv.ConvertTo(UnitRValue.R), 6)
 
                 ' The opened project records undo like a new one.
                 opened.BeginTransaction("Delete")
@@ -141,6 +146,40 @@ Namespace Document
             Finally
                 If IO.File.Exists(file) Then IO.File.Delete(file)
             End Try
+        End Sub
+
+        <Fact>
+        Public Sub DefaultsStateRoundTripsIntoAnotherObjectAndClonesAreIndependent()
+            Dim doc As New CADDocument
+            Dim raised = 0
+            AddHandler doc.RadiantDesignDefaults.CircuitDrawSpacingChanged, Sub(s, e) raised += 1
+            doc.RadiantDesignDefaults.DrawCircuitSpacing = 6 * UnitLength.Inches
+            doc.RadiantDesignDefaults.DrawCircuitSpacing = 6 * UnitLength.Inches
+            Assert.Equal(1, raised)
+            doc.RadiantDesignDefaults.IsCoolingEnabled = True
+            doc.RadiantDesignDefaults.SupplyReturnDefaults.SRTubeFamilyID = "PEX"
+            doc.DesignSettings.RoomTempAboveGrade = New Measure(Of UnitTemperature)(21, UnitTemperature.Celcius)
+
+            Dim copy As New RadiantDesignDefaults
+            copy.Load(doc.RadiantDesignDefaults.Save())
+            Assert.True(copy.IsCoolingEnabled)
+            Assert.Equal("PEX", copy.SupplyReturnDefaults.SRTubeFamilyID)
+            Assert.Equal(6.0, copy.DrawCircuitSpacing.ConvertTo(UnitLength.Inches), 6)
+            Assert.True(copy.SaveState().IsEqualTo(doc.RadiantDesignDefaults.SaveState()))
+
+            Dim clone = doc.RadiantDesignDefaults.Clone()
+            clone.SupplyReturnDefaults.SRTubeFamilyID = "Copper"
+            Assert.Equal("PEX", doc.RadiantDesignDefaults.SupplyReturnDefaults.SRTubeFamilyID)
+            Assert.Equal(69.8, doc.DesignSettings.RoomTempAboveGrade.ConvertTo(UnitTemperature.Fahernheit), 6)
+            Assert.True(doc.HasCooling)
+
+            ' Undo brings a pushed settings object back.
+            doc.BeginTransaction("Settings")
+            doc.UndoManager.PushObjectToUndoStack(doc.DesignSettings)
+            doc.DesignSettings.DrawingOnly = True
+            doc.CommitTransaction()
+            doc.Undo()
+            Assert.False(doc.DesignSettings.DrawingOnly)
         End Sub
 
     End Class

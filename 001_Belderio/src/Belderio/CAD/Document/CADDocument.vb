@@ -84,6 +84,10 @@ Namespace Belderio.CAD.Document
         Private m_Zones As ZoneCollection
         Private m_Header As New DocumentHeader
         Private m_CreatedUsing As String = ""
+        Private m_DesignSettings As New DesignSettings
+        Private m_RadiantDesignDefaults As New RadiantDesignDefaults
+        Private m_ConstructionDefaults As New ConstructionDefaults
+        Private m_WaterTemperatureSupplies As New List(Of WaterTemperatureSupply)
         <NonSerialized()> Private m_Filename As String = ""
         <NonSerialized()> Private m_IsDirty As Boolean
         <NonSerialized()> Private m_IsReadOnly As Boolean
@@ -107,7 +111,54 @@ Namespace Belderio.CAD.Document
             m_Floorplans = New DocumentFloorplanCollection(Me)
             m_Zones = New ZoneCollection(Me)
             m_UndoManager = New UndoManager.DocumentUndoManager()
+            m_DesignSettings.AttachDocument(Me)
+            m_RadiantDesignDefaults.AttachDocument(Me)
+            m_ConstructionDefaults.AttachDocument(Me)
         End Sub
+
+#Region "Settings"
+        ''' <summary>The project's heat loss design values.</summary>
+        Public ReadOnly Property DesignSettings As DesignSettings
+            Get
+                Return m_DesignSettings
+            End Get
+        End Property
+
+        ''' <summary>The project's radiant design values.</summary>
+        Public ReadOnly Property RadiantDesignDefaults As RadiantDesignDefaults
+            Get
+                Return m_RadiantDesignDefaults
+            End Get
+        End Property
+
+        ''' <summary>The constructions new building parts of the project get.</summary>
+        Public ReadOnly Property ConstructionDefaults As ConstructionDefaults
+            Get
+                Return m_ConstructionDefaults
+            End Get
+        End Property
+
+        ''' <summary>The water temperature supplies of the project.</summary>
+        Public ReadOnly Property WaterTemperatureSupplies As List(Of WaterTemperatureSupply)
+            Get
+                Return m_WaterTemperatureSupplies
+            End Get
+        End Property
+
+        ''' <summary>Adds a water temperature supply to the project and returns it.</summary>
+        Public Function AddWaterTemperatureSupply(ByVal supply As WaterTemperatureSupply) As WaterTemperatureSupply
+            supply.Document = Me
+            m_WaterTemperatureSupplies.Add(supply)
+            Return supply
+        End Function
+
+        ''' <summary>True when the project's radiant system or any of its supplies cools.</summary>
+        Public ReadOnly Property HasCooling As Boolean
+            Get
+                Return m_RadiantDesignDefaults.IsCoolingEnabled OrElse m_WaterTemperatureSupplies.Any(Function(w) w.IsCoolingEnabled)
+            End Get
+        End Property
+#End Region
 
 #Region "Properties"
         ''' <summary>The identity of the project.</summary>
@@ -363,7 +414,7 @@ Namespace Belderio.CAD.Document
                 Next
                 w.WriteEndElement()
                 w.WriteStartElement(BodyElement)
-                Dim serializer As New NetDataContractSerializer()
+                Dim serializer = MakeSerializer()
                 serializer.WriteObject(w, Me)
                 w.WriteEndElement()
                 w.WriteEndElement()
@@ -387,7 +438,7 @@ Namespace Belderio.CAD.Document
                 r.ReadToFollowing(BodyElement)
                 r.ReadStartElement(BodyElement)
                 r.MoveToContent()
-                doc = DirectCast(New NetDataContractSerializer().ReadObject(r), CADDocument)
+                doc = DirectCast(MakeSerializer().ReadObject(r), CADDocument)
             End Using
             doc.m_Filename = filename
             doc.m_IsReadOnly = readOnlyAccess
@@ -401,7 +452,16 @@ Namespace Belderio.CAD.Document
             m_DocumentType = other.m_DocumentType
             m_Header = other.m_Header
             m_CreatedUsing = other.m_CreatedUsing
-            m_Zones = other.m_Zones
+            m_DesignSettings = other.m_DesignSettings
+            m_DesignSettings.AttachDocument(Me)
+            m_RadiantDesignDefaults = other.m_RadiantDesignDefaults
+            m_RadiantDesignDefaults.AttachDocument(Me)
+            m_ConstructionDefaults = other.m_ConstructionDefaults
+            m_ConstructionDefaults.AttachDocument(Me)
+            m_WaterTemperatureSupplies = other.m_WaterTemperatureSupplies
+            For Each w In m_WaterTemperatureSupplies
+                w.Document = Me
+            Next
             m_Floorplans = New DocumentFloorplanCollection(Me)
             For Each fp In other.m_Floorplans.ToList()
                 m_Floorplans.Add(fp)
@@ -430,6 +490,10 @@ Namespace Belderio.CAD.Document
                 End Using
             End Using
             Return result
+        End Function
+
+        Private Shared Function MakeSerializer() As NetDataContractSerializer
+            Return New NetDataContractSerializer(New StreamingContext(StreamingContextStates.File), Integer.MaxValue, False, Formatters.FormatterAssemblyStyle.Simple, New FieldSurrogateSelector())
         End Function
 
         <OnDeserialized()>

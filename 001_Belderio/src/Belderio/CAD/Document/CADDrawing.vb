@@ -36,10 +36,9 @@ Namespace Belderio.CAD.Document
     ''' </summary>
     <Serializable()>
     Public Class CADDrawing
+        Inherits CADObjectBase
 
 #Region "Fields"
-        Protected m_ID As Guid = Guid.NewGuid()
-        Protected m_Name As String = ""
         Protected m_Document As CADDocument
         Protected m_Entities As EntityCollection
         Protected m_BackgroundSettings As New BackgroundSettings
@@ -51,32 +50,17 @@ Namespace Belderio.CAD.Document
         End Sub
 
 #Region "Properties"
-        ''' <summary>The identity of the drawing.</summary>
-        Public ReadOnly Property ID As Guid
-            Get
-                Return m_ID
-            End Get
-        End Property
-
-        ''' <summary>The drawing's name.</summary>
-        Public Property Name As String
-            Get
-                Return m_Name
-            End Get
-            Set(value As String)
-                m_Name = value
-            End Set
-        End Property
-
         ''' <summary>The document that holds the drawing.</summary>
-        Public Property Document As CADDocument
+        Public Overrides ReadOnly Property Document As CADDocument
             Get
                 Return m_Document
             End Get
-            Set(value As CADDocument)
-                m_Document = value
-            End Set
         End Property
+
+        ''' <summary>Puts the drawing in a document.</summary>
+        Friend Sub AttachDocument(ByVal document As CADDocument)
+            m_Document = document
+        End Sub
 
         ''' <summary>The entities on the drawing.</summary>
         Public ReadOnly Property Entities As EntityCollection
@@ -161,11 +145,6 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 #End Region
-
-        ''' <summary>The drawing's name.</summary>
-        Public Overrides Function ToString() As String
-            Return m_Name
-        End Function
 
     End Class
 
@@ -295,7 +274,7 @@ Namespace Belderio.CAD.Document
 
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As FloorplanDrawing)
             MyBase.InsertItem(index, item)
-            item.Document = m_Document
+            item.AttachDocument(m_Document)
         End Sub
 
         ''' <summary>The floorplan with the given ID (as text) or name, or Nothing.</summary>

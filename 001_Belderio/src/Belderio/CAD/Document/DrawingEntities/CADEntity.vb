@@ -9,35 +9,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' </summary>
     <Serializable()>
     Public MustInherit Class CADEntity
+        Inherits CADObjectBase
 
 #Region "Fields"
-        Protected m_ID As Guid = Guid.NewGuid()
-        Protected m_Name As String = ""
         Protected m_ParentDrawing As CADDrawing
         Protected m_Label As EntityLabel
 #End Region
 
 #Region "Properties"
-        ''' <summary>The identity of this entity; it stays the same through save and open.</summary>
-        Public Property ID As Guid
-            Get
-                Return m_ID
-            End Get
-            Set(value As Guid)
-                m_ID = value
-            End Set
-        End Property
-
-        ''' <summary>The name shown to the user.</summary>
-        Public Overridable Property Name As String
-            Get
-                Return m_Name
-            End Get
-            Set(value As String)
-                m_Name = value
-            End Set
-        End Property
-
         ''' <summary>The drawing that holds this entity, or Nothing when it is on none.</summary>
         Public Property ParentDrawing As CADDrawing
             Get
@@ -56,7 +35,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The document of the drawing that holds this entity, or Nothing.</summary>
-        Public ReadOnly Property Document As CADDocument
+        Public Overrides ReadOnly Property Document As CADDocument
             Get
                 If m_ParentDrawing Is Nothing Then Return Nothing
                 Return m_ParentDrawing.Document
@@ -83,15 +62,6 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #End Region
 
 #Region "Methods"
-        ''' <summary>
-        ''' Records the entity's present state in the document's open transaction so that undo can
-        ''' bring it back. Call before changing the entity.
-        ''' </summary>
-        Public Overridable Sub OpenForWrite()
-            Dim doc = Document
-            If doc IsNot Nothing Then doc.UndoManager.PushObjectToUndoStack(Me)
-        End Sub
-
         ''' <summary>Removes this entity from its drawing (undoable).</summary>
         Public Overridable Sub Delete()
             If m_ParentDrawing IsNot Nothing Then m_ParentDrawing.Entities.Remove(Me)
@@ -108,11 +78,6 @@ Namespace Belderio.CAD.Document.DrawingEntities
             c.m_ParentDrawing = Nothing
             c.m_Label = Nothing
             Return c
-        End Function
-
-        ''' <summary>The name of the entity.</summary>
-        Public Overrides Function ToString() As String
-            Return m_Name
         End Function
 #End Region
 

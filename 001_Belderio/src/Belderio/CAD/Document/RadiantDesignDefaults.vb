@@ -1,0 +1,311 @@
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>How the smallest flow allowed in a circuit is set.</summary>
+    Public Enum CircuitMinFlowMode
+        ''' <summary>A smallest flow rate.</summary>
+        MinCircuitFlow
+        ''' <summary>A smallest water velocity in the tube.</summary>
+        MinCircuitVelocity
+    End Enum
+
+    ''' <summary>
+    ''' The radiant design values a project starts from: heating and cooling, snow melt, the spacing
+    ''' circuits are drawn at, water temperature limits and circuit flow limits. Kept in °F, inches
+    ''' and US gpm.
+    ''' </summary>
+    <Serializable()>
+    Public Class RadiantDesignDefaults
+        Inherits CADObjectBase
+
+#Region "Fields"
+        Private m_Document As CADDocument
+        Private m_IsSnowMeltProject As Boolean
+        Private m_IsHeatingEnabled As Boolean = True
+        Private m_IsCoolingEnabled As Boolean
+        Private m_PrimaryDesignMode As RadiantDesignMode = RadiantDesignMode.Heating
+        Private m_SnowMeltMethodID As String = ""
+        Private m_IsSnowmeltManualLoad As Boolean
+        Private m_DrawCircuitSpacing As Double = 12
+        Private m_MaxWaterTemperature As Double = 180
+        Private m_MinCoolingSupplyWaterTemp As Double = 55
+        Private m_MinCoolingFloorSurfaceTemp As Double = 66
+        Private m_Cooling_DefaultDeltaT As Double = 5
+        Private m_MinCircuitFlowMode As CircuitMinFlowMode = CircuitMinFlowMode.MinCircuitFlow
+        Private m_MinCircuitFlow As Double = 0.2
+        Private m_MinCircuitVelocity As Double = 0.5
+        Private m_MaxNumTemps As Integer = 2
+        Private m_SpecifyMaxNumCircuits_SSMode As Boolean
+        Private m_MaxNumCircuits_SSMode As Integer = 12
+        Private m_SupplyReturnDefaults As New SupplyReturn.SupplyReturnDefaults
+#End Region
+
+#Region "Events"
+        ''' <summary>Raised when the spacing circuits are drawn at changes.</summary>
+        <NonSerialized()> Public Event CircuitDrawSpacingChanged As EventHandler
+#End Region
+
+        ''' <summary>The document these values belong to, or Nothing for program-wide defaults.</summary>
+        Public Overrides ReadOnly Property Document As CADDocument
+            Get
+                Return m_Document
+            End Get
+        End Property
+
+        ''' <summary>Puts these values in a document.</summary>
+        Friend Sub AttachDocument(ByVal document As CADDocument)
+            m_Document = document
+        End Sub
+
+#Region "Kind of design"
+        ''' <summary>True for a snow melt project.</summary>
+        Public Property IsSnowMeltProject As Boolean
+            Get
+                Return m_IsSnowMeltProject
+            End Get
+            Set(value As Boolean)
+                m_IsSnowMeltProject = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the radiant system heats.</summary>
+        Public Property IsHeatingEnabled As Boolean
+            Get
+                Return m_IsHeatingEnabled
+            End Get
+            Set(value As Boolean)
+                m_IsHeatingEnabled = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the radiant system cools.</summary>
+        Public Property IsCoolingEnabled As Boolean
+            Get
+                Return m_IsCoolingEnabled
+            End Get
+            Set(value As Boolean)
+                m_IsCoolingEnabled = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the circuits are sized for heating or for cooling.</summary>
+        Public Property PrimaryDesignMode As RadiantDesignMode
+            Get
+                Return m_PrimaryDesignMode
+            End Get
+            Set(value As RadiantDesignMode)
+                m_PrimaryDesignMode = value
+            End Set
+        End Property
+
+        ''' <summary>The snow melt load method (its ID).</summary>
+        Public Property SnowMeltMethodID As String
+            Get
+                Return m_SnowMeltMethodID
+            End Get
+            Set(value As String)
+                m_SnowMeltMethodID = value
+            End Set
+        End Property
+
+        ''' <summary>True when snow melt loads are typed in rather than worked out.</summary>
+        Public Property IsSnowmeltManualLoad As Boolean
+            Get
+                Return m_IsSnowmeltManualLoad
+            End Get
+            Set(value As Boolean)
+                m_IsSnowmeltManualLoad = value
+            End Set
+        End Property
+#End Region
+
+#Region "Circuits"
+        ''' <summary>The spacing circuits are drawn at. Changing it raises CircuitDrawSpacingChanged.</summary>
+        Public Property DrawCircuitSpacing As Measure(Of UnitLength)
+            Get
+                Return m_DrawCircuitSpacing * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                Dim inches = value.ConvertTo(UnitLength.Inches)
+                If inches = m_DrawCircuitSpacing Then Return
+                m_DrawCircuitSpacing = inches
+                RaiseEvent CircuitDrawSpacingChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
+
+        ''' <summary>How the smallest circuit flow is set.</summary>
+        Public Property MinCircuitFlowMode As CircuitMinFlowMode
+            Get
+                Return m_MinCircuitFlowMode
+            End Get
+            Set(value As CircuitMinFlowMode)
+                m_MinCircuitFlowMode = value
+            End Set
+        End Property
+
+        ''' <summary>The smallest circuit flow rate.</summary>
+        Public Property MinCircuitFlow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return m_MinCircuitFlow * UnitVolumetricFlowRate.USGPM
+            End Get
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_MinCircuitFlow = value.ConvertTo(UnitVolumetricFlowRate.USGPM)
+            End Set
+        End Property
+
+        ''' <summary>The smallest water velocity in a circuit's tube.</summary>
+        Public Property MinCircuitVelocity As Measure(Of UnitVelocity)
+            Get
+                Return m_MinCircuitVelocity * UnitVelocity.Feet_per_Second
+            End Get
+            Set(value As Measure(Of UnitVelocity))
+                m_MinCircuitVelocity = value.ConvertTo(UnitVelocity.Feet_per_Second)
+            End Set
+        End Property
+
+        ''' <summary>Whether the number of circuits per manifold is capped in single-source mode.</summary>
+        Public Property SpecifyMaxNumCircuits_SSMode As Boolean
+            Get
+                Return m_SpecifyMaxNumCircuits_SSMode
+            End Get
+            Set(value As Boolean)
+                m_SpecifyMaxNumCircuits_SSMode = value
+            End Set
+        End Property
+
+        ''' <summary>The cap on circuits per manifold in single-source mode.</summary>
+        Public Property MaxNumCircuits_SSMode As Integer
+            Get
+                Return m_MaxNumCircuits_SSMode
+            End Get
+            Set(value As Integer)
+                m_MaxNumCircuits_SSMode = value
+            End Set
+        End Property
+
+        ''' <summary>The most water temperatures (supplies) a design may use.</summary>
+        Public Property MaxNumTemps As Integer
+            Get
+                Return m_MaxNumTemps
+            End Get
+            Set(value As Integer)
+                m_MaxNumTemps = value
+            End Set
+        End Property
+#End Region
+
+#Region "Temperatures"
+        ''' <summary>The highest supply water temperature allowed.</summary>
+        Public Property MaxWaterTemperature As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_MaxWaterTemperature, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_MaxWaterTemperature = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The lowest cooling supply water temperature allowed.</summary>
+        Public Property MinCoolingSupplyWaterTemp As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_MinCoolingSupplyWaterTemp, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_MinCoolingSupplyWaterTemp = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The lowest floor surface temperature allowed in cooling.</summary>
+        Public Property MinCoolingFloorSurfaceTemp As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_MinCoolingFloorSurfaceTemp, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_MinCoolingFloorSurfaceTemp = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The supply-to-return temperature difference of cooling circuits.</summary>
+        Public Property Cooling_DefaultDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_Cooling_DefaultDeltaT * UnitTemperatureDiff.Fahernheit
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Cooling_DefaultDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+            End Set
+        End Property
+#End Region
+
+        ''' <summary>The defaults of the supply and return piping.</summary>
+        Public ReadOnly Property SupplyReturnDefaults As SupplyReturn.SupplyReturnDefaults
+            Get
+                Return m_SupplyReturnDefaults
+            End Get
+        End Property
+
+        ''' <summary>A copy of these values, in no document, with its own supply and return defaults.</summary>
+        Public Function Clone() As RadiantDesignDefaults
+            Dim c = DirectCast(MemberwiseClone(), RadiantDesignDefaults)
+            c.m_Document = Nothing
+            c.CircuitDrawSpacingChangedEvent = Nothing
+            c.m_SupplyReturnDefaults = New SupplyReturn.SupplyReturnDefaults
+            c.m_SupplyReturnDefaults.RestoreState(m_SupplyReturnDefaults.SaveState())
+            Return c
+        End Function
+
+    End Class
+
+End Namespace
+
+Namespace Belderio.CAD.Document.SupplyReturn
+
+    ''' <summary>The defaults of the supply and return piping between source and manifolds.</summary>
+    <Serializable()>
+    Public Class SupplyReturnDefaults
+        Inherits CADObjectBase
+
+        Private m_SRTubeFamilyID As String = ""
+        Private m_IncludeStraightLengths As Boolean = True
+        Private m_SRPipeFactor As Double = 1.0
+
+        ''' <summary>Supply and return defaults belong to the radiant defaults, not to a document directly.</summary>
+        Public Overrides ReadOnly Property Document As CADDocument
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        ''' <summary>The tube family the supply and return pipes are made of (its ID).</summary>
+        Public Property SRTubeFamilyID As String
+            Get
+                Return m_SRTubeFamilyID
+            End Get
+            Set(value As String)
+                m_SRTubeFamilyID = value
+            End Set
+        End Property
+
+        ''' <summary>Whether straight pipe lengths are listed in the materials.</summary>
+        Public Property IncludeStraightLengths As Boolean
+            Get
+                Return m_IncludeStraightLengths
+            End Get
+            Set(value As Boolean)
+                m_IncludeStraightLengths = value
+            End Set
+        End Property
+
+        ''' <summary>The factor drawn pipe lengths are multiplied by for the materials (fittings, waste).</summary>
+        Public Property SRPipeFactor As Double
+            Get
+                Return m_SRPipeFactor
+            End Get
+            Set(value As Double)
+                m_SRPipeFactor = value
+            End Set
+        End Property
+
+    End Class
+
+End Namespace
