@@ -10,6 +10,14 @@ Namespace Belderio.Reports
         Inherits Belderio.Units.ReportItemCollection
 
         ''' <summary>
+        ''' Adds a row only when the value has text; returns the row, or Nothing when none was added.
+        ''' </summary>
+        Public Function AddNewIfNotEmpty(name As String, value As Object, Optional suffix As String = "") As Belderio.Units.ReportItem
+            If value Is Nothing OrElse String.IsNullOrWhiteSpace(value.ToString) Then Return Nothing
+            Return AddNew(name, value, suffix)
+        End Function
+
+        ''' <summary>
         ''' Adds count empty rows, to space groups of rows apart.
         ''' </summary>
         Public Overloads Sub AddBlankRow(count As Integer)
@@ -83,6 +91,18 @@ Namespace Belderio.Reports
             End If
             Return New String() {plainName, If(value, String.Empty), If(units, String.Empty)}
         End Function
+
+        Protected Overrides Sub ArrangeRow(texts As String(), widths As Single(), fonts As Font(), shown As Boolean())
+            If texts.Length <> 3 Then Return
+            Dim spans As Boolean, bold As Boolean
+            Dim laid = RowLayout(texts(0), texts(1), texts(2), spans, bold)
+            Array.Copy(laid, texts, 3)
+            If bold Then fonts(0) = New Font(fonts(0), FontStyle.Bold)
+            If spans Then
+                widths(1) += widths(2)
+                shown(2) = False
+            End If
+        End Sub
 
         Public Overrides Function GenerateReport() As ActiveReport
             Dim report = MyBase.GenerateReport()
