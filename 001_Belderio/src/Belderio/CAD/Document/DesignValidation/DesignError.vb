@@ -1,6 +1,7 @@
 Imports System.Collections.ObjectModel
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.CAD.Geometry
+Imports Belderio.Library
 
 Namespace Belderio.CAD.Document.DesignValidation
 
@@ -74,6 +75,7 @@ Namespace Belderio.CAD.Document.DesignValidation
         Protected m_Entity As Object
         Protected m_Location As PointG
         Protected m_ErrorHelpContextID As Integer
+        Protected m_Severity As ErrorSeverity = ErrorSeverity.Error
         Private m_ToolTipText As String
 #End Region
 
@@ -124,6 +126,16 @@ Namespace Belderio.CAD.Document.DesignValidation
             Get
                 Return m_ErrorHelpContextID
             End Get
+        End Property
+
+        ''' <summary>How serious the error is.</summary>
+        Public Property Severity As ErrorSeverity
+            Get
+                Return m_Severity
+            End Get
+            Set(value As ErrorSeverity)
+                m_Severity = value
+            End Set
         End Property
 
         ''' <summary>The kind of error, for grouping; the class name unless overridden.</summary>
@@ -184,8 +196,9 @@ Namespace Belderio.CAD.Document.DesignValidation
         End Sub
 
         ''' <summary>Makes an error about an object, with its advice.</summary>
-        Public Sub New(ByVal key As String, ByVal name As String, ByVal description As String, ByVal entity As Object, ByVal solutionName As String, ByVal solutionDescription As String)
+        Public Sub New(ByVal key As String, ByVal name As String, ByVal description As String, ByVal entity As Object, ByVal severity As ErrorSeverity, ByVal solutionName As String, ByVal solutionDescription As String)
             MyBase.New(entity)
+            m_Severity = severity
             m_Key = key
             m_Name = name
             m_Description = description
@@ -207,14 +220,23 @@ Namespace Belderio.CAD.Document.DesignValidation
         Inherits DesignError
 
         ''' <summary>Makes an error about an object.</summary>
-        Public Sub New(ByVal name As String, ByVal entity As Object)
+        Public Sub New(ByVal name As String, ByVal entity As Object, ByVal severity As ErrorSeverity)
             MyBase.New(entity)
             m_Name = name
             m_Description = name
+            m_Severity = severity
+        End Sub
+
+        ''' <summary>Makes an error about no particular object.</summary>
+        Public Sub New(ByVal name As String, ByVal severity As ErrorSeverity)
+            m_Name = name
+            m_Description = name
+            m_Severity = severity
         End Sub
 
         ''' <summary>Makes an error about no object, with its key and description.</summary>
-        Public Sub New(ByVal key As String, ByVal name As String, ByVal description As String)
+        Public Sub New(ByVal key As String, ByVal name As String, ByVal description As String, ByVal severity As ErrorSeverity)
+            m_Severity = severity
             m_Key = key
             m_Name = name
             m_Description = description
@@ -234,10 +256,11 @@ Namespace Belderio.CAD.Document.DesignValidation
         Private ReadOnly m_Solutions As New DesignSolutionCollection
 
         ''' <summary>Makes an error about an object.</summary>
-        Public Sub New(ByVal name As String, ByVal entity As Object)
+        Public Sub New(ByVal name As String, ByVal entity As Object, ByVal severity As ErrorSeverity)
             MyBase.New(entity)
             m_Name = name
             m_Description = name
+            m_Severity = severity
         End Sub
 
         ''' <summary>Offers one more solution.</summary>
