@@ -40,6 +40,8 @@ Namespace Document
             Assert.Same(room, outside.LeftRoom)
             Assert.Null(outside.RightRoom)
             Assert.True(outside.IsExposed)
+            Assert.Same(room, fp.RadiantAreas.FindAreaAtPoint(New PointG(50, 50)))
+            Assert.Null(fp.RadiantAreas.FindAreaAtPoint(New PointG(150, 50)))
             ' Reshaping the outline changes the area.
             room.Polygon = Rect(0, 0, 60, 96)
             Assert.Equal(40.0, room.InteriorArea.ConvertTo(UnitArea.Feet2), 6)

@@ -138,6 +138,53 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The areas on the drawing heated or cooled by tubing: rooms, then snow melt areas.</summary>
+        Public ReadOnly Property RadiantAreas As RadiantAreaCollection
+            Get
+                Dim result As New RadiantAreaCollection
+                For Each a In m_Entities.OfType(Of IRadiantArea)()
+                    result.Add(a)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The circuit areas on the drawing.</summary>
+        Public ReadOnly Property CircuitAreaEntities As CircuitLayoutAreaCollection
+            Get
+                Dim result As New CircuitLayoutAreaCollection
+                For Each a In m_Entities.OfType(Of CircuitArea)()
+                    result.Add(a)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>Every area circuits are laid out in: rooms, snow melt areas and circuit areas.</summary>
+        Public ReadOnly Property CircuitLayoutAreas As CircuitLayoutAreaCollection
+            Get
+                Dim result As New CircuitLayoutAreaCollection
+                For Each a In m_Entities.OfType(Of ICircuitLayoutArea)()
+                    result.Add(a)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The snow melt areas on the drawing.</summary>
+        Public ReadOnly Property SnowMeltAreas As List(Of SnowMeltArea)
+            Get
+                Return m_Entities.OfType(Of SnowMeltArea)().ToList()
+            End Get
+        End Property
+
+        ''' <summary>The joist areas on the drawing.</summary>
+        Public ReadOnly Property JoistAreas As List(Of JoistArea)
+            Get
+                Return m_Entities.OfType(Of JoistArea)().ToList()
+            End Get
+        End Property
+
         ''' <summary>The pipes on the drawing.</summary>
         Public ReadOnly Property AllPipes As List(Of Pipe)
             Get

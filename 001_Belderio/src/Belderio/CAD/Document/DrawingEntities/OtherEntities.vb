@@ -107,12 +107,16 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     End Class
 
-    ''' <summary>An outdoor area to be kept free of snow, drawn as a polygon.</summary>
+    ''' <summary>An outdoor area kept free of snow by radiant tubing, drawn as a polygon.</summary>
     <Serializable()>
     Public Class SnowMeltArea
         Inherits CADEntity
+        Implements IRadiantArea, ICircuitLayoutArea
 
         Private m_Polygon As Polygon
+        Private m_LayoutSettings As New CircuitLayoutSettings
+        Private m_CircuitEntry As CircuitEntry
+        Private m_IsHeated As Boolean = True
 
         ''' <summary>Makes a snow melt area with the given outline.</summary>
         Public Sub New(ByVal polygon As Polygon)
@@ -120,7 +124,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Sub
 
         ''' <summary>The area's outline, in world coordinates.</summary>
-        Public Property Polygon As Polygon
+        Public Property Polygon As Polygon Implements ICircuitLayoutArea.Polygon
             Get
                 Return m_Polygon
             End Get
@@ -130,11 +134,101 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The area inside the outline.</summary>
-        Public ReadOnly Property Area As Measure(Of UnitArea)
+        Public ReadOnly Property Area As Measure(Of UnitArea) Implements IRadiantArea.Area
             Get
+                If Floorplan IsNot Nothing Then Return Floorplan.ConvertAreaFromWorld(m_Polygon.Area)
                 Return m_Polygon.Area * UnitArea.Inches2
             End Get
         End Property
+
+        ''' <summary>Whether the area is heated (snow melting on).</summary>
+        Public Property IsHeated As Boolean Implements IRadiantArea.IsHeated
+            Get
+                Return m_IsHeated
+            End Get
+            Set(value As Boolean)
+                m_IsHeated = value
+            End Set
+        End Property
+
+        ''' <summary>How circuits are laid out in the area.</summary>
+        Public ReadOnly Property LayoutSettings As CircuitLayoutSettings Implements ICircuitLayoutArea.LayoutSettings
+            Get
+                Return m_LayoutSettings
+            End Get
+        End Property
+
+        ''' <summary>Where the area's circuits enter it, or Nothing.</summary>
+        Public Property CircuitEntry As CircuitEntry Implements ICircuitLayoutArea.CircuitEntry
+            Get
+                Return m_CircuitEntry
+            End Get
+            Set(value As CircuitEntry)
+                m_CircuitEntry = value
+            End Set
+        End Property
+
+        ''' <summary>The area's name, as shown in lists of radiant areas.</summary>
+        Public ReadOnly Property AreaName As String Implements IRadiantArea.AreaName
+            Get
+                Return m_Name
+            End Get
+        End Property
+
+        ''' <summary>True when the area is heated: snow melt areas are heated by tubing only.</summary>
+        Public ReadOnly Property IsRadiantConditioned As Boolean Implements IRadiantArea.IsRadiantConditioned
+            Get
+                Return m_IsHeated
+            End Get
+        End Property
+
+        ''' <summary>Always False: snow melt areas are not cooled.</summary>
+        Public ReadOnly Property IsCooled As Boolean Implements IRadiantArea.IsCooled
+            Get
+                Return False
+            End Get
+        End Property
+
+        ''' <summary>Moves the area's outline.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            For Each p In m_Polygon.Points
+                p.X += dx
+                p.Y += dy
+            Next
+        End Sub
+
+#Region "Interfaces"
+        Private ReadOnly Property RadiantID As Guid Implements IRadiantArea.ID
+            Get
+                Return ID
+            End Get
+        End Property
+
+        Private Property RadiantName As String Implements IRadiantArea.Name
+            Get
+                Return Name
+            End Get
+            Set(value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private ReadOnly Property LayoutParentDrawing As CADDrawing Implements ICircuitLayoutArea.ParentDrawing
+            Get
+                Return ParentDrawing
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutDocument As CADDocument Implements ICircuitLayoutArea.Document
+            Get
+                Return Document
+            End Get
+        End Property
+
+        Private Sub LayoutOpenForWrite() Implements ICircuitLayoutArea.OpenForWrite
+            OpenForWrite()
+        End Sub
+#End Region
 
     End Class
 

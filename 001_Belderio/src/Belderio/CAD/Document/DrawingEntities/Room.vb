@@ -61,6 +61,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
     <Serializable()>
     Public Class Room
         Inherits CADEntity
+        Implements IRadiantArea, ICircuitLayoutArea
 
 #Region "Fields"
         Private m_RoomBoundary As RoomBoundary
@@ -69,6 +70,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_IsHeated As Boolean = True
         Private m_IsCooled As Boolean
         Private m_CircuitEntry As CircuitEntry
+        Private m_LayoutSettings As New CircuitLayoutSettings
+        Private m_HeatingTypeID As String = HeatLoss.HeatingType.Radiant.ID
+        Private m_Skylights As New List(Of Skylight)
 #End Region
 
         ''' <summary>Makes a room with no outline.</summary>
@@ -94,7 +98,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The room's interior outline, in world coordinates.</summary>
-        Public Property Polygon As Polygon
+        Public Property Polygon As Polygon Implements ICircuitLayoutArea.Polygon
             Get
                 Return m_RoomBoundary.Polygon
             End Get
@@ -111,7 +115,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The floor area inside the room's outline (same as <see cref="InteriorArea"/>).</summary>
-        Public ReadOnly Property Area As Measure(Of UnitArea)
+        Public ReadOnly Property Area As Measure(Of UnitArea) Implements IRadiantArea.Area
             Get
                 Return InteriorArea
             End Get
@@ -181,7 +185,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>Whether the room is heated.</summary>
-        Public Property IsHeated As Boolean
+        Public Property IsHeated As Boolean Implements IRadiantArea.IsHeated
             Get
                 Return m_IsHeated
             End Get
@@ -191,7 +195,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>Whether the room is cooled.</summary>
-        Public Property IsCooled As Boolean
+        Public Property IsCooled As Boolean Implements IRadiantArea.IsCooled
             Get
                 Return m_IsCooled
             End Get
@@ -201,7 +205,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The circuit entry (where the circuits of this room enter it), or Nothing.</summary>
-        Public Property CircuitEntry As CircuitEntry
+        Public Property CircuitEntry As CircuitEntry Implements ICircuitLayoutArea.CircuitEntry
             Get
                 Return m_CircuitEntry
             End Get
@@ -221,6 +225,106 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Return result
             End Get
         End Property
+
+        ''' <summary>How circuits are laid out in the room.</summary>
+        Public ReadOnly Property LayoutSettings As CircuitLayoutSettings Implements ICircuitLayoutArea.LayoutSettings
+            Get
+                Return m_LayoutSettings
+            End Get
+        End Property
+
+        ''' <summary>How the room is heated.</summary>
+        Public Property HeatingType As HeatLoss.HeatingType
+            Get
+                Return HeatLoss.HeatingType.FromID(m_HeatingTypeID)
+            End Get
+            Set(value As HeatLoss.HeatingType)
+                m_HeatingTypeID = If(value Is Nothing, Nothing, value.ID)
+            End Set
+        End Property
+
+        ''' <summary>True when the room is heated by radiant tubing.</summary>
+        Public ReadOnly Property IsRadiantHeating As Boolean
+            Get
+                Return m_IsHeated AndAlso m_HeatingTypeID = HeatLoss.HeatingType.Radiant.ID
+            End Get
+        End Property
+
+        ''' <summary>True when the room is cooled by its radiant tubing (the project's radiant system cools).</summary>
+        Public ReadOnly Property IsRadiantCooling As Boolean
+            Get
+                Return m_IsCooled AndAlso m_HeatingTypeID = HeatLoss.HeatingType.Radiant.ID AndAlso Document IsNot Nothing AndAlso Document.RadiantDesignDefaults.IsCoolingEnabled
+            End Get
+        End Property
+
+        ''' <summary>True when the room is heated or cooled by radiant tubing.</summary>
+        Public ReadOnly Property IsRadiantConditioned As Boolean Implements IRadiantArea.IsRadiantConditioned
+            Get
+                Return IsRadiantHeating OrElse IsRadiantCooling
+            End Get
+        End Property
+
+        ''' <summary>The room's name, as shown in lists of radiant areas.</summary>
+        Public ReadOnly Property AreaName As String Implements IRadiantArea.AreaName
+            Get
+                Return m_Name
+            End Get
+        End Property
+
+        ''' <summary>The skylights in the room's ceiling.</summary>
+        Public ReadOnly Property Skylights As List(Of Skylight)
+            Get
+                Return m_Skylights
+            End Get
+        End Property
+
+        ''' <summary>The walls of the floorplan with this room on one of their sides.</summary>
+        Public ReadOnly Property Walls As List(Of Wall)
+            Get
+                If ParentDrawing Is Nothing Then Return New List(Of Wall)
+                Return ParentDrawing.Walls.Where(Function(w) w.LeftRoom Is Me OrElse w.RightRoom Is Me).ToList()
+            End Get
+        End Property
+
+        ''' <summary>The walls of this room exposed to the outside.</summary>
+        Public ReadOnly Property ExteriorWalls As List(Of Wall)
+            Get
+                Return Walls.Where(Function(w) w.IsExposed).ToList()
+            End Get
+        End Property
+#End Region
+
+#Region "Interfaces"
+        Private ReadOnly Property RadiantID As Guid Implements IRadiantArea.ID
+            Get
+                Return ID
+            End Get
+        End Property
+
+        Private Property RadiantName As String Implements IRadiantArea.Name
+            Get
+                Return Name
+            End Get
+            Set(value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private ReadOnly Property LayoutParentDrawing As CADDrawing Implements ICircuitLayoutArea.ParentDrawing
+            Get
+                Return ParentDrawing
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutDocument As CADDocument Implements ICircuitLayoutArea.Document
+            Get
+                Return Document
+            End Get
+        End Property
+
+        Private Sub LayoutOpenForWrite() Implements ICircuitLayoutArea.OpenForWrite
+            OpenForWrite()
+        End Sub
 #End Region
 
 #Region "Helpers"
