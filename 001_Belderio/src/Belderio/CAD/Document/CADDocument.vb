@@ -93,6 +93,9 @@ Namespace Belderio.CAD.Document
         <NonSerialized()> Private m_IsReadOnly As Boolean
         <NonSerialized()> Private WithEvents m_UndoManager As UndoManager.DocumentUndoManager
         <NonSerialized()> Private m_TransactionName As String
+        <NonSerialized()> Private m_SelectedObjects As EntityCollection
+        Private m_RadiantQuickDesign As Boolean
+        Private m_CurrentViewName As String = ""
 #End Region
 
 #Region "Events"
@@ -273,6 +276,41 @@ Namespace Belderio.CAD.Document
                 Return folder
             End Get
         End Property
+
+        ''' <summary>True when the project is a quick design (rooms as a list, no drawing of circuits).</summary>
+        Public Property RadiantQuickDesign As Boolean
+            Get
+                Return m_RadiantQuickDesign
+            End Get
+            Set(value As Boolean)
+                m_RadiantQuickDesign = value
+            End Set
+        End Property
+
+        ''' <summary>The name of the view the project was last shown in.</summary>
+        Public Property CurrentViewName As String
+            Get
+                Return m_CurrentViewName
+            End Get
+            Set(value As String)
+                m_CurrentViewName = value
+            End Set
+        End Property
+
+        ''' <summary>True for a snow melt project.</summary>
+        Public ReadOnly Property IsSnowMeltProject As Boolean
+            Get
+                Return m_RadiantDesignDefaults.IsSnowMeltProject
+            End Get
+        End Property
+
+        ''' <summary>The entities the user has selected (not saved, not undone).</summary>
+        Public ReadOnly Property SelectedObjects As EntityCollection
+            Get
+                If m_SelectedObjects Is Nothing Then m_SelectedObjects = New EntityCollection
+                Return m_SelectedObjects
+            End Get
+        End Property
 #End Region
 
 #Region "Entities of every floorplan"
@@ -304,6 +342,26 @@ Namespace Belderio.CAD.Document
                     Next
                 Next
                 Return result
+            End Get
+        End Property
+
+        ''' <summary>The radiant areas (rooms, snow melt areas) of every floorplan.</summary>
+        Public ReadOnly Property AllRadiantAreas As RadiantAreaCollection
+            Get
+                Dim result As New RadiantAreaCollection
+                For Each fp In m_Floorplans
+                    For Each a In fp.RadiantAreas
+                        result.Add(a)
+                    Next
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The snow melt areas of every floorplan.</summary>
+        Public ReadOnly Property AllSnowMeltAreas As List(Of SnowMeltArea)
+            Get
+                Return m_Floorplans.SelectMany(Function(fp) fp.SnowMeltAreas).ToList()
             End Get
         End Property
 
@@ -452,6 +510,8 @@ Namespace Belderio.CAD.Document
             m_DocumentType = other.m_DocumentType
             m_Header = other.m_Header
             m_CreatedUsing = other.m_CreatedUsing
+            m_RadiantQuickDesign = other.m_RadiantQuickDesign
+            m_CurrentViewName = other.m_CurrentViewName
             m_DesignSettings = other.m_DesignSettings
             m_DesignSettings.AttachDocument(Me)
             m_RadiantDesignDefaults = other.m_RadiantDesignDefaults

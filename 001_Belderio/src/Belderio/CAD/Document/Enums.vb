@@ -9,6 +9,10 @@ Namespace Belderio.CAD.Document
         Heatloss
         SNOWMELTDOC
         Template
+        Materials
+        HydronicDrawing
+        StandardLayout
+        RadiantDocument
     End Enum
 
     ''' <summary>Whether a radiant design is worked out for heating or for cooling.</summary>
@@ -30,6 +34,28 @@ Namespace Belderio.CAD.Document
         SupplyReturn
         Plumbing
         Ducting
+    End Enum
+
+    ''' <summary>Which side of a duct system a connector is on.</summary>
+    Public Enum ConnectorSystemSubType
+        DuctSupply
+        DuctReturn
+        DuctHVACSupply = DuctSupply
+        DuctHVACReturn = DuctReturn
+    End Enum
+
+    ''' <summary>How the heat a radiant panel loses downward (or to its back) is set.</summary>
+    Public Enum BackLossMode
+        ''' <summary>No back loss.</summary>
+        None
+        ''' <summary>Worked out from the layers under the panel.</summary>
+        Auto
+        ''' <summary>Worked out and stored.</summary>
+        Calculated
+        ''' <summary>Typed in as a load.</summary>
+        Manual
+        ''' <summary>A percentage of the panel's output.</summary>
+        Percent
     End Enum
 
 End Namespace

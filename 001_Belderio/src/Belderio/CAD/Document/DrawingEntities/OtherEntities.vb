@@ -3,21 +3,19 @@ Imports Belderio.Units
 
 Namespace Belderio.CAD.Document.DrawingEntities
 
-    ''' <summary>A pipe run between two points of a supply and return or plumbing system.</summary>
+    ''' <summary>An entity drawn along a path: a pipe or a duct. Its ends meet at network nodes.</summary>
     <Serializable()>
-    Public Class Pipe
+    Public MustInherit Class PathEntityBase
         Inherits CADEntity
 
-        Private m_Path As Polyline
-        Private m_Domain As ConnectorSystemDomain = ConnectorSystemDomain.SupplyReturn
-        Private m_AdditionalLength As Double
+        Protected m_Path As Polyline
 
-        ''' <summary>Makes a pipe along the given path (world coordinates).</summary>
-        Public Sub New(ByVal path As Polyline)
+        ''' <summary>Makes the entity along the given path (world coordinates).</summary>
+        Protected Sub New(ByVal path As Polyline)
             m_Path = path
         End Sub
 
-        ''' <summary>The pipe's path, in world coordinates.</summary>
+        ''' <summary>The path, in world coordinates.</summary>
         Public Property Path As Polyline
             Get
                 Return m_Path
@@ -26,6 +24,63 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 m_Path = value
             End Set
         End Property
+
+        ''' <summary>The drawn length of the path.</summary>
+        Public ReadOnly Property DrawingLength As Measure(Of UnitLength)
+            Get
+                If Floorplan IsNot Nothing Then Return Floorplan.ConvertFromWorld(m_Path.Length)
+                Return m_Path.Length * UnitLength.Inches
+            End Get
+        End Property
+
+        ''' <summary>The node at the start of the path, or Nothing when none is drawn there.</summary>
+        Public ReadOnly Property StartNode As PathNetworkNode
+            Get
+                Return NodeAt(m_Path.StartPoint)
+            End Get
+        End Property
+
+        ''' <summary>The node at the end of the path, or Nothing when none is drawn there.</summary>
+        Public ReadOnly Property EndNode As PathNetworkNode
+            Get
+                Return NodeAt(m_Path.EndPoint)
+            End Get
+        End Property
+
+        Private Function NodeAt(ByVal p As PointG) As PathNetworkNode
+            If ParentDrawing Is Nothing OrElse p Is Nothing Then Return Nothing
+            Return ParentDrawing.Entities.OfType(Of PathNetworkNode)().FirstOrDefault(Function(n) n.Point.DistancePointToPoint(p) <= PointG.Tolerance)
+        End Function
+
+        ''' <summary>Moves the path.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            For Each p In m_Path.Points
+                p.X += dx
+                p.Y += dy
+            Next
+        End Sub
+
+        ''' <summary>A copy with its own path, on no drawing.</summary>
+        Public Overrides Function Clone() As CADEntity
+            Dim c = DirectCast(MyBase.Clone(), PathEntityBase)
+            c.m_Path = m_Path.Clone()
+            Return c
+        End Function
+
+    End Class
+
+    ''' <summary>A pipe run of a supply and return or plumbing system.</summary>
+    <Serializable()>
+    Public Class Pipe
+        Inherits PathEntityBase
+
+        Private m_Domain As ConnectorSystemDomain = ConnectorSystemDomain.SupplyReturn
+        Private m_AdditionalLength As Double
+
+        ''' <summary>Makes a pipe along the given path (world coordinates).</summary>
+        Public Sub New(ByVal path As Polyline)
+            MyBase.New(path)
+        End Sub
 
         ''' <summary>The system the pipe belongs to.</summary>
         Public Property Domain As ConnectorSystemDomain
@@ -37,7 +92,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>Length added to the drawn path (rises, drops) in world units.</summary>
+        ''' <summary>Length added to the drawn path (rises, drops).</summary>
         Public Property AdditionalLength As Measure(Of UnitLength)
             Get
                 Return m_AdditionalLength * UnitLength.Inches
@@ -47,34 +102,115 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The drawn length of the path.</summary>
-        Public ReadOnly Property DrawingLength As Measure(Of UnitLength)
-            Get
-                Return m_Path.Length * UnitLength.Inches
-            End Get
-        End Property
-
         ''' <summary>The pipe's length: the drawn path plus the added length.</summary>
         Public ReadOnly Property Length As Measure(Of UnitLength)
             Get
-                Return (m_Path.Length + m_AdditionalLength) * UnitLength.Inches
+                Return DrawingLength + AdditionalLength
             End Get
         End Property
 
-        ''' <summary>Moves the pipe.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            For Each p In m_Path.Points
-                p.X += dx
-                p.Y += dy
-            Next
+    End Class
+
+    ''' <summary>
+    ''' A node of a pipe or duct network: a point where paths meet (a tee, an elbow, an end). The
+    ''' paths meeting there are those of its drawing with an end on it.
+    ''' </summary>
+    <Serializable()>
+    Public MustInherit Class PathNetworkNode
+        Inherits CADEntity
+
+        Private m_Point As PointG
+        Private m_Text As String = ""
+        Private m_ErrorFlag As Boolean
+        Private m_CustomFittingDescription As String = ""
+        Private m_IsUserAdded As Boolean
+
+        ''' <summary>Makes a node at the given point (world coordinates).</summary>
+        Protected Sub New(ByVal point As PointG)
+            m_Point = point
         End Sub
 
-        ''' <summary>A copy with its own path, on no drawing.</summary>
-        Public Overrides Function Clone() As CADEntity
-            Dim c = DirectCast(MyBase.Clone(), Pipe)
-            c.m_Path = m_Path.Clone()
-            Return c
+        ''' <summary>Where the node is, in world coordinates.</summary>
+        Public Property Point As PointG
+            Get
+                Return m_Point
+            End Get
+            Set(value As PointG)
+                m_Point = value
+            End Set
+        End Property
+
+        ''' <summary>The paths of the kind this node joins that have an end on it.</summary>
+        Public ReadOnly Property AllPaths As List(Of PathEntityBase)
+            Get
+                If ParentDrawing Is Nothing Then Return New List(Of PathEntityBase)
+                Return ParentDrawing.Entities.OfType(Of PathEntityBase)().Where(Function(e) JoinsKind(e) AndAlso
+                    (e.Path.StartPoint.DistancePointToPoint(m_Point) <= PointG.Tolerance OrElse e.Path.EndPoint.DistancePointToPoint(m_Point) <= PointG.Tolerance)).ToList()
+            End Get
+        End Property
+
+        ''' <summary>How many paths meet at the node.</summary>
+        Public ReadOnly Property Degree As Integer
+            Get
+                Return AllPaths.Count
+            End Get
+        End Property
+
+        ''' <summary>The direction a path leaves the node in: from the node along the path's first segment.</summary>
+        Public Function VectorForPath(ByVal path As PathEntityBase) As Vector
+            Dim pts = path.Path.Points
+            If pts.Count < 2 Then Return Nothing
+            If pts(0).DistancePointToPoint(m_Point) <= PointG.Tolerance Then Return New Vector(pts(0).Clone(), pts(1).Clone())
+            Return New Vector(pts(pts.Count - 1).Clone(), pts(pts.Count - 2).Clone())
         End Function
+
+        ''' <summary>The note shown at the node.</summary>
+        Public Property Text As String
+            Get
+                Return m_Text
+            End Get
+            Set(value As String)
+                m_Text = value
+            End Set
+        End Property
+
+        ''' <summary>True when the node was found to be in error (no fitting fits it).</summary>
+        Public Property ErrorFlag As Boolean
+            Get
+                Return m_ErrorFlag
+            End Get
+            Set(value As Boolean)
+                m_ErrorFlag = value
+            End Set
+        End Property
+
+        ''' <summary>The fitting the user named for the node, when no listed one is used.</summary>
+        Public Property CustomFittingDescription As String
+            Get
+                Return m_CustomFittingDescription
+            End Get
+            Set(value As String)
+                m_CustomFittingDescription = value
+            End Set
+        End Property
+
+        ''' <summary>True when the user placed the node rather than the program.</summary>
+        Public Property IsUserAdded As Boolean
+            Get
+                Return m_IsUserAdded
+            End Get
+            Set(value As Boolean)
+                m_IsUserAdded = value
+            End Set
+        End Property
+
+        ''' <summary>Moves the node.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
+        End Sub
+
+        ''' <summary>True when the path is of the kind this node joins.</summary>
+        Protected MustOverride Function JoinsKind(ByVal path As PathEntityBase) As Boolean
 
     End Class
 

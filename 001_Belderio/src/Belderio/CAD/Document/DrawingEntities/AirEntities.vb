@@ -1,0 +1,228 @@
+Imports Belderio.CAD.Geometry
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    ''' <summary>A duct run of a forced-air system, drawn as a path.</summary>
+    <Serializable()>
+    Public Class AirDuct
+        Inherits PathEntityBase
+
+        Private m_IsBypassDuct As Boolean
+
+        ''' <summary>Makes a duct along the given path (world coordinates).</summary>
+        Public Sub New(ByVal path As Polyline)
+            MyBase.New(path)
+        End Sub
+
+        ''' <summary>True for a duct that bypasses the terminals (from supply straight to return).</summary>
+        Public Property IsBypassDuct As Boolean
+            Get
+                Return m_IsBypassDuct
+            End Get
+            Set(value As Boolean)
+                m_IsBypassDuct = value
+            End Set
+        End Property
+
+        ''' <summary>The drawn length of the duct.</summary>
+        Public ReadOnly Property DesignLength As Measure(Of UnitLength)
+            Get
+                Return DrawingLength
+            End Get
+        End Property
+
+    End Class
+
+    ''' <summary>The air handler (furnace, fan coil) of a forced-air system, with the ducts it feeds.</summary>
+    <Serializable()>
+    Public Class AirHandler
+        Inherits CADEntity
+
+        Private m_Point As PointG = New PointG(0, 0)
+        Private m_Width As Double = 24
+        Private m_Depth As Double = 24
+        Private m_SupplyDucts As New List(Of AirDuct)
+        Private m_ReturnDucts As New List(Of AirDuct)
+
+        ''' <summary>Where the air handler's centre is, in world coordinates.</summary>
+        Public Property Point As PointG
+            Get
+                Return m_Point
+            End Get
+            Set(value As PointG)
+                m_Point = value
+            End Set
+        End Property
+
+        ''' <summary>The ducts leaving the air handler's supply side.</summary>
+        Public ReadOnly Property SupplyDucts As List(Of AirDuct)
+            Get
+                Return m_SupplyDucts
+            End Get
+        End Property
+
+        ''' <summary>The ducts coming to the air handler's return side.</summary>
+        Public ReadOnly Property ReturnDucts As List(Of AirDuct)
+            Get
+                Return m_ReturnDucts
+            End Get
+        End Property
+
+        ''' <summary>True when the point (world coordinates) is on the air handler's footprint.</summary>
+        Public Function ContainsPoint(ByVal p As PointG) As Boolean
+            Return Math.Abs(p.X - m_Point.X) <= m_Width / 2 AndAlso Math.Abs(p.Y - m_Point.Y) <= m_Depth / 2
+        End Function
+
+        ''' <summary>Moves the air handler.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
+        End Sub
+
+    End Class
+
+End Namespace
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>A supply or return grill of a forced-air system: where it is and how it is turned.</summary>
+    <Serializable()>
+    Public MustInherit Class AirGrill
+        Inherits DrawingEntities.CADEntity
+
+        Private m_Point As PointG = New PointG(0, 0)
+        Private m_RotationDeg As Double
+        Private m_Width As Double = 10
+        Private m_Length As Double = 4
+
+        ''' <summary>Where the grill's centre is, in world coordinates.</summary>
+        Public Property Point As PointG
+            Get
+                Return m_Point
+            End Get
+            Set(value As PointG)
+                m_Point = value
+            End Set
+        End Property
+
+        ''' <summary>How the grill is turned, in degrees counter-clockwise.</summary>
+        Public Property RotationDeg As Double
+            Get
+                Return m_RotationDeg
+            End Get
+            Set(value As Double)
+                m_RotationDeg = ((value Mod 360) + 360) Mod 360
+            End Set
+        End Property
+
+        ''' <summary>The grill's face length, in world units.</summary>
+        Public Property RawLength As Double
+            Get
+                Return m_Length
+            End Get
+            Set(value As Double)
+                m_Length = value
+            End Set
+        End Property
+
+        ''' <summary>The grill's face width, in world units.</summary>
+        Public Property RawWidth As Double
+            Get
+                Return m_Width
+            End Get
+            Set(value As Double)
+                m_Width = value
+            End Set
+        End Property
+
+        ''' <summary>The grill's face area: width times length.</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return (m_Width * m_Length) * UnitArea.Inches2
+            End Get
+        End Property
+
+        ''' <summary>The room of the floorplan the grill is in, or Nothing.</summary>
+        Public ReadOnly Property Room As DrawingEntities.Room
+            Get
+                If ParentDrawing Is Nothing Then Return Nothing
+                Return ParentDrawing.Rooms.FindRoomAtPoint(m_Point)
+            End Get
+        End Property
+
+        ''' <summary>Moves the grill.</summary>
+        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
+            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
+        End Sub
+
+    End Class
+
+    ''' <summary>A return air grill.</summary>
+    <Serializable()>
+    Public Class ReturnAirGrill
+        Inherits AirGrill
+    End Class
+
+    ''' <summary>A supply air grill: the air flows it delivers and the return grill its air goes back through.</summary>
+    <Serializable()>
+    Public Class SupplyAirGrill
+        Inherits AirGrill
+
+        Private m_HeatingCFM As Double
+        Private m_CoolingCFM As Double
+        Private m_AutoReturn As Boolean = True
+        Private m_ReturnAirGrill As ReturnAirGrill
+
+        ''' <summary>The air flow in heating.</summary>
+        Public Property HeatingCFM As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return m_HeatingCFM * UnitVolumetricFlowRate.CFM
+            End Get
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_HeatingCFM = value.ConvertTo(UnitVolumetricFlowRate.CFM)
+            End Set
+        End Property
+
+        ''' <summary>The air flow in cooling.</summary>
+        Public Property CoolingCFM As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return m_CoolingCFM * UnitVolumetricFlowRate.CFM
+            End Get
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_CoolingCFM = value.ConvertTo(UnitVolumetricFlowRate.CFM)
+            End Set
+        End Property
+
+        ''' <summary>The flow the grill is sized for: the larger of the heating and cooling flows.</summary>
+        Public ReadOnly Property DesignCFM As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return Math.Max(m_HeatingCFM, m_CoolingCFM) * UnitVolumetricFlowRate.CFM
+            End Get
+        End Property
+
+        ''' <summary>Whether the return grill is the one nearest, chosen by the program.</summary>
+        Public Property AutoReturn As Boolean
+            Get
+                Return m_AutoReturn
+            End Get
+            Set(value As Boolean)
+                m_AutoReturn = value
+            End Set
+        End Property
+
+        ''' <summary>The return grill the user chose (used when AutoReturn is off).</summary>
+        Public Property ReturnAirGrill As ReturnAirGrill
+            Get
+                Return m_ReturnAirGrill
+            End Get
+            Set(value As ReturnAirGrill)
+                m_ReturnAirGrill = value
+            End Set
+        End Property
+
+        ''' <summary>The return grill chosen by the program: the nearest one on the same floorplan.</summary>
+        Public Property AutoReturnGrill As ReturnAirGrill
+
+    End Class
+
+End Namespace
