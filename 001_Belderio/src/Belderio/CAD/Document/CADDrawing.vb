@@ -242,6 +242,7 @@ Namespace Belderio.CAD.Document
 
         Private m_Settings As New FloorplanSettings
         Private m_LevelNumber As Integer
+        Private m_StructureType As HeatLoss.FloorplanStructureType = HeatLoss.FloorplanStructureType.AboveGrade
 
         ''' <summary>Makes an empty floorplan.</summary>
         Public Sub New()
@@ -256,6 +257,30 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property Settings As FloorplanSettings
             Get
                 Return m_Settings
+            End Get
+        End Property
+
+        ''' <summary>The kind of level (basement, slab on grade, above grade ...).</summary>
+        Public Property StructureType As HeatLoss.FloorplanStructureType
+            Get
+                Return m_StructureType
+            End Get
+            Set(value As HeatLoss.FloorplanStructureType)
+                m_StructureType = value
+            End Set
+        End Property
+
+        ''' <summary>The quick design rooms on this level.</summary>
+        Public ReadOnly Property QuickDesignAreas As QuickDesignAreaCollection
+            Get
+                Return New QuickDesignAreaCollection(m_Entities.OfType(Of QuickDesignArea)())
+            End Get
+        End Property
+
+        ''' <summary>The quick design snow melt areas on this level.</summary>
+        Public ReadOnly Property QuickSnowMeltDesignAreas As List(Of QuickSnowMeltArea)
+            Get
+                Return m_Entities.OfType(Of QuickSnowMeltArea)().ToList()
             End Get
         End Property
 
@@ -344,6 +369,13 @@ Namespace Belderio.CAD.Document
             Dim fp As New FloorplanDrawing(name)
             fp.LevelNumber = Count
             Add(fp)
+            Return fp
+        End Function
+
+        ''' <summary>Adds a new empty floorplan of the given kind on top and returns it.</summary>
+        Public Function CreateFloorplan(ByVal name As String, ByVal structureType As HeatLoss.FloorplanStructureType) As FloorplanDrawing
+            Dim fp = CreateFloorplan(name)
+            fp.StructureType = structureType
             Return fp
         End Function
 

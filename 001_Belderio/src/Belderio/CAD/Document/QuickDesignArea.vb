@@ -1,0 +1,187 @@
+Imports System.Collections.ObjectModel
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.HeatLoss
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>
+    ''' An area of a quick design: known by its typed-in size rather than a drawn outline. It sits on a
+    ''' floorplan (a level) like a drawn entity, without being drawn.
+    ''' </summary>
+    <Serializable()>
+    Public MustInherit Class QuickDesignAreaBase
+        Inherits CADEntity
+
+        Private m_Area As Double
+        Private m_Zone As Zone
+        Private m_IsHeated As Boolean = True
+
+        ''' <summary>The floor area.</summary>
+        Public Property Area As Measure(Of UnitArea)
+            Get
+                Return m_Area * UnitArea.Feet2
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_Area = value.ConvertTo(UnitArea.Feet2)
+            End Set
+        End Property
+
+        ''' <summary>The zone the area belongs to, or Nothing.</summary>
+        Public Property Zone As Zone
+            Get
+                Return m_Zone
+            End Get
+            Set(value As Zone)
+                m_Zone = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the area is heated.</summary>
+        Public Property IsHeated As Boolean
+            Get
+                Return m_IsHeated
+            End Get
+            Set(value As Boolean)
+                m_IsHeated = value
+            End Set
+        End Property
+
+        ''' <summary>The kind of level the area is on (from its floorplan).</summary>
+        Public ReadOnly Property StructureType As FloorplanStructureType
+            Get
+                If Floorplan Is Nothing Then Return FloorplanStructureType.Floating
+                Return Floorplan.StructureType
+            End Get
+        End Property
+
+        ''' <summary>Moves the area to the given floorplan (off the one it was on).</summary>
+        Public Sub SetFloorplan(ByVal floorplan As FloorplanDrawing)
+            If ParentDrawing Is floorplan Then Return
+            If ParentDrawing IsNot Nothing Then ParentDrawing.Entities.Remove(Me)
+            If floorplan IsNot Nothing Then floorplan.Entities.Add(Me)
+        End Sub
+
+    End Class
+
+    ''' <summary>A room of a quick design: its floor area, height, and the areas and lengths of its outside surfaces.</summary>
+    <Serializable()>
+    Public Class QuickDesignArea
+        Inherits QuickDesignAreaBase
+
+#Region "Fields"
+        Private m_Height As Double = 96
+        Private m_ExposedWallLength As Double
+        Private m_WindowArea As Double
+        Private m_DoorArea As Double
+        Private m_SkylightArea As Double
+        Private m_HeatingTypeID As String = HeatingType.Radiant.ID
+#End Region
+
+        ''' <summary>The room's ceiling height.</summary>
+        Public Property Height As Measure(Of UnitLength)
+            Get
+                Return m_Height * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Height = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The length of the room's outside walls.</summary>
+        Public Property ExposedWallLength As Measure(Of UnitLength)
+            Get
+                Return m_ExposedWallLength * UnitLength.Feet
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_ExposedWallLength = value.ConvertTo(UnitLength.Feet)
+            End Set
+        End Property
+
+        ''' <summary>The room's window area.</summary>
+        Public Property WindowArea As Measure(Of UnitArea)
+            Get
+                Return m_WindowArea * UnitArea.Feet2
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_WindowArea = value.ConvertTo(UnitArea.Feet2)
+            End Set
+        End Property
+
+        ''' <summary>The room's outside door area.</summary>
+        Public Property DoorArea As Measure(Of UnitArea)
+            Get
+                Return m_DoorArea * UnitArea.Feet2
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_DoorArea = value.ConvertTo(UnitArea.Feet2)
+            End Set
+        End Property
+
+        ''' <summary>The room's skylight area.</summary>
+        Public Property SkylightArea As Measure(Of UnitArea)
+            Get
+                Return m_SkylightArea * UnitArea.Feet2
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_SkylightArea = value.ConvertTo(UnitArea.Feet2)
+            End Set
+        End Property
+
+        ''' <summary>The gross area of the outside walls: their length times the room's height.</summary>
+        Public ReadOnly Property AboveGradeExposedWallArea As Measure(Of UnitArea)
+            Get
+                Return New Measure(Of UnitArea)(ExposedWallLength.RawValue * Height.RawValue, UnitArea.Meters2)
+            End Get
+        End Property
+
+        ''' <summary>How the room is heated.</summary>
+        Public Property HeatingType As HeatingType
+            Get
+                Return HeatingType.FromID(m_HeatingTypeID)
+            End Get
+            Set(value As HeatingType)
+                m_HeatingTypeID = If(value Is Nothing, Nothing, value.ID)
+            End Set
+        End Property
+
+        ''' <summary>True when the room is heated by radiant floor tubing.</summary>
+        Public ReadOnly Property IsFloorHeated As Boolean
+            Get
+                Return IsHeated AndAlso m_HeatingTypeID = HeatingType.Radiant.ID
+            End Get
+        End Property
+
+    End Class
+
+    ''' <summary>A snow melt area of a quick design: known by its typed-in size.</summary>
+    <Serializable()>
+    Public Class QuickSnowMeltArea
+        Inherits QuickDesignAreaBase
+    End Class
+
+    ''' <summary>The quick design rooms of a floorplan.</summary>
+    Public Class QuickDesignAreaCollection
+        Inherits Collection(Of QuickDesignArea)
+
+        ''' <summary>Makes a list of the given areas.</summary>
+        Public Sub New(ByVal areas As IEnumerable(Of QuickDesignArea))
+            For Each a In areas
+                Add(a)
+            Next
+        End Sub
+
+        ''' <summary>The sum of the areas.</summary>
+        Public ReadOnly Property TotalArea As Measure(Of UnitArea)
+            Get
+                Dim total As Measure(Of UnitArea) = UnitArea.Zero
+                For Each a In Me
+                    total = total + a.Area
+                Next
+                Return total
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
