@@ -48,6 +48,39 @@ Namespace Document
         End Sub
 
         <Fact>
+        Public Sub BuildingTotalsComeFromItsLevelsAndRooms()
+            Dim doc As New CADDocument
+            Dim basement = doc.Floorplans.CreateFloorplan("Basement", Belderio.HeatLoss.FloorplanStructureType.Basement)
+            basement.Entities.Add(New Room("Rec", Rect(0, 0, 240, 120)))
+            Dim main = doc.Floorplans.CreateFloorplan("Main", Belderio.HeatLoss.FloorplanStructureType.AboveGrade)
+            Dim upper = doc.Floorplans.CreateFloorplan("Upper", Belderio.HeatLoss.FloorplanStructureType.AboveGrade)
+            main.Entities.Add(New Room("Living", Rect(0, 0, 120, 120)))
+            Dim closet As New Room("Closet", Rect(0, 0, 36, 24))
+            closet.IsHeated = False
+            upper.Entities.Add(closet)
+            ' Rooms are 8 ft high: 200 + 100 + 6 ft2 of floor.
+            Assert.Equal(2448.0, doc.CalculateTotalVolume().ConvertTo(UnitVolume.Feet3), 6)
+            Assert.Equal(848.0, doc.CalculateVolumeAboveGrade().ConvertTo(UnitVolume.Feet3), 6)
+            Assert.Equal(300.0, doc.CalculateConditionedSpace().ConvertTo(UnitArea.Feet2), 6)
+            ' Two levels above grade: 2 x 96 in walls and the upper level's 12 in floor.
+            Assert.Equal(204.0, doc.StackHeightAboveGrade.ConvertTo(UnitLength.Inches), 6)
+            Assert.Equal(108.0, upper.ElevationWorld - main.ElevationWorld, 6)
+
+            ' Resetting the supplies puts every manifold on one supply and unlocks the mapping.
+            Dim supplies = doc.RadiantHeatingSystem.WaterTempSupplies
+            supplies.Add(New WaterTemperatureSupply("Hot"))
+            supplies.Add(New WaterTemperatureSupply("Warm"))
+            Dim m1 As New Manifold("M1", New PointG(0, 0)) With {.WaterTemperatureSupply = supplies(1)}
+            main.Entities.Add(m1)
+            supplies.IsLocked = True
+            supplies.Reset()
+            Assert.False(supplies.IsLocked)
+            Assert.Equal({"Hot"}, supplies.Select(Function(w) w.Name))
+            Assert.Same(supplies(0), m1.WaterTemperatureSupply)
+            Assert.Same(m1, supplies(0).Manifolds.Single())
+        End Sub
+
+        <Fact>
         Public Sub CircuitLengthIsItsPathPlusLeadersAndItsRoomsAndManifoldFollow()
             Dim doc = SampleProject()
             Dim c = doc.CircuitsAll(0)

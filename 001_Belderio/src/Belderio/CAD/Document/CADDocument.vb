@@ -4,6 +4,7 @@ Imports System.Runtime.Serialization
 Imports System.Xml
 Imports Belderio.CAD.Document.Building
 Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
@@ -87,7 +88,7 @@ Namespace Belderio.CAD.Document
         Private m_DesignSettings As New DesignSettings
         Private m_RadiantDesignDefaults As New RadiantDesignDefaults
         Private m_ConstructionDefaults As New ConstructionDefaults
-        Private m_WaterTemperatureSupplies As New List(Of WaterTemperatureSupply)
+        Private m_RadiantHeatingSystem As RadiantHeatingSystem
         <NonSerialized()> Private m_Filename As String = ""
         <NonSerialized()> Private m_IsDirty As Boolean
         <NonSerialized()> Private m_IsReadOnly As Boolean
@@ -117,6 +118,7 @@ Namespace Belderio.CAD.Document
             m_DesignSettings.AttachDocument(Me)
             m_RadiantDesignDefaults.AttachDocument(Me)
             m_ConstructionDefaults.AttachDocument(Me)
+            m_RadiantHeatingSystem = New RadiantHeatingSystem(Me)
         End Sub
 
 #Region "Settings"
@@ -141,24 +143,17 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>The water temperature supplies of the project.</summary>
-        Public ReadOnly Property WaterTemperatureSupplies As List(Of WaterTemperatureSupply)
+        ''' <summary>The project's radiant system: water temperature supplies, manifolds, circuits.</summary>
+        Public ReadOnly Property RadiantHeatingSystem As RadiantHeatingSystem
             Get
-                Return m_WaterTemperatureSupplies
+                Return m_RadiantHeatingSystem
             End Get
         End Property
-
-        ''' <summary>Adds a water temperature supply to the project and returns it.</summary>
-        Public Function AddWaterTemperatureSupply(ByVal supply As WaterTemperatureSupply) As WaterTemperatureSupply
-            supply.Document = Me
-            m_WaterTemperatureSupplies.Add(supply)
-            Return supply
-        End Function
 
         ''' <summary>True when the project's radiant system or any of its supplies cools.</summary>
         Public ReadOnly Property HasCooling As Boolean
             Get
-                Return m_RadiantDesignDefaults.IsCoolingEnabled OrElse m_WaterTemperatureSupplies.Any(Function(w) w.IsCoolingEnabled)
+                Return m_RadiantDesignDefaults.IsCoolingEnabled OrElse m_RadiantHeatingSystem.WaterTempSupplies.HasAnyCoolingEnabled
             End Get
         End Property
 #End Region
@@ -365,6 +360,54 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The floor area of the heated or cooled rooms.</summary>
+        Public Function CalculateConditionedSpace() As Measure(Of UnitArea)
+            Dim total As Measure(Of UnitArea) = UnitArea.Zero
+            For Each r In AllRooms
+                If r.IsHeated OrElse r.IsCooled Then total = total + r.InteriorArea
+            Next
+            Return total
+        End Function
+
+        ''' <summary>The air volume of every room.</summary>
+        Public Function CalculateTotalVolume() As Measure(Of UnitVolume)
+            Return AllRooms.TotalVolume
+        End Function
+
+        ''' <summary>The air volume of the rooms on levels above grade (not basements or crawl spaces).</summary>
+        Public Function CalculateVolumeAboveGrade() As Measure(Of UnitVolume)
+            Dim total As Measure(Of UnitVolume) = UnitVolume.Zero
+            For Each fp In m_Floorplans
+                If Not IsAboveGrade(fp) Then Continue For
+                For Each r In fp.Rooms
+                    total = total + r.Volume
+                Next
+            Next
+            Return total
+        End Function
+
+        ''' <summary>
+        ''' The height of the building above grade, for stack effect: the wall heights of the levels
+        ''' above grade, plus the floor thickness of each of them but the lowest.
+        ''' </summary>
+        Public ReadOnly Property StackHeightAboveGrade As Measure(Of UnitLength)
+            Get
+                Dim total As Measure(Of UnitLength) = UnitLength.Zero
+                Dim first = True
+                For Each fp In m_Floorplans
+                    If Not IsAboveGrade(fp) Then Continue For
+                    total = total + fp.Settings.WallHeight
+                    If Not first Then total = total + fp.Settings.FloorThickness
+                    first = False
+                Next
+                Return total
+            End Get
+        End Property
+
+        Private Shared Function IsAboveGrade(ByVal fp As FloorplanDrawing) As Boolean
+            Return fp.StructureType <> HeatLoss.FloorplanStructureType.Basement AndAlso fp.StructureType <> HeatLoss.FloorplanStructureType.CrawlSpace
+        End Function
+
         ''' <summary>The pipes of every floorplan.</summary>
         Public ReadOnly Property AllPipes As List(Of Pipe)
             Get
@@ -518,9 +561,10 @@ Namespace Belderio.CAD.Document
             m_RadiantDesignDefaults.AttachDocument(Me)
             m_ConstructionDefaults = other.m_ConstructionDefaults
             m_ConstructionDefaults.AttachDocument(Me)
-            m_WaterTemperatureSupplies = other.m_WaterTemperatureSupplies
-            For Each w In m_WaterTemperatureSupplies
-                w.Document = Me
+            m_RadiantHeatingSystem = New RadiantHeatingSystem(Me)
+            m_RadiantHeatingSystem.WaterTempSupplies.IsLocked = other.m_RadiantHeatingSystem.WaterTempSupplies.IsLocked
+            For Each w In other.m_RadiantHeatingSystem.WaterTempSupplies.ToList()
+                m_RadiantHeatingSystem.WaterTempSupplies.Add(w)
             Next
             m_Floorplans = New DocumentFloorplanCollection(Me)
             For Each fp In other.m_Floorplans.ToList()

@@ -1,4 +1,5 @@
 Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
@@ -15,6 +16,10 @@ Namespace Belderio.CAD.Document
         Private m_Document As CADDocument
         Private m_IsHeatingEnabled As Boolean = True
         Private m_IsCoolingEnabled As Boolean
+        Private m_Heating_Temperature As Double = 120
+        Private m_Cooling_Temperature As Double = 60
+        Private m_IsUserHeatingTemp As Boolean
+        Private m_IsUserCoolingTemp As Boolean
 #End Region
 
         ''' <summary>Makes an unnamed supply.</summary>
@@ -71,6 +76,46 @@ Namespace Belderio.CAD.Document
             End Get
             Set(value As Boolean)
                 m_IsCoolingEnabled = value
+            End Set
+        End Property
+
+        ''' <summary>The supply water temperature in heating.</summary>
+        Public Property Heating_Temperature As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_Heating_Temperature, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_Heating_Temperature = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The supply water temperature in cooling.</summary>
+        Public Property Cooling_Temperature As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_Cooling_Temperature, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_Cooling_Temperature = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>True when the user set the heating temperature (the design does not change it).</summary>
+        Public Property IsUserHeatingTemp As Boolean
+            Get
+                Return m_IsUserHeatingTemp
+            End Get
+            Set(value As Boolean)
+                m_IsUserHeatingTemp = value
+            End Set
+        End Property
+
+        ''' <summary>True when the user set the cooling temperature (the design does not change it).</summary>
+        Public Property IsUserCoolingTemp As Boolean
+            Get
+                Return m_IsUserCoolingTemp
+            End Get
+            Set(value As Boolean)
+                m_IsUserCoolingTemp = value
             End Set
         End Property
 

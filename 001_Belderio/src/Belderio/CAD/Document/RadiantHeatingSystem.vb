@@ -1,0 +1,193 @@
+Imports System.Collections.ObjectModel
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>
+    ''' The water temperature supplies of a project. While not locked the program may re-map
+    ''' manifolds to supplies; once the user has mapped them by hand the list is locked.
+    ''' </summary>
+    <Serializable()>
+    Public Class WaterTempSupplyCollection
+        Inherits Collection(Of WaterTemperatureSupply)
+
+        Private m_Document As CADDocument
+        Private m_IsLocked As Boolean
+
+        ''' <summary>Makes the supply list of a document.</summary>
+        Public Sub New(ByVal document As CADDocument)
+            m_Document = document
+        End Sub
+
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As WaterTemperatureSupply)
+            MyBase.InsertItem(index, item)
+            item.Document = m_Document
+        End Sub
+
+        ''' <summary>True when the user has mapped manifolds to supplies by hand.</summary>
+        Public Property IsLocked As Boolean
+            Get
+                Return m_IsLocked
+            End Get
+            Set(value As Boolean)
+                m_IsLocked = value
+            End Set
+        End Property
+
+        ''' <summary>True when any supply provides cooling water.</summary>
+        Public ReadOnly Property HasAnyCoolingEnabled As Boolean
+            Get
+                Return Me.Any(Function(w) w.IsCoolingEnabled)
+            End Get
+        End Property
+
+        ''' <summary>True when any supply provides heating water.</summary>
+        Public ReadOnly Property HasAnyHeatingEnabled As Boolean
+            Get
+                Return Me.Any(Function(w) w.IsHeatingEnabled)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Back to the program's mapping: unlocks the list, keeps one supply (adding one when there is
+        ''' none) and puts every manifold of the document on it.
+        ''' </summary>
+        Public Sub Reset()
+            m_IsLocked = False
+            If Count = 0 Then Add(New WaterTemperatureSupply("Supply 1"))
+            While Count > 1
+                RemoveAt(Count - 1)
+            End While
+            If m_Document Is Nothing Then Return
+            For Each m In m_Document.ManifoldsAll
+                m.OpenForWrite()
+                m.WaterTemperatureSupply = Me(0)
+            Next
+        End Sub
+
+        ''' <summary>A new list (of no document) holding the same supplies.</summary>
+        Public Function ShallowCopy() As List(Of WaterTemperatureSupply)
+            Return Me.ToList()
+        End Function
+
+    End Class
+
+    ''' <summary>
+    ''' The radiant heating system of a project: its water temperature supplies, its manifolds and
+    ''' circuits, and whether the worked-out design is still valid after the last change.
+    ''' </summary>
+    <Serializable()>
+    Public Class RadiantHeatingSystem
+        Inherits CADObjectBase
+
+        Private m_Document As CADDocument
+        Private m_WaterTempSupplies As WaterTempSupplyCollection
+        <NonSerialized()> Private m_IsRadiantDesignValid As Boolean
+        <NonSerialized()> Private m_IsCircuitSegmentsValid As Boolean
+        <NonSerialized()> Private m_IsCircuitAreasValid As Boolean
+
+        ''' <summary>Makes the radiant system of a document.</summary>
+        Public Sub New(ByVal document As CADDocument)
+            m_Document = document
+            m_WaterTempSupplies = New WaterTempSupplyCollection(document)
+        End Sub
+
+        ''' <summary>The document the system belongs to.</summary>
+        Public Overrides ReadOnly Property Document As CADDocument
+            Get
+                Return m_Document
+            End Get
+        End Property
+
+        ''' <summary>The water temperature supplies.</summary>
+        Public ReadOnly Property WaterTempSupplies As WaterTempSupplyCollection
+            Get
+                Return m_WaterTempSupplies
+            End Get
+        End Property
+
+        ''' <summary>The manifolds of every floorplan.</summary>
+        Public ReadOnly Property Manifolds As ManifoldCollection
+            Get
+                Return m_Document.ManifoldsAll
+            End Get
+        End Property
+
+        ''' <summary>The circuits of every floorplan.</summary>
+        Public ReadOnly Property CircuitsAll As CircuitsCollection
+            Get
+                Return m_Document.CircuitsAll
+            End Get
+        End Property
+
+        ''' <summary>The circuits of every floorplan that are connected to a manifold.</summary>
+        Public ReadOnly Property CircuitsConnected As CircuitsCollection
+            Get
+                Return m_Document.CircuitsAll.ConnectedCircuits
+            End Get
+        End Property
+
+        ''' <summary>The heated floor area of the radiant areas.</summary>
+        Public ReadOnly Property HeatedArea As Measure(Of UnitArea)
+            Get
+                Dim total As Measure(Of UnitArea) = UnitArea.Zero
+                For Each a In m_Document.AllRadiantAreas
+                    If a.IsHeated AndAlso a.IsRadiantConditioned Then total = total + a.Area
+                Next
+                Return total
+            End Get
+        End Property
+
+#Region "Validity of worked-out values"
+        ''' <summary>True while the worked-out radiant design matches the project.</summary>
+        Public Property IsRadiantDesignValid As Boolean
+            Get
+                Return m_IsRadiantDesignValid
+            End Get
+            Set(value As Boolean)
+                m_IsRadiantDesignValid = value
+            End Set
+        End Property
+
+        ''' <summary>Marks the radiant design out of date.</summary>
+        Public Sub InvalidateRadiantDesign()
+            m_IsRadiantDesignValid = False
+        End Sub
+
+        ''' <summary>True while the circuits' split into segments per room matches their paths.</summary>
+        Public Property IsCircuitSegmentsValid As Boolean
+            Get
+                Return m_IsCircuitSegmentsValid
+            End Get
+            Set(value As Boolean)
+                m_IsCircuitSegmentsValid = value
+            End Set
+        End Property
+
+        ''' <summary>Marks the circuit segments out of date, and with them the design.</summary>
+        Public Sub InvalidateCircuitSegments()
+            m_IsCircuitSegmentsValid = False
+            m_IsRadiantDesignValid = False
+        End Sub
+
+        ''' <summary>True while the areas covered by tubing match the circuits.</summary>
+        Public Property IsCircuitAreasValid As Boolean
+            Get
+                Return m_IsCircuitAreasValid
+            End Get
+            Set(value As Boolean)
+                m_IsCircuitAreasValid = value
+            End Set
+        End Property
+
+        ''' <summary>Marks the tubing areas out of date, and with them the segments and the design.</summary>
+        Public Sub InvalidateCircuitAreas()
+            m_IsCircuitAreasValid = False
+            InvalidateCircuitSegments()
+        End Sub
+#End Region
+
+    End Class
+
+End Namespace
