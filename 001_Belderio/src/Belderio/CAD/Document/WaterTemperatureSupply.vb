@@ -20,6 +20,7 @@ Namespace Belderio.CAD.Document
         Private m_Cooling_Temperature As Double = 60
         Private m_IsUserHeatingTemp As Boolean
         Private m_IsUserCoolingTemp As Boolean
+        Private m_Fluid As Radiant.Fluid
 #End Region
 
         ''' <summary>Makes an unnamed supply.</summary>
@@ -118,6 +119,33 @@ Namespace Belderio.CAD.Document
                 m_IsUserCoolingTemp = value
             End Set
         End Property
+
+        ''' <summary>The fluid the supply delivers; water unless set.</summary>
+        Public Property Fluid As Radiant.Fluid
+            Get
+                If m_Fluid Is Nothing Then m_Fluid = Radiant.Fluid.Water
+                Return m_Fluid
+            End Get
+            Set(value As Radiant.Fluid)
+                m_Fluid = value
+            End Set
+        End Property
+
+        ''' <summary>The flow the supply delivers: the sum of its manifolds' flows.</summary>
+        Public ReadOnly Property TotalFlow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                For Each m In Manifolds
+                    total = total + m.FlowRate
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>Records the supply's state in the document's open transaction before a change.</summary>
+        Public Sub OpenForWrite()
+            If m_Document IsNot Nothing Then m_Document.UndoManager.PushObjectToUndoStack(Me)
+        End Sub
 
         ''' <summary>The manifolds of the document fed by this supply.</summary>
         Public ReadOnly Property Manifolds As ManifoldCollection

@@ -9,7 +9,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' number there. Its length comes from its path.
     ''' </summary>
     <Serializable()>
-    Public Class Circuit
+    Partial Public Class Circuit
         Inherits CADEntity
 
 #Region "Fields"
@@ -195,7 +195,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     ''' <summary>A manifold: the point on the floorplan where circuits start and end.</summary>
     <Serializable()>
-    Public Class Manifold
+    Partial Public Class Manifold
         Inherits CADEntity
 
 #Region "Fields"

@@ -1,0 +1,264 @@
+Imports Belderio.Radiant
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    ' The design values of circuits and manifolds: what the radiant calculations store on them, and
+    ' what follows from the supply feeding them.
+    Partial Public Class Circuit
+
+#Region "Design fields"
+        Private m_TubeTypeID As String = ""
+        Private m_Fluid As Fluid
+        Private m_FlowRate As Double
+        Private m_Heating_Tout As Double
+        Private m_Cooling_Tout As Double
+        Private m_Heating_ActualDeltaT As Double
+        Private m_Heating_DesignDeltaT As Double = 20
+        Private m_Cooling_ActualDeltaT As Double
+        Private m_Cooling_DesignDeltaT As Double = 5
+        Private m_Headloss As Double
+        Private m_HasActuator As Boolean
+        Private m_ValveSetting As String = ""
+#End Region
+
+#Region "Design values"
+        ''' <summary>The tube the circuit is made of (its ID).</summary>
+        Public Property TubeTypeID As String
+            Get
+                Return m_TubeTypeID
+            End Get
+            Set(value As String)
+                m_TubeTypeID = value
+            End Set
+        End Property
+
+        ''' <summary>The fluid in the circuit; the supply's when none is set.</summary>
+        Public Property Fluid As Fluid
+            Get
+                If m_Fluid Is Nothing AndAlso m_Manifold IsNot Nothing AndAlso m_Manifold.WaterTemperatureSupply IsNot Nothing Then Return m_Manifold.WaterTemperatureSupply.Fluid
+                Return m_Fluid
+            End Get
+            Set(value As Fluid)
+                m_Fluid = value
+            End Set
+        End Property
+
+        ''' <summary>The flow through the circuit.</summary>
+        Public Property FlowRate As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return m_FlowRate * UnitVolumetricFlowRate.USGPM
+            End Get
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_FlowRate = value.ConvertTo(UnitVolumetricFlowRate.USGPM)
+            End Set
+        End Property
+
+        ''' <summary>The water temperature leaving the circuit in heating.</summary>
+        Public Property Heating_Tout As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_Heating_Tout, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_Heating_Tout = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The water temperature leaving the circuit in cooling.</summary>
+        Public Property Cooling_Tout As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_Cooling_Tout, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_Cooling_Tout = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The supply-to-return temperature drop worked out in heating.</summary>
+        Public Property Heating_ActualDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_Heating_ActualDeltaT * UnitTemperatureDiff.Fahernheit
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Heating_ActualDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The temperature drop the circuit is designed for in heating.</summary>
+        Public Property Heating_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_Heating_DesignDeltaT * UnitTemperatureDiff.Fahernheit
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Heating_DesignDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The return-to-supply temperature rise worked out in cooling.</summary>
+        Public Property Cooling_ActualDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_Cooling_ActualDeltaT * UnitTemperatureDiff.Fahernheit
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Cooling_ActualDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The temperature rise the circuit is designed for in cooling.</summary>
+        Public Property Cooling_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_Cooling_DesignDeltaT * UnitTemperatureDiff.Fahernheit
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Cooling_DesignDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The pressure lost through the circuit's tube at its flow.</summary>
+        Public Property Headloss As Measure(Of UnitPressure)
+            Get
+                Return m_Headloss * UnitPressure.Psi
+            End Get
+            Set(value As Measure(Of UnitPressure))
+                m_Headloss = value.ConvertTo(UnitPressure.Psi)
+            End Set
+        End Property
+
+        ''' <summary>Whether the circuit has an actuator on its manifold port.</summary>
+        Public Property HasActuator As Boolean
+            Get
+                Return m_HasActuator
+            End Get
+            Set(value As Boolean)
+                m_HasActuator = value
+            End Set
+        End Property
+
+        ''' <summary>The balancing valve setting of the circuit's port (text as printed).</summary>
+        Public Property ValveSetting As String
+            Get
+                Return m_ValveSetting
+            End Get
+            Set(value As String)
+                m_ValveSetting = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
+        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
+            Get
+                If Document Is Nothing Then Return RadiantDesignMode.Heating
+                Return Document.RadiantDesignDefaults.PrimaryDesignMode
+            End Get
+        End Property
+
+        ''' <summary>True when the project's radiant system heats.</summary>
+        Public ReadOnly Property IsRadiantHeating As Boolean
+            Get
+                Return Document Is Nothing OrElse Document.RadiantDesignDefaults.IsHeatingEnabled
+            End Get
+        End Property
+
+        ''' <summary>True when the project's radiant system cools.</summary>
+        Public ReadOnly Property IsRadiantCooling As Boolean
+            Get
+                Return Document IsNot Nothing AndAlso Document.RadiantDesignDefaults.IsCoolingEnabled
+            End Get
+        End Property
+
+        ''' <summary>The heating supply temperature: that of the supply feeding the circuit's manifold.</summary>
+        Public ReadOnly Property Heating_SupplyTemperature As Measure(Of UnitTemperature)
+            Get
+                If m_Manifold Is Nothing Then Return Nothing
+                Return m_Manifold.Heating_SupplyTemperature
+            End Get
+        End Property
+
+        ''' <summary>The cooling supply temperature: that of the supply feeding the circuit's manifold.</summary>
+        Public ReadOnly Property Cooling_SupplyTemperature As Measure(Of UnitTemperature)
+            Get
+                If m_Manifold Is Nothing Then Return Nothing
+                Return m_Manifold.Cooling_SupplyTemperature
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The fluid temperature head loss is worked out at: the mean of supply and leaving
+        ''' temperatures in the design mode; the leaving temperature when there is no supply.
+        ''' </summary>
+        Public ReadOnly Property HeadLossCalculationTemp As Measure(Of UnitTemperature)
+            Get
+                Dim cooling = PrimaryDesignMode = RadiantDesignMode.Cooling
+                Dim tout = If(cooling, m_Cooling_Tout, m_Heating_Tout)
+                Dim supply = If(cooling, Cooling_SupplyTemperature, Heating_SupplyTemperature)
+                If supply Is Nothing Then Return New Measure(Of UnitTemperature)(tout, UnitTemperature.Fahernheit)
+                Return New Measure(Of UnitTemperature)((supply.ConvertTo(UnitTemperature.Fahernheit) + tout) / 2, UnitTemperature.Fahernheit)
+            End Get
+        End Property
+#End Region
+
+    End Class
+
+    Partial Public Class Manifold
+
+        Private m_IsSnowMelt As Boolean
+        Private m_UserFlowRate As Double
+
+        ''' <summary>True for a manifold of snow melt circuits.</summary>
+        Public Property IsSnowMelt As Boolean
+            Get
+                Return m_IsSnowMelt
+            End Get
+            Set(value As Boolean)
+                m_IsSnowMelt = value
+            End Set
+        End Property
+
+        ''' <summary>The flow the user set for the manifold, shared among its circuits.</summary>
+        Public Property UserFlowRate As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return m_UserFlowRate * UnitVolumetricFlowRate.USGPM
+            End Get
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_UserFlowRate = value.ConvertTo(UnitVolumetricFlowRate.USGPM)
+            End Set
+        End Property
+
+        ''' <summary>The flow through the manifold: the sum of its circuits' flows.</summary>
+        Public ReadOnly Property FlowRate As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                For Each c In Circuits
+                    total = total + c.FlowRate
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The heating supply temperature of the supply feeding the manifold, or Nothing.</summary>
+        Public ReadOnly Property Heating_SupplyTemperature As Measure(Of UnitTemperature)
+            Get
+                If m_WaterTemperatureSupply Is Nothing Then Return Nothing
+                Return m_WaterTemperatureSupply.Heating_Temperature
+            End Get
+        End Property
+
+        ''' <summary>The cooling supply temperature of the supply feeding the manifold, or Nothing.</summary>
+        Public ReadOnly Property Cooling_SupplyTemperature As Measure(Of UnitTemperature)
+            Get
+                If m_WaterTemperatureSupply Is Nothing Then Return Nothing
+                Return m_WaterTemperatureSupply.Cooling_Temperature
+            End Get
+        End Property
+
+        ''' <summary>The fluid of the supply feeding the manifold, or Nothing.</summary>
+        Public ReadOnly Property Fluid As Fluid
+            Get
+                If m_WaterTemperatureSupply Is Nothing Then Return Nothing
+                Return m_WaterTemperatureSupply.Fluid
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
