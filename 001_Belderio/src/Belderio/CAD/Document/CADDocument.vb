@@ -28,6 +28,27 @@ Namespace Belderio.CAD.Document
 
     End Class
 
+    ''' <summary>The building's address and description, for reports.</summary>
+    <Serializable()>
+    Public Class BuildingInformation
+        ''' <summary>The street address.</summary>
+        Public Property Address As String = ""
+        ''' <summary>The city.</summary>
+        Public Property City As String = ""
+        ''' <summary>The province or state.</summary>
+        Public Property ProvState As String = ""
+        ''' <summary>The postal or ZIP code.</summary>
+        Public Property PostalCode As String = ""
+        ''' <summary>The lot.</summary>
+        Public Property Lot As String = ""
+        ''' <summary>The site or subdivision.</summary>
+        Public Property Site As String = ""
+        ''' <summary>The house model.</summary>
+        Public Property Model As String = ""
+        ''' <summary>Where the drawings came from.</summary>
+        Public Property DrawingSource As String = ""
+    End Class
+
     ''' <summary>The project's title block: name, number and notes.</summary>
     <Serializable()>
     Public Class DocumentHeader
@@ -35,6 +56,10 @@ Namespace Belderio.CAD.Document
         Private m_Name As String = ""
         Private m_Number As String = ""
         Private m_Notes As String = ""
+        Private m_PreparedBy As String = ""
+        Private m_Location As String = ""
+        Private m_DocumentDate As Date = Date.Today
+        Private m_BuildingInformation As New BuildingInformation
 
         ''' <summary>The project's name.</summary>
         Public Property Name As String
@@ -54,6 +79,43 @@ Namespace Belderio.CAD.Document
             Set(value As String)
                 m_Number = value
             End Set
+        End Property
+
+        ''' <summary>Who prepared the design.</summary>
+        Public Property PreparedBy As String
+            Get
+                Return m_PreparedBy
+            End Get
+            Set(value As String)
+                m_PreparedBy = value
+            End Set
+        End Property
+
+        ''' <summary>Where the project is, as typed by the user.</summary>
+        Public Property Location As String
+            Get
+                Return m_Location
+            End Get
+            Set(value As String)
+                m_Location = value
+            End Set
+        End Property
+
+        ''' <summary>The date of the design.</summary>
+        Public Property DocumentDate As Date
+            Get
+                Return m_DocumentDate
+            End Get
+            Set(value As Date)
+                m_DocumentDate = value
+            End Set
+        End Property
+
+        ''' <summary>The building's address and description.</summary>
+        Public ReadOnly Property BuildingInformation As BuildingInformation
+            Get
+                Return m_BuildingInformation
+            End Get
         End Property
 
         ''' <summary>Free notes about the project.</summary>

@@ -323,6 +323,41 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The level's number counted from 1 at the bottom.</summary>
+        Public ReadOnly Property LevelCount As Integer
+            Get
+                If m_Document Is Nothing Then Return 1
+                Return m_Document.Floorplans.IndexOf(Me) + 1
+            End Get
+        End Property
+
+        ''' <summary>One more than the highest zone number of the document (1 when there are no zones).</summary>
+        Public Function GetNextZoneNumber() As Integer
+            If m_Document Is Nothing OrElse m_Document.Zones.Count = 0 Then Return 1
+            Return m_Document.Zones.Max(Function(z) z.Number) + 1
+        End Function
+
+        ''' <summary>The pipes on the level that belong to the given system.</summary>
+        Public Function GetPipes(ByVal domain As ConnectorSystemDomain) As PipeCollection
+            Dim result As New PipeCollection
+            For Each p In m_Entities.OfType(Of Pipe)()
+                If p.Domain = domain Then result.Add(p)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>
+        ''' Brings the level's derived state up to date after edits: room labels not placed by the
+        ''' user go to their room's label point, and the circuits' split into rooms is marked out of
+        ''' date.
+        ''' </summary>
+        Public Sub Update()
+            For Each r In Rooms
+                If r.Polygon IsNot Nothing AndAlso r.Polygon.Points.Count > 2 AndAlso Not r.Label.CustomLocation Then r.Label.Location = r.Polygon.LabelPoint
+            Next
+            If m_Document IsNot Nothing Then m_Document.RadiantHeatingSystem.InvalidateCircuitSegments()
+        End Sub
+
         ''' <summary>Adds a wall between two points (world coordinates) and returns it.</summary>
         Public Function AddWall(ByVal p1 As PointG, ByVal p2 As PointG) As Wall
             Dim w As New Wall(New Vector(p1, p2))

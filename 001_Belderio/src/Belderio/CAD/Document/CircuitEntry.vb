@@ -64,6 +64,59 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>How circuits are laid out from this entry: its room's settings.</summary>
+        Public ReadOnly Property LayoutSettings As CircuitLayoutSettings
+            Get
+                If m_Room Is Nothing Then Return Nothing
+                Return m_Room.LayoutSettings
+            End Get
+        End Property
+
+        ''' <summary>The circuits laid out from this entry that are still on the drawing.</summary>
+        Public Function GetAttachedCircuits() As CircuitsCollection
+            Dim result As New CircuitsCollection
+            For Each c In m_GeneratedCircuits
+                If c.ParentDrawing IsNot Nothing Then result.Add(c)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>
+        ''' Takes the leaders off the entry's circuits: each loses its run to the manifold and its
+        ''' manifold. Returns the circuits so disconnected.
+        ''' </summary>
+        Public Function DisconnectLeaders() As CircuitsCollection
+            Dim result = GetAttachedCircuits()
+            For Each c In result
+                c.OpenForWrite()
+                c.LeaderLength = 0
+                c.DisconnectManifold()
+            Next
+            Return result
+        End Function
+
+        ''' <summary>Takes the leaders off the entry's circuits (see <see cref="DisconnectLeaders"/>).</summary>
+        Public Sub DeleteLeaders()
+            DisconnectLeaders()
+        End Sub
+
+        ''' <summary>
+        ''' Connects the entry's circuits to the manifold; each gets a leader as long as the straight
+        ''' run from the middle of the entry line to the manifold.
+        ''' </summary>
+        Public Sub ConnectToManifold(ByVal manifold As Manifold)
+            Dim leader = 0.0
+            If m_Vector IsNot Nothing AndAlso manifold IsNot Nothing Then
+                Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
+                leader = mid.DistancePointToPoint(manifold.Point)
+            End If
+            For Each c In GetAttachedCircuits()
+                c.OpenForWrite()
+                c.Manifold = manifold
+                c.LeaderLength = leader
+            Next
+        End Sub
+
         ''' <summary>Deletes the circuits laid out from this entry.</summary>
         Public Sub ClearMyCircuits()
             For Each c In m_GeneratedCircuits.ToList()

@@ -111,6 +111,44 @@ Namespace Belderio.CAD.Document
             Return New CircuitsCollection(Me.Where(Function(c) c.Polyline.Points.Count > 0 AndAlso polygon.IsPointsInside(c.Polyline.Points)))
         End Function
 
+        ''' <summary>The first circuit (other than the one given) whose path starts or ends at the point, or Nothing.</summary>
+        Public Function FindCircuitAtEndPoint(ByVal p As PointG, Optional ByVal exclude As Circuit = Nothing) As Circuit
+            For Each c In Me
+                If c Is exclude OrElse c.Polyline.Points.Count = 0 Then Continue For
+                If c.Polyline.StartPoint.DistancePointToPoint(p) <= PointG.Tolerance OrElse c.Polyline.EndPoint.DistancePointToPoint(p) <= PointG.Tolerance Then Return c
+            Next
+            Return Nothing
+        End Function
+
+        ''' <summary>The sum of the circuits' flows.</summary>
+        Public ReadOnly Property TotalFlow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                For Each c In Me
+                    total = total + c.FlowRate
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The sum of the circuits' drawn lengths (leaders left out).</summary>
+        Public ReadOnly Property TotalLengthInPanel As Measure(Of UnitLength)
+            Get
+                Dim total As Measure(Of UnitLength) = UnitLength.Zero
+                For Each c In Me
+                    total = total + c.LengthInPanel
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>How many circuits have an actuator.</summary>
+        Public ReadOnly Property TotalNumberOfActuators As Integer
+            Get
+                Return Me.Where(Function(c) c.HasActuator).Count()
+            End Get
+        End Property
+
         ''' <summary>Numbers the circuits 1, 2, 3 ... per manifold in their present order.</summary>
         Public Sub RenumberCircuits()
             Dim next1 As New Dictionary(Of Guid, Integer)
@@ -168,6 +206,11 @@ Namespace Belderio.CAD.Document
                 Return result
             End Get
         End Property
+
+        ''' <summary>The first manifold within the tolerance (world units) of the point, or Nothing.</summary>
+        Public Function ManifoldAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 12) As Manifold
+            Return Me.FirstOrDefault(Function(m) m.Point.DistancePointToPoint(p) <= tolerance)
+        End Function
 
         ''' <summary>The total number of circuits on these manifolds.</summary>
         Public ReadOnly Property TotalNumberOfCircuits As Integer

@@ -39,6 +39,8 @@ Namespace Belderio.CAD.Document
         Private m_SpecifyMaxNumCircuits_SSMode As Boolean
         Private m_MaxNumCircuits_SSMode As Integer = 12
         Private m_SupplyReturnDefaults As New SupplyReturn.SupplyReturnDefaults
+        Private m_DefaultHeatingFluid As Radiant.Fluid
+        Private m_DefaultSnowMeltFluid As Radiant.Fluid
 #End Region
 
 #Region "Events"
@@ -236,6 +238,28 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 #End Region
+
+        ''' <summary>The fluid of new heating and cooling supplies; water unless set.</summary>
+        Public Property DefaultHeatingFluid As Radiant.Fluid
+            Get
+                If m_DefaultHeatingFluid Is Nothing Then m_DefaultHeatingFluid = Radiant.Fluid.Water
+                Return m_DefaultHeatingFluid
+            End Get
+            Set(value As Radiant.Fluid)
+                m_DefaultHeatingFluid = value
+            End Set
+        End Property
+
+        ''' <summary>The fluid of new snow melt supplies; 40 % propylene glycol unless set.</summary>
+        Public Property DefaultSnowMeltFluid As Radiant.Fluid
+            Get
+                If m_DefaultSnowMeltFluid Is Nothing Then m_DefaultSnowMeltFluid = New Radiant.Fluid(40, Radiant.Fluid.avGlycolType.Propylene)
+                Return m_DefaultSnowMeltFluid
+            End Get
+            Set(value As Radiant.Fluid)
+                m_DefaultSnowMeltFluid = value
+            End Set
+        End Property
 
         ''' <summary>The defaults of the supply and return piping.</summary>
         Public ReadOnly Property SupplyReturnDefaults As SupplyReturn.SupplyReturnDefaults

@@ -66,6 +66,36 @@ Namespace Belderio.CAD.Document
             Next
         End Sub
 
+        ''' <summary>True when the supplies do not all deliver the same fluid.</summary>
+        Public ReadOnly Property HasMultipleFluids As Boolean
+            Get
+                For i = 1 To Count - 1
+                    If Not Me(i).Fluid.IsEqualTo(Me(0).Fluid) Then Return True
+                Next
+                Return False
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' A supply the manifold can join: of the manifold's kind (snow melt or not), delivering the
+        ''' given fluid, and with room for the manifold's circuits under the cap. Nothing when none fits.
+        ''' </summary>
+        Public Function FindWaterTempForManifold(ByVal manifold As Manifold, ByVal fluid As Radiant.Fluid, ByVal maxCircuits As Integer) As WaterTemperatureSupply
+            Dim own = manifold.NumberOfCircuits
+            For Each w In Me
+                If w.IsSnowMelt <> manifold.IsSnowMelt Then Continue For
+                If fluid IsNot Nothing AndAlso Not w.Fluid.IsEqualTo(fluid) Then Continue For
+                Dim others = w.Manifolds.Where(Function(m) m IsNot manifold).Sum(Function(m) m.NumberOfCircuits)
+                If others + own <= maxCircuits Then Return w
+            Next
+            Return Nothing
+        End Function
+
+        ''' <summary>A supply the manifold can join, whatever its fluid (see the other overload).</summary>
+        Public Function FindWaterTempForManifold(ByVal manifold As Manifold, ByVal maxCircuits As Integer) As WaterTemperatureSupply
+            Return FindWaterTempForManifold(manifold, Nothing, maxCircuits)
+        End Function
+
         ''' <summary>A new list (of no document) holding the same supplies.</summary>
         Public Function ShallowCopy() As List(Of WaterTemperatureSupply)
             Return Me.ToList()

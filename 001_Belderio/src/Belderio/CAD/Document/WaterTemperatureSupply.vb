@@ -21,6 +21,7 @@ Namespace Belderio.CAD.Document
         Private m_IsUserHeatingTemp As Boolean
         Private m_IsUserCoolingTemp As Boolean
         Private m_Fluid As Radiant.Fluid
+        Private m_IsSnowMelt As Boolean
 #End Region
 
         ''' <summary>Makes an unnamed supply.</summary>
@@ -117,6 +118,16 @@ Namespace Belderio.CAD.Document
             End Get
             Set(value As Boolean)
                 m_IsUserCoolingTemp = value
+            End Set
+        End Property
+
+        ''' <summary>True for a supply of snow melt manifolds.</summary>
+        Public Property IsSnowMelt As Boolean
+            Get
+                Return m_IsSnowMelt
+            End Get
+            Set(value As Boolean)
+                m_IsSnowMelt = value
             End Set
         End Property
 

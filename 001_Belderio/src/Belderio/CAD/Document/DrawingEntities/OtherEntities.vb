@@ -76,6 +76,61 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         Private m_Domain As ConnectorSystemDomain = ConnectorSystemDomain.SupplyReturn
         Private m_AdditionalLength As Double
+        Private m_TubeTypeID As String = ""
+        Private m_TubeFamilyID As String = ""
+        Private m_AutoSize As Boolean = True
+        Private m_SuppliedByOthers As Boolean
+        Private m_FlowRate As Double
+
+        ''' <summary>The tube the pipe is made of (its ID).</summary>
+        Public Property TubeTypeID As String
+            Get
+                Return m_TubeTypeID
+            End Get
+            Set(value As String)
+                m_TubeTypeID = value
+            End Set
+        End Property
+
+        ''' <summary>The tube family the pipe's size is chosen from (its ID).</summary>
+        Public Property TubeFamilyID As String
+            Get
+                Return m_TubeFamilyID
+            End Get
+            Set(value As String)
+                m_TubeFamilyID = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the program sizes the pipe from its flow.</summary>
+        Public Property AutoSize As Boolean
+            Get
+                Return m_AutoSize
+            End Get
+            Set(value As Boolean)
+                m_AutoSize = value
+            End Set
+        End Property
+
+        ''' <summary>True when the pipe is supplied by others (left out of the materials).</summary>
+        Public Property SuppliedByOthers As Boolean
+            Get
+                Return m_SuppliedByOthers
+            End Get
+            Set(value As Boolean)
+                m_SuppliedByOthers = value
+            End Set
+        End Property
+
+        ''' <summary>The flow through the pipe.</summary>
+        Public Property FlowRate As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return m_FlowRate * UnitVolumetricFlowRate.USGPM
+            End Get
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_FlowRate = value.ConvertTo(UnitVolumetricFlowRate.USGPM)
+            End Set
+        End Property
 
         ''' <summary>Makes a pipe along the given path (world coordinates).</summary>
         Public Sub New(ByVal path As Polyline)
