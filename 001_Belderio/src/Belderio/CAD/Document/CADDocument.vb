@@ -157,6 +157,8 @@ Namespace Belderio.CAD.Document
         <NonSerialized()> Private WithEvents m_UndoManager As UndoManager.DocumentUndoManager
         <NonSerialized()> Private m_TransactionName As String
         <NonSerialized()> Private m_SelectedObjects As EntityCollection
+        <NonSerialized()> Private m_Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
+        Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
 #End Region
@@ -359,6 +361,23 @@ Namespace Belderio.CAD.Document
             Get
                 Return m_RadiantDesignDefaults.IsSnowMeltProject
             End Get
+        End Property
+
+        ''' <summary>The heat lost to infiltration as last worked out for the whole building.</summary>
+        Public ReadOnly Property InfiltrationHeatLoss As HeatLoss.InfiltrationHeatLoss
+            Get
+                Return m_InfiltrationHeatLoss
+            End Get
+        End Property
+
+        ''' <summary>The CSA building model last built from the project (not saved), or Nothing.</summary>
+        Public Property Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
+            Get
+                Return m_Cached_CSABuilding
+            End Get
+            Set(value As HeatLoss.CSA2012.CSABuilding)
+                m_Cached_CSABuilding = value
+            End Set
         End Property
 
         ''' <summary>The entities the user has selected (not saved, not undone).</summary>

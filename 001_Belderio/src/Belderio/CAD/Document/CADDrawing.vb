@@ -443,6 +443,14 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The height of the highest ceiling above grade (the building's stack height).</summary>
+        Public ReadOnly Property HighestCeilingHeightAboveGrade As Measure(Of UnitLength)
+            Get
+                If m_Document Is Nothing Then Return UnitLength.Zero
+                Return m_Document.StackHeightAboveGrade
+            End Get
+        End Property
+
         ''' <summary>The rooms of every floorplan.</summary>
         Public ReadOnly Property Rooms As Building.RoomCollection
             Get

@@ -37,6 +37,7 @@ Namespace Belderio.CAD.Document
         Private m_OuterBandSpacing As Double = 6
         Private m_OuterBandWidth As Double = 36
         Private m_AngularDirection As CircuitAngularDirection = CircuitAngularDirection.Clockwise
+        Private m_OffsetFromWalls As Double = 6
 #End Region
 
         ''' <summary>Layout settings belong to an area, not to a document directly.</summary>
@@ -164,6 +165,16 @@ Namespace Belderio.CAD.Document
             End Get
             Set(value As Measure(Of UnitLength))
                 m_OuterBandWidth = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>How far the outermost tube runs from the walls.</summary>
+        Public Property OffsetFromWalls As Measure(Of UnitLength)
+            Get
+                Return m_OffsetFromWalls * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_OffsetFromWalls = value.ConvertTo(UnitLength.Inches)
             End Set
         End Property
 

@@ -142,6 +142,39 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The distinct tube types (IDs) of the circuits, in the order first met.</summary>
+        Public Function UniqueTubeTypes() As Specialized.StringCollection
+            Dim result As New Specialized.StringCollection
+            For Each c In Me
+                If Not result.Contains(c.TubeTypeID) Then result.Add(c.TubeTypeID)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>The total tube length of each tube type (ID), as a Measure(Of UnitLength) per key.</summary>
+        Public ReadOnly Property LengthByTubeType As Hashtable
+            Get
+                Dim result As New Hashtable
+                For Each c In Me
+                    Dim key = If(c.TubeTypeID, "")
+                    If result.ContainsKey(key) Then
+                        result(key) = DirectCast(result(key), Measure(Of UnitLength)) + c.Length
+                    Else
+                        result(key) = c.Length
+                    End If
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>Puts actuators back to the rule: a circuit has one when its manifold serves more than one zone.</summary>
+        Public Sub ResetActuators()
+            For Each c In Me
+                c.OpenForWrite()
+                c.HasActuator = c.Manifold IsNot Nothing AndAlso c.Manifold.IsMultiZone
+            Next
+        End Sub
+
         ''' <summary>How many circuits have an actuator.</summary>
         Public ReadOnly Property TotalNumberOfActuators As Integer
             Get
@@ -211,6 +244,13 @@ Namespace Belderio.CAD.Document
         Public Function ManifoldAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 12) As Manifold
             Return Me.FirstOrDefault(Function(m) m.Point.DistancePointToPoint(p) <= tolerance)
         End Function
+
+        ''' <summary>How many distinct zones the circuits of these manifolds serve.</summary>
+        Public ReadOnly Property TotalNumberOfZones As Integer
+            Get
+                Return Circuits.Select(Function(c) c.Zone).Where(Function(z) z IsNot Nothing).Distinct().Count()
+            End Get
+        End Property
 
         ''' <summary>The total number of circuits on these manifolds.</summary>
         Public ReadOnly Property TotalNumberOfCircuits As Integer

@@ -13,6 +13,10 @@ Namespace Belderio.CAD.Document
         SlabOnGrade
         ''' <summary>The foundation factors of the early 1980s tables.</summary>
         Early1980s
+        ''' <summary>A foundation factor per length of exposed perimeter.</summary>
+        FoundationFactor
+        ''' <summary>Average values for foundations by grade.</summary>
+        AVFG
     End Enum
 
     ''' <summary>

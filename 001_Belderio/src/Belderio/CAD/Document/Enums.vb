@@ -13,12 +13,31 @@ Namespace Belderio.CAD.Document
         HydronicDrawing
         StandardLayout
         RadiantDocument
+        Design
+        Project
+        LoopCAD
+        [Loop]
+        KIT
+        Component
+        ComponentDefinition
+        Verify
+        RadiantHeating
+        HeatLossDesign
+        OptionalToolsProject
+        ApplicationDrawingCAD
+        AccurateH
     End Enum
 
     ''' <summary>Whether a radiant design is worked out for heating or for cooling.</summary>
     Public Enum RadiantDesignMode
         Heating
         Cooling
+        ''' <summary>Circuits keep their design temperature drop; flows follow.</summary>
+        FixedCircuitDeltaT
+        ''' <summary>Flows are worked out from the loads.</summary>
+        AutoCalculateFlow
+        ''' <summary>The mains flow is fixed; circuits share it.</summary>
+        FixedMainsFlow
     End Enum
 
     ''' <summary>The kind of building a radiant project is for.</summary>
@@ -56,6 +75,12 @@ Namespace Belderio.CAD.Document
         Manual
         ''' <summary>A percentage of the panel's output.</summary>
         Percent
+        ''' <summary>A percentage of the panel's output (same as Percent).</summary>
+        Percentage = Percent
+        ''' <summary>The design value of the panel type.</summary>
+        Design
+        ''' <summary>Worked out from the CSA 2012 floor below.</summary>
+        AutomaticFromCSA2012Floor
     End Enum
 
 End Namespace

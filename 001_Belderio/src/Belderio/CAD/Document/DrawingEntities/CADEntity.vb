@@ -93,6 +93,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_Location As PointG
         Private m_Visible As Boolean = True
         Private m_CustomLocation As Boolean
+        Private m_Width As Double = 48
+        Private m_Height As Double = 12
+        Private m_ShowLeaderLines As Boolean
 #End Region
 
         ''' <summary>Makes the label of the given entity.</summary>
@@ -136,6 +139,44 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
             Set(value As Boolean)
                 m_CustomLocation = value
+            End Set
+        End Property
+
+        ''' <summary>The width of the label's box, in world units.</summary>
+        Public Property Width As Double
+            Get
+                Return m_Width
+            End Get
+            Set(value As Double)
+                m_Width = value
+            End Set
+        End Property
+
+        ''' <summary>The height of the label's box, in world units.</summary>
+        Public Property Height As Double
+            Get
+                Return m_Height
+            End Get
+            Set(value As Double)
+                m_Height = value
+            End Set
+        End Property
+
+        ''' <summary>The label's box: Width by Height centred on its location (the origin when it has none).</summary>
+        Public ReadOnly Property BoundingRectangle As RectangleF
+            Get
+                Dim x = If(m_Location Is Nothing, 0, m_Location.X), y = If(m_Location Is Nothing, 0, m_Location.Y)
+                Return New RectangleF(CSng(x - m_Width / 2), CSng(y - m_Height / 2), CSng(m_Width), CSng(m_Height))
+            End Get
+        End Property
+
+        ''' <summary>Whether a line is drawn from a moved label back to its entity.</summary>
+        Public Property ShowLeaderLines As Boolean
+            Get
+                Return m_ShowLeaderLines
+            End Get
+            Set(value As Boolean)
+                m_ShowLeaderLines = value
             End Set
         End Property
 

@@ -20,6 +20,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_Headloss As Double
         Private m_HasActuator As Boolean
         Private m_ValveSetting As String = ""
+        Private m_GeneratedByID As Guid
+        Private m_IsVirtualManifold As Boolean
 #End Region
 
 #Region "Design values"
@@ -144,6 +146,40 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
+        ''' <summary>The ID of the circuit entry that laid the circuit out, or Guid.Empty for a drawn one.</summary>
+        Public Property GeneratedByID As Guid
+            Get
+                Return m_GeneratedByID
+            End Get
+            Set(value As Guid)
+                m_GeneratedByID = value
+            End Set
+        End Property
+
+        ''' <summary>True when the circuit's manifold is a placeholder (a quick design's), not a drawn one.</summary>
+        Public Property IsVirtualManifold As Boolean
+            Get
+                Return m_IsVirtualManifold
+            End Get
+            Set(value As Boolean)
+                m_IsVirtualManifold = value
+            End Set
+        End Property
+
+        ''' <summary>Disconnects the circuit from its manifold (real or placeholder).</summary>
+        Public Sub ClearManifold()
+            m_Manifold = Nothing
+            m_IsVirtualManifold = False
+        End Sub
+
+        ''' <summary>The tube length with the drops from the manifold to the floor and back up.</summary>
+        Public ReadOnly Property LengthWithDropAndReturn As Measure(Of UnitLength)
+            Get
+                If m_Manifold Is Nothing Then Return Length
+                Return Length + 2 * m_Manifold.HeightAboveFloor
+            End Get
+        End Property
+
         ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
         Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
             Get
@@ -203,6 +239,38 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         Private m_IsSnowMelt As Boolean
         Private m_UserFlowRate As Double
+        Private m_HeightAboveFloor As Double = 24
+
+        ''' <summary>The height of the manifold's ports above the floor.</summary>
+        Public Property HeightAboveFloor As Measure(Of UnitLength)
+            Get
+                Return m_HeightAboveFloor * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_HeightAboveFloor = value.ConvertTo(UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The connected circuits by number.</summary>
+        Public ReadOnly Property SortedCircuits As CircuitsCollection
+            Get
+                Return Circuits
+            End Get
+        End Property
+
+        ''' <summary>True when the manifold's circuits serve more than one zone.</summary>
+        Public ReadOnly Property IsMultiZone As Boolean
+            Get
+                Return Circuits.Select(Function(c) c.Zone).Where(Function(z) z IsNot Nothing).Distinct().Count() > 1
+            End Get
+        End Property
+
+        ''' <summary>How many of the manifold's circuits have an actuator.</summary>
+        Public ReadOnly Property TotalNumberOfActuators As Integer
+            Get
+                Return Circuits.TotalNumberOfActuators
+            End Get
+        End Property
 
         ''' <summary>True for a manifold of snow melt circuits.</summary>
         Public Property IsSnowMelt As Boolean
