@@ -208,6 +208,18 @@ Namespace Document
             Assert.Equal(69.8, doc.DesignSettings.RoomTempAboveGrade.ConvertTo(UnitTemperature.Fahernheit), 6)
             Assert.True(doc.HasCooling)
 
+            ' A window without its own construction has the document's default one.
+            Dim fp = doc.Floorplans.CreateFloorplan("Main")
+            Dim wall = fp.AddWall(New PointG(0, 0), New PointG(120, 0))
+            Dim win As New Window(wall, 36 * UnitLength.Inches, 48 * UnitLength.Inches)
+            fp.Entities.Add(win)
+            Assert.Same(doc.ConstructionDefaults.Window, win.Construction)
+            Dim triple As New Belderio.HeatLoss.BuildingConstruction("Triple", 4 * UnitRValue.R)
+            win.Construction = triple
+            Assert.Same(triple, win.Construction)
+            Assert.Equal(12.0, win.Area.ConvertTo(UnitArea.Feet2), 6)
+            Assert.Single(wall.Windows)
+
             ' Undo brings a pushed settings object back.
             doc.BeginTransaction("Settings")
             doc.UndoManager.PushObjectToUndoStack(doc.DesignSettings)

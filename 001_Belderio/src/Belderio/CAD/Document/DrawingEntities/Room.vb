@@ -73,6 +73,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_LayoutSettings As New CircuitLayoutSettings
         Private m_HeatingTypeID As String = HeatLoss.HeatingType.Radiant.ID
         Private m_Skylights As New List(Of Skylight)
+        Private m_AdditionalHeatlossSurfaces As New HeatlossSurfaces.AdditionalHeatlossSurfaces
 #End Region
 
         ''' <summary>Makes a room with no outline.</summary>
@@ -268,6 +269,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public ReadOnly Property AreaName As String Implements IRadiantArea.AreaName
             Get
                 Return m_Name
+            End Get
+        End Property
+
+        ''' <summary>The surfaces typed in for the room besides those drawn.</summary>
+        Public ReadOnly Property AdditionalHeatlossSurfaces As HeatlossSurfaces.AdditionalHeatlossSurfaces
+            Get
+                Return m_AdditionalHeatlossSurfaces
             End Get
         End Property
 

@@ -50,6 +50,30 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         Private m_Height As Double
         Private m_Thickness As Double = 6
+        Private m_AboveGradeConstruction As HeatLoss.BuildingConstruction
+        Private m_BasementWallConstruction As HeatLoss.BuildingConstruction
+
+        ''' <summary>The construction of the wall above grade; the document's default wall when none is set.</summary>
+        Public Property AboveGradeConstruction As HeatLoss.BuildingConstruction
+            Get
+                If m_AboveGradeConstruction Is Nothing AndAlso Document IsNot Nothing Then Return Document.ConstructionDefaults.Wall
+                Return m_AboveGradeConstruction
+            End Get
+            Set(value As HeatLoss.BuildingConstruction)
+                m_AboveGradeConstruction = value
+            End Set
+        End Property
+
+        ''' <summary>The construction of the wall below grade; the document's default basement wall when none is set.</summary>
+        Public Property BasementWallConstruction As HeatLoss.BuildingConstruction
+            Get
+                If m_BasementWallConstruction Is Nothing AndAlso Document IsNot Nothing Then Return Document.ConstructionDefaults.BasementWall
+                Return m_BasementWallConstruction
+            End Get
+            Set(value As HeatLoss.BuildingConstruction)
+                m_BasementWallConstruction = value
+            End Set
+        End Property
 
         ''' <summary>Makes a wall along the given line (world coordinates).</summary>
         Public Sub New(ByVal vector As Vector)
@@ -212,6 +236,19 @@ Namespace Belderio.CAD.Document.DrawingEntities
     Public Class Window
         Inherits WallOpeningBase
 
+        Private m_Construction As HeatLoss.BuildingConstruction
+
+        ''' <summary>The window's construction; the document's default window when none is set.</summary>
+        Public Property Construction As HeatLoss.BuildingConstruction
+            Get
+                If m_Construction Is Nothing AndAlso Document IsNot Nothing Then Return Document.ConstructionDefaults.Window
+                Return m_Construction
+            End Get
+            Set(value As HeatLoss.BuildingConstruction)
+                m_Construction = value
+            End Set
+        End Property
+
         ''' <summary>Makes a window of the given size in a wall.</summary>
         Public Sub New(ByVal wall As Wall, ByVal width As Measure(Of UnitLength), ByVal height As Measure(Of UnitLength))
             m_ParentWall = wall
@@ -225,6 +262,19 @@ Namespace Belderio.CAD.Document.DrawingEntities
     <Serializable()>
     Public Class Door
         Inherits WallOpeningBase
+
+        Private m_Construction As HeatLoss.BuildingConstruction
+
+        ''' <summary>The door's construction; the document's default door when none is set.</summary>
+        Public Property Construction As HeatLoss.BuildingConstruction
+            Get
+                If m_Construction Is Nothing AndAlso Document IsNot Nothing Then Return Document.ConstructionDefaults.Door
+                Return m_Construction
+            End Get
+            Set(value As HeatLoss.BuildingConstruction)
+                m_Construction = value
+            End Set
+        End Property
 
         ''' <summary>Makes a door of the given size in a wall.</summary>
         Public Sub New(ByVal wall As Wall, ByVal width As Measure(Of UnitLength), ByVal height As Measure(Of UnitLength))
