@@ -172,6 +172,21 @@ Namespace Document
                 Assert.Equal("2x6", opened.ConstructionDefaults.Wall.Name)
                 Assert.Equal(21.0, opened.ConstructionDefaults.Wall.Rv.ConvertTo(UnitRValue.R), 6)
 
+                ' Loading into an existing document makes everything read belong to it.
+                Dim loaded As New CADDocument
+                Dim changes = 0
+                AddHandler loaded.TransactionComplete, Sub(sender, e) changes += 1
+                loaded.Load(file)
+                Assert.Equal({"Kitchen", "Bed"}, loaded.AllRooms.Select(Function(r) r.Name))
+                Assert.Same(loaded, loaded.CircuitsAll(0).Document)
+                Assert.Same(loaded, loaded.RadiantDesignDefaults.Document)
+                Assert.Same(loaded.ManifoldsAll(0), loaded.CircuitsAll(0).Manifold)
+                loaded.BeginTransaction("Rename")
+                loaded.AllRooms(0).OpenForWrite()
+                loaded.AllRooms(0).Name = "Den"
+                loaded.CommitTransaction()
+                Assert.Equal(1, changes)
+
                 ' The opened project records undo like a new one.
                 opened.BeginTransaction("Delete")
                 c.Delete()

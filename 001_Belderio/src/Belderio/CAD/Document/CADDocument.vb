@@ -151,6 +151,7 @@ Namespace Belderio.CAD.Document
         Private m_RadiantDesignDefaults As New RadiantDesignDefaults
         Private m_ConstructionDefaults As New ConstructionDefaults
         Private m_RadiantHeatingSystem As RadiantHeatingSystem
+        Private m_QuickDesignSettings As QuickDesignSettings
         <NonSerialized()> Private m_Filename As String = ""
         <NonSerialized()> Private m_IsDirty As Boolean
         <NonSerialized()> Private m_IsReadOnly As Boolean
@@ -183,6 +184,7 @@ Namespace Belderio.CAD.Document
             m_RadiantDesignDefaults.AttachDocument(Me)
             m_ConstructionDefaults.AttachDocument(Me)
             m_RadiantHeatingSystem = New RadiantHeatingSystem(Me)
+            m_QuickDesignSettings = New QuickDesignSettings(Me)
         End Sub
 
 #Region "Settings"
@@ -211,6 +213,13 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property RadiantHeatingSystem As RadiantHeatingSystem
             Get
                 Return m_RadiantHeatingSystem
+            End Get
+        End Property
+
+        ''' <summary>The quick design's manifolds and water temperatures.</summary>
+        Public ReadOnly Property QuickDesignSettings As QuickDesignSettings
+            Get
+                Return m_QuickDesignSettings
             End Get
         End Property
 
@@ -437,7 +446,7 @@ Namespace Belderio.CAD.Document
         ''' <summary>The snow melt areas of every floorplan.</summary>
         Public ReadOnly Property AllSnowMeltAreas As List(Of SnowMeltArea)
             Get
-                Return m_Floorplans.SelectMany(Function(fp) fp.SnowMeltAreas).ToList()
+                Return m_Floorplans.SelectMany(Function(fp) fp.SnowMeltAreas.AsEnumerable()).ToList()
             End Get
         End Property
 
@@ -630,37 +639,72 @@ Namespace Belderio.CAD.Document
         ''' <summary>Replaces this project's content with that of a project file.</summary>
         Public Sub Load(ByVal filename As String, Optional ByVal readOnlyAccess As Boolean = False)
             Dim other = Open(filename, readOnlyAccess)
-            m_ID = other.m_ID
-            m_DocumentType = other.m_DocumentType
-            m_Header = other.m_Header
-            m_CreatedUsing = other.m_CreatedUsing
-            m_RadiantQuickDesign = other.m_RadiantQuickDesign
-            m_CurrentViewName = other.m_CurrentViewName
-            m_DesignSettings = other.m_DesignSettings
-            m_DesignSettings.AttachDocument(Me)
-            m_RadiantDesignDefaults = other.m_RadiantDesignDefaults
-            m_RadiantDesignDefaults.AttachDocument(Me)
-            m_ConstructionDefaults = other.m_ConstructionDefaults
-            m_ConstructionDefaults.AttachDocument(Me)
-            m_RadiantHeatingSystem = New RadiantHeatingSystem(Me)
-            m_RadiantHeatingSystem.WaterTempSupplies.IsLocked = other.m_RadiantHeatingSystem.WaterTempSupplies.IsLocked
-            For Each w In other.m_RadiantHeatingSystem.WaterTempSupplies.ToList()
-                m_RadiantHeatingSystem.WaterTempSupplies.Add(w)
-            Next
-            m_Floorplans = New DocumentFloorplanCollection(Me)
-            For Each fp In other.m_Floorplans.ToList()
-                m_Floorplans.Add(fp)
-            Next
-            m_Zones = New ZoneCollection(Me)
-            For Each z In other.m_Zones.ToList()
-                m_Zones.Add(z)
+            ' Everything read that points back at the read document is pointed at this one, then
+            ' this document takes over the read document's fields.
+            Repoint(other, other, Me, New HashSet(Of Object)(ReferenceEqualityComparer.Instance))
+            For Each f In InstanceFields(GetType(CADDocument))
+                If GetType([Delegate]).IsAssignableFrom(f.FieldType) OrElse f.Name = NameOf(m_UndoManager) OrElse f.Name = "_" & NameOf(m_UndoManager) Then Continue For
+                f.SetValue(Me, f.GetValue(other))
             Next
             m_CurrentFloorplan = Nothing
-            m_Filename = filename
-            m_IsReadOnly = readOnlyAccess
-            m_IsDirty = False
             m_UndoManager.Clear()
         End Sub
+
+        ' Replaces, in every object reachable from root, each field that holds the old document
+        ' with the new one (collections' items included through their own fields).
+        Private Shared Sub Repoint(ByVal root As Object, ByVal oldDoc As CADDocument, ByVal newDoc As CADDocument, ByVal seen As HashSet(Of Object))
+            Dim stack As New Stack(Of Object)
+            stack.Push(root)
+            While stack.Count > 0
+                Dim o = stack.Pop()
+                If o Is Nothing OrElse Not seen.Add(o) Then Continue While
+                Dim t = o.GetType()
+                If t.IsPrimitive OrElse TypeOf o Is String OrElse TypeOf o Is [Delegate] OrElse TypeOf o Is Reflection.MemberInfo Then Continue While
+                If t.IsArray Then
+                    Dim a = DirectCast(o, Array)
+                    If a.Rank <> 1 OrElse t.GetElementType().IsPrimitive Then Continue While
+                    For i = 0 To a.Length - 1
+                        Dim v = a.GetValue(i)
+                        If v Is oldDoc Then
+                            a.SetValue(newDoc, i)
+                        ElseIf v IsNot Nothing AndAlso Not v.GetType().IsValueType Then
+                            stack.Push(v)
+                        End If
+                    Next
+                    Continue While
+                End If
+                For Each f In InstanceFields(t)
+                    If f.FieldType.IsPrimitive OrElse f.FieldType.IsEnum Then Continue For
+                    Dim v = f.GetValue(o)
+                    If v Is oldDoc AndAlso o IsNot oldDoc Then
+                        f.SetValue(o, newDoc)
+                    ElseIf v IsNot Nothing AndAlso Not v.GetType().IsValueType Then
+                        stack.Push(v)
+                    End If
+                Next
+            End While
+        End Sub
+
+        Private Shared Function InstanceFields(ByVal t As Type) As List(Of Reflection.FieldInfo)
+            Dim result As New List(Of Reflection.FieldInfo)
+            While t IsNot Nothing AndAlso t IsNot GetType(Object)
+                result.AddRange(t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly))
+                t = t.BaseType
+            End While
+            Return result
+        End Function
+
+        ' Compares objects by identity, for the set of objects already visited.
+        Private NotInheritable Class ReferenceEqualityComparer
+            Implements IEqualityComparer(Of Object)
+            Public Shared ReadOnly Instance As New ReferenceEqualityComparer
+            Public Overloads Function Equals(ByVal x As Object, ByVal y As Object) As Boolean Implements IEqualityComparer(Of Object).Equals
+                Return x Is y
+            End Function
+            Public Overloads Function GetHashCode(ByVal obj As Object) As Integer Implements IEqualityComparer(Of Object).GetHashCode
+                Return Runtime.CompilerServices.RuntimeHelpers.GetHashCode(obj)
+            End Function
+        End Class
 
         ''' <summary>Reads only the header of a project file: its name/value pairs (names not case sensitive).</summary>
         Public Shared Function ReadFileHeader(ByVal filename As String) As NameValueCollection

@@ -172,9 +172,9 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The snow melt areas on the drawing.</summary>
-        Public ReadOnly Property SnowMeltAreas As List(Of SnowMeltArea)
+        Public ReadOnly Property SnowMeltAreas As SnowMeltAreaCollection
             Get
-                Return m_Entities.OfType(Of SnowMeltArea)().ToList()
+                Return New SnowMeltAreaCollection(m_Entities.OfType(Of SnowMeltArea)())
             End Get
         End Property
 

@@ -217,6 +217,13 @@ Namespace Belderio.CAD.Document
             DirectCast(Me.Items, List(Of Manifold)).Sort(Function(a, b) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
         End Sub
 
+        ''' <summary>The manifold with the given ID, or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal id As Guid) As Manifold
+            Get
+                Return Me.FirstOrDefault(Function(m) m.ID = id OrElse (TypeOf m Is QuickDesignManifold AndAlso DirectCast(m, QuickDesignManifold).ManifoldID = id))
+            End Get
+        End Property
+
         ''' <summary>The manifold with the given name (ignoring case), or Nothing.</summary>
         Public Function FindByName(ByVal name As String) As Manifold
             Return Me.FirstOrDefault(Function(m) String.Equals(m.Name, name, StringComparison.CurrentCultureIgnoreCase))

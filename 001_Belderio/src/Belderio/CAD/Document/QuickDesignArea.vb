@@ -185,3 +185,105 @@ Namespace Belderio.CAD.Document
     End Class
 
 End Namespace
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>
+    ''' A manifold of a quick design: not drawn, known to the document's quick design settings. Its
+    ''' ManifoldID names the manifold location the quick design's circuits run from.
+    ''' </summary>
+    <Serializable()>
+    Public Class QuickDesignManifold
+        Inherits Manifold
+
+        Private m_Document As CADDocument
+        Private m_ManifoldID As Guid = Guid.NewGuid()
+
+        ''' <summary>Makes a quick design manifold of the document.</summary>
+        Public Sub New(ByVal document As CADDocument)
+            m_Document = document
+        End Sub
+
+        ''' <summary>The document the manifold belongs to.</summary>
+        Public Overrides ReadOnly Property Document As CADDocument
+            Get
+                Return m_Document
+            End Get
+        End Property
+
+        ''' <summary>The manifold location the quick design's circuits name.</summary>
+        Public Property ManifoldID As Guid
+            Get
+                Return m_ManifoldID
+            End Get
+            Set(value As Guid)
+                m_ManifoldID = value
+            End Set
+        End Property
+
+    End Class
+
+    ''' <summary>The settings of a quick design: its manifolds and water temperatures.</summary>
+    <Serializable()>
+    Public Class QuickDesignSettings
+
+        Private ReadOnly m_Manifolds As New ManifoldCollection
+        Private ReadOnly m_WaterTemps As WaterTempSupplyCollection
+        Private m_WaterTempsLocked As Boolean
+
+        ''' <summary>Makes the quick design settings of a document.</summary>
+        Public Sub New(ByVal document As CADDocument)
+            m_WaterTemps = New WaterTempSupplyCollection(document)
+        End Sub
+
+        ''' <summary>The quick design's manifolds.</summary>
+        Public ReadOnly Property Manifolds As ManifoldCollection
+            Get
+                Return m_Manifolds
+            End Get
+        End Property
+
+        ''' <summary>The quick design's water temperature supplies.</summary>
+        Public ReadOnly Property WaterTemps As WaterTempSupplyCollection
+            Get
+                Return m_WaterTemps
+            End Get
+        End Property
+
+        ''' <summary>True when the user has set the water temperatures by hand.</summary>
+        Public Property WaterTempsLocked As Boolean
+            Get
+                Return m_WaterTempsLocked
+            End Get
+            Set(value As Boolean)
+                m_WaterTempsLocked = value
+            End Set
+        End Property
+
+    End Class
+
+    ''' <summary>A list of snow melt areas.</summary>
+    Public Class SnowMeltAreaCollection
+        Inherits Collection(Of SnowMeltArea)
+
+        ''' <summary>Makes a list of the given areas.</summary>
+        Public Sub New(ByVal areas As IEnumerable(Of SnowMeltArea))
+            For Each a In areas
+                Add(a)
+            Next
+        End Sub
+
+        ''' <summary>The sum of the areas.</summary>
+        Public ReadOnly Property TotalArea As Measure(Of UnitArea)
+            Get
+                Dim total As Measure(Of UnitArea) = UnitArea.Zero
+                For Each a In Me
+                    total = total + a.Area
+                Next
+                Return total
+            End Get
+        End Property
+
+    End Class
+
+End Namespace

@@ -74,6 +74,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_HeatingTypeID As String = HeatLoss.HeatingType.Radiant.ID
         Private m_Skylights As New List(Of Skylight)
         Private m_AdditionalHeatlossSurfaces As New HeatlossSurfaces.AdditionalHeatlossSurfaces
+        Private m_QuickDesignManifold As Manifold
 #End Region
 
         ''' <summary>Makes a room with no outline.</summary>
@@ -277,6 +278,16 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Get
                 Return m_AdditionalHeatlossSurfaces
             End Get
+        End Property
+
+        ''' <summary>The manifold the quick design gives the room's circuits, or Nothing.</summary>
+        Public Property QuickDesignManifold As Manifold
+            Get
+                Return m_QuickDesignManifold
+            End Get
+            Set(value As Manifold)
+                m_QuickDesignManifold = value
+            End Set
         End Property
 
         ''' <summary>The skylights in the room's ceiling.</summary>
