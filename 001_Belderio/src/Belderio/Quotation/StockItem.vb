@@ -151,9 +151,16 @@ Namespace Belderio.Quotation
         End Property
 
         ''' <summary>What is left of the piece after its parts are cut (negative when overspecified).</summary>
-        Public ReadOnly Property RemainingLength As Measure(Of UnitLength)
+        Public ReadOnly Property Waste As Measure(Of UnitLength)
             Get
                 Return m_Length - m_Parts.Length
+            End Get
+        End Property
+
+        ''' <summary>The stock's part number and description, e.g. "C-1000 - 1/2 in. PEX, 1000 ft coil".</summary>
+        Public ReadOnly Property CombinedDescription As String
+            Get
+                Return m_StockPartNumber & " - " & m_StockDescription
             End Get
         End Property
 
