@@ -219,26 +219,23 @@ Namespace Belderio.Reports
             Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
             Dim records = GetRecords()
             Dim widths As New List(Of Single)
-            Using bmp As New Bitmap(1, 1), g = Graphics.FromImage(bmp)
-                g.PageUnit = GraphicsUnit.Inch
-                Dim extra = 2 * HorizontalPadding + (CellLeftMargin + CellRightMargin) / 72.0F
-                For Each column In shown
-                    If column.Width > 0 Then
-                        widths.Add(column.Width)
-                        Continue For
-                    End If
-                    Dim widest As Single = 0
-                    If ShowHeader Then widest = TextWidth(g, column.HeaderText, m_DefaultHeaderFont)
-                    For Each record In records
-                        widest = Math.Max(widest, TextWidth(g, CellText(record, column.DataField), m_DefaultCellFont))
-                    Next
-                    Dim w = widest + extra
-                    Dim min = If(column.MinimumColumnWidth > 0, column.MinimumColumnWidth, MinimumColumnWidth)
-                    w = Math.Max(w, min)
-                    If column.MaximumColumnWidth > 0 Then w = Math.Min(w, column.MaximumColumnWidth)
-                    widths.Add(w)
+            Dim extra = 2 * HorizontalPadding + (CellLeftMargin + CellRightMargin) / 72.0F
+            For Each column In shown
+                If column.Width > 0 Then
+                    widths.Add(column.Width)
+                    Continue For
+                End If
+                Dim widest As Single = 0
+                If ShowHeader Then widest = ReportLayout.TextWidth(column.HeaderText, m_DefaultHeaderFont)
+                For Each record In records
+                    widest = Math.Max(widest, ReportLayout.TextWidth(CellText(record, column.DataField), m_DefaultCellFont))
                 Next
-            End Using
+                Dim w = widest + extra
+                Dim min = If(column.MinimumColumnWidth > 0, column.MinimumColumnWidth, MinimumColumnWidth)
+                w = Math.Max(w, min)
+                If column.MaximumColumnWidth > 0 Then w = Math.Min(w, column.MaximumColumnWidth)
+                widths.Add(w)
+            Next
 
             If AutoSizeWidth > 0 AndAlso widths.Count > 0 Then
                 Dim total = widths.Sum
@@ -253,15 +250,6 @@ Namespace Belderio.Reports
                 End If
             End If
             Return widths
-        End Function
-
-        Private Shared Function TextWidth(g As Graphics, text As String, font As Font) As Single
-            If String.IsNullOrEmpty(text) Then Return 0
-            Dim widest As Single = 0
-            For Each line In text.Replace(vbCrLf, vbLf).Split(ChrW(10))
-                widest = Math.Max(widest, g.MeasureString(line, font, PointF.Empty, StringFormat.GenericTypographic).Width)
-            Next
-            Return widest
         End Function
 
         Private Shared Function AlignStyle(alignment As TextAlignment) As String
@@ -326,6 +314,78 @@ Namespace Belderio.Reports
             report.PrintWidth = x
             report.DataSource = GetRecords()
             Return report
+        End Function
+
+#End Region
+
+#Region "Static layout"
+
+        ''' <summary>
+        ''' Lets a derived table change how one row prints: its cell texts, widths, fonts and
+        ''' which cells are shown.
+        ''' </summary>
+        Protected Overridable Sub ArrangeRow(texts As String(), widths As Single(), fonts As Font(), shown As Boolean())
+        End Sub
+
+        ''' <summary>
+        ''' Lays the whole table out as fixed text boxes in a section at (x, y), at most width
+        ''' inches wide (narrower columns are scaled down to fit), and returns its height. Used
+        ''' where tables stand beside other blocks, as in a built report.
+        ''' </summary>
+        Friend Function LayoutStatic(section As Section, x As Single, y As Single, width As Single) As Single
+            Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
+            Dim widths = ColumnWidths().ToArray
+            Dim total = widths.Sum
+            If total > width AndAlso total > 0 Then
+                For i = 0 To widths.Length - 1
+                    widths(i) *= width / total
+                Next
+            End If
+            Dim padding As New PaddingEx(CellLeftMargin + CInt(HorizontalPadding * 72), 0, CellRightMargin + CInt(HorizontalPadding * 72), 0)
+            Dim top = y
+
+            If ShowHeader AndAlso shown.Count > 0 Then
+                Dim h As Single = 0
+                For i = 0 To shown.Count - 1
+                    h = Math.Max(h, ReportLayout.TextHeight(shown(i).HeaderText, m_DefaultHeaderFont, widths(i)))
+                Next
+                Dim left = x
+                For i = 0 To shown.Count - 1
+                    section.Controls.Add(New Label With {.Text = shown(i).HeaderText, .Left = left, .Top = top, .Width = widths(i), .Height = h,
+                        .Font = m_DefaultHeaderFont, .Style = AlignStyle(shown(i).Alignment) & " vertical-align: bottom;", .Padding = padding, .MultiLine = True})
+                    left += widths(i)
+                Next
+                top += h
+            End If
+
+            For Each record In GetRecords()
+                Dim texts = shown.Select(Function(c) CellText(record, c.DataField)).ToArray
+                Dim cellWidths = CType(widths.Clone, Single())
+                Dim fonts = shown.Select(Function(c) m_DefaultCellFont).ToArray
+                Dim visible = shown.Select(Function(c) True).ToArray
+                ArrangeRow(texts, cellWidths, fonts, visible)
+                Dim h As Single = 0
+                For i = 0 To shown.Count - 1
+                    If visible(i) Then h = Math.Max(h, ReportLayout.TextHeight(texts(i), fonts(i), cellWidths(i)))
+                Next
+                Dim left = x
+                For i = 0 To shown.Count - 1
+                    If visible(i) Then
+                        section.Controls.Add(New TextBox With {.Text = texts(i), .Left = left, .Top = top, .Width = cellWidths(i), .Height = h,
+                            .Font = fonts(i), .Style = AlignStyle(shown(i).Alignment), .Padding = padding, .CanGrow = True, .MultiLine = True})
+                    End If
+                    left += widths(i)
+                Next
+                top += h
+            Next
+
+            If ShowFooter AndAlso Not String.IsNullOrEmpty(Footnote) Then
+                Dim h = ReportLayout.TextHeight(Footnote, m_DefaultCellFont, Math.Max(widths.Sum, 1.0F))
+                section.Controls.Add(New TextBox With {.Text = Footnote, .Left = x, .Top = top, .Width = Math.Max(widths.Sum, 1.0F), .Height = h,
+                    .Font = m_DefaultCellFont, .CanGrow = True, .MultiLine = True})
+                top += h
+            End If
+            Return top - y
         End Function
 
 #End Region
