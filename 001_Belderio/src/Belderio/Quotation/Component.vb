@@ -23,6 +23,9 @@ Namespace Belderio.Quotation
         Private m_PictureFileName As String = String.Empty
         Private m_ProductGroupID As String = String.Empty
         Private m_ProductGroupName As String = String.Empty
+        Private m_IsAvailable As Boolean = True
+        Private m_IsDefault As Boolean
+        Private ReadOnly m_Documents As New ComponentDocumentCollection
 #End Region
 
 #Region "Properties"
@@ -191,6 +194,39 @@ Namespace Belderio.Quotation
                 m_ProductGroupName = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' True when the component can be ordered and so may be selected.
+        ''' </summary>
+        Public Property IsAvailable As Boolean
+            Get
+                Return m_IsAvailable
+            End Get
+            Set(ByVal value As Boolean)
+                m_IsAvailable = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' True when the component is the one selected by default among its kind.
+        ''' </summary>
+        Public Property IsDefault As Boolean
+            Get
+                Return m_IsDefault
+            End Get
+            Set(ByVal value As Boolean)
+                m_IsDefault = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The component's documents (spec sheets, manuals ...).
+        ''' </summary>
+        Public ReadOnly Property Documents As ComponentDocumentCollection
+            Get
+                Return m_Documents
+            End Get
+        End Property
 #End Region
 
         ''' <summary>
@@ -200,6 +236,43 @@ Namespace Belderio.Quotation
             Return m_PartNumber & " - " & m_Description
         End Function
 
+    End Class
+
+    ''' <summary>
+    ''' A document about a component, found at a web address.
+    ''' </summary>
+    <Serializable()>
+    Public Class ComponentDocument
+        Private m_Description As String = String.Empty
+        Private m_URL As String = String.Empty
+
+        ''' <summary>What the document is, e.g. "Installation manual".</summary>
+        Public Property Description As String
+            Get
+                Return m_Description
+            End Get
+            Set(ByVal value As String)
+                m_Description = If(value, String.Empty)
+            End Set
+        End Property
+
+        ''' <summary>The document's address.</summary>
+        Public Property URL As String
+            Get
+                Return m_URL
+            End Get
+            Set(ByVal value As String)
+                m_URL = If(value, String.Empty)
+            End Set
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A component's documents.
+    ''' </summary>
+    <Serializable()>
+    Public Class ComponentDocumentCollection
+        Inherits Collections.ObjectModel.Collection(Of ComponentDocument)
     End Class
 
     ''' <summary>

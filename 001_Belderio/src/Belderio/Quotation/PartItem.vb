@@ -56,6 +56,18 @@ Namespace Belderio.Quotation
             End Function
 
             ''' <summary>
+            ''' Puts the parts in the order of their names, numbers within names compared by value
+            ''' ("C2" before "C10").
+            ''' </summary>
+            Public Sub Sort()
+                Dim sorted = Me.OrderBy(Function(p) p.Name, New AlphanumComparator()).ToList()
+                Clear()
+                For Each p In sorted
+                    Add(p)
+                Next
+            End Sub
+
+            ''' <summary>
             ''' The parts' lengths added up.
             ''' </summary>
             Public ReadOnly Property Length As Measure(Of UnitLength)

@@ -158,6 +158,15 @@ Namespace Belderio.Quotation
             End Get
         End Property
 
+        ''' <summary>
+        ''' The ID of the catalogue component quoted, or Nothing.
+        ''' </summary>
+        Public ReadOnly Property SourceComponentID As String
+            Get
+                Return If(m_Component Is Nothing, Nothing, m_Component.ID)
+            End Get
+        End Property
+
         ''' <summary>The part number.</summary>
         Public Property PartNumber As String
             Get

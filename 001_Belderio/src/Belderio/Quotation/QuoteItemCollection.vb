@@ -63,10 +63,10 @@ Namespace Belderio.Quotation
 #Region "Methods"
         ''' <summary>
         ''' Adds quantity pieces of the component, with the reason and location they were added
-        ''' for. Unless asNewLine is set, the pieces go onto the line already quoting the
-        ''' component. Returns the line.
+        ''' for when given. Unless asNewLine is set, the pieces go onto the line already quoting
+        ''' the component. Returns the line.
         ''' </summary>
-        Public Overloads Function Add(ByVal component As Component, ByVal quantity As Integer, ByVal asNewLine As Boolean, ByVal reason As String, ByVal location As String) As QuoteItem
+        Public Overloads Function Add(ByVal component As Component, ByVal quantity As Integer, ByVal asNewLine As Boolean, Optional ByVal reason As String = "", Optional ByVal location As String = "") As QuoteItem
             If component Is Nothing Then Throw New ArgumentNullException("component")
             Dim line As QuoteItem = Nothing
             If Not asNewLine Then line = Me.FirstOrDefault(Function(q) q.Component Is component OrElse (q.Component IsNot Nothing AndAlso q.Component.ID = component.ID))
@@ -76,7 +76,7 @@ Namespace Belderio.Quotation
                 Add(line)
             End If
             line.RequiredIndividualQuantity += quantity
-            line.SelectionInfos.Add(reason, location, quantity)
+            If reason <> String.Empty OrElse location <> String.Empty Then line.SelectionInfos.Add(reason, location, quantity)
             Return line
         End Function
 
