@@ -287,17 +287,6 @@ Namespace Belderio.Quotation
         End Function
 
         ''' <summary>
-        ''' The components with the part number (case ignored).
-        ''' </summary>
-        Public Function QueryByPartNumber(ByVal partNumber As String) As ComponentCollection
-            Dim result As New ComponentCollection
-            For Each c In Me
-                If String.Equals(c.PartNumber, partNumber, StringComparison.OrdinalIgnoreCase) AndAlso Not result.Contains(c.ID) Then result.Add(c)
-            Next
-            Return result
-        End Function
-
-        ''' <summary>
         ''' One price list product for each part number, carrying the components' packaging and
         ''' prices, for writing a price list file.
         ''' </summary>

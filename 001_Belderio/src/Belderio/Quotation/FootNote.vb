@@ -80,18 +80,6 @@ Namespace Belderio.Quotation
     Public Class FootNoteCollection
         Inherits Collections.ObjectModel.Collection(Of FootNote)
 
-        ''' <summary>
-        ''' The note with the text; a new note numbered after the last is added when none has it.
-        ''' </summary>
-        Public Function GetOrAdd(ByVal text As String) As FootNote
-            For Each n In Me
-                If n.Text = text Then Return n
-            Next
-            Dim note As New FootNote(If(Count = 0, 1, Me.Max(Function(f) f.Number) + 1), text)
-            Add(note)
-            Return note
-        End Function
-
     End Class
 
 End Namespace

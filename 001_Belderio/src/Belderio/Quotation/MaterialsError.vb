@@ -65,26 +65,6 @@ Namespace Belderio.Quotation
     Public Class MaterialsErrorCollection
         Inherits Collections.ObjectModel.Collection(Of MaterialsError)
 
-        ''' <summary>
-        ''' Adds every error of another collection.
-        ''' </summary>
-        Public Sub AddRange(ByVal errors As IEnumerable(Of MaterialsError))
-            If errors Is Nothing Then Return
-            For Each e In errors.ToList()
-                Add(e)
-            Next
-        End Sub
-
-        ''' <summary>
-        ''' The most serious severity in the collection; Messaging when it is empty.
-        ''' </summary>
-        Public ReadOnly Property MaxSeverity As ErrorSeverity
-            Get
-                If Count = 0 Then Return ErrorSeverity.Messaging
-                Return Me.Max(Function(e) e.Severity)
-            End Get
-        End Property
-
     End Class
 
 End Namespace

@@ -14,7 +14,6 @@ Namespace Belderio.Quotation
         Private m_SelectedProducts As New QuoteItemCollection
         Private m_SupplyReturnStock As New QuoteItemCollection
         Private m_StockMappingResult As New StockMapping
-        Private m_MaterialsErrors As New MaterialsErrorCollection
         Private m_MaterialsFootNotes As New FootNoteCollection
         Private m_EquipmentList As New EquipmentSelectionDataCollection
         Private m_User As New ContactInfo
@@ -29,17 +28,23 @@ Namespace Belderio.Quotation
 
 #Region "Properties"
         ''' <summary>The products of the last materials calculation.</summary>
-        Public ReadOnly Property SelectedProducts As QuoteItemCollection
+        Public Property SelectedProducts As QuoteItemCollection
             Get
                 Return m_SelectedProducts
             End Get
+            Set(ByVal value As QuoteItemCollection)
+                m_SelectedProducts = value
+            End Set
         End Property
 
         ''' <summary>The supply/return piping lines among the selected products.</summary>
-        Public ReadOnly Property SupplyReturnStock As QuoteItemCollection
+        Public Property SupplyReturnStock As QuoteItemCollection
             Get
                 Return m_SupplyReturnStock
             End Get
+            Set(ByVal value As QuoteItemCollection)
+                m_SupplyReturnStock = value
+            End Set
         End Property
 
         ''' <summary>The coil mapping of the last calculation or of the user's edit.</summary>
@@ -50,13 +55,6 @@ Namespace Belderio.Quotation
             Set(ByVal value As StockMapping)
                 m_StockMappingResult = value
             End Set
-        End Property
-
-        ''' <summary>The errors of the last materials calculation.</summary>
-        Public ReadOnly Property MaterialsErrors As MaterialsErrorCollection
-            Get
-                Return m_MaterialsErrors
-            End Get
         End Property
 
         ''' <summary>The footnotes printed under the quote.</summary>
@@ -160,18 +158,6 @@ Namespace Belderio.Quotation
         ''' </summary>
         Public Sub Invalidate()
             m_IsDirty = True
-        End Sub
-
-        ''' <summary>
-        ''' Takes the products, supply/return stock, coil mapping and errors of a materials
-        ''' calculation and marks the quote up to date.
-        ''' </summary>
-        Public Sub SetCalculationResult(ByVal result As MaterialsCalculationResult)
-            m_SelectedProducts = result.Products
-            m_SupplyReturnStock = result.SupplyReturnStock
-            m_StockMappingResult = result.CoilMappingSolution.Clone()
-            m_MaterialsErrors = result.MaterialsListErrors
-            m_IsDirty = False
         End Sub
 #End Region
 

@@ -126,13 +126,6 @@ Namespace Belderio.Duct.ManualD.FlexibleDucting
             End Set
         End Property
 
-        ''' <summary>True when the scheme is one of compressed duct.</summary>
-        Public ReadOnly Property IsCompressed As Boolean
-            Get
-                Return FlexDuctSagCompressionLists.GetFlexDuctCompressedValues().GetByEnum(m_SagCompressionScheme) IsNot Nothing
-            End Get
-        End Property
-
         ''' <summary>The settings' state.</summary>
         Public Function SaveState() As Storage Implements IObjectState.SaveState
             Dim s As New Storage

@@ -155,16 +155,6 @@ Namespace Belderio.Duct.ManualD.Fittings.Defaults
             End Get
         End Property
 
-        ''' <summary>
-        ''' The defaults of the flow type and shape.
-        ''' </summary>
-        Public Function GetDefaults(ByVal flowType As DuctFlowType, ByVal shape As DuctShape) As FittingGroupDefaults
-            If flowType = DuctFlowType.Supply Then
-                Return If(shape = DuctShape.Rectangular, m_SupplyRectangularDefaults, m_SupplyRoundDefaults)
-            End If
-            Return If(shape = DuctShape.Rectangular, m_ReturnRectangularDefaults, m_ReturnRoundDefaults)
-        End Function
-
         ''' <summary>The settings' state.</summary>
         Public Function SaveState() As Storage Implements IObjectState.SaveState
             Dim s As New Storage
