@@ -70,6 +70,24 @@ Namespace Quotation
         End Sub
 
         <Fact>
+        Public Sub ManifoldGroupKeepsItsCircuitsTogetherWhenItCostsLittle()
+            ' 400 ft (M1) and 380 ft (M2) open two 500 ft coils, 100 and 120 ft left. 70 ft of M2
+            ' fits tightest beside 400 (30 ft left); beside 380 it leaves 50 ft, within twice 30,
+            ' so a grouping factor of 2 keeps it with its manifold, a factor of 1 does not.
+            For Each factor In {1.0, 2.0}
+                Dim p As New StockCuttingProject
+                p.OptimizationLevel = p.OptimizationItems("FAST")
+                p.Settings.GroupingFactor = factor
+                p.Stock.Add(New StockListItem("500", 500, -1, False))
+                p.Lengths.Add(New PartListItem("C1", 400, 1, "M1"))
+                p.Lengths.Add(New PartListItem("C2", 380, 1, "M2"))
+                p.Lengths.Add(New PartListItem("C3", 70, 1, "M2"))
+                p.Calculate()
+                Assert.Equal(If(factor = 1.0, {"500:C1,C3", "500:C2"}, {"500:C1", "500:C2,C3"}), Coils(p.Solution))
+            Next
+        End Sub
+
+        <Fact>
         Public Sub MappingReportsOverfilledCoilsWasteAndCopiesDeeply()
             Dim coil As New StockItem With {.StockID = "coil", .MaterialID = "PEX", .Length = 300 * UnitLength.Feet, .GroupTitle = "Level 1"}
             coil.Parts.Add(New PartItem With {.SourceID = "c1", .MaterialID = "PEX", .Length = 120 * UnitLength.Feet})
