@@ -104,16 +104,16 @@ Namespace Belderio.Quotation.Extensions.Pricing
 
 #Region "Methods"
         ''' <summary>
-        ''' Checks a price list header in order: maker, country, application, the program's
-        ''' version against the list's minimum, then the list's version against the pricing
-        ''' loaded. Returns Match or the first check that fails.
+        ''' Checks a price list header in order: maker, country, the program's version against the
+        ''' list's minimum, application, then the list's version against the pricing loaded.
+        ''' Returns Match or the first check that fails.
         ''' </summary>
         Public Function Matches(ByVal header As PriceListHeader) As PriceListFilterMatch
             If header Is Nothing Then Return PriceListFilterMatch.NoMatch
             If Not String.Equals(header.OEM, m_OEM, StringComparison.OrdinalIgnoreCase) Then Return PriceListFilterMatch.OEM
             If Not String.Equals(header.Country, m_Currency, StringComparison.OrdinalIgnoreCase) Then Return PriceListFilterMatch.Country
-            If m_Application <> String.Empty AndAlso header.Application <> String.Empty AndAlso Not String.Equals(header.Application, m_Application, StringComparison.OrdinalIgnoreCase) Then Return PriceListFilterMatch.Application
             If header.SoftwareMin IsNot Nothing AndAlso header.SoftwareMin > m_SoftwareVersion Then Return PriceListFilterMatch.SoftwareMinimum
+            If m_Application <> String.Empty AndAlso header.Application <> String.Empty AndAlso Not String.Equals(header.Application, m_Application, StringComparison.OrdinalIgnoreCase) Then Return PriceListFilterMatch.Application
             If header.VersionNumber Is Nothing OrElse header.VersionNumber < m_PricingVersion Then Return PriceListFilterMatch.PricingVersion
             Return PriceListFilterMatch.Match
         End Function
