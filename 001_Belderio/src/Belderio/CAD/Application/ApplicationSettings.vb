@@ -72,11 +72,14 @@ Namespace Belderio.CAD.Application
         Public Property AngleSnapIncrement As Double = 45
         ''' <summary>True to snap points to the grid.</summary>
         Public Property SnapToGrid As Boolean
+        ''' <summary>The grid spacing, in drawing units (inches).</summary>
+        Public Property GridSize As Double = 12
 
         Public Sub RestoreState(ByVal storage As Storage) Implements IObjectState.RestoreState
             SNAPAPERATURERADIUSPIXELS = storage.ReadInteger("Aperture", SNAPAPERATURERADIUSPIXELS)
             AngleSnapIncrement = storage.ReadDouble("AngleSnapIncrement", AngleSnapIncrement)
             SnapToGrid = storage.ReadBoolean("SnapToGrid", SnapToGrid)
+            GridSize = storage.ReadDouble("GridSize", GridSize)
         End Sub
 
         Public Function SaveState() As Storage Implements IObjectState.SaveState
@@ -84,6 +87,7 @@ Namespace Belderio.CAD.Application
             storage.WriteValue("Aperture", SNAPAPERATURERADIUSPIXELS)
             storage.WriteValue("AngleSnapIncrement", AngleSnapIncrement)
             storage.WriteValue("SnapToGrid", SnapToGrid)
+            storage.WriteValue("GridSize", GridSize)
             Return storage
         End Function
     End Class

@@ -168,6 +168,20 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
+        ''' <summary>
+        ''' Drawing units per screen pixel of the drawing view at its zoom; 1 until a drawing view
+        ''' sets it.
+        ''' </summary>
+        Public Property WorldUnitsPerPixel As Double = 1.0
+
+        ''' <summary>The part of the drawing the drawing view shows; empty until a drawing view sets it.</summary>
+        Public Property VisibleWorldRectangle As RectangleF = RectangleF.Empty
+
+        ''' <summary>The length in drawing units of pixels screen pixels at the drawing view's zoom.</summary>
+        Public Function LengthInWorld(ByVal pixels As Double) As Double
+            Return pixels * WorldUnitsPerPixel
+        End Function
+
         ''' <summary>Shows text in the status bar of the main window.</summary>
         Public Sub UpdateStatusBarText(ByVal text As String)
             If m_MainForm IsNot Nothing Then m_MainForm.StatusText = text
