@@ -4,7 +4,7 @@ Namespace Belderio.CAD.Application
     ''' The main add-on the shell runs: it names the product, makes new documents, carries settings
     ''' over from an older version and fills the main window when started.
     ''' </summary>
-    Public Interface IApplicationAddOn
+    Partial Public Interface IApplicationAddOn
         ''' <summary>The add-on's key (for example "LOOPCAD").</summary>
         ReadOnly Property ID As String
         ''' <summary>The key of the program the add-on makes (price lists, update checks).</summary>
