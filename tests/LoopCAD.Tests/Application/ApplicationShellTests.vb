@@ -41,6 +41,18 @@ Namespace Application
         Public Function CreateInputTemplates(displayTemplates As UnitTemplates) As InputTemplates Implements IApplicationAddOn.CreateInputTemplates
             Return New TestInputTemplates(displayTemplates)
         End Function
+        Public Updates As New List(Of Boolean)
+        Public Function CreateDefaultDocument() As Belderio.CAD.Document.CADDocument Implements IApplicationAddOn.CreateDefaultDocument
+            Return New Belderio.CAD.Document.CADDocument
+        End Function
+        Public Sub UpdateDesign(document As Belderio.CAD.Document.CADDocument, full As Boolean) Implements IApplicationAddOn.UpdateDesign
+            Updates.Add(full)
+        End Sub
+        Public Function ValidateDocument(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection Implements IApplicationAddOn.ValidateDocument
+            Return Nothing
+        End Function
+        Public Sub UpdateMaterialsList(document As Belderio.CAD.Document.CADDocument) Implements IApplicationAddOn.UpdateMaterialsList
+        End Sub
     End Class
 
     Public Class TestInputTemplates
