@@ -256,12 +256,16 @@ Namespace Belderio.CAD.Application.Snap
 
         ''' <summary>
         ''' Snaps a moved vector onto the nearest target vector parallel to it: the result moves
-        ''' dragPoint by the perpendicular distance between the two lines. With no parallel
-        ''' target, dragPoint is returned unsnapped.
+        ''' dragPoint by the perpendicular distance between the two lines, and its SnappedVector is the
+        ''' moved vector laid on the target's line. With no parallel target, dragPoint and the vector
+        ''' are returned unsnapped.
         ''' </summary>
         Public Shared Function SnapVectorOnToVectors(ByVal vector As Vector, ByVal dragPoint As PointG, ByVal targets As VectorCollection) As SnapResult
             Dim result As New SnapResult(dragPoint)
-            If vector Is Nothing OrElse vector.IsZeroLength OrElse targets Is Nothing Then Return result
+            If vector Is Nothing Then Return result
+            ' Unsnapped, the vector stays where it is.
+            result.SnappedVector = vector.Clone()
+            If vector.IsZeroLength OrElse targets Is Nothing Then Return result
             Dim bestDistance As Double = Double.MaxValue
             Dim mid = vector.GetMidPoint()
             For Each target As Vector In targets
@@ -271,7 +275,10 @@ Namespace Belderio.CAD.Application.Snap
                 If d < bestDistance Then
                     bestDistance = d
                     result.SnappedLocation = dragPoint.OffsetPoint(foot.X - mid.X, foot.Y - mid.Y)
-                    result.SnappedVector = target
+                    ' The moved vector, laid on the target's line.
+                    Dim laid = vector.Clone()
+                    laid.Translate(foot.X - mid.X, foot.Y - mid.Y)
+                    result.SnappedVector = laid
                     result.SnapType = avSnapPointType.NearestPoint
                 End If
             Next
