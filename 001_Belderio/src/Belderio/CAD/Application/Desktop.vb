@@ -291,6 +291,50 @@ Namespace Belderio.CAD.Application
         End Sub
 #End Region
 
+#Region "Drawing"
+        ''' <summary>The operation host of the current view (its drawing viewport), or Nothing.</summary>
+        Private ReadOnly Property OperationHost As IOperationHost
+            Get
+                If m_CurrentView Is Nothing Then Return Nothing
+                Return TryCast(m_CurrentView.Control, IOperationHost)
+            End Get
+        End Property
+
+        ''' <summary>True when the current view shows the drawing.</summary>
+        Public ReadOnly Property IsDrawingView As Boolean
+            Get
+                Return OperationHost IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Starts operation in the drawing, cancelling the one running. Without a drawing view the
+        ''' operation is not started.
+        ''' </summary>
+        Public Sub StartDrawingOperation(ByVal operation As DrawingOperationBase)
+            Dim host = OperationHost
+            If host IsNot Nothing Then host.StartDrawingOperation(operation)
+        End Sub
+
+        ''' <summary>Starts operation on top of the running one, which resumes afterwards.</summary>
+        Public Sub StartSubDrawingOperation(ByVal operation As DrawingOperationBase)
+            Dim host = OperationHost
+            If host IsNot Nothing Then host.StartSubDrawingOperation(operation)
+        End Sub
+
+        ''' <summary>Cancels the operation running in the drawing.</summary>
+        Public Sub CancelDrawingOperation()
+            Dim host = OperationHost
+            If host IsNot Nothing Then host.CancelDrawingOperation()
+        End Sub
+
+        ''' <summary>Makes editor the drawing's current editor.</summary>
+        Public Sub StartEntityEditor(ByVal editor As EntityEditor)
+            Dim host = OperationHost
+            If host IsNot Nothing Then host.StartEntityEditor(editor)
+        End Sub
+#End Region
+
 #Region "User interface state"
         ''' <summary>Holds UpdateUI off until the matching EndUpdateUI.</summary>
         Public Sub BeginUpdateUI()

@@ -4,6 +4,20 @@ Imports Belderio.CAD.Application.Snap
 Namespace Belderio.CAD.Application
 
     ''' <summary>
+    ''' A view that runs drawing operations and editors (the drawing viewport).
+    ''' </summary>
+    Public Interface IOperationHost
+        ''' <summary>Cancels the running operations and starts operation.</summary>
+        Sub StartDrawingOperation(ByVal operation As DrawingOperationBase)
+        ''' <summary>Starts operation on top of the running one, which resumes when it is done.</summary>
+        Sub StartSubDrawingOperation(ByVal operation As DrawingOperationBase)
+        ''' <summary>Cancels the running operations.</summary>
+        Sub CancelDrawingOperation()
+        ''' <summary>Makes editor the current one.</summary>
+        Sub StartEntityEditor(ByVal editor As EntityEditor)
+    End Interface
+
+    ''' <summary>
     ''' A job done in the drawing with the mouse (pick a point, draw a polyline ...). The drawing
     ''' view hands it the mouse and keys while it runs and draws what it paints over the drawing;
     ''' it ends by raising Done. Escape or Cancel end it without a result.
