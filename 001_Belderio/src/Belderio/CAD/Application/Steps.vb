@@ -1,0 +1,241 @@
+Namespace Belderio.CAD.Application
+
+    ''' <summary>
+    ''' The project settings step: a tab for each settings tab added. Shown, it reads the settings
+    ''' into every tab; left (or ApplyChanges), it checks every tab and writes them back in one undo
+    ''' step. A tab that does not validate keeps the user on the step.
+    ''' </summary>
+    Public Class SettingsStep
+        Inherits UserControl
+        Implements IViewInterface
+
+#Region "Fields"
+        Private ReadOnly m_Tabs As New SettingsTabCollection
+        Private ReadOnly m_TabControl As New TabControl
+        Private ReadOnly m_ID As String
+        Private ReadOnly m_Title As String
+#End Region
+
+        Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
+            m_ID = id
+            m_Title = title
+            m_TabControl.Dock = DockStyle.Fill
+            Me.Controls.Add(m_TabControl)
+        End Sub
+
+        ''' <summary>The tabs, in order.</summary>
+        Public ReadOnly Property Tabs As SettingsTabCollection
+            Get
+                Return m_Tabs
+            End Get
+        End Property
+
+        ''' <summary>Adds tab (a control) as a page of the step; a disabled tab gets no page.</summary>
+        Public Sub AddSettingTab(ByVal tab As ISettingsTab)
+            m_Tabs.Add(tab)
+            If Not tab.TabEnabled Then Exit Sub
+            Dim page As New TabPage(tab.TabName) With {.ToolTipText = tab.Description, .Tag = tab}
+            Dim c = TryCast(tab, Control)
+            If c IsNot Nothing Then
+                c.Dock = DockStyle.Fill
+                page.Controls.Add(c)
+            End If
+            m_TabControl.TabPages.Add(page)
+        End Sub
+
+        Private ReadOnly Property EnabledTabs As IEnumerable(Of ISettingsTab)
+            Get
+                Return m_Tabs.Where(Function(t) t.TabEnabled)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Checks every tab; when all validate, writes them into the settings in one undo step and
+        ''' returns True. The first tab that does not validate is brought forward.
+        ''' </summary>
+        Public Function ApplyChanges() As Boolean
+            For Each settingsTab In EnabledTabs
+                If Not settingsTab.ValidateTab() Then
+                    For Each page As TabPage In m_TabControl.TabPages
+                        If page.Tag Is settingsTab Then m_TabControl.SelectedTab = page
+                    Next
+                    Return False
+                End If
+            Next
+            Dim inDocument = App.AW.CurrentDocument IsNot Nothing
+            If inDocument Then App.AW.BeginTransaction("Project Settings")
+            For Each settingsTab In EnabledTabs
+                settingsTab.ApplyProperties()
+            Next
+            If inDocument Then App.AW.CommitTransaction()
+            Return True
+        End Function
+
+#Region "IViewInterface"
+        Public ReadOnly Property ID As String Implements IViewInterface.ID
+            Get
+                Return m_ID
+            End Get
+        End Property
+
+        Public ReadOnly Property Title As String Implements IViewInterface.Title
+            Get
+                Return m_Title
+            End Get
+        End Property
+
+        Public ReadOnly Property Image As Image Implements IViewInterface.Image
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Public ReadOnly Property HelpTopicID As String Implements IViewInterface.HelpTopicID
+            Get
+                Return "/Project_Settings.htm"
+            End Get
+        End Property
+
+        Public ReadOnly Property Control As Control Implements IViewInterface.Control
+            Get
+                Return Me
+            End Get
+        End Property
+
+        ''' <summary>Enabled while a document is open.</summary>
+        Public ReadOnly Property IsEnabled As Boolean Implements IViewInterface.IsEnabled
+            Get
+                Return App.AW.CurrentDocument IsNot Nothing
+            End Get
+        End Property
+
+        Public ReadOnly Property IsVisible As Boolean Implements IViewInterface.IsVisible
+            Get
+                Return True
+            End Get
+        End Property
+
+        Public ReadOnly Property ToolPalettes As ToolPaletteCollection Implements IViewInterface.ToolPalettes
+            Get
+                Return New ToolPaletteCollection
+            End Get
+        End Property
+
+        ''' <summary>Reads the settings into every tab.</summary>
+        Public Sub ShowStep() Implements IViewInterface.ShowStep
+            For Each settingsTab In EnabledTabs
+                settingsTab.ReadProperties()
+            Next
+        End Sub
+
+        Public Sub LeaveStep() Implements IViewInterface.LeaveStep
+        End Sub
+
+        ''' <summary>Empties every tab.</summary>
+        Public Sub HideStep() Implements IViewInterface.HideStep
+            For Each settingsTab In EnabledTabs
+                settingsTab.Clear()
+            Next
+        End Sub
+
+        Public Sub RefreshView() Implements IViewInterface.RefreshView
+            ShowStep()
+        End Sub
+
+        ''' <summary>Leaving the step applies the changes; invalid values keep the user on it.</summary>
+        Public Function ValidateStep() As Boolean Implements IViewInterface.ValidateStep
+            Return ApplyChanges()
+        End Function
+#End Region
+
+    End Class
+
+    ''' <summary>
+    ''' The start page of the program (new, open, recent projects). A program's own main menu
+    ''' builds on it with its controls.
+    ''' </summary>
+    Public Class MainMenuView
+        Inherits UserControl
+        Implements IViewInterface
+
+        Public Overridable ReadOnly Property ID As String Implements IViewInterface.ID
+            Get
+                Return "MAINMENU"
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property Title As String Implements IViewInterface.Title
+            Get
+                Return "Main Menu"
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property Image As Image Implements IViewInterface.Image
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property HelpTopicID As String Implements IViewInterface.HelpTopicID
+            Get
+                Return "/Main_Menu.htm"
+            End Get
+        End Property
+
+        Public ReadOnly Property Control As Control Implements IViewInterface.Control
+            Get
+                Return Me
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property IsEnabled As Boolean Implements IViewInterface.IsEnabled
+            Get
+                Return True
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property IsVisible As Boolean Implements IViewInterface.IsVisible
+            Get
+                Return True
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property ToolPalettes As ToolPaletteCollection Implements IViewInterface.ToolPalettes
+            Get
+                Return New ToolPaletteCollection
+            End Get
+        End Property
+
+        Public Overridable Sub ShowStep() Implements IViewInterface.ShowStep
+        End Sub
+
+        Public Overridable Sub LeaveStep() Implements IViewInterface.LeaveStep
+        End Sub
+
+        Public Overridable Sub HideStep() Implements IViewInterface.HideStep
+        End Sub
+
+        Public Overridable Sub RefreshView() Implements IViewInterface.RefreshView
+            Me.Refresh()
+        End Sub
+
+        Public Overridable Function ValidateStep() As Boolean Implements IViewInterface.ValidateStep
+            Return True
+        End Function
+    End Class
+
+    Partial Public Class ApplicationWorkspaceClass
+
+        ''' <summary>
+        ''' When the main window shows the settings step, applies its changes; False when a tab does
+        ''' not validate. True when another view is shown.
+        ''' </summary>
+        Public Function ValidateAndCommitSettingStep() As Boolean
+            If m_MainForm Is Nothing Then Return True
+            Dim settings = TryCast(m_MainForm.CurrentView, SettingsStep)
+            If settings Is Nothing Then Return True
+            Return settings.ApplyChanges()
+        End Function
+    End Class
+
+End Namespace
