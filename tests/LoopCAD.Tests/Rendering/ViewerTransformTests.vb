@@ -1,0 +1,196 @@
+Imports System.Drawing.Drawing2D
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Rendering
+Imports Belderio.CAD.Rendering.Entities2D
+Imports Belderio.CAD.Rendering.Renderers
+
+Namespace Rendering
+
+    ''' <summary>
+    ''' The drawing view's coordinate rules (drawing y up, zoom and pan about the cursor, fitting
+    ''' extents), the input hand-off, and how render lists transform, filter and recolour.
+    ''' </summary>
+    Public Class ViewerTransformTests
+
+        ''' <summary>A view whose mouse input can be sent from a test.</summary>
+        Private Class TestViewer
+            Inherits CADViewer2
+            Public Sub Mouse(ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer, Optional ByVal up As Boolean = False)
+                Dim e As New MouseEventArgs(button, 1, x, y, 0)
+                If up Then OnMouseUp(e) Else OnMouseDown(e)
+            End Sub
+            Public Sub Drag(ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+                OnMouseMove(New MouseEventArgs(button, 0, x, y, 0))
+            End Sub
+        End Class
+
+        ''' <summary>Records what the view hands on.</summary>
+        Private Class RecordingHandler
+            Implements IViewInputHandler
+            Public Downs As New List(Of Double())
+            Public Moves As Integer
+            Public Sub MouseDown(Button As MouseButtons, xScreen As Long, yScreen As Long, xWorld As Double, yWorld As Double) Implements IViewInputHandler.MouseDown
+                Downs.Add(New Double() {xScreen, yScreen, xWorld, yWorld})
+            End Sub
+            Public Sub MouseMove(Button As MouseButtons, xScreen As Long, yScreen As Long, xWorld As Double, yWorld As Double) Implements IViewInputHandler.MouseMove
+                Moves += 1
+            End Sub
+            Public Sub MouseUp(Button As MouseButtons, xScreen As Long, yScreen As Long, xWorld As Double, yWorld As Double) Implements IViewInputHandler.MouseUp
+            End Sub
+            Public Sub KeyDown(KeyCode As Keys, Shift As Integer) Implements IViewInputHandler.KeyDown
+            End Sub
+        End Class
+
+        ''' <summary>Records the points each drawing call receives.</summary>
+        Private Class RecordingRenderer
+            Implements IEntityRenderer2D
+            Public Calls As New List(Of String)
+            Public Points As New List(Of PointF())
+            Public Sub SetPen(color As Color, width As Single, dashStyle As DashStyle) Implements IEntityRenderer2D.SetPen
+                Calls.Add("pen")
+            End Sub
+            Public Sub SetBrush(color As Color) Implements IEntityRenderer2D.SetBrush
+                Calls.Add("brush")
+            End Sub
+            Public Sub DrawPolyline(points As PointF()) Implements IEntityRenderer2D.DrawPolyline
+                Calls.Add("polyline") : Me.Points.Add(points)
+            End Sub
+            Public Sub DrawPolygon(points As PointF()) Implements IEntityRenderer2D.DrawPolygon
+                Calls.Add("polygon") : Me.Points.Add(points)
+            End Sub
+            Public Sub FillPolygon(points As PointF(), fillColor As Color) Implements IEntityRenderer2D.FillPolygon
+                Calls.Add("fill") : Me.Points.Add(points)
+            End Sub
+            Public Sub DrawText(point As PointF, text As String, height As Single, alignment As ContentAlignment, fontName As String, style As FontStyle, angle As Single) Implements IEntityRenderer2D.DrawText
+                Calls.Add("text " & height) : Me.Points.Add(New PointF() {point})
+            End Sub
+        End Class
+
+        Private Shared Function NewViewer() As TestViewer
+            Dim v As New TestViewer
+            v.ClientSize = New Size(200, 100)
+            v.Zoom = 2
+            v.Center = New PointF(10, 5)
+            Return v
+        End Function
+
+        <Fact>
+        Public Sub ScreenAndDrawingCoordinatesMapBothWaysWithDrawingYUp()
+            Using v = NewViewer()
+                ' The middle pixel shows the centre; 20 pixels right and up is 10 units right and up.
+                Assert.Equal(New PointF(10, 5), v.ScreenToWorld(100, 50))
+                Assert.Equal(New PointF(20, 15), v.ScreenToWorld(120, 30))
+                Assert.Equal(New PointF(120, 30), v.WorldToScreen(New PointF(20, 15)))
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ZoomKeepsThePointUnderTheCursorAndPanFollowsTheMouse()
+            Using v = NewViewer()
+                Dim before As PointF = v.ScreenToWorld(150, 20)
+                v.ZoomAt(2.5, 150, 20)
+                Assert.Equal(5.0, v.Zoom, 6)
+                Dim after As PointF = v.ScreenToWorld(150, 20)
+                Assert.Equal(before.X, after.X, 4)
+                Assert.Equal(before.Y, after.Y, 4)
+
+                ' Dragging right and down by 10 pixels moves the drawing with the mouse.
+                Dim c As PointF = v.Center
+                v.Pan(10, 10)
+                Assert.Equal(c.X - 2, v.Center.X, 4)
+                Assert.Equal(c.Y + 2, v.Center.Y, 4)
+                Assert.Throws(Of ArgumentOutOfRangeException)(Sub() v.Zoom = 0)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ZoomExtentsFitsTheRenderListWithItsMargin()
+            Using v = NewViewer()
+                v.ClientSize = New Size(220, 120)
+                Dim l As New EntityList2D
+                l.Add(New CADLine(0, 0, 100, 0))
+                l.Add(New CADText(New PointF(100, 50), "x", 2))
+                v.Entities = l
+                v.ZoomExtents()
+                ' 90% of 220 x 120 is 198 x 108: width limits, 1.98 pixels a unit.
+                Assert.Equal(1.98, v.Zoom, 4)
+                Assert.Equal(New PointF(50, 25), v.Center)
+                ' An empty list leaves the view alone.
+                v.Entities = New EntityList2D
+                v.ZoomExtents()
+                Assert.Equal(1.98, v.Zoom, 4)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub ClicksReachTheHandlerInDrawingUnitsButMiddleDragPans()
+            Using v = NewViewer()
+                Dim h As New RecordingHandler
+                v.InputHandler = h
+                v.Mouse(MouseButtons.Left, 120, 30)
+                Assert.Equal(New Double() {120, 30, 20, 15}, h.Downs(0))
+
+                v.Mouse(MouseButtons.Middle, 100, 50)
+                v.Drag(MouseButtons.Middle, 110, 50)
+                v.Mouse(MouseButtons.Middle, 110, 50, up:=True)
+                Assert.Equal(1, h.Downs.Count)
+                Assert.Equal(0, h.Moves)
+                Assert.Equal(5.0, v.Center.X, 4)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub RenderListsScaleThenRotateThenMove()
+            Dim l As New EntityList2D
+            l.Add(New CADPenStyle(Color.Red, 2))
+            l.Add(New CADLine(1, 0, 1, 1))
+            l.Add(New CADText(New PointF(1, 0), "a", 3))
+            Dim r As New RecordingRenderer
+            ' Scale 2, quarter turn, then move 10 right: (1, 0) -> (2, 0) -> (0, 2) -> (10, 2).
+            l.Render2D(r, 10, 0, 2, 2, Math.PI / 2)
+            Assert.Equal(New String() {"pen", "polyline", "text 6"}, r.Calls.ToArray)
+            Assert.Equal(10, r.Points(0)(0).X, 4)
+            Assert.Equal(2, r.Points(0)(0).Y, 4)
+            Assert.Equal(8, r.Points(0)(1).X, 4)
+            Assert.Equal(2, r.Points(0)(1).Y, 4)
+            ' The list itself is unchanged.
+            Assert.Equal(New RectangleF(1, 0, 0, 1), l.BoundingRectangle)
+        End Sub
+
+        <Fact>
+        Public Sub LinesOnlyKeepsOutlinesAndRecolouringBlendsEachStyle()
+            Dim l As New EntityList2D
+            l.Add(New CADBrushStyle(Color.Red))
+            l.Add(New CADFilledPolygon(New PointF() {New PointF(0, 0), New PointF(4, 0), New PointF(0, 3)}))
+            l.Add(New CADText(New PointF(9, 9), "label", 1))
+            l.Add(New CADArc(New PointF(0, 0), 1, 0, Math.PI))
+            Dim lines = l.FilterToLinesOnly
+            Dim r As New RecordingRenderer
+            lines.Render2D(r)
+            Assert.Equal(New String() {"polygon", "polyline"}, r.Calls.ToArray)
+            ' The half circle ends on the far side.
+            Assert.Equal(-1, r.Points(1).Last.X, 4)
+            Assert.Equal(New RectangleF(-1, 0, 5, 3), lines.BoundingRectangle)
+            Assert.Equal(RectangleF.Empty, New EntityList2D().BoundingRectangle)
+
+            Assert.Equal(Color.FromArgb(255, 255, 128, 128), CType(l.FadeColor(0.5)(0), CADBrushStyle).Color)
+            ' No saturation leaves the grey of red's luminance, 0.299 x 255.
+            Assert.Equal(Color.FromArgb(255, 76, 76, 76), CType(l.MuteColors(0)(0), CADBrushStyle).Color)
+        End Sub
+
+        <Fact>
+        Public Sub ThumbnailsDrawWithDrawingYUp()
+            Dim l As New EntityList2D
+            l.Add(New CADBrushStyle(Color.Black))
+            ' A square in the top left quarter of a 0..10 drawing.
+            l.Add(New CADFilledPolygon(New PointF() {New PointF(0, 5), New PointF(5, 5), New PointF(5, 10), New PointF(0, 10)}))
+            l.Add(New CADLine(0, 0, 10, 0))
+            Using bmp As Bitmap = CType(GDIPlusRenderer.GenerateThumbnail(l, 100, 100), Bitmap)
+                Assert.Equal(Color.Black.ToArgb, bmp.GetPixel(25, 25).ToArgb)
+                Assert.Equal(Color.White.ToArgb, bmp.GetPixel(25, 75).ToArgb)
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
