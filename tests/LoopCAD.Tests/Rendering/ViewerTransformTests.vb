@@ -194,3 +194,35 @@ Namespace Rendering
     End Class
 
 End Namespace
+
+Namespace Rendering
+
+    ''' <summary>Hatch line families clipped to a polygon and cut into dashes.</summary>
+    Public Class HatchTests
+
+        <Fact>
+        Public Sub HatchLinesAreClippedToThePolygonAndDashed()
+            Dim square As New Belderio.CAD.Geometry.Polygon
+            square.Points.AddNew(0, 0)
+            square.Points.AddNew(10, 0)
+            square.Points.AddNew(10, 10)
+            square.Points.AddNew(0, 10)
+            Dim p As New Belderio.CAD.HatchPattern
+            p.HatchItems.AddNew(0, 0, 1, 0, 2, {})
+            Dim lines = Belderio.CAD.Hatch.VectorizeHatch(square, p)
+            ' y = 1, 3, 5, 7, 9, each across the whole square.
+            Assert.Equal(5, lines.Count)
+            Assert.Equal(New RectangleF(0, 1, 10, 8), lines.BoundingRectangle)
+
+            ' Dash 2, gap 1 from x = 0: 0-2, 3-5, 6-8, 9-10 on each line; at scale 2 the
+            ' spacing is 4 (y = 2, 6) and the dashes 0-4, 6-10.
+            p.HatchItems(0).Dashes = {2, -1}
+            Assert.Equal(20, Belderio.CAD.Hatch.VectorizeHatch(square, p).Count)
+            Dim scaled = Belderio.CAD.Hatch.VectorizeHatch(square, p, 2)
+            Assert.Equal(4, scaled.Count)
+            Assert.Equal(New PointF() {New PointF(6, 2), New PointF(10, 2)}, scaled(1).Points)
+        End Sub
+
+    End Class
+
+End Namespace

@@ -110,6 +110,11 @@ Namespace Belderio.CAD.Rendering.Entities2D
             m_color = color
         End Sub
 
+        ''' <summary>A solid brush of the colour made see-through to the alpha (0 clear to 255 solid).</summary>
+        Public Sub New(ByVal color As Color, ByVal alpha As Integer)
+            m_color = Color.FromArgb(Math.Max(0, Math.Min(255, alpha)), color)
+        End Sub
+
         ''' <summary>The brush colour.</summary>
         Public ReadOnly Property Color() As Color
             Get
