@@ -194,6 +194,11 @@ Namespace Belderio.CAD.Rendering.Entities2D
             MyBase.New(points)
         End Sub
 
+        ''' <summary>The outline of the rectangle.</summary>
+        Public Sub New(ByVal rect As RectangleF)
+            MyBase.New(New PointF() {rect.Location, New PointF(rect.Right, rect.Top), New PointF(rect.Right, rect.Bottom), New PointF(rect.Left, rect.Bottom)})
+        End Sub
+
         Public Overrides Sub Render(ByVal target As IEntityRenderer2D)
             If m_points.Length > 1 Then target.DrawPolygon(m_points)
         End Sub

@@ -67,6 +67,14 @@ Namespace Belderio.CAD
             m_engine.PushMatrix(New Matrix(1, 0, 0, -1, m_viewport.Left, m_viewport.Bottom))
         End Sub
 
+        ''' <summary>
+        ''' Until PopMatrix, one drawing unit is one pixel, from the top left corner of the view
+        ''' with y downwards, as screen coordinates.
+        ''' </summary>
+        Public Sub ApplyScreenTransformMatrix_TopLeft()
+            m_engine.PushMatrix(New Matrix(1, 0, 0, 1, m_viewport.Left, m_viewport.Top))
+        End Sub
+
         ''' <summary>Goes back to the matrix before the last Apply... call.</summary>
         Public Sub PopMatrix()
             m_engine.PopMatrix()
