@@ -37,6 +37,14 @@ Namespace Radiant
             Assert.Equal(1, p.ManifoldsAll.ManifoldsWithAnySupplyReturn.Count)
             Assert.Equal("30% Propylene Glycol", p.HeatingFluidText)
 
+            ' Tubing by type: 500 ft of 5/8" PEX in circuits, 2 x 50 ft x factor 1.1 of 1" copper.
+            p.Settings.SupplyReturnSettings.PipeLengthFactor = 1.1
+            Dim summary As CircuitTubeTypeSummaryCollection = p.TubingSummary_AllProjectTubing_PipeNetwork_TextSR_Rooms_SnowMelt()
+            Assert.Equal(500.0, summary("PEX_5_8").TotalLength.ConvertTo(UnitLength.Feet), 6)
+            Assert.Equal(2, summary("PEX_5_8").NumCircuits)
+            Assert.Equal(110.0, summary("CUL_1").TotalLength.ConvertTo(UnitLength.Feet), 6)
+            Assert.Equal(0, p.TubingSummary_TextSR_SnowMelt().Count)
+
             Dim circuits As MLCircuitCollection = p.CircuitsAll
             circuits.SortByNumber()
             Assert.Equal({"1-2", "1-10"}, circuits.Select(Function(c) c.FullNumber).ToArray())

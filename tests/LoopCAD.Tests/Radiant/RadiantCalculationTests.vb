@@ -91,6 +91,17 @@ Namespace Radiant
         End Sub
 
         <Fact>
+        Public Sub SnowMeltSlabOutputAndWaterTemperature()
+            ' Surface held at 0.5 °C, water at 40 °C: q = 39.5 K / 0.0789 m²K/W = 500.8 W/m², and back.
+            Dim sm As New SnowMeltWaterTempCalc
+            Dim spacing As Measure(Of UnitLength) = 150 * UnitLength.mm
+            Dim q = sm.PanelOutputAtWaterTemp(40 * UnitTemperature.Celcius, Slab(), Pex16(), spacing, 0.5 * UnitTemperature.Celcius)
+            Assert.Equal(500.8, q.ConvertTo(UnitPowerFlux.Watts_Per_m2), 0)
+            Assert.Equal(40.0, sm.TempWaterMeanSnowMelt(Slab(), Pex16(), spacing, q, 0.5 * UnitTemperature.Celcius).ConvertTo(UnitTemperature.Celcius), 3)
+            Assert.Equal(0.0, sm.PanelOutputAtWaterTemp(0 * UnitTemperature.Celcius, Slab(), Pex16(), spacing, 0.5 * UnitTemperature.Celcius).RawValue)
+        End Sub
+
+        <Fact>
         Public Sub SlabLayersAboveAndBelowTheTubes()
             Dim ps As RadiantPanelStructure = Slab()
             Assert.Equal(0.0375, ps.RvAboveTubingLayer.ConvertTo(UnitRValue.RSI), 4)

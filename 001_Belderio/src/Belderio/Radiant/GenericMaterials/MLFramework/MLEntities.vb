@@ -65,6 +65,12 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
         ''' <summary>Rooms and snow melt areas.</summary>
         Public ReadOnly Property RadiantAreas As New MLRadiantAreaCollection
 
+        ''' <summary>Drawn supply and return pipes.</summary>
+        Public ReadOnly Property PipeNetwork As New MLPipeCollection
+
+        ''' <summary>Nodes of the pipe network with fittings or errors.</summary>
+        Public ReadOnly Property PipeNetworkNodes As New List(Of MLPipeNode)
+
     End Class
 
     ''' <summary>Floor plans keyed by ID.</summary>

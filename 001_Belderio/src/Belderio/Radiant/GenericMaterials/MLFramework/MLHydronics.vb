@@ -541,6 +541,22 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
             End Get
         End Property
 
+        ''' <summary>Tube length by nominal size.</summary>
+        Public ReadOnly Property CircuitSizeSummary As CircuitSizeSummaryCollection
+            Get
+                Dim result As New CircuitSizeSummaryCollection
+                For Each c As MLCircuit In Me
+                    If c.TubeType Is Nothing Then Continue For
+                    If result.Contains(c.TubeType.NominalSize) Then
+                        result(c.TubeType.NominalSize).Increment(c.Length)
+                    Else
+                        result.Add(New CircuitSizeSummary(c.TubeType.NominalSize, c.Length))
+                    End If
+                Next
+                Return result
+            End Get
+        End Property
+
         ''' <summary>The distinct manifolds of the circuits.</summary>
         Public ReadOnly Property Manifolds As MLManifoldCollection
             Get

@@ -110,6 +110,61 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
         End Property
 #End Region
 
+#Region " Tubing summaries "
+        ''' <summary>Circuit tubing of every supply, by tube type.</summary>
+        Public Function TubingSummary_AllCircuits_NoSR_NoPipeNetwork() As CircuitTubeTypeSummaryCollection
+            Return TubingSummary(True, True, False, False)
+        End Function
+
+        ''' <summary>Circuit tubing of the heating supplies and their supply and return runs.</summary>
+        Public Function TubingSummary_TextSR_Rooms() As CircuitTubeTypeSummaryCollection
+            Return TubingSummary(True, False, True, False)
+        End Function
+
+        ''' <summary>Circuit tubing of the snow melt supplies and their supply and return runs.</summary>
+        Public Function TubingSummary_TextSR_SnowMelt() As CircuitTubeTypeSummaryCollection
+            Return TubingSummary(False, True, True, False)
+        End Function
+
+        ''' <summary>Drawn pipes and the circuit tubing of every supply.</summary>
+        Public Function TubingSummary_PipeNetwork_Rooms_SnowMelt() As CircuitTubeTypeSummaryCollection
+            Return TubingSummary(True, True, False, True)
+        End Function
+
+        ''' <summary>All tubing: drawn pipes, supply and return runs and circuits.</summary>
+        Public Function TubingSummary_AllProjectTubing_PipeNetwork_TextSR_Rooms_SnowMelt() As CircuitTubeTypeSummaryCollection
+            Return TubingSummary(True, True, True, True)
+        End Function
+
+        ''' <summary>
+        ''' Tube length by type: circuits of heating and/or snow melt supplies, with their manifolds'
+        ''' supply and return runs (a supply and a return of the given length, times the pipe length
+        ''' factor) and the drawn pipes when asked.
+        ''' </summary>
+        Private Function TubingSummary(ByVal rooms As Boolean, ByVal snowMelt As Boolean, ByVal textSR As Boolean, ByVal pipeNetwork As Boolean) As CircuitTubeTypeSummaryCollection
+            Dim result As New CircuitTubeTypeSummaryCollection
+            For Each wt As MLWaterTemperature In WaterTemperatures
+                If (wt.IsSnowMelt AndAlso Not snowMelt) OrElse (Not wt.IsSnowMelt AndAlso Not rooms) Then Continue For
+                For Each m As MLManifold In wt.Manifolds
+                    For Each c As MLCircuit In m.Circuits
+                        result.AddLength(c.TubeType, c.Length)
+                    Next
+                    If textSR AndAlso Not m.SRInfo.IsPipeNetworkSR AndAlso m.SRInfo.TubeType IsNot Nothing AndAlso m.SRInfo.Length IsNot Nothing AndAlso m.SRInfo.Length > UnitLength.Zero Then
+                        result.AddLength(m.SRInfo.TubeType, m.SRInfo.Length * (2 * Settings.SupplyReturnSettings.PipeLengthFactor))
+                    End If
+                Next
+            Next
+            If pipeNetwork Then
+                For Each f As MLFloorPlan In Floorplans
+                    For Each p As MLPipe In f.PipeNetwork
+                        result.AddLength(p.TubeType, p.Length)
+                    Next
+                Next
+            End If
+            Return result
+        End Function
+#End Region
+
 #Region " Helpers "
         Private Function CollectAreas(ByVal snowMelt As Boolean) As MLRadiantAreaCollection
             Dim result As New MLRadiantAreaCollection
