@@ -25,6 +25,12 @@ Namespace Radiant
             Assert.Equal(2.0, slab.TubingLayer.TubeDepth.ConvertTo(UnitLength.Inches), 6)
             Assert.Equal(1, data.PanelStructures.FilterSnowMelt().Count)
             Assert.Equal(2, data.PanelStructures.FilterAboveGrade().Count)
+            ' Attachment methods: spacing limits and the default tube by kind of project.
+            Dim embedded As AttachmentMethod = data.SafeGetAttachmentMethod("ID_EMBEDDED")
+            Assert.True(embedded.IsSpacingValid(18 * UnitLength.Inches))
+            Assert.False(embedded.IsSpacingValid(20 * UnitLength.Inches))
+            Assert.Equal("PEX_1_2", embedded.GetDefaultTubeType(ProjectCategoryEnum.Residential).ID)
+            Assert.Equal("PEX_3_4", embedded.GetDefaultTubeType(ProjectCategoryEnum.Commercial).ID)
         End Sub
 
         <Fact>

@@ -94,11 +94,51 @@ Namespace Belderio.Radiant
             End Get
         End Property
 
-        ''' <summary>Spacings in metric units.</summary>
-        Public Property SISpacingInputTemplate As IMeasureInputTemplate = New MeasureInputTemplate(Of UnitLength)(UnitLength.mm, "0")
+        ''' <summary>ID of the tube type offered first on commercial projects (empty: the same as residential).</summary>
+        Public Property CommercialDefaultTubeTypeID As String = String.Empty
 
-        ''' <summary>Spacings in inches.</summary>
-        Public Property IMPSpacingInputTemplate As IMeasureInputTemplate = New MeasureInputTemplate(Of UnitLength)(UnitLength.Inches, "0.#")
+        ''' <summary>Smallest tube spacing.</summary>
+        Public Property MinSpacing As Measure(Of UnitLength) = 2 * UnitLength.Inches
+
+        ''' <summary>Largest tube spacing.</summary>
+        Public Property MaxSpacing As Measure(Of UnitLength) = 24 * UnitLength.Inches
+
+        ''' <summary>True when choosing this method resets the panel's spacing to the structure's.</summary>
+        Public Property ForceSpacingResetOnSelection As Boolean
+
+        ''' <summary>Heat transfer plates the method can use.</summary>
+        Public Property HeatTransferPlateOptions As New HeatTransferPlateCollection
+
+        ''' <summary>Spacings in millimetres between MinSpacing and MaxSpacing.</summary>
+        Public ReadOnly Property SISpacingInputTemplate As MeasureInputTemplate(Of UnitLength)
+            Get
+                Return New MeasureInputTemplate(Of UnitLength)(UnitLength.mm, "0", MinSpacing, MaxSpacing)
+            End Get
+        End Property
+
+        ''' <summary>Spacings in inches between MinSpacing and MaxSpacing.</summary>
+        Public ReadOnly Property IMPSpacingInputTemplate As MeasureInputTemplate(Of UnitLength)
+            Get
+                Return New MeasureInputTemplate(Of UnitLength)(UnitLength.Inches, "0.#", MinSpacing, MaxSpacing)
+            End Get
+        End Property
+
+        ''' <summary>The spacing template of the unit system.</summary>
+        Public Function GetCurrentSpacingInputTemplate(ByVal unitSystem As UnitSystem) As MeasureInputTemplate(Of UnitLength)
+            Return If(unitSystem = UnitSystem.Imperial, IMPSpacingInputTemplate, SISpacingInputTemplate)
+        End Function
+
+        ''' <summary>True when the spacing lies between MinSpacing and MaxSpacing.</summary>
+        Public Function IsSpacingValid(ByVal spacing As Measure(Of UnitLength)) As Boolean
+            If spacing Is Nothing Then Return False
+            Return spacing >= MinSpacing * 0.999999 AndAlso spacing <= MaxSpacing * 1.000001
+        End Function
+
+        ''' <summary>The tube type offered first for the kind of project.</summary>
+        Public Function GetDefaultTubeType(ByVal category As ProjectCategoryEnum) As TubeType
+            If category = ProjectCategoryEnum.Commercial AndAlso CompatibleTubeTypes.Contains(CommercialDefaultTubeTypeID) Then Return CompatibleTubeTypes(CommercialDefaultTubeTypeID)
+            Return DefaultTubeType
+        End Function
 
         ''' <summary>True when the tube type can be fixed this way.</summary>
         Public Function IsCompatibleTubeType(ByVal tubeTypeID As String) As Boolean

@@ -44,6 +44,14 @@ Namespace Belderio.Radiant
         ''' <summary>Heat exchanged through the back of the panel.</summary>
         Public Property Qback As Measure(Of UnitPower)
 
+        ''' <summary>Heat the water exchanges: room and back together.</summary>
+        Public ReadOnly Property Qtotal As Measure(Of UnitPower)
+            Get
+                If Qroom Is Nothing Then Return Nothing
+                Return Qroom + If(Qback, UnitPower.Zero)
+            End Get
+        End Property
+
         ''' <summary>Mean floor surface temperature.</summary>
         Public Property SurfaceTemperature As Measure(Of UnitTemperature)
 

@@ -63,6 +63,25 @@ Namespace Belderio.Radiant
         Public Property FastenerTypeID As String = String.Empty
 
         ''' <summary>
+        ''' True for structures the user made or imported (not from the catalogue).
+        ''' </summary>
+        Public Property IsCustom As Boolean
+
+        ''' <summary>
+        ''' IDs of the tube types the structure takes when not all of them.
+        ''' </summary>
+        Public Property CompatibleTubeTypeIDs As New List(Of String)
+
+        ''' <summary>
+        ''' True when any tube type fits (no list of compatible tube types).
+        ''' </summary>
+        Public ReadOnly Property CompatibleWithAllTubeTypes As Boolean
+            Get
+                Return CompatibleTubeTypeIDs.Count = 0
+            End Get
+        End Property
+
+        ''' <summary>
         ''' Kind of panel.
         ''' </summary>
         Public Property PanelType As RadiantPanelType
@@ -136,6 +155,29 @@ Namespace Belderio.Radiant
         End Property
 
         ''' <summary>
+        ''' Insulation under the slab as entered in manual heat loss mode: the layers below the
+        ''' tubing layer.
+        ''' </summary>
+        Public ReadOnly Property ManualModePanelInsulation As Measure(Of UnitRValue)
+            Get
+                Return RvBelowTubingLayer_NotIncludingSlabLayers
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The layers above the tubing layer, top first.
+        ''' </summary>
+        Public ReadOnly Property LayersAboveTubingLayer As BuildingLayerCollection
+            Get
+                Dim result As New BuildingLayerCollection
+                For Each l As BuildingLayer In LayersAbove(RequireTubingLayer())
+                    result.Add(l)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>
         ''' The most insulating layer below the tubing layer, or Nothing.
         ''' </summary>
         Public ReadOnly Property PrimaryInsulationLayer As InsulationLayer
@@ -169,11 +211,35 @@ Namespace Belderio.Radiant
         End Function
 
         ''' <summary>
+        ''' Reads the structure from a file holding one PanelStructure element (the catalogue's
+        ''' form) and marks it custom. Returns an empty string, or the reason the file could not
+        ''' be read.
+        ''' </summary>
+        Public Function LoadFromFile(ByVal path As String) As String
+            Try
+                Dim read As RadiantPanelStructure = GenericMaterials.LoopCADData.ReadPanelStructure(XElement.Load(path))
+                ID = read.ID
+                Name = read.Name
+                Category = read.Category
+                Description = read.Description
+                AttachmentMethod = read.AttachmentMethod
+                PanelType = read.PanelType
+                MaxSpacingForWaterTempCalculation = read.MaxSpacingForWaterTempCalculation
+                PanelAssembly = read.PanelAssembly
+                IsCustom = True
+                Return String.Empty
+            Catch ex As Exception
+                Return "The panel structure file '" & path & "' could not be read: " & ex.Message & vbCrLf
+            End Try
+        End Function
+
+        ''' <summary>
         ''' A copy with copies of the layers.
         ''' </summary>
         Public Function Clone() As RadiantPanelStructure
             Dim c As RadiantPanelStructure = DirectCast(MemberwiseClone(), RadiantPanelStructure)
             c.PanelAssembly = DirectCast(PanelAssembly.Clone(), BuildingCompositeLayer)
+            c.CompatibleTubeTypeIDs = New List(Of String)(CompatibleTubeTypeIDs)
             Return c
         End Function
 

@@ -106,6 +106,9 @@ Namespace Belderio.Radiant
         ''' <summary>IDs of the coils never to use.</summary>
         Public Property NotAllowedCoilIDs As New List(Of String)
 
+        ''' <summary>True when each floor plan's circuits are cut from their own coils.</summary>
+        Public Property MapFloorplansIndividually As Boolean
+
         ''' <summary>The level to use instead of the project's default, when set.</summary>
         Public Property OptimizationLevelOverride As OptimizationLevel?
 
@@ -121,6 +124,7 @@ Namespace Belderio.Radiant
             Dim s As New Storage
             s.WriteValue("PreferedCoilIDs", String.Join("|", PreferedCoilIDs))
             s.WriteValue("NotAllowedCoilIDs", String.Join("|", NotAllowedCoilIDs))
+            s.WriteValue("MapFloorplansIndividually", MapFloorplansIndividually)
             s.WriteValue("OptimizationLevelOverride", If(OptimizationLevelOverride.HasValue, CInt(OptimizationLevelOverride.Value), -1))
             Return s
         End Function
@@ -129,6 +133,7 @@ Namespace Belderio.Radiant
         Public Sub RestoreState(storage As Storage) Implements IObjectState.RestoreState
             PreferedCoilIDs = SplitIDs(storage.ReadString("PreferedCoilIDs", String.Empty))
             NotAllowedCoilIDs = SplitIDs(storage.ReadString("NotAllowedCoilIDs", String.Empty))
+            MapFloorplansIndividually = storage.ReadBoolean("MapFloorplansIndividually")
             Dim level As Integer = storage.ReadInteger("OptimizationLevelOverride", -1)
             OptimizationLevelOverride = If(level < 0, New OptimizationLevel?(), CType(level, OptimizationLevel))
         End Sub

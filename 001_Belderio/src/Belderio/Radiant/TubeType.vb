@@ -64,6 +64,25 @@ Namespace Belderio.Radiant
         Public Property MaxLength As Measure(Of UnitLength)
 
         ''' <summary>
+        ''' Longest circuit for an edge (perimeter) panel: the tube's maximum length.
+        ''' </summary>
+        Public ReadOnly Property MaximumPanelLength_Edge As Measure(Of UnitLength)
+            Get
+                Return MaxLength
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' True for twin (supply and return in one jacket) tubing.
+        ''' </summary>
+        Public Property IsDualPipe As Boolean
+
+        ''' <summary>
+        ''' True when circuits of this tube are cut from stock coils.
+        ''' </summary>
+        Public Property MapToStock As Boolean
+
+        ''' <summary>
         ''' Display text: nominal size and family name, for example 5/8" PEX.
         ''' </summary>
         Public ReadOnly Property Text As String
@@ -156,6 +175,24 @@ Namespace Belderio.Radiant
         Public Function QueryBySizeLowerLimit(ByVal innerDiameter As Measure(Of UnitLength)) As TubeTypeCollection
             Return Filter(Function(t) t.SizeID >= innerDiameter)
         End Function
+
+        ''' <summary>
+        ''' The distinct nominal sizes, smallest first, for example 1/2", 5/8".
+        ''' </summary>
+        Public ReadOnly Property SizeListText As String
+            Get
+                Return String.Join(", ", Me.Select(Function(t) t.NominalSize).Distinct().OrderBy(Function(n) n).Select(Function(n) n.Text))
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The tube types' texts joined by ", ".
+        ''' </summary>
+        Public ReadOnly Property NameList As String
+            Get
+                Return String.Join(", ", Me.Select(Function(t) t.Text))
+            End Get
+        End Property
 
         ''' <summary>
         ''' The distinct families of the tube types, in order of first appearance.

@@ -59,6 +59,11 @@ Namespace Belderio.Radiant
         Public Property HeatTransferPlate As HeatTransferPlate
 
         ''' <summary>
+        ''' Colour the tubes are drawn in.
+        ''' </summary>
+        Public Property DefaultTubingColor As Color = Color.Red
+
+        ''' <summary>
         ''' Aluminium sheet over the tubes, or Nothing.
         ''' </summary>
         Public Property AluminumLayer As BuildingLayer
@@ -151,6 +156,11 @@ Namespace Belderio.Radiant
     Public Class HeatTransferPlate
 
         ''' <summary>
+        ''' Identifier.
+        ''' </summary>
+        Public Property ID As String = String.Empty
+
+        ''' <summary>
         ''' Plate name.
         ''' </summary>
         Public Property Name As String = String.Empty
@@ -177,6 +187,17 @@ Namespace Belderio.Radiant
             Return DirectCast(MemberwiseClone(), HeatTransferPlate)
         End Function
 
+    End Class
+
+    ''' <summary>
+    ''' Heat transfer plates keyed by ID.
+    ''' </summary>
+    Public Class HeatTransferPlateCollection
+        Inherits System.Collections.ObjectModel.KeyedCollection(Of String, HeatTransferPlate)
+
+        Protected Overrides Function GetKeyForItem(ByVal item As HeatTransferPlate) As String
+            Return item.ID
+        End Function
     End Class
 
     ''' <summary>

@@ -206,12 +206,20 @@ Namespace Belderio.Radiant.GenericMaterials
                 If e.@maxCommercial IsNot Nothing Then
                     m_Lengths(t.ID & "|" & ProjectCategoryEnum.Commercial.ToString()) = New CircuitLengthLimits(Num(e.@targetCommercial) * UnitLength.Feet, Num(e.@maxCommercial) * UnitLength.Feet)
                 End If
+                ' Radiant tubing comes in coils that circuits are cut from.
+                t.MapToStock = e.@radiant = "true"
+                t.IsDualPipe = e.@dual = "true"
                 If e.@radiant = "true" Then m_TubeTypes.Add(t)
                 If e.@sr = "true" Then m_SRTubeTypes.Add(t)
                 m_AllTubeTypes.Add(t)
             Next
             For Each e In data.<AttachmentMethods>.<AttachmentMethod>
-                Dim a As New AttachmentMethod With {.ID = e.@id, .Name = e.@name, .MaxWaterTemperature = Num(e.@maxWaterF) * UnitTemperature.Fahernheit}
+                Dim a As New AttachmentMethod With {.ID = e.@id, .Name = e.@name, .MaxWaterTemperature = Num(e.@maxWaterF) * UnitTemperature.Fahernheit,
+                    .MinSpacing = Num(e.@minSpacing) * UnitLength.Inches, .MaxSpacing = Num(e.@maxSpacing) * UnitLength.Inches,
+                    .CommercialDefaultTubeTypeID = If(e.@commercialTube, String.Empty), .ForceSpacingResetOnSelection = e.@resetSpacing = "true"}
+                For Each pe In e.<Plate>
+                    a.HeatTransferPlateOptions.Add(New HeatTransferPlate With {.ID = pe.@id, .Name = pe.@name, .Thickness = Num(pe.@thickness) * UnitLength.Inches, .Length = Num(pe.@length) * UnitLength.Inches})
+                Next
                 For Each tubeID In e.@tubes.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
                     a.CompatibleTubeTypes.Add(m_AllTubeTypes(tubeID))
                 Next
@@ -239,7 +247,7 @@ Namespace Belderio.Radiant.GenericMaterials
             Next
         End Sub
 
-        Private Shared Function ReadPanelStructure(ByVal e As XElement) As RadiantPanelStructure
+        Friend Shared Function ReadPanelStructure(ByVal e As XElement) As RadiantPanelStructure
             Dim p As New RadiantPanelStructure With {
                 .ID = e.@id, .Name = e.@name, .Description = e.@name, .Category = e.@category, .AttachmentMethod = e.@attachment,
                 .PanelType = CType([Enum].Parse(GetType(RadiantPanelStructure.RadiantPanelType), e.@type), RadiantPanelStructure.RadiantPanelType),

@@ -38,10 +38,12 @@ Namespace Belderio.Radiant.GenericMaterials
                     <TubeType id="CUL_3" family="COPPERL" size="3" outer="3.125" inner="2.945" radiant="false" sr="true"/>
                 </TubeTypes>
                 <AttachmentMethods>
-                    <AttachmentMethod id="ID_EMBEDDED" name="Embedded in concrete" maxWaterF="140" tubes="PEX_3_8 PEX_1_2 PEX_5_8 PEX_3_4 PEX_1"/>
-                    <AttachmentMethod id="ID_STAPLED" name="Stapled under subfloor" maxWaterF="180" tubes="PEX_3_8 PEX_1_2"/>
-                    <AttachmentMethod id="ID_PLATES" name="Heat transfer plates" maxWaterF="160" tubes="PEX_3_8 PEX_1_2"/>
-                    <AttachmentMethod id="ID_SNOWMELT" name="Snow melt slab" maxWaterF="140" tubes="PEX_1_2 PEX_5_8 PEX_3_4"/>
+                    <AttachmentMethod id="ID_EMBEDDED" name="Embedded in concrete" maxWaterF="140" minSpacing="4" maxSpacing="18" tubes="PEX_1_2 PEX_3_8 PEX_5_8 PEX_3_4 PEX_1" commercialTube="PEX_3_4"/>
+                    <AttachmentMethod id="ID_STAPLED" name="Stapled under subfloor" maxWaterF="180" minSpacing="6" maxSpacing="8" tubes="PEX_1_2 PEX_3_8" resetSpacing="true"/>
+                    <AttachmentMethod id="ID_PLATES" name="Heat transfer plates" maxWaterF="160" minSpacing="8" maxSpacing="8" tubes="PEX_1_2 PEX_3_8" resetSpacing="true">
+                        <Plate id="PLATE_AL_6" name="Aluminium plate 6&quot;" thickness="0.04" length="24"/>
+                    </AttachmentMethod>
+                    <AttachmentMethod id="ID_SNOWMELT" name="Snow melt slab" maxWaterF="140" minSpacing="6" maxSpacing="12" tubes="PEX_5_8 PEX_1_2 PEX_3_4"/>
                 </AttachmentMethods>
                 <PanelStructures>
                     <PanelStructure id="SLAB_ON_GRADE" name="Slab on grade" category="Slab" type="Slab" attachment="ID_EMBEDDED" maxSpacing="24">
