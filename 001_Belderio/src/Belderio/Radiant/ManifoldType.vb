@@ -106,6 +106,9 @@ Namespace Belderio.Radiant
         ''' <summary>True when choosing this method resets the panel's spacing to the structure's.</summary>
         Public Property ForceSpacingResetOnSelection As Boolean
 
+        ''' <summary>Fasteners that hold the tubes, the default first.</summary>
+        Public Property Fasteners As New GenericMaterials.Radiant.Components.FastenerFamilyCollection
+
         ''' <summary>Heat transfer plates the method can use.</summary>
         Public Property HeatTransferPlateOptions As New HeatTransferPlateCollection
 

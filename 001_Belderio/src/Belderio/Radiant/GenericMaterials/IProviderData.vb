@@ -46,6 +46,12 @@ Namespace Belderio.Radiant.GenericMaterials
         ''' <summary>The attachment method, or the first one when the ID is unknown.</summary>
         Function SafeGetAttachmentMethod(ByVal attachmentMethodID As String) As AttachmentMethod
 
+        ''' <summary>The fasteners for the structure's attachment method (empty when unknown).</summary>
+        Function GetFastenerList(ByVal panelStructure As RadiantPanelStructure) As Radiant.Components.FastenerFamilyCollection
+
+        ''' <summary>The default fastener for the structure (empty when it has none).</summary>
+        Function GetDefaultFastenerID(ByVal panelStructure As RadiantPanelStructure) As String
+
         ''' <summary>Manifold types.</summary>
         ReadOnly Property ManifoldTypes As ManifoldTypeCollection
 

@@ -147,6 +147,16 @@ Namespace Belderio.Radiant.GenericMaterials
             Return m_AttachmentMethods(0)
         End Function
 
+        Public Function GetFastenerList(ByVal panelStructure As RadiantPanelStructure) As Radiant.Components.FastenerFamilyCollection Implements IProviderData.GetFastenerList
+            If panelStructure IsNot Nothing AndAlso m_AttachmentMethods.Contains(panelStructure.AttachmentMethod) Then Return m_AttachmentMethods(panelStructure.AttachmentMethod).Fasteners
+            Return New Radiant.Components.FastenerFamilyCollection
+        End Function
+
+        Public Function GetDefaultFastenerID(ByVal panelStructure As RadiantPanelStructure) As String Implements IProviderData.GetDefaultFastenerID
+            Dim list As Radiant.Components.FastenerFamilyCollection = GetFastenerList(panelStructure)
+            Return If(list.Count = 0, String.Empty, list(0).ID)
+        End Function
+
         Public ReadOnly Property ManifoldTypes As ManifoldTypeCollection Implements IProviderData.ManifoldTypes
             Get
                 Return m_ManifoldTypes
@@ -217,6 +227,9 @@ Namespace Belderio.Radiant.GenericMaterials
                 Dim a As New AttachmentMethod With {.ID = e.@id, .Name = e.@name, .MaxWaterTemperature = Num(e.@maxWaterF) * UnitTemperature.Fahernheit,
                     .MinSpacing = Num(e.@minSpacing) * UnitLength.Inches, .MaxSpacing = Num(e.@maxSpacing) * UnitLength.Inches,
                     .CommercialDefaultTubeTypeID = If(e.@commercialTube, String.Empty), .ForceSpacingResetOnSelection = e.@resetSpacing = "true"}
+                For Each fe In e.<Fastener>
+                    a.Fasteners.Add(New Radiant.Components.FastenerFamily(fe.@id, fe.@text))
+                Next
                 For Each pe In e.<Plate>
                     a.HeatTransferPlateOptions.Add(New HeatTransferPlate With {.ID = pe.@id, .Name = pe.@name, .Thickness = Num(pe.@thickness) * UnitLength.Inches, .Length = Num(pe.@length) * UnitLength.Inches})
                 Next
@@ -250,6 +263,7 @@ Namespace Belderio.Radiant.GenericMaterials
         Friend Shared Function ReadPanelStructure(ByVal e As XElement) As RadiantPanelStructure
             Dim p As New RadiantPanelStructure With {
                 .ID = e.@id, .Name = e.@name, .Description = e.@name, .Category = e.@category, .AttachmentMethod = e.@attachment,
+                .FastenerTypeID = If(e.@fastener, String.Empty),
                 .PanelType = CType([Enum].Parse(GetType(RadiantPanelStructure.RadiantPanelType), e.@type), RadiantPanelStructure.RadiantPanelType),
                 .MaxSpacingForWaterTempCalculation = Num(e.@maxSpacing) * UnitLength.Inches}
             p.PanelAssembly.Name = p.Name

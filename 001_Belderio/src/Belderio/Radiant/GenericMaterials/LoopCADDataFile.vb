@@ -38,19 +38,26 @@ Namespace Belderio.Radiant.GenericMaterials
                     <TubeType id="CUL_3" family="COPPERL" size="3" outer="3.125" inner="2.945" radiant="false" sr="true"/>
                 </TubeTypes>
                 <AttachmentMethods>
-                    <AttachmentMethod id="ID_EMBEDDED" name="Embedded in concrete" maxWaterF="140" minSpacing="4" maxSpacing="18" tubes="PEX_1_2 PEX_3_8 PEX_5_8 PEX_3_4 PEX_1" commercialTube="PEX_3_4"/>
-                    <AttachmentMethod id="ID_STAPLED" name="Stapled under subfloor" maxWaterF="180" minSpacing="6" maxSpacing="8" tubes="PEX_1_2 PEX_3_8" resetSpacing="true"/>
+                    <AttachmentMethod id="ID_EMBEDDED" name="Embedded in concrete" maxWaterF="140" minSpacing="4" maxSpacing="18" tubes="PEX_1_2 PEX_3_8 PEX_5_8 PEX_3_4 PEX_1" commercialTube="PEX_3_4">
+                        <Fastener id="FAST_TIES" text="Wire ties to reinforcement"/>
+                        <Fastener id="FAST_STAPLES_FOAM" text="Staples into insulation"/>
+                    </AttachmentMethod>
+                    <AttachmentMethod id="ID_STAPLED" name="Stapled under subfloor" maxWaterF="180" minSpacing="6" maxSpacing="8" tubes="PEX_1_2 PEX_3_8" resetSpacing="true">
+                        <Fastener id="FAST_CLIPS" text="Suspension clips"/>
+                    </AttachmentMethod>
                     <AttachmentMethod id="ID_PLATES" name="Heat transfer plates" maxWaterF="160" minSpacing="8" maxSpacing="8" tubes="PEX_1_2 PEX_3_8" resetSpacing="true">
                         <Plate id="PLATE_AL_6" name="Aluminium plate 6&quot;" thickness="0.04" length="24"/>
                     </AttachmentMethod>
-                    <AttachmentMethod id="ID_SNOWMELT" name="Snow melt slab" maxWaterF="140" minSpacing="6" maxSpacing="12" tubes="PEX_5_8 PEX_1_2 PEX_3_4"/>
+                    <AttachmentMethod id="ID_SNOWMELT" name="Snow melt slab" maxWaterF="140" minSpacing="6" maxSpacing="12" tubes="PEX_5_8 PEX_1_2 PEX_3_4">
+                        <Fastener id="FAST_TIES" text="Wire ties to reinforcement"/>
+                    </AttachmentMethod>
                 </AttachmentMethods>
                 <PanelStructures>
-                    <PanelStructure id="SLAB_ON_GRADE" name="Slab on grade" category="Slab" type="Slab" attachment="ID_EMBEDDED" maxSpacing="24">
+                    <PanelStructure id="SLAB_ON_GRADE" name="Slab on grade" category="Slab" type="Slab" attachment="ID_EMBEDDED" fastener="FAST_TIES" maxSpacing="24">
                         <TubingLayer name="Concrete" thickness="4" k="1.44" offset="2" offsetFrom="fromTop" spacing="12" texture="CONCRETE"/>
                         <MaterialLayer name="Extruded polystyrene" thickness="2" k="0.029" edit="true"/>
                     </PanelStructure>
-                    <PanelStructure id="THIN_SLAB" name="Thin slab over wood subfloor" category="Suspended" type="Overpour" attachment="ID_EMBEDDED" maxSpacing="12">
+                    <PanelStructure id="THIN_SLAB" name="Thin slab over wood subfloor" category="Suspended" type="Overpour" attachment="ID_EMBEDDED" fastener="FAST_TIES" maxSpacing="12">
                         <TubingLayer name="Gypsum concrete" thickness="1.5" k="0.72" offset="0.75" offsetFrom="fromTop" spacing="9" texture="CONCRETE"/>
                         <MaterialLayer name="Plywood subfloor" thickness="0.75" k="0.12"/>
                         <MaterialLayer name="Fibreglass batt" thickness="6" k="0.04" edit="true"/>
@@ -60,7 +67,7 @@ Namespace Belderio.Radiant.GenericMaterials
                         <TubingLayer name="Aluminium plates" thickness="0.75" k="5.0" offset="0.375" offsetFrom="fromTop" spacing="8"/>
                         <MaterialLayer name="Fibreglass batt" thickness="6" k="0.04" edit="true"/>
                     </PanelStructure>
-                    <PanelStructure id="SNOW_MELT" name="Snow melt slab" category="Snow Melt" type="Slab" attachment="ID_SNOWMELT" maxSpacing="12">
+                    <PanelStructure id="SNOW_MELT" name="Snow melt slab" category="Snow Melt" type="Slab" attachment="ID_SNOWMELT" fastener="FAST_TIES" maxSpacing="12">
                         <TubingLayer name="Concrete" thickness="4" k="1.44" offset="2" offsetFrom="fromTop" spacing="9" texture="CONCRETE"/>
                         <MaterialLayer name="Extruded polystyrene" thickness="2" k="0.029" edit="true"/>
                     </PanelStructure>
