@@ -59,6 +59,15 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
             End Get
         End Property
 
+        ''' <summary>The circuits on the floor plan.</summary>
+        Public Function GetCircuitsInFloorplan(ByVal floorPlan As MLFloorPlan) As MLCircuitCollection
+            Dim result As New MLCircuitCollection
+            For Each c As MLCircuit In CircuitsAll
+                If c.FloorPlan Is floorPlan Then result.Add(c)
+            Next
+            Return result
+        End Function
+
         ''' <summary>The radiant areas of every floor plan that are not snow melt areas.</summary>
         Public Function RoomAreas() As MLRadiantAreaCollection
             Return CollectAreas(False)
