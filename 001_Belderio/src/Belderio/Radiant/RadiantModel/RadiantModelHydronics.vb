@@ -170,14 +170,46 @@ Namespace Belderio.Radiant.RadiantModel
         ''' Heating values of a manifold.
         ''' </summary>
         Public Class ManifoldHeating
+            Private ReadOnly m_Manifold As RadiantManifold
+
+            Friend Sub New(ByVal manifold As RadiantManifold)
+                m_Manifold = manifold
+            End Sub
+
             ''' <summary>Supply temperature the manifold's circuits need.</summary>
             Public Property SupplyTempRequired As Measure(Of UnitTemperature)
+
+            ''' <summary>Head loss of the manifold body.</summary>
+            Public Property BodyHeadloss As Measure(Of UnitPressure)
+
+            ''' <summary>Flow of the circuits.</summary>
+            Public ReadOnly Property Flowrate As Measure(Of UnitVolumetricFlowRate)
+                Get
+                    Dim q As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                    For Each c As RadiantCircuit In m_Manifold.Circuits
+                        If c.Heating.Flowrate IsNot Nothing Then q += c.Heating.Flowrate
+                    Next
+                    Return q
+                End Get
+            End Property
+
+            ''' <summary>Flow of the circuit with the highest head loss (zero without circuits).</summary>
+            Public ReadOnly Property FlowOfMaxHeadlossCircuit As Measure(Of UnitVolumetricFlowRate)
+                Get
+                    Dim worst As RadiantCircuit = Nothing
+                    For Each c As RadiantCircuit In m_Manifold.Circuits
+                        If c.Heating.HeadLoss IsNot Nothing AndAlso (worst Is Nothing OrElse c.Heating.HeadLoss > worst.Heating.HeadLoss) Then worst = c
+                    Next
+                    Return If(worst Is Nothing, UnitVolumetricFlowRate.Zero, worst.Heating.Flowrate)
+                End Get
+            End Property
         End Class
 
         ''' <summary>A manifold made from source.</summary>
         Public Sub New(ByVal source As Object, ByVal name As String)
             Me.SourceObject = source
             Me.Name = name
+            Heating = New ManifoldHeating(Me)
         End Sub
 
         ''' <summary>Name.</summary>
@@ -193,7 +225,10 @@ Namespace Belderio.Radiant.RadiantModel
         ''' <summary>Circuits.</summary>
         Public ReadOnly Property Circuits As New RadiantCircuitCollection
         ''' <summary>Heating values.</summary>
-        Public ReadOnly Property Heating As New ManifoldHeating
+        Public ReadOnly Property Heating As ManifoldHeating
+
+        ''' <summary>Number of manifold assemblies (components) the manifold is made of.</summary>
+        Public Property NumberOfManifoldComponents As Integer = 1
 
         ''' <summary>Number of circuits.</summary>
         Public ReadOnly Property NumberOfCircuits As Integer
