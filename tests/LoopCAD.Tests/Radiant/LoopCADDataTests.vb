@@ -37,6 +37,17 @@ Namespace Radiant
         End Sub
 
         <Fact>
+        Public Sub ManifoldDialogOpensOnTheCurrentOrDefaultType()
+            Dim types As ManifoldTypeCollection = LoopCADData.Instance.ManifoldTypes
+            Using dlg As New ManifoldSelectionDialog(types, types("MANCOPPER_2").ManifoldSettings, False)
+                Assert.Equal("MANCOPPER_2", dlg.SelectedManifoldType.ID)
+            End Using
+            Using dlg As New ManifoldSelectionDialog(types, New ManifoldSettings With {.TypeID = "GONE"}, True)
+                Assert.Equal("MANHIFLOW", dlg.SelectedManifoldType.ID)
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub SupplyTubesQueriedByFamilyAndSizeInOrder()
             Dim found As TubeTypeCollection = LoopCADData.Instance.SupplyReturnTubeTypes(Nothing).Query("COPPERL").QueryBySizeLowerLimit(1.1 * UnitLength.Inches)
             Dim sr As New TubeTypeCollection

@@ -55,6 +55,9 @@ Namespace Belderio.Radiant.GenericMaterials
         ''' <summary>Manifold types.</summary>
         ReadOnly Property ManifoldTypes As ManifoldTypeCollection
 
+        ''' <summary>Lets the user pick a manifold type, starting from current.</summary>
+        Function SelectManifold(ByVal current As ManifoldSettings, ByVal isSnowMelt As Boolean) As ManifoldSelectionDialogResult
+
         ''' <summary>Recommended circuit lengths of the tube in the panel for the kind of project.</summary>
         Function MaxRecommendedCircuitLength(ByVal panelStructure As RadiantPanelStructure, ByVal tubeType As TubeType, ByVal category As ProjectCategoryEnum) As CircuitLengthLimits
 

@@ -178,6 +178,15 @@ Namespace Belderio.Radiant.GenericMaterials
 
 #Region " Manifolds "
         ''' <summary>
+        ''' Shows the manifold selection dialog over the catalogue's manifold types.
+        ''' </summary>
+        Public Function SelectManifold(ByVal current As ManifoldSettings, ByVal isSnowMelt As Boolean) As ManifoldSelectionDialogResult Implements IProviderData.SelectManifold
+            Using dlg As New ManifoldSelectionDialog(m_ManifoldTypes, current, isSnowMelt)
+                Return dlg.ShowSelection()
+            End Using
+        End Function
+
+        ''' <summary>
         ''' The manifold type offered first for radiant heating.
         ''' </summary>
         Public Function GetDefaultRadiantManifoldType() As ManifoldType
