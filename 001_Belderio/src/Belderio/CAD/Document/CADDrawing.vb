@@ -36,10 +36,9 @@ Namespace Belderio.CAD.Document
     ''' </summary>
     <Serializable()>
     Public Class CADDrawing
+        Inherits CADObjectBase
 
 #Region "Fields"
-        Protected m_ID As Guid = Guid.NewGuid()
-        Protected m_Name As String = ""
         Protected m_Document As CADDocument
         Protected m_Entities As EntityCollection
         Protected m_BackgroundSettings As New BackgroundSettings
@@ -51,32 +50,17 @@ Namespace Belderio.CAD.Document
         End Sub
 
 #Region "Properties"
-        ''' <summary>The identity of the drawing.</summary>
-        Public ReadOnly Property ID As Guid
-            Get
-                Return m_ID
-            End Get
-        End Property
-
-        ''' <summary>The drawing's name.</summary>
-        Public Property Name As String
-            Get
-                Return m_Name
-            End Get
-            Set(value As String)
-                m_Name = value
-            End Set
-        End Property
-
         ''' <summary>The document that holds the drawing.</summary>
-        Public Property Document As CADDocument
+        Public Overrides ReadOnly Property Document As CADDocument
             Get
                 Return m_Document
             End Get
-            Set(value As CADDocument)
-                m_Document = value
-            End Set
         End Property
+
+        ''' <summary>Puts the drawing in a document.</summary>
+        Friend Sub AttachDocument(ByVal document As CADDocument)
+            m_Document = document
+        End Sub
 
         ''' <summary>The entities on the drawing.</summary>
         Public ReadOnly Property Entities As EntityCollection
@@ -154,6 +138,53 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The areas on the drawing heated or cooled by tubing: rooms, then snow melt areas.</summary>
+        Public ReadOnly Property RadiantAreas As RadiantAreaCollection
+            Get
+                Dim result As New RadiantAreaCollection
+                For Each a In m_Entities.OfType(Of IRadiantArea)()
+                    result.Add(a)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The circuit areas on the drawing.</summary>
+        Public ReadOnly Property CircuitAreaEntities As CircuitLayoutAreaCollection
+            Get
+                Dim result As New CircuitLayoutAreaCollection
+                For Each a In m_Entities.OfType(Of CircuitArea)()
+                    result.Add(a)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>Every area circuits are laid out in: rooms, snow melt areas and circuit areas.</summary>
+        Public ReadOnly Property CircuitLayoutAreas As CircuitLayoutAreaCollection
+            Get
+                Dim result As New CircuitLayoutAreaCollection
+                For Each a In m_Entities.OfType(Of ICircuitLayoutArea)()
+                    result.Add(a)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The snow melt areas on the drawing.</summary>
+        Public ReadOnly Property SnowMeltAreas As SnowMeltAreaCollection
+            Get
+                Return New SnowMeltAreaCollection(m_Entities.OfType(Of SnowMeltArea)())
+            End Get
+        End Property
+
+        ''' <summary>The joist areas on the drawing.</summary>
+        Public ReadOnly Property JoistAreas As List(Of JoistArea)
+            Get
+                Return m_Entities.OfType(Of JoistArea)().ToList()
+            End Get
+        End Property
+
         ''' <summary>The pipes on the drawing.</summary>
         Public ReadOnly Property AllPipes As List(Of Pipe)
             Get
@@ -161,11 +192,6 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 #End Region
-
-        ''' <summary>The drawing's name.</summary>
-        Public Overrides Function ToString() As String
-            Return m_Name
-        End Function
 
     End Class
 
@@ -216,6 +242,7 @@ Namespace Belderio.CAD.Document
 
         Private m_Settings As New FloorplanSettings
         Private m_LevelNumber As Integer
+        Private m_StructureType As HeatLoss.FloorplanStructureType = HeatLoss.FloorplanStructureType.AboveGrade
 
         ''' <summary>Makes an empty floorplan.</summary>
         Public Sub New()
@@ -230,6 +257,30 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property Settings As FloorplanSettings
             Get
                 Return m_Settings
+            End Get
+        End Property
+
+        ''' <summary>The kind of level (basement, slab on grade, above grade ...).</summary>
+        Public Property StructureType As HeatLoss.FloorplanStructureType
+            Get
+                Return m_StructureType
+            End Get
+            Set(value As HeatLoss.FloorplanStructureType)
+                m_StructureType = value
+            End Set
+        End Property
+
+        ''' <summary>The quick design rooms on this level.</summary>
+        Public ReadOnly Property QuickDesignAreas As QuickDesignAreaCollection
+            Get
+                Return New QuickDesignAreaCollection(m_Entities.OfType(Of QuickDesignArea)())
+            End Get
+        End Property
+
+        ''' <summary>The quick design snow melt areas on this level.</summary>
+        Public ReadOnly Property QuickSnowMeltDesignAreas As List(Of QuickSnowMeltArea)
+            Get
+                Return m_Entities.OfType(Of QuickSnowMeltArea)().ToList()
             End Get
         End Property
 
@@ -272,6 +323,41 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The level's number counted from 1 at the bottom.</summary>
+        Public ReadOnly Property LevelCount As Integer
+            Get
+                If m_Document Is Nothing Then Return 1
+                Return m_Document.Floorplans.IndexOf(Me) + 1
+            End Get
+        End Property
+
+        ''' <summary>One more than the highest zone number of the document (1 when there are no zones).</summary>
+        Public Function GetNextZoneNumber() As Integer
+            If m_Document Is Nothing OrElse m_Document.Zones.Count = 0 Then Return 1
+            Return m_Document.Zones.Max(Function(z) z.Number) + 1
+        End Function
+
+        ''' <summary>The pipes on the level that belong to the given system.</summary>
+        Public Function GetPipes(ByVal domain As ConnectorSystemDomain) As PipeCollection
+            Dim result As New PipeCollection
+            For Each p In m_Entities.OfType(Of Pipe)()
+                If p.Domain = domain Then result.Add(p)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>
+        ''' Brings the level's derived state up to date after edits: room labels not placed by the
+        ''' user go to their room's label point, and the circuits' split into rooms is marked out of
+        ''' date.
+        ''' </summary>
+        Public Sub Update()
+            For Each r In Rooms
+                If r.Polygon IsNot Nothing AndAlso r.Polygon.Points.Count > 2 AndAlso Not r.Label.CustomLocation Then r.Label.Location = r.Polygon.LabelPoint
+            Next
+            If m_Document IsNot Nothing Then m_Document.RadiantHeatingSystem.InvalidateCircuitSegments()
+        End Sub
+
         ''' <summary>Adds a wall between two points (world coordinates) and returns it.</summary>
         Public Function AddWall(ByVal p1 As PointG, ByVal p2 As PointG) As Wall
             Dim w As New Wall(New Vector(p1, p2))
@@ -295,7 +381,7 @@ Namespace Belderio.CAD.Document
 
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As FloorplanDrawing)
             MyBase.InsertItem(index, item)
-            item.Document = m_Document
+            item.AttachDocument(m_Document)
         End Sub
 
         ''' <summary>The floorplan with the given ID (as text) or name, or Nothing.</summary>
@@ -318,6 +404,13 @@ Namespace Belderio.CAD.Document
             Dim fp As New FloorplanDrawing(name)
             fp.LevelNumber = Count
             Add(fp)
+            Return fp
+        End Function
+
+        ''' <summary>Adds a new empty floorplan of the given kind on top and returns it.</summary>
+        Public Function CreateFloorplan(ByVal name As String, ByVal structureType As HeatLoss.FloorplanStructureType) As FloorplanDrawing
+            Dim fp = CreateFloorplan(name)
+            fp.StructureType = structureType
             Return fp
         End Function
 
@@ -347,6 +440,14 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property HighestLevelCount As Integer
             Get
                 Return Count
+            End Get
+        End Property
+
+        ''' <summary>The height of the highest ceiling above grade (the building's stack height).</summary>
+        Public ReadOnly Property HighestCeilingHeightAboveGrade As Measure(Of UnitLength)
+            Get
+                If m_Document Is Nothing Then Return UnitLength.Zero
+                Return m_Document.StackHeightAboveGrade
             End Get
         End Property
 

@@ -110,6 +110,11 @@ Namespace Belderio.CAD.Rendering.Entities2D
             m_color = color
         End Sub
 
+        ''' <summary>A solid brush of the colour made see-through to the alpha (0 clear to 255 solid).</summary>
+        Public Sub New(ByVal color As Color, ByVal alpha As Integer)
+            m_color = Color.FromArgb(Math.Max(0, Math.Min(255, alpha)), color)
+        End Sub
+
         ''' <summary>The brush colour.</summary>
         Public ReadOnly Property Color() As Color
             Get
@@ -187,6 +192,11 @@ Namespace Belderio.CAD.Rendering.Entities2D
         ''' <summary>An outline through the points, closed back to the first.</summary>
         Public Sub New(ByVal points As PointF())
             MyBase.New(points)
+        End Sub
+
+        ''' <summary>The outline of the rectangle.</summary>
+        Public Sub New(ByVal rect As RectangleF)
+            MyBase.New(New PointF() {rect.Location, New PointF(rect.Right, rect.Top), New PointF(rect.Right, rect.Bottom), New PointF(rect.Left, rect.Bottom)})
         End Sub
 
         Public Overrides Sub Render(ByVal target As IEntityRenderer2D)
