@@ -47,12 +47,18 @@ Namespace Belderio.HeatLoss.ManualJ
     End Class
 
     ''' <summary>
-    ''' The heating load of a room or zone by part. Totals are worked out from the parts.
+    ''' The load of a room or zone at one condition (heating, summer or fall cooling), by part, with
+    ''' its latent load and, for cooling, the hourly glazing curve. Totals are worked out from the parts.
     ''' </summary>
-    Public Class JZoneWinterLoad
+    Public Class JZoneLoadItem
         Friend Parts As New Dictionary(Of String, Double)
+        Private m_Latent As Double
+        Private m_AED As New JAEDCurve
+        Private Shared ReadOnly s_NotSensible As String() = {"Humidity", "RadiantPanelLossInternal"}
+        Private Shared ReadOnly s_Envelope As String() = {"AboveGradeWalls", "BelowGradeWalls", "Windows", "Doors", "Skylights", "Ceilings", "Floors"}
 
-        Private Function Part(name As String) As Measure(Of UnitPower)
+        ''' <summary>The load of one part by name, Btu/h.</summary>
+        Public Function Part(name As String) As Measure(Of UnitPower)
             Dim v As Double
             Parts.TryGetValue(name, v)
             Return v * UnitPower.Btu_per_Hour
@@ -60,6 +66,12 @@ Namespace Belderio.HeatLoss.ManualJ
 
         Private Sub SetPart(name As String, value As Measure(Of UnitPower))
             Parts(name) = If(value Is Nothing, 0, value.ConvertTo(UnitPower.Btu_per_Hour))
+        End Sub
+
+        Friend Sub AddPart(name As String, btuh As Double)
+            Dim v As Double
+            Parts.TryGetValue(name, v)
+            Parts(name) = v + btuh
         End Sub
 
         ''' <summary>Walls above grade.</summary>
@@ -82,7 +94,7 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Windows.</summary>
+        ''' <summary>Windows (sun included for cooling).</summary>
         Public Property Windows As Measure(Of UnitPower)
             Get
                 Return Part("Windows")
@@ -102,7 +114,7 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Skylights.</summary>
+        ''' <summary>Skylights (sun included for cooling).</summary>
         Public Property Skylights As Measure(Of UnitPower)
             Get
                 Return Part("Skylights")
@@ -142,7 +154,7 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Back loss of radiant floors into rooms below.</summary>
+        ''' <summary>Back loss of radiant floors into rooms below (not part of the totals).</summary>
         Public Property RadiantPanelLossInternal As Measure(Of UnitPower)
             Get
                 Return Part("RadiantPanelLossInternal")
@@ -172,7 +184,7 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Sensible loss of ducts.</summary>
+        ''' <summary>Sensible load of the ducts.</summary>
         Public Property DuctLoad_Sensible As Measure(Of UnitPower)
             Get
                 Return Part("DuctLoad_Sensible")
@@ -202,7 +214,27 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Latent load of humidifying the outdoor air.</summary>
+        ''' <summary>Sensible internal gains.</summary>
+        Public Property Internal_Sensible As Measure(Of UnitPower)
+            Get
+                Return Part("Internal_Sensible")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Internal_Sensible", value)
+            End Set
+        End Property
+
+        ''' <summary>Blower motor heat.</summary>
+        Public Property Blower As Measure(Of UnitPower)
+            Get
+                Return Part("Blower")
+            End Get
+            Set(value As Measure(Of UnitPower))
+                SetPart("Blower", value)
+            End Set
+        End Property
+
+        ''' <summary>Latent load of humidifying outdoor air in winter (not part of the sensible totals).</summary>
         Public Property Humidity As Measure(Of UnitPower)
             Get
                 Return Part("Humidity")
@@ -212,53 +244,87 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Conduction through the envelope, radiant back losses not included.</summary>
-        Public ReadOnly Property TotalConductiveLoss_LessBackloss As Measure(Of UnitPower)
+        ''' <summary>Same as Infiltration_Sensible.</summary>
+        Public ReadOnly Property Infiltration As Measure(Of UnitPower)
             Get
-                Return Sum("AboveGradeWalls", "BelowGradeWalls", "Windows", "Doors", "Skylights", "Ceilings", "Floors")
+                Return Part("Infiltration_Sensible")
             End Get
         End Property
 
-        ''' <summary>Conduction, air, ducts, piping and the added load: what the room's heating must make up.</summary>
+        ''' <summary>Same as Ventilation_Sensible.</summary>
+        Public ReadOnly Property Ventilation As Measure(Of UnitPower)
+            Get
+                Return Part("Ventilation_Sensible")
+            End Get
+        End Property
+
+        ''' <summary>Same as Internal_Sensible.</summary>
+        Public ReadOnly Property Internal As Measure(Of UnitPower)
+            Get
+                Return Part("Internal_Sensible")
+            End Get
+        End Property
+
+        ''' <summary>Same as DuctLoad_Sensible.</summary>
+        Public ReadOnly Property DuctLoad As Measure(Of UnitPower)
+            Get
+                Return Part("DuctLoad_Sensible")
+            End Get
+        End Property
+
+        ''' <summary>Conduction through the envelope, radiant back losses not included.</summary>
+        Public ReadOnly Property TotalConductiveLoss_LessBackloss As Measure(Of UnitPower)
+            Get
+                Return s_Envelope.Sum(Function(n) Part(n).ConvertTo(UnitPower.Btu_per_Hour)) * UnitPower.Btu_per_Hour
+            End Get
+        End Property
+
+        ''' <summary>Every sensible part but the radiant back losses: what the room's own heating or cooling must make up.</summary>
         Public ReadOnly Property TotalSensibleLessRadiantLoad As Measure(Of UnitPower)
             Get
-                Return Sum("AboveGradeWalls", "BelowGradeWalls", "Windows", "Doors", "Skylights", "Ceilings", "Floors",
-                           "Infiltration_Sensible", "Ventilation_Sensible", "DuctLoad_Sensible", "PipingLoad", "Other_Sensible")
+                Return Parts.Where(Function(kv) Not s_NotSensible.Contains(kv.Key) AndAlso kv.Key <> "RadiantPanelLossExternal").Sum(Function(kv) kv.Value) * UnitPower.Btu_per_Hour
             End Get
         End Property
 
         ''' <summary>The sensible load including the radiant back loss out of the house.</summary>
         Public ReadOnly Property TotalSensibleLoad As Measure(Of UnitPower)
             Get
-                Return (TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour) + Part("RadiantPanelLossExternal").ConvertTo(UnitPower.Btu_per_Hour)) * UnitPower.Btu_per_Hour
+                Return Parts.Where(Function(kv) Not s_NotSensible.Contains(kv.Key)).Sum(Function(kv) kv.Value) * UnitPower.Btu_per_Hour
             End Get
         End Property
 
-        Private Function Sum(ParamArray names As String()) As Measure(Of UnitPower)
-            Dim t As Double = 0
-            For Each n In names
-                Dim v As Double
-                If Parts.TryGetValue(n, v) Then t += v
-            Next
-            Return t * UnitPower.Btu_per_Hour
-        End Function
+        ''' <summary>Same as <see cref="TotalSensibleLoad"/> (the sensible gain of a cooling load).</summary>
+        Public ReadOnly Property HeatGain As Measure(Of UnitPower)
+            Get
+                Return TotalSensibleLoad
+            End Get
+        End Property
 
-        Friend Sub Add(other As JZoneWinterLoad)
-            For Each kv In other.Parts
-                Dim v As Double
-                Parts.TryGetValue(kv.Key, v)
-                Parts(kv.Key) = v + kv.Value
-            Next
-        End Sub
-    End Class
+        ''' <summary>Latent load (cooling: outdoor air and internal gains).</summary>
+        Public Property TotalLatentLoad As Measure(Of UnitPower)
+            Get
+                Return m_Latent * UnitPower.Btu_per_Hour
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_Latent = If(value Is Nothing, 0, value.ConvertTo(UnitPower.Btu_per_Hour))
+            End Set
+        End Property
 
-    ''' <summary>
-    ''' The cooling load of a room or zone: sensible gains by part and the latent gain.
-    ''' </summary>
-    Public Class JZoneSummerLoad
-        Friend Sensible As New Dictionary(Of String, Double)
-        Private m_Latent As Double
-        Private m_AED As New JAEDCurve
+        ''' <summary>Sensible plus latent in tons of cooling (12,000 Btu/h).</summary>
+        Public ReadOnly Property TotalTons As Double
+            Get
+                Return (TotalSensibleLoad.ConvertTo(UnitPower.Btu_per_Hour) + m_Latent) / 12000.0
+            End Get
+        End Property
+
+        ''' <summary>Sensible heat ratio: sensible over sensible plus latent; 1 with no load.</summary>
+        Public ReadOnly Property SHR As Double
+            Get
+                Dim sens = TotalSensibleLoad.ConvertTo(UnitPower.Btu_per_Hour)
+                If sens + m_Latent <= 0 Then Return 1
+                Return sens / (sens + m_Latent)
+            End Get
+        End Property
 
         ''' <summary>Hourly glazing gain of the rooms.</summary>
         Public ReadOnly Property AED As JAEDCurve
@@ -281,147 +347,8 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
-        ''' <summary>Sensible gain of one part, Btu/h (Windows, Skylights, AboveGradeWalls, Doors, Ceilings, Floors, Infiltration, Internal).</summary>
-        Public ReadOnly Property Part(name As String) As Measure(Of UnitPower)
-            Get
-                Dim v As Double
-                Sensible.TryGetValue(name, v)
-                Return v * UnitPower.Btu_per_Hour
-            End Get
-        End Property
-
-        ''' <summary>Sum of the sensible gains.</summary>
-        Public ReadOnly Property HeatGain As Measure(Of UnitPower)
-            Get
-                Return Sensible.Values.Sum() * UnitPower.Btu_per_Hour
-            End Get
-        End Property
-
-        ''' <summary>Same as <see cref="HeatGain"/>.</summary>
-        Public ReadOnly Property TotalSensibleLoad As Measure(Of UnitPower)
-            Get
-                Return HeatGain
-            End Get
-        End Property
-
-        ''' <summary>Walls above grade.</summary>
-        Public ReadOnly Property AboveGradeWalls As Measure(Of UnitPower)
-            Get
-                Return Part("AboveGradeWalls")
-            End Get
-        End Property
-
-        ''' <summary>Windows, sun included.</summary>
-        Public ReadOnly Property Windows As Measure(Of UnitPower)
-            Get
-                Return Part("Windows")
-            End Get
-        End Property
-
-        ''' <summary>Doors.</summary>
-        Public ReadOnly Property Doors As Measure(Of UnitPower)
-            Get
-                Return Part("Doors")
-            End Get
-        End Property
-
-        ''' <summary>Skylights, sun included.</summary>
-        Public ReadOnly Property Skylights As Measure(Of UnitPower)
-            Get
-                Return Part("Skylights")
-            End Get
-        End Property
-
-        ''' <summary>Ceilings.</summary>
-        Public ReadOnly Property Ceilings As Measure(Of UnitPower)
-            Get
-                Return Part("Ceilings")
-            End Get
-        End Property
-
-        ''' <summary>Floors.</summary>
-        Public ReadOnly Property Floors As Measure(Of UnitPower)
-            Get
-                Return Part("Floors")
-            End Get
-        End Property
-
-        ''' <summary>Air leakage, sensible.</summary>
-        Public ReadOnly Property Infiltration As Measure(Of UnitPower)
-            Get
-                Return Part("Infiltration")
-            End Get
-        End Property
-
-        ''' <summary>Ventilation, sensible.</summary>
-        Public ReadOnly Property Ventilation As Measure(Of UnitPower)
-            Get
-                Return Part("Ventilation")
-            End Get
-        End Property
-
-        ''' <summary>People, sensible.</summary>
-        Public ReadOnly Property Internal As Measure(Of UnitPower)
-            Get
-                Return Part("Internal")
-            End Get
-        End Property
-
-        ''' <summary>Ducts, sensible.</summary>
-        Public ReadOnly Property DuctLoad As Measure(Of UnitPower)
-            Get
-                Return Part("DuctLoad")
-            End Get
-        End Property
-
-        ''' <summary>Blower motor heat.</summary>
-        Public ReadOnly Property Blower As Measure(Of UnitPower)
-            Get
-                Return Part("Blower")
-            End Get
-        End Property
-
-        ''' <summary>The sensible gain (no radiant panels in cooling).</summary>
-        Public ReadOnly Property TotalSensibleLessRadiantLoad As Measure(Of UnitPower)
-            Get
-                Return HeatGain
-            End Get
-        End Property
-
-        ''' <summary>Sensible heat ratio: sensible over sensible plus latent; 1 with no load.</summary>
-        Public ReadOnly Property SHR As Double
-            Get
-                Dim sens = Sensible.Values.Sum()
-                If sens + m_Latent <= 0 Then Return 1
-                Return sens / (sens + m_Latent)
-            End Get
-        End Property
-
-        ''' <summary>Latent gain of outdoor air and people.</summary>
-        Public Property TotalLatentLoad As Measure(Of UnitPower)
-            Get
-                Return m_Latent * UnitPower.Btu_per_Hour
-            End Get
-            Set(value As Measure(Of UnitPower))
-                m_Latent = If(value Is Nothing, 0, value.ConvertTo(UnitPower.Btu_per_Hour))
-            End Set
-        End Property
-
-        ''' <summary>Sensible plus latent in tons of cooling (12,000 Btu/h).</summary>
-        Public ReadOnly Property TotalTons As Double
-            Get
-                Return (Sensible.Values.Sum() + m_Latent) / 12000.0
-            End Get
-        End Property
-
-        Friend Sub AddPart(name As String, btuh As Double)
-            Dim v As Double
-            Sensible.TryGetValue(name, v)
-            Sensible(name) = v + btuh
-        End Sub
-
-        Friend Sub Add(other As JZoneSummerLoad)
-            For Each kv In other.Sensible
+        Friend Sub Add(other As JZoneLoadItem)
+            For Each kv In other.Parts
                 AddPart(kv.Key, kv.Value)
             Next
             m_Latent += other.m_Latent
@@ -434,9 +361,9 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' </summary>
     Public Class JZoneLoad
         Private m_Rooms As New JRoomCollection
-        Private m_Winter As New JZoneWinterLoad
-        Private m_Summer As New JZoneSummerLoad
-        Private m_Fall As New JZoneSummerLoad
+        Private m_Winter As New JZoneLoadItem
+        Private m_Summer As New JZoneLoadItem
+        Private m_Fall As New JZoneLoadItem
         Private m_LoadMethod As JLoadMethod = JLoadMethod.Peak
 
         ''' <summary>The rooms the load covers.</summary>
@@ -447,21 +374,21 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
 
         ''' <summary>Heating load.</summary>
-        Public ReadOnly Property Winter As JZoneWinterLoad
+        Public ReadOnly Property Winter As JZoneLoadItem
             Get
                 Return m_Winter
             End Get
         End Property
 
         ''' <summary>Cooling load.</summary>
-        Public ReadOnly Property Summer As JZoneSummerLoad
+        Public ReadOnly Property Summer As JZoneLoadItem
             Get
                 Return m_Summer
             End Get
         End Property
 
         ''' <summary>Cooling load at the fall (low sun) condition.</summary>
-        Public ReadOnly Property Fall As JZoneSummerLoad
+        Public ReadOnly Property Fall As JZoneLoadItem
             Get
                 Return m_Fall
             End Get
@@ -486,7 +413,7 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
 
         ''' <summary>The cooling load of the chosen method: summer, fall, or the peak season's.</summary>
-        Public ReadOnly Property PeakCoolingSeasonLoad As JZoneSummerLoad
+        Public ReadOnly Property PeakCoolingSeasonLoad As JZoneLoadItem
             Get
                 Select Case m_LoadMethod
                     Case JLoadMethod.Summer : Return m_Summer

@@ -213,7 +213,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     For Each r In cooled
                         Dim z = season(r)
                         Dim own = z.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)
-                        z.AddPart("DuctLoad", own * res.SensibleFactor)
+                        z.AddPart("DuctLoad_Sensible", own * res.SensibleFactor)
                         If cooledArea > 0 Then z.TotalLatentLoad = Btuh(z.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + latent * Ft2(r.Area) / cooledArea)
                     Next
                 Next
@@ -256,9 +256,9 @@ Namespace Belderio.HeatLoss.ManualJ
                     .NetFlow = (hv.Load.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM) * hShare) * UnitVolumetricFlowRate.CFM}
                 r.ZoneLoad.Winter.Ventilation_Sensible = r.VentilationWinter.Sensible
                 r.ZoneLoad.Winter.Humidity = Btuh(r.ZoneLoad.Winter.Humidity.ConvertTo(UnitPower.Btu_per_Hour) + r.VentilationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour))
-                r.ZoneLoad.Summer.AddPart("Ventilation", cv.LoadSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Summer.AddPart("Ventilation_Sensible", cv.LoadSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
                 r.ZoneLoad.Summer.TotalLatentLoad = Btuh(r.ZoneLoad.Summer.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
-                r.ZoneLoad.Fall.AddPart("Ventilation", cv.LoadFall.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Fall.AddPart("Ventilation_Sensible", cv.LoadFall.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
                 r.ZoneLoad.Fall.TotalLatentLoad = Btuh(r.ZoneLoad.Fall.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadFall.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
             Next
         End Sub
@@ -443,11 +443,11 @@ Namespace Belderio.HeatLoss.ManualJ
                 .Humidity = r.InfiltrationWinter.Latent
                 .Other_Sensible = If(heat, If(r.AdditionalHeatingLoad, UnitPower.Zero), UnitPower.Zero)
             End With
-            z.Summer.AddPart("Infiltration", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
-            z.Summer.AddPart("Internal", If(cool, internalSensible, 0))
+            z.Summer.AddPart("Infiltration_Sensible", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
+            z.Summer.AddPart("Internal_Sensible", If(cool, internalSensible, 0))
             z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, internalLatent, 0))
             ' Fall: the same gains but for the glazing under the low sun.
-            For Each kv In z.Summer.Sensible
+            For Each kv In z.Summer.Parts
                 If kv.Key <> "Windows" AndAlso kv.Key <> "Skylights" Then z.Fall.AddPart(kv.Key, kv.Value)
             Next
             z.Fall.AddPart("Windows", r.Windows.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
