@@ -935,6 +935,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JInfiltration
 
 #Region "Fields"
+        Private m_ExposureCategory As InfiltrationExposures
         Private m_ConstructionCategory As ConstructionTightness = ConstructionTightness.Average
         Private m_Storeys As Integer = 1
         Private m_WindShielding As WindShielding = WindShielding.Light
@@ -979,6 +980,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As Integer)
                 m_NumFirePlaces = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the inputs describe a whole house or one floor of a multi-unit building.</summary>
+        Public Property ExposureCategory As InfiltrationExposures
+            Get
+                Return m_ExposureCategory
+            End Get
+            Set(value As InfiltrationExposures)
+                m_ExposureCategory = value
             End Set
         End Property
 

@@ -83,3 +83,21 @@ Namespace Belderio.HeatLoss.ManualJ
         <Description("Total percent")> TotalPercent = 5
     End Enum
 End Namespace
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>What the air leakage inputs describe: a whole house, or one floor (unit) of a multi-unit building.</summary>
+    Public Enum InfiltrationExposures
+        <Description("Whole house")> Building = 0
+        <Description("Floor of a multi-unit building")> Floor = 1
+    End Enum
+End Namespace
+
+Namespace Belderio.HeatLoss.ManualJ.Fenestration
+    ''' <summary>Surface in front of glazing, which reflects sun onto it.</summary>
+    Public Enum ForegroundSurfaceType
+        <Description("Default (grass, landscaping)")> [Default] = 0
+        <Description("Concrete or light paving")> Concrete = 1
+        <Description("Water")> Water = 2
+        <Description("Sand or snow")> SandOrSnow = 3
+    End Enum
+End Namespace
