@@ -85,6 +85,17 @@ Namespace HeatLoss
             ' The back loss is outside what the room's heating must make up.
             Assert.Equal(Btuh(r.ZoneLoad.Winter.TotalSensibleLessRadiantLoad) + 2420.6, Btuh(r.ZoneLoad.Winter.TotalSensibleLoad), 0)
 
+            ' R-10 edge insulation (RSI 1.761, F = 0.69 W/m·K = 0.3987 Btu/h·ft·°F) counts for 22B but not for 22A.
+            plain.SlabInsulation = 10.0 * UnitRValue.R
+            plain.SlabInsulationConfig = "22A"
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(1783.6, Btuh(plain.Load.Winter.Heatloss), 0)
+            plain.SlabInsulationConfig = "22B"
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(976.7, Btuh(plain.Load.Winter.Heatloss), 0)
+            Assert.Equal("22B - Vertical edge insulation", MJSlabConfigCollection.SafeGetDescription("22b"))
+            Assert.Equal("99Z", MJSlabConfigCollection.SafeGetDescription("99Z"))
+
             ' A warmer panel: the loss and the room's back loss follow.
             heated.RadiantSurfaceTemp = 100.0 * UnitTemperature.Fahernheit
             JLoadCalculation.UpdateRadiantFloorLoss(r, heated, b)

@@ -42,6 +42,19 @@ Namespace Belderio.HeatLoss
         End Function
 
         ''' <summary>
+        ''' The location of this list in the same city and province or state as
+        ''' <paramref name="location"/> (or as the listed location a custom one started from); Nothing where there is none.
+        ''' </summary>
+        Public Function FindEquivalentLocation(location As DesignLocation) As DesignLocation
+            If location Is Nothing Then Return Nothing
+            Dim wanted = If(location.BaseLocation, location)
+            For Each l In FilterByCity(wanted.Name)
+                If String.Equals(l.ProvState, wanted.ProvState, StringComparison.OrdinalIgnoreCase) Then Return l
+            Next
+            Return Nothing
+        End Function
+
+        ''' <summary>
         ''' The location of this list that stands for <paramref name="location"/> (another source's
         ''' entry, or a custom one): same city and province or state, else same city, else the
         ''' first entry of <paramref name="fallbackCity"/>, else the first entry.

@@ -491,7 +491,10 @@ Namespace Belderio.HeatLoss.ManualJ
             If r.IsHeated AndAlso fl.IncludeHeating Then
                 Select Case fl.SpaceBelow
                     Case JSpaceBelow.SlabOnGrade
-                        Dim edgeRsi = (RIP(fl.SlabInsulation) + If(fl.IsRadiant, RIP(fl.AdditionalPanelInsulation), 0)) * 0.1761102
+                        ' A configuration with no insulation ignores the R value entered.
+                        Dim config = MJSlabConfigCollection.Find(fl.SlabInsulationConfig)
+                        Dim slabR = If(config IsNot Nothing AndAlso Not config.UsesInsulation, 0, RIP(fl.SlabInsulation))
+                        Dim edgeRsi = (slabR + If(fl.IsRadiant, RIP(fl.AdditionalPanelInsulation), 0)) * 0.1761102
                         Dim fIP = CSA2012.Calculations.SlabEdgeFactor(edgeRsi) / EdgeFactorSIPerIP
                         loss = fIP * fl.Perimeter.ConvertTo(UnitLength.Feet) * Math.Max(0, warm - tOut)
                     Case JSpaceBelow.Basement
