@@ -62,6 +62,11 @@ Namespace HeatLoss
 
             ' The house load is its one room's.
             Assert.Equal(Btuh(w.TotalSensibleLoad), Btuh(b.ZoneLoad().Winter.TotalSensibleLoad), 6)
+
+            ' Drapes over half the glass (0.75) and a fine insect screen (0.6): 1 - 0.5 × 0.25 = 0.875, × 0.6.
+            r.Windows(0).Adjustments = New Fenestration.JGlazingAdjustments With {.InternalShading = Fenestration.InternalShading.Drapes, .InternalShadingCoverage = 0.5, .InsectScreen = Fenestration.InsectScreen.Fine_Mesh}
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(150 + 654 * 0.525, Btuh(r.Windows(0).Load.Summer.HeatGain), 3)
         End Sub
 
         <Fact>

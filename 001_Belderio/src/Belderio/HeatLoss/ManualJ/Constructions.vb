@@ -87,6 +87,11 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
     End Class
 
+    ''' <summary>Skylight glazing.</summary>
+    Public Class JSkylightConstruction
+        Inherits JWindowConstruction
+    End Class
+
     ''' <summary>The constructions a new Manual J project starts from.</summary>
     Public Class JDefaultConstructions
         ''' <summary>Double glazed clear window, U-0.49, SHGC 0.6.</summary>

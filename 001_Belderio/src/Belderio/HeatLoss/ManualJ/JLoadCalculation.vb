@@ -339,7 +339,7 @@ Namespace Belderio.HeatLoss.ManualJ
                 For Each x In w.Windows
                     Dim ux = 1 / RIP(x.Construction)
                     Dim a = Ft2(x.NetArea)
-                    Dim solar = If(cool AndAlso w.IncludeCooling AndAlso Not w.IsPartition, a * Shgc(x.Construction) * ShadingFactor(x.InternalShading), 0)
+                    Dim solar = If(cool AndAlso w.IncludeCooling AndAlso Not w.IsPartition, a * Shgc(x.Construction) * If(x.Adjustments Is Nothing, ShadingFactor(x.InternalShading), x.Adjustments.SolarFactor()), 0)
                     SetWinter(x, ux * a * htd)
                     SetSummer(x, ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, False), ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, True))
                     HourlyGlazing(x, ux * a * ctd, solar, x.Exposure, False, latitude, z)
@@ -384,7 +384,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     Dim a = Ft2(s.NetArea)
                     Dim hdt = If(heat, Math.Max(0, ti - tOut), 0)
                     Dim cdt = If(cool, Math.Max(0, tOutSummer - tc), 0)
-                    Dim solar = If(cool, a * Shgc(s.Construction), 0)
+                    Dim solar = If(cool, a * Shgc(s.Construction) * (1 - Math.Max(0, Math.Min(1, s.InternalShadingCoverage)) * (1 - ShadingFactor(s.InternalShading))), 0)
                     Dim flat = s.Tilt < 30
                     SetWinter(s, us * a * hdt)
                     SetSummer(s, us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, False), us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, True))

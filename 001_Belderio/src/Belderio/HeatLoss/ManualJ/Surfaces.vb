@@ -250,6 +250,7 @@ Namespace Belderio.HeatLoss.ManualJ
         Inherits JSurface
 
 #Region "Fields"
+        Private m_Adjustments As Fenestration.JGlazingAdjustments
         Private m_Width As Measure(Of UnitLength) = UnitLength.Zero
         Private m_Height As Measure(Of UnitLength) = UnitLength.Zero
         Private m_InternalShading As Fenestration.InternalShading
@@ -283,6 +284,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As Fenestration.InternalShading)
                 m_InternalShading = value
+            End Set
+        End Property
+
+        ''' <summary>What shades the glass; Nothing for the interior shading alone.</summary>
+        Public Property Adjustments As Fenestration.JGlazingAdjustments
+            Get
+                Return m_Adjustments
+            End Get
+            Set(value As Fenestration.JGlazingAdjustments)
+                m_Adjustments = value
             End Set
         End Property
 
@@ -343,6 +354,8 @@ Namespace Belderio.HeatLoss.ManualJ
         Inherits JSurface
 
 #Region "Fields"
+        Private m_InternalShading As Fenestration.InternalShading
+        Private m_InternalShadingCoverage As Double = 1
         Private m_Width As Measure(Of UnitLength) = UnitLength.Zero
         Private m_Length As Measure(Of UnitLength) = UnitLength.Zero
         Private m_Tilt As Double
@@ -376,6 +389,36 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As Double)
                 m_Tilt = value
+            End Set
+        End Property
+
+        ''' <summary>Interior shading.</summary>
+        Public Property InternalShading As Fenestration.InternalShading
+            Get
+                Return m_InternalShading
+            End Get
+            Set(value As Fenestration.InternalShading)
+                m_InternalShading = value
+            End Set
+        End Property
+
+        ''' <summary>Share of the glass the shading covers (0 to 1).</summary>
+        Public Property InternalShadingCoverage As Double
+            Get
+                Return m_InternalShadingCoverage
+            End Get
+            Set(value As Double)
+                m_InternalShadingCoverage = value
+            End Set
+        End Property
+
+        ''' <summary>Same as the length along the slope.</summary>
+        Public Property Height As Measure(Of UnitLength)
+            Get
+                Return m_Length
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Length = value
             End Set
         End Property
 
