@@ -439,6 +439,7 @@ Namespace Belderio.HeatLoss.CSA2012
     Public Class CSABuilding
 
 #Region "Fields"
+        Private m_FrontDoorWall As AboveGradeWall
         Private m_DesignLocation As DesignLocation
         Private m_SoilType As SoilType = SoilType.NormalConductivity
         Private m_WaterTable As WaterTableType = WaterTableType.Normal
@@ -667,6 +668,16 @@ Namespace Belderio.HeatLoss.CSA2012
             End Get
             Set(value As Measure(Of UnitTemperatureDiff))
                 m_CoolingAirDeltaT = value
+            End Set
+        End Property
+
+        ''' <summary>The wall holding the front door, where known.</summary>
+        Public Property FrontDoorWall As AboveGradeWall
+            Get
+                Return m_FrontDoorWall
+            End Get
+            Set(value As AboveGradeWall)
+                m_FrontDoorWall = value
             End Set
         End Property
 

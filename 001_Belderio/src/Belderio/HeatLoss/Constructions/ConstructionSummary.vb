@@ -1,11 +1,25 @@
 Imports Belderio.Units
 
 Namespace Belderio.HeatLoss
+    ''' <summary>A construction that lets sun through: glazing.</summary>
+    Public Interface IGlazingConstruction
+        ''' <summary>Solar heat gain coefficient (0 to 1).</summary>
+        ReadOnly Property SHGC As Double
+    End Interface
+
     ''' <summary>
     ''' Glazing: a construction known by its overall R value and solar heat gain coefficient.
     ''' </summary>
     Public Class BuildingGlazingConstruction
         Inherits BuildingConstruction
+        Implements IGlazingConstruction
+
+        ''' <summary>Solar heat gain coefficient.</summary>
+        Private ReadOnly Property GlazingSHGC As Double Implements IGlazingConstruction.SHGC
+            Get
+                Return SHGC
+            End Get
+        End Property
 
         Public Sub New()
         End Sub

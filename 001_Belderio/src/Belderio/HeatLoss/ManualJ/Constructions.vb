@@ -73,6 +73,14 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>Glazing with its Manual J number, style and solar heat gain coefficient.</summary>
     Public Class JWindowConstruction
         Inherits JConstruction
+        Implements IGlazingConstruction
+
+        ''' <summary>Solar heat gain coefficient.</summary>
+        Private ReadOnly Property GlazingSHGC As Double Implements IGlazingConstruction.SHGC
+            Get
+                Return SHGC
+            End Get
+        End Property
 
         Private m_WindowStyle As WindowStyle = WindowStyle.Window
 
