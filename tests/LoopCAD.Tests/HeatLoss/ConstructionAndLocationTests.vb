@@ -155,5 +155,32 @@ Namespace HeatLoss
             Assert.Equal(41.478, withVent.InfiltrationFlowRate.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s), 2)
             Assert.Equal(2365.0, withVent.SensibleHeatloss.ConvertTo(UnitPower.Watts), 0)
         End Sub
+        <Fact>
+        Public Sub SummariesAddUpByPartAndPerArea()
+            Dim a As New HeatlossSummary With {.Area = 20.0 * UnitArea.Meters2, .WallLoss = 500.0 * UnitPower.Watts, .InfiltrationLoss = 300.0 * UnitPower.Watts,
+                .RadiantHeatingLoad = 800.0 * UnitPower.Watts, .RoomTemperature = 21.0 * UnitTemperature.Celcius}
+            a.HeatingTypeList.Add(HeatingType.Radiant)
+            Dim b As New HeatlossSummary With {.Area = 30.0 * UnitArea.Meters2, .InteriorArea = 30.0 * UnitArea.Meters2, .WindowLoss = 400.0 * UnitPower.Watts,
+                .ForcedAirLoad = 400.0 * UnitPower.Watts, .RoomTemperature = 18.0 * UnitTemperature.Celcius}
+            b.HeatingTypeList.Add(HeatingType.ForcedAir)
+            Dim zone As New HeatlossSummary
+            zone.Add(a)
+            zone.Add(b)
+
+            Assert.Equal(900.0, zone.TotalConductiveHeatloss.ConvertTo(UnitPower.Watts), 6)
+            Assert.Equal(1200.0, zone.TotalHeatloss.ConvertTo(UnitPower.Watts), 6)
+            Assert.Equal(1200.0, zone.TotalLoad.ConvertTo(UnitPower.Watts), 6)
+            ' Per area over the interior area where one is given (30 m²), else the area.
+            Assert.Equal(40.0, zone.UnitLoss.ConvertTo(UnitPowerFlux.Watts_Per_m2), 6)
+            Assert.Equal(15.0, a.InfiltrationLossUnit.ConvertTo(UnitPowerFlux.Watts_Per_m2), 6)
+            Assert.Equal("Radiant, Forced Air", zone.HeatingType)
+            Assert.True(zone.IsMultipleRoomTemp)
+            Assert.Null(zone.RoomTemperature)
+            Assert.Equal(2, zone.Count)
+
+            zone.Clear()
+            Assert.Equal(0.0, zone.TotalHeatloss.ConvertTo(UnitPower.Watts), 9)
+            Assert.Empty(zone.HeatingTypeList)
+        End Sub
     End Class
 End Namespace

@@ -29,6 +29,7 @@ Namespace Belderio.HeatLoss
         Private m_ForcedAirLoad As Measure(Of UnitPower) = UnitPower.Zero
         Private m_BaseBoardLoad As Measure(Of UnitPower) = UnitPower.Zero
         Private m_OtherLoad As Measure(Of UnitPower) = UnitPower.Zero
+        Private m_FloorPanelLoss As Measure(Of UnitPower) = UnitPower.Zero
         Private m_IsMultipleRoomTemp As Boolean
         Private m_Count As Integer
 #End Region
@@ -253,6 +254,16 @@ Namespace Belderio.HeatLoss
 
 
 
+        ''' <summary>Loss of the radiant panel through the floor.</summary>
+        Public Property FloorPanelLoss As Measure(Of UnitPower)
+            Get
+                Return m_FloorPanelLoss
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_FloorPanelLoss = value
+            End Set
+        End Property
+
 #End Region
 
         ''' <summary>Names of the heating types in the summary, joined with commas.</summary>
@@ -283,7 +294,7 @@ Namespace Belderio.HeatLoss
             End Get
         End Property
 
-        ''' <summary>Total heat loss per unit of area; zero with no area.</summary>
+        ''' <summary>Total heat loss per unit of area (see UnitLoadArea); zero with no area.</summary>
         Public ReadOnly Property UnitLoss As Measure(Of UnitPowerFlux)
             Get
                 Return PerArea(TotalHeatloss)
@@ -311,6 +322,124 @@ Namespace Belderio.HeatLoss
             End Get
         End Property
 
+        ''' <summary>Area the per-area figures are worked out on: the interior area, else the area.</summary>
+        Public ReadOnly Property UnitLoadArea As Measure(Of UnitArea)
+            Get
+                Return If(SI.M2(m_InteriorArea) > 0, m_InteriorArea, m_Area)
+            End Get
+        End Property
+
+        ''' <summary>Summaries added into this one.</summary>
+        Public ReadOnly Property Count As Integer
+            Get
+                Return m_Count
+            End Get
+        End Property
+
+        ''' <summary>Floor loss plus the radiant panel's loss through the floor.</summary>
+        Public ReadOnly Property TotalFloorLoad As Measure(Of UnitPower)
+            Get
+                Return Sum(m_FloorLoss, m_FloorPanelLoss)
+            End Get
+        End Property
+
+        ''' <summary>All component losses: conduction, outdoor air and the added load.</summary>
+        Public ReadOnly Property TotalComponentLoad As Measure(Of UnitPower)
+            Get
+                Return TotalHeatloss
+            End Get
+        End Property
+
+        ''' <summary>Walls per unit area.</summary>
+        Public ReadOnly Property WallLossUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(m_WallLoss)
+            End Get
+        End Property
+
+        ''' <summary>Windows per unit area.</summary>
+        Public ReadOnly Property WindowLossUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(m_WindowLoss)
+            End Get
+        End Property
+
+        ''' <summary>Doors per unit area.</summary>
+        Public ReadOnly Property DoorLossUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(m_DoorLoss)
+            End Get
+        End Property
+
+        ''' <summary>Skylights per unit area.</summary>
+        Public ReadOnly Property SkylightLossUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(m_SkylightLoss)
+            End Get
+        End Property
+
+        ''' <summary>Ceilings per unit area.</summary>
+        Public ReadOnly Property CeilingLossUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(m_CeilingLoss)
+            End Get
+        End Property
+
+        ''' <summary>Outdoor air per unit area.</summary>
+        Public ReadOnly Property InfiltrationLossUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(m_InfiltrationLoss)
+            End Get
+        End Property
+
+        ''' <summary>Added load per unit area.</summary>
+        Public ReadOnly Property AdditionalLossUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(m_AdditionalLoss)
+            End Get
+        End Property
+
+        ''' <summary>Recovered panel loss per unit area.</summary>
+        Public ReadOnly Property RecoveredPanelLossUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(m_RecoveredPanelLoss)
+            End Get
+        End Property
+
+        ''' <summary>Floor load per unit area.</summary>
+        Public ReadOnly Property TotalFloorLoadUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(TotalFloorLoad)
+            End Get
+        End Property
+
+        ''' <summary>Component load per unit area.</summary>
+        Public ReadOnly Property TotalComponentLoadUnit As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(TotalComponentLoad)
+            End Get
+        End Property
+
+        ''' <summary>Load met by the heating systems per unit area.</summary>
+        Public ReadOnly Property TotalUnitLoad As Measure(Of UnitPowerFlux)
+            Get
+                Return PerArea(TotalLoad)
+            End Get
+        End Property
+
+        ''' <summary>Sets every load and area back to zero and empties the heating types.</summary>
+        Public Sub Clear()
+            For Each f In GetType(HeatlossSummary).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                If f.FieldType Is GetType(Measure(Of UnitPower)) Then f.SetValue(Me, UnitPower.Zero)
+            Next
+            m_Area = UnitArea.Zero
+            m_InteriorArea = UnitArea.Zero
+            m_RoomTemperature = Nothing
+            m_IsMultipleRoomTemp = False
+            m_HeatingTypeList.Clear()
+            m_Count = 0
+        End Sub
+
         ''' <summary>
         ''' Adds another summary (a room's to a zone's, say): every load and area is summed, the
         ''' heating types are merged, and the room temperature is kept only while all agree.
@@ -335,6 +464,7 @@ Namespace Belderio.HeatLoss
             m_ForcedAirLoad = Sum(m_ForcedAirLoad, other.m_ForcedAirLoad)
             m_BaseBoardLoad = Sum(m_BaseBoardLoad, other.m_BaseBoardLoad)
             m_OtherLoad = Sum(m_OtherLoad, other.m_OtherLoad)
+            m_FloorPanelLoss = Sum(m_FloorPanelLoss, other.m_FloorPanelLoss)
             m_Area = (SI.M2(m_Area) + SI.M2(other.m_Area)) * UnitArea.Meters2
             m_InteriorArea = (SI.M2(m_InteriorArea) + SI.M2(other.m_InteriorArea)) * UnitArea.Meters2
             For Each t In other.m_HeatingTypeList
@@ -356,7 +486,7 @@ Namespace Belderio.HeatLoss
         End Function
 
         Private Function PerArea(p As Measure(Of UnitPower)) As Measure(Of UnitPowerFlux)
-            Dim a = SI.M2(m_Area)
+            Dim a = SI.M2(UnitLoadArea)
             If a <= 0 Then Return UnitPowerFlux.Zero
             Return (SI.W(p) / a) * UnitPowerFlux.Watts_Per_m2
         End Function
