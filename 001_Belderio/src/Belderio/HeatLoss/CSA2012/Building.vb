@@ -321,6 +321,28 @@ Namespace Belderio.HeatLoss.CSA2012
     Public Class RoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of Room)
 
+        ''' <summary>The rooms heated by forced air.</summary>
+        Public ReadOnly Property AirHeatedRooms As RoomCollection
+            Get
+                Dim c As New RoomCollection
+                For Each r In Me
+                    If r.IsHeated AndAlso r.IsAirHeated Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>The rooms cooled by forced air.</summary>
+        Public ReadOnly Property AirCooledRooms As RoomCollection
+            Get
+                Dim c As New RoomCollection
+                For Each r In Me
+                    If r.IsCooled AndAlso r.IsAirCooled Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
         ''' <summary>The room made from this drawing object, or Nothing.</summary>
         Public Function FindRoom(sourceObject As Object) As Room
             For Each r In Me

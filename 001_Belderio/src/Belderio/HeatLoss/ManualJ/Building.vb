@@ -740,6 +740,35 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JRoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of JRoom)
 
+        ''' <summary>The heated rooms.</summary>
+        Public ReadOnly Property HeatedRooms As JRoomCollection
+            Get
+                Dim c As New JRoomCollection
+                For Each r In Me
+                    If r.IsHeated Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>The cooled rooms.</summary>
+        Public ReadOnly Property CooledRooms As JRoomCollection
+            Get
+                Dim c As New JRoomCollection
+                For Each r In Me
+                    If r.IsCooled Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Volume of the rooms above grade: area × (height − depth below grade), not below zero.</summary>
+        Public ReadOnly Property TotalVolumeAboveGrade As Measure(Of UnitVolume)
+            Get
+                Return Me.Sum(Function(r) SI.M2(r.Area) * Math.Max(0, SI.M(r.AverageHeight) - SI.M(r.AverageDepthBelowGrade))) * UnitVolume.Meters3
+            End Get
+        End Property
+
         ''' <summary>Sum of the rooms' floor areas.</summary>
         Public ReadOnly Property TotalArea As Measure(Of UnitArea)
             Get
