@@ -53,6 +53,7 @@ Namespace HeatLoss
             ' The house total is the sum of its one room.
             Assert.Equal(W(rm.HeatLoss.TotalSensible), W(b.HeatLoss.TotalSensible), 6)
             Assert.Equal(0.19297, b.InfiltrationHeatLoss.AirChanges, 4)
+            Assert.Equal(50.0, b.DHTD.ConvertTo(UnitTemperatureDiff.Celcius), 6)
         End Sub
 
         <Fact>

@@ -51,6 +51,7 @@ Namespace HeatLoss
             ' 0.49 ACH of 2400 ft³ = 19.6 CFM; 1.1 × 19.6 × 70.
             Assert.Equal(19.6, r.InfiltrationWinter.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM), 6)
             Assert.Equal(1509.2, Btuh(w.Infiltration_Sensible), 1)
+            Assert.Equal(0.49, b.InfiltrationWinter.NetAirChanges.ConvertTo(UnitRate.PerHour), 6)
             Assert.Equal(3548.52, Btuh(w.TotalSensibleLoad), 0)
 
             ' Summer: conduction at CTD 20 plus 15 × 0.4 × 109 of sun on the south glass, 10 CFM of

@@ -718,6 +718,21 @@ Namespace Belderio.HeatLoss.CSA2012
             End Get
         End Property
 
+        ''' <summary>Design heating temperature difference: indoor minus outdoor.</summary>
+        Public ReadOnly Property DHTD As Measure(Of UnitTemperatureDiff)
+            Get
+                Return HeatTransfer.Difference(m_IndoorHeatingTemp, m_DesignLocation.OutdoorHeatingDesignTemp)
+            End Get
+        End Property
+
+        ''' <summary>Design cooling temperature difference: outdoor minus indoor (zero with no outdoor cooling temperature).</summary>
+        Public ReadOnly Property DCTD As Measure(Of UnitTemperatureDiff)
+            Get
+                If m_DesignLocation.OutdoorCoolingDesignTemp Is Nothing Then Return UnitTemperatureDiff.Zero
+                Return HeatTransfer.Difference(m_DesignLocation.OutdoorCoolingDesignTemp, m_IndoorCoolingTemp)
+            End Get
+        End Property
+
         ''' <summary>The heated rooms grouped by heating zone, with their air flows.</summary>
         Public ReadOnly Property HeatingZones As CSAZoneCollection
             Get

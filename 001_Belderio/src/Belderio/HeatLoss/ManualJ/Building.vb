@@ -7,6 +7,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JAirLoad
 
 #Region "Fields"
+        Private m_NetAirChanges As Measure(Of UnitRate) = 0.0 * UnitRate.PerHour
         Private m_Sensible As Measure(Of UnitPower) = UnitPower.Zero
         Private m_Latent As Measure(Of UnitPower) = UnitPower.Zero
         Private m_NetFlow As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
@@ -40,6 +41,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As Measure(Of UnitVolumetricFlowRate))
                 m_NetFlow = value
+            End Set
+        End Property
+
+        ''' <summary>Air changes per hour the flow stands for.</summary>
+        Public Property NetAirChanges As Measure(Of UnitRate)
+            Get
+                Return m_NetAirChanges
+            End Get
+            Set(value As Measure(Of UnitRate))
+                m_NetAirChanges = value
             End Set
         End Property
 
@@ -384,6 +395,15 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property Summer As JZoneLoadItem
             Get
                 Return m_Summer
+            End Get
+        End Property
+
+        ''' <summary>Floor area cooled per ton of the peak cooling load; 0 with no load.</summary>
+        Public ReadOnly Property CoolingSqFtPerTon As Double
+            Get
+                Dim tons = PeakCoolingSeasonLoad.TotalTons
+                If tons <= 0 Then Return 0
+                Return m_Rooms.Sum(Function(r) r.Area.ConvertTo(UnitArea.Feet2)) / tons
             End Get
         End Property
 
@@ -740,6 +760,30 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JRoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of JRoom)
 
+        ''' <summary>Heated rooms not heated by forced air.</summary>
+        Public ReadOnly Property NonDuctHeatedRooms As JRoomCollection
+            Get
+                Dim c As New JRoomCollection
+                For Each r In Me
+                    If r.IsHeated AndAlso Not r.AirHeated Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Every wall below grade of the rooms.</summary>
+        Public ReadOnly Property BelowGradeWalls As JWallBelowGradeCollection
+            Get
+                Dim c As New JWallBelowGradeCollection
+                For Each r In Me
+                    For Each w In r.BelowGradeWalls
+                        c.Add(w)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
         ''' <summary>The heated rooms.</summary>
         Public ReadOnly Property HeatedRooms As JRoomCollection
             Get
@@ -964,6 +1008,8 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JInfiltration
 
 #Region "Fields"
+        Private m_InfiltrationMethod As InfiltrationMethod
+        Private m_MaxACH As Double
         Private m_ExposureCategory As InfiltrationExposures
         Private m_ConstructionCategory As ConstructionTightness = ConstructionTightness.Average
         Private m_Storeys As Integer = 1
@@ -1022,6 +1068,26 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
+        ''' <summary>How the leakage is estimated.</summary>
+        Public Property InfiltrationMethod As InfiltrationMethod
+            Get
+                Return m_InfiltrationMethod
+            End Get
+            Set(value As InfiltrationMethod)
+                m_InfiltrationMethod = value
+            End Set
+        End Property
+
+        ''' <summary>Upper limit of the air change rates; 0 for none.</summary>
+        Public Property MaxACH As Double
+            Get
+                Return m_MaxACH
+            End Get
+            Set(value As Double)
+                m_MaxACH = value
+            End Set
+        End Property
+
 #End Region
 
         ''' <summary>
@@ -1032,7 +1098,7 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property WinterACH As Double
             Get
                 Dim baseAch() As Double = {0.21, 0.35, 0.49, 0.63, 0.77}
-                Return baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor()
+                Return Capped(baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor())
             End Get
         End Property
 
@@ -1040,9 +1106,13 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property SummerACH As Double
             Get
                 Dim baseAch() As Double = {0.11, 0.18, 0.25, 0.32, 0.39}
-                Return baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor()
+                Return Capped(baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor())
             End Get
         End Property
+
+        Private Function Capped(ach As Double) As Double
+            Return If(m_MaxACH > 0, Math.Min(ach, m_MaxACH), ach)
+        End Function
 
         Private Function StoreyFactor() As Double
             If m_Storeys >= 3 Then Return 1.2
@@ -1067,6 +1137,8 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JBuilding
 
 #Region "Fields"
+        Private m_RoomLoadMethod As JLoadMethod = JLoadMethod.Peak
+        Private m_InfiltrationFall As JAirLoad = New JAirLoad
         Private m_CodeFreshAirRequirements As JCodeFreshAirRequirements = New JCodeFreshAirRequirements
         Private m_DuctSystems As JDuctSystemCollection = New JDuctSystemCollection
         Private m_InternalLoadsMode As JLoadScope = JLoadScope.Room
@@ -1328,6 +1400,26 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As JCodeFreshAirRequirements)
                 m_CodeFreshAirRequirements = value
+            End Set
+        End Property
+
+        ''' <summary>Which cooling load the room figures show.</summary>
+        Public Property RoomLoadMethod As JLoadMethod
+            Get
+                Return m_RoomLoadMethod
+            End Get
+            Set(value As JLoadMethod)
+                m_RoomLoadMethod = value
+            End Set
+        End Property
+
+        ''' <summary>The house's air leakage at the fall condition (set by the calculation).</summary>
+        Public Property InfiltrationFall As JAirLoad
+            Get
+                Return m_InfiltrationFall
+            End Get
+            Set(value As JAirLoad)
+                m_InfiltrationFall = value
             End Set
         End Property
 

@@ -101,3 +101,12 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
         <Description("Sand or snow")> SandOrSnow = 3
     End Enum
 End Namespace
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>How the air leakage is estimated.</summary>
+    Public Enum InfiltrationMethod
+        <Description("Construction tightness (air changes)")> Method0 = 0
+        <Description("Blower door test")> Method2 = 2
+        <Description("ASHRAE Fundamentals 2017")> AshraeFundementals2017 = 3
+    End Enum
+End Namespace

@@ -121,6 +121,13 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>Sum of the runs' lengths.</summary>
+        Public ReadOnly Property ExposedLength As Measure(Of UnitLength)
+            Get
+                Return Me.Sum(Function(p) p.Length.ConvertTo(UnitLength.Feet)) * UnitLength.Feet
+            End Get
+        End Property
+
         ''' <summary>A copy holding copies of the runs.</summary>
         Public Function Clone() As JHotWaterPipingCollection
             Dim c As New JHotWaterPipingCollection

@@ -147,6 +147,14 @@ Namespace Belderio.HeatLoss.ManualJ
             Next
             building.InfiltrationWinter = New JAirLoad With {.Sensible = wS * UnitPower.Btu_per_Hour, .Latent = wL * UnitPower.Btu_per_Hour, .NetFlow = wF * UnitVolumetricFlowRate.CFM}
             building.InfiltrationSummer = New JAirLoad With {.Sensible = sS * UnitPower.Btu_per_Hour, .Latent = sL * UnitPower.Btu_per_Hour, .NetFlow = sF * UnitVolumetricFlowRate.CFM}
+            ' The fall condition uses the summer design temperatures.
+            building.InfiltrationFall = New JAirLoad With {.Sensible = sS * UnitPower.Btu_per_Hour, .Latent = sL * UnitPower.Btu_per_Hour, .NetFlow = sF * UnitVolumetricFlowRate.CFM}
+            Dim houseVolume = rooms.Sum(Function(r) r.Volume.ConvertTo(UnitVolume.Feet3))
+            If houseVolume > 0 Then
+                building.InfiltrationWinter.NetAirChanges = (wF * 60 / houseVolume) * UnitRate.PerHour
+                building.InfiltrationSummer.NetAirChanges = (sF * 60 / houseVolume) * UnitRate.PerHour
+                building.InfiltrationFall.NetAirChanges = building.InfiltrationSummer.NetAirChanges
+            End If
             CalculateVentilation(building)
             CalculateDucts(building)
         End Sub
@@ -242,6 +250,7 @@ Namespace Belderio.HeatLoss.ManualJ
             If hv.UseDefaultVentilation Then hv.Rate = defaultRate
             If cv.UseDefaultVentilation Then cv.Rate = defaultRate
             hv.Load = hv.AirLoad(b.HTD.ConvertTo(UnitTemperatureDiff.Fahernheit), If(b.HeatingSystem.IncludeHumidification, b.HeatingGrainsDifference_Winter, 0), acf)
+            b.HeatingSystem.HumidityLoad = If(b.HeatingSystem.IncludeHumidification, Btuh(hv.Load.Latent.ConvertTo(UnitPower.Btu_per_Hour) + b.InfiltrationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour)), UnitPower.Zero)
             cv.LoadSummer = cv.AirLoad(b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit), b.CoolingGrainsDifference_Summer, acf)
             cv.LoadFall = cv.AirLoad(b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit), b.CoolingGrainsDifference_Summer, acf)
 
@@ -420,11 +429,11 @@ Namespace Belderio.HeatLoss.ManualJ
             Dim cfmW = If(heat, b.Infiltration.WinterACH * volume / 60.0, 0)
             Dim cfmS = If(cool, b.Infiltration.SummerACH * volume / 60.0, 0)
             r.InfiltrationWinter = New JAirLoad With {
-                .NetFlow = cfmW * UnitVolumetricFlowRate.CFM,
+                .NetFlow = cfmW * UnitVolumetricFlowRate.CFM, .NetAirChanges = If(heat, b.Infiltration.WinterACH, 0) * UnitRate.PerHour,
                 .Sensible = Btuh(1.1 * acf * cfmW * Math.Max(0, ti - tOut)),
                 .Latent = Btuh(0.68 * acf * cfmW * Math.Max(0, b.HeatingGrainsDifference_Winter))}
             r.InfiltrationSummer = New JAirLoad With {
-                .NetFlow = cfmS * UnitVolumetricFlowRate.CFM,
+                .NetFlow = cfmS * UnitVolumetricFlowRate.CFM, .NetAirChanges = If(cool, b.Infiltration.SummerACH, 0) * UnitRate.PerHour,
                 .Sensible = Btuh(1.1 * acf * cfmS * Math.Max(0, tOutSummer - tc)),
                 .Latent = Btuh(0.68 * acf * cfmS * Math.Max(0, b.CoolingGrainsDifference_Summer))}
 

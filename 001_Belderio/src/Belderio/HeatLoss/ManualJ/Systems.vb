@@ -410,6 +410,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JHeatingSystem
 
 #Region "Fields"
+        Private m_HumidityLoad As Measure(Of UnitPower) = UnitPower.Zero
         Private m_Ventilation As JHeatingVentilation = New JHeatingVentilation
         Private m_SizingMode As AirHandlerSizingMode
         Private m_TotalCFM As Measure(Of UnitVolumetricFlowRate)
@@ -490,6 +491,24 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
+        ''' <summary>Latent load of humidifying the outdoor air (set by the calculation where humidification is included).</summary>
+        Public Property HumidityLoad As Measure(Of UnitPower)
+            Get
+                Return m_HumidityLoad
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_HumidityLoad = value
+            End Set
+        End Property
+
+        ''' <summary>Water the humidifier evaporates: the humidity load over 1060 Btu/lb.</summary>
+        Public ReadOnly Property HumidityWaterFlow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim lbPerHour = m_HumidityLoad.ConvertTo(UnitPower.Btu_per_Hour) / 1060.0
+                Return (lbPerHour * 24 / 8.34) * UnitVolumetricFlowRate.GallonsUS_Per_Day
+            End Get
+        End Property
+
 #End Region
     End Class
 
@@ -499,6 +518,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JCoolingSystem
 
 #Region "Fields"
+        Private m_CFMPerSqFt As Double = 1.0
         Private m_Ventilation As JCoolingVentilation = New JCoolingVentilation
         Private m_CoolingSystemType As CoolingSystemType
         Private m_SizingMode As AirHandlerSizingMode
@@ -587,6 +607,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As Boolean)
                 m_IncludeBlowerPower = value
+            End Set
+        End Property
+
+        ''' <summary>Supply air per square foot of cooled floor the blower is sized with.</summary>
+        Public Property CFMPerSqFt As Double
+            Get
+                Return m_CFMPerSqFt
+            End Get
+            Set(value As Double)
+                m_CFMPerSqFt = value
             End Set
         End Property
 
