@@ -251,6 +251,9 @@ Namespace HeatLoss
                 .ExposureCategory = Belderio.HeatLoss.CSA.CSAExposureCategory.Sheltered})
             ' Loose two storey sheltered: 4.55 / (14.8 × 1.2).
             Assert.Equal(4.55 / (14.8 * 1.2), aim.DesignAirChanges, 6)
+            ' A middle row house shares its side walls: × 0.7.
+            aim.ProjectBuildingType = AIM2.AIM2Settings.BuildingType.RowMiddle
+            Assert.Equal(0.7 * 4.55 / (14.8 * 1.2), aim.DesignAirChanges, 6)
 
             Dim b = House()
             b.DesignLocation.OutdoorCoolingDesignTemp = Nothing

@@ -6,7 +6,8 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
     ''' <summary>
     ''' Air leakage of the house: its air tightness at 50 Pa, storeys and shielding. The natural
     ''' air change rate at design is ACH50 / N, N the leakage-to-infiltration factor for the
-    ''' storeys (18.5 for one storey down to 11.5 for four), scaled for the wind shielding of the walls.
+    ''' storeys (18.5 for one storey down to 11.5 for four), scaled for the wind shielding of the walls
+    ''' and for walls shared with neighbours (× 0.85 semi-detached or row end, × 0.7 row middle).
     ''' </summary>
     Public Class AIM2Settings
         Implements IObjectState
@@ -36,8 +37,17 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
             <Description("Sheltered")> Sheltered = 2
         End Enum
 
+        ''' <summary>How many of the house's walls are shared with neighbours.</summary>
+        Public Enum BuildingType
+            <Description("Detached")> Detached = 0
+            <Description("Semi-detached")> SemiDetached = 1
+            <Description("Row, end unit")> RowEnd = 2
+            <Description("Row, middle unit")> RowMiddle = 3
+        End Enum
+
 #Region "Fields"
         Private m_NumStories As NumberOfStories = NumberOfStories.OneStory
+        Private m_ProjectBuildingType As BuildingType = BuildingType.Detached
         Private m_BuildingAirTightness As AirTightness = AirTightness.Average
         Private m_ACH As Double = 3.57
         Private m_WallsShielding As Shielding = Shielding.Normal
@@ -51,6 +61,16 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
             End Get
             Set(value As NumberOfStories)
                 m_NumStories = value
+            End Set
+        End Property
+
+        ''' <summary>Detached, semi-detached or row.</summary>
+        Public Property ProjectBuildingType As BuildingType
+            Get
+                Return m_ProjectBuildingType
+            End Get
+            Set(value As BuildingType)
+                m_ProjectBuildingType = value
             End Set
         End Property
 
@@ -121,7 +141,14 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
                     Case Shielding.Exposed : n *= 0.9
                     Case Shielding.Sheltered : n *= 1.2
                 End Select
-                Return ACH50 / n
+                ' Shared walls leak less to outdoors.
+                Dim sharedWalls As Double
+                Select Case m_ProjectBuildingType
+                    Case BuildingType.SemiDetached, BuildingType.RowEnd : sharedWalls = 0.85
+                    Case BuildingType.RowMiddle : sharedWalls = 0.7
+                    Case Else : sharedWalls = 1.0
+                End Select
+                Return ACH50 / n * sharedWalls
             End Get
         End Property
 
@@ -129,6 +156,7 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
         Public Function SaveState() As Storage Implements IObjectState.SaveState
             Dim st As New Storage
             st.WriteValue("NumStories", CInt(m_NumStories))
+            st.WriteValue("BuildingType", CInt(m_ProjectBuildingType))
             st.WriteValue("BuildingAirTightness", CInt(m_BuildingAirTightness))
             st.WriteValue("ACH", m_ACH)
             st.WriteValue("WallsShielding", CInt(m_WallsShielding))
@@ -139,6 +167,7 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
         ''' <summary>Takes the settings from stored values; a missing value keeps the default.</summary>
         Public Sub RestoreState(storage As Storage) Implements IObjectState.RestoreState
             m_NumStories = CType(storage.ReadInteger("NumStories", CInt(NumberOfStories.OneStory)), NumberOfStories)
+            m_ProjectBuildingType = CType(storage.ReadInteger("BuildingType", CInt(BuildingType.Detached)), BuildingType)
             m_BuildingAirTightness = CType(storage.ReadInteger("BuildingAirTightness", CInt(AirTightness.Average)), AirTightness)
             m_ACH = storage.ReadDouble("ACH", 3.57)
             m_WallsShielding = CType(storage.ReadInteger("WallsShielding", CInt(Shielding.Normal)), Shielding)

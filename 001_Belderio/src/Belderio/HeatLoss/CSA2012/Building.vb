@@ -718,6 +718,14 @@ Namespace Belderio.HeatLoss.CSA2012
             End Get
         End Property
 
+        ''' <summary>True where the house has mechanical ventilation (a ventilator or supply or exhaust air).</summary>
+        Public ReadOnly Property IsVentilated As Boolean
+            Get
+                Dim v = m_VentilationHeating
+                Return (v.VentilationMode <> CSAVentilationMode.None AndAlso SI.Ls(v.HRVFlowRate) > 0) OrElse SI.Ls(v.SupplyOnly) > 0 OrElse SI.Ls(v.ExhaustOnly) > 0
+            End Get
+        End Property
+
         ''' <summary>Design heating temperature difference: indoor minus outdoor.</summary>
         Public ReadOnly Property DHTD As Measure(Of UnitTemperatureDiff)
             Get

@@ -54,6 +54,11 @@ Namespace Belderio.HeatLoss.CSA2012
                 Case CSAStoreyCategory.Two : a.NumStories = AIM2Settings.NumberOfStories.TwoStory
                 Case Else : a.NumStories = AIM2Settings.NumberOfStories.ThreeStory
             End Select
+            Select Case csa.BuildingType
+                Case CSABuildingType.SemiDetached : a.ProjectBuildingType = AIM2Settings.BuildingType.SemiDetached
+                Case CSABuildingType.Row : a.ProjectBuildingType = AIM2Settings.BuildingType.RowMiddle
+                Case Else : a.ProjectBuildingType = AIM2Settings.BuildingType.Detached
+            End Select
             Select Case csa.ExposureCategory
                 Case CSAExposureCategory.Sheltered : a.WallsShielding = AIM2Settings.Shielding.Sheltered
                 Case CSAExposureCategory.Exposed : a.WallsShielding = AIM2Settings.Shielding.Exposed

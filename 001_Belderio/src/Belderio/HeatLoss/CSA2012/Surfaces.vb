@@ -342,6 +342,15 @@ Namespace Belderio.HeatLoss.CSA2012
     ''' <summary>Windows of one or more walls.</summary>
     Public Class WindowCollection
         Inherits EnvelopeElementCollection(Of Window)
+
+        ''' <summary>The interior shadings used, each once, joined with commas ("None" where there are no windows).</summary>
+        Public ReadOnly Property ShadingStyles As String
+            Get
+                Dim used = Me.Select(Function(w) w.InternalShading).Distinct.Select(Function(x) x.ToString).ToList
+                If used.Count = 0 Then Return GlazingInteriorShading.None.ToString
+                Return String.Join(", ", used)
+            End Get
+        End Property
     End Class
 
     ''' <summary>Doors of one or more walls.</summary>
