@@ -249,5 +249,25 @@ Namespace HeatLoss
             Assert.Equal(1584.2, Btuh(r.ZoneLoad.Summer.DuctLoad), 0)
             Assert.Equal(0.0, Btuh(ds.SummerResults.LatentGain), 9)
         End Sub
+        <Fact>
+        Public Sub ConstructionSummariesCombineSurfacesOfOneConstruction()
+            Dim b = House()
+            Dim r = Room()
+            r.Walls.Add(New JWall With {.Length = 10.0 * UnitLength.Feet, .Height = 8.0 * UnitLength.Feet, .WallConstruction = r.Walls(0).Construction})
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+
+            JLoadCalculation.Calculate(b)
+
+            Dim walls = b.AllRooms.AllWalls.UniqueConstructions
+            Assert.Single(walls)
+            ' 124 + 80 ft² of R-13 at HTD 70.
+            Assert.Equal(204.0, walls(0).NetArea.ConvertTo(UnitArea.Feet2), 6)
+            Assert.Equal(204.0 / 13 * 70, Btuh(walls(0).Load.Winter.Heatloss), 3)
+            Assert.Equal(70.0 / 13, walls(0).Load.Winter.HTM, 6)
+            ' The walls themselves are untouched.
+            Assert.Equal(124.0, r.Walls(0).NetArea.ConvertTo(UnitArea.Feet2), 6)
+            ' The south window gains more in the fall: that is its peak.
+            Assert.Equal(Btuh(r.Windows(0).Load.Fall.HeatGain), Btuh(r.Windows(0).Load.PeakCoolingLoad.HeatGain), 9)
+        End Sub
     End Class
 End Namespace

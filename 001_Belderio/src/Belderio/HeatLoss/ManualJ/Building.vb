@@ -760,6 +760,59 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JRoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of JRoom)
 
+        ''' <summary>Every door of the rooms.</summary>
+        Public ReadOnly Property AllDoors As JDoorCollection
+            Get
+                Return AllWalls().AllDoors
+            End Get
+        End Property
+
+        ''' <summary>Every window of the rooms.</summary>
+        Public ReadOnly Property AllWindows As JWindowCollection
+            Get
+                Return AllWalls().AllWindows
+            End Get
+        End Property
+
+        ''' <summary>Every floor of the rooms.</summary>
+        Public ReadOnly Property AllFloors As JFloorCollection
+            Get
+                Dim c As New JFloorCollection
+                For Each r In Me
+                    For Each x In r.Floors
+                        c.Add(x)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Every ceiling of the rooms.</summary>
+        Public ReadOnly Property AllCeilings As JCeilingCollection
+            Get
+                Dim c As New JCeilingCollection
+                For Each r In Me
+                    For Each x In r.Ceilings
+                        c.Add(x)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Every skylight of the rooms.</summary>
+        Public ReadOnly Property AllSkylights As JSkylightCollection
+            Get
+                Dim c As New JSkylightCollection
+                For Each r In Me
+                    For Each x In r.Skylights
+                        c.Add(x)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
         ''' <summary>Heated rooms not heated by forced air.</summary>
         Public ReadOnly Property NonDuctHeatedRooms As JRoomCollection
             Get

@@ -31,6 +31,13 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>The cooling load of the season with the larger gain (summer where equal).</summary>
+        Public ReadOnly Property PeakCoolingLoad As JSummerLoad
+            Get
+                Return If(SI.W(m_Fall.HeatGain) > SI.W(m_Summer.HeatGain), m_Fall, m_Summer)
+            End Get
+        End Property
+
         ''' <summary>A new result holding this one's and <paramref name="other"/>'s values summed (HTMs are not summed).</summary>
         Public Function Add(other As JLoadResult) As JLoadResult
             Dim r As New JLoadResult
@@ -239,8 +246,43 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        ''' <summary>Area the load is worked out on.</summary>
-        Public MustOverride ReadOnly Property NetArea As Measure(Of UnitArea)
+        ''' <summary>Area the load is worked out on (the summed area of a surface standing for several).</summary>
+        Public ReadOnly Property NetArea As Measure(Of UnitArea)
+            Get
+                Return If(m_CombinedArea, SurfaceArea)
+            End Get
+        End Property
+
+        ''' <summary>The surface's own area.</summary>
+        Protected MustOverride ReadOnly Property SurfaceArea As Measure(Of UnitArea)
+
+        Private m_CombinedArea As Measure(Of UnitArea)
+
+        ''' <summary>
+        ''' A surface standing for this one and <paramref name="others"/> of the same construction:
+        ''' their areas and loads summed.
+        ''' </summary>
+        Friend Overridable Function Combine(others As IEnumerable(Of JSurface)) As JSurface
+            Dim c = DirectCast(MemberwiseClone(), JSurface)
+            Dim all = {Me}.Concat(others).ToList
+            c.m_CombinedArea = all.Sum(Function(x) SI.M2(x.NetArea)) * UnitArea.Meters2
+            Dim load As New JLoad
+            Dim sum As JLoadResult = load
+            For Each x In all
+                sum = sum.Add(x.Load)
+            Next
+            load.Winter.Heatloss = sum.Winter.Heatloss
+            load.Summer.HeatGain = sum.Summer.HeatGain
+            load.Fall.HeatGain = sum.Fall.HeatGain
+            load.Summer.AEDCurve.Add(sum.Summer.AEDCurve)
+            load.Fall.AEDCurve.Add(sum.Fall.AEDCurve)
+            Dim a = SI.M2(c.m_CombinedArea) / 0.09290304
+            load.Winter.HTM = If(a > 0, load.Winter.Heatloss.ConvertTo(UnitPower.Btu_per_Hour) / a, 0)
+            load.Summer.HTM = If(a > 0, load.Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour) / a, 0)
+            load.Fall.HTM = If(a > 0, load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour) / a, 0)
+            c.Load = load
+            Return c
+        End Function
     End Class
 
     ''' <summary>
@@ -299,7 +341,7 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+        Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 Return (SI.M(m_Width) * SI.M(m_Height)) * UnitArea.Meters2
             End Get
@@ -340,9 +382,16 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+        Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 Return (SI.M(m_Width) * SI.M(m_Height)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Width × height.</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return NetArea
             End Get
         End Property
     End Class
@@ -424,7 +473,7 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+        Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 Return (SI.M(m_Width) * SI.M(m_Length)) * UnitArea.Meters2
             End Get
@@ -462,7 +511,7 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+        Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 Return Math.Max(0, SI.M2(m_Area) - SI.M2(m_SkyLights.TotalArea)) * UnitArea.Meters2
             End Get
@@ -530,7 +579,7 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+        Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 If m_NetAreaOveride IsNot Nothing Then Return m_NetAreaOveride
                 Return Math.Max(0, SI.M(m_Length) * SI.M(m_Height) - SI.M2(m_Windows.TotalArea) - SI.M2(m_Doors.TotalArea)) * UnitArea.Meters2
@@ -604,7 +653,7 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+        Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 If m_AreaOveride IsNot Nothing Then Return m_AreaOveride
                 If m_NetAreaOveride IsNot Nothing Then Return m_NetAreaOveride
@@ -640,6 +689,21 @@ Namespace Belderio.HeatLoss.ManualJ
             Set(value As Object)
                 SourceObject = value
             End Set
+        End Property
+
+        ''' <summary>Length × depth (or the area given).</summary>
+        Public ReadOnly Property GrossArea As Measure(Of UnitArea)
+            Get
+                Return NetArea
+            End Get
+        End Property
+
+        ''' <summary>The construction's Manual J number with the wall's depth below grade in feet.</summary>
+        Public ReadOnly Property AdjustedMJCode As String
+            Get
+                Dim code = If(TypeOf Construction Is JConstruction, CType(Construction, JConstruction).MJCode, If(Construction Is Nothing, "", Construction.Name))
+                Return code & " (" & Height.ConvertTo(UnitLength.Feet).ToString("0.#") & " ft)"
+            End Get
         End Property
     End Class
 
@@ -776,11 +840,26 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        Public Overrides ReadOnly Property NetArea As Measure(Of UnitArea)
+        Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 Return m_Area
             End Get
         End Property
+
+        ''' <summary>The slab configuration for a slab on grade, else the construction's Manual J number.</summary>
+        Public ReadOnly Property AdjustedConstructionCode As String
+            Get
+                If m_SpaceBelow = JSpaceBelow.SlabOnGrade AndAlso Not String.IsNullOrEmpty(m_SlabInsulationConfig) Then Return m_SlabInsulationConfig
+                If TypeOf Construction Is JConstruction Then Return CType(Construction, JConstruction).MJCode
+                Return If(Construction Is Nothing, "", Construction.Name)
+            End Get
+        End Property
+
+        Friend Overrides Function Combine(others As IEnumerable(Of JSurface)) As JSurface
+            Dim c = DirectCast(MyBase.Combine(others), JFloor)
+            c.m_Perimeter = (SI.M(m_Perimeter) + others.Sum(Function(o) SI.M(CType(o, JFloor).Perimeter))) * UnitLength.Meters
+            Return c
+        End Function
     End Class
 
     ''' <summary>A list of surfaces and their summed load.</summary>
@@ -795,6 +874,21 @@ Namespace Belderio.HeatLoss.ManualJ
                     l = l.Add(s.Load)
                 Next
                 Return l
+            End Get
+        End Property
+
+        ''' <summary>One surface a construction, standing for all the surfaces built with it (areas and loads summed), in first-seen order.</summary>
+        Public ReadOnly Property UniqueConstructions As List(Of T)
+            Get
+                Dim result As New List(Of T)
+                Dim seen As New List(Of IBuildingConstruction)
+                For Each s In Me
+                    If seen.Contains(s.Construction) Then Continue For
+                    seen.Add(s.Construction)
+                    Dim same = Me.Where(Function(x) x IsNot s AndAlso x.Construction Is s.Construction).Cast(Of JSurface)()
+                    result.Add(DirectCast(s.Combine(same), T))
+                Next
+                Return result
             End Get
         End Property
 
