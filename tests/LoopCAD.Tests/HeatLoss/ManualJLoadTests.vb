@@ -269,5 +269,21 @@ Namespace HeatLoss
             ' The south window gains more in the fall: that is its peak.
             Assert.Equal(Btuh(r.Windows(0).Load.Fall.HeatGain), Btuh(r.Windows(0).Load.PeakCoolingLoad.HeatGain), 9)
         End Sub
+        <Fact>
+        Public Sub OutdoorMoistureAndSupplyAir()
+            ' 89 °F dry bulb / 73 °F wet bulb at sea level: W = 0.013705; indoor 75 °F at 50 %: 0.009210.
+            Dim loc As New JLocation With {.CoolingDryBulb = 89.0 * UnitTemperature.Fahernheit, .WebBulb = 73.0 * UnitTemperature.Fahernheit, .Elevation = 0.0 * UnitLength.Feet}
+            Assert.Equal(7000 * (0.013705 - 0.00921), loc.GrainsDifference_Summer(75.0 * UnitTemperature.Fahernheit, 50), 1)
+            Assert.Equal(0.0, New JLocation().GrainsDifference_Summer(75.0 * UnitTemperature.Fahernheit, 50), 9)
+
+            ' A forced air room's supply air: 3548.5 Btu/h over 1.1 × 50 °F.
+            Dim b = House()
+            Dim r = Room()
+            r.AirHeated = True
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(3548.52 / 55, b.AllRooms.EstimatedHeatingCFM.ConvertTo(UnitVolumetricFlowRate.CFM), 1)
+            Assert.Equal(0.0, r.EstimatedCoolingCFM.ConvertTo(UnitVolumetricFlowRate.CFM), 9)
+        End Sub
     End Class
 End Namespace

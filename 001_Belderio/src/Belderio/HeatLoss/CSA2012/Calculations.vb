@@ -34,6 +34,11 @@ Namespace Belderio.HeatLoss.CSA2012
             End Select
         End Function
 
+        ''' <summary>The way a surface faces after turning by <paramref name="steps"/> eighths of a turn (positive toward the east of north: N, NE, E ...).</summary>
+        Public Shared Function RotateExposure(exposure As Exposure, steps As Integer) As Exposure
+            Return CType(((CInt(exposure) + steps) Mod 8 + 8) Mod 8, Exposure)
+        End Function
+
         ''' <summary>The soil's thermal conductivity as a measure.</summary>
         Public Shared Function GetSoilKValue(soil As SoilType) As Measure(Of UnitThermalConductivity)
             Return SoilConductivity(soil) * UnitThermalConductivity.k_SI

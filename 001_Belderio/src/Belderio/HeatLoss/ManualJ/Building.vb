@@ -748,6 +748,12 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>Supply air to carry the room's heating load: sensible / (1.1 × ACF × supply temperature rise); zero for rooms not heated by forced air (set by the calculation).</summary>
+        Public Property EstimatedHeatingCFM As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+
+        ''' <summary>Supply air to carry the room's sensible cooling load (set by the calculation).</summary>
+        Public Property EstimatedCoolingCFM As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+
         ''' <summary>Floor area times average height.</summary>
         Public ReadOnly Property Volume As Measure(Of UnitVolume)
             Get
@@ -863,6 +869,20 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property TotalVolumeAboveGrade As Measure(Of UnitVolume)
             Get
                 Return Me.Sum(Function(r) SI.M2(r.Area) * Math.Max(0, SI.M(r.AverageHeight) - SI.M(r.AverageDepthBelowGrade))) * UnitVolume.Meters3
+            End Get
+        End Property
+
+        ''' <summary>Heating supply air of the rooms.</summary>
+        Public ReadOnly Property EstimatedHeatingCFM As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return Me.Sum(Function(r) r.EstimatedHeatingCFM.ConvertTo(UnitVolumetricFlowRate.CFM)) * UnitVolumetricFlowRate.CFM
+            End Get
+        End Property
+
+        ''' <summary>Cooling supply air of the rooms.</summary>
+        Public ReadOnly Property EstimatedCoolingCFM As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return Me.Sum(Function(r) r.EstimatedCoolingCFM.ConvertTo(UnitVolumetricFlowRate.CFM)) * UnitVolumetricFlowRate.CFM
             End Get
         End Property
 
@@ -1053,6 +1073,44 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
 
 #End Region
+
+        ''' <summary>Air pressure at the site's elevation (standard atmosphere), kPa.</summary>
+        Private Function PressureKPa() As Double
+            Dim z = If(m_Elevation Is Nothing, 0, m_Elevation.ConvertTo(UnitLength.Meters))
+            Return 101.325 * Math.Pow(1 - 0.0000225577 * z, 5.2559)
+        End Function
+
+        ''' <summary>Humidity ratio (kg/kg) at a temperature and relative humidity (fraction).</summary>
+        Private Function HumidityRatio(celsius As Double, rh As Double) As Double
+            Dim pws = If(celsius < 0, 0.6112 * Math.Exp(22.46 * celsius / (272.62 + celsius)), 0.6112 * Math.Exp(17.62 * celsius / (243.12 + celsius)))
+            Dim pw = Math.Max(0, Math.Min(1, rh)) * pws
+            Return 0.622 * pw / (PressureKPa() - pw)
+        End Function
+
+        ''' <summary>
+        ''' Moisture the cooling must remove from outdoor air, grains per pound: the outdoor
+        ''' humidity ratio at the design dry and wet bulb, W = ((2501 − 2.326 twb) Ws(twb) − 1.006 (tdb − twb)) / (2501 + 1.86 tdb − 4.186 twb),
+        ''' less the indoor one at <paramref name="indoorRhPercent"/>, × 7000. Zero with no wet bulb.
+        ''' </summary>
+        Public Function GrainsDifference_Summer(indoor As Measure(Of UnitTemperature), indoorRhPercent As Double) As Double
+            If m_CoolingDryBulb Is Nothing OrElse m_WebBulb Is Nothing Then Return 0
+            Dim tdb = m_CoolingDryBulb.ConvertTo(UnitTemperature.Celcius), twb = m_WebBulb.ConvertTo(UnitTemperature.Celcius)
+            Dim wsWb = HumidityRatio(twb, 1)
+            Dim wOut = ((2501 - 2.326 * twb) * wsWb - 1.006 * (tdb - twb)) / (2501 + 1.86 * tdb - 4.186 * twb)
+            Dim wIn = HumidityRatio(indoor.ConvertTo(UnitTemperature.Celcius), indoorRhPercent / 100)
+            Return 7000 * (wOut - wIn)
+        End Function
+
+        ''' <summary>
+        ''' Moisture humidification must add to outdoor air, grains per pound: the indoor humidity
+        ''' ratio at <paramref name="indoorRhPercent"/> less that of saturated air at the heating design temperature, × 7000.
+        ''' </summary>
+        Public Function GrainsDifference_Winter(indoor As Measure(Of UnitTemperature), indoorRhPercent As Double) As Double
+            If m_HeatingDryBulb Is Nothing Then Return 0
+            Dim wOut = HumidityRatio(m_HeatingDryBulb.ConvertTo(UnitTemperature.Celcius), 1)
+            Dim wIn = HumidityRatio(indoor.ConvertTo(UnitTemperature.Celcius), indoorRhPercent / 100)
+            Return 7000 * (wIn - wOut)
+        End Function
     End Class
 
     ''' <summary>

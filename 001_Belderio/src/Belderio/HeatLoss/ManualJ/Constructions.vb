@@ -13,6 +13,8 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
     Public Enum CoolingSeason
         <Description("Summer")> Summer = 0
         <Description("Fall")> Fall = 1
+        FallSeason = Fall
+        <Description("Winter")> Winter = 2
     End Enum
 End Namespace
 

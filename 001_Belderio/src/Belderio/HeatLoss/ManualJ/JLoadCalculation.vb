@@ -157,6 +157,23 @@ Namespace Belderio.HeatLoss.ManualJ
             End If
             CalculateVentilation(building)
             CalculateDucts(building)
+            SupplyAir(building)
+        End Sub
+
+        ''' <summary>
+        ''' Each forced air room's supply air: its sensible load over 1.1 × ACF × the supply
+        ''' temperature difference (the system's, else a 50 °F rise heating and a 20 °F drop cooling).
+        ''' </summary>
+        Private Shared Sub SupplyAir(b As JBuilding)
+            Dim acf = AltitudeCorrection(b.LocationData.Elevation)
+            Dim dh = If(b.HeatingSystem.DesignDeltaT Is Nothing, 50.0, b.HeatingSystem.DesignDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit))
+            Dim dc = If(b.CoolingSystem.DesignDeltaT Is Nothing, 20.0, b.CoolingSystem.DesignDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit))
+            For Each r In b.AllRooms
+                Dim h = If(r.IsHeated AndAlso r.AirHeated AndAlso dh > 0, r.ZoneLoad.Winter.TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour) / (1.1 * acf * dh), 0)
+                Dim c = If(r.IsCooled AndAlso r.AirCooled AndAlso dc > 0, r.ZoneLoad.PeakCoolingSeasonLoad.HeatGain.ConvertTo(UnitPower.Btu_per_Hour) / (1.1 * acf * dc), 0)
+                r.EstimatedHeatingCFM = h * UnitVolumetricFlowRate.CFM
+                r.EstimatedCoolingCFM = c * UnitVolumetricFlowRate.CFM
+            Next
         End Sub
 
         ''' <summary>

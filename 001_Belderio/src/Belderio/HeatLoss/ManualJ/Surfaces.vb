@@ -914,6 +914,15 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>Windows.</summary>
     Public Class JWindowCollection
         Inherits JSurfaceCollection(Of JWindow)
+
+        ''' <summary>The windows facing this way.</summary>
+        Public Function FilterByExposure(exposure As Fenestration.Exposure) As JWindowCollection
+            Dim c As New JWindowCollection
+            For Each w In Me
+                If w.Exposure = exposure Then c.Add(w)
+            Next
+            Return c
+        End Function
     End Class
 
     ''' <summary>Doors.</summary>
@@ -990,6 +999,20 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property Partitions As JFloorCollection
             Get
                 Return Subset(Function(f) f.InternalPartition)
+            End Get
+        End Property
+
+        ''' <summary>Basement floors.</summary>
+        Public ReadOnly Property BasementFloors As JFloorCollection
+            Get
+                Return Subset(Function(f) f.SpaceBelow = JSpaceBelow.Basement)
+            End Get
+        End Property
+
+        ''' <summary>Slabs on grade.</summary>
+        Public ReadOnly Property SlabFloors As JFloorCollection
+            Get
+                Return Subset(Function(f) f.SpaceBelow = JSpaceBelow.SlabOnGrade)
             End Get
         End Property
 
