@@ -52,6 +52,15 @@ Namespace HeatLoss
             Assert.Equal(19.6, r.InfiltrationWinter.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM), 6)
             Assert.Equal(1509.2, Btuh(w.Infiltration_Sensible), 1)
             Assert.Equal(0.49, b.InfiltrationWinter.NetAirChanges.ConvertTo(UnitRate.PerHour), 6)
+            ' Two average fireplaces add 2 × 20 CFM in winter: 0.49 + 40 × 60 / 2400 = 1.49 ACH.
+            b.Infiltration.NumFirePlaces = 2
+            Assert.Equal(1.49, b.Infiltration.DesignAirChanges(2400, True), 6)
+            ' A blower door test of C = 100, n = 0.65: 1271.6 CFM50 = 31.79 ACH50 over 18.5 for one storey.
+            b.Infiltration.InfiltrationMethod = InfiltrationMethod.Method2
+            b.Infiltration.BlowerDoorData.Test_C_Value = 100
+            Assert.Equal(1271.6 * 60 / 2400 / 18.5, b.Infiltration.DesignAirChanges(2400, True), 3)
+            b.Infiltration.MaxACH = 1.0
+            Assert.Equal(1.0, b.Infiltration.DesignAirChanges(2400, True), 9)
             Assert.Equal(3548.52, Btuh(w.TotalSensibleLoad), 0)
 
             ' Summer: conduction at CTD 20 plus 15 × 0.4 × 109 of sun on the south glass, 10 CFM of

@@ -1119,6 +1119,9 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JInfiltration
 
 #Region "Fields"
+        Private m_FireplaceCategory As JFireplaceCategory = JFireplaceCategory.Average
+        Private m_BlowerDoorData As JBlowerDoorData = New JBlowerDoorData
+        Private m_MaxACH50 As Measure(Of UnitRate) = 0.0 * UnitRate.PerHour
         Private m_InfiltrationMethod As InfiltrationMethod
         Private m_MaxACH As Double
         Private m_ExposureCategory As InfiltrationExposures
@@ -1159,7 +1162,7 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Fireplaces (each adds 20 CFM in winter, 10 in summer).</summary>
+        ''' <summary>Fireplaces; each adds the leakage of its category (construction tightness method).</summary>
         Public Property NumFirePlaces As Integer
             Get
                 Return m_NumFirePlaces
@@ -1199,6 +1202,36 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
+        ''' <summary>How tight the fireplaces are.</summary>
+        Public Property FireplaceCategory As JFireplaceCategory
+            Get
+                Return m_FireplaceCategory
+            End Get
+            Set(value As JFireplaceCategory)
+                m_FireplaceCategory = value
+            End Set
+        End Property
+
+        ''' <summary>Blower door test of the house (for the blower door method).</summary>
+        Public Property BlowerDoorData As JBlowerDoorData
+            Get
+                Return m_BlowerDoorData
+            End Get
+            Set(value As JBlowerDoorData)
+                m_BlowerDoorData = value
+            End Set
+        End Property
+
+        ''' <summary>Air changes at 50 Pa the house is built to (for the ASHRAE 2017 method).</summary>
+        Public Property MaxACH50 As Measure(Of UnitRate)
+            Get
+                Return m_MaxACH50
+            End Get
+            Set(value As Measure(Of UnitRate))
+                m_MaxACH50 = value
+            End Set
+        End Property
+
 #End Region
 
         ''' <summary>
@@ -1234,6 +1267,37 @@ Namespace Belderio.HeatLoss.ManualJ
         Private Function ShieldingFactor() As Double
             Dim f() As Double = {1.2, 1.1, 1.0, 0.9, 0.8}
             Return f(CInt(m_WindShielding))
+        End Function
+
+        ''' <summary>
+        ''' Design air changes per hour of a house of <paramref name="volume"/> (ft³) for the chosen
+        ''' method: construction tightness rates plus the fireplaces' leakage (10, 20 or 30 CFM each
+        ''' winter, half in summer); or, from air changes at 50 Pa (a blower door test C·50ⁿ CFM, or
+        ''' the ACH50 the house is built to), ACH50 / N with N 18.5, 14.8, 13.0 and 11.5 for one to
+        ''' four storeys over the wind shielding factor, the summer rate 0.51 of the winter one.
+        ''' The cap applies to all.
+        ''' </summary>
+        Public Function DesignAirChanges(volume As Double, winter As Boolean) As Double
+            Dim ach As Double
+            Select Case m_InfiltrationMethod
+                Case InfiltrationMethod.Method2, InfiltrationMethod.AshraeFundementals2017
+                    Dim ach50 As Double
+                    If m_InfiltrationMethod = InfiltrationMethod.Method2 Then
+                        ach50 = If(volume > 0, m_BlowerDoorData.CFM50 * 60 / volume, 0)
+                    Else
+                        ach50 = If(m_MaxACH50 Is Nothing, 0, m_MaxACH50.ConvertTo(UnitRate.PerHour))
+                    End If
+                    Dim n() As Double = {18.5, 14.8, 13.0, 11.5}
+                    Dim storeyN = n(Math.Max(0, Math.Min(3, m_Storeys - 1)))
+                    ach = ach50 / storeyN * ShieldingFactor() * If(winter, 1.0, 0.51)
+                    Return If(m_MaxACH > 0, Math.Min(ach, m_MaxACH), ach)
+                Case Else
+                    ach = If(winter, WinterACH, SummerACH)
+                    Dim perFireplace() As Double = {10, 20, 30}
+                    Dim cfm = Math.Max(0, m_NumFirePlaces) * perFireplace(CInt(m_FireplaceCategory)) * If(winter, 1.0, 0.5)
+                    If volume > 0 Then ach += cfm * 60 / volume
+                    Return If(m_MaxACH > 0, Math.Min(ach, m_MaxACH), ach)
+            End Select
         End Function
 
         ''' <summary>A copy of the settings.</summary>

@@ -110,3 +110,12 @@ Namespace Belderio.HeatLoss.ManualJ
         <Description("ASHRAE Fundamentals 2017")> AshraeFundementals2017 = 3
     End Enum
 End Namespace
+
+Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>How tight a fireplace is; each adds leakage (20 CFM average in winter).</summary>
+    Public Enum JFireplaceCategory
+        <Description("Tight (glass doors, outside combustion air)")> Tight = 0
+        <Description("Average")> Average = 1
+        <Description("Loose")> Loose = 2
+    End Enum
+End Namespace

@@ -2,6 +2,26 @@ Imports System.ComponentModel
 Imports Belderio.Units
 
 Namespace Belderio.HeatLoss.ManualJ
+    ''' <summary>A blower door test: the leakage curve Q = C·ΔPⁿ (CFM, Pa).</summary>
+    Public Class JBlowerDoorData
+        ''' <summary>Flow coefficient C, CFM/Paⁿ.</summary>
+        Public Property Test_C_Value As Double
+        ''' <summary>Flow exponent n (0.5 to 1).</summary>
+        Public Property Test_n_Value As Double = 0.65
+
+        ''' <summary>Leakage at 50 Pa, CFM.</summary>
+        Public ReadOnly Property CFM50 As Double
+            Get
+                Return Test_C_Value * Math.Pow(50, Test_n_Value)
+            End Get
+        End Property
+
+        ''' <summary>A copy.</summary>
+        Public Function Clone() As JBlowerDoorData
+            Return DirectCast(MemberwiseClone(), JBlowerDoorData)
+        End Function
+    End Class
+
     ''' <summary>How a code's fresh air requirement is stated.</summary>
     Public Enum JFreshAirMode
         <Description("Air changes per hour")> AirChanges = 0

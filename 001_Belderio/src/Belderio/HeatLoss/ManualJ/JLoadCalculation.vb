@@ -121,6 +121,9 @@ Namespace Belderio.HeatLoss.ManualJ
             Dim winter As New JAirLoad
             Dim summer As New JAirLoad
             Dim wS, wL, wF, sS, sL, sF As Double
+            Dim totalVolume = rooms.Sum(Function(x) x.Volume.ConvertTo(UnitVolume.Feet3))
+            Dim achW = building.Infiltration.DesignAirChanges(totalVolume, True)
+            Dim achS = building.Infiltration.DesignAirChanges(totalVolume, False)
             For Each r In rooms
                 ' Internal gains: the house's block shared by floor area, the room's own, or the
                 ' house's occupants shared by floor area (230 / 200 Btu/h each).
@@ -137,7 +140,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     gainS = people * PersonSensible
                     gainL = people * PersonLatent
                 End If
-                CalculateRoom(r, building, gainS, gainL)
+                CalculateRoom(r, building, gainS, gainL, achW, achS)
                 wS += r.InfiltrationWinter.Sensible.ConvertTo(UnitPower.Btu_per_Hour)
                 wL += r.InfiltrationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour)
                 wF += r.InfiltrationWinter.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM)
@@ -338,7 +341,7 @@ Namespace Belderio.HeatLoss.ManualJ
             s.Load.Fall.HTM = If(a > 0, fallBtuh / a, 0)
         End Sub
 
-        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, internalSensible As Double, internalLatent As Double)
+        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, internalSensible As Double, internalLatent As Double, achWinter As Double, achSummer As Double)
             Dim ti = F(If(r.TempHeating, b.HeatingDesignTemp))
             Dim tc = F(If(r.TempCooling, b.CoolingDesignTemp))
             Dim tOut = F(b.LocationData.HeatingDryBulb)
@@ -443,14 +446,14 @@ Namespace Belderio.HeatLoss.ManualJ
 
             ' Air leakage of the room's own volume.
             Dim volume = r.Volume.ConvertTo(UnitVolume.Feet3)
-            Dim cfmW = If(heat, b.Infiltration.WinterACH * volume / 60.0, 0)
-            Dim cfmS = If(cool, b.Infiltration.SummerACH * volume / 60.0, 0)
+            Dim cfmW = If(heat, achWinter * volume / 60.0, 0)
+            Dim cfmS = If(cool, achSummer * volume / 60.0, 0)
             r.InfiltrationWinter = New JAirLoad With {
-                .NetFlow = cfmW * UnitVolumetricFlowRate.CFM, .NetAirChanges = If(heat, b.Infiltration.WinterACH, 0) * UnitRate.PerHour,
+                .NetFlow = cfmW * UnitVolumetricFlowRate.CFM, .NetAirChanges = If(heat, achWinter, 0) * UnitRate.PerHour,
                 .Sensible = Btuh(1.1 * acf * cfmW * Math.Max(0, ti - tOut)),
                 .Latent = Btuh(0.68 * acf * cfmW * Math.Max(0, b.HeatingGrainsDifference_Winter))}
             r.InfiltrationSummer = New JAirLoad With {
-                .NetFlow = cfmS * UnitVolumetricFlowRate.CFM, .NetAirChanges = If(cool, b.Infiltration.SummerACH, 0) * UnitRate.PerHour,
+                .NetFlow = cfmS * UnitVolumetricFlowRate.CFM, .NetAirChanges = If(cool, achSummer, 0) * UnitRate.PerHour,
                 .Sensible = Btuh(1.1 * acf * cfmS * Math.Max(0, tOutSummer - tc)),
                 .Latent = Btuh(0.68 * acf * cfmS * Math.Max(0, b.CoolingGrainsDifference_Summer))}
 
