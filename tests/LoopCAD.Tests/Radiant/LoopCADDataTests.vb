@@ -37,6 +37,17 @@ Namespace Radiant
         End Sub
 
         <Fact>
+        Public Sub CoilsOfATubeTypeByLength()
+            Dim parts = LoopCADData.Instance.ComponentsData
+            Dim coils = parts.TubeCoils.QueryByTubeType("PEX_1_2").SortByLength(SortOrder.Descending)
+            Assert.Equal({1000.0, 500.0, 300.0}, coils.Select(Function(c) Math.Round(c.Length.ConvertTo(UnitLength.Feet))).ToArray())
+            Assert.True(parts.HasStraightLengths)
+            Assert.Empty(parts.TubeCoils.QueryByTubeType("CUL_1"))
+            Assert.Single(parts.TubeCoilsWithStraightLengths.QueryByTubeType("CUL_1"))
+            Assert.True(parts.Components.Contains("PEX_1_2_C500"))
+        End Sub
+
+        <Fact>
         Public Sub ManifoldDialogOpensOnTheCurrentOrDefaultType()
             Dim types As ManifoldTypeCollection = LoopCADData.Instance.ManifoldTypes
             Using dlg As New ManifoldSelectionDialog(types, types("MANCOPPER_2").ManifoldSettings, False)

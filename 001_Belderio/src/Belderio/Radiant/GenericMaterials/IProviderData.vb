@@ -16,6 +16,9 @@ Namespace Belderio.Radiant.GenericMaterials
         ''' <summary>Name of the catalogue.</summary>
         ReadOnly Property ProviderName As String
 
+        ''' <summary>The parts of the catalogue.</summary>
+        ReadOnly Property ComponentsData As ComponentsData
+
         ''' <summary>Tube types for radiant circuits.</summary>
         ReadOnly Property TubeTypes As TubeTypeCollection
 

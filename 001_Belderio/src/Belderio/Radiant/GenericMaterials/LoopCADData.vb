@@ -26,6 +26,7 @@ Namespace Belderio.Radiant.GenericMaterials
         Private ReadOnly m_AttachmentMethods As New AttachmentMethodCollection
         Private ReadOnly m_ManifoldTypes As New ManifoldTypeCollection
         Private ReadOnly m_Lengths As New Dictionary(Of String, CircuitLengthLimits)
+        Private ReadOnly m_ComponentsData As New ComponentsData
         Private m_DefaultRadiantManifold As ManifoldType
         Private m_DefaultSnowMeltManifold As ManifoldType
 #End Region
@@ -87,6 +88,12 @@ Namespace Belderio.Radiant.GenericMaterials
         Public ReadOnly Property ProviderName As String Implements IProviderData.ProviderName
             Get
                 Return m_ProviderName
+            End Get
+        End Property
+
+        Public ReadOnly Property ComponentsData As ComponentsData Implements IProviderData.ComponentsData
+            Get
+                Return m_ComponentsData
             End Get
         End Property
 
@@ -246,6 +253,12 @@ Namespace Belderio.Radiant.GenericMaterials
                     a.CompatibleTubeTypes.Add(m_AllTubeTypes(tubeID))
                 Next
                 m_AttachmentMethods.Add(a)
+            Next
+            For Each e In data.<TubingParts>.<Part>
+                Dim tube As TubeType = m_AllTubeTypes(e.@tube)
+                Dim part As New Radiant.Components.TubingCoilComponent With {.ID = e.@id, .PartNumber = e.@id, .TubeType = tube, .Length = Num(e.@length) * UnitLength.Feet}
+                part.Description = tube.Text & " " & e.@kind & ", " & e.@length & " ft"
+                m_ComponentsData.AddTubing(e.@kind, part)
             Next
             For Each e In data.<PanelStructures>.<PanelStructure>
                 m_PanelStructures.Add(ReadPanelStructure(e))

@@ -4,7 +4,7 @@ Namespace Belderio.Radiant.GenericMaterials
     ''' The generic catalogue that ships with the program: fitting groups, tube families and tube
     ''' types (sizes in inches, circuit lengths in feet), attachment methods, panel structures
     ''' (layers top first; thickness in inches, conductivity k in W/m·K, R in m²K/W) and manifold
-    ''' types (flow in US gpm). A file LoopCADData.xml of the same form beside the assembly is read
+    ''' types (flow in US gpm); tubing parts are coils and straight lengths (length in feet). A file LoopCADData.xml of the same form beside the assembly is read
     ''' instead when present.
     ''' </summary>
     Partial Public Class LoopCADData
@@ -37,6 +37,30 @@ Namespace Belderio.Radiant.GenericMaterials
                     <TubeType id="CUL_2_1_2" family="COPPERL" size="2-1/2" outer="2.625" inner="2.465" radiant="false" sr="true"/>
                     <TubeType id="CUL_3" family="COPPERL" size="3" outer="3.125" inner="2.945" radiant="false" sr="true"/>
                 </TubeTypes>
+                <TubingParts>
+                    <Part id="PEX_3_8_C300" tube="PEX_3_8" kind="coil" length="300"/>
+                    <Part id="PEX_3_8_C500" tube="PEX_3_8" kind="coil" length="500"/>
+                    <Part id="PEX_3_8_C1000" tube="PEX_3_8" kind="coil" length="1000"/>
+                    <Part id="PEX_1_2_C300" tube="PEX_1_2" kind="coil" length="300"/>
+                    <Part id="PEX_1_2_C500" tube="PEX_1_2" kind="coil" length="500"/>
+                    <Part id="PEX_1_2_C1000" tube="PEX_1_2" kind="coil" length="1000"/>
+                    <Part id="PEX_5_8_C300" tube="PEX_5_8" kind="coil" length="300"/>
+                    <Part id="PEX_5_8_C500" tube="PEX_5_8" kind="coil" length="500"/>
+                    <Part id="PEX_5_8_C1000" tube="PEX_5_8" kind="coil" length="1000"/>
+                    <Part id="PEX_3_4_C300" tube="PEX_3_4" kind="coil" length="300"/>
+                    <Part id="PEX_3_4_C500" tube="PEX_3_4" kind="coil" length="500"/>
+                    <Part id="PEX_3_4_C1000" tube="PEX_3_4" kind="coil" length="1000"/>
+                    <Part id="PEX_1_C300" tube="PEX_1" kind="coil" length="300"/>
+                    <Part id="PEX_1_C500" tube="PEX_1" kind="coil" length="500"/>
+                    <Part id="CUL_1_2_S20" tube="CUL_1_2" kind="straight" length="20"/>
+                    <Part id="CUL_3_4_S20" tube="CUL_3_4" kind="straight" length="20"/>
+                    <Part id="CUL_1_S20" tube="CUL_1" kind="straight" length="20"/>
+                    <Part id="CUL_1_1_4_S20" tube="CUL_1_1_4" kind="straight" length="20"/>
+                    <Part id="CUL_1_1_2_S20" tube="CUL_1_1_2" kind="straight" length="20"/>
+                    <Part id="CUL_2_S20" tube="CUL_2" kind="straight" length="20"/>
+                    <Part id="CUL_2_1_2_S20" tube="CUL_2_1_2" kind="straight" length="20"/>
+                    <Part id="CUL_3_S20" tube="CUL_3" kind="straight" length="20"/>
+                </TubingParts>
                 <AttachmentMethods>
                     <AttachmentMethod id="ID_EMBEDDED" name="Embedded in concrete" maxWaterF="140" minSpacing="4" maxSpacing="18" tubes="PEX_1_2 PEX_3_8 PEX_5_8 PEX_3_4 PEX_1" commercialTube="PEX_3_4">
                         <Fastener id="FAST_TIES" text="Wire ties to reinforcement"/>
