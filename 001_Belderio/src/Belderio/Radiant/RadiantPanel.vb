@@ -40,6 +40,9 @@ Namespace Belderio.Radiant
         ''' <summary>Design drop of the water temperature along a circuit when heating.</summary>
         Public Property Heating_DeltaT As Measure(Of UnitTemperatureDiff)
 
+        ''' <summary>How the circuits' temperature drop and flow are set.</summary>
+        Public Property DeltaTMode As CircuitDeltaTMode = CircuitDeltaTMode.UseDesignDeltaT
+
         ''' <summary>True when the tubes hang in the joist spaces.</summary>
         Public ReadOnly Property IsTubingInJoists As Boolean
             Get

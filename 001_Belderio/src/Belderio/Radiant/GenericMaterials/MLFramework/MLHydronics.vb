@@ -387,8 +387,8 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
         Public Property TubeType As TubeType
         ''' <summary>Floor area the circuit heats or cools.</summary>
         Public Property ActiveSurfaceArea As Measure(Of UnitArea) = UnitArea.Zero
-        ''' <summary>How the temperature drop is set (the drawing's mode).</summary>
-        Public Property DeltaTMode As Object
+        ''' <summary>How the temperature drop is set.</summary>
+        Public Property DeltaTMode As CircuitDeltaTMode
         ''' <summary>True when heating is the primary mode.</summary>
         Public Property IsPrimaryHeating As Boolean = True
         ''' <summary>Supply temperature needed when heating.</summary>
