@@ -37,12 +37,13 @@ Namespace Radiant
             Assert.Equal(1, p.ManifoldsAll.ManifoldsWithAnySupplyReturn.Count)
             Assert.Equal("30% Propylene Glycol", p.HeatingFluidText)
 
-            ' Tubing by type: 500 ft of 5/8" PEX in circuits, 2 x 50 ft x factor 1.1 of 1" copper.
-            p.Settings.SupplyReturnSettings.PipeLengthFactor = 1.1
+            ' Tubing by type: 500 ft of 5/8" PEX in circuits, a 50 ft supply and return run of 1" copper.
             Dim summary As CircuitTubeTypeSummaryCollection = p.TubingSummary_AllProjectTubing_PipeNetwork_TextSR_Rooms_SnowMelt()
             Assert.Equal(500.0, summary("PEX_5_8").TotalLength.ConvertTo(UnitLength.Feet), 6)
             Assert.Equal(2, summary("PEX_5_8").NumCircuits)
-            Assert.Equal(110.0, summary("CUL_1").TotalLength.ConvertTo(UnitLength.Feet), 6)
+            Assert.Equal(100.0, summary("CUL_1").TotalLength.ConvertTo(UnitLength.Feet), 6)
+            ' The supply and return summary of the heating supplies holds the run only.
+            Assert.Equal({"CUL_1"}, p.TubingSummary_TextSR_Rooms().Select(Function(t) t.ID).ToArray())
             Assert.Equal(0, p.TubingSummary_TextSR_SnowMelt().Count)
 
             Dim circuits As MLCircuitCollection = p.CircuitsAll

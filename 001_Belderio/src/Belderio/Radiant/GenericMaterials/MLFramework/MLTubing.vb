@@ -152,6 +152,25 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
     End Class
 
     ''' <summary>
+    ''' Tubing summaries of a materials list, optionally made from circuits.
+    ''' </summary>
+    Public Class CircuitTubeTypeSummaryMLCollection
+        Inherits CircuitTubeTypeSummaryCollection
+
+        ''' <summary>An empty summary.</summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>The circuits' tube lengths by tube type.</summary>
+        Public Sub New(ByVal circuits As MLCircuitCollection)
+            For Each c As MLCircuit In circuits
+                AddLength(c.TubeType, c.Length)
+            Next
+        End Sub
+
+    End Class
+
+    ''' <summary>
     ''' Tube length of one nominal size.
     ''' </summary>
     Public Class CircuitSizeSummary

@@ -121,45 +121,47 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
 
 #Region " Tubing summaries "
         ''' <summary>Circuit tubing of every supply, by tube type.</summary>
-        Public Function TubingSummary_AllCircuits_NoSR_NoPipeNetwork() As CircuitTubeTypeSummaryCollection
-            Return TubingSummary(True, True, False, False)
+        Public Function TubingSummary_AllCircuits_NoSR_NoPipeNetwork() As CircuitTubeTypeSummaryMLCollection
+            Return TubingSummary(True, False, False, False)
         End Function
 
-        ''' <summary>Circuit tubing of the heating supplies and their supply and return runs.</summary>
-        Public Function TubingSummary_TextSR_Rooms() As CircuitTubeTypeSummaryCollection
-            Return TubingSummary(True, False, True, False)
+        ''' <summary>Supply and return runs entered for the manifolds of heating supplies.</summary>
+        Public Function TubingSummary_TextSR_Rooms() As CircuitTubeTypeSummaryMLCollection
+            Return TubingSummary(False, True, False, False)
         End Function
 
-        ''' <summary>Circuit tubing of the snow melt supplies and their supply and return runs.</summary>
-        Public Function TubingSummary_TextSR_SnowMelt() As CircuitTubeTypeSummaryCollection
-            Return TubingSummary(False, True, True, False)
+        ''' <summary>Supply and return runs entered for the manifolds of snow melt supplies.</summary>
+        Public Function TubingSummary_TextSR_SnowMelt() As CircuitTubeTypeSummaryMLCollection
+            Return TubingSummary(False, False, True, False)
         End Function
 
-        ''' <summary>Drawn pipes and the circuit tubing of every supply.</summary>
-        Public Function TubingSummary_PipeNetwork_Rooms_SnowMelt() As CircuitTubeTypeSummaryCollection
-            Return TubingSummary(True, True, False, True)
+        ''' <summary>Tubing of the drawn pipe networks.</summary>
+        Public Function TubingSummary_PipeNetwork_Rooms_SnowMelt() As CircuitTubeTypeSummaryMLCollection
+            Return TubingSummary(False, False, False, True)
         End Function
 
-        ''' <summary>All tubing: drawn pipes, supply and return runs and circuits.</summary>
-        Public Function TubingSummary_AllProjectTubing_PipeNetwork_TextSR_Rooms_SnowMelt() As CircuitTubeTypeSummaryCollection
+        ''' <summary>All tubing: circuits, entered supply and return runs and drawn pipes.</summary>
+        Public Function TubingSummary_AllProjectTubing_PipeNetwork_TextSR_Rooms_SnowMelt() As CircuitTubeTypeSummaryMLCollection
             Return TubingSummary(True, True, True, True)
         End Function
 
         ''' <summary>
-        ''' Tube length by type: circuits of heating and/or snow melt supplies, with their manifolds'
-        ''' supply and return runs (a supply and a return of the given length, times the pipe length
-        ''' factor) and the drawn pipes when asked.
+        ''' Tube length by type of the circuits, of the supply and return runs entered for the
+        ''' manifolds of heating and/or snow melt supplies (a supply and a return of the run's
+        ''' length; runs drawn as a pipe network count with the pipes) and of the drawn pipes.
         ''' </summary>
-        Private Function TubingSummary(ByVal rooms As Boolean, ByVal snowMelt As Boolean, ByVal textSR As Boolean, ByVal pipeNetwork As Boolean) As CircuitTubeTypeSummaryCollection
-            Dim result As New CircuitTubeTypeSummaryCollection
+        Private Function TubingSummary(ByVal circuits As Boolean, ByVal textSRRooms As Boolean, ByVal textSRSnowMelt As Boolean, ByVal pipeNetwork As Boolean) As CircuitTubeTypeSummaryMLCollection
+            Dim result As New CircuitTubeTypeSummaryMLCollection
             For Each wt As MLWaterTemperature In WaterTemperatures
-                If (wt.IsSnowMelt AndAlso Not snowMelt) OrElse (Not wt.IsSnowMelt AndAlso Not rooms) Then Continue For
+                Dim textSR As Boolean = If(wt.IsSnowMelt, textSRSnowMelt, textSRRooms)
                 For Each m As MLManifold In wt.Manifolds
-                    For Each c As MLCircuit In m.Circuits
-                        result.AddLength(c.TubeType, c.Length)
-                    Next
+                    If circuits Then
+                        For Each c As MLCircuit In m.Circuits
+                            result.AddLength(c.TubeType, c.Length)
+                        Next
+                    End If
                     If textSR AndAlso Not m.SRInfo.IsPipeNetworkSR AndAlso m.SRInfo.TubeType IsNot Nothing AndAlso m.SRInfo.Length IsNot Nothing AndAlso m.SRInfo.Length > UnitLength.Zero Then
-                        result.AddLength(m.SRInfo.TubeType, m.SRInfo.Length * (2 * Settings.SupplyReturnSettings.PipeLengthFactor))
+                        result.AddLength(m.SRInfo.TubeType, m.SRInfo.Length * 2.0)
                     End If
                 Next
             Next
