@@ -152,6 +152,8 @@ Namespace Belderio.CAD.Document
         Private m_ConstructionDefaults As New ConstructionDefaults
         Private m_RadiantHeatingSystem As RadiantHeatingSystem
         Private m_QuickDesignSettings As QuickDesignSettings
+        Private m_DuctDefaults As DuctDefaults
+        Private m_Quotation As New Quotation.Quotation
         <NonSerialized()> Private m_Filename As String = ""
         <NonSerialized()> Private m_IsDirty As Boolean
         <NonSerialized()> Private m_IsReadOnly As Boolean
@@ -185,6 +187,7 @@ Namespace Belderio.CAD.Document
             m_ConstructionDefaults.AttachDocument(Me)
             m_RadiantHeatingSystem = New RadiantHeatingSystem(Me)
             m_QuickDesignSettings = New QuickDesignSettings(Me)
+            m_DuctDefaults = New DuctDefaults(Me)
         End Sub
 
 #Region "Settings"
@@ -213,6 +216,20 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property RadiantHeatingSystem As RadiantHeatingSystem
             Get
                 Return m_RadiantHeatingSystem
+            End Get
+        End Property
+
+        ''' <summary>The project's forced-air defaults.</summary>
+        Public ReadOnly Property DuctDefaults As DuctDefaults
+            Get
+                Return m_DuctDefaults
+            End Get
+        End Property
+
+        ''' <summary>The project's quotation: products, prices, customer.</summary>
+        Public ReadOnly Property Quotation As Quotation.Quotation
+            Get
+                Return m_Quotation
             End Get
         End Property
 
