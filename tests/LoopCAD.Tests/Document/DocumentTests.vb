@@ -40,8 +40,21 @@ Namespace Document
             Assert.Same(room, outside.LeftRoom)
             Assert.Null(outside.RightRoom)
             Assert.True(outside.IsExposed)
+            ' A wall between the kitchen and an unheated garage is a cold partition, not exposed.
+            Dim garage As New Room("Garage", Rect(120, 0, 120, 96)) With {.IsHeated = False}
+            fp.Entities.Add(garage)
+            Dim partition = fp.AddWall(New PointG(120, 0), New PointG(120, 96))
+            Assert.Same(room, partition.LeftRoom)
+            Assert.Same(garage, partition.RightRoom)
+            Assert.False(partition.IsExposed)
+            Assert.Equal(0.0, partition.ExposedLength.ConvertTo(UnitLength.Feet), 6)
+            Assert.True(partition.IsColdPartition)
+            Assert.Same(garage, partition.ColdSideRoom)
+            Assert.Equal(120.0, outside.ExposedLength.ConvertTo(UnitLength.Inches), 6)
+            Assert.Equal(2, room.Walls.Count)
             Assert.Same(room, fp.RadiantAreas.FindAreaAtPoint(New PointG(50, 50)))
-            Assert.Null(fp.RadiantAreas.FindAreaAtPoint(New PointG(150, 50)))
+            Assert.Same(garage, fp.RadiantAreas.FindAreaAtPoint(New PointG(150, 50)))
+            Assert.Null(fp.RadiantAreas.FindAreaAtPoint(New PointG(500, 50)))
             ' Reshaping the outline changes the area.
             room.Polygon = Rect(0, 0, 60, 96)
             Assert.Equal(40.0, room.InteriorArea.ConvertTo(UnitArea.Feet2), 6)

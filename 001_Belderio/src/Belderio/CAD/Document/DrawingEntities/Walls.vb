@@ -143,6 +143,67 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
+        ''' <summary>The wall's length when it is exposed to the outside, else zero.</summary>
+        Public ReadOnly Property ExposedLength As Measure(Of UnitLength)
+            Get
+                If IsExposed Then Return Length
+                Return UnitLength.Zero
+            End Get
+        End Property
+
+        ''' <summary>The wall's height (the same all along).</summary>
+        Public ReadOnly Property AverageHeight As Measure(Of UnitLength)
+            Get
+                Return Height
+            End Get
+        End Property
+
+        ''' <summary>True for a wall on a basement level.</summary>
+        Public ReadOnly Property IsBasementWall As Boolean
+            Get
+                Return Floorplan IsNot Nothing AndAlso Floorplan.StructureType = HeatLoss.FloorplanStructureType.Basement
+            End Get
+        End Property
+
+        ''' <summary>True for a wall between a heated room and an unheated one.</summary>
+        Public ReadOnly Property IsColdPartition As Boolean
+            Get
+                Dim l = LeftRoom, r = RightRoom
+                Return l IsNot Nothing AndAlso r IsNot Nothing AndAlso l.IsHeated <> r.IsHeated
+            End Get
+        End Property
+
+        ''' <summary>True for a wall between a cooled room and one that is not cooled.</summary>
+        Public ReadOnly Property IsHotPartition As Boolean
+            Get
+                Dim l = LeftRoom, r = RightRoom
+                Return l IsNot Nothing AndAlso r IsNot Nothing AndAlso l.IsCooled <> r.IsCooled
+            End Get
+        End Property
+
+        ''' <summary>True for a partition to an unheated or an uncooled room.</summary>
+        Public ReadOnly Property IsHotOrColdPartition As Boolean
+            Get
+                Return IsColdPartition OrElse IsHotPartition
+            End Get
+        End Property
+
+        ''' <summary>The unheated room of a cold partition, or Nothing.</summary>
+        Public ReadOnly Property ColdSideRoom As Room
+            Get
+                If Not IsColdPartition Then Return Nothing
+                Return If(LeftRoom.IsHeated, RightRoom, LeftRoom)
+            End Get
+        End Property
+
+        ''' <summary>The windows and doors in this wall.</summary>
+        Public ReadOnly Property WallOpenings As List(Of WallOpeningBase)
+            Get
+                If ParentDrawing Is Nothing Then Return New List(Of WallOpeningBase)
+                Return ParentDrawing.Entities.OfType(Of WallOpeningBase)().Where(Function(o) o.ParentWall Is Me).ToList()
+            End Get
+        End Property
+
         ''' <summary>The windows placed in this wall.</summary>
         Public ReadOnly Property Windows As List(Of Window)
             Get
