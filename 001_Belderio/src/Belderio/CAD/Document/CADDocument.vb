@@ -153,6 +153,11 @@ Namespace Belderio.CAD.Document
         Private m_RadiantHeatingSystem As RadiantHeatingSystem
         Private m_QuickDesignSettings As QuickDesignSettings
         Private m_DuctDefaults As DuctDefaults
+        Private m_DesignUnits As UnitOptions = DesignUnitsCollection(0)
+        <NonSerialized()> Private m_DesignErrors As DesignValidation.DesignErrorCollection
+        Private Shared ReadOnly s_DesignUnitsCollection As New UnitOptionsCollection From {
+            New UnitOptions("IMPERIAL", "Imperial (ft, in, °F, Btu/h)", UnitSystem.Imperial),
+            New UnitOptions("METRIC", "Metric (m, mm, °C, W)", UnitSystem.Metric)}
         Private m_Quotation As New Quotation.Quotation
         <NonSerialized()> Private m_Filename As String = ""
         <NonSerialized()> Private m_IsDirty As Boolean
@@ -217,6 +222,34 @@ Namespace Belderio.CAD.Document
             Get
                 Return m_RadiantHeatingSystem
             End Get
+        End Property
+
+        ''' <summary>The units options a project can choose from.</summary>
+        Public Shared ReadOnly Property DesignUnitsCollection As UnitOptionsCollection
+            Get
+                Return s_DesignUnitsCollection
+            End Get
+        End Property
+
+        ''' <summary>The units the project is designed in.</summary>
+        Public Property DesignUnits As UnitOptions
+            Get
+                Return m_DesignUnits
+            End Get
+            Set(value As UnitOptions)
+                m_DesignUnits = value
+            End Set
+        End Property
+
+        ''' <summary>The errors found by the last validation of the design (empty before any).</summary>
+        Public Property DesignErrors As DesignValidation.DesignErrorCollection
+            Get
+                If m_DesignErrors Is Nothing Then m_DesignErrors = New DesignValidation.DesignErrorCollection
+                Return m_DesignErrors
+            End Get
+            Set(value As DesignValidation.DesignErrorCollection)
+                m_DesignErrors = value
+            End Set
         End Property
 
         ''' <summary>The project's forced-air defaults.</summary>
@@ -553,6 +586,23 @@ Namespace Belderio.CAD.Document
         ''' <summary>Closes the open transaction without raising TransactionComplete.</summary>
         Public Sub CommitTransactionNoEvents()
             If m_UndoManager.CommitTransaction() Then m_IsDirty = True
+        End Sub
+
+        ''' <summary>True while a transaction is open.</summary>
+        Public ReadOnly Property IsTransactionOpen As Boolean
+            Get
+                Return m_UndoManager.InTransaction
+            End Get
+        End Property
+
+        ''' <summary>Closes the open transaction keeping its changes but leaving nothing to undo (and raising no event).</summary>
+        Public Sub StopTransaction()
+            If m_UndoManager.StopTransaction() Then m_IsDirty = True
+        End Sub
+
+        ''' <summary>Marks the project as changed since it was saved.</summary>
+        Public Sub InvalidateSave()
+            m_IsDirty = True
         End Sub
 
         ''' <summary>Reverts the changes of the open transaction and closes it.</summary>

@@ -301,6 +301,13 @@ Namespace Belderio.CAD.Document.DesignValidation
             Next
         End Sub
 
+        ''' <summary>True when any error is severe enough to stop the design (Halt).</summary>
+        Public ReadOnly Property HasAnyHaltErrors As Boolean
+            Get
+                Return Me.Any(Function(e) e.Severity >= ErrorSeverity.Halt)
+            End Get
+        End Property
+
         ''' <summary>The errors about the given entity.</summary>
         Public Function ErrorsForEntity(ByVal entity As Object) As List(Of DesignError)
             Return Me.Where(Function(e) e.Entity Is entity).ToList()

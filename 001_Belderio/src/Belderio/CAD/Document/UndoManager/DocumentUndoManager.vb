@@ -275,6 +275,14 @@ Namespace Belderio.CAD.Document.UndoManager
             Return True
         End Function
 
+        ''' <summary>Closes the open transaction keeping its changes, with nothing put on the undo stack. Returns True if it changed anything.</summary>
+        Public Function StopTransaction() As Boolean
+            If m_Current Is Nothing Then Return False
+            Dim changed = m_Current.Records.Count > 0
+            m_Current = Nothing
+            Return changed
+        End Function
+
         ''' <summary>Reverts the changes of the open transaction and closes it.</summary>
         Public Sub CancelTransaction()
             If m_Current Is Nothing Then Return
