@@ -58,6 +58,14 @@ Namespace Document
             ' Reshaping the outline changes the area.
             room.Polygon = Rect(0, 0, 60, 96)
             Assert.Equal(40.0, room.InteriorArea.ConvertTo(UnitArea.Feet2), 6)
+            ' Turning it a quarter turn about the origin keeps its area and swings it to x < 0.
+            Using quarter As New Drawing2D.Matrix
+                quarter.Rotate(90)
+                room.Transform(quarter)
+            End Using
+            Assert.Equal(40.0, room.InteriorArea.ConvertTo(UnitArea.Feet2), 4)
+            Assert.Equal(-96.0, room.Polygon.BoundingRectangle.LeftX, 4)
+            Assert.Equal(60.0, room.Polygon.BoundingRectangle.TopY, 4)
         End Sub
 
         <Fact>

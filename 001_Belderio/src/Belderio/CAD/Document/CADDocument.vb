@@ -211,10 +211,14 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The constructions new building parts of the project get.</summary>
-        Public ReadOnly Property ConstructionDefaults As ConstructionDefaults
+        Public Property ConstructionDefaults As ConstructionDefaults
             Get
                 Return m_ConstructionDefaults
             End Get
+            Set(value As ConstructionDefaults)
+                m_ConstructionDefaults = value
+                If value IsNot Nothing Then value.AttachDocument(Me)
+            End Set
         End Property
 
         ''' <summary>The project's radiant system: water temperature supplies, manifolds, circuits.</summary>
@@ -423,10 +427,13 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The heat lost to infiltration as last worked out for the whole building.</summary>
-        Public ReadOnly Property InfiltrationHeatLoss As HeatLoss.InfiltrationHeatLoss
+        Public Property InfiltrationHeatLoss As HeatLoss.InfiltrationHeatLoss
             Get
                 Return m_InfiltrationHeatLoss
             End Get
+            Set(value As HeatLoss.InfiltrationHeatLoss)
+                m_InfiltrationHeatLoss = value
+            End Set
         End Property
 
         ''' <summary>The CSA building model last built from the project (not saved), or Nothing.</summary>
@@ -440,11 +447,14 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The entities the user has selected (not saved, not undone).</summary>
-        Public ReadOnly Property SelectedObjects As EntityCollection
+        Public Property SelectedObjects As EntityCollection
             Get
                 If m_SelectedObjects Is Nothing Then m_SelectedObjects = New EntityCollection
                 Return m_SelectedObjects
             End Get
+            Set(value As EntityCollection)
+                m_SelectedObjects = value
+            End Set
         End Property
 #End Region
 

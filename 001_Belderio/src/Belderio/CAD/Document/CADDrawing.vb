@@ -358,6 +358,11 @@ Namespace Belderio.CAD.Document
             If m_Document IsNot Nothing Then m_Document.RadiantHeatingSystem.InvalidateCircuitSegments()
         End Sub
 
+        ''' <summary>Adds the wall to the level.</summary>
+        Public Sub AddWall(ByVal wall As Wall)
+            m_Entities.Add(wall)
+        End Sub
+
         ''' <summary>Adds a wall between two points (world coordinates) and returns it.</summary>
         Public Function AddWall(ByVal p1 As PointG, ByVal p2 As PointG) As Wall
             Dim w As New Wall(New Vector(p1, p2))

@@ -140,11 +140,10 @@ Namespace Belderio.CAD.Document
             Return result
         End Function
 
-        ''' <summary>Moves the entry line.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            If m_Vector Is Nothing Then Return
-            m_Vector = New Vector(m_Vector.X1 + dx, m_Vector.Y1 + dy, m_Vector.X2 + dx, m_Vector.Y2 + dy)
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return If(m_Vector Is Nothing, New PointG() {}, New PointG() {m_Vector.Point1, m_Vector.Point2})
+        End Function
 
     End Class
 

@@ -290,6 +290,11 @@ Namespace Belderio.CAD.Document
         Private m_LayoutSettings As New CircuitLayoutSettings
         Private m_CircuitEntry As CircuitEntry
 
+        ''' <summary>Makes a circuit area with an empty outline.</summary>
+        Public Sub New()
+            m_Polygon = New Polygon()
+        End Sub
+
         ''' <summary>Makes a circuit area with the given outline (world coordinates).</summary>
         Public Sub New(ByVal polygon As Polygon)
             m_Polygon = polygon
@@ -360,13 +365,10 @@ Namespace Belderio.CAD.Document
             OpenForWrite()
         End Sub
 
-        ''' <summary>Moves the area's outline.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            For Each p In m_Polygon.Points
-                p.X += dx
-                p.Y += dy
-            Next
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return m_Polygon.Points
+        End Function
 
         ''' <summary>A copy with its own outline and settings, on no drawing.</summary>
         Public Overrides Function Clone() As CADEntity
@@ -385,9 +387,13 @@ Namespace Belderio.CAD.Document
         Inherits ObjectModel.Collection(Of ICircuitLayoutArea)
 
         ''' <summary>The outlines of the areas.</summary>
-        Public ReadOnly Property Polygons As List(Of Polygon)
+        Public ReadOnly Property Polygons As PolygonCollection
             Get
-                Return Me.Select(Function(a) a.Polygon).ToList()
+                Dim result As New PolygonCollection
+                For Each a In Me
+                    result.Add(a.Polygon)
+                Next
+                Return result
             End Get
         End Property
 

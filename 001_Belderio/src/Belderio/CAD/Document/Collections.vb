@@ -212,6 +212,13 @@ Namespace Belderio.CAD.Document
     Public Class ManifoldCollection
         Inherits Collection(Of Manifold)
 
+        ''' <summary>Adds each manifold of the other list.</summary>
+        Public Overloads Sub Add(ByVal manifolds As ManifoldCollection)
+            For Each m In manifolds
+                Add(m)
+            Next
+        End Sub
+
         ''' <summary>Sorts the manifolds by name.</summary>
         Public Sub SortByName()
             DirectCast(Me.Items, List(Of Manifold)).Sort(Function(a, b) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))

@@ -118,17 +118,15 @@ Namespace Belderio.CAD.Document
             Return EntitiesByType(interfaceType)
         End Function
 
-        ''' <summary>Keeps only the entities of the given type.</summary>
-        Public Sub FilterByType(ByVal entityType As Type)
-            For i = Count - 1 To 0 Step -1
-                If Not entityType.IsInstanceOfType(Me(i)) Then RemoveAt(i)
-            Next
-        End Sub
+        ''' <summary>The entities of the given type (or derived from it), as a plain list.</summary>
+        Public Function FilterByType(ByVal entityType As Type) As EntityCollection
+            Return EntitiesByType(entityType)
+        End Function
 
-        ''' <summary>Keeps only the entities that implement the given interface.</summary>
-        Public Sub FilterByInterface(ByVal interfaceType As Type)
-            FilterByType(interfaceType)
-        End Sub
+        ''' <summary>The entities that implement the given interface, as a plain list.</summary>
+        Public Function FilterByInterface(ByVal interfaceType As Type) As EntityCollection
+            Return EntitiesByType(interfaceType)
+        End Function
 
         ''' <summary>Removes the entities that implement the given interface.</summary>
         Public Sub RemoveByInterface(ByVal interfaceType As Type)

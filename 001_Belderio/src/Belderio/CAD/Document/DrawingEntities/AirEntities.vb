@@ -74,10 +74,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Return Math.Abs(p.X - m_Point.X) <= m_Width / 2 AndAlso Math.Abs(p.Y - m_Point.Y) <= m_Depth / 2
         End Function
 
-        ''' <summary>Moves the air handler.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return {m_Point}
+        End Function
 
     End Class
 
@@ -150,10 +150,10 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>Moves the grill.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return {m_Point}
+        End Function
 
     End Class
 

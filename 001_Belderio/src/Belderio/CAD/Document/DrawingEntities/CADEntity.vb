@@ -67,9 +67,43 @@ Namespace Belderio.CAD.Document.DrawingEntities
             If m_ParentDrawing IsNot Nothing Then m_ParentDrawing.Entities.Remove(Me)
         End Sub
 
-        ''' <summary>Moves the entity by the given offset.</summary>
-        Public Overridable Sub Translate(ByVal dx As Double, ByVal dy As Double)
+        ''' <summary>The points that place the entity, changed in place by Translate and Transform. None by default.</summary>
+        Protected Overridable Function GeometryPoints() As IEnumerable(Of PointG)
+            Return New PointG() {}
+        End Function
+
+        ''' <summary>Moves the entity (and its label) by the given offset, in world units.</summary>
+        Public Sub Translate(ByVal dx As Double, ByVal dy As Double, Optional ByVal dz As Double = 0)
+            For Each p In AllPoints()
+                p.X += dx
+                p.Y += dy
+                p.Z += dz
+            Next
         End Sub
+
+        ''' <summary>Moves, turns or mirrors the entity (and its label) by the affine matrix.</summary>
+        Public Sub Translate(ByVal matrix As Drawing2D.Matrix)
+            Transform(matrix)
+        End Sub
+
+        ''' <summary>
+        ''' Applies the affine matrix to the entity's points and its label: x' = m11 x + m21 y + dx,
+        ''' y' = m12 x + m22 y + dy.
+        ''' </summary>
+        Public Sub Transform(ByVal matrix As Drawing2D.Matrix)
+            Dim e = matrix.Elements
+            For Each p In AllPoints()
+                Dim x = p.X, y = p.Y
+                p.X = e(0) * x + e(2) * y + e(4)
+                p.Y = e(1) * x + e(3) * y + e(5)
+            Next
+        End Sub
+
+        Private Function AllPoints() As List(Of PointG)
+            Dim result = GeometryPoints().Where(Function(p) p IsNot Nothing).Distinct().ToList()
+            If m_Label IsNot Nothing AndAlso m_Label.Location IsNot Nothing AndAlso Not result.Contains(m_Label.Location) Then result.Add(m_Label.Location)
+            Return result
+        End Function
 
         ''' <summary>A copy of this entity with a new identity, on no drawing.</summary>
         Public Overridable Function Clone() As CADEntity

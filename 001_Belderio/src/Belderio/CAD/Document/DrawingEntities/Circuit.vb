@@ -15,6 +15,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #Region "Fields"
         Private m_Polyline As Polyline
         Private m_Manifold As Manifold
+        Private m_ManifoldID As Guid
         Private m_Number As Integer
         Private m_Zone As Zone
         Private m_Color As Color = Color.Blue
@@ -75,13 +76,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>Moves the circuit's path.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            For Each p In m_Polyline.Points
-                p.X += dx
-                p.Y += dy
-            Next
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return m_Polyline.Points
+        End Function
 
         ''' <summary>Reverses the direction of flow: the path is walked from its other end.</summary>
         Public Sub ReverseFlowDirection()
@@ -112,15 +110,21 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
             Set(value As Manifold)
                 m_Manifold = value
+                m_ManifoldID = If(value Is Nothing, Guid.Empty, value.ID)
             End Set
         End Property
 
         ''' <summary>The ID of the manifold, or Guid.Empty when the circuit has none.</summary>
-        Public ReadOnly Property ManifoldID As Guid
+        Public Property ManifoldID As Guid
             Get
-                If m_Manifold Is Nothing Then Return Guid.Empty
+                If m_Manifold Is Nothing Then Return m_ManifoldID
                 Return m_Manifold.ID
             End Get
+            Set(value As Guid)
+                m_ManifoldID = value
+                m_Manifold = Nothing
+                If value <> Guid.Empty AndAlso Document IsNot Nothing Then m_Manifold = Document.ManifoldsAll.FirstOrDefault(Function(m) m.ID = value)
+            End Set
         End Property
 
         ''' <summary>True when the circuit is connected to a manifold.</summary>
@@ -133,6 +137,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>Disconnects the circuit from its manifold.</summary>
         Public Sub DisconnectManifold()
             m_Manifold = Nothing
+            m_ManifoldID = Guid.Empty
         End Sub
 
         ''' <summary>The circuit's number at its manifold.</summary>
@@ -293,10 +298,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 #End Region
 
-        ''' <summary>Moves the manifold.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return {m_Point}
+        End Function
 
     End Class
 

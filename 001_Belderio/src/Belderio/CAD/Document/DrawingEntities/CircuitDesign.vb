@@ -168,7 +168,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         ''' <summary>Disconnects the circuit from its manifold (real or placeholder).</summary>
         Public Sub ClearManifold()
-            m_Manifold = Nothing
+            DisconnectManifold()
             m_IsVirtualManifold = False
         End Sub
 

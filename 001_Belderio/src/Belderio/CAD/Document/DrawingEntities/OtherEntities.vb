@@ -52,13 +52,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Return ParentDrawing.Entities.OfType(Of PathNetworkNode)().FirstOrDefault(Function(n) n.Point.DistancePointToPoint(p) <= PointG.Tolerance)
         End Function
 
-        ''' <summary>Moves the path.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            For Each p In m_Path.Points
-                p.X += dx
-                p.Y += dy
-            Next
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return m_Path.Points
+        End Function
 
         ''' <summary>A copy with its own path, on no drawing.</summary>
         Public Overrides Function Clone() As CADEntity
@@ -259,10 +256,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>Moves the node.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return {m_Point}
+        End Function
 
         ''' <summary>True when the path is of the kind this node joins.</summary>
         Protected MustOverride Function JoinsKind(ByVal path As PathEntityBase) As Boolean
@@ -291,10 +288,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>Moves the source.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            m_Point = New PointG(m_Point.X + dx, m_Point.Y + dy)
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return {m_Point}
+        End Function
 
     End Class
 
@@ -308,6 +305,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_LayoutSettings As New CircuitLayoutSettings
         Private m_CircuitEntry As CircuitEntry
         Private m_IsHeated As Boolean = True
+
+        ''' <summary>Makes a snow melt area with an empty outline.</summary>
+        Public Sub New()
+            m_Polygon = New Polygon()
+        End Sub
 
         ''' <summary>Makes a snow melt area with the given outline.</summary>
         Public Sub New(ByVal polygon As Polygon)
@@ -380,13 +382,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>Moves the area's outline.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            For Each p In m_Polygon.Points
-                p.X += dx
-                p.Y += dy
-            Next
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return m_Polygon.Points
+        End Function
 
 #Region "Interfaces"
         Private ReadOnly Property RadiantID As Guid Implements IRadiantArea.ID

@@ -15,6 +15,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_WallThickness As Double
 #End Region
 
+        ''' <summary>Makes a boundary from the edges of an interior outline, in order (walls of no thickness).</summary>
+        Public Sub New(ByVal edges As VectorCollection)
+            m_Polygon = New Polygon(edges.Select(Function(v) v.Point1.Clone()))
+        End Sub
+
         ''' <summary>Makes a boundary from an interior outline and the thickness of its walls (world units).</summary>
         Public Sub New(ByVal polygon As Polygon, ByVal wallThickness As Double)
             m_Polygon = polygon
@@ -161,13 +166,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>Moves the room's outline.</summary>
-        Public Overrides Sub Translate(ByVal dx As Double, ByVal dy As Double)
-            For Each p In m_RoomBoundary.Polygon.Points
-                p.X += dx
-                p.Y += dy
-            Next
-        End Sub
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return m_RoomBoundary.Polygon.Points
+        End Function
 
         ''' <summary>True when the point (world coordinates) is inside the room's outline.</summary>
         Public Function IsPointInside(ByVal p As PointG) As Boolean
