@@ -180,5 +180,62 @@ Namespace HeatLoss
             b.VentilationHeating.HRVSensibleEffectiveness = 150
             Assert.Throws(Of InvalidOperationException)(Sub() Calculations.Calculate(b))
         End Sub
+        <Fact>
+        Public Sub ReportsSumAreaAndLossByConstructionAndGlazingByExposure()
+            Dim b = House()
+            Dim rm = Room()
+            Dim second As New AboveGradeWall With {.Length = 4.0 * UnitLength.Meters, .Height = 2.5 * UnitLength.Meters, .Construction = rm.Walls(0).Construction}
+            second.Windows.Add(New Window With {.Area = 1.0 * UnitArea.Meters2, .Construction = rm.Walls(0).Windows(0).Construction, .Exposure = Exposure.East})
+            rm.Walls.Add(second)
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.Calculate(b)
+
+            Dim walls = b.Rooms.Walls.ConstructionsSummary
+            Assert.Equal(1, walls.Count)
+            ' 8.5 m² + (10 - 1) m², losing (8.5 + 9) × 50 / 3.
+            Assert.Equal(17.5, walls(0).Area.ConvertTo(UnitArea.Meters2), 6)
+            Assert.Equal(291.667, walls(0).HeatLoss.ConvertTo(UnitPower.Watts), 2)
+            ' One glazing, two ways it faces: two lines.
+            Dim glazing = b.Rooms.Windows.ConstructionsSummary
+            Assert.Equal(2, glazing.Count)
+            Assert.Equal(Exposure.East, CType(glazing(1), BuildingGlazingConstructionSummary).Exposure)
+            Assert.Equal(100.0, glazing(1).HeatLoss.ConvertTo(UnitPower.Watts), 3)
+        End Sub
+        <Fact>
+        Public Sub CoolingGainsAndZoneAirFlow()
+            Dim b = House()
+            b.DesignLocation.OutdoorCoolingDesignTemp = 31.0 * UnitTemperature.Celcius
+            b.IndoorCoolingTemp = 24.0 * UnitTemperature.Celcius
+            b.NumOfPersons = 2
+            b.LatentGainMultiplier = 1.3
+            b.CalculateAirFlowEnabled = True
+            Dim rm = Room()
+            rm.IsCooled = True
+            rm.IsAirCooled = True
+            rm.IsOccupiedAtPeakCooling = True
+            rm.CoolingZone = "Z1"
+            CType(rm.Walls(0).Windows(0).Construction, BuildingConstruction).SHGC = 0.5
+            b.Floorplans.AddNew("Main").Rooms.Add(rm)
+
+            Calculations.Calculate(b)
+            Dim g = rm.HeatGain
+
+            ' ΔT 7 K. North glass: 2 × 7 / 0.5 + 2 m² × 0.5 × 107.26 W/m² of sun.
+            Assert.Equal(28.0 + 107.26, W(g.Windows), 1)
+            Assert.Equal(19.833, W(g.AboveGradeWalls), 2)
+            Assert.Equal(20.0, W(g.Ceiling), 3)
+            ' 2.6802 L/s of leakage at 7 K; two occupants at 75 W.
+            Assert.Equal(22.65, W(g.Infiltration), 1)
+            Assert.Equal(150.0, W(g.InternalLoad), 6)
+            Assert.Equal(361.74, W(g.TotalSensible), 0)
+            ' Latent factor 1.3: 30 % of the sensible gain.
+            Assert.Equal(0.3 * W(g.TotalSensible), W(g.LatentGain), 6)
+            ' Supply air to carry the sensible gain at an 11 K drop: 361.74 / (1207.2 × 11) m³/s.
+            Dim zone = b.CoolingZones(0)
+            Assert.Equal("Z1", zone.Name)
+            Assert.Equal(27.24, zone.CoolingAirFlow.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s), 1)
+            Assert.Equal(W(g.TotalLoad), W(b.LoadResult().HeatGain.TotalLoad), 6)
+        End Sub
     End Class
 End Namespace

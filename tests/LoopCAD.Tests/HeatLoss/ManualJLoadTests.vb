@@ -107,5 +107,125 @@ Namespace HeatLoss
             Assert.Equal(Fenestration.Exposure.E, r.Walls(0).Exposure)
             Assert.Equal(150 + 15 * 0.4 * 216, Btuh(r.Windows(0).Load.Summer.HeatGain), 3)
         End Sub
+        <Fact>
+        Public Sub VentilationAtTheDefaultRateThroughAHeatRecoveryVentilator()
+            Dim b = House()
+            b.HeatingSystem.Ventilation.UseDefaultVentilation = True
+            b.HeatingSystem.Ventilation.VentilationType = HeatingVentilationType.HRV
+            b.HeatingSystem.Ventilation.SER_Percent = 70
+            b.CoolingSystem.Ventilation.UseDefaultVentilation = True
+            b.CoolingSystem.Ventilation.VentilationType = CoolingVentilationType.Exhaust
+            Dim r = Room()
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+
+            JLoadCalculation.Calculate(b)
+
+            ' 0.01 × 300 ft² + 7.5 × 2 occupants = 18 CFM.
+            Assert.Equal(18.0, b.HeatingSystem.Ventilation.Rate.ConvertTo(UnitVolumetricFlowRate.CFM), 6)
+            ' Heating: 1.1 × 18 × 70 × (1 - 0.7); summer exhaust only: 1.1 × 18 × 20 sensible, 0.68 × 18 × 30 latent.
+            Assert.Equal(415.8, Btuh(b.HeatingSystem.Ventilation.Load.Sensible), 3)
+            Assert.Equal(415.8, Btuh(r.ZoneLoad.Winter.Ventilation_Sensible), 3)
+            Assert.Equal(396.0, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Sensible), 3)
+            Assert.Equal(367.2, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Latent), 3)
+            Assert.Equal(204.0 + 400.0 + 367.2, Btuh(r.ZoneLoad.Summer.TotalLatentLoad), 3)
+        End Sub
+        <Fact>
+        Public Sub ZonesPeakSeasonAndHotWaterPiping()
+            Dim b = House()
+            Dim r = Room()
+            r.HeatingZone = "Up"
+            r.CoolingZone = "Up"
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            ' 20 ft of 3/4 in pipe at 140 °F in 40 °F air: insulated 14.17 Btu/h·ft, bare 37.80 Btu/h·ft.
+            b.HotWaterPipes.Add(New JHotWaterPipe With {.Length = 20.0 * UnitLength.Feet, .Insulated = True})
+            b.HotWaterPipes.Add(New JHotWaterPipe With {.Length = 20.0 * UnitLength.Feet, .Insulated = False})
+
+            JLoadCalculation.Calculate(b)
+
+            Assert.Equal(283.41 + 755.9, Btuh(b.ZoneLoad().Winter.PipingLoad), 0)
+            Dim zone = b.HeatingZones.Single
+            Assert.Equal("Up", zone.Name)
+            Assert.Equal(Btuh(r.ZoneLoad.Winter.TotalSensibleLoad), Btuh(zone.ZoneLoad.Winter.TotalSensibleLoad), 6)
+            Assert.Equal(300.0, zone.Rooms.TotalArea.ConvertTo(UnitArea.Feet2), 6)
+            ' South glass gains more under the low fall sun (200 against 109 Btu/h·ft²): fall is the peak.
+            Dim cooling = b.CoolingZones.Single.ZoneLoad
+            Assert.Equal(Fenestration.CoolingSeason.Fall, cooling.PeakCoolingSeason)
+            Assert.Equal(150 + 15 * 0.4 * 200, Btuh(cooling.PeakCoolingSeasonLoad.Windows), 3)
+            cooling.LoadMethod = JLoadMethod.Summer
+            Assert.Equal(804.0, Btuh(cooling.PeakCoolingSeasonLoad.Windows), 3)
+        End Sub
+        <Fact>
+        Public Sub BlockInternalGainsAreSharedByFloorArea()
+            Dim b = House()
+            b.InternalLoadsMode = JLoadScope.Block
+            With b.InternalLoadsBlock
+                .NumOccupants = 3
+                .MediumPlants = 1
+                .Scenario = JInternalLoadScenario.Standard
+                .Loads.Add(New JInternalLoadItem("Television", 150, 0))
+            End With
+            Dim big = Room()
+            Dim small As New JRoom With {.Area = 100.0 * UnitArea.Feet2, .AverageHeight = 8.0 * UnitLength.Feet, .IsCooled = True}
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(big)
+            b.Floorplans(0).Rooms.Add(small)
+
+            JLoadCalculation.Calculate(b)
+
+            ' 3 × 230 + 1200 + 150 = 2040 sensible; 3 × 200 + 20 = 620 latent; the 300 ft² room takes 3/4.
+            Assert.Equal(2040.0, Btuh(b.InternalLoadsBlock.TotalSensible), 6)
+            Assert.Equal(1530.0, Btuh(big.ZoneLoad.Summer.Internal), 6)
+            Assert.Equal(510.0, Btuh(small.ZoneLoad.Summer.Internal), 6)
+            ' The small room has no envelope: its latent is its share of the block plus its air leakage (0.68 × 3.33 CFM × 30 gr).
+            Assert.Equal(155.0 + 0.68 * (0.25 * 800 / 60) * 30, Btuh(small.ZoneLoad.Summer.TotalLatentLoad), 3)
+        End Sub
+        <Fact>
+        Public Sub ClearSkySunAndExposureDiversity()
+            ' 21 July at 40° N, solar noon: sin β = cos 19.4° = 0.9432, DN = 1085 / e^(0.207/0.9432) = 871.2 Btu/h·ft².
+            Assert.Equal(871.2 * 0.9432 + 0.136 * 871.2, SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.S, True, False), 0)
+            ' South wall: direct 871.2 cos 70.6° + half the sky diffuse + half of 0.2 ground reflection.
+            Assert.Equal(442.6, SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.S, False, False), 0)
+            ' North wall at noon sees no direct sun.
+            Assert.Equal(153.3, SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.N, False, False), 0)
+            Assert.Equal(0.0, SolarGeometry.Irradiance(40, 3, Fenestration.Exposure.E, False, False), 9)
+
+            ' West glass only: the afternoon peak exceeds 1.3 × the day's average.
+            Dim b = House()
+            Dim r = Room()
+            r.Windows(0).Exposure = Fenestration.Exposure.W
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            JLoadCalculation.Calculate(b)
+            Dim aed = r.ZoneLoad.Summer.AED
+            Assert.False(r.ZoneLoad.Summer.IsAED)
+            Assert.EndsWith("PM", aed.PeakLoadHrText)
+            Assert.Equal(Btuh(aed.PeakLoad) - 1.3 * Btuh(aed.AverageLoad), Btuh(r.ZoneLoad.Summer.AEDLoad), 6)
+            ' The window's own curve is the room's (its only glazing).
+            Assert.Equal(Btuh(aed.HourlyLoad(16)), Btuh(r.Windows(0).Load.Summer.AEDCurve.HourlyLoad(16)), 9)
+        End Sub
+        <Fact>
+        Public Sub AtticSupplyDuctsLoseByConductionAndLeakage()
+            Dim b = House()
+            Dim r = Room()
+            r.AirHeated = True
+            r.AirCooled = True
+            Dim level = b.Floorplans.AddNew("Main", "1")
+            level.Rooms.Add(r)
+            Dim settings As New DuctLoads.JDuctLossSettings
+            settings.SupplyDuctPercents.AtticPercent = 100
+            settings.SupplyDuctPercents.ConditionedPercent = 0
+            b.DuctSystems.Add(New JDuctSystem With {.Name = "S1", .PrimaryFloorplan = b.Floorplans("1"), .DuctSettings = settings})
+
+            JLoadCalculation.Calculate(b)
+            Dim ds = b.DuctSystems(0)
+
+            ' 81 ft² of R-6.7 supply duct at 50 + 70 °F: 1450.7; 3548.5 Btu/h at a 50 °F rise is
+            ' 65.71 CFM, 11 % of it leaking at 120 °F: 936.8.
+            Assert.Equal(81.0, ds.WinterResults.SupplySurfaceArea.ConvertTo(UnitArea.Feet2), 6)
+            Assert.Equal(2387.5, Btuh(ds.WinterResults.DuctLoad), 0)
+            Assert.Equal(2387.5, Btuh(r.ZoneLoad.Winter.DuctLoad_Sensible), 0)
+            Assert.Equal(2387.5 / 3548.52, ds.WinterResults.HeatLossFactor, 3)
+            ' Summer: the attic 30 °F above outdoors, 20 °F cold supply: 846.3 by conduction, 737.9 by leakage.
+            Assert.Equal(1584.2, Btuh(r.ZoneLoad.Summer.DuctLoad), 0)
+            Assert.Equal(0.0, Btuh(ds.SummerResults.LatentGain), 9)
+        End Sub
     End Class
 End Namespace

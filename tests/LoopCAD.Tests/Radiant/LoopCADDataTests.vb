@@ -25,6 +25,26 @@ Namespace Radiant
             Assert.Equal(2.0, slab.TubingLayer.TubeDepth.ConvertTo(UnitLength.Inches), 6)
             Assert.Equal(1, data.PanelStructures.FilterSnowMelt().Count)
             Assert.Equal(2, data.PanelStructures.FilterAboveGrade().Count)
+            ' Attachment methods: spacing limits and the default tube by kind of project.
+            Dim embedded As AttachmentMethod = data.SafeGetAttachmentMethod("ID_EMBEDDED")
+            Assert.True(embedded.IsSpacingValid(18 * UnitLength.Inches))
+            Assert.False(embedded.IsSpacingValid(20 * UnitLength.Inches))
+            Assert.Equal("PEX_1_2", embedded.GetDefaultTubeType(ProjectCategoryEnum.Residential).ID)
+            Assert.Equal("PEX_3_4", embedded.GetDefaultTubeType(ProjectCategoryEnum.Commercial).ID)
+            ' Fasteners follow the structure's attachment method; plates need none.
+            Assert.Equal("FAST_TIES", data.GetDefaultFastenerID(slab))
+            Assert.Equal(String.Empty, data.GetDefaultFastenerID(data.SafeGetPanelStructure("STAPLE_UP")))
+        End Sub
+
+        <Fact>
+        Public Sub ManifoldDialogOpensOnTheCurrentOrDefaultType()
+            Dim types As ManifoldTypeCollection = LoopCADData.Instance.ManifoldTypes
+            Using dlg As New ManifoldSelectionDialog(types, types("MANCOPPER_2").ManifoldSettings, False)
+                Assert.Equal("MANCOPPER_2", dlg.SelectedManifoldType.ID)
+            End Using
+            Using dlg As New ManifoldSelectionDialog(types, New ManifoldSettings With {.TypeID = "GONE"}, True)
+                Assert.Equal("MANHIFLOW", dlg.SelectedManifoldType.ID)
+            End Using
         End Sub
 
         <Fact>
