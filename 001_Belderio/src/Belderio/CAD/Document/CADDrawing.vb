@@ -179,9 +179,9 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The joist areas on the drawing.</summary>
-        Public ReadOnly Property JoistAreas As List(Of JoistArea)
+        Public ReadOnly Property JoistAreas As JoistAreaCollection
             Get
-                Return m_Entities.OfType(Of JoistArea)().ToList()
+                Return New JoistAreaCollection(m_Entities.OfType(Of JoistArea)())
             End Get
         End Property
 

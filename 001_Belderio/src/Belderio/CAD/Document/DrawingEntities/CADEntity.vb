@@ -13,7 +13,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
 #Region "Fields"
         Protected m_ParentDrawing As CADDrawing
-        Protected m_Label As EntityLabel
+        Protected m_Label As LeaderEntity
 #End Region
 
 #Region "Properties"
@@ -43,12 +43,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The text label drawn for this entity; made on first use.</summary>
-        Public Property Label As EntityLabel
+        Public Property Label As LeaderEntity
             Get
                 If m_Label Is Nothing Then m_Label = New EntityLabel(Me)
                 Return m_Label
             End Get
-            Set(value As EntityLabel)
+            Set(value As LeaderEntity)
                 m_Label = value
             End Set
         End Property
@@ -117,19 +117,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     End Class
 
-    ''' <summary>The text label of an entity: its text, where it is drawn and whether it shows.</summary>
+    ''' <summary>
+    ''' The text label of an entity: a note (with an optional leader line back to the entity) whose
+    ''' text is the entity's name unless set.
+    ''' </summary>
     <Serializable()>
     Public Class EntityLabel
+        Inherits LeaderEntity
 
 #Region "Fields"
         Private m_Entity As CADEntity
         Private m_Text As String = ""
-        Private m_Location As PointG
-        Private m_Visible As Boolean = True
-        Private m_CustomLocation As Boolean
-        Private m_Width As Double = 48
-        Private m_Height As Double = 12
-        Private m_ShowLeaderLines As Boolean
 #End Region
 
         ''' <summary>Makes the label of the given entity.</summary>
@@ -146,7 +144,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The label's text; the entity's name when none is set.</summary>
-        Public Property Text As String
+        Public Overrides Property Text As String
             Get
                 If String.IsNullOrEmpty(m_Text) AndAlso m_Entity IsNot Nothing Then Return m_Entity.Name
                 Return m_Text
@@ -156,73 +154,6 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>Where the label is drawn, in world coordinates.</summary>
-        Public Property Location As PointG
-            Get
-                Return m_Location
-            End Get
-            Set(value As PointG)
-                m_Location = value
-            End Set
-        End Property
-
-        ''' <summary>True when the user placed the label rather than the entity.</summary>
-        Public Property CustomLocation As Boolean
-            Get
-                Return m_CustomLocation
-            End Get
-            Set(value As Boolean)
-                m_CustomLocation = value
-            End Set
-        End Property
-
-        ''' <summary>The width of the label's box, in world units.</summary>
-        Public Property Width As Double
-            Get
-                Return m_Width
-            End Get
-            Set(value As Double)
-                m_Width = value
-            End Set
-        End Property
-
-        ''' <summary>The height of the label's box, in world units.</summary>
-        Public Property Height As Double
-            Get
-                Return m_Height
-            End Get
-            Set(value As Double)
-                m_Height = value
-            End Set
-        End Property
-
-        ''' <summary>The label's box: Width by Height centred on its location (the origin when it has none).</summary>
-        Public ReadOnly Property BoundingRectangle As RectangleF
-            Get
-                Dim x = If(m_Location Is Nothing, 0, m_Location.X), y = If(m_Location Is Nothing, 0, m_Location.Y)
-                Return New RectangleF(CSng(x - m_Width / 2), CSng(y - m_Height / 2), CSng(m_Width), CSng(m_Height))
-            End Get
-        End Property
-
-        ''' <summary>Whether a line is drawn from a moved label back to its entity.</summary>
-        Public Property ShowLeaderLines As Boolean
-            Get
-                Return m_ShowLeaderLines
-            End Get
-            Set(value As Boolean)
-                m_ShowLeaderLines = value
-            End Set
-        End Property
-
-        ''' <summary>Whether the label is drawn.</summary>
-        Public Property Visible As Boolean
-            Get
-                Return m_Visible
-            End Get
-            Set(value As Boolean)
-                m_Visible = value
-            End Set
-        End Property
 #End Region
 
     End Class

@@ -422,48 +422,155 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     End Class
 
-    ''' <summary>An area of floor joists: the joists run in one direction at a fixed spacing.</summary>
+    ''' <summary>The direction and spacing of floor joists.</summary>
+    <Serializable()>
+    Public Class JoistSettings
+
+        Private m_DirectionVector As Vector
+        Private m_SpacingWorld As Double
+
+        ''' <summary>Makes the settings: joists run along the direction, one spacing (world units) apart.</summary>
+        Public Sub New(ByVal directionVector As Vector, ByVal spacingWorld As Double)
+            m_DirectionVector = directionVector
+            m_SpacingWorld = spacingWorld
+        End Sub
+
+        ''' <summary>A line along the joists.</summary>
+        Public Property DirectionVector As Vector
+            Get
+                Return m_DirectionVector
+            End Get
+            Set(value As Vector)
+                m_DirectionVector = value
+            End Set
+        End Property
+
+        ''' <summary>The distance between joists, in world units.</summary>
+        Public Property SpacingWorld As Double
+            Get
+                Return m_SpacingWorld
+            End Get
+            Set(value As Double)
+                m_SpacingWorld = value
+            End Set
+        End Property
+
+    End Class
+
+    ''' <summary>An area of floor joists: the joists run in one direction at a fixed spacing across its outline.</summary>
     <Serializable()>
     Public Class JoistArea
         Inherits CADEntity
 
         Private m_Polygon As Polygon
-        Private m_Direction As Vector
-        Private m_SpacingWorld As Double = 16
+        Private m_JoistSettings As JoistSettings
 
         ''' <summary>Makes a joist area with the given outline, joist direction and spacing (world units).</summary>
         Public Sub New(ByVal polygon As Polygon, ByVal direction As Vector, ByVal spacingWorld As Double)
             m_Polygon = polygon
-            m_Direction = direction
-            m_SpacingWorld = spacingWorld
+            m_JoistSettings = New JoistSettings(direction, spacingWorld)
         End Sub
+
+        ''' <summary>The area's outline, in world coordinates.</summary>
+        Public Property Polygon As Polygon
+            Get
+                Return m_Polygon
+            End Get
+            Set(value As Polygon)
+                m_Polygon = value
+            End Set
+        End Property
+
+        ''' <summary>The joists' direction and spacing.</summary>
+        Public ReadOnly Property JoistSettings As JoistSettings
+            Get
+                Return m_JoistSettings
+            End Get
+        End Property
 
         ''' <summary>The joist spacing, in world units.</summary>
         Public ReadOnly Property SpacingWorld As Double
             Get
-                Return m_SpacingWorld
+                Return m_JoistSettings.SpacingWorld
             End Get
         End Property
 
-        ''' <summary>
-        ''' The joists: lines parallel to the direction, one spacing apart across the outline, each cut
-        ''' to the part of it inside the outline's bounding rectangle.
-        ''' </summary>
+        ''' <summary>The joists: lines along the direction, one spacing apart, cut to the parts inside the outline.</summary>
         Public ReadOnly Property JoistCavityVectors As VectorCollection
             Get
+                Return JoistsInside(m_Polygon)
+            End Get
+        End Property
+
+        ''' <summary>The joist lines cut to the outline shrunk by the offset (world units): where circuits may snap.</summary>
+        Public Function SnapVectors(ByVal offset As Double) As VectorCollection
+            If offset <= 0 Then Return JoistsInside(m_Polygon)
+            Return JoistsInside(m_Polygon.ShrinkPolygon(offset))
+        End Function
+
+        ' Lines parallel to the direction, one spacing apart across the outline's extent, each cut to
+        ' the parts that lie inside the given polygon.
+        Private Function JoistsInside(ByVal clip As Polygon) As VectorCollection
+            Dim result As New VectorCollection
+            Dim dir = m_JoistSettings.DirectionVector
+            Dim spacing = m_JoistSettings.SpacingWorld
+            If clip Is Nothing OrElse dir Is Nothing OrElse dir.Length = 0 OrElse spacing <= 0 Then Return result
+            Dim pts = m_Polygon.Points
+            If pts.Count < 3 Then Return result
+            Dim ux = dir.DeltaX / dir.Length, uy = dir.DeltaY / dir.Length
+            Dim nx = -uy, ny = ux
+            Dim minN = pts.Min(Function(p) p.X * nx + p.Y * ny), maxN = pts.Max(Function(p) p.X * nx + p.Y * ny)
+            Dim minU = pts.Min(Function(p) p.X * ux + p.Y * uy) - 1, maxU = pts.Max(Function(p) p.X * ux + p.Y * uy) + 1
+            Dim d = minN + spacing
+            While d < maxN
+                Dim line As New Polyline({New PointG(minU * ux + d * nx, minU * uy + d * ny), New PointG(maxU * ux + d * nx, maxU * uy + d * ny)})
+                For Each piece In line.Clip(clip)
+                    For Each v In piece.Vectors
+                        If clip.IsPointInside(New PointG((v.X1 + v.X2) / 2, (v.Y1 + v.Y2) / 2)) Then result.Add(v)
+                    Next
+                Next
+                d += spacing
+            End While
+            Return result
+        End Function
+
+        ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return m_Polygon.Points
+        End Function
+
+    End Class
+
+    ''' <summary>The joist areas of a floorplan.</summary>
+    Public Class JoistAreaCollection
+        Inherits ObjectModel.Collection(Of JoistArea)
+
+        ''' <summary>Makes a list of the given areas.</summary>
+        Public Sub New(ByVal areas As IEnumerable(Of JoistArea))
+            For Each a In areas
+                Add(a)
+            Next
+        End Sub
+
+        ''' <summary>The first area whose outline holds the point, or Nothing.</summary>
+        Public Function FindJoistAreaAtPoint(ByVal p As PointG) As JoistArea
+            Return Me.FirstOrDefault(Function(a) a.Polygon.IsPointInside(p))
+        End Function
+
+        ''' <summary>The areas that overlap the polygon (a corner of one inside the other).</summary>
+        Public Function FindJoistAreasInPolygon(ByVal polygon As Polygon) As JoistAreaCollection
+            Return New JoistAreaCollection(Me.Where(Function(a) polygon.AnyPointsInside(a.Polygon.Points) OrElse a.Polygon.AnyPointsInside(polygon.Points)))
+        End Function
+
+        ''' <summary>The joists of every area.</summary>
+        Public ReadOnly Property AllJoistVectors As VectorCollection
+            Get
                 Dim result As New VectorCollection
-                If m_Direction Is Nothing OrElse m_Direction.Length = 0 OrElse m_SpacingWorld <= 0 Then Return result
-                Dim ux = m_Direction.DeltaX / m_Direction.Length, uy = m_Direction.DeltaY / m_Direction.Length
-                Dim nx = -uy, ny = ux
-                Dim pts = m_Polygon.Points
-                If pts.Count = 0 Then Return result
-                Dim minN = pts.Min(Function(p) p.X * nx + p.Y * ny), maxN = pts.Max(Function(p) p.X * nx + p.Y * ny)
-                Dim minU = pts.Min(Function(p) p.X * ux + p.Y * uy), maxU = pts.Max(Function(p) p.X * ux + p.Y * uy)
-                Dim d = minN + m_SpacingWorld
-                While d < maxN
-                    result.Add(New Vector(minU * ux + d * nx, minU * uy + d * ny, maxU * ux + d * nx, maxU * uy + d * ny))
-                    d += m_SpacingWorld
-                End While
+                For Each a In Me
+                    For Each v In a.JoistCavityVectors
+                        result.Add(v)
+                    Next
+                Next
                 Return result
             End Get
         End Property
@@ -477,9 +584,83 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         Private m_Text As String = ""
         Private m_Points As New PointCollection
+        Private m_Location As PointG
+        Private m_Visible As Boolean = True
+        Private m_CustomLocation As Boolean
+        Private m_Width As Double = 48
+        Private m_Height As Double = 12
+        Private m_ShowLeaderLines As Boolean
+
+        ''' <summary>Where the note is drawn, in world coordinates.</summary>
+        Public Property Location As PointG
+            Get
+                Return m_Location
+            End Get
+            Set(value As PointG)
+                m_Location = value
+            End Set
+        End Property
+
+        ''' <summary>True when the user placed the note rather than the entity.</summary>
+        Public Property CustomLocation As Boolean
+            Get
+                Return m_CustomLocation
+            End Get
+            Set(value As Boolean)
+                m_CustomLocation = value
+            End Set
+        End Property
+
+        ''' <summary>The width of the note's box, in world units.</summary>
+        Public Property Width As Double
+            Get
+                Return m_Width
+            End Get
+            Set(value As Double)
+                m_Width = value
+            End Set
+        End Property
+
+        ''' <summary>The height of the note's box, in world units.</summary>
+        Public Property Height As Double
+            Get
+                Return m_Height
+            End Get
+            Set(value As Double)
+                m_Height = value
+            End Set
+        End Property
+
+        ''' <summary>The note's box: Width by Height centred on its location (the origin when it has none).</summary>
+        Public ReadOnly Property BoundingRectangle As RectangleF
+            Get
+                Dim x = If(m_Location Is Nothing, 0, m_Location.X), y = If(m_Location Is Nothing, 0, m_Location.Y)
+                Return New RectangleF(CSng(x - m_Width / 2), CSng(y - m_Height / 2), CSng(m_Width), CSng(m_Height))
+            End Get
+        End Property
+
+        ''' <summary>Whether a line is drawn from a moved label back to its entity.</summary>
+        Public Property ShowLeaderLines As Boolean
+            Get
+                Return m_ShowLeaderLines
+            End Get
+            Set(value As Boolean)
+                m_ShowLeaderLines = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the note is drawn.</summary>
+        Public Property Visible As Boolean
+            Get
+                Return m_Visible
+            End Get
+            Set(value As Boolean)
+                m_Visible = value
+            End Set
+        End Property
 
         ''' <summary>The note's text.</summary>
-        Public Property Text As String
+        Public Overridable Property Text As String
             Get
                 Return m_Text
             End Get
@@ -487,6 +668,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 m_Text = value
             End Set
         End Property
+
+        ''' <summary>The points that place the note: its leader line and its location.</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Dim result As New List(Of PointG)(m_Points)
+            If m_Location IsNot Nothing Then result.Add(m_Location)
+            Return result
+        End Function
 
         ''' <summary>The leader line's points, from the arrow to the text.</summary>
         Public ReadOnly Property Points As PointCollection
