@@ -120,9 +120,7 @@ Namespace Belderio.CAD.Application
         ReadOnly Property Category As String
         ''' <summary>A line saying what the report shows.</summary>
         ReadOnly Property Description As String
-        ''' <summary>
-        ''' Empty when the report can be made; otherwise why it cannot (shown greyed with this text).
-        ''' </summary>
+        ''' <summary>"True" when the report can be made now (a Boolean as text).</summary>
         ReadOnly Property Enabled As String
         ''' <summary>The options panel, or Nothing.</summary>
         ReadOnly Property OptionsControl As IReportOptionControl
@@ -136,11 +134,12 @@ Namespace Belderio.CAD.Application
     Public Class ReportCollection
         Inherits System.Collections.ObjectModel.Collection(Of IReport)
 
-        ''' <summary>The reports that can be made now (Enabled is empty).</summary>
+        ''' <summary>The reports that can be made now (Enabled reads as True).</summary>
         Public Function EnabledReports() As ReportCollection
             Dim result As New ReportCollection
             For Each report As IReport In Me
-                If String.IsNullOrEmpty(report.Enabled) Then result.Add(report)
+                Dim enabled As Boolean
+                If Boolean.TryParse(report.Enabled, enabled) AndAlso enabled Then result.Add(report)
             Next
             Return result
         End Function
