@@ -138,8 +138,11 @@ Namespace Belderio.CAD.Application
             InitializeComponent()
             m_MenuSites = New MenuSites(New MenuSite(Me.ToolBar.Items), New MenuSite(Me.ToolsMenuButton.SubItems),
                                         New MenuSite(Me.EditMenu.SubItems), New MenuSite(Me.AdvancedButton.SubItems))
-            ' The designer's placeholder steps are replaced by the views the add-on adds.
+            ' The designer's placeholder steps and recent file are replaced by the views the add-on
+            ' adds and the files of the settings.
             Me.StepListPanel.Items.Clear()
+            m_Workspace = App.AW
+            RefreshRecentFiles()
         End Sub
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -354,6 +357,7 @@ Namespace Belderio.CAD.Application
         ''' </summary>
         Public Overridable Sub UpdateUI()
             If m_UpdateUIDepth > 0 Then Exit Sub
+            UpdateEditMenu()
             For Each pair In m_StepButtons
                 pair.Value.Visible = pair.Key.IsVisible
                 pair.Value.Enabled = pair.Key.IsEnabled
