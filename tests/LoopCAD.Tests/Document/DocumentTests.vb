@@ -40,9 +40,44 @@ Namespace Document
             Assert.Same(room, outside.LeftRoom)
             Assert.Null(outside.RightRoom)
             Assert.True(outside.IsExposed)
+            Assert.Same(room, fp.RadiantAreas.FindAreaAtPoint(New PointG(50, 50)))
+            Assert.Null(fp.RadiantAreas.FindAreaAtPoint(New PointG(150, 50)))
             ' Reshaping the outline changes the area.
             room.Polygon = Rect(0, 0, 60, 96)
             Assert.Equal(40.0, room.InteriorArea.ConvertTo(UnitArea.Feet2), 6)
+        End Sub
+
+        <Fact>
+        Public Sub BuildingTotalsComeFromItsLevelsAndRooms()
+            Dim doc As New CADDocument
+            Dim basement = doc.Floorplans.CreateFloorplan("Basement", Belderio.HeatLoss.FloorplanStructureType.Basement)
+            basement.Entities.Add(New Room("Rec", Rect(0, 0, 240, 120)))
+            Dim main = doc.Floorplans.CreateFloorplan("Main", Belderio.HeatLoss.FloorplanStructureType.AboveGrade)
+            Dim upper = doc.Floorplans.CreateFloorplan("Upper", Belderio.HeatLoss.FloorplanStructureType.AboveGrade)
+            main.Entities.Add(New Room("Living", Rect(0, 0, 120, 120)))
+            Dim closet As New Room("Closet", Rect(0, 0, 36, 24))
+            closet.IsHeated = False
+            upper.Entities.Add(closet)
+            ' Rooms are 8 ft high: 200 + 100 + 6 ft2 of floor.
+            Assert.Equal(2448.0, doc.CalculateTotalVolume().ConvertTo(UnitVolume.Feet3), 6)
+            Assert.Equal(848.0, doc.CalculateVolumeAboveGrade().ConvertTo(UnitVolume.Feet3), 6)
+            Assert.Equal(300.0, doc.CalculateConditionedSpace().ConvertTo(UnitArea.Feet2), 6)
+            ' Two levels above grade: 2 x 96 in walls and the upper level's 12 in floor.
+            Assert.Equal(204.0, doc.StackHeightAboveGrade.ConvertTo(UnitLength.Inches), 6)
+            Assert.Equal(108.0, upper.ElevationWorld - main.ElevationWorld, 6)
+
+            ' Resetting the supplies puts every manifold on one supply and unlocks the mapping.
+            Dim supplies = doc.RadiantHeatingSystem.WaterTempSupplies
+            supplies.Add(New WaterTemperatureSupply("Hot"))
+            supplies.Add(New WaterTemperatureSupply("Warm"))
+            Dim m1 As New Manifold("M1", New PointG(0, 0)) With {.WaterTemperatureSupply = supplies(1)}
+            main.Entities.Add(m1)
+            supplies.IsLocked = True
+            supplies.Reset()
+            Assert.False(supplies.IsLocked)
+            Assert.Equal({"Hot"}, supplies.Select(Function(w) w.Name))
+            Assert.Same(supplies(0), m1.WaterTemperatureSupply)
+            Assert.Same(m1, supplies(0).Manifolds.Single())
         End Sub
 
         <Fact>
@@ -111,6 +146,8 @@ Namespace Document
             doc.Header.Name = "House"
             doc.CreatedUsing = "Tests 1.0"
             doc.Floorplans.CreateFloorplan("Upper").Entities.Add(New Room("Bed", Rect(0, 0, 144, 120)))
+            doc.RadiantDesignDefaults.DrawCircuitSpacing = 9 * UnitLength.Inches
+            doc.ConstructionDefaults.Wall = New Belderio.HeatLoss.BuildingConstruction("2x6", 21 * UnitRValue.R)
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".prj")
             Try
                 doc.Save(file)
@@ -131,6 +168,24 @@ Namespace Document
                 Assert.Same(opened.ManifoldsAll(0), c.Manifold)
                 Assert.Same(opened, c.Document)
                 Assert.Same(opened.Floorplans(1), opened.Floorplans(0).FloorplanAbove)
+                Assert.Equal(9.0, opened.RadiantDesignDefaults.DrawCircuitSpacing.ConvertTo(UnitLength.Inches), 6)
+                Assert.Equal("2x6", opened.ConstructionDefaults.Wall.Name)
+                Assert.Equal(21.0, opened.ConstructionDefaults.Wall.Rv.ConvertTo(UnitRValue.R), 6)
+
+                ' Loading into an existing document makes everything read belong to it.
+                Dim loaded As New CADDocument
+                Dim changes = 0
+                AddHandler loaded.TransactionComplete, Sub(sender, e) changes += 1
+                loaded.Load(file)
+                Assert.Equal({"Kitchen", "Bed"}, loaded.AllRooms.Select(Function(r) r.Name))
+                Assert.Same(loaded, loaded.CircuitsAll(0).Document)
+                Assert.Same(loaded, loaded.RadiantDesignDefaults.Document)
+                Assert.Same(loaded.ManifoldsAll(0), loaded.CircuitsAll(0).Manifold)
+                loaded.BeginTransaction("Rename")
+                loaded.AllRooms(0).OpenForWrite()
+                loaded.AllRooms(0).Name = "Den"
+                loaded.CommitTransaction()
+                Assert.Equal(1, changes)
 
                 ' The opened project records undo like a new one.
                 opened.BeginTransaction("Delete")
@@ -141,6 +196,52 @@ Namespace Document
             Finally
                 If IO.File.Exists(file) Then IO.File.Delete(file)
             End Try
+        End Sub
+
+        <Fact>
+        Public Sub DefaultsStateRoundTripsIntoAnotherObjectAndClonesAreIndependent()
+            Dim doc As New CADDocument
+            Dim raised = 0
+            AddHandler doc.RadiantDesignDefaults.CircuitDrawSpacingChanged, Sub(s, e) raised += 1
+            doc.RadiantDesignDefaults.DrawCircuitSpacing = 6 * UnitLength.Inches
+            doc.RadiantDesignDefaults.DrawCircuitSpacing = 6 * UnitLength.Inches
+            Assert.Equal(1, raised)
+            doc.RadiantDesignDefaults.IsCoolingEnabled = True
+            doc.RadiantDesignDefaults.SupplyReturnDefaults.SRTubeFamilyID = "PEX"
+            doc.DesignSettings.RoomTempAboveGrade = New Measure(Of UnitTemperature)(21, UnitTemperature.Celcius)
+
+            Dim copy As New RadiantDesignDefaults
+            copy.Load(doc.RadiantDesignDefaults.Save())
+            Assert.True(copy.IsCoolingEnabled)
+            Assert.Equal("PEX", copy.SupplyReturnDefaults.SRTubeFamilyID)
+            Assert.Equal(6.0, copy.DrawCircuitSpacing.ConvertTo(UnitLength.Inches), 6)
+            Assert.True(copy.SaveState().IsEqualTo(doc.RadiantDesignDefaults.SaveState()))
+
+            Dim clone = doc.RadiantDesignDefaults.Clone()
+            clone.SupplyReturnDefaults.SRTubeFamilyID = "Copper"
+            Assert.Equal("PEX", doc.RadiantDesignDefaults.SupplyReturnDefaults.SRTubeFamilyID)
+            Assert.Equal(69.8, doc.DesignSettings.RoomTempAboveGrade.ConvertTo(UnitTemperature.Fahernheit), 6)
+            Assert.True(doc.HasCooling)
+
+            ' A window without its own construction has the document's default one.
+            Dim fp = doc.Floorplans.CreateFloorplan("Main")
+            Dim wall = fp.AddWall(New PointG(0, 0), New PointG(120, 0))
+            Dim win As New Window(wall, 36 * UnitLength.Inches, 48 * UnitLength.Inches)
+            fp.Entities.Add(win)
+            Assert.Same(doc.ConstructionDefaults.Window, win.Construction)
+            Dim triple As New Belderio.HeatLoss.BuildingConstruction("Triple", 4 * UnitRValue.R)
+            win.Construction = triple
+            Assert.Same(triple, win.Construction)
+            Assert.Equal(12.0, win.Area.ConvertTo(UnitArea.Feet2), 6)
+            Assert.Single(wall.Windows)
+
+            ' Undo brings a pushed settings object back.
+            doc.BeginTransaction("Settings")
+            doc.UndoManager.PushObjectToUndoStack(doc.DesignSettings)
+            doc.DesignSettings.DrawingOnly = True
+            doc.CommitTransaction()
+            doc.Undo()
+            Assert.False(doc.DesignSettings.DrawingOnly)
         End Sub
 
     End Class

@@ -4,6 +4,7 @@ Imports System.Runtime.Serialization
 Imports System.Xml
 Imports Belderio.CAD.Document.Building
 Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
@@ -27,6 +28,27 @@ Namespace Belderio.CAD.Document
 
     End Class
 
+    ''' <summary>The building's address and description, for reports.</summary>
+    <Serializable()>
+    Public Class BuildingInformation
+        ''' <summary>The street address.</summary>
+        Public Property Address As String = ""
+        ''' <summary>The city.</summary>
+        Public Property City As String = ""
+        ''' <summary>The province or state.</summary>
+        Public Property ProvState As String = ""
+        ''' <summary>The postal or ZIP code.</summary>
+        Public Property PostalCode As String = ""
+        ''' <summary>The lot.</summary>
+        Public Property Lot As String = ""
+        ''' <summary>The site or subdivision.</summary>
+        Public Property Site As String = ""
+        ''' <summary>The house model.</summary>
+        Public Property Model As String = ""
+        ''' <summary>Where the drawings came from.</summary>
+        Public Property DrawingSource As String = ""
+    End Class
+
     ''' <summary>The project's title block: name, number and notes.</summary>
     <Serializable()>
     Public Class DocumentHeader
@@ -34,6 +56,10 @@ Namespace Belderio.CAD.Document
         Private m_Name As String = ""
         Private m_Number As String = ""
         Private m_Notes As String = ""
+        Private m_PreparedBy As String = ""
+        Private m_Location As String = ""
+        Private m_DocumentDate As Date = Date.Today
+        Private m_BuildingInformation As New BuildingInformation
 
         ''' <summary>The project's name.</summary>
         Public Property Name As String
@@ -53,6 +79,43 @@ Namespace Belderio.CAD.Document
             Set(value As String)
                 m_Number = value
             End Set
+        End Property
+
+        ''' <summary>Who prepared the design.</summary>
+        Public Property PreparedBy As String
+            Get
+                Return m_PreparedBy
+            End Get
+            Set(value As String)
+                m_PreparedBy = value
+            End Set
+        End Property
+
+        ''' <summary>Where the project is, as typed by the user.</summary>
+        Public Property Location As String
+            Get
+                Return m_Location
+            End Get
+            Set(value As String)
+                m_Location = value
+            End Set
+        End Property
+
+        ''' <summary>The date of the design.</summary>
+        Public Property DocumentDate As Date
+            Get
+                Return m_DocumentDate
+            End Get
+            Set(value As Date)
+                m_DocumentDate = value
+            End Set
+        End Property
+
+        ''' <summary>The building's address and description.</summary>
+        Public ReadOnly Property BuildingInformation As BuildingInformation
+            Get
+                Return m_BuildingInformation
+            End Get
         End Property
 
         ''' <summary>Free notes about the project.</summary>
@@ -84,11 +147,21 @@ Namespace Belderio.CAD.Document
         Private m_Zones As ZoneCollection
         Private m_Header As New DocumentHeader
         Private m_CreatedUsing As String = ""
+        Private m_DesignSettings As New DesignSettings
+        Private m_RadiantDesignDefaults As New RadiantDesignDefaults
+        Private m_ConstructionDefaults As New ConstructionDefaults
+        Private m_RadiantHeatingSystem As RadiantHeatingSystem
+        Private m_QuickDesignSettings As QuickDesignSettings
         <NonSerialized()> Private m_Filename As String = ""
         <NonSerialized()> Private m_IsDirty As Boolean
         <NonSerialized()> Private m_IsReadOnly As Boolean
         <NonSerialized()> Private WithEvents m_UndoManager As UndoManager.DocumentUndoManager
         <NonSerialized()> Private m_TransactionName As String
+        <NonSerialized()> Private m_SelectedObjects As EntityCollection
+        <NonSerialized()> Private m_Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
+        Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
+        Private m_RadiantQuickDesign As Boolean
+        Private m_CurrentViewName As String = ""
 #End Region
 
 #Region "Events"
@@ -107,7 +180,56 @@ Namespace Belderio.CAD.Document
             m_Floorplans = New DocumentFloorplanCollection(Me)
             m_Zones = New ZoneCollection(Me)
             m_UndoManager = New UndoManager.DocumentUndoManager()
+            m_DesignSettings.AttachDocument(Me)
+            m_RadiantDesignDefaults.AttachDocument(Me)
+            m_ConstructionDefaults.AttachDocument(Me)
+            m_RadiantHeatingSystem = New RadiantHeatingSystem(Me)
+            m_QuickDesignSettings = New QuickDesignSettings(Me)
         End Sub
+
+#Region "Settings"
+        ''' <summary>The project's heat loss design values.</summary>
+        Public ReadOnly Property DesignSettings As DesignSettings
+            Get
+                Return m_DesignSettings
+            End Get
+        End Property
+
+        ''' <summary>The project's radiant design values.</summary>
+        Public ReadOnly Property RadiantDesignDefaults As RadiantDesignDefaults
+            Get
+                Return m_RadiantDesignDefaults
+            End Get
+        End Property
+
+        ''' <summary>The constructions new building parts of the project get.</summary>
+        Public ReadOnly Property ConstructionDefaults As ConstructionDefaults
+            Get
+                Return m_ConstructionDefaults
+            End Get
+        End Property
+
+        ''' <summary>The project's radiant system: water temperature supplies, manifolds, circuits.</summary>
+        Public ReadOnly Property RadiantHeatingSystem As RadiantHeatingSystem
+            Get
+                Return m_RadiantHeatingSystem
+            End Get
+        End Property
+
+        ''' <summary>The quick design's manifolds and water temperatures.</summary>
+        Public ReadOnly Property QuickDesignSettings As QuickDesignSettings
+            Get
+                Return m_QuickDesignSettings
+            End Get
+        End Property
+
+        ''' <summary>True when the project's radiant system or any of its supplies cools.</summary>
+        Public ReadOnly Property HasCooling As Boolean
+            Get
+                Return m_RadiantDesignDefaults.IsCoolingEnabled OrElse m_RadiantHeatingSystem.WaterTempSupplies.HasAnyCoolingEnabled
+            End Get
+        End Property
+#End Region
 
 #Region "Properties"
         ''' <summary>The identity of the project.</summary>
@@ -222,6 +344,58 @@ Namespace Belderio.CAD.Document
                 Return folder
             End Get
         End Property
+
+        ''' <summary>True when the project is a quick design (rooms as a list, no drawing of circuits).</summary>
+        Public Property RadiantQuickDesign As Boolean
+            Get
+                Return m_RadiantQuickDesign
+            End Get
+            Set(value As Boolean)
+                m_RadiantQuickDesign = value
+            End Set
+        End Property
+
+        ''' <summary>The name of the view the project was last shown in.</summary>
+        Public Property CurrentViewName As String
+            Get
+                Return m_CurrentViewName
+            End Get
+            Set(value As String)
+                m_CurrentViewName = value
+            End Set
+        End Property
+
+        ''' <summary>True for a snow melt project.</summary>
+        Public ReadOnly Property IsSnowMeltProject As Boolean
+            Get
+                Return m_RadiantDesignDefaults.IsSnowMeltProject
+            End Get
+        End Property
+
+        ''' <summary>The heat lost to infiltration as last worked out for the whole building.</summary>
+        Public ReadOnly Property InfiltrationHeatLoss As HeatLoss.InfiltrationHeatLoss
+            Get
+                Return m_InfiltrationHeatLoss
+            End Get
+        End Property
+
+        ''' <summary>The CSA building model last built from the project (not saved), or Nothing.</summary>
+        Public Property Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
+            Get
+                Return m_Cached_CSABuilding
+            End Get
+            Set(value As HeatLoss.CSA2012.CSABuilding)
+                m_Cached_CSABuilding = value
+            End Set
+        End Property
+
+        ''' <summary>The entities the user has selected (not saved, not undone).</summary>
+        Public ReadOnly Property SelectedObjects As EntityCollection
+            Get
+                If m_SelectedObjects Is Nothing Then m_SelectedObjects = New EntityCollection
+                Return m_SelectedObjects
+            End Get
+        End Property
 #End Region
 
 #Region "Entities of every floorplan"
@@ -255,6 +429,74 @@ Namespace Belderio.CAD.Document
                 Return result
             End Get
         End Property
+
+        ''' <summary>The radiant areas (rooms, snow melt areas) of every floorplan.</summary>
+        Public ReadOnly Property AllRadiantAreas As RadiantAreaCollection
+            Get
+                Dim result As New RadiantAreaCollection
+                For Each fp In m_Floorplans
+                    For Each a In fp.RadiantAreas
+                        result.Add(a)
+                    Next
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The snow melt areas of every floorplan.</summary>
+        Public ReadOnly Property AllSnowMeltAreas As List(Of SnowMeltArea)
+            Get
+                Return m_Floorplans.SelectMany(Function(fp) fp.SnowMeltAreas.AsEnumerable()).ToList()
+            End Get
+        End Property
+
+        ''' <summary>The floor area of the heated or cooled rooms.</summary>
+        Public Function CalculateConditionedSpace() As Measure(Of UnitArea)
+            Dim total As Measure(Of UnitArea) = UnitArea.Zero
+            For Each r In AllRooms
+                If r.IsHeated OrElse r.IsCooled Then total = total + r.InteriorArea
+            Next
+            Return total
+        End Function
+
+        ''' <summary>The air volume of every room.</summary>
+        Public Function CalculateTotalVolume() As Measure(Of UnitVolume)
+            Return AllRooms.TotalVolume
+        End Function
+
+        ''' <summary>The air volume of the rooms on levels above grade (not basements or crawl spaces).</summary>
+        Public Function CalculateVolumeAboveGrade() As Measure(Of UnitVolume)
+            Dim total As Measure(Of UnitVolume) = UnitVolume.Zero
+            For Each fp In m_Floorplans
+                If Not IsAboveGrade(fp) Then Continue For
+                For Each r In fp.Rooms
+                    total = total + r.Volume
+                Next
+            Next
+            Return total
+        End Function
+
+        ''' <summary>
+        ''' The height of the building above grade, for stack effect: the wall heights of the levels
+        ''' above grade, plus the floor thickness of each of them but the lowest.
+        ''' </summary>
+        Public ReadOnly Property StackHeightAboveGrade As Measure(Of UnitLength)
+            Get
+                Dim total As Measure(Of UnitLength) = UnitLength.Zero
+                Dim first = True
+                For Each fp In m_Floorplans
+                    If Not IsAboveGrade(fp) Then Continue For
+                    total = total + fp.Settings.WallHeight
+                    If Not first Then total = total + fp.Settings.FloorThickness
+                    first = False
+                Next
+                Return total
+            End Get
+        End Property
+
+        Private Shared Function IsAboveGrade(ByVal fp As FloorplanDrawing) As Boolean
+            Return fp.StructureType <> HeatLoss.FloorplanStructureType.Basement AndAlso fp.StructureType <> HeatLoss.FloorplanStructureType.CrawlSpace
+        End Function
 
         ''' <summary>The pipes of every floorplan.</summary>
         Public ReadOnly Property AllPipes As List(Of Pipe)
@@ -363,7 +605,7 @@ Namespace Belderio.CAD.Document
                 Next
                 w.WriteEndElement()
                 w.WriteStartElement(BodyElement)
-                Dim serializer As New NetDataContractSerializer()
+                Dim serializer = MakeSerializer()
                 serializer.WriteObject(w, Me)
                 w.WriteEndElement()
                 w.WriteEndElement()
@@ -387,7 +629,7 @@ Namespace Belderio.CAD.Document
                 r.ReadToFollowing(BodyElement)
                 r.ReadStartElement(BodyElement)
                 r.MoveToContent()
-                doc = DirectCast(New NetDataContractSerializer().ReadObject(r), CADDocument)
+                doc = DirectCast(MakeSerializer().ReadObject(r), CADDocument)
             End Using
             doc.m_Filename = filename
             doc.m_IsReadOnly = readOnlyAccess
@@ -397,25 +639,72 @@ Namespace Belderio.CAD.Document
         ''' <summary>Replaces this project's content with that of a project file.</summary>
         Public Sub Load(ByVal filename As String, Optional ByVal readOnlyAccess As Boolean = False)
             Dim other = Open(filename, readOnlyAccess)
-            m_ID = other.m_ID
-            m_DocumentType = other.m_DocumentType
-            m_Header = other.m_Header
-            m_CreatedUsing = other.m_CreatedUsing
-            m_Zones = other.m_Zones
-            m_Floorplans = New DocumentFloorplanCollection(Me)
-            For Each fp In other.m_Floorplans.ToList()
-                m_Floorplans.Add(fp)
-            Next
-            m_Zones = New ZoneCollection(Me)
-            For Each z In other.m_Zones.ToList()
-                m_Zones.Add(z)
+            ' Everything read that points back at the read document is pointed at this one, then
+            ' this document takes over the read document's fields.
+            Repoint(other, other, Me, New HashSet(Of Object)(ReferenceEqualityComparer.Instance))
+            For Each f In InstanceFields(GetType(CADDocument))
+                If GetType([Delegate]).IsAssignableFrom(f.FieldType) OrElse f.Name = NameOf(m_UndoManager) OrElse f.Name = "_" & NameOf(m_UndoManager) Then Continue For
+                f.SetValue(Me, f.GetValue(other))
             Next
             m_CurrentFloorplan = Nothing
-            m_Filename = filename
-            m_IsReadOnly = readOnlyAccess
-            m_IsDirty = False
             m_UndoManager.Clear()
         End Sub
+
+        ' Replaces, in every object reachable from root, each field that holds the old document
+        ' with the new one (collections' items included through their own fields).
+        Private Shared Sub Repoint(ByVal root As Object, ByVal oldDoc As CADDocument, ByVal newDoc As CADDocument, ByVal seen As HashSet(Of Object))
+            Dim stack As New Stack(Of Object)
+            stack.Push(root)
+            While stack.Count > 0
+                Dim o = stack.Pop()
+                If o Is Nothing OrElse Not seen.Add(o) Then Continue While
+                Dim t = o.GetType()
+                If t.IsPrimitive OrElse TypeOf o Is String OrElse TypeOf o Is [Delegate] OrElse TypeOf o Is Reflection.MemberInfo Then Continue While
+                If t.IsArray Then
+                    Dim a = DirectCast(o, Array)
+                    If a.Rank <> 1 OrElse t.GetElementType().IsPrimitive Then Continue While
+                    For i = 0 To a.Length - 1
+                        Dim v = a.GetValue(i)
+                        If v Is oldDoc Then
+                            a.SetValue(newDoc, i)
+                        ElseIf v IsNot Nothing AndAlso Not v.GetType().IsValueType Then
+                            stack.Push(v)
+                        End If
+                    Next
+                    Continue While
+                End If
+                For Each f In InstanceFields(t)
+                    If f.FieldType.IsPrimitive OrElse f.FieldType.IsEnum Then Continue For
+                    Dim v = f.GetValue(o)
+                    If v Is oldDoc AndAlso o IsNot oldDoc Then
+                        f.SetValue(o, newDoc)
+                    ElseIf v IsNot Nothing AndAlso Not v.GetType().IsValueType Then
+                        stack.Push(v)
+                    End If
+                Next
+            End While
+        End Sub
+
+        Private Shared Function InstanceFields(ByVal t As Type) As List(Of Reflection.FieldInfo)
+            Dim result As New List(Of Reflection.FieldInfo)
+            While t IsNot Nothing AndAlso t IsNot GetType(Object)
+                result.AddRange(t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly))
+                t = t.BaseType
+            End While
+            Return result
+        End Function
+
+        ' Compares objects by identity, for the set of objects already visited.
+        Private NotInheritable Class ReferenceEqualityComparer
+            Implements IEqualityComparer(Of Object)
+            Public Shared ReadOnly Instance As New ReferenceEqualityComparer
+            Public Overloads Function Equals(ByVal x As Object, ByVal y As Object) As Boolean Implements IEqualityComparer(Of Object).Equals
+                Return x Is y
+            End Function
+            Public Overloads Function GetHashCode(ByVal obj As Object) As Integer Implements IEqualityComparer(Of Object).GetHashCode
+                Return Runtime.CompilerServices.RuntimeHelpers.GetHashCode(obj)
+            End Function
+        End Class
 
         ''' <summary>Reads only the header of a project file: its name/value pairs (names not case sensitive).</summary>
         Public Shared Function ReadFileHeader(ByVal filename As String) As NameValueCollection
@@ -430,6 +719,10 @@ Namespace Belderio.CAD.Document
                 End Using
             End Using
             Return result
+        End Function
+
+        Private Shared Function MakeSerializer() As NetDataContractSerializer
+            Return New NetDataContractSerializer(New StreamingContext(StreamingContextStates.File), Integer.MaxValue, False, Formatters.FormatterAssemblyStyle.Simple, New FieldSurrogateSelector())
         End Function
 
         <OnDeserialized()>

@@ -9,12 +9,35 @@ Namespace Belderio.CAD.Document
         Heatloss
         SNOWMELTDOC
         Template
+        Materials
+        HydronicDrawing
+        StandardLayout
+        RadiantDocument
+        Design
+        Project
+        LoopCAD
+        [Loop]
+        KIT
+        Component
+        ComponentDefinition
+        Verify
+        RadiantHeating
+        HeatLossDesign
+        OptionalToolsProject
+        ApplicationDrawingCAD
+        AccurateH
     End Enum
 
     ''' <summary>Whether a radiant design is worked out for heating or for cooling.</summary>
     Public Enum RadiantDesignMode
         Heating
         Cooling
+        ''' <summary>Circuits keep their design temperature drop; flows follow.</summary>
+        FixedCircuitDeltaT
+        ''' <summary>Flows are worked out from the loads.</summary>
+        AutoCalculateFlow
+        ''' <summary>The mains flow is fixed; circuits share it.</summary>
+        FixedMainsFlow
     End Enum
 
     ''' <summary>The kind of building a radiant project is for.</summary>
@@ -30,6 +53,34 @@ Namespace Belderio.CAD.Document
         SupplyReturn
         Plumbing
         Ducting
+    End Enum
+
+    ''' <summary>Which side of a duct system a connector is on.</summary>
+    Public Enum ConnectorSystemSubType
+        DuctSupply
+        DuctReturn
+        DuctHVACSupply = DuctSupply
+        DuctHVACReturn = DuctReturn
+    End Enum
+
+    ''' <summary>How the heat a radiant panel loses downward (or to its back) is set.</summary>
+    Public Enum BackLossMode
+        ''' <summary>No back loss.</summary>
+        None
+        ''' <summary>Worked out from the layers under the panel.</summary>
+        Auto
+        ''' <summary>Worked out and stored.</summary>
+        Calculated
+        ''' <summary>Typed in as a load.</summary>
+        Manual
+        ''' <summary>A percentage of the panel's output.</summary>
+        Percent
+        ''' <summary>A percentage of the panel's output (same as Percent).</summary>
+        Percentage = Percent
+        ''' <summary>The design value of the panel type.</summary>
+        Design
+        ''' <summary>Worked out from the CSA 2012 floor below.</summary>
+        AutomaticFromCSA2012Floor
     End Enum
 
 End Namespace
