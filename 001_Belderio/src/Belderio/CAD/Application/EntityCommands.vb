@@ -433,9 +433,11 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_PropertyControls As New Dictionary(Of Type, Func(Of IEntityPropertyControl))
         Private m_LastMouseDownPoint As New PointG(0, 0)
 
-        ''' <summary>The entities selected in the drawing.</summary>
+        ''' <summary>The entities selected in the drawing: the current document's selection (none without a document).</summary>
         Public ReadOnly Property SelectedEntities As EntityCollection
             Get
+                If m_CurrentDocument IsNot Nothing Then Return m_CurrentDocument.SelectedObjects
+                m_SelectedEntities.Clear()
                 Return m_SelectedEntities
             End Get
         End Property

@@ -4,7 +4,7 @@ Namespace Application
 
     ''' <summary>
     ''' Runs the first commit's ReEnableAutoCalculationsCommand through the workspace on a
-    ''' document. (Waits as .wip until the command's file is in the program's build.)
+    ''' document.
     ''' </summary>
     <Collection("Workspace")>
     Public Class FirstCommitCommandTests
