@@ -24,9 +24,10 @@ Namespace Application
 
         <Fact>
         Public Sub The_viewport_feeds_the_running_operation_and_resumes_the_one_it_suspended()
-            Using view As New DrawingForm
-                view.CADTool.Zoom = 1
-                Dim input As IViewInputHandler = view.CADTool.InputHandler
+            Using viewer As New CADViewer2
+                viewer.Zoom = 1
+                Dim view As New DrawingViewportController(viewer)
+                Dim input As IViewInputHandler = viewer.InputHandler
                 Dim outer As New TwoPointProbe, inner As New TwoPointProbe
                 view.StartDrawingOperation(outer)
                 input.MouseDown(MouseButtons.Left, 0, 0, 97, 102)
