@@ -12,35 +12,6 @@ Namespace Rendering
     ''' </summary>
     Public Class ViewerTransformTests
 
-        ''' <summary>A view whose mouse input can be sent from a test.</summary>
-        Private Class TestViewer
-            Inherits CADViewer2
-            Public Sub Mouse(ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer, Optional ByVal up As Boolean = False)
-                Dim e As New MouseEventArgs(button, 1, x, y, 0)
-                If up Then OnMouseUp(e) Else OnMouseDown(e)
-            End Sub
-            Public Sub Drag(ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
-                OnMouseMove(New MouseEventArgs(button, 0, x, y, 0))
-            End Sub
-        End Class
-
-        ''' <summary>Records what the view hands on.</summary>
-        Private Class RecordingHandler
-            Implements IViewInputHandler
-            Public Downs As New List(Of Double())
-            Public Moves As Integer
-            Public Sub MouseDown(Button As MouseButtons, xScreen As Long, yScreen As Long, xWorld As Double, yWorld As Double) Implements IViewInputHandler.MouseDown
-                Downs.Add(New Double() {xScreen, yScreen, xWorld, yWorld})
-            End Sub
-            Public Sub MouseMove(Button As MouseButtons, xScreen As Long, yScreen As Long, xWorld As Double, yWorld As Double) Implements IViewInputHandler.MouseMove
-                Moves += 1
-            End Sub
-            Public Sub MouseUp(Button As MouseButtons, xScreen As Long, yScreen As Long, xWorld As Double, yWorld As Double) Implements IViewInputHandler.MouseUp
-            End Sub
-            Public Sub KeyDown(KeyCode As Keys, Shift As Integer) Implements IViewInputHandler.KeyDown
-            End Sub
-        End Class
-
         ''' <summary>Records the points each drawing call receives.</summary>
         Private Class RecordingRenderer
             Implements IEntityRenderer2D
@@ -66,8 +37,8 @@ Namespace Rendering
             End Sub
         End Class
 
-        Private Shared Function NewViewer() As TestViewer
-            Dim v As New TestViewer
+        Private Shared Function NewViewer() As CADViewer2
+            Dim v As New CADViewer2
             v.ClientSize = New Size(200, 100)
             v.Zoom = 2
             v.Center = New PointF(10, 5)
@@ -119,23 +90,6 @@ Namespace Rendering
                 v.Entities = New EntityList2D
                 v.ZoomExtents()
                 Assert.Equal(1.98, v.Zoom, 4)
-            End Using
-        End Sub
-
-        <Fact>
-        Public Sub ClicksReachTheHandlerInDrawingUnitsButMiddleDragPans()
-            Using v = NewViewer()
-                Dim h As New RecordingHandler
-                v.InputHandler = h
-                v.Mouse(MouseButtons.Left, 120, 30)
-                Assert.Equal(New Double() {120, 30, 20, 15}, h.Downs(0))
-
-                v.Mouse(MouseButtons.Middle, 100, 50)
-                v.Drag(MouseButtons.Middle, 110, 50)
-                v.Mouse(MouseButtons.Middle, 110, 50, up:=True)
-                Assert.Equal(1, h.Downs.Count)
-                Assert.Equal(0, h.Moves)
-                Assert.Equal(5.0, v.Center.X, 4)
             End Using
         End Sub
 

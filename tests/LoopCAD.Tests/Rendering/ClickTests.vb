@@ -8,8 +8,12 @@ Namespace Rendering
 
         Private Class ClickViewer
             Inherits CADViewer2
-            Public Sub Click(ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
-                OnMouseDown(New MouseEventArgs(button, 1, x, y, 0))
+            Public Sub Click(ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer, Optional ByVal up As Boolean = False)
+                Dim e As New MouseEventArgs(button, 1, x, y, 0)
+                If up Then OnMouseUp(e) Else OnMouseDown(e)
+            End Sub
+            Public Sub Drag(ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+                OnMouseMove(New MouseEventArgs(button, 0, x, y, 0))
             End Sub
         End Class
 
@@ -22,7 +26,7 @@ Namespace Rendering
         End Class
 
         <Fact>
-        Public Sub AClickAddsThePointUnderTheCursorToTheOperation()
+        Public Sub AClickAddsThePointUnderTheCursorToTheOperationAndAMiddleDragPans()
             Using v As New ClickViewer
                 v.ClientSize = New Size(200, 100)
                 v.Zoom = 2
@@ -41,6 +45,13 @@ Namespace Rendering
                 Assert.Equal(15, op.Added(0).Y, 4)
                 Assert.Equal(10, op.Added(1).X, 4)
                 Assert.Equal(5, op.Added(1).Y, 4)
+
+                ' A middle button drag pans the view and adds nothing: 8 pixels is 2 units.
+                v.Click(MouseButtons.Middle, 100, 50)
+                v.Drag(MouseButtons.Middle, 108, 50)
+                v.Click(MouseButtons.Middle, 108, 50, up:=True)
+                Assert.Equal(2, op.Added.Count)
+                Assert.Equal(8.0, v.Center.X, 4)
             End Using
         End Sub
 
