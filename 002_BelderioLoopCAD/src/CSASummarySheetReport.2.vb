@@ -6,7 +6,7 @@ Imports Belderio.Reports
 ''' <summary>
 ''' Portrait page with a title. The body is a single subreport holding the CSA table.
 ''' </summary>
-Public Class CSASummarySheetReport
+Partial Public Class CSASummarySheetReport
     Inherits CAD.Application.MasterReportPortrait
 
 #Region " Designer generated code "

@@ -12,7 +12,7 @@ Imports DataDynamics.ActiveReports
 ''' Builds the CSA F280-12 summary sheet. It covers location, design conditions, envelope
 ''' constructions by style, notes, the designer's details and logo, and disclaimers.
 ''' </summary>
-Public Class CSASummarySheetReport
+Partial Public Class CSASummarySheetReport
     Implements IReport
 
     Private ReadOnly Property IReport_ID As String Implements IReport.ID

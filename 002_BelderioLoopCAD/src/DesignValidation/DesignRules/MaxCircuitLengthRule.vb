@@ -2,7 +2,7 @@ Namespace DesignValidation.DesignRules
     ''' <summary>
     ''' Warns when a circuit, including its drop and return, is longer than the allowed length.
     ''' </summary>
-    Public Class MaxCircuitLengthRule
+    Partial Public Class MaxCircuitLengthRule
         Public Const TUBEQUALTITY_DEFAULT As String = "1-5"
 
         Public Overridable Function Validate(circ As CAD.Document.DrawingEntities.Circuit) As CAD.Document.DesignValidation.DesignErrorCollection

@@ -13,7 +13,7 @@ Namespace DesignValidation.DesignRules
     ''' Warns when a circuit is longer than the recommended maximum for its tube type on the
     ''' floorplan's default panel.
     ''' </summary>
-    Public Class MaxCircuitLengthRule
+    Partial Public Class MaxCircuitLengthRule
 
         Public Overridable Function Validate(circuit As Circuit, category As ProjectCategoryEnum) As DesignErrorCollection
 
@@ -137,7 +137,7 @@ Namespace DesignValidation.DesignRules
     End Class
 
 
-    Public Class UncontrollableRoomsRule
+    Partial Public Class UncontrollableRoomsRule
 
         Public Overridable Function Validate(document As CADDocument) As DesignErrorCollection
 

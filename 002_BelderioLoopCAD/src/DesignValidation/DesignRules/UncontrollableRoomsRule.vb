@@ -3,7 +3,7 @@ Imports Belderio.CAD.Document.DesignValidation
 Imports Belderio.CAD.Document.DrawingEntities
 
 Namespace DesignValidation.DesignRules
-    Public Class UncontrollableRoomsRule
+    Partial Public Class UncontrollableRoomsRule
 
         ''' <summary>
         ''' Shared across all instances and calls. This rule only reads the list.

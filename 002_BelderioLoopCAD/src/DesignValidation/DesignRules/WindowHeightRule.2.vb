@@ -9,7 +9,7 @@ Imports Belderio.LoopCAD.DesignValidation
 
 Namespace DesignValidation.DesignRules
 
-    Public Class WindowHeightRule
+    Partial Public Class WindowHeightRule
 
         Public Overridable Function Validate(document As CADDocument) As DesignErrorCollection
 

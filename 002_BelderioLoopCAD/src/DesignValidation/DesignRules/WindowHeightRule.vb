@@ -2,7 +2,7 @@ Imports Belderio.CAD.Document.DesignValidation
 Imports Belderio.CAD.Document.DrawingEntities
 
 Namespace DesignValidation.DesignRules
-    Public Class WindowHeightRule
+    Partial Public Class WindowHeightRule
 
         Public Overridable Function Validate(windowToCheck As Window) As DesignErrorCollection
             Dim ec As New DesignErrorCollection
