@@ -204,14 +204,15 @@ Partial Public MustInherit Class LoopCADAddOnBase
 
     ''' <summary>
     ''' When this version has no settings folder yet, copies the files of the newest earlier
-    ''' version's folder (the highest year below this one) into a new one.
+    ''' version's folder (the highest year below this one's folder name) into a new one.
     ''' </summary>
     Public Overridable Sub CarryForwardSettings() Implements IApplicationAddOn.CarryForwardSettings
         Dim target As String = SettingsPath
         If Directory.Exists(target) Then Return
         Dim root As String = Path.GetDirectoryName(target)
         If Not Directory.Exists(root) Then Return
-        Dim thisYear As Integer = CInt(Info.Year)
+        Dim thisYear As Integer
+        If Not Integer.TryParse(Path.GetFileName(target), thisYear) Then Return
         Dim source As String = Nothing
         Dim sourceYear As Integer = Integer.MinValue
         For Each folder In Directory.GetDirectories(root)

@@ -1,0 +1,171 @@
+Imports System.IO
+Imports Belderio.LoopCAD
+
+Namespace LoopCAD
+
+    ''' <summary>
+    ''' The add-on base's rules: the heat loss method lookup and its fallback, the legacy filter, the
+    ''' edition without a licence and the feature flags per edition, and the carrying forward of an
+    ''' earlier version's settings.
+    ''' </summary>
+    Public Class LoopCADAddOnBaseTests
+
+        ''' <summary>A heat loss method that only has an ID and a legacy flag.</summary>
+        Private Class FakeMethod
+            Implements IHeatlossMethod
+            Private ReadOnly m_ID As String
+            Private ReadOnly m_Legacy As Boolean
+            Public Sub New(id As String, Optional legacy As Boolean = False)
+                m_ID = id
+                m_Legacy = legacy
+            End Sub
+            Public Sub CalculateHeatloss(project As Belderio.CAD.Document.CADDocument) Implements IHeatlossMethod.CalculateHeatloss
+            End Sub
+            Public Sub ValidateSettings(project As Belderio.CAD.Document.CADDocument) Implements IHeatlossMethod.ValidateSettings
+            End Sub
+            Public Function ValidateProject(project As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection Implements IHeatlossMethod.ValidateProject
+                Return Nothing
+            End Function
+            Public Sub ResetConstructionDefaults(project As Belderio.CAD.Document.CADDocument) Implements IHeatlossMethod.ResetConstructionDefaults
+            End Sub
+            Public ReadOnly Property Name As String Implements IHeatlossMethod.Name
+                Get
+                    Return m_ID
+                End Get
+            End Property
+            Public ReadOnly Property ID As String Implements IHeatlossMethod.ID
+                Get
+                    Return m_ID
+                End Get
+            End Property
+            Public ReadOnly Property Description As String Implements IHeatlossMethod.Description
+            Public ReadOnly Property DesignLocations As Belderio.HeatLoss.DesignLocationCollection Implements IHeatlossMethod.DesignLocations
+            Public ReadOnly Property IsManual As Boolean Implements IHeatlossMethod.IsManual
+            Public ReadOnly Property IsLegacy As Boolean Implements IHeatlossMethod.IsLegacy
+                Get
+                    Return m_Legacy
+                End Get
+            End Property
+            Public ReadOnly Property IsCoolingAvailable As Boolean Implements IHeatlossMethod.IsCoolingAvailable
+            Public ReadOnly Property Logo As Image Implements IHeatlossMethod.Logo
+            Public ReadOnly Property Logo_Small As Image Implements IHeatlossMethod.Logo_Small
+            Public ReadOnly Property Disclaimer As String Implements IHeatlossMethod.Disclaimer
+            Public Sub CalculateRoomBackLoss(room As Belderio.CAD.Document.DrawingEntities.Room) Implements IHeatlossMethod.CalculateRoomBackLoss
+            End Sub
+            Public ReadOnly Property InfiltrationUI As Belderio.CAD.Application.ISettingsTab Implements IHeatlossMethod.InfiltrationUI
+            Public ReadOnly Property ConstructionUI As Belderio.CAD.Application.ISettingsTab Implements IHeatlossMethod.ConstructionUI
+            Public ReadOnly Property Reports As Belderio.CAD.Application.ReportCollection Implements IHeatlossMethod.Reports
+            Public ReadOnly Property ConstructionSelectionControls As Belderio.Heatloss.UI.HeatlossConstructionSelectionControls Implements IHeatlossMethod.ConstructionSelectionControls
+        End Class
+
+        ''' <summary>An add-on with a chosen edition (or the licence's) and methods; settings under a temp folder.</summary>
+        Private Class TestAddOn
+            Inherits LoopCADAddOnBase
+            Private ReadOnly m_Edition As LoopCADEditions?
+            Public Property Folder As String
+            Public Sub New(edition As LoopCADEditions?, ParamArray methods As IHeatlossMethod())
+                m_Edition = edition
+                For Each m In methods
+                    m_HeatlossMethods.Add(m)
+                Next
+            End Sub
+            Public Overrides ReadOnly Property Edition As LoopCADEditions
+                Get
+                    If m_Edition.HasValue Then Return m_Edition.Value
+                    Return MyBase.Edition
+                End Get
+            End Property
+            Public Overrides ReadOnly Property SettingsPath As String
+                Get
+                    Return Path.Combine(Folder, "2024")
+                End Get
+            End Property
+            Public Overrides ReadOnly Property HasComponentDatabase As Boolean
+            Public Overrides ReadOnly Property HasWaterTempControls As Boolean
+            Public Overrides ReadOnly Property IsManualQuoteModeEnabled As Boolean
+            Public Overrides ReadOnly Property IsSupplyReturnEnabled As Boolean
+            Public Overrides ReadOnly Property IsCommercialModeAvailable As Boolean
+            Public Overrides ReadOnly Property IsRadiantCoolingAvailable As Boolean
+            Public Overrides ReadOnly Property ID As String
+                Get
+                    Return "TEST"
+                End Get
+            End Property
+            Protected Overrides Sub InitProvider()
+            End Sub
+        End Class
+
+        <Fact>
+        Public Sub SafeGetHeatlossMethod_FindsByIdElseFallsBackToManualElseFirst()
+            Dim ashrae As New FakeMethod("ASHRAE")
+            Dim manual As New FakeMethod(Belderio.HeatLoss.Manual.Manual.MethodID)
+            Dim addOn As New TestAddOn(Nothing, ashrae, manual)
+            Assert.Same(ashrae, LoopCADAddOnBase.SafeGetHeatlossMethod("ASHRAE"))
+            Assert.Same(manual, LoopCADAddOnBase.SafeGetHeatlossMethod("CSA F280-90"))
+            Assert.Same(manual, LoopCADAddOnBase.SafeGetHeatlossMethod(Nothing))
+
+            Dim noManual As New TestAddOn(Nothing, ashrae)
+            Assert.Same(ashrae, LoopCADAddOnBase.SafeGetHeatlossMethod("Unknown"))
+
+            Dim none As New TestAddOn(Nothing)
+            Assert.Null(LoopCADAddOnBase.SafeGetHeatlossMethod("ASHRAE"))
+        End Sub
+
+        <Fact>
+        Public Sub HeatlossMethods_LeavesOutLegacyOnlyWhenAsked()
+            Dim addOn As New TestAddOn(Nothing, New FakeMethod("CSA F280-90", legacy:=True), New FakeMethod("ASHRAE"))
+            Assert.Equal(2, LoopCADAddOnBase.HeatlossMethods(True).Count)
+            Dim current = LoopCADAddOnBase.HeatlossMethods(False)
+            Assert.Equal(1, current.Count)
+            Assert.True(current.Contains("ASHRAE"))
+        End Sub
+
+        <Fact>
+        Public Sub Edition_WithoutLicence_IsTheRestrictedHeatCAD()
+            Dim addOn As New TestAddOn(Nothing)
+            Assert.False(addOn.IsLicensed)
+            Assert.Equal(LoopCADEditions.HeatCAD, addOn.Edition)
+        End Sub
+
+        <Theory>
+        <InlineData(LoopCADEditions.Professional, True, True, True, True)>
+        <InlineData(LoopCADEditions.Standard, False, True, False, True)>
+        <InlineData(LoopCADEditions.HeatCAD, True, False, False, False)>
+        Public Sub FeatureFlags_FollowTheEdition(edition As LoopCADEditions, manualJ As Boolean, spreadsheet As Boolean, spreadsheetLoads As Boolean, radiantDesign As Boolean)
+            Dim addOn As New TestAddOn(edition)
+            Assert.Equal(manualJ, addOn.IsManualJEnabled)
+            Assert.Equal(spreadsheet, addOn.IsSpreadsheetEnabled)
+            Assert.Equal(spreadsheet, addOn.IsSSModeManifoldAssignmentEditorEnabled)
+            Assert.Equal(spreadsheetLoads, addOn.IsSpreadsheetHeatlossEnabled)
+            Assert.Equal(spreadsheetLoads, addOn.IsSpreadsheetSnowMeltLoadEnabled)
+            Assert.Equal(radiantDesign, addOn.IsQuickDesignModeEnabled)
+            Assert.Equal(radiantDesign, addOn.IsManualBacklossEnabled)
+        End Sub
+
+        <Fact>
+        Public Sub CarryForwardSettings_CopiesTheNewestEarlierYearOnlyIntoAMissingFolder()
+            Dim root = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+            Try
+                Directory.CreateDirectory(Path.Combine(root, "2022"))
+                File.WriteAllText(Path.Combine(root, "2022", "a.xml"), "old")
+                Directory.CreateDirectory(Path.Combine(root, "2023", "sub"))
+                File.WriteAllText(Path.Combine(root, "2023", "sub", "a.xml"), "newer")
+                Directory.CreateDirectory(Path.Combine(root, "2025"))
+                File.WriteAllText(Path.Combine(root, "2025", "b.xml"), "later")
+                Dim addOn As New TestAddOn(Nothing) With {.Folder = root}
+
+                addOn.CarryForwardSettings()
+                Assert.Equal("newer", File.ReadAllText(Path.Combine(root, "2024", "sub", "a.xml")))
+                Assert.False(File.Exists(Path.Combine(root, "2024", "b.xml")))
+
+                File.WriteAllText(Path.Combine(root, "2024", "sub", "a.xml"), "mine")
+                addOn.CarryForwardSettings()
+                Assert.Equal("mine", File.ReadAllText(Path.Combine(root, "2024", "sub", "a.xml")))
+            Finally
+                Directory.Delete(root, True)
+            End Try
+        End Sub
+
+    End Class
+
+End Namespace
