@@ -11,7 +11,7 @@ Imports Belderio.Units.Templates
 ''' ...) by overriding.
 ''' </summary>
 Partial Public MustInherit Class LoopCADAddOnBase
-    Implements IApplicationAddOn
+    Implements IApplicationAddOn, ILoopCADAddonBase
 
 #Region "Fields"
     Private Shared s_Instance As LoopCADAddOnBase
@@ -141,6 +141,26 @@ Partial Public MustInherit Class LoopCADAddOnBase
             Return Edition <> LoopCADEditions.HeatCAD
         End Get
     End Property
+#End Region
+
+#Region "Project"
+    ''' <summary>Lets the user pick a water temperature control scheme; add-ons without schemes cancel.</summary>
+    Public MustOverride Function SelectWaterTempControlScheme(WTControlSchemSettings As Belderio.Radiant.WaterTempControlSchemeSettings, document As Belderio.CAD.Document.CADDocument) As WaterTempControlSelectionDialogResult Implements ILoopCADAddonBase.SelectWaterTempControlScheme
+
+    ''' <summary>Checks the project's settings against the add-on's products, mending what it can; the errors found.</summary>
+    Public MustOverride Function ValidateProjectSettings(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection
+
+    ''' <summary>Converts a project made with another maker's products to this add-on's; the errors found.</summary>
+    Public MustOverride Function ConvertProjectToOEM(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection
+
+    ''' <summary>Works out a manifold's components and body head loss.</summary>
+    Public MustOverride Sub CalculateManifold(manifold As Belderio.CAD.Document.DrawingEntities.Manifold)
+
+    ''' <summary>The maker's settings a new project starts with.</summary>
+    Public MustOverride Function GetNewOEMSettings(document As Belderio.CAD.Document.CADDocument) As Belderio.Library.Storage
+
+    ''' <summary>The note quotes show for prices in the currency currencyID.</summary>
+    Public MustOverride Function GetCurrencyNoteForID(currencyID As String) As String
 #End Region
 
 #Region "Reports"

@@ -93,6 +93,23 @@ Namespace LoopCAD
             End Property
             Protected Overrides Sub InitProvider()
             End Sub
+            Public Overrides Function SelectWaterTempControlScheme(settings As Belderio.Radiant.WaterTempControlSchemeSettings, document As Belderio.CAD.Document.CADDocument) As WaterTempControlSelectionDialogResult
+                Return Nothing
+            End Function
+            Public Overrides Function ValidateProjectSettings(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection
+                Return Nothing
+            End Function
+            Public Overrides Function ConvertProjectToOEM(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection
+                Return Nothing
+            End Function
+            Public Overrides Sub CalculateManifold(manifold As Belderio.CAD.Document.DrawingEntities.Manifold)
+            End Sub
+            Public Overrides Function GetNewOEMSettings(document As Belderio.CAD.Document.CADDocument) As Belderio.Library.Storage
+                Return Nothing
+            End Function
+            Public Overrides Function GetCurrencyNoteForID(currencyID As String) As String
+                Return Nothing
+            End Function
         End Class
 
         <Fact>
