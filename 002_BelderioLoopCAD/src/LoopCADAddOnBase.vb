@@ -29,6 +29,11 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' <summary>Each add-on made becomes the one Instance returns until the workspace loads one.</summary>
     Protected Sub New()
         s_Instance = Me
+        AddMethods()
+    End Sub
+
+    ''' <summary>Fills the add-on's heat loss and snow melt methods (in the part of the class that knows them).</summary>
+    Partial Private Sub AddMethods()
     End Sub
 
     ''' <summary>
@@ -252,8 +257,15 @@ Partial Public MustInherit Class LoopCADAddOnBase
 
     ''' <summary>The input templates in the units of displayTemplates.</summary>
     Public Overridable Function CreateInputTemplates(displayTemplates As UnitTemplates) As InputTemplates Implements IApplicationAddOn.CreateInputTemplates
-        Return New InputTemplates(displayTemplates)
+        Dim templates As InputTemplates = Nothing
+        MakeInputTemplates(displayTemplates, templates)
+        If templates Is Nothing Then templates = New InputTemplates(displayTemplates)
+        Return templates
     End Function
+
+    ''' <summary>Makes the add-on's own input templates (in the part of the class that knows them).</summary>
+    Partial Private Sub MakeInputTemplates(displayTemplates As UnitTemplates, ByRef templates As InputTemplates)
+    End Sub
 #End Region
 
 #Region "Shared access"
