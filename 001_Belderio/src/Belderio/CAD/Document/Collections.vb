@@ -111,6 +111,77 @@ Namespace Belderio.CAD.Document
             Return New CircuitsCollection(Me.Where(Function(c) c.Polyline.Points.Count > 0 AndAlso polygon.IsPointsInside(c.Polyline.Points)))
         End Function
 
+        ''' <summary>The first circuit (other than the one given) whose path starts or ends at the point, or Nothing.</summary>
+        Public Function FindCircuitAtEndPoint(ByVal p As PointG, Optional ByVal exclude As Circuit = Nothing) As Circuit
+            For Each c In Me
+                If c Is exclude OrElse c.Polyline.Points.Count = 0 Then Continue For
+                If c.Polyline.StartPoint.DistancePointToPoint(p) <= PointG.Tolerance OrElse c.Polyline.EndPoint.DistancePointToPoint(p) <= PointG.Tolerance Then Return c
+            Next
+            Return Nothing
+        End Function
+
+        ''' <summary>The sum of the circuits' flows.</summary>
+        Public ReadOnly Property TotalFlow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                For Each c In Me
+                    total = total + c.FlowRate
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The sum of the circuits' drawn lengths (leaders left out).</summary>
+        Public ReadOnly Property TotalLengthInPanel As Measure(Of UnitLength)
+            Get
+                Dim total As Measure(Of UnitLength) = UnitLength.Zero
+                For Each c In Me
+                    total = total + c.LengthInPanel
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The distinct tube types (IDs) of the circuits, in the order first met.</summary>
+        Public Function UniqueTubeTypes() As Specialized.StringCollection
+            Dim result As New Specialized.StringCollection
+            For Each c In Me
+                If Not result.Contains(c.TubeTypeID) Then result.Add(c.TubeTypeID)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>The total tube length of each tube type (ID), as a Measure(Of UnitLength) per key.</summary>
+        Public ReadOnly Property LengthByTubeType As Hashtable
+            Get
+                Dim result As New Hashtable
+                For Each c In Me
+                    Dim key = If(c.TubeTypeID, "")
+                    If result.ContainsKey(key) Then
+                        result(key) = DirectCast(result(key), Measure(Of UnitLength)) + c.Length
+                    Else
+                        result(key) = c.Length
+                    End If
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>Puts actuators back to the rule: a circuit has one when its manifold serves more than one zone.</summary>
+        Public Sub ResetActuators()
+            For Each c In Me
+                c.OpenForWrite()
+                c.HasActuator = c.Manifold IsNot Nothing AndAlso c.Manifold.IsMultiZone
+            Next
+        End Sub
+
+        ''' <summary>How many circuits have an actuator.</summary>
+        Public ReadOnly Property TotalNumberOfActuators As Integer
+            Get
+                Return Me.Where(Function(c) c.HasActuator).Count()
+            End Get
+        End Property
+
         ''' <summary>Numbers the circuits 1, 2, 3 ... per manifold in their present order.</summary>
         Public Sub RenumberCircuits()
             Dim next1 As New Dictionary(Of Guid, Integer)
@@ -146,6 +217,13 @@ Namespace Belderio.CAD.Document
             DirectCast(Me.Items, List(Of Manifold)).Sort(Function(a, b) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
         End Sub
 
+        ''' <summary>The manifold with the given ID, or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal id As Guid) As Manifold
+            Get
+                Return Me.FirstOrDefault(Function(m) m.ID = id OrElse (TypeOf m Is QuickDesignManifold AndAlso DirectCast(m, QuickDesignManifold).ManifoldID = id))
+            End Get
+        End Property
+
         ''' <summary>The manifold with the given name (ignoring case), or Nothing.</summary>
         Public Function FindByName(ByVal name As String) As Manifold
             Return Me.FirstOrDefault(Function(m) String.Equals(m.Name, name, StringComparison.CurrentCultureIgnoreCase))
@@ -166,6 +244,18 @@ Namespace Belderio.CAD.Document
                     result.AddRange(m.Circuits)
                 Next
                 Return result
+            End Get
+        End Property
+
+        ''' <summary>The first manifold within the tolerance (world units) of the point, or Nothing.</summary>
+        Public Function ManifoldAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 12) As Manifold
+            Return Me.FirstOrDefault(Function(m) m.Point.DistancePointToPoint(p) <= tolerance)
+        End Function
+
+        ''' <summary>How many distinct zones the circuits of these manifolds serve.</summary>
+        Public ReadOnly Property TotalNumberOfZones As Integer
+            Get
+                Return Circuits.Select(Function(c) c.Zone).Where(Function(z) z IsNot Nothing).Distinct().Count()
             End Get
         End Property
 

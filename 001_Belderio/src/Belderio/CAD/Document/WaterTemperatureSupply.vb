@@ -1,4 +1,5 @@
 Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
@@ -15,6 +16,12 @@ Namespace Belderio.CAD.Document
         Private m_Document As CADDocument
         Private m_IsHeatingEnabled As Boolean = True
         Private m_IsCoolingEnabled As Boolean
+        Private m_Heating_Temperature As Double = 120
+        Private m_Cooling_Temperature As Double = 60
+        Private m_IsUserHeatingTemp As Boolean
+        Private m_IsUserCoolingTemp As Boolean
+        Private m_Fluid As Radiant.Fluid
+        Private m_IsSnowMelt As Boolean
 #End Region
 
         ''' <summary>Makes an unnamed supply.</summary>
@@ -73,6 +80,83 @@ Namespace Belderio.CAD.Document
                 m_IsCoolingEnabled = value
             End Set
         End Property
+
+        ''' <summary>The supply water temperature in heating.</summary>
+        Public Property Heating_Temperature As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_Heating_Temperature, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_Heating_Temperature = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The supply water temperature in cooling.</summary>
+        Public Property Cooling_Temperature As Measure(Of UnitTemperature)
+            Get
+                Return New Measure(Of UnitTemperature)(m_Cooling_Temperature, UnitTemperature.Fahernheit)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_Cooling_Temperature = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>True when the user set the heating temperature (the design does not change it).</summary>
+        Public Property IsUserHeatingTemp As Boolean
+            Get
+                Return m_IsUserHeatingTemp
+            End Get
+            Set(value As Boolean)
+                m_IsUserHeatingTemp = value
+            End Set
+        End Property
+
+        ''' <summary>True when the user set the cooling temperature (the design does not change it).</summary>
+        Public Property IsUserCoolingTemp As Boolean
+            Get
+                Return m_IsUserCoolingTemp
+            End Get
+            Set(value As Boolean)
+                m_IsUserCoolingTemp = value
+            End Set
+        End Property
+
+        ''' <summary>True for a supply of snow melt manifolds.</summary>
+        Public Property IsSnowMelt As Boolean
+            Get
+                Return m_IsSnowMelt
+            End Get
+            Set(value As Boolean)
+                m_IsSnowMelt = value
+            End Set
+        End Property
+
+        ''' <summary>The fluid the supply delivers; water unless set.</summary>
+        Public Property Fluid As Radiant.Fluid
+            Get
+                If m_Fluid Is Nothing Then m_Fluid = Radiant.Fluid.Water
+                Return m_Fluid
+            End Get
+            Set(value As Radiant.Fluid)
+                m_Fluid = value
+            End Set
+        End Property
+
+        ''' <summary>The flow the supply delivers: the sum of its manifolds' flows.</summary>
+        Public ReadOnly Property TotalFlow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                For Each m In Manifolds
+                    total = total + m.FlowRate
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>Records the supply's state in the document's open transaction before a change.</summary>
+        Public Sub OpenForWrite()
+            If m_Document IsNot Nothing Then m_Document.UndoManager.PushObjectToUndoStack(Me)
+        End Sub
 
         ''' <summary>The manifolds of the document fed by this supply.</summary>
         Public ReadOnly Property Manifolds As ManifoldCollection

@@ -1,4 +1,5 @@
 Imports Belderio.Units
+Imports Belderio.HeatLoss.ManualJ.DuctLoads
 
 Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>
@@ -6,7 +7,7 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' openings, ceilings and floors (to the temperature on the other side where it is given);
     ''' slab edges F·P·HTD; below grade walls and basement floors along the ground heat flow paths;
     ''' air leakage 1.1·ACF·CFM·HTD plus humidification 0.68·ACF·CFM·Δgr. Cooling: conduction
-    ''' U·A·CTD, glazing solar gain A·SHGC·SHGF·shading, people (230 Btu/h sensible, 200 latent each)
+    ''' U·A·CTD, glazing solar gain A·SHGC·SHGF·shading, internal gains (people 230 Btu/h sensible and 200 latent each, plants, appliances)
     ''' and air leakage 1.1·ACF·CFM·CTD sensible and 0.68·ACF·CFM·Δgr latent. ACF is the air
     ''' density ratio at the site's elevation.
     ''' </summary>
@@ -121,9 +122,22 @@ Namespace Belderio.HeatLoss.ManualJ
             Dim summer As New JAirLoad
             Dim wS, wL, wF, sS, sL, sF As Double
             For Each r In rooms
-                Dim people As Double = r.Occupants
-                If people = 0 AndAlso r.IsCooled AndAlso cooledArea > 0 Then people = building.NumOccupants * r.Area.ConvertTo(UnitArea.Feet2) / cooledArea
-                CalculateRoom(r, building, people)
+                ' Internal gains: the house's block shared by floor area, the room's own, or the
+                ' house's occupants shared by floor area (230 / 200 Btu/h each).
+                Dim share = If(r.IsCooled AndAlso cooledArea > 0, r.Area.ConvertTo(UnitArea.Feet2) / cooledArea, 0)
+                Dim gainS, gainL As Double
+                If building.InternalLoadsMode = JLoadScope.Block Then
+                    gainS = building.InternalLoadsBlock.TotalSensible.ConvertTo(UnitPower.Btu_per_Hour) * share
+                    gainL = building.InternalLoadsBlock.TotalLatent.ConvertTo(UnitPower.Btu_per_Hour) * share
+                ElseIf r.InternalLoads IsNot Nothing Then
+                    gainS = r.InternalLoads.TotalSensible.ConvertTo(UnitPower.Btu_per_Hour)
+                    gainL = r.InternalLoads.TotalLatent.ConvertTo(UnitPower.Btu_per_Hour)
+                Else
+                    Dim people As Double = If(r.Occupants > 0, r.Occupants, building.NumOccupants * share)
+                    gainS = people * PersonSensible
+                    gainL = people * PersonLatent
+                End If
+                CalculateRoom(r, building, gainS, gainL)
                 wS += r.InfiltrationWinter.Sensible.ConvertTo(UnitPower.Btu_per_Hour)
                 wL += r.InfiltrationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour)
                 wF += r.InfiltrationWinter.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM)
@@ -133,6 +147,117 @@ Namespace Belderio.HeatLoss.ManualJ
             Next
             building.InfiltrationWinter = New JAirLoad With {.Sensible = wS * UnitPower.Btu_per_Hour, .Latent = wL * UnitPower.Btu_per_Hour, .NetFlow = wF * UnitVolumetricFlowRate.CFM}
             building.InfiltrationSummer = New JAirLoad With {.Sensible = sS * UnitPower.Btu_per_Hour, .Latent = sL * UnitPower.Btu_per_Hour, .NetFlow = sF * UnitVolumetricFlowRate.CFM}
+            CalculateVentilation(building)
+            CalculateDucts(building)
+        End Sub
+
+        ''' <summary>
+        ''' Duct losses and gains of each duct system: supply ducts of 27 % and return ducts of 5 %
+        ''' of the floor served (or the areas entered), R = insulation + 0.7 film. The spaces ducts
+        ''' run in sit a share of the design temperature difference from indoors (winter: attic
+        ''' and open crawl 1, closed crawl and under slab 0.5, unconditioned basement 0.25; summer:
+        ''' attic its rise above outdoors plus CTD, open crawl 0.5, closed crawl 0.25 of CTD, below
+        ''' grade 0). Conduction A·ΔT/R and leakage 1.08·f·CFM·ΔT of the supply (at the discharge
+        ''' temperature, 20 °F below indoors in summer) and of the return, with the system air
+        ''' from the load served; the humid air drawn into the return adds 0.68·f·CFM·Δgr. Each
+        ''' forced air room served takes the system's loss as the same share of its own load.
+        ''' </summary>
+        Private Shared Sub CalculateDucts(b As JBuilding)
+            Dim htd = b.HTD.ConvertTo(UnitTemperatureDiff.Fahernheit)
+            Dim ctd = Math.Max(0, b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit))
+            Dim ti = F(b.HeatingDesignTemp)
+            For Each ds In b.DuctSystems
+                Dim st = ds.DuctSettings
+                Dim rooms = ds.Rooms
+                Dim floorArea = rooms.Sum(Function(r) Ft2(r.Area))
+                Dim areaS = If(st.IsSupplyAreaOverridden, Ft2(st.SupplyArea), 0.27 * floorArea)
+                Dim areaR = If(st.IsReturnAreaOverridden, Ft2(st.ReturnArea), 0.05 * floorArea)
+                Dim rDuct = RIP(st.DuctInsulation) + 0.7
+                Dim rise = If(st.AtticConstruction Is Nothing, 0, st.AtticConstruction.SummerTempRise)
+                Dim sp = st.SupplyDuctPercents, rp = st.ReturnDuctPercents
+                Dim WinterShare = Function(p As JDuctPercents) (p.AtticPercent + p.OpenCrawlPercent + 0.5 * p.ClosedCrawlPercent + 0.5 * p.SupplyUnderSlabPercent + 0.25 * p.BasementClosedCrawlPercent) / 100
+                Dim SummerExcess = Function(p As JDuctPercents) (p.AtticPercent * (ctd + rise) + p.OpenCrawlPercent * 0.5 * ctd + p.ClosedCrawlPercent * 0.25 * ctd) / 100
+                Dim Outside = Function(p As JDuctPercents) Math.Max(0, 100 - p.ConditionedPercent) / 100
+                Dim fS = If(st.DuctLeakage Is Nothing, 0, st.DuctLeakage.SupplyFraction)
+                Dim fR = If(st.DuctLeakage Is Nothing, 0, st.DuctLeakage.ReturnFraction)
+
+                ' Winter.
+                Dim heated = rooms.Where(Function(r) r.IsHeated AndAlso r.AirHeated).ToList
+                Dim qHeat = heated.Sum(Function(r) r.ZoneLoad.Winter.TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour))
+                Dim rise_h = Math.Max(1, F(st.HeatingDischargeTemp) - ti)
+                Dim cfmH = qHeat / (1.08 * rise_h)
+                Dim dSupplyW = Outside(sp) * rise_h + WinterShare(sp) * htd
+                Dim dReturnW = WinterShare(rp) * htd
+                Dim lossW = areaS / rDuct * dSupplyW + areaR / rDuct * dReturnW + 1.08 * cfmH * (fS * dSupplyW + fR * dReturnW)
+                ds.WinterResults = New JDuctResults With {.DuctLoad = Btuh(lossW), .HeatLossFactor = If(qHeat > 0, lossW / qHeat, 0),
+                                                          .SupplySurfaceArea = areaS * UnitArea.Feet2, .ReturnSurfaceArea = areaR * UnitArea.Feet2}
+                For Each r In heated
+                    Dim own = r.ZoneLoad.Winter.TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour)
+                    r.ZoneLoad.Winter.DuctLoad_Sensible = Btuh(own * ds.WinterResults.HeatLossFactor)
+                Next
+
+                ' Summer and fall.
+                Dim cooled = rooms.Where(Function(r) r.IsCooled AndAlso r.AirCooled).ToList
+                Dim cooledArea = cooled.Sum(Function(r) Ft2(r.Area))
+                For Each fall In {False, True}
+                    Dim season = Function(r As JRoom) If(fall, r.ZoneLoad.Fall, r.ZoneLoad.Summer)
+                    Dim qCool = cooled.Sum(Function(r) season(r).HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
+                    Dim cfmC = qCool / (1.08 * 20)
+                    Dim dSupplyS = Outside(sp) * 20 + SummerExcess(sp)
+                    Dim dReturnS = SummerExcess(rp)
+                    Dim gain = areaS / rDuct * dSupplyS + areaR / rDuct * dReturnS + 1.08 * cfmC * (fS * dSupplyS + fR * dReturnS)
+                    Dim latent = 0.68 * cfmC * fR * Outside(rp) * Math.Max(0, b.CoolingGrainsDifference_Summer)
+                    Dim res As New JDuctResults With {.DuctLoad = Btuh(gain), .SensibleFactor = If(qCool > 0, gain / qCool, 0), .LatentGain = Btuh(latent),
+                                                      .SupplySurfaceArea = areaS * UnitArea.Feet2, .ReturnSurfaceArea = areaR * UnitArea.Feet2}
+                    If fall Then ds.FallResults = res Else ds.SummerResults = res
+                    For Each r In cooled
+                        Dim z = season(r)
+                        Dim own = z.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)
+                        z.AddPart("DuctLoad", own * res.SensibleFactor)
+                        If cooledArea > 0 Then z.TotalLatentLoad = Btuh(z.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + latent * Ft2(r.Area) / cooledArea)
+                    Next
+                Next
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Ventilation: the default rate is 0.01 CFM per ft² of floor plus 7.5 CFM per occupant
+        ''' (at least one); a ventilation set to use the default runs at it. The heating load of
+        ''' the outdoor air (humidification only where included) is shared among heated rooms and
+        ''' the summer load among cooled rooms, by floor area. The fall condition uses the summer
+        ''' design temperatures.
+        ''' </summary>
+        Private Shared Sub CalculateVentilation(b As JBuilding)
+            Dim rooms = b.AllRooms
+            Dim floorArea = rooms.Sum(Function(r) Ft2(r.Area))
+            Dim defaultRate = (0.01 * floorArea + 7.5 * Math.Max(1, b.NumOccupants)) * UnitVolumetricFlowRate.CFM
+            Dim acf = AltitudeCorrection(b.LocationData.Elevation)
+            Dim hv = b.HeatingSystem.Ventilation
+            Dim cv = b.CoolingSystem.Ventilation
+            hv.DefaultVentilationRate = defaultRate
+            cv.DefaultVentilationRate = defaultRate
+            If hv.UseDefaultVentilation Then hv.Rate = defaultRate
+            If cv.UseDefaultVentilation Then cv.Rate = defaultRate
+            hv.Load = hv.AirLoad(b.HTD.ConvertTo(UnitTemperatureDiff.Fahernheit), If(b.HeatingSystem.IncludeHumidification, b.HeatingGrainsDifference_Winter, 0), acf)
+            cv.LoadSummer = cv.AirLoad(b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit), b.CoolingGrainsDifference_Summer, acf)
+            cv.LoadFall = cv.AirLoad(b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit), b.CoolingGrainsDifference_Summer, acf)
+
+            Dim heatedArea = rooms.Where(Function(r) r.IsHeated).Sum(Function(r) Ft2(r.Area))
+            Dim cooledArea = rooms.Where(Function(r) r.IsCooled).Sum(Function(r) Ft2(r.Area))
+            For Each r In rooms
+                Dim hShare = If(r.IsHeated AndAlso heatedArea > 0, Ft2(r.Area) / heatedArea, 0)
+                Dim cShare = If(r.IsCooled AndAlso cooledArea > 0, Ft2(r.Area) / cooledArea, 0)
+                r.VentilationWinter = New JAirLoad With {
+                    .Sensible = Btuh(hv.Load.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * hShare),
+                    .Latent = Btuh(hv.Load.Latent.ConvertTo(UnitPower.Btu_per_Hour) * hShare),
+                    .NetFlow = (hv.Load.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM) * hShare) * UnitVolumetricFlowRate.CFM}
+                r.ZoneLoad.Winter.Ventilation_Sensible = r.VentilationWinter.Sensible
+                r.ZoneLoad.Winter.Humidity = Btuh(r.ZoneLoad.Winter.Humidity.ConvertTo(UnitPower.Btu_per_Hour) + r.VentilationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour))
+                r.ZoneLoad.Summer.AddPart("Ventilation", cv.LoadSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Summer.TotalLatentLoad = Btuh(r.ZoneLoad.Summer.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Fall.AddPart("Ventilation", cv.LoadFall.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Fall.TotalLatentLoad = Btuh(r.ZoneLoad.Fall.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadFall.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+            Next
         End Sub
 #End Region
 
@@ -184,12 +309,13 @@ Namespace Belderio.HeatLoss.ManualJ
             s.Load.Fall.HTM = If(a > 0, fallBtuh / a, 0)
         End Sub
 
-        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, people As Double)
+        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, internalSensible As Double, internalLatent As Double)
             Dim ti = F(If(r.TempHeating, b.HeatingDesignTemp))
             Dim tc = F(If(r.TempCooling, b.CoolingDesignTemp))
             Dim tOut = F(b.LocationData.HeatingDryBulb)
             Dim tOutSummer = If(b.LocationData.CoolingDryBulb Is Nothing, tc, F(b.LocationData.CoolingDryBulb))
             Dim acf = AltitudeCorrection(b.LocationData.Elevation)
+            Dim latitude = If(b.LocationData.Latitude = 0, 40.0, b.LocationData.Latitude)
             Dim z As New JZoneLoad
             z.Rooms.Add(r)
             Dim heat = r.IsHeated
@@ -213,6 +339,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     Dim solar = If(cool AndAlso w.IncludeCooling AndAlso Not w.IsPartition, a * Shgc(x.Construction) * ShadingFactor(x.InternalShading), 0)
                     SetWinter(x, ux * a * htd)
                     SetSummer(x, ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, False), ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, True))
+                    HourlyGlazing(x, ux * a * ctd, solar, x.Exposure, False, latitude, z)
                     windows += ux * a * htd
                     z.Summer.AddPart("Windows", x.Load.Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
                 Next
@@ -258,6 +385,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     Dim flat = s.Tilt < 30
                     SetWinter(s, us * a * hdt)
                     SetSummer(s, us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, False), us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, True))
+                    HourlyGlazing(s, us * a * cdt, solar, s.Exposure, flat, latitude, z)
                     skylights += us * a * hdt
                     z.Summer.AddPart("Skylights", s.Load.Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
                 Next
@@ -313,9 +441,32 @@ Namespace Belderio.HeatLoss.ManualJ
                 .Other_Sensible = If(heat, If(r.AdditionalHeatingLoad, UnitPower.Zero), UnitPower.Zero)
             End With
             z.Summer.AddPart("Infiltration", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
-            z.Summer.AddPart("Internal", If(cool, people * PersonSensible, 0))
-            z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, people * PersonLatent, 0))
+            z.Summer.AddPart("Internal", If(cool, internalSensible, 0))
+            z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, internalLatent, 0))
+            ' Fall: the same gains but for the glazing under the low sun.
+            For Each kv In z.Summer.Sensible
+                If kv.Key <> "Windows" AndAlso kv.Key <> "Skylights" Then z.Fall.AddPart(kv.Key, kv.Value)
+            Next
+            z.Fall.AddPart("Windows", r.Windows.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
+            z.Fall.AddPart("Skylights", r.Skylights.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
+            z.Fall.TotalLatentLoad = z.Summer.TotalLatentLoad
             r.ZoneLoad = z
+        End Sub
+
+        ''' <summary>
+        ''' A glazing's hourly gain, summer and fall: its conduction plus A·SHGC·shading (the
+        ''' <paramref name="solarArea"/>) times the clear sky irradiance on it each hour; added to
+        ''' the room's curves.
+        ''' </summary>
+        Private Shared Sub HourlyGlazing(s As JSurface, conduction As Double, solarArea As Double, exposure As Fenestration.Exposure, horizontal As Boolean, latitude As Double, z As JZoneLoad)
+            For solarHour As Integer = JAEDCurve.MinHour To JAEDCurve.MaxHour
+                Dim summer = conduction + solarArea * SolarGeometry.Irradiance(latitude, solarHour, exposure, horizontal, False)
+                Dim fall = conduction + solarArea * SolarGeometry.Irradiance(latitude, solarHour, exposure, horizontal, True)
+                s.Load.Summer.AEDCurve.AddAt(solarHour, summer)
+                s.Load.Fall.AEDCurve.AddAt(solarHour, fall)
+                z.Summer.AED.AddAt(solarHour, summer)
+                z.Fall.AED.AddAt(solarHour, fall)
+            Next
         End Sub
 
         Private Shared Function FloorR(fl As JFloor) As Double

@@ -147,6 +147,16 @@ Namespace Belderio.Radiant.GenericMaterials
             Return m_AttachmentMethods(0)
         End Function
 
+        Public Function GetFastenerList(ByVal panelStructure As RadiantPanelStructure) As Radiant.Components.FastenerFamilyCollection Implements IProviderData.GetFastenerList
+            If panelStructure IsNot Nothing AndAlso m_AttachmentMethods.Contains(panelStructure.AttachmentMethod) Then Return m_AttachmentMethods(panelStructure.AttachmentMethod).Fasteners
+            Return New Radiant.Components.FastenerFamilyCollection
+        End Function
+
+        Public Function GetDefaultFastenerID(ByVal panelStructure As RadiantPanelStructure) As String Implements IProviderData.GetDefaultFastenerID
+            Dim list As Radiant.Components.FastenerFamilyCollection = GetFastenerList(panelStructure)
+            Return If(list.Count = 0, String.Empty, list(0).ID)
+        End Function
+
         Public ReadOnly Property ManifoldTypes As ManifoldTypeCollection Implements IProviderData.ManifoldTypes
             Get
                 Return m_ManifoldTypes
@@ -167,6 +177,15 @@ Namespace Belderio.Radiant.GenericMaterials
 #End Region
 
 #Region " Manifolds "
+        ''' <summary>
+        ''' Shows the manifold selection dialog over the catalogue's manifold types.
+        ''' </summary>
+        Public Function SelectManifold(ByVal current As ManifoldSettings, ByVal isSnowMelt As Boolean) As ManifoldSelectionDialogResult Implements IProviderData.SelectManifold
+            Using dlg As New ManifoldSelectionDialog(m_ManifoldTypes, current, isSnowMelt)
+                Return dlg.ShowSelection()
+            End Using
+        End Function
+
         ''' <summary>
         ''' The manifold type offered first for radiant heating.
         ''' </summary>
@@ -206,12 +225,23 @@ Namespace Belderio.Radiant.GenericMaterials
                 If e.@maxCommercial IsNot Nothing Then
                     m_Lengths(t.ID & "|" & ProjectCategoryEnum.Commercial.ToString()) = New CircuitLengthLimits(Num(e.@targetCommercial) * UnitLength.Feet, Num(e.@maxCommercial) * UnitLength.Feet)
                 End If
+                ' Radiant tubing comes in coils that circuits are cut from.
+                t.MapToStock = e.@radiant = "true"
+                t.IsDualPipe = e.@dual = "true"
                 If e.@radiant = "true" Then m_TubeTypes.Add(t)
                 If e.@sr = "true" Then m_SRTubeTypes.Add(t)
                 m_AllTubeTypes.Add(t)
             Next
             For Each e In data.<AttachmentMethods>.<AttachmentMethod>
-                Dim a As New AttachmentMethod With {.ID = e.@id, .Name = e.@name, .MaxWaterTemperature = Num(e.@maxWaterF) * UnitTemperature.Fahernheit}
+                Dim a As New AttachmentMethod With {.ID = e.@id, .Name = e.@name, .MaxWaterTemperature = Num(e.@maxWaterF) * UnitTemperature.Fahernheit,
+                    .MinSpacing = Num(e.@minSpacing) * UnitLength.Inches, .MaxSpacing = Num(e.@maxSpacing) * UnitLength.Inches,
+                    .CommercialDefaultTubeTypeID = If(e.@commercialTube, String.Empty), .ForceSpacingResetOnSelection = e.@resetSpacing = "true"}
+                For Each fe In e.<Fastener>
+                    a.Fasteners.Add(New Radiant.Components.FastenerFamily(fe.@id, fe.@text))
+                Next
+                For Each pe In e.<Plate>
+                    a.HeatTransferPlateOptions.Add(New HeatTransferPlate With {.ID = pe.@id, .Name = pe.@name, .Thickness = Num(pe.@thickness) * UnitLength.Inches, .Length = Num(pe.@length) * UnitLength.Inches})
+                Next
                 For Each tubeID In e.@tubes.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
                     a.CompatibleTubeTypes.Add(m_AllTubeTypes(tubeID))
                 Next
@@ -239,9 +269,10 @@ Namespace Belderio.Radiant.GenericMaterials
             Next
         End Sub
 
-        Private Shared Function ReadPanelStructure(ByVal e As XElement) As RadiantPanelStructure
+        Friend Shared Function ReadPanelStructure(ByVal e As XElement) As RadiantPanelStructure
             Dim p As New RadiantPanelStructure With {
                 .ID = e.@id, .Name = e.@name, .Description = e.@name, .Category = e.@category, .AttachmentMethod = e.@attachment,
+                .FastenerTypeID = If(e.@fastener, String.Empty),
                 .PanelType = CType([Enum].Parse(GetType(RadiantPanelStructure.RadiantPanelType), e.@type), RadiantPanelStructure.RadiantPanelType),
                 .MaxSpacingForWaterTempCalculation = Num(e.@maxSpacing) * UnitLength.Inches}
             p.PanelAssembly.Name = p.Name
