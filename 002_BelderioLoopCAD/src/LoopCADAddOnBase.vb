@@ -204,7 +204,8 @@ Partial Public MustInherit Class LoopCADAddOnBase
                     .Title = ApplicationName,
                     .Version = v.Major.ToString(),
                     .FullVersionText = v.ToString(),
-                    .Year = v.Major.ToString()}
+                    .Year = v.Major.ToString(),
+                    .OEMID = ID}
                 m_Info.CreatedUsingText = "Created using " & m_Info.Title & " " & m_Info.Version
             End If
             m_Info.SubTitle = Edition.ToString()

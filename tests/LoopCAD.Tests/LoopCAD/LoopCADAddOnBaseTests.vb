@@ -1,4 +1,6 @@
 Imports System.IO
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DesignValidation
 Imports Belderio.LoopCAD
 
 Namespace LoopCAD
@@ -83,7 +85,18 @@ Namespace LoopCAD
             Public Overrides ReadOnly Property HasComponentDatabase As Boolean
             Public Overrides ReadOnly Property HasWaterTempControls As Boolean
             Public Overrides ReadOnly Property IsManualQuoteModeEnabled As Boolean
+            Public Property SupplyReturn As Boolean
+            Public Property SettingsErrors As Belderio.CAD.Document.DesignValidation.DesignErrorCollection
+            Public WriteOnly Property Validator As DesignValidation.IProjectDesignValidator
+                Set(value As DesignValidation.IProjectDesignValidator)
+                    m_DesignValidator = value
+                End Set
+            End Property
             Public Overrides ReadOnly Property IsSupplyReturnEnabled As Boolean
+                Get
+                    Return SupplyReturn
+                End Get
+            End Property
             Public Overrides ReadOnly Property IsCommercialModeAvailable As Boolean
             Public Overrides ReadOnly Property IsRadiantCoolingAvailable As Boolean
             Public Overrides ReadOnly Property ID As String
@@ -97,7 +110,7 @@ Namespace LoopCAD
                 Return Nothing
             End Function
             Public Overrides Function ValidateProjectSettings(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection
-                Return Nothing
+                Return SettingsErrors
             End Function
             Public Overrides Function ConvertProjectToOEM(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection
                 Return Nothing
@@ -119,13 +132,100 @@ Namespace LoopCAD
             Dim addOn As New TestAddOn(Nothing, ashrae, manual)
             Assert.Same(ashrae, LoopCADAddOnBase.SafeGetHeatlossMethod("ASHRAE"))
             Assert.Same(manual, LoopCADAddOnBase.SafeGetHeatlossMethod("CSA F280-90"))
-            Assert.Same(manual, LoopCADAddOnBase.SafeGetHeatlossMethod(Nothing))
+            Assert.Same(manual, LoopCADAddOnBase.SafeGetHeatlossMethod(CStr(Nothing)))
 
             Dim noManual As New TestAddOn(Nothing, ashrae)
             Assert.Same(ashrae, LoopCADAddOnBase.SafeGetHeatlossMethod("Unknown"))
 
             Dim none As New TestAddOn(Nothing)
             Assert.Null(LoopCADAddOnBase.SafeGetHeatlossMethod("ASHRAE"))
+        End Sub
+
+        ''' <summary>A validator whose detailed check finds the errors it was given.</summary>
+        Private Class FakeValidator
+            Implements DesignValidation.IProjectDesignValidator
+            Private ReadOnly m_Errors As New DesignErrorCollection
+            Public Sub New(ParamArray errors As DesignError())
+                m_Errors.AddRange(errors)
+            End Sub
+            Public Function Validate(project As CADDocument) As DesignErrorCollection Implements DesignValidation.IProjectDesignValidator.Validate
+                Return New DesignErrorCollection
+            End Function
+            Public Function Validate(changedEntities As Belderio.CAD.Document.EntityCollection, project As CADDocument) As DesignErrorCollection Implements DesignValidation.IProjectDesignValidator.Validate
+                Return New DesignErrorCollection
+            End Function
+            Public Function ValidateDetailed(document As CADDocument) As DesignErrorCollection Implements DesignValidation.IProjectDesignValidator.ValidateDetailed
+                Return m_Errors
+            End Function
+        End Class
+
+        <Fact>
+        Public Sub SafeGetHeatlossMethod_OfADocumentUsesItsDesignSettingsMethod()
+            Dim ashrae As New FakeMethod(Belderio.HeatLoss.ASHRAE.ASHRAE.MethodID)
+            Dim manualJ As New FakeMethod(Belderio.HeatLoss.ManualJ.ManualJ.MethodID)
+            Dim addOn As New TestAddOn(Nothing, ashrae, manualJ)
+            Dim doc As New CADDocument
+            doc.DesignSettings.HeatlossMethodID = manualJ.ID
+            Assert.Same(manualJ, LoopCADAddOnBase.SafeGetHeatlossMethod(doc))
+            Assert.True(addOn.UsesRadiantHeatlossMethod(doc))
+            Assert.False(addOn.DisplayAshraeSettings(doc))
+            doc.DesignSettings.HeatlossMethodID = "Unknown"
+            Assert.Same(ashrae, LoopCADAddOnBase.GetProjectHeatlossMethod(doc))
+            Assert.False(addOn.UsesRadiantHeatlossMethod(doc))
+        End Sub
+
+        <Fact>
+        Public Sub SupplyReturnAndDucts_FollowTheAddOnTheEditionAndTheProject()
+            Dim doc As New CADDocument
+            Dim addOn As New TestAddOn(LoopCADEditions.Professional) With {.SupplyReturn = True}
+            Assert.True(addOn.IsProjectSupplyReturnEnabled(doc))
+            Assert.True(addOn.IsSupplyReturnDrawingEnabled(doc))
+
+            doc.DocumentType = DocumentType.Spreadsheet
+            Assert.True(addOn.IsProjectSupplyReturnEnabled(doc))
+            Assert.False(addOn.IsSupplyReturnDrawingEnabled(doc))
+
+            doc.DesignSettings.DrawingOnly = True
+            Assert.False(addOn.IsProjectSupplyReturnEnabled(doc))
+
+            doc.DesignSettings.DrawingOnly = False
+            Assert.False(New TestAddOn(LoopCADEditions.HeatCAD) With {.SupplyReturn = True}.IsProjectSupplyReturnEnabled(doc))
+            Assert.False(New TestAddOn(LoopCADEditions.Professional).IsProjectSupplyReturnEnabled(doc))
+
+            doc.DesignSettings.HeatlossMethodID = Belderio.HeatLoss.ManualJ.ManualJ.MethodID
+            Assert.True(addOn.IsProjectDuctEnabled(doc))
+            Assert.False(New TestAddOn(LoopCADEditions.Standard).IsProjectDuctEnabled(doc))
+            doc.DesignSettings.HeatlossMethodID = Belderio.HeatLoss.ASHRAE.ASHRAE.MethodID
+            Assert.False(addOn.IsProjectDuctEnabled(doc))
+        End Sub
+
+        <Fact>
+        Public Sub ValidateDocument_JoinsSettingsAndRuleErrorsOnce()
+            Dim common As New DesignErrorSimpleNoSolution("Invalid fluid", Belderio.Library.ErrorSeverity.Error)
+            Dim settingsErrors As New DesignErrorCollection
+            settingsErrors.Add(common)
+            Dim addOn As New TestAddOn(Nothing) With {.SettingsErrors = settingsErrors}
+            Dim doc As New CADDocument
+            Assert.Equal(1, addOn.ValidateDocument(doc).Count)
+
+            addOn.Validator = New FakeValidator(common, New DesignErrorSimpleNoSolution("Circuit too long", Belderio.Library.ErrorSeverity.Warning))
+            Dim errors = addOn.ValidateDocument(doc)
+            Assert.Equal(2, errors.Count)
+            Assert.Same(common, errors(0))
+
+            addOn.SettingsErrors = Nothing
+            Assert.Equal(2, addOn.ValidateDocument(doc).Count)
+        End Sub
+
+        <Fact>
+        Public Sub CreateDefaultDocument_IsMarkedAsMadeHereAndCommercialOnRequest()
+            Dim addOn As New TestAddOn(Nothing)
+            Dim doc = addOn.CreateDefaultDocument()
+            Assert.True(addOn.IsProjectSameOEM(doc))
+            Assert.False(doc.DesignSettings.IsCommercialMode)
+            Assert.True(addOn.CreateDefaultCommercialDocument().DesignSettings.IsCommercialMode)
+            doc.CreatedUsing = "Other,1.0,OTHERMAKER"
+            Assert.False(addOn.IsProjectSameOEM(doc))
         End Sub
 
         <Fact>
