@@ -23,6 +23,8 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' <summary>Where progress of a long calculation is reported (percent, text); may be Nothing.</summary>
     Protected m_ReportProgressDelegate As Action(Of Integer, String)
     Private m_Info As AddOnInfo
+    ''' <summary>The settings step the add-on and its editions add settings tabs to; made by Start.</summary>
+    Protected m_SettingsStep As SettingsStep
 #End Region
 
 #Region "Instance"
@@ -223,9 +225,21 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' <summary>Makes the radiant provider and the add-on's calculations.</summary>
     Protected MustOverride Sub InitProvider()
 
-    ''' <summary>Called once the main window exists: makes the provider.</summary>
+    ''' <summary>
+    ''' Called once the main window exists: makes the provider; with a main window, also the
+    ''' settings step with the add-on's settings tabs, shown among the window's views.
+    ''' </summary>
     Public Overridable Sub Start() Implements IApplicationAddOn.Start
         InitProvider()
+        If App.AW.MainForm IsNot Nothing Then
+            m_SettingsStep = New SettingsStep
+            AddSettingTabs(m_SettingsStep)
+            App.AW.MainForm.AddView(m_SettingsStep)
+        End If
+    End Sub
+
+    ''' <summary>Adds the add-on's settings tabs (in the part of the class that knows them).</summary>
+    Partial Private Sub AddSettingTabs(settingsStep As SettingsStep)
     End Sub
 
     ''' <summary>
