@@ -179,9 +179,9 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The joist areas on the drawing.</summary>
-        Public ReadOnly Property JoistAreas As List(Of JoistArea)
+        Public ReadOnly Property JoistAreas As JoistAreaCollection
             Get
-                Return m_Entities.OfType(Of JoistArea)().ToList()
+                Return New JoistAreaCollection(m_Entities.OfType(Of JoistArea)())
             End Get
         End Property
 
@@ -356,6 +356,11 @@ Namespace Belderio.CAD.Document
                 If r.Polygon IsNot Nothing AndAlso r.Polygon.Points.Count > 2 AndAlso Not r.Label.CustomLocation Then r.Label.Location = r.Polygon.LabelPoint
             Next
             If m_Document IsNot Nothing Then m_Document.RadiantHeatingSystem.InvalidateCircuitSegments()
+        End Sub
+
+        ''' <summary>Adds the wall to the level.</summary>
+        Public Sub AddWall(ByVal wall As Wall)
+            m_Entities.Add(wall)
         End Sub
 
         ''' <summary>Adds a wall between two points (world coordinates) and returns it.</summary>
