@@ -227,6 +227,11 @@ Namespace HeatLoss
             JLoadCalculation.Calculate(b)
             Dim aed = r.ZoneLoad.Summer.AED
             Assert.False(r.ZoneLoad.Summer.IsAED)
+            Assert.Contains(b.Flags, Function(f) f.Severity = Belderio.Library.ErrorSeverity.Warning AndAlso f.Description.Contains("exposure diversity"))
+            ' A room with no floor area is an error.
+            b.Floorplans(0).Rooms.Add(New JRoom With {.Name = "Closet"})
+            JLoadCalculation.Calculate(b)
+            Assert.Contains(b.Flags, Function(f) f.Severity = Belderio.Library.ErrorSeverity.Err AndAlso f.Scope = "Closet")
             Assert.EndsWith("PM", aed.PeakLoadHrText)
             Assert.Equal(Btuh(aed.PeakLoad) - 1.3 * Btuh(aed.AverageLoad), Btuh(r.ZoneLoad.Summer.AEDLoad), 6)
             ' The window's own curve is the room's (its only glazing).

@@ -68,6 +68,11 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>Sets every hour back to zero.</summary>
+        Friend Sub Clear()
+            Array.Clear(m_Btuh, 0, m_Btuh.Length)
+        End Sub
+
         ''' <summary>Adds a gain at an hour, Btu/h.</summary>
         Friend Sub AddAt(hour As Integer, btuh As Double)
             m_Btuh(hour - MinHour) += btuh

@@ -1312,6 +1312,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JBuilding
 
 #Region "Fields"
+        Private m_Flags As JFlagCollection = New JFlagCollection
         Private m_RoomLoadMethod As JLoadMethod = JLoadMethod.Peak
         Private m_InfiltrationFall As JAirLoad = New JAirLoad
         Private m_CodeFreshAirRequirements As JCodeFreshAirRequirements = New JCodeFreshAirRequirements
@@ -1596,6 +1597,13 @@ Namespace Belderio.HeatLoss.ManualJ
             Set(value As JAirLoad)
                 m_InfiltrationFall = value
             End Set
+        End Property
+
+        ''' <summary>What the last calculation found worth telling (set by the calculation).</summary>
+        Public ReadOnly Property Flags As JFlagCollection
+            Get
+                Return m_Flags
+            End Get
         End Property
 
 #End Region

@@ -84,6 +84,32 @@ Namespace Belderio.HeatLoss.ManualJ
                 Rotate(building, 1 + best)
             End If
             CalculateRooms(building)
+            CheckInputs(building)
+        End Sub
+
+        ''' <summary>
+        ''' Flags what the designer should know: rooms with no floor area (error), cooling with no
+        ''' outdoor cooling temperature, glazing of cooled rooms with no SHGC, and glazing gain
+        ''' without adequate exposure diversity (warnings).
+        ''' </summary>
+        Private Shared Sub CheckInputs(b As JBuilding)
+            b.Flags.Clear()
+            Dim anyCooled = False
+            For Each r In b.AllRooms
+                Dim name = If(String.IsNullOrEmpty(r.Name), "(unnamed room)", r.Name)
+                If (r.IsHeated OrElse r.IsCooled) AndAlso Ft2(r.Area) <= 0 Then b.Flags.Add(New JFlag(name, name & " has no floor area.", Library.ErrorSeverity.Err))
+                If r.IsCooled Then
+                    anyCooled = True
+                    Dim glass = r.Windows.Cast(Of JSurface).Concat(r.Skylights.Cast(Of JSurface))
+                    If glass.Any(Function(g) Shgc(g.Construction) <= 0) Then b.Flags.Add(New JFlag(name, name & " has glazing with no solar heat gain coefficient; its sun gain is left out.", Library.ErrorSeverity.Warning))
+                End If
+            Next
+            If anyCooled AndAlso b.LocationData.CoolingDryBulb Is Nothing Then
+                b.Flags.Add(New JFlag("House", "The location has no cooling design temperature; cooling conduction and air loads are zero.", Library.ErrorSeverity.Warning))
+            End If
+            If anyCooled AndAlso Not b.ZoneLoad().PeakCoolingSeasonLoad.IsAED Then
+                b.Flags.Add(New JFlag("House", "The glazing gain lacks adequate exposure diversity: its afternoon peak exceeds 1.3 times its daily average.", Library.ErrorSeverity.Warning))
+            End If
         End Sub
 
         Private Shared Sub Rotate(building As JBuilding, eighths As Integer)
@@ -334,6 +360,9 @@ Namespace Belderio.HeatLoss.ManualJ
 
         ''' <summary>Sets a surface's summer and fall gains and the summer HTM.</summary>
         Private Shared Sub SetSummer(s As JSurface, summerBtuh As Double, fallBtuh As Double)
+            ' The hourly curves are rebuilt after this (glazing only), so earlier runs' hours go.
+            s.Load.Summer.AEDCurve.Clear()
+            s.Load.Fall.AEDCurve.Clear()
             s.Load.Summer.HeatGain = Btuh(summerBtuh)
             s.Load.Fall.HeatGain = Btuh(fallBtuh)
             Dim a = Ft2(s.NetArea)
