@@ -197,11 +197,20 @@ Namespace Belderio.HeatLoss.CSA
         ''' ground path mean U for a square floor times area times (room − soil temperature).
         ''' </summary>
         Public Function CalculateFloorLoss(depth As Measure(Of UnitLength), area As Measure(Of UnitArea), soilTemp As Measure(Of UnitTemperature), roomTemp As Measure(Of UnitTemperature), soilFactor As Double) As Measure(Of UnitPower)
+            Return CalculateFloorLoss(depth, area, Nothing, soilTemp, roomTemp, soilFactor)
+        End Function
+
+        ''' <summary>
+        ''' Floor loss as above, the floor's width taken as 4·area/<paramref name="exposedLength"/>
+        ''' (a square's side where no length is given).
+        ''' </summary>
+        Public Function CalculateFloorLoss(depth As Measure(Of UnitLength), area As Measure(Of UnitArea), exposedLength As Measure(Of UnitLength), soilTemp As Measure(Of UnitTemperature), roomTemp As Measure(Of UnitTemperature), soilFactor As Double) As Measure(Of UnitPower)
             Dim a = area.ConvertTo(UnitArea.Feet2)
             If a <= 0 Then Return UnitPower.Zero
+            Dim p = If(exposedLength Is Nothing, 0, exposedLength.ConvertTo(UnitLength.Feet))
             Dim k = GroundPaths.SoilK * If(soilFactor > 0, soilFactor, 1)
             Dim r = GroundPaths.SlabR + If(m_FloorInsulation Is Nothing, 0, m_FloorInsulation.ConvertTo(UnitRValue.R))
-            Dim u = GroundPaths.FloorU(Math.Sqrt(a), Math.Max(0, depth.ConvertTo(UnitLength.Feet)), k, r)
+            Dim u = GroundPaths.FloorU(If(p > 0, 4 * a / p, Math.Sqrt(a)), Math.Max(0, depth.ConvertTo(UnitLength.Feet)), k, r)
             Dim dt = Math.Max(0, roomTemp.ConvertTo(UnitTemperature.Fahernheit) - soilTemp.ConvertTo(UnitTemperature.Fahernheit))
             Return (u * a * dt) * UnitPower.Btu_per_Hour
         End Function
