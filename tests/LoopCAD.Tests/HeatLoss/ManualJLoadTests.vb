@@ -298,6 +298,14 @@ Namespace HeatLoss
             JLoadCalculation.Calculate(b)
             Assert.Equal(3548.52 / 55, b.AllRooms.EstimatedHeatingCFM.ConvertTo(UnitVolumetricFlowRate.CFM), 1)
             Assert.Equal(0.0, r.EstimatedCoolingCFM.ConvertTo(UnitVolumetricFlowRate.CFM), 9)
+
+            ' The blower's heat, where included, goes to the cooled rooms.
+            b.CoolingSystem.BlowerPower = 1000.0 * UnitPower.Btu_per_Hour
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(0.0, Btuh(r.ZoneLoad.Summer.Blower), 9)
+            b.CoolingSystem.IncludeBlowerPower = True
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(1000.0, Btuh(r.ZoneLoad.Summer.Blower), 6)
         End Sub
     End Class
 End Namespace

@@ -5,7 +5,6 @@ Namespace Belderio.HeatLoss
     ''' A place's design weather: the outdoor temperatures the loads are sized for, its latitude
     ''' and altitude for the cooling gains, and the ground conditions for the foundation losses.
     ''' </summary>
-    <Serializable>
     Public Class DesignLocation
 
 #Region "Fields"

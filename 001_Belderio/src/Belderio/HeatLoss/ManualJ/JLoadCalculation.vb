@@ -186,7 +186,30 @@ Namespace Belderio.HeatLoss.ManualJ
             End If
             CalculateVentilation(building)
             CalculateDucts(building)
+            EquipmentLoads(building)
             SupplyAir(building)
+        End Sub
+
+        ''' <summary>
+        ''' Loads of the equipment itself, shared by floor area: the blower motor's heat (where
+        ''' included) among the cooled rooms, the air an atmospheric burner draws (where there is
+        ''' one) among the heated rooms.
+        ''' </summary>
+        Private Shared Sub EquipmentLoads(b As JBuilding)
+            Dim rooms = b.AllRooms
+            Dim cooledArea = rooms.Where(Function(r) r.IsCooled).Sum(Function(r) Ft2(r.Area))
+            Dim heatedArea = rooms.Where(Function(r) r.IsHeated).Sum(Function(r) Ft2(r.Area))
+            Dim blower = If(b.CoolingSystem.IncludeBlowerPower AndAlso b.CoolingSystem.BlowerPower IsNot Nothing, b.CoolingSystem.BlowerPower.ConvertTo(UnitPower.Btu_per_Hour), 0)
+            Dim combustion = If(b.HeatingSystem.AtmosphericCombustion AndAlso b.HeatingSystem.AtmosphericCombustionLoad IsNot Nothing, b.HeatingSystem.AtmosphericCombustionLoad.ConvertTo(UnitPower.Btu_per_Hour), 0)
+            For Each r In rooms
+                If r.IsCooled AndAlso cooledArea > 0 AndAlso blower > 0 Then
+                    r.ZoneLoad.Summer.AddPart("Blower", blower * Ft2(r.Area) / cooledArea)
+                    r.ZoneLoad.Fall.AddPart("Blower", blower * Ft2(r.Area) / cooledArea)
+                End If
+                If r.IsHeated AndAlso heatedArea > 0 AndAlso combustion > 0 Then
+                    r.ZoneLoad.Winter.Other_Sensible = Btuh(r.ZoneLoad.Winter.Other_Sensible.ConvertTo(UnitPower.Btu_per_Hour) + combustion * Ft2(r.Area) / heatedArea)
+                End If
+            Next
         End Sub
 
         ''' <summary>
