@@ -169,6 +169,7 @@ Namespace Belderio.CAD.Document
         Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
+        Private m_Disclaimer As String = ""
 #End Region
 
 #Region "Events"
@@ -419,6 +420,16 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
+        ''' <summary>The disclaimer printed on the project's reports.</summary>
+        Public Property Disclaimer As String
+            Get
+                Return m_Disclaimer
+            End Get
+            Set(value As String)
+                m_Disclaimer = value
+            End Set
+        End Property
+
         ''' <summary>True for a snow melt project.</summary>
         Public ReadOnly Property IsSnowMeltProject As Boolean
             Get
@@ -557,6 +568,13 @@ Namespace Belderio.CAD.Document
         Private Shared Function IsAboveGrade(ByVal fp As FloorplanDrawing) As Boolean
             Return fp.StructureType <> HeatLoss.FloorplanStructureType.Basement AndAlso fp.StructureType <> HeatLoss.FloorplanStructureType.CrawlSpace
         End Function
+
+        ''' <summary>The ducts of every floorplan.</summary>
+        Public ReadOnly Property AllDucts As List(Of AirDuct)
+            Get
+                Return m_Floorplans.SelectMany(Function(fp) fp.Entities.OfType(Of AirDuct)()).ToList()
+            End Get
+        End Property
 
         ''' <summary>The pipes of every floorplan.</summary>
         Public ReadOnly Property AllPipes As List(Of Pipe)

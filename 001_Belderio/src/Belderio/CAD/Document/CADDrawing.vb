@@ -243,6 +243,7 @@ Namespace Belderio.CAD.Document
         Private m_Settings As New FloorplanSettings
         Private m_LevelNumber As Integer
         Private m_StructureType As HeatLoss.FloorplanStructureType = HeatLoss.FloorplanStructureType.AboveGrade
+        Private m_BacklossMode As BackLossMode = BackLossMode.Auto
 
         ''' <summary>Makes an empty floorplan.</summary>
         Public Sub New()
@@ -268,6 +269,53 @@ Namespace Belderio.CAD.Document
             Set(value As HeatLoss.FloorplanStructureType)
                 m_StructureType = value
             End Set
+        End Property
+
+        ''' <summary>The kind of level in words ("Slab On Grade", "Basement" ...).</summary>
+        Public ReadOnly Property StructureTypeText As String
+            Get
+                Return System.Text.RegularExpressions.Regex.Replace(m_StructureType.ToString(), "(?<=[a-z])(?=[A-Z])", " ")
+            End Get
+        End Property
+
+        ''' <summary>How the back losses of the level's radiant panels are set.</summary>
+        Public Property BacklossMode As BackLossMode
+            Get
+                Return m_BacklossMode
+            End Get
+            Set(value As BackLossMode)
+                m_BacklossMode = value
+            End Set
+        End Property
+
+        ''' <summary>The level's letter: A for the lowest, B for the next ...</summary>
+        Public ReadOnly Property FloorplanLetter As String
+            Get
+                Return ChrW(AscW("A"c) + Math.Max(0, LevelCount - 1)).ToString()
+            End Get
+        End Property
+
+        ''' <summary>The zones of the rooms on this level, by number.</summary>
+        Public ReadOnly Property Zones As List(Of Zone)
+            Get
+                Return Rooms.Select(Function(r) r.Zone).Where(Function(z) z IsNot Nothing).Distinct().OrderBy(Function(z) z.Number).ToList()
+            End Get
+        End Property
+
+        ''' <summary>The pipe network nodes of the given system on this level.</summary>
+        Public Function GetPathNetworkNodes(ByVal domain As ConnectorSystemDomain) As PathNetworkNodeCollection
+            Dim result As New PathNetworkNodeCollection
+            For Each n In m_Entities.OfType(Of PathNetworkNode)()
+                If n.AllPaths.OfType(Of Pipe)().Any(Function(p) p.Domain = domain) Then result.Add(n)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>The quick design rooms on this level, by name.</summary>
+        Public ReadOnly Property QuickDesignAreas_Sorted As List(Of QuickDesignArea)
+            Get
+                Return m_Entities.OfType(Of QuickDesignArea)().OrderBy(Function(a) a.Name, StringComparer.CurrentCultureIgnoreCase).ToList()
+            End Get
         End Property
 
         ''' <summary>The quick design rooms on this level.</summary>
@@ -466,6 +514,13 @@ Namespace Belderio.CAD.Document
                     Next
                 Next
                 Return result
+            End Get
+        End Property
+
+        ''' <summary>The rooms of every floorplan (same as Rooms).</summary>
+        Public ReadOnly Property AllRooms As Building.RoomCollection
+            Get
+                Return Rooms
             End Get
         End Property
 

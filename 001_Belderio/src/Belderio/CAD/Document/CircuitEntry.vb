@@ -15,6 +15,7 @@ Namespace Belderio.CAD.Document
         Private m_Room As Room
         Private m_NumCircuits As Integer = 1
         Private m_GeneratedCircuits As New List(Of Circuit)
+        Private m_EntrySpacing As Double = 2
 
         ''' <summary>Makes an entry with no line and no room.</summary>
         Public Sub New()
@@ -63,6 +64,28 @@ Namespace Belderio.CAD.Document
                 Return m_GeneratedCircuits.Count > 0
             End Get
         End Property
+
+        ''' <summary>The spacing of the tubes where they enter.</summary>
+        Public Property EntrySpacing As Units.Measure(Of Units.UnitLength)
+            Get
+                Return m_EntrySpacing * Units.UnitLength.Inches
+            End Get
+            Set(value As Units.Measure(Of Units.UnitLength))
+                m_EntrySpacing = value.ConvertTo(Units.UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The room of the entry's floorplan that holds the middle of the entry line (or touches it), or Nothing.</summary>
+        Public Function FindRoom() As Room
+            If Floorplan Is Nothing OrElse m_Vector Is Nothing Then Return Nothing
+            Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
+            Return Floorplan.Rooms.FindRoomAtPoint(mid)
+        End Function
+
+        ''' <summary>Makes the entry's room the one its line is in now.</summary>
+        Public Sub UpdateRoomRef()
+            m_Room = FindRoom()
+        End Sub
 
         ''' <summary>How circuits are laid out from this entry: its room's settings.</summary>
         Public ReadOnly Property LayoutSettings As CircuitLayoutSettings

@@ -175,6 +175,69 @@ Namespace Belderio.CAD.Document
             Next
         End Sub
 
+        ''' <summary>The largest head loss of the circuits (zero for none).</summary>
+        Public ReadOnly Property MaxHeadloss As Measure(Of UnitPressure)
+            Get
+                Dim result As Measure(Of UnitPressure) = UnitPressure.Zero
+                For Each c In Me
+                    result = Measure(Of UnitPressure).Max(result, c.Headloss)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The largest heating temperature drop of the circuits (zero for none).</summary>
+        Public ReadOnly Property MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Dim result As Measure(Of UnitTemperatureDiff) = UnitTemperatureDiff.Zero
+                For Each c In Me
+                    result = Measure(Of UnitTemperatureDiff).Max(result, c.Heating_ActualDeltaT)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The largest cooling temperature rise of the circuits (zero for none).</summary>
+        Public ReadOnly Property Cooling_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Dim result As Measure(Of UnitTemperatureDiff) = UnitTemperatureDiff.Zero
+                For Each c In Me
+                    result = Measure(Of UnitTemperatureDiff).Max(result, c.Cooling_ActualDeltaT)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The mean tube length of the circuits (zero for none).</summary>
+        Public ReadOnly Property AverageLength As Measure(Of UnitLength)
+            Get
+                If Count = 0 Then Return UnitLength.Zero
+                Return TotalLength / Count
+            End Get
+        End Property
+
+        ''' <summary>The tube lengths of the circuits.</summary>
+        Public ReadOnly Property CircuitLengths As LengthCollection
+            Get
+                Dim result As New LengthCollection
+                For Each c In Me
+                    result.Add(c.Length)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The paths of the circuits.</summary>
+        Public ReadOnly Property Polylines As PolylineCollection
+            Get
+                Dim result As New PolylineCollection
+                For Each c In Me
+                    result.Add(c.Polyline)
+                Next
+                Return result
+            End Get
+        End Property
+
         ''' <summary>How many circuits have an actuator.</summary>
         Public ReadOnly Property TotalNumberOfActuators As Integer
             Get
@@ -259,6 +322,53 @@ Namespace Belderio.CAD.Document
             Return Me.FirstOrDefault(Function(m) m.Point.DistancePointToPoint(p) <= tolerance)
         End Function
 
+        ''' <summary>The manifolds fed by a supply that heats and does not cool.</summary>
+        Public ReadOnly Property ForHeatingOnly As ManifoldCollection
+            Get
+                Return Filter(Function(m) m.IsRadiantHeating AndAlso Not m.IsRadiantCooling)
+            End Get
+        End Property
+
+        ''' <summary>The manifolds fed by a supply that cools and does not heat.</summary>
+        Public ReadOnly Property ForCoolingOnly As ManifoldCollection
+            Get
+                Return Filter(Function(m) m.IsRadiantCooling AndAlso Not m.IsRadiantHeating)
+            End Get
+        End Property
+
+        ''' <summary>The manifolds fed by a supply that heats and cools.</summary>
+        Public ReadOnly Property ForHeatingAndCooling As ManifoldCollection
+            Get
+                Return Filter(Function(m) m.IsRadiantCooling AndAlso m.IsRadiantHeating)
+            End Get
+        End Property
+
+        ''' <summary>Where the manifolds are.</summary>
+        Public ReadOnly Property Points As PointCollection
+            Get
+                Dim result As New PointCollection
+                For Each m In Me
+                    result.Add(m.Point)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>Numbers the circuits of each manifold 1, 2, 3 ... in their present order.</summary>
+        Public Sub ReNumberCircuits()
+            For Each m In Me
+                m.Circuits.RenumberCircuits()
+            Next
+        End Sub
+
+        Private Function Filter(ByVal keep As Func(Of Manifold, Boolean)) As ManifoldCollection
+            Dim result As New ManifoldCollection
+            For Each m In Me
+                If keep(m) Then result.Add(m)
+            Next
+            Return result
+        End Function
+
         ''' <summary>How many distinct zones the circuits of these manifolds serve.</summary>
         Public ReadOnly Property TotalNumberOfZones As Integer
             Get
@@ -284,6 +394,21 @@ Namespace Belderio.CAD.Document
 
     End Class
 
+    ''' <summary>A list of lengths, with their range.</summary>
+    Public Class LengthCollection
+        Inherits Collection(Of Measure(Of UnitLength))
+
+        ''' <summary>"shortest - longest" in the template's format, the one value when all are equal, or empty for none.</summary>
+        Public Function RangeText(ByVal template As IMeasureInputTemplate) As String
+            If Count = 0 Then Return String.Empty
+            Dim lo = Me.Aggregate(Function(a, b) Measure(Of UnitLength).Min(a, b))
+            Dim hi = Me.Aggregate(Function(a, b) Measure(Of UnitLength).Max(a, b))
+            If lo.ApproxEqualTo(hi) Then Return template.Format(lo)
+            Return template.Format(lo) & " - " & template.Format(hi)
+        End Function
+
+    End Class
+
     ''' <summary>A zone: rooms and circuits controlled together by one thermostat.</summary>
     <Serializable()>
     Public Class Zone
@@ -294,7 +419,18 @@ Namespace Belderio.CAD.Document
         Private m_Number As Integer
         Private m_Color As Color = Color.Empty
         Private m_Document As CADDocument
+        Private m_NumSensors As Integer = 1
 #End Region
+
+        ''' <summary>How many thermostats or sensors control the zone.</summary>
+        Public Property NumSensors As Integer
+            Get
+                Return m_NumSensors
+            End Get
+            Set(value As Integer)
+                m_NumSensors = value
+            End Set
+        End Property
 
         ''' <summary>Makes a zone with the given name.</summary>
         Public Sub New(ByVal name As String)

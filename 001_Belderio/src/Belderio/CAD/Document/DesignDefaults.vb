@@ -17,6 +17,10 @@ Namespace Belderio.CAD.Document
         FoundationFactor
         ''' <summary>Average values for foundations by grade.</summary>
         AVFG
+        ''' <summary>The CSA method, option 2.</summary>
+        CSA_Option_2
+        ''' <summary>Foundation losses typed in.</summary>
+        ManualInput
     End Enum
 
     ''' <summary>

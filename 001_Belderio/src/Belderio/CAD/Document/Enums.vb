@@ -26,6 +26,16 @@ Namespace Belderio.CAD.Document
         OptionalToolsProject
         ApplicationDrawingCAD
         AccurateH
+        TempDocument
+        MaterialsList
+        PlanDocument
+        Solutions
+        GreenHousePlanner
+        Schematic
+        QuickBudgetEstimate
+        Thermostat
+        Commercial
+        ML_HEATLOSS
     End Enum
 
     ''' <summary>Whether a radiant design is worked out for heating or for cooling.</summary>
@@ -81,6 +91,8 @@ Namespace Belderio.CAD.Document
         Design
         ''' <summary>Worked out from the CSA 2012 floor below.</summary>
         AutomaticFromCSA2012Floor
+        ''' <summary>Worked out from the panel's parameters.</summary>
+        CalculateFromParameters
     End Enum
 
 End Namespace

@@ -96,6 +96,45 @@ Namespace Belderio.CAD.Document
             Return FindWaterTempForManifold(manifold, Nothing, maxCircuits)
         End Function
 
+        ''' <summary>The supplies that deliver the given fluid (a list of the same document).</summary>
+        Public Function FilterByFluid(ByVal fluid As Radiant.Fluid) As WaterTempSupplyCollection
+            Dim result As New WaterTempSupplyCollection(m_Document)
+            For Each w In Me
+                If w.Fluid.IsEqualTo(fluid) Then result.Items.Add(w)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>Like FindWaterTempForManifold, among the supplies that already feed a manifold.</summary>
+        Public Function FindExistingWaterTempForManifold(ByVal manifold As Manifold, ByVal fluid As Radiant.Fluid, ByVal maxCircuits As Integer) As WaterTemperatureSupply
+            Dim used As New WaterTempSupplyCollection(m_Document)
+            For Each w In Me
+                If w.Manifolds.Count > 0 Then used.Items.Add(w)
+            Next
+            Return used.FindWaterTempForManifold(manifold, fluid, maxCircuits)
+        End Function
+
+        ''' <summary>Like FindWaterTempForManifold, among the supplies that already feed a manifold, whatever their fluid.</summary>
+        Public Function FindExistingWaterTempForManifold(ByVal manifold As Manifold, ByVal maxCircuits As Integer) As WaterTemperatureSupply
+            Return FindExistingWaterTempForManifold(manifold, Nothing, maxCircuits)
+        End Function
+
+        ''' <summary>The flow of all the supplies.</summary>
+        Public ReadOnly Property TotalFlowrate As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                For Each w In Me
+                    total = total + w.TotalFlow
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>Orders the supplies by name.</summary>
+        Public Sub Sort()
+            DirectCast(Items, List(Of WaterTemperatureSupply)).Sort(Function(a, b) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
+        End Sub
+
         ''' <summary>A new list (of no document) holding the same supplies.</summary>
         Public Function ShallowCopy() As List(Of WaterTemperatureSupply)
             Return Me.ToList()
@@ -155,6 +194,28 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property CircuitsConnected As CircuitsCollection
             Get
                 Return m_Document.CircuitsAll.ConnectedCircuits
+            End Get
+        End Property
+
+        ''' <summary>The manifolds of snow melt circuits.</summary>
+        Public ReadOnly Property SnowMeltManifolds As ManifoldCollection
+            Get
+                Dim result As New ManifoldCollection
+                For Each m In Manifolds
+                    If m.IsSnowMelt Then result.Add(m)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The manifolds of heating and cooling (not snow melt) circuits.</summary>
+        Public ReadOnly Property RadiantManifolds As ManifoldCollection
+            Get
+                Dim result As New ManifoldCollection
+                For Each m In Manifolds
+                    If Not m.IsSnowMelt Then result.Add(m)
+                Next
+                Return result
             End Get
         End Property
 

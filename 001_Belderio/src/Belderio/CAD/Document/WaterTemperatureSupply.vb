@@ -121,6 +121,14 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
+        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
+        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
+            Get
+                If m_Document Is Nothing Then Return RadiantDesignMode.Heating
+                Return m_Document.RadiantDesignDefaults.PrimaryDesignMode
+            End Get
+        End Property
+
         ''' <summary>True for a supply of snow melt manifolds.</summary>
         Public Property IsSnowMelt As Boolean
             Get

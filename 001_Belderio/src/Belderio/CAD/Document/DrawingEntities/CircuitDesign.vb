@@ -303,6 +303,59 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
+        ''' <summary>The line of the manifold's ports: 24 in long, centred on its point, turned by its rotation.</summary>
+        Public ReadOnly Property Vector As CAD.Geometry.Vector
+            Get
+                Dim a = m_Rotation * Math.PI / 180, h = 12.0
+                Return New CAD.Geometry.Vector(m_Point.X - h * Math.Cos(a), m_Point.Y - h * Math.Sin(a), m_Point.X + h * Math.Cos(a), m_Point.Y + h * Math.Sin(a))
+            End Get
+        End Property
+
+        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
+        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
+            Get
+                If Document Is Nothing Then Return RadiantDesignMode.Heating
+                Return Document.RadiantDesignDefaults.PrimaryDesignMode
+            End Get
+        End Property
+
+        ''' <summary>True when the supply feeding the manifold heats (or, with no supply, the project's system does).</summary>
+        Public ReadOnly Property IsRadiantHeating As Boolean
+            Get
+                If m_WaterTemperatureSupply IsNot Nothing Then Return m_WaterTemperatureSupply.IsHeatingEnabled
+                Return Document Is Nothing OrElse Document.RadiantDesignDefaults.IsHeatingEnabled
+            End Get
+        End Property
+
+        ''' <summary>True when the supply feeding the manifold cools (or, with no supply, the project's system does).</summary>
+        Public ReadOnly Property IsRadiantCooling As Boolean
+            Get
+                If m_WaterTemperatureSupply IsNot Nothing Then Return m_WaterTemperatureSupply.IsCoolingEnabled
+                Return Document IsNot Nothing AndAlso Document.RadiantDesignDefaults.IsCoolingEnabled
+            End Get
+        End Property
+
+        ''' <summary>The largest head loss of the manifold's circuits.</summary>
+        Public ReadOnly Property MaxCircuitHeadloss As Measure(Of UnitPressure)
+            Get
+                Return Circuits.MaxHeadloss
+            End Get
+        End Property
+
+        ''' <summary>The largest heating temperature drop of the manifold's circuits.</summary>
+        Public ReadOnly Property Heating_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return Circuits.MaxDeltaT
+            End Get
+        End Property
+
+        ''' <summary>The largest cooling temperature rise of the manifold's circuits.</summary>
+        Public ReadOnly Property Cooling_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return Circuits.Cooling_MaxDeltaT
+            End Get
+        End Property
+
         ''' <summary>The heating supply temperature of the supply feeding the manifold, or Nothing.</summary>
         Public ReadOnly Property Heating_SupplyTemperature As Measure(Of UnitTemperature)
             Get

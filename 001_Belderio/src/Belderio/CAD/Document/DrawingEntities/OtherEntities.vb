@@ -272,6 +272,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Inherits CADEntity
 
         Private m_Point As PointG
+        Private m_Domain As ConnectorSystemDomain = ConnectorSystemDomain.SupplyReturn
+
+        ''' <summary>The system the source feeds.</summary>
+        Public Property Domain As ConnectorSystemDomain
+            Get
+                Return m_Domain
+            End Get
+            Set(value As ConnectorSystemDomain)
+                m_Domain = value
+            End Set
+        End Property
 
         ''' <summary>Makes a water source at the given point.</summary>
         Public Sub New(ByVal point As PointG)
