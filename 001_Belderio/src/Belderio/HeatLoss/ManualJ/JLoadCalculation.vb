@@ -213,7 +213,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     For Each r In cooled
                         Dim z = season(r)
                         Dim own = z.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)
-                        z.AddPart("DuctLoad", own * res.SensibleFactor)
+                        z.AddPart("DuctLoad_Sensible", own * res.SensibleFactor)
                         If cooledArea > 0 Then z.TotalLatentLoad = Btuh(z.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + latent * Ft2(r.Area) / cooledArea)
                     Next
                 Next
@@ -222,7 +222,8 @@ Namespace Belderio.HeatLoss.ManualJ
 
         ''' <summary>
         ''' Ventilation: the default rate is 0.01 CFM per ft² of floor plus 7.5 CFM per occupant
-        ''' (at least one); a ventilation set to use the default runs at it. The heating load of
+        ''' (at least one), or the code's fresh air requirement where larger; a ventilation set to use
+        ''' the default runs at it. The heating load of
         ''' the outdoor air (humidification only where included) is shared among heated rooms and
         ''' the summer load among cooled rooms, by floor area. The fall condition uses the summer
         ''' design temperatures.
@@ -230,7 +231,9 @@ Namespace Belderio.HeatLoss.ManualJ
         Private Shared Sub CalculateVentilation(b As JBuilding)
             Dim rooms = b.AllRooms
             Dim floorArea = rooms.Sum(Function(r) Ft2(r.Area))
-            Dim defaultRate = (0.01 * floorArea + 7.5 * Math.Max(1, b.NumOccupants)) * UnitVolumetricFlowRate.CFM
+            Dim volume = rooms.Sum(Function(r) r.Volume.ConvertTo(UnitVolume.Feet3)) * UnitVolume.Feet3
+            Dim codeRate = b.CodeFreshAirRequirements.RequiredFlow(volume).ConvertTo(UnitVolumetricFlowRate.CFM)
+            Dim defaultRate = Math.Max(0.01 * floorArea + 7.5 * Math.Max(1, b.NumOccupants), codeRate) * UnitVolumetricFlowRate.CFM
             Dim acf = AltitudeCorrection(b.LocationData.Elevation)
             Dim hv = b.HeatingSystem.Ventilation
             Dim cv = b.CoolingSystem.Ventilation
@@ -253,9 +256,9 @@ Namespace Belderio.HeatLoss.ManualJ
                     .NetFlow = (hv.Load.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM) * hShare) * UnitVolumetricFlowRate.CFM}
                 r.ZoneLoad.Winter.Ventilation_Sensible = r.VentilationWinter.Sensible
                 r.ZoneLoad.Winter.Humidity = Btuh(r.ZoneLoad.Winter.Humidity.ConvertTo(UnitPower.Btu_per_Hour) + r.VentilationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour))
-                r.ZoneLoad.Summer.AddPart("Ventilation", cv.LoadSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Summer.AddPart("Ventilation_Sensible", cv.LoadSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
                 r.ZoneLoad.Summer.TotalLatentLoad = Btuh(r.ZoneLoad.Summer.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
-                r.ZoneLoad.Fall.AddPart("Ventilation", cv.LoadFall.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Fall.AddPart("Ventilation_Sensible", cv.LoadFall.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
                 r.ZoneLoad.Fall.TotalLatentLoad = Btuh(r.ZoneLoad.Fall.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadFall.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
             Next
         End Sub
@@ -440,11 +443,11 @@ Namespace Belderio.HeatLoss.ManualJ
                 .Humidity = r.InfiltrationWinter.Latent
                 .Other_Sensible = If(heat, If(r.AdditionalHeatingLoad, UnitPower.Zero), UnitPower.Zero)
             End With
-            z.Summer.AddPart("Infiltration", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
-            z.Summer.AddPart("Internal", If(cool, internalSensible, 0))
+            z.Summer.AddPart("Infiltration_Sensible", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
+            z.Summer.AddPart("Internal_Sensible", If(cool, internalSensible, 0))
             z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, internalLatent, 0))
             ' Fall: the same gains but for the glazing under the low sun.
-            For Each kv In z.Summer.Sensible
+            For Each kv In z.Summer.Parts
                 If kv.Key <> "Windows" AndAlso kv.Key <> "Skylights" Then z.Fall.AddPart(kv.Key, kv.Value)
             Next
             z.Fall.AddPart("Windows", r.Windows.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
@@ -488,7 +491,10 @@ Namespace Belderio.HeatLoss.ManualJ
             If r.IsHeated AndAlso fl.IncludeHeating Then
                 Select Case fl.SpaceBelow
                     Case JSpaceBelow.SlabOnGrade
-                        Dim edgeRsi = (RIP(fl.SlabInsulation) + If(fl.IsRadiant, RIP(fl.AdditionalPanelInsulation), 0)) * 0.1761102
+                        ' A configuration with no insulation ignores the R value entered.
+                        Dim config = MJSlabConfigCollection.Find(fl.SlabInsulationConfig)
+                        Dim slabR = If(config IsNot Nothing AndAlso Not config.UsesInsulation, 0, RIP(fl.SlabInsulation))
+                        Dim edgeRsi = (slabR + If(fl.IsRadiant, RIP(fl.AdditionalPanelInsulation), 0)) * 0.1761102
                         Dim fIP = CSA2012.Calculations.SlabEdgeFactor(edgeRsi) / EdgeFactorSIPerIP
                         loss = fIP * fl.Perimeter.ConvertTo(UnitLength.Feet) * Math.Max(0, warm - tOut)
                     Case JSpaceBelow.Basement
