@@ -40,6 +40,13 @@ Namespace Belderio.CAD.Document
         Private m_MaxNumCircuits_SSMode As Integer = 12
         Private m_SupplyReturnDefaults As New SupplyReturn.SupplyReturnDefaults
         Private m_DefaultHeatingFluid As Radiant.Fluid
+        Private m_DefaultManifoldSettings As New Radiant.ManifoldSettings
+        Private m_DefaultSnowMeltManifoldSettings As New Radiant.ManifoldSettings
+        Private m_DefaultWaterTempControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
+        Private m_DefaultSnowMeltWaterTempControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
+        Private m_CoilMappingSettings As New Radiant.CoilMappingSettings
+        Private m_MaterialsSettings As New Radiant.MaterialsSettings
+        Private m_AutoPipeSizingSettings As New Radiant.Calculations.PipeSizingSettings
         Private m_DefaultSnowMeltFluid As Radiant.Fluid
 #End Region
 
@@ -259,6 +266,67 @@ Namespace Belderio.CAD.Document
             Set(value As Radiant.Fluid)
                 m_DefaultSnowMeltFluid = value
             End Set
+        End Property
+
+        ''' <summary>The manifold model and fittings new heating and cooling manifolds get.</summary>
+        Public Property DefaultManifoldSettings As Radiant.ManifoldSettings
+            Get
+                Return m_DefaultManifoldSettings
+            End Get
+            Set(value As Radiant.ManifoldSettings)
+                m_DefaultManifoldSettings = value
+            End Set
+        End Property
+
+        ''' <summary>The manifold model and fittings new snow melt manifolds get.</summary>
+        Public Property DefaultSnowMeltManifoldSettings As Radiant.ManifoldSettings
+            Get
+                Return m_DefaultSnowMeltManifoldSettings
+            End Get
+            Set(value As Radiant.ManifoldSettings)
+                m_DefaultSnowMeltManifoldSettings = value
+            End Set
+        End Property
+
+        ''' <summary>How new heating and cooling supplies control their water temperature.</summary>
+        Public Property DefaultWaterTempControlSchemeSettings As Radiant.WaterTempControlSchemeSettings
+            Get
+                Return m_DefaultWaterTempControlSchemeSettings
+            End Get
+            Set(value As Radiant.WaterTempControlSchemeSettings)
+                m_DefaultWaterTempControlSchemeSettings = value
+            End Set
+        End Property
+
+        ''' <summary>How new snow melt supplies control their water temperature.</summary>
+        Public Property DefaultSnowMeltWaterTempControlSchemeSettings As Radiant.WaterTempControlSchemeSettings
+            Get
+                Return m_DefaultSnowMeltWaterTempControlSchemeSettings
+            End Get
+            Set(value As Radiant.WaterTempControlSchemeSettings)
+                m_DefaultSnowMeltWaterTempControlSchemeSettings = value
+            End Set
+        End Property
+
+        ''' <summary>How circuits are mapped to tubing coils.</summary>
+        Public ReadOnly Property CoilMappingSettings As Radiant.CoilMappingSettings
+            Get
+                Return m_CoilMappingSettings
+            End Get
+        End Property
+
+        ''' <summary>The materials list settings.</summary>
+        Public ReadOnly Property MaterialsSettings As Radiant.MaterialsSettings
+            Get
+                Return m_MaterialsSettings
+            End Get
+        End Property
+
+        ''' <summary>How pipes are sized automatically.</summary>
+        Public ReadOnly Property AutoPipeSizingSettings As Radiant.Calculations.PipeSizingSettings
+            Get
+                Return m_AutoPipeSizingSettings
+            End Get
         End Property
 
         ''' <summary>The defaults of the supply and return piping.</summary>

@@ -22,6 +22,17 @@ Namespace Belderio.CAD.Document
         Private m_IsUserCoolingTemp As Boolean
         Private m_Fluid As Radiant.Fluid
         Private m_IsSnowMelt As Boolean
+        Private m_ControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
+
+        ''' <summary>How the supply controls its water temperature.</summary>
+        Public Property ControlSchemeSettings As Radiant.WaterTempControlSchemeSettings
+            Get
+                Return m_ControlSchemeSettings
+            End Get
+            Set(value As Radiant.WaterTempControlSchemeSettings)
+                m_ControlSchemeSettings = value
+            End Set
+        End Property
 #End Region
 
         ''' <summary>Makes an unnamed supply.</summary>

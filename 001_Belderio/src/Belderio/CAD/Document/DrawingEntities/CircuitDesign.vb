@@ -22,6 +22,66 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_ValveSetting As String = ""
         Private m_GeneratedByID As Guid
         Private m_IsVirtualManifold As Boolean
+        Private m_ValidateFlag As Boolean
+        Private m_DeltaTMode As CircuitDeltaTMode = CircuitDeltaTMode.DefaultDeltaT
+#End Region
+
+        ''' <summary>How the circuit's temperature drop is set.</summary>
+        Public Property DeltaTMode As CircuitDeltaTMode
+            Get
+                Return m_DeltaTMode
+            End Get
+            Set(value As CircuitDeltaTMode)
+                m_DeltaTMode = value
+            End Set
+        End Property
+
+#Region "Path-derived"
+        ''' <summary>The region the circuit covers: the polygon through its path's points.</summary>
+        Public ReadOnly Property PermimeterPolygon As CAD.Geometry.Polygon
+            Get
+                Return New CAD.Geometry.Polygon(m_Polyline.Points.Select(Function(p) p.Clone()))
+            End Get
+        End Property
+
+        ''' <summary>Where errors about the circuit are marked: the start of its path (the origin for an empty path).</summary>
+        Public ReadOnly Property DefaultErrorLocation As CAD.Geometry.PointG
+            Get
+                If m_Polyline.Points.Count = 0 Then Return New CAD.Geometry.PointG(0, 0)
+                Return m_Polyline.StartPoint
+            End Get
+        End Property
+
+        ''' <summary>Tidies the path after an edit (repeated points dropped) and marks the document's circuit split out of date.</summary>
+        Public Sub Regen()
+            m_Polyline.RemoveSequentialDuplicatePoints()
+            If Document IsNot Nothing Then Document.RadiantHeatingSystem.InvalidateCircuitSegments()
+        End Sub
+
+        ''' <summary>Gives another circuit this one's manifold, zone, colour, tube, fluid and design values (not its path or number).</summary>
+        Public Sub CopyPropertiesTo(ByVal other As Circuit)
+            other.m_Manifold = m_Manifold
+            other.m_ManifoldID = m_ManifoldID
+            other.m_IsVirtualManifold = m_IsVirtualManifold
+            other.m_Zone = m_Zone
+            other.m_Color = m_Color
+            other.m_TubeTypeID = m_TubeTypeID
+            other.m_Fluid = m_Fluid
+            other.m_Heating_DesignDeltaT = m_Heating_DesignDeltaT
+            other.m_Cooling_DesignDeltaT = m_Cooling_DesignDeltaT
+            other.m_HasActuator = m_HasActuator
+            other.m_GeneratedByID = m_GeneratedByID
+        End Sub
+
+        ''' <summary>A mark set by validation on circuits it found in error.</summary>
+        Public Property ValidateFlag As Boolean
+            Get
+                Return m_ValidateFlag
+            End Get
+            Set(value As Boolean)
+                m_ValidateFlag = value
+            End Set
+        End Property
 #End Region
 
 #Region "Design values"
@@ -240,6 +300,28 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_IsSnowMelt As Boolean
         Private m_UserFlowRate As Double
         Private m_HeightAboveFloor As Double = 24
+        Private m_SupplyReturnInfo As New Radiant.SupplyReturn.SupplyReturnInformation
+        Private m_ManifoldSettings As New ManifoldSettings
+
+        ''' <summary>The supply and return piping from the source to this manifold.</summary>
+        Public Property SupplyReturnInfo As Radiant.SupplyReturn.SupplyReturnInformation
+            Get
+                Return m_SupplyReturnInfo
+            End Get
+            Set(value As Radiant.SupplyReturn.SupplyReturnInformation)
+                m_SupplyReturnInfo = value
+            End Set
+        End Property
+
+        ''' <summary>The manifold's model and fittings.</summary>
+        Public Property ManifoldSettings As ManifoldSettings
+            Get
+                Return m_ManifoldSettings
+            End Get
+            Set(value As ManifoldSettings)
+                m_ManifoldSettings = value
+            End Set
+        End Property
 
         ''' <summary>The height of the manifold's ports above the floor.</summary>
         Public Property HeightAboveFloor As Measure(Of UnitLength)
