@@ -256,6 +256,10 @@ Namespace Belderio.CAD.Document
         ReadOnly Property Document As CADDocument
         ''' <summary>Records its state before a change.</summary>
         Sub OpenForWrite()
+        ''' <summary>The drawing that holds it (same as ParentDrawing).</summary>
+        ReadOnly Property Drawing As CADDrawing
+        ''' <summary>True when it is on a drawing of a document.</summary>
+        ReadOnly Property IsInDocument As Boolean
     End Interface
 
     ''' <summary>An area that is heated or cooled by radiant tubing: a room, a snow melt area, a circuit area.</summary>
@@ -358,6 +362,18 @@ Namespace Belderio.CAD.Document
         Private ReadOnly Property LayoutDocument As CADDocument Implements ICircuitLayoutArea.Document
             Get
                 Return Document
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutDrawing As CADDrawing Implements ICircuitLayoutArea.Drawing
+            Get
+                Return ParentDrawing
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutIsInDocument As Boolean Implements ICircuitLayoutArea.IsInDocument
+            Get
+                Return Document IsNot Nothing
             End Get
         End Property
 

@@ -426,6 +426,18 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
+        Private ReadOnly Property LayoutDrawing As CADDrawing Implements ICircuitLayoutArea.Drawing
+            Get
+                Return ParentDrawing
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutIsInDocument As Boolean Implements ICircuitLayoutArea.IsInDocument
+            Get
+                Return Document IsNot Nothing
+            End Get
+        End Property
+
         Private Sub LayoutOpenForWrite() Implements ICircuitLayoutArea.OpenForWrite
             OpenForWrite()
         End Sub
