@@ -35,6 +35,11 @@ Namespace Document
             Dim room = fp.Rooms(0)
             Assert.Equal(80.0, room.InteriorArea.ConvertTo(UnitArea.Feet2), 6)
             Assert.Equal(36.0, room.Perimeter.ConvertTo(UnitLength.Feet), 6)
+            ' The panel's required output is its unit output over the room's floor until a heat transfer area is worked out.
+            room.FloorRadiantPanel.Heating_RequiredUnitPanelOutput = 20 * UnitPowerFlux.Btu_per_Hour_per_ft2
+            Assert.Equal(1600.0, room.FloorRadiantPanel.Heating_RequiredPanelOutput.ConvertTo(UnitPower.Btu_per_Hour), 3)
+            room.FloorRadiantPanel.ActiveHeatTransferArea = 60 * UnitArea.Feet2
+            Assert.Equal(1200.0, room.FloorRadiantPanel.Heating_RequiredPanelOutput.ConvertTo(UnitPower.Btu_per_Hour), 3)
             ' A wall along the room's bottom edge has the room on its left only: it is exposed.
             Dim outside = fp.AddWall(New PointG(0, 0), New PointG(120, 0))
             Assert.Same(room, outside.LeftRoom)

@@ -279,6 +279,10 @@ Namespace Belderio.CAD.Document
         ReadOnly Property IsCooled As Boolean
         ''' <summary>Whether the area is heated or cooled by radiant tubing.</summary>
         ReadOnly Property IsRadiantConditioned As Boolean
+        ''' <summary>The area's floor radiant panel.</summary>
+        ReadOnly Property RadiantPanel As RoomFloorRadiantPanel
+        ''' <summary>The manifold the quick design gives the area's circuits, or Nothing.</summary>
+        Property QuickDesignManifold As Manifold
     End Interface
 
     ''' <summary>

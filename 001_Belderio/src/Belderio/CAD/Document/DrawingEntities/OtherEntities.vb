@@ -316,6 +316,40 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_LayoutSettings As New CircuitLayoutSettings
         Private m_CircuitEntry As CircuitEntry
         Private m_IsHeated As Boolean = True
+        Private m_QuickDesignManifold As Manifold
+        Private m_FloorRadiantPanel As RoomFloorRadiantPanel
+
+        ''' <summary>The area's radiant (snow melt) panel and its design values.</summary>
+        Public ReadOnly Property RadiantPanel As RoomFloorRadiantPanel Implements IRadiantArea.RadiantPanel
+            Get
+                If m_FloorRadiantPanel Is Nothing Then m_FloorRadiantPanel = New RoomFloorRadiantPanel(Me)
+                Return m_FloorRadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property FloorRadiantPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property SnowMeltPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The manifold the quick design gives the area's circuits, or Nothing.</summary>
+        Public Property QuickDesignManifold As Manifold Implements IRadiantArea.QuickDesignManifold
+            Get
+                Return m_QuickDesignManifold
+            End Get
+            Set(value As Manifold)
+                m_QuickDesignManifold = value
+            End Set
+        End Property
 
         ''' <summary>Makes a snow melt area with an empty outline.</summary>
         Public Sub New()

@@ -80,6 +80,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_Skylights As New List(Of Skylight)
         Private m_AdditionalHeatlossSurfaces As New HeatlossSurfaces.AdditionalHeatlossSurfaces
         Private m_QuickDesignManifold As Manifold
+        Private m_FloorRadiantPanel As RoomFloorRadiantPanel
 #End Region
 
         ''' <summary>Makes a room with no outline.</summary>
@@ -283,13 +284,28 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The manifold the quick design gives the room's circuits, or Nothing.</summary>
-        Public Property QuickDesignManifold As Manifold
+        Public Property QuickDesignManifold As Manifold Implements IRadiantArea.QuickDesignManifold
             Get
                 Return m_QuickDesignManifold
             End Get
             Set(value As Manifold)
                 m_QuickDesignManifold = value
             End Set
+        End Property
+
+        ''' <summary>The room's floor radiant panel and its design values.</summary>
+        Public ReadOnly Property FloorRadiantPanel As RoomFloorRadiantPanel
+            Get
+                If m_FloorRadiantPanel Is Nothing Then m_FloorRadiantPanel = New RoomFloorRadiantPanel(Me)
+                Return m_FloorRadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The room's floor radiant panel (same as FloorRadiantPanel).</summary>
+        Public ReadOnly Property RadiantPanel As RoomFloorRadiantPanel Implements IRadiantArea.RadiantPanel
+            Get
+                Return FloorRadiantPanel
+            End Get
         End Property
 
         ''' <summary>The skylights in the room's ceiling.</summary>

@@ -1,0 +1,186 @@
+Imports Belderio.CAD.Geometry
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>
+    ''' The radiant panel of an area's floor (a room's, a snow melt area's): the panel chosen, the
+    ''' tubing areas found in it, and the values the radiant design works out for it (outputs,
+    ''' surface and water temperatures, back losses). The totals follow from the unit values and the
+    ''' heated area: output = unit output x heated area; total back loss = exterior + interior.
+    ''' </summary>
+    <Serializable()>
+    Public Class RoomFloorRadiantPanel
+
+        Private ReadOnly m_Area As IRadiantArea
+        Private m_RadiantPanel As New Radiant.RadiantPanel
+        Private m_RadiantTubingAreas As New Radiant.RadiantModel.RadiantTubingAreaCollection
+
+        ''' <summary>Makes the floor panel of the given area.</summary>
+        Public Sub New(ByVal area As IRadiantArea)
+            m_Area = area
+        End Sub
+
+#Region "Panel"
+        ''' <summary>The area the panel is the floor of.</summary>
+        Public ReadOnly Property Area As IRadiantArea
+            Get
+                Return m_Area
+            End Get
+        End Property
+
+        ''' <summary>The panel chosen: its structure, tube and spacing settings.</summary>
+        Public Property RadiantPanel As Radiant.RadiantPanel
+            Get
+                Return m_RadiantPanel
+            End Get
+            Set(value As Radiant.RadiantPanel)
+                m_RadiantPanel = value
+            End Set
+        End Property
+
+        ''' <summary>The tubing areas found in the panel.</summary>
+        Public Property RadiantTubingAreas As Radiant.RadiantModel.RadiantTubingAreaCollection
+            Get
+                Return m_RadiantTubingAreas
+            End Get
+            Set(value As Radiant.RadiantModel.RadiantTubingAreaCollection)
+                m_RadiantTubingAreas = value
+            End Set
+        End Property
+
+        ''' <summary>The tube actually used (its ID), as worked out.</summary>
+        Public Property ActualTubeTypeID As String = ""
+
+        ''' <summary>The area that exchanges heat, as worked out (Nothing until then).</summary>
+        Public Property ActiveHeatTransferArea As Measure(Of UnitArea)
+
+        ''' <summary>The heated floor area: the worked-out heat transfer area, else the whole area.</summary>
+        Public ReadOnly Property HeatedArea As Measure(Of UnitArea)
+            Get
+                If ActiveHeatTransferArea IsNot Nothing Then Return ActiveHeatTransferArea
+                If m_Area Is Nothing Then Return UnitArea.Zero
+                Return m_Area.Area
+            End Get
+        End Property
+
+        ''' <summary>The mean tube spacing, as worked out.</summary>
+        Public Property TubeSpacing_Average As Measure(Of UnitLength)
+
+        ''' <summary>The mean tube spacing (same as TubeSpacing_Average).</summary>
+        Public ReadOnly Property TubeSpacingAverage As Measure(Of UnitLength)
+            Get
+                Return TubeSpacing_Average
+            End Get
+        End Property
+
+        ''' <summary>Grid points found heated in the last coverage check (world coordinates).</summary>
+        Public Property CachedHeatedGridPoints As PointCollection
+
+        ''' <summary>Grid points found unheated in the last coverage check (world coordinates).</summary>
+        Public Property CachedUnheatedGridPoints As PointCollection
+#End Region
+
+#Region "Heating"
+        ''' <summary>The heat output per floor area the area needs.</summary>
+        Public Property Heating_RequiredUnitPanelOutput As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The heat output per floor area the quick design gives.</summary>
+        Public Property Heating_QDActualUnitOutput As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The heat output the area needs: unit output x heated area.</summary>
+        Public ReadOnly Property Heating_RequiredPanelOutput As Measure(Of UnitPower)
+            Get
+                Return Heating_RequiredUnitPanelOutput * HeatedArea
+            End Get
+        End Property
+
+        ''' <summary>The heat output given: the quick design's unit output x heated area.</summary>
+        Public ReadOnly Property Heating_ActualOutput As Measure(Of UnitPower)
+            Get
+                Return Heating_QDActualUnitOutput * HeatedArea
+            End Get
+        End Property
+
+        ''' <summary>The heat lost from the panel's back to the outside or ground.</summary>
+        Public Property Heating_BacklossExterior As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost from the panel's back to rooms below.</summary>
+        Public Property Heating_BacklossInteriors As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost from the panel's back: exterior + interior.</summary>
+        Public ReadOnly Property Heating_TotalBackloss As Measure(Of UnitPower)
+            Get
+                Return Heating_BacklossExterior + Heating_BacklossInteriors
+            End Get
+        End Property
+
+        ''' <summary>The floor surface temperature needed.</summary>
+        Public Property Heating_RequiredSurfaceTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The floor surface temperature reached.</summary>
+        Public Property Heating_ActualSurfaceTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The highest floor surface temperature recommended.</summary>
+        Public Property Heating_TargetSurfaceTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The supply water temperature the design needs.</summary>
+        Public Property Heating_DesignRequiredWaterTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The supply water temperature the area needs.</summary>
+        Public Property Heating_RequiredSupplyWaterTemp As Measure(Of UnitTemperature)
+#End Region
+
+#Region "Cooling"
+        ''' <summary>The cooling output per floor area the area needs.</summary>
+        Public Property Cooling_RequiredUnitOutput As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The largest cooling output per floor area allowed.</summary>
+        Public Property Cooling_MaxRequiredUnitOutput As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling output per floor area the quick design gives.</summary>
+        Public Property Cooling_QDActualUnitOutput As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling output per floor area reached.</summary>
+        Public Property Cooling_ActualUnitOutput As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling output the area needs: unit output x heated area.</summary>
+        Public ReadOnly Property Cooling_RequiredPanelOutput As Measure(Of UnitPower)
+            Get
+                Return Cooling_RequiredUnitOutput * HeatedArea
+            End Get
+        End Property
+
+        ''' <summary>The cooling output reached: unit output x heated area.</summary>
+        Public ReadOnly Property Cooling_ActualOutput As Measure(Of UnitPower)
+            Get
+                Return Cooling_ActualUnitOutput * HeatedArea
+            End Get
+        End Property
+
+        ''' <summary>The heat gained at the panel's back from the outside or ground.</summary>
+        Public Property Cooling_BacklossExterior As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat gained at the panel's back from rooms below.</summary>
+        Public Property Cooling_BacklossInteriors As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat gained at the panel's back: exterior + interior.</summary>
+        Public ReadOnly Property Cooling_TotalBackloss As Measure(Of UnitPower)
+            Get
+                Return Cooling_BacklossExterior + Cooling_BacklossInteriors
+            End Get
+        End Property
+
+        ''' <summary>The mean floor surface temperature in cooling.</summary>
+        Public Property Cooling_AverageSurfaceTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The lowest floor surface temperature allowed in cooling.</summary>
+        Public Property Cooling_MinSurfaceTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The supply water temperature cooling needs.</summary>
+        Public Property Cooling_RequiredWaterTemperature As Measure(Of UnitTemperature)
+#End Region
+
+    End Class
+
+End Namespace
