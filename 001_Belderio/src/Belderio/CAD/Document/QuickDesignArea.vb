@@ -16,6 +16,29 @@ Namespace Belderio.CAD.Document
         Private m_Area As Double
         Private m_Zone As Zone
         Private m_IsHeated As Boolean = True
+        Private m_FloorHeatingPanel As RoomFloorRadiantPanel
+
+        ''' <summary>The area's floor radiant panel and its design values.</summary>
+        Public ReadOnly Property FloorHeatingPanel As RoomFloorRadiantPanel
+            Get
+                If m_FloorHeatingPanel Is Nothing Then m_FloorHeatingPanel = New RoomFloorRadiantPanel(Me)
+                Return m_FloorHeatingPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's floor radiant panel (same as FloorHeatingPanel).</summary>
+        Public ReadOnly Property FloorRadiantPanel As RoomFloorRadiantPanel
+            Get
+                Return FloorHeatingPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's main heating panel: its floor panel.</summary>
+        Public ReadOnly Property MainHeatingPanel As RoomFloorRadiantPanel
+            Get
+                Return FloorHeatingPanel
+            End Get
+        End Property
 
         ''' <summary>The floor area.</summary>
         Public Property Area As Measure(Of UnitArea)

@@ -12,20 +12,34 @@ Namespace Belderio.CAD.Document
     <Serializable()>
     Public Class RoomFloorRadiantPanel
 
-        Private ReadOnly m_Area As IRadiantArea
+        Private ReadOnly m_Owner As Object
         Private m_RadiantPanel As New Radiant.RadiantPanel
         Private m_RadiantTubingAreas As New Radiant.RadiantModel.RadiantTubingAreaCollection
 
         ''' <summary>Makes the floor panel of the given area.</summary>
         Public Sub New(ByVal area As IRadiantArea)
-            m_Area = area
+            m_Owner = area
+        End Sub
+
+        ''' <summary>Makes the floor panel of a quick design area.</summary>
+        Public Sub New(ByVal area As QuickDesignAreaBase)
+            m_Owner = area
         End Sub
 
 #Region "Panel"
-        ''' <summary>The area the panel is the floor of.</summary>
+        ''' <summary>The drawn area the panel is the floor of, or Nothing for a quick design area's panel.</summary>
         Public ReadOnly Property Area As IRadiantArea
             Get
-                Return m_Area
+                Return TryCast(m_Owner, IRadiantArea)
+            End Get
+        End Property
+
+        ' The floor area of the owner, drawn or typed in.
+        Private ReadOnly Property OwnerArea As Measure(Of UnitArea)
+            Get
+                If TypeOf m_Owner Is IRadiantArea Then Return DirectCast(m_Owner, IRadiantArea).Area
+                If TypeOf m_Owner Is QuickDesignAreaBase Then Return DirectCast(m_Owner, QuickDesignAreaBase).Area
+                Return UnitArea.Zero
             End Get
         End Property
 
@@ -59,8 +73,7 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property HeatedArea As Measure(Of UnitArea)
             Get
                 If ActiveHeatTransferArea IsNot Nothing Then Return ActiveHeatTransferArea
-                If m_Area Is Nothing Then Return UnitArea.Zero
-                Return m_Area.Area
+                Return OwnerArea
             End Get
         End Property
 

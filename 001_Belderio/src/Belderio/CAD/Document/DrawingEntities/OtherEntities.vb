@@ -335,6 +335,20 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property FloorHeatingPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's main heating panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property MainHeatingPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
         Public ReadOnly Property SnowMeltPanel As RoomFloorRadiantPanel
             Get
                 Return RadiantPanel

@@ -302,6 +302,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The room's floor radiant panel (same as FloorRadiantPanel).</summary>
+        Public ReadOnly Property FloorHeatingPanel As RoomFloorRadiantPanel
+            Get
+                Return FloorRadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The room's floor radiant panel (same as FloorRadiantPanel).</summary>
         Public ReadOnly Property RadiantPanel As RoomFloorRadiantPanel Implements IRadiantArea.RadiantPanel
             Get
                 Return FloorRadiantPanel
