@@ -92,6 +92,14 @@ Namespace Document
             Assert.Equal(204.0, doc.StackHeightAboveGrade.ConvertTo(UnitLength.Inches), 6)
             Assert.Equal(108.0, upper.ElevationWorld - main.ElevationWorld, 6)
 
+            ' Rooms are heated to the project's temperature for their level unless given their own.
+            Dim rec = basement.Rooms(0), living = main.Rooms(0)
+            doc.DesignSettings.RoomTempBasement = New Measure(Of UnitTemperature)(64, UnitTemperature.Fahernheit)
+            Assert.Equal(64.0, rec.HeatingDesignTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+            Assert.Equal(70.0, living.HeatingDesignTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+            living.HeatingDesignTemperature = New Measure(Of UnitTemperature)(22, UnitTemperature.Celcius)
+            Assert.Equal(71.6, living.HeatingDesignTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+
             ' Resetting the supplies puts every manifold on one supply and unlocks the mapping.
             Dim supplies = doc.RadiantHeatingSystem.WaterTempSupplies
             supplies.Add(New WaterTemperatureSupply("Hot"))

@@ -81,6 +81,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_AdditionalHeatlossSurfaces As New HeatlossSurfaces.AdditionalHeatlossSurfaces
         Private m_QuickDesignManifold As Manifold
         Private m_FloorRadiantPanel As RoomFloorRadiantPanel
+        Private m_HeatingDesignTemperature As Measure(Of UnitTemperature)
+        Private m_CoolingDesignTemperature As Measure(Of UnitTemperature)
+        Private m_IsOccupiedAtPeakCooling As Boolean = True
+        Private m_SecondaryHeatingTypeID As String
 #End Region
 
         ''' <summary>Makes a room with no outline.</summary>
@@ -312,6 +316,128 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public ReadOnly Property RadiantPanel As RoomFloorRadiantPanel Implements IRadiantArea.RadiantPanel
             Get
                 Return FloorRadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>True for a room on a basement or crawl space level.</summary>
+        Private ReadOnly Property IsBelowGrade As Boolean
+            Get
+                Return Floorplan IsNot Nothing AndAlso (Floorplan.StructureType = HeatLoss.FloorplanStructureType.Basement OrElse Floorplan.StructureType = HeatLoss.FloorplanStructureType.CrawlSpace)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The indoor temperature the room is heated to: its own when set, else the project's for
+        ''' its level (basement or above grade), else 70 °F.
+        ''' </summary>
+        Public Property HeatingDesignTemperature As Measure(Of UnitTemperature)
+            Get
+                If m_HeatingDesignTemperature IsNot Nothing Then Return m_HeatingDesignTemperature
+                If Document Is Nothing Then Return New Measure(Of UnitTemperature)(70, UnitTemperature.Fahernheit)
+                Return If(IsBelowGrade, Document.DesignSettings.RoomTempBasement, Document.DesignSettings.RoomTempAboveGrade)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_HeatingDesignTemperature = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The indoor temperature the room is cooled to: its own when set, else the project's for its
+        ''' level, else 75 °F.
+        ''' </summary>
+        Public Property CoolingDesignTemperature As Measure(Of UnitTemperature)
+            Get
+                If m_CoolingDesignTemperature IsNot Nothing Then Return m_CoolingDesignTemperature
+                If Document Is Nothing Then Return New Measure(Of UnitTemperature)(75, UnitTemperature.Fahernheit)
+                Return If(IsBelowGrade, Document.DesignSettings.RoomCoolingTempBasement, Document.DesignSettings.RoomCoolingTempAboveGrade)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_CoolingDesignTemperature = value
+            End Set
+        End Property
+
+        ''' <summary>Whether people are in the room at the hour of peak cooling.</summary>
+        Public Property IsOccupiedAtPeakCooling As Boolean
+            Get
+                Return m_IsOccupiedAtPeakCooling
+            End Get
+            Set(value As Boolean)
+                m_IsOccupiedAtPeakCooling = value
+            End Set
+        End Property
+
+        ''' <summary>The room's second heating type, or Nothing.</summary>
+        Public Property SecondaryHeatingType As HeatLoss.HeatingType
+            Get
+                If m_SecondaryHeatingTypeID Is Nothing Then Return Nothing
+                Return HeatLoss.HeatingType.FromID(m_SecondaryHeatingTypeID)
+            End Get
+            Set(value As HeatLoss.HeatingType)
+                m_SecondaryHeatingTypeID = If(value Is Nothing, Nothing, value.ID)
+            End Set
+        End Property
+
+        ''' <summary>The kind of level the room is on.</summary>
+        Public ReadOnly Property StructureType As HeatLoss.FloorplanStructureType
+            Get
+                If Floorplan Is Nothing Then Return HeatLoss.FloorplanStructureType.AboveGrade
+                Return Floorplan.StructureType
+            End Get
+        End Property
+
+        ''' <summary>The kind of level the room is on, in words.</summary>
+        Public ReadOnly Property StructureTypeText As String
+            Get
+                If Floorplan Is Nothing Then Return HeatLoss.FloorplanStructureType.AboveGrade.ToString()
+                Return Floorplan.StructureTypeText
+            End Get
+        End Property
+
+        ''' <summary>The number of the room's zone (0 with no zone).</summary>
+        Public ReadOnly Property ZoneNumber As Integer
+            Get
+                If m_Zone Is Nothing Then Return 0
+                Return m_Zone.Number
+            End Get
+        End Property
+
+        ''' <summary>The name of the room's zone (empty with no zone).</summary>
+        Public ReadOnly Property ZoneName As String
+            Get
+                If m_Zone Is Nothing Then Return ""
+                Return m_Zone.Name
+            End Get
+        End Property
+
+        ''' <summary>The walls around the room (same as Walls).</summary>
+        Public ReadOnly Property BoundingWalls As List(Of Wall)
+            Get
+                Return Walls
+            End Get
+        End Property
+
+        ''' <summary>The room's walls to unheated rooms.</summary>
+        Public ReadOnly Property ColdPartitionWalls As List(Of Wall)
+            Get
+                Return Walls.Where(Function(w) w.IsColdPartition).ToList()
+            End Get
+        End Property
+
+        ''' <summary>The room's walls to uncooled rooms.</summary>
+        Public ReadOnly Property HotPartitionWalls As List(Of Wall)
+            Get
+                Return Walls.Where(Function(w) w.IsHotPartition).ToList()
+            End Get
+        End Property
+
+        ''' <summary>The length of the room's walls exposed to the outside.</summary>
+        Public ReadOnly Property TotalWallExposeLength As Measure(Of UnitLength)
+            Get
+                Dim total As Measure(Of UnitLength) = UnitLength.Zero
+                For Each w In ExteriorWalls
+                    total = total + w.Length
+                Next
+                Return total
             End Get
         End Property
 
