@@ -279,6 +279,15 @@ Namespace Document
             Assert.Equal(12.0, win.Area.ConvertTo(UnitArea.Feet2), 6)
             Assert.Single(wall.Windows)
 
+            ' A view hides every layer, then shows its groups: a group takes in the layers named after it.
+            doc.Layers.SetDefaultRenderOrder()
+            doc.Layers.EnableLayerGroup(LayerIDs.RADIANT)
+            Assert.True(doc.Layers.SafeGetLayer(LayerIDs.RADIANT_CIRCUITS_LABELS).Visible)
+            Assert.False(doc.Layers.SafeGetLayer(LayerIDs.BUILDING).Visible)
+            Dim copy2 = doc.Layers.DeepClone()
+            copy2.SafeGetLayer(LayerIDs.RADIANT).Visible = False
+            Assert.True(doc.Layers.SafeGetLayer(LayerIDs.RADIANT).Visible)
+
             ' Undo brings a pushed settings object back.
             doc.BeginTransaction("Settings")
             doc.UndoManager.PushObjectToUndoStack(doc.DesignSettings)

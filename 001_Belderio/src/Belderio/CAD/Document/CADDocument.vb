@@ -170,6 +170,7 @@ Namespace Belderio.CAD.Document
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
         Private m_Disclaimer As String = ""
+        Private m_Layers As Collections.LayersCollection = Collections.LayersCollection.CreateDefault()
 #End Region
 
 #Region "Events"
@@ -418,6 +419,13 @@ Namespace Belderio.CAD.Document
             Set(value As String)
                 m_CurrentViewName = value
             End Set
+        End Property
+
+        ''' <summary>The project's layers: which entities are drawn and can be picked.</summary>
+        Public ReadOnly Property Layers As Collections.LayersCollection
+            Get
+                Return m_Layers
+            End Get
         End Property
 
         ''' <summary>The disclaimer printed on the project's reports.</summary>

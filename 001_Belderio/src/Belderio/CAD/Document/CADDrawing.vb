@@ -42,6 +42,7 @@ Namespace Belderio.CAD.Document
         Protected m_Document As CADDocument
         Protected m_Entities As EntityCollection
         Protected m_BackgroundSettings As New BackgroundSettings
+        Private m_OwnLayers As Collections.LayersCollection
 #End Region
 
         ''' <summary>Makes an empty drawing.</summary>
@@ -66,6 +67,17 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property Entities As EntityCollection
             Get
                 Return m_Entities
+            End Get
+        End Property
+
+        ''' <summary>The layers of the drawing's document (the standard layers when it is in none).</summary>
+        Public ReadOnly Property Layers As Collections.LayersCollection
+            Get
+                If m_Document Is Nothing Then
+                    If m_OwnLayers Is Nothing Then m_OwnLayers = Collections.LayersCollection.CreateDefault()
+                    Return m_OwnLayers
+                End If
+                Return m_Document.Layers
             End Get
         End Property
 
