@@ -170,6 +170,7 @@ Namespace Belderio.CAD.Document
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
         Private m_Disclaimer As String = ""
+        Private m_GenericStorage As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         Private m_Layers As Collections.LayersCollection = Collections.LayersCollection.CreateDefault()
 #End Region
 
@@ -426,6 +427,21 @@ Namespace Belderio.CAD.Document
             Get
                 Return m_Layers
             End Get
+        End Property
+
+        ''' <summary>
+        ''' Values other parts of the program keep with the project (report choices ...), by section
+        ''' and name; reading a value never written gives the default.
+        ''' </summary>
+        Public Property GenericStorage(ByVal section As String, ByVal name As String, Optional ByVal defaultValue As Object = Nothing) As Object
+            Get
+                Dim value As Object = Nothing
+                If m_GenericStorage.TryGetValue(section & "." & name, value) Then Return value
+                Return defaultValue
+            End Get
+            Set(value As Object)
+                m_GenericStorage(section & "." & name) = value
+            End Set
         End Property
 
         ''' <summary>The disclaimer printed on the project's reports.</summary>

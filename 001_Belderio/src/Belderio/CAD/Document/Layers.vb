@@ -235,3 +235,75 @@ Namespace Belderio.CAD.Document.Collections
     End Class
 
 End Namespace
+
+Namespace Belderio.CAD.Document.Collections
+
+    ''' <summary>A scale drawings are printed at: its name and how many drawing units one paper unit stands for.</summary>
+    <Serializable()>
+    Public Class DrawingReportScale
+
+        Private ReadOnly m_Name As String
+        Private ReadOnly m_Ratio As Double
+
+        ''' <summary>Makes a scale: 1 on paper is ratio in the drawing.</summary>
+        Public Sub New(ByVal name As String, ByVal ratio As Double)
+            m_Name = name
+            m_Ratio = ratio
+        End Sub
+
+        ''' <summary>The scale's name as shown ("1/4 in = 1 ft", "1:50").</summary>
+        Public ReadOnly Property Name As String
+            Get
+                Return m_Name
+            End Get
+        End Property
+
+        ''' <summary>How many drawing lengths one paper length stands for (48 for 1/4 in = 1 ft).</summary>
+        Public ReadOnly Property Ratio As Double
+            Get
+                Return m_Ratio
+            End Get
+        End Property
+
+        ''' <summary>The name.</summary>
+        Public Overrides Function ToString() As String
+            Return m_Name
+        End Function
+
+    End Class
+
+    ''' <summary>The scales drawings can be printed at.</summary>
+    Public Class DrawingReportScaleCollection
+        Inherits Collection(Of DrawingReportScale)
+
+        ''' <summary>The usual architectural and metric scales, largest first.</summary>
+        Public Shared Function StandardScales() As DrawingReportScaleCollection
+            Return New DrawingReportScaleCollection From {
+                New DrawingReportScale("1/2 in = 1 ft", 24),
+                New DrawingReportScale("3/8 in = 1 ft", 32),
+                New DrawingReportScale("1/4 in = 1 ft", 48),
+                New DrawingReportScale("3/16 in = 1 ft", 64),
+                New DrawingReportScale("1/8 in = 1 ft", 96),
+                New DrawingReportScale("3/32 in = 1 ft", 128),
+                New DrawingReportScale("1/16 in = 1 ft", 192),
+                New DrawingReportScale("1:20", 20),
+                New DrawingReportScale("1:50", 50),
+                New DrawingReportScale("1:100", 100),
+                New DrawingReportScale("1:200", 200)}
+        End Function
+
+        ''' <summary>True when a scale has the name.</summary>
+        Public Overloads Function Contains(ByVal name As String) As Boolean
+            Return Me.Any(Function(s) s.Name = name)
+        End Function
+
+        ''' <summary>The scale with the name, or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal name As String) As DrawingReportScale
+            Get
+                Return Me.FirstOrDefault(Function(s) s.Name = name)
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
