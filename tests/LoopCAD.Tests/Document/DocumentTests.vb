@@ -189,6 +189,7 @@ Namespace Document
             Dim doc = SampleProject()
             doc.Header.Name = "House"
             doc.CreatedUsing = "Tests 1.0"
+            doc.GenericStorage("ReportSettings.Drawing", "ScaleName") = "1/4 in = 1 ft"
             doc.Floorplans.CreateFloorplan("Upper").Entities.Add(New Room("Bed", Rect(0, 0, 144, 120)))
             doc.RadiantDesignDefaults.DrawCircuitSpacing = 9 * UnitLength.Inches
             doc.ConstructionDefaults.Wall = New Belderio.HeatLoss.BuildingConstruction("2x6", 21 * UnitRValue.R)
@@ -203,6 +204,8 @@ Namespace Document
                 Dim opened = CADDocument.Open(file)
                 Assert.Equal(file, opened.Filename)
                 Assert.Equal("House", opened.Header.Name)
+                Assert.Equal("1/4 in = 1 ft", opened.GenericStorage("reportsettings.drawing", "SCALENAME", ""))
+                Assert.Equal("none", opened.GenericStorage("ReportSettings.Drawing", "Missing", "none"))
                 Assert.Equal({"Main", "Upper"}, opened.Floorplans.Select(Function(f) f.Name))
                 Assert.Equal({"Kitchen", "Bed"}, opened.AllRooms.Select(Function(r) r.Name))
                 Assert.Equal(doc.AllRooms.Select(Function(r) r.ID), opened.AllRooms.Select(Function(r) r.ID))

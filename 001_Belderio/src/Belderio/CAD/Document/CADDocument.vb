@@ -170,7 +170,8 @@ Namespace Belderio.CAD.Document
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
         Private m_Disclaimer As String = ""
-        Private m_GenericStorage As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        <NonSerialized()> Private m_GenericStorage As New Dictionary(Of String, Object)
+        Private m_GenericStorageSaved As Byte()
         Private m_Layers As Collections.LayersCollection = Collections.LayersCollection.CreateDefault()
 #End Region
 
@@ -436,11 +437,11 @@ Namespace Belderio.CAD.Document
         Public Property GenericStorage(ByVal section As String, ByVal name As String, Optional ByVal defaultValue As Object = Nothing) As Object
             Get
                 Dim value As Object = Nothing
-                If m_GenericStorage.TryGetValue(section & "." & name, value) Then Return value
+                If m_GenericStorage.TryGetValue((section & "." & name).ToLowerInvariant(), value) Then Return value
                 Return defaultValue
             End Get
             Set(value As Object)
-                m_GenericStorage(section & "." & name) = value
+                m_GenericStorage((section & "." & name).ToLowerInvariant()) = value
             End Set
         End Property
 
@@ -844,8 +845,36 @@ Namespace Belderio.CAD.Document
             Return New NetDataContractSerializer(New StreamingContext(StreamingContextStates.File), Integer.MaxValue, False, Formatters.FormatterAssemblyStyle.Simple, New FieldSurrogateSelector())
         End Function
 
+        ' The values kept by section and name go into the file as a compressed Storage, which keeps
+        ' each value's type.
+        <OnSerializing()>
+        Private Sub OnSerializing(ByVal context As StreamingContext)
+            Dim s As New Library.Storage
+            For Each kv In m_GenericStorage
+                Try
+                    s.WriteValue(kv.Key, kv.Value)
+                Catch ex As ArgumentException
+                    ' A value Storage cannot hold is kept for this session only.
+                End Try
+            Next
+            Using ms As New MemoryStream
+                s.SaveCompressedStream(ms)
+                m_GenericStorageSaved = ms.ToArray()
+            End Using
+        End Sub
+
         <OnDeserialized()>
         Private Sub OnDeserialized(ByVal context As StreamingContext)
+            m_GenericStorage = New Dictionary(Of String, Object)
+            If m_GenericStorageSaved IsNot Nothing Then
+                Dim s As New Library.Storage
+                Using ms As New MemoryStream(m_GenericStorageSaved)
+                    s.LoadCompressedStream(ms)
+                End Using
+                For Each key In s.Keys
+                    m_GenericStorage(key) = s.ReadObject(key)
+                Next
+            End If
             m_UndoManager = New UndoManager.DocumentUndoManager()
             m_Filename = ""
         End Sub
