@@ -170,6 +170,8 @@ Namespace Belderio.CAD.Document
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
         Private m_Disclaimer As String = ""
+        Private m_RenderingSettings As New RenderingSettings
+        Private m_PlumbingDefaults As New PlumbingDefaults
         <NonSerialized()> Private m_GenericStorage As New Dictionary(Of String, Object)
         Private m_GenericStorageSaved As Byte()
         Private m_Layers As Collections.LayersCollection = Collections.LayersCollection.CreateDefault()
@@ -443,6 +445,20 @@ Namespace Belderio.CAD.Document
             Set(value As Object)
                 m_GenericStorage((section & "." & name).ToLowerInvariant()) = value
             End Set
+        End Property
+
+        ''' <summary>How the project is drawn.</summary>
+        Public ReadOnly Property RenderingSettings As RenderingSettings
+            Get
+                Return m_RenderingSettings
+            End Get
+        End Property
+
+        ''' <summary>The defaults of the project's pipe networks.</summary>
+        Public ReadOnly Property PlumbingDefaults As PlumbingDefaults
+            Get
+                Return m_PlumbingDefaults
+            End Get
         End Property
 
         ''' <summary>The disclaimer printed on the project's reports.</summary>
