@@ -308,9 +308,13 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The zones of the rooms on this level, by number.</summary>
-        Public ReadOnly Property Zones As List(Of Zone)
+        Public ReadOnly Property Zones As ZoneCollection
             Get
-                Return Rooms.Select(Function(r) r.Zone).Where(Function(z) z IsNot Nothing).Distinct().OrderBy(Function(z) z.Number).ToList()
+                Dim result As New ZoneCollection(Nothing)
+                For Each z In Rooms.Select(Function(r) r.Zone).Where(Function(z1) z1 IsNot Nothing).Distinct().OrderBy(Function(z2) z2.Number)
+                    result.Add(z)
+                Next
+                Return result
             End Get
         End Property
 

@@ -33,6 +33,11 @@ Namespace Belderio.CAD.Document
             Next
         End Sub
 
+        ''' <summary>True when a circuit of the list has the ID.</summary>
+        Public Overloads Function Contains(ByVal id As Guid) As Boolean
+            Return Me.Any(Function(c) c.ID = id)
+        End Function
+
         ''' <summary>Sorts the circuits by manifold name, then by number.</summary>
         Public Sub SortByNumber()
             Dim list = DirectCast(Me.Items, List(Of Circuit))

@@ -309,17 +309,23 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>How circuits are mapped to tubing coils.</summary>
-        Public ReadOnly Property CoilMappingSettings As Radiant.CoilMappingSettings
+        Public Property CoilMappingSettings As Radiant.CoilMappingSettings
             Get
                 Return m_CoilMappingSettings
             End Get
+            Set(value As Radiant.CoilMappingSettings)
+                m_CoilMappingSettings = value
+            End Set
         End Property
 
         ''' <summary>The materials list settings.</summary>
-        Public ReadOnly Property MaterialsSettings As Radiant.MaterialsSettings
+        Public Property MaterialsSettings As Radiant.MaterialsSettings
             Get
                 Return m_MaterialsSettings
             End Get
+            Set(value As Radiant.MaterialsSettings)
+                m_MaterialsSettings = value
+            End Set
         End Property
 
         ''' <summary>How pipes are sized automatically.</summary>

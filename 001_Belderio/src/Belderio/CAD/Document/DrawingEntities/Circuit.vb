@@ -82,13 +82,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Function
 
         ''' <summary>Reverses the direction of flow: the path is walked from its other end.</summary>
-        Public Sub ReverseFlowDirection()
+        Public Sub ReverseFlow()
             m_Polyline = m_Polyline.ReversePoints()
             m_ReverseFlow = Not m_ReverseFlow
         End Sub
 
         ''' <summary>True when the flow runs against the order the path was drawn in.</summary>
-        Public ReadOnly Property ReverseFlow As Boolean
+        Public ReadOnly Property IsFlowReversed As Boolean
             Get
                 Return m_ReverseFlow
             End Get
