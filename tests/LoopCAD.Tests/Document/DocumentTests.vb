@@ -35,6 +35,11 @@ Namespace Document
             Dim room = fp.Rooms(0)
             Assert.Equal(80.0, room.InteriorArea.ConvertTo(UnitArea.Feet2), 6)
             Assert.Equal(36.0, room.Perimeter.ConvertTo(UnitLength.Feet), 6)
+            ' The panel's required output is its unit output over the room's floor until a heat transfer area is worked out.
+            room.FloorRadiantPanel.Heating_RequiredUnitPanelOutput = 20 * UnitPowerFlux.Btu_per_Hour_per_ft2
+            Assert.Equal(1600.0, room.FloorRadiantPanel.Heating_RequiredPanelOutput.ConvertTo(UnitPower.Btu_per_Hour), 3)
+            room.FloorRadiantPanel.ActiveHeatTransferArea = 60 * UnitArea.Feet2
+            Assert.Equal(1200.0, room.FloorRadiantPanel.Heating_RequiredPanelOutput.ConvertTo(UnitPower.Btu_per_Hour), 3)
             ' A wall along the room's bottom edge has the room on its left only: it is exposed.
             Dim outside = fp.AddWall(New PointG(0, 0), New PointG(120, 0))
             Assert.Same(room, outside.LeftRoom)
@@ -87,6 +92,14 @@ Namespace Document
             Assert.Equal(204.0, doc.StackHeightAboveGrade.ConvertTo(UnitLength.Inches), 6)
             Assert.Equal(108.0, upper.ElevationWorld - main.ElevationWorld, 6)
 
+            ' Rooms are heated to the project's temperature for their level unless given their own.
+            Dim rec = basement.Rooms(0), living = main.Rooms(0)
+            doc.DesignSettings.RoomTempBasement = New Measure(Of UnitTemperature)(64, UnitTemperature.Fahernheit)
+            Assert.Equal(64.0, rec.HeatingDesignTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+            Assert.Equal(70.0, living.HeatingDesignTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+            living.HeatingDesignTemperature = New Measure(Of UnitTemperature)(22, UnitTemperature.Celcius)
+            Assert.Equal(71.6, living.HeatingDesignTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+
             ' Resetting the supplies puts every manifold on one supply and unlocks the mapping.
             Dim supplies = doc.RadiantHeatingSystem.WaterTempSupplies
             supplies.Add(New WaterTemperatureSupply("Hot"))
@@ -111,6 +124,16 @@ Namespace Document
             Assert.Equal("Kitchen", c.RoomsServed.Single().Name)
             Assert.Equal("M1-1", c.FullNumber)
             Assert.Equal(1, c.Manifold.NumberOfCircuits)
+            ' Dragging the middle segment sideways with legs kept at its ends lengthens the path by the two legs.
+            Dim middle As New CircuitVector(c.Polyline.Vectors(1), c)
+            Assert.False(middle.IsLoopEnd)
+            Assert.True(middle.PreviousVector.IsLoopEnd)
+            middle.InsertPointBefore(middle.Vector.Point1.Clone())
+            middle.InsertPointAfter(middle.Vector.Point2.Clone())
+            middle.Translate(15, 0)
+            Assert.Equal(6, c.Polyline.Points.Count)
+            Assert.Equal(240.0, c.LengthInPanel.ConvertTo(UnitLength.Inches), 6)
+            Assert.Equal(125.0, middle.Vector.X1, 6)
             c.DisconnectManifold()
             Assert.Equal(0, doc.ManifoldsAll(0).NumberOfCircuits)
             Assert.Single(doc.CircuitsAll.UnConnectedCircuits)
@@ -166,6 +189,7 @@ Namespace Document
             Dim doc = SampleProject()
             doc.Header.Name = "House"
             doc.CreatedUsing = "Tests 1.0"
+            doc.GenericStorage("ReportSettings.Drawing", "ScaleName") = "1/4 in = 1 ft"
             doc.Floorplans.CreateFloorplan("Upper").Entities.Add(New Room("Bed", Rect(0, 0, 144, 120)))
             doc.RadiantDesignDefaults.DrawCircuitSpacing = 9 * UnitLength.Inches
             doc.ConstructionDefaults.Wall = New Belderio.HeatLoss.BuildingConstruction("2x6", 21 * UnitRValue.R)
@@ -180,6 +204,8 @@ Namespace Document
                 Dim opened = CADDocument.Open(file)
                 Assert.Equal(file, opened.Filename)
                 Assert.Equal("House", opened.Header.Name)
+                Assert.Equal("1/4 in = 1 ft", opened.GenericStorage("reportsettings.drawing", "SCALENAME", ""))
+                Assert.Equal("none", opened.GenericStorage("ReportSettings.Drawing", "Missing", "none"))
                 Assert.Equal({"Main", "Upper"}, opened.Floorplans.Select(Function(f) f.Name))
                 Assert.Equal({"Kitchen", "Bed"}, opened.AllRooms.Select(Function(r) r.Name))
                 Assert.Equal(doc.AllRooms.Select(Function(r) r.ID), opened.AllRooms.Select(Function(r) r.ID))
@@ -255,6 +281,15 @@ Namespace Document
             Assert.Same(triple, win.Construction)
             Assert.Equal(12.0, win.Area.ConvertTo(UnitArea.Feet2), 6)
             Assert.Single(wall.Windows)
+
+            ' A view hides every layer, then shows its groups: a group takes in the layers named after it.
+            doc.Layers.SetDefaultRenderOrder()
+            doc.Layers.EnableLayerGroup(LayerIDs.RADIANT)
+            Assert.True(doc.Layers.SafeGetLayer(LayerIDs.RADIANT_CIRCUITS_LABELS).Visible)
+            Assert.False(doc.Layers.SafeGetLayer(LayerIDs.BUILDING).Visible)
+            Dim copy2 = doc.Layers.DeepClone()
+            copy2.SafeGetLayer(LayerIDs.RADIANT).Visible = False
+            Assert.True(doc.Layers.SafeGetLayer(LayerIDs.RADIANT).Visible)
 
             ' Undo brings a pushed settings object back.
             doc.BeginTransaction("Settings")

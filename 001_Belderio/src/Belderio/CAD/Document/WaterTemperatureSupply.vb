@@ -22,6 +22,17 @@ Namespace Belderio.CAD.Document
         Private m_IsUserCoolingTemp As Boolean
         Private m_Fluid As Radiant.Fluid
         Private m_IsSnowMelt As Boolean
+        Private m_ControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
+
+        ''' <summary>How the supply controls its water temperature.</summary>
+        Public Property ControlSchemeSettings As Radiant.WaterTempControlSchemeSettings
+            Get
+                Return m_ControlSchemeSettings
+            End Get
+            Set(value As Radiant.WaterTempControlSchemeSettings)
+                m_ControlSchemeSettings = value
+            End Set
+        End Property
 #End Region
 
         ''' <summary>Makes an unnamed supply.</summary>
@@ -119,6 +130,14 @@ Namespace Belderio.CAD.Document
             Set(value As Boolean)
                 m_IsUserCoolingTemp = value
             End Set
+        End Property
+
+        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
+        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
+            Get
+                If m_Document Is Nothing Then Return RadiantDesignMode.Heating
+                Return m_Document.RadiantDesignDefaults.PrimaryDesignMode
+            End Get
         End Property
 
         ''' <summary>True for a supply of snow melt manifolds.</summary>
