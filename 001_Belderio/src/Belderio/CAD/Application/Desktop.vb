@@ -358,6 +358,7 @@ Namespace Belderio.CAD.Application
         Public Overridable Sub UpdateUI()
             If m_UpdateUIDepth > 0 Then Exit Sub
             UpdateEditMenu()
+            RefreshExportMenu()
             For Each pair In m_StepButtons
                 pair.Value.Visible = pair.Key.IsVisible
                 pair.Value.Enabled = pair.Key.IsEnabled
