@@ -180,7 +180,7 @@ Namespace Belderio.CAD.Application
         ''' <summary>Validates the current document in full and keeps the errors found.</summary>
         Public Sub DetailedValidateDocument()
             If m_CurrentDocument Is Nothing Then Exit Sub
-            m_DesignErrors = If(m_MainAddOn.ValidateDocument(m_CurrentDocument), New DesignErrorCollection)
+            m_DesignErrors = DocumentValidator.Validate(m_MainAddOn, m_CurrentDocument)
         End Sub
 
         ''' <summary>Makes the materials list of the current document again.</summary>
