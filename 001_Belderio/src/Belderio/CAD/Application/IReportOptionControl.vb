@@ -5,11 +5,17 @@ Namespace Belderio.CAD.Application
 Public Interface IReportOptionControl
 
     ''' <summary>
-    ''' sender identifies the panel that raised the event, so one handler can serve several panels.
+    ''' Raised when the user changes an option of the panel.
     ''' </summary>
-    Event ReportOptionsChanged(ByVal sender As IReportOptionControl, ByVal val As Boolean)
+    Event ReportOptionsChanged()
 
     Sub ReportOptionsEnabled(ByVal val As Boolean)
+
+    ''' <summary>Stores the options, as the program's default when saveProgramDefault.</summary>
+    Sub SaveSettings(Optional ByVal saveProgramDefault As Boolean = False)
+
+    ''' <summary>Reads the stored options, the program's default when loadProgramDefault.</summary>
+    Sub LoadSettings(Optional ByVal loadProgramDefault As Boolean = False)
 
 
 End Interface
