@@ -153,6 +153,17 @@ Namespace Belderio.CAD.Application
             Return items
         End Function
 
+        ''' <summary>Called with the popup's items before it is shown, to add or take out items.</summary>
+        Protected Overridable Sub BeforeShowContext(ByVal selectedItem As EntityCollection, ByVal items As MenuItemCollection)
+        End Sub
+
+        ''' <summary>Shows the popup for the selected entities at point (screen).</summary>
+        Public Sub ShowContextMenu(ByVal selectedItem As EntityCollection, ByVal point As Point)
+            Dim items = CustomPopupCommands(selectedItem)
+            BeforeShowContext(selectedItem, items)
+            If items.Count > 0 Then App.AW.ShowPopup(items, point)
+        End Sub
+
         ''' <summary>The entities that stay selected after a pick; all of them unless overridden.</summary>
         Public Overridable Function PostProcessEntitySelection(ByVal selectedObjects As EntityCollection) As EntityCollection
             Return selectedObjects
