@@ -195,7 +195,18 @@ Namespace Belderio.CAD.Application
         ''' <summary>The folder projects are opened from and saved to first.</summary>
         Public Property DefaultProjectPath As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         ''' <summary>The folder project templates are kept in.</summary>
-        Public Property DefaultProjectTemplateFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Templates")
+        Public Property DefaultProjectTemplateFolder As String = StandardProjectTemplateFolder
+        ''' <summary>The other folders project templates are read from.</summary>
+        Public ReadOnly Property ProjectTemplateFolders As New List(Of String)
+        ''' <summary>True to read templates from the sub folders of the template folders too.</summary>
+        Public Property IncludeProjectTemplateSubFolders As Boolean = True
+
+        ''' <summary>The program's own templates folder (Documents\Templates).</summary>
+        Public Shared ReadOnly Property StandardProjectTemplateFolder As String
+            Get
+                Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "Templates")
+            End Get
+        End Property
         ''' <summary>The ID of the units new projects get.</summary>
         Public Property DefaultUnits As String = ""
         ''' <summary>The user's logo for reports, or Nothing.</summary>
@@ -253,6 +264,10 @@ Namespace Belderio.CAD.Application
                 RecentFiles.Clear()
                 Dim recent As String = .ReadString("RecentFiles", "")
                 If recent <> "" Then RecentFiles.AddRange(recent.Split("|"c))
+                ProjectTemplateFolders.Clear()
+                Dim folders As String = .ReadString("ProjectTemplateFolders", "")
+                If folders <> "" Then ProjectTemplateFolders.AddRange(folders.Split("|"c))
+                IncludeProjectTemplateSubFolders = .ReadBoolean("IncludeProjectTemplateSubFolders", IncludeProjectTemplateSubFolders)
             End With
         End Sub
 
@@ -280,6 +295,8 @@ Namespace Belderio.CAD.Application
                     End Using
                 End If
                 .WriteValue("RecentFiles", String.Join("|", RecentFiles))
+                .WriteValue("ProjectTemplateFolders", String.Join("|", ProjectTemplateFolders))
+                .WriteValue("IncludeProjectTemplateSubFolders", IncludeProjectTemplateSubFolders)
             End With
             Return storage
         End Function
