@@ -126,9 +126,10 @@ Namespace Application
                 Return Visible
             End Get
         End Property
+        Public ReadOnly Palettes As New ToolPaletteCollection
         Public ReadOnly Property ToolPalettes As ToolPaletteCollection Implements IViewInterface.ToolPalettes
             Get
-                Return New ToolPaletteCollection
+                Return Palettes
             End Get
         End Property
         Public Sub ShowStep() Implements IViewInterface.ShowStep
@@ -301,6 +302,12 @@ Namespace Application
                 Assert.Contains(c.Control, form.MainPanel.Controls.Cast(Of Control))
                 Assert.DoesNotContain(a.Control, form.MainPanel.Controls.Cast(Of Control))
                 Assert.False(form.NextButton.Enabled)
+                ' The palettes of the view shown are beside it, one tab each.
+                Assert.Empty(form.PaletteHost.TabPages)
+                a.Palettes.Add(New PropertyViewSideBarControl)
+                form.BackButton.RaiseClick()
+                Assert.Same(a, form.CurrentView)
+                Assert.Equal({"Properties"}, form.PaletteHost.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
             End Using
         End Sub
 

@@ -131,6 +131,7 @@ Namespace Belderio.CAD.Application
         Private m_MenuSites As MenuSites
         Private m_UpdateUIDepth As Integer
         Private m_PropertiesSideBar As Control
+        Private m_PaletteHost As TabControl
 #End Region
 
 #Region "Construction"
@@ -252,6 +253,7 @@ Namespace Belderio.CAD.Application
                 ctrl.Dock = DockStyle.Fill
                 Me.MainPanel.Controls.Add(ctrl)
             End If
+            ShowToolPalettes(view.ToolPalettes)
             Me.StepTitleLabel.Text = view.Title
             Me.StepPictureBox.Image = view.Image
             Me.BelderioHelpProvider1.SetHelpKeyword(Me, App.AW.RootHelpTopic & view.HelpTopicID)
@@ -259,6 +261,37 @@ Namespace Belderio.CAD.Application
             UpdateUI()
             Return True
         End Function
+
+        ''' <summary>The palettes shown beside the current view, or Nothing.</summary>
+        Public ReadOnly Property PaletteHost As TabControl
+            Get
+                Return m_PaletteHost
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Shows palettes beside the view, one tab each (in their default width); no palettes hides
+        ''' the palette area.
+        ''' </summary>
+        Private Sub ShowToolPalettes(ByVal palettes As ToolPaletteCollection)
+            If m_PaletteHost Is Nothing Then
+                m_PaletteHost = New TabControl With {.Dock = DockStyle.Fill}
+                Me.NavigationPanel.Controls.Add(m_PaletteHost)
+                m_PaletteHost.BringToFront()
+            End If
+            m_PaletteHost.TabPages.Clear()
+            If palettes IsNot Nothing Then
+                For Each palette As IToolPalette In palettes
+                    Dim page As New TabPage(palette.Title) With {.Tag = palette}
+                    If palette.Control IsNot Nothing Then
+                        palette.Control.Dock = DockStyle.Fill
+                        page.Controls.Add(palette.Control)
+                    End If
+                    m_PaletteHost.TabPages.Add(page)
+                Next
+            End If
+            m_PaletteHost.Visible = m_PaletteHost.TabPages.Count > 0
+        End Sub
 
         ''' <summary>
         ''' The first view from index start + step onwards, going by step, that is visible and
