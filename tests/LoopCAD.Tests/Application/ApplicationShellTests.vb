@@ -228,6 +228,8 @@ Namespace Application
         Public Sub Templates_follow_the_unit_system_and_come_from_the_add_on()
             Dim aw = ApplicationWorkspaceClass.Instance()
             aw.LoadMainAddon(New TestAddOn)
+            aw.CloseDocument()
+            aw.SetOverrideUnits(Nothing)
             aw.UnitSystem = UnitSystem.Metric
             Assert.Equal(UnitSystem.Metric, aw.MeasureDisplayTemplates.UnitSystem)
             Assert.IsType(Of TestInputTemplates)(aw.MeasureInputTemplates)
@@ -235,6 +237,17 @@ Namespace Application
             aw.UnitSystem = UnitSystem.Imperial
             Assert.Equal(UnitSystem.Imperial, aw.UnitSettings.UnitSystem)
             Assert.Equal(UnitSystem.Imperial, aw.MeasureInputTemplates.UnitSystem)
+
+            ' A document's design units win over the default; an override wins over the document.
+            Dim doc = aw.NewDocument()
+            doc.DesignUnits = Belderio.CAD.Document.CADDocument.DesignUnitsCollection.First(Function(u) u.UnitSystem = UnitSystem.Metric)
+            Assert.Equal(UnitSystem.Metric, aw.MeasureDisplayTemplates.UnitSystem)
+            Assert.Equal(UnitSystem.Metric, aw.MeasureInputTemplates.UnitSystem)
+            aw.SetOverrideUnits(Belderio.CAD.Document.CADDocument.DesignUnitsCollection.First(Function(u) u.UnitSystem = UnitSystem.Imperial))
+            Assert.Equal(UnitSystem.Imperial, aw.UnitSettings.UnitSystem)
+            aw.SetOverrideUnits(Nothing)
+            Assert.Equal(UnitSystem.Metric, aw.UnitSettings.UnitSystem)
+            aw.CloseDocument()
         End Sub
 
         <Fact>

@@ -113,6 +113,32 @@ Namespace Belderio.CAD.Application
         End Sub
 #End Region
 
+#Region "Units"
+        Private m_OverrideUnits As UnitOptions
+
+        ''' <summary>
+        ''' Makes values show and be typed in units (while a new project is set up in other units
+        ''' than the current document's); Nothing goes back to the document's units.
+        ''' </summary>
+        Public Sub SetOverrideUnits(ByVal units As UnitOptions)
+            m_OverrideUnits = units
+        End Sub
+
+        ''' <summary>
+        ''' The unit system in force: the override units when set, else the current document's design
+        ''' units, else the user's default units, else UnitSystem.
+        ''' </summary>
+        Public Function EffectiveUnitSystem() As Belderio.Units.UnitSystem
+            If m_OverrideUnits IsNot Nothing Then Return m_OverrideUnits.UnitSystem
+            If m_CurrentDocument IsNot Nothing AndAlso m_CurrentDocument.DesignUnits IsNot Nothing Then Return m_CurrentDocument.DesignUnits.UnitSystem
+            If Not String.IsNullOrEmpty(m_Settings.DefaultUnits) Then
+                Dim units = CADDocument.DesignUnitsCollection.SafeGetUnits(m_Settings.DefaultUnits)
+                If units IsNot Nothing Then Return units.UnitSystem
+            End If
+            Return m_UnitSystem
+        End Function
+#End Region
+
 #Region "Transactions"
         ''' <summary>Starts an undoable change of the current document named name.</summary>
         Public Sub BeginTransaction(ByVal name As String)

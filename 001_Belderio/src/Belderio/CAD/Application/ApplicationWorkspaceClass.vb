@@ -289,17 +289,23 @@ Namespace Belderio.CAD.Application
             m_EquipmentSettings.Save()
         End Sub
 
-        ''' <summary>The unit system values are shown and typed in now.</summary>
+        ''' <summary>
+        ''' The unit system used when no document (and no override) sets one.
+        ''' </summary>
         Public Property UnitSystem As UnitSystem
             Get
                 Return m_UnitSystem
             End Get
             Set(ByVal value As UnitSystem)
-                If value = m_UnitSystem AndAlso m_DisplayTemplates IsNot Nothing Then Return
                 m_UnitSystem = value
-                m_DisplayTemplates = Nothing
-                m_InputTemplates = Nothing
             End Set
+        End Property
+
+        ''' <summary>The unit system values are shown and typed in now (see EffectiveUnitSystem).</summary>
+        Private ReadOnly Property CurrentUnitSystem As UnitSystem
+            Get
+                Return EffectiveUnitSystem()
+            End Get
         End Property
 
         ''' <summary>The templates values are shown with, in the present unit system.</summary>
@@ -312,7 +318,11 @@ Namespace Belderio.CAD.Application
         ''' <summary>The templates values are shown with, in the present unit system.</summary>
         Public ReadOnly Property MeasureDisplayTemplates As UnitTemplates
             Get
-                If m_DisplayTemplates Is Nothing Then m_DisplayTemplates = New UnitTemplates(m_UnitSystem)
+                Dim system = CurrentUnitSystem
+                If m_DisplayTemplates Is Nothing OrElse m_DisplayTemplates.UnitSystem <> system Then
+                    m_DisplayTemplates = New UnitTemplates(system)
+                    m_InputTemplates = Nothing
+                End If
                 Return m_DisplayTemplates
             End Get
         End Property
@@ -324,9 +334,10 @@ Namespace Belderio.CAD.Application
         ''' </summary>
         Public ReadOnly Property MeasureInputTemplates As Object
             Get
+                Dim display = MeasureDisplayTemplates
                 If m_InputTemplates Is Nothing Then
-                    If m_MainAddOn IsNot Nothing Then m_InputTemplates = m_MainAddOn.CreateInputTemplates(MeasureDisplayTemplates)
-                    If m_InputTemplates Is Nothing Then m_InputTemplates = New InputTemplates(MeasureDisplayTemplates)
+                    If m_MainAddOn IsNot Nothing Then m_InputTemplates = m_MainAddOn.CreateInputTemplates(display)
+                    If m_InputTemplates Is Nothing Then m_InputTemplates = New InputTemplates(display)
                 End If
                 Return m_InputTemplates
             End Get
