@@ -51,7 +51,11 @@ Namespace Application
         Public Function ValidateDocument(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection Implements IApplicationAddOn.ValidateDocument
             Return Nothing
         End Function
+        Public MaterialsListed As Integer
         Public Sub UpdateMaterialsList(document As Belderio.CAD.Document.CADDocument) Implements IApplicationAddOn.UpdateMaterialsList
+            MaterialsListed += 1
+            Dim item As New Belderio.Quotation.QuoteItem("PEX-12") With {.Description = "1/2 in tubing", .BasePrice = 2.5, .RequiredIndividualQuantity = 4}
+            document.Quotation.SelectedProducts.Add(item)
         End Sub
     End Class
 

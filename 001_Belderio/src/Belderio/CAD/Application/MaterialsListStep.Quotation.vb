@@ -1,0 +1,46 @@
+Imports Belderio.Quotation
+
+Namespace Belderio.CAD.Application
+
+    Partial Public Class MaterialsListStep
+
+        ''' <summary>
+        ''' Shows the selected products of the current project's quotation (part number, description,
+        ''' quantity, price and total), the project and customer names and the total price; empties
+        ''' the grid without a project.
+        ''' </summary>
+        Private Sub ShowMaterials()
+            Dim doc = App.AW.CurrentDocument
+            If doc Is Nothing Then
+                Me.BindingSource1.DataSource = GetType(QuoteItem)
+                Me.lblTotalPrice.Text = ""
+                Exit Sub
+            End If
+            If Me.MaterialsGridView.Columns.Count = 0 Then
+                Me.MaterialsGridView.AutoGenerateColumns = False
+                For Each column In {New With {.Name = "PartNumber", .Header = "Part #"}, New With {.Name = "Description", .Header = "Description"},
+                                    New With {.Name = "Quantity", .Header = "Qty"}, New With {.Name = "BasePriceText", .Header = "Price"},
+                                    New With {.Name = "PriceTotalText", .Header = "Total"}}
+                    Me.MaterialsGridView.Columns.Add(New DataGridViewTextBoxColumn With {.DataPropertyName = column.Name, .HeaderText = column.Header, .Name = column.Name, .ReadOnly = True})
+                Next
+            End If
+            Dim products = doc.Quotation.SelectedProducts
+            Me.BindingSource1.DataSource = If(CType(products, Object), GetType(QuoteItem))
+            Me.MaterialsGridView.DataSource = Me.BindingSource1
+            Dim total As Double = 0
+            If products IsNot Nothing Then total = products.Sum(Function(p) p.PriceTotal)
+            Me.lblTotalPrice.Text = "Total Price: " & total.ToString("C2")
+            Me.lblProject.Text = "Project: " & doc.Header.Name
+            Dim customer = doc.Quotation.Customer
+            Me.LabelCustomer.Text = "Customer: " & If(customer Is Nothing, "", customer.FullName)
+        End Sub
+
+        ''' <summary>The quote items shown, in grid order.</summary>
+        Public ReadOnly Property ShownItems As IEnumerable(Of QuoteItem)
+            Get
+                Return Me.BindingSource1.List.OfType(Of QuoteItem)()
+            End Get
+        End Property
+    End Class
+
+End Namespace
