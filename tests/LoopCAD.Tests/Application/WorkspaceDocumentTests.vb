@@ -65,6 +65,29 @@ Namespace Application
         End Sub
 
         <Fact>
+        Public Sub A_save_keeps_the_file_it_replaces_and_a_backup_opens_as_a_new_project()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            aw.LoadMainAddon(New TestAddOn)
+            IO.Directory.CreateDirectory(TestAddOn.Folder)
+            Dim file = IO.Path.Combine(TestAddOn.Folder, "Backed " & Guid.NewGuid.ToString("N") & ".htg")
+            Dim doc = aw.NewDocument()
+            doc.Floorplans.CreateFloorplan("First")
+            aw.SaveDocument(file)
+            Dim before = If(IO.Directory.Exists(aw.BackupFolder), IO.Directory.GetFiles(aw.BackupFolder).Length, 0)
+            doc.Floorplans.CreateFloorplan("Second")
+            aw.SaveDocument()
+            Dim backups = IO.Directory.GetFiles(aw.BackupFolder, IO.Path.GetFileNameWithoutExtension(file) & "*")
+            Assert.Single(backups)
+            Assert.Equal(before + 1, IO.Directory.GetFiles(aw.BackupFolder).Length)
+
+            Assert.True(aw.RecoverBackup(backups(0)))
+            Assert.NotSame(doc, aw.CurrentDocument)
+            Assert.Equal("", aw.CurrentDocument.Filename)
+            Assert.Equal({"First"}, aw.CurrentDocument.Floorplans.Select(Function(f) f.Name))
+            aw.CloseDocument()
+        End Sub
+
+        <Fact>
         Public Sub Dragging_entities_moves_them_only_when_the_button_is_released()
             Dim doc As New CADDocument
             Dim fp = doc.Floorplans.CreateFloorplan("Main")

@@ -93,9 +93,53 @@ Namespace Belderio.CAD.Application
         ''' </summary>
         Public Sub SaveDocument(Optional ByVal fileName As String = Nothing)
             If String.IsNullOrEmpty(fileName) Then fileName = m_CurrentDocument.Filename
+            KeepBackup(fileName)
             m_CurrentDocument.Save(fileName)
             m_Settings.AddRecentFile(fileName)
         End Sub
+
+        ''' <summary>The folder the files replaced by a save are kept in (Backups in the settings folder).</summary>
+        Public ReadOnly Property BackupFolder As String
+            Get
+                Return IO.Path.Combine(m_MainAddOn.SettingsPath, "Backups")
+            End Get
+        End Property
+
+        ''' <summary>How many backups are kept; the oldest go first.</summary>
+        Public Const MaxBackups As Integer = 20
+
+        ''' <summary>
+        ''' Copies fileName, when it exists, into the backup folder as "name yyyyMMdd-HHmmss.ext"
+        ''' before it is written over, keeping the newest MaxBackups copies.
+        ''' </summary>
+        Private Sub KeepBackup(ByVal fileName As String)
+            If Not IO.File.Exists(fileName) Then Exit Sub
+            IO.Directory.CreateDirectory(BackupFolder)
+            Dim name = IO.Path.GetFileNameWithoutExtension(fileName) & " " & Date.Now.ToString("yyyyMMdd-HHmmss") & IO.Path.GetExtension(fileName)
+            IO.File.Copy(fileName, IO.Path.Combine(BackupFolder, name), True)
+            Dim old = New IO.DirectoryInfo(BackupFolder).GetFiles().OrderByDescending(Function(f) f.LastWriteTimeUtc).Skip(MaxBackups)
+            For Each f In old
+                f.Delete()
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Opens a backup as a new, unsaved project (saving asks where): backupFile, or one the user
+        ''' picks in the backup folder. False when none is picked.
+        ''' </summary>
+        Public Function RecoverBackup(Optional ByVal backupFile As String = Nothing) As Boolean
+            If String.IsNullOrEmpty(backupFile) Then
+                IO.Directory.CreateDirectory(BackupFolder)
+                Using dialog As New OpenFileDialog With {.InitialDirectory = BackupFolder, .Title = "Recover Backup"}
+                    If dialog.ShowDialog(m_MainForm) <> DialogResult.OK Then Return False
+                    backupFile = dialog.FileName
+                End Using
+            End If
+            Dim doc As CADDocument = CADDocument.Open(backupFile)
+            doc.Filename = ""
+            CurrentDocument = doc
+            Return True
+        End Function
 
         ''' <summary>Closes the current document; the views are told before it is let go.</summary>
         Public Sub CloseDocument()
