@@ -89,19 +89,21 @@ Namespace Belderio.CAD.Application.Snap
     ''' </summary>
     Public Class SnapData
         ''' <summary>Points snapped to first (end points, corners).</summary>
-        Public ReadOnly Property SnapPoints As New PointCollection
+        Public Property SnapPoints As New PointCollection
         ''' <summary>Points that end the drawing; snapped to like snap points.</summary>
-        Public ReadOnly Property TerminationPoints As New PointCollection
+        Public Property TerminationPoints As New PointCollection
         ''' <summary>Extra middle points; the middles of the snap vectors count too unless suppressed.</summary>
-        Public ReadOnly Property MidPoints As New PointCollection
+        Public Property MidPoints As New PointCollection
         ''' <summary>Vectors a point snaps onto (nearest point) and whose crossings are snapped to.</summary>
-        Public ReadOnly Property SnapVectors As New VectorCollection
+        Public Property SnapVectors As New VectorCollection
         ''' <summary>Guide lines: their crossings with each other and the snap vectors are snapped to, and points near them move onto them.</summary>
-        Public ReadOnly Property ApparentVectors As New VectorCollection
+        Public Property ApparentVectors As New VectorCollection
         ''' <summary>Vectors snapped onto only when nothing else is in reach.</summary>
-        Public ReadOnly Property SecondaryVectors As New VectorCollection
+        Public Property SecondaryVectors As New VectorCollection
         ''' <summary>Regions a point inside snaps into.</summary>
         Public ReadOnly Property SnapItems As New List(Of SnapRegion)
+        ''' <summary>The point being drawn from: with nothing else in reach, the direction from it snaps to the angle steps.</summary>
+        Public Property PreviousPoint As PointG
         ''' <summary>When set, the snapped point is kept on the line through this vector.</summary>
         Public Property ConstraintVector As Vector
         ''' <summary>Only geometry inside the current viewport is snapped to.</summary>
@@ -113,6 +115,11 @@ Namespace Belderio.CAD.Application.Snap
         ''' <summary>The middles of the snap vectors are not snapped to.</summary>
         Public Property SuppressSnapToMidPoints As Boolean
 
+        ''' <summary>A copy sharing the lists and points of this one (the lists may be replaced on the copy).</summary>
+        Public Function ShallowClone() As SnapData
+            Return DirectCast(Me.MemberwiseClone(), SnapData)
+        End Function
+
         ''' <summary>Empties every list and drops the constraint.</summary>
         Public Sub Clear()
             SnapPoints.Clear()
@@ -123,6 +130,7 @@ Namespace Belderio.CAD.Application.Snap
             SecondaryVectors.Clear()
             SnapItems.Clear()
             ConstraintVector = Nothing
+            PreviousPoint = Nothing
         End Sub
     End Class
 
@@ -149,6 +157,7 @@ Namespace Belderio.CAD.Application.Snap
         ''' <summary>Snaps raw to data within aperture (drawing units).</summary>
         Public Shared Function SnapPoint(ByVal data As SnapData, ByVal raw As PointG, ByVal aperture As Double) As SnapResult
             Dim result As SnapResult = SnapPointUnconstrained(data, raw, aperture)
+            If Not result.IsSnapped AndAlso data.PreviousPoint IsNot Nothing Then result = SnapToAngle(data.PreviousPoint, raw, aperture, result)
             If data.ConstraintVector IsNot Nothing AndAlso Not data.ConstraintVector.IsZeroLength Then
                 ' The point is kept on the constraint line: the snapped spot is moved onto it.
                 Dim onLine = ProjectOnLine(data.ConstraintVector, result.SnappedLocation)
@@ -223,16 +232,24 @@ Namespace Belderio.CAD.Application.Snap
             Dim aperture = CurrentWorldSnapSize()
             Dim result = SnapPoint(data, raw, aperture)
             If result.IsSnapped OrElse lastPoint Is Nothing Then Return result
-            Dim leg As New Vector(lastPoint, raw)
+            Return SnapToAngle(lastPoint, raw, aperture, result)
+        End Function
+
+        ''' <summary>
+        ''' The direction from fromPoint to raw turned to the nearest angle step, when raw is within
+        ''' aperture of it; else result unchanged.
+        ''' </summary>
+        Private Shared Function SnapToAngle(ByVal fromPoint As PointG, ByVal raw As PointG, ByVal aperture As Double, ByVal result As SnapResult) As SnapResult
+            Dim leg As New Vector(fromPoint, raw)
             If leg.IsZeroLength Then Return result
             Dim stepDegrees As Double = App.AW.Settings.SnapSettings.AngleSnapIncrement
             If stepDegrees <= 0 Then Return result
             Dim angle As Double = Math.Round(leg.AngleDegrees / stepDegrees) * stepDegrees * Math.PI / 180.0
-            Dim onAngle = lastPoint.OffsetPolar(leg.Length * Math.Cos(leg.AngleRadians - angle), angle)
+            Dim onAngle = fromPoint.OffsetPolar(leg.Length * Math.Cos(leg.AngleRadians - angle), angle)
             If onAngle.DistancePointToPoint(raw) < aperture Then
                 result.SnappedLocation = onAngle
                 result.SnapType = avSnapPointType.AnglePoint
-                result.SnappedVector = New Vector(lastPoint, onAngle)
+                result.SnappedVector = New Vector(fromPoint, onAngle)
             End If
             Return result
         End Function
