@@ -17,12 +17,12 @@ Namespace Belderio.CAD.Application
         Private m_PageNumber As Integer
         Friend WithEvents PageHeader As PageHeader
         Friend WithEvents PageFooter As PageFooter
-        Friend TitleLabel As Label
-        Friend SubTitleLabel As Label
-        Friend ProjectLabel As Label
-        Friend LegendLabel As Label
-        Friend DisclaimerLabel As Label
-        Friend PageFooterLabel As Label
+        Protected Friend TitleLabel As Label
+        Protected Friend SubTitleLabel As Label
+        Protected Friend ProjectLabel As Label
+        Protected Friend LegendLabel As Label
+        Protected Friend DisclaimerLabel As Label
+        Protected Friend PageFooterLabel As Label
 #End Region
 
         ''' <summary>A report of the current document, paperWidth inches wide.</summary>
@@ -88,6 +88,8 @@ Namespace Belderio.CAD.Application
         Public Property Legend As String = ""
         ''' <summary>The disclaimer at the bottom of each page.</summary>
         Public Property Disclaimer As String = ""
+        ''' <summary>The disclaimer that applies to all the program's reports, printed after Disclaimer.</summary>
+        Public Property GeneralDisclaimer As String = ""
 
         ''' <summary>The page being laid out, from 1.</summary>
         Public ReadOnly Property PageNumber As Integer
@@ -117,7 +119,7 @@ Namespace Belderio.CAD.Application
 
         Private Sub PageFooter_Format(ByVal sender As Object, ByVal e As EventArgs) Handles PageFooter.Format
             LegendLabel.Text = Legend
-            DisclaimerLabel.Text = Disclaimer
+            DisclaimerLabel.Text = String.Join(" ", {Disclaimer, GeneralDisclaimer}.Where(Function(d) Not String.IsNullOrEmpty(d)))
             Dim madeWith As String = ""
             If App.AW.MainAddOn IsNot Nothing Then madeWith = App.AW.MainAddOn.Info.CreatedUsingText
             PageFooterLabel.Text = (madeWith & "    " & Date.Today.ToShortDateString() & "    Page " & m_PageNumber).Trim()
