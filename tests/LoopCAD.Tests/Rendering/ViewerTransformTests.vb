@@ -51,7 +51,7 @@ Namespace Rendering
                 ' The middle pixel shows the centre; 20 pixels right and up is 10 units right and up.
                 Assert.Equal(New PointF(10, 5), v.ScreenToWorld(100, 50))
                 Assert.Equal(New PointF(20, 15), v.ScreenToWorld(120, 30))
-                Assert.Equal(New PointF(120, 30), v.WorldToScreen(New PointF(20, 15)))
+                Assert.Equal(New Point(120, 30), v.WorldToWindow(New PointF(20, 15)))
             End Using
         End Sub
 

@@ -145,11 +145,11 @@ Namespace Belderio.CAD.Application
             Return New PointF(CSng(m_center.X + (x - w.Width / 2) / m_zoom), CSng(m_center.Y - (y - w.Height / 2) / m_zoom))
         End Function
 
-        ''' <summary>The pixel of this view showing the drawing point.</summary>
-        Public Function WorldToScreen(ByVal point As PointF) As PointF
-            Dim pts As PointF() = {point}
+        ''' <summary>The pixel of this view showing the drawing point (rounded).</summary>
+        Public Function WorldToWindow(ByVal location As PointF) As Point
+            Dim pts As PointF() = {location}
             WorldToScreenMatrix.TransformPoints(pts)
-            Return pts(0)
+            Return System.Drawing.Point.Round(pts(0))
         End Function
 
         ''' <summary>Zooms by the factor keeping the drawing point under the pixel x, y in place.</summary>
@@ -182,8 +182,11 @@ Namespace Belderio.CAD.Application
             ZoomExtents(r)
         End Sub
 
-        ''' <summary>A renderer drawing straight on the view, for drawing between paints.</summary>
-        Public Function CreateRenderer() As ViewRenderer
+        ''' <summary>
+        ''' A renderer drawing straight on the view, for drawing between paints; the caller
+        ''' disposes it.
+        ''' </summary>
+        Public Function GetRender() As ViewRenderer
             Return New ViewRenderer(CreateGraphics, WorldToScreenMatrix, ClientRectangle, True)
         End Function
 #End Region
