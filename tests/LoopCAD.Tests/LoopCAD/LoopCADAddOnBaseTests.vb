@@ -105,6 +105,7 @@ Namespace LoopCAD
                 End Get
             End Property
             Protected Overrides Sub InitProvider()
+                m_RadiantProvider = Belderio.Radiant.GenericMaterials.LoopCADData.Instance
             End Sub
             Public Overrides Function SelectWaterTempControlScheme(settings As Belderio.Radiant.WaterTempControlSchemeSettings, document As Belderio.CAD.Document.CADDocument) As WaterTempControlSelectionDialogResult
                 Return Nothing
@@ -226,6 +227,44 @@ Namespace LoopCAD
             Assert.True(addOn.CreateDefaultCommercialDocument().DesignSettings.IsCommercialMode)
             doc.CreatedUsing = "Other,1.0,OTHERMAKER"
             Assert.False(addOn.IsProjectSameOEM(doc))
+        End Sub
+
+        <Fact>
+        Public Sub GetMaxCircuitsPerManifold_TakesTheModelsLoopsElseTheDefaultModels()
+            Dim addOn As New TestAddOn(Nothing)
+            addOn.Start()
+            Dim provider = Belderio.Radiant.GenericMaterials.LoopCADData.Instance
+            Dim doc As New CADDocument
+            Assert.Equal(provider.ManifoldTypes("MANCOPPER_2").MaxLoops, addOn.GetMaxCircuitsPerManifold("MANCOPPER_2", doc, Nothing))
+            Assert.Equal(provider.GetDefaultRadiantManifoldType().MaxLoops, addOn.GetMaxCircuitsPerManifold("GONE", doc, Nothing))
+            doc.RadiantDesignDefaults.IsSnowMeltProject = True
+            Assert.Equal(provider.GetDefaultSnowMeltManifoldType().MaxLoops, addOn.GetMaxCircuitsPerManifold(Nothing, doc, Nothing))
+        End Sub
+
+        <Fact>
+        Public Sub ResetPanelSettings_RestoresStructureSpacingAndTheCategorysLengths()
+            Dim addOn As New TestAddOn(Nothing)
+            addOn.Start()
+            Dim provider = Belderio.Radiant.GenericMaterials.LoopCADData.Instance
+            Dim original = provider.SafeGetPanelStructure("SLAB_ON_GRADE")
+            Dim panel As New Belderio.Radiant.RadiantPanel With {.PanelStructure = original.Clone(), .TubeTypeID = "PEX_1_2"}
+            panel.PanelStructure.Name = "Edited"
+            panel.DefaultSpacing = Nothing
+            panel.TargetLength = Nothing
+
+            addOn.ResetPanelSettings(panel, Belderio.Radiant.ProjectCategoryEnum.Commercial)
+            Dim commercial = provider.MaxRecommendedCircuitLength(original, provider.SafeGetTubeType("PEX_1_2"), Belderio.Radiant.ProjectCategoryEnum.Commercial)
+            Assert.Equal(original.Name, panel.PanelStructure.Name)
+            Assert.NotSame(original, panel.PanelStructure)
+            Assert.Equal(panel.GetResetSpacing(), panel.DefaultSpacing)
+            Assert.NotNull(panel.DefaultSpacing)
+            Assert.Equal(commercial.TargetLength.Value, panel.TargetLength.Value, 6)
+            Assert.Equal(commercial.MaxLength.Value, panel.CircuitWarningLimit.Value, 6)
+
+            addOn.ResetPanelSettings(panel, Belderio.Radiant.ProjectCategoryEnum.Residential)
+            Dim residential = provider.MaxRecommendedCircuitLength(original, provider.SafeGetTubeType("PEX_1_2"), Belderio.Radiant.ProjectCategoryEnum.Residential)
+            Assert.NotEqual(commercial.TargetLength.Value, residential.TargetLength.Value)
+            Assert.Equal(residential.TargetLength.Value, panel.TargetLength.Value, 6)
         End Sub
 
         <Fact>
