@@ -152,6 +152,13 @@ Namespace Belderio.CAD.Document
         Private m_ConstructionDefaults As New ConstructionDefaults
         Private m_RadiantHeatingSystem As RadiantHeatingSystem
         Private m_QuickDesignSettings As QuickDesignSettings
+        Private m_DuctDefaults As DuctDefaults
+        Private m_DesignUnits As UnitOptions = DesignUnitsCollection(0)
+        <NonSerialized()> Private m_DesignErrors As DesignValidation.DesignErrorCollection
+        Private Shared ReadOnly s_DesignUnitsCollection As New UnitOptionsCollection From {
+            New UnitOptions("IMPERIAL", "Imperial (ft, in, °F, Btu/h)", UnitSystem.Imperial),
+            New UnitOptions("METRIC", "Metric (m, mm, °C, W)", UnitSystem.Metric)}
+        Private m_Quotation As New Quotation.Quotation
         <NonSerialized()> Private m_Filename As String = ""
         <NonSerialized()> Private m_IsDirty As Boolean
         <NonSerialized()> Private m_IsReadOnly As Boolean
@@ -185,6 +192,7 @@ Namespace Belderio.CAD.Document
             m_ConstructionDefaults.AttachDocument(Me)
             m_RadiantHeatingSystem = New RadiantHeatingSystem(Me)
             m_QuickDesignSettings = New QuickDesignSettings(Me)
+            m_DuctDefaults = New DuctDefaults(Me)
         End Sub
 
 #Region "Settings"
@@ -203,16 +211,62 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The constructions new building parts of the project get.</summary>
-        Public ReadOnly Property ConstructionDefaults As ConstructionDefaults
+        Public Property ConstructionDefaults As ConstructionDefaults
             Get
                 Return m_ConstructionDefaults
             End Get
+            Set(value As ConstructionDefaults)
+                m_ConstructionDefaults = value
+                If value IsNot Nothing Then value.AttachDocument(Me)
+            End Set
         End Property
 
         ''' <summary>The project's radiant system: water temperature supplies, manifolds, circuits.</summary>
         Public ReadOnly Property RadiantHeatingSystem As RadiantHeatingSystem
             Get
                 Return m_RadiantHeatingSystem
+            End Get
+        End Property
+
+        ''' <summary>The units options a project can choose from.</summary>
+        Public Shared ReadOnly Property DesignUnitsCollection As UnitOptionsCollection
+            Get
+                Return s_DesignUnitsCollection
+            End Get
+        End Property
+
+        ''' <summary>The units the project is designed in.</summary>
+        Public Property DesignUnits As UnitOptions
+            Get
+                Return m_DesignUnits
+            End Get
+            Set(value As UnitOptions)
+                m_DesignUnits = value
+            End Set
+        End Property
+
+        ''' <summary>The errors found by the last validation of the design (empty before any).</summary>
+        Public Property DesignErrors As DesignValidation.DesignErrorCollection
+            Get
+                If m_DesignErrors Is Nothing Then m_DesignErrors = New DesignValidation.DesignErrorCollection
+                Return m_DesignErrors
+            End Get
+            Set(value As DesignValidation.DesignErrorCollection)
+                m_DesignErrors = value
+            End Set
+        End Property
+
+        ''' <summary>The project's forced-air defaults.</summary>
+        Public ReadOnly Property DuctDefaults As DuctDefaults
+            Get
+                Return m_DuctDefaults
+            End Get
+        End Property
+
+        ''' <summary>The project's quotation: products, prices, customer.</summary>
+        Public ReadOnly Property Quotation As Quotation.Quotation
+            Get
+                Return m_Quotation
             End Get
         End Property
 
@@ -373,10 +427,13 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The heat lost to infiltration as last worked out for the whole building.</summary>
-        Public ReadOnly Property InfiltrationHeatLoss As HeatLoss.InfiltrationHeatLoss
+        Public Property InfiltrationHeatLoss As HeatLoss.InfiltrationHeatLoss
             Get
                 Return m_InfiltrationHeatLoss
             End Get
+            Set(value As HeatLoss.InfiltrationHeatLoss)
+                m_InfiltrationHeatLoss = value
+            End Set
         End Property
 
         ''' <summary>The CSA building model last built from the project (not saved), or Nothing.</summary>
@@ -390,11 +447,14 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The entities the user has selected (not saved, not undone).</summary>
-        Public ReadOnly Property SelectedObjects As EntityCollection
+        Public Property SelectedObjects As EntityCollection
             Get
                 If m_SelectedObjects Is Nothing Then m_SelectedObjects = New EntityCollection
                 Return m_SelectedObjects
             End Get
+            Set(value As EntityCollection)
+                m_SelectedObjects = value
+            End Set
         End Property
 #End Region
 
@@ -536,6 +596,23 @@ Namespace Belderio.CAD.Document
         ''' <summary>Closes the open transaction without raising TransactionComplete.</summary>
         Public Sub CommitTransactionNoEvents()
             If m_UndoManager.CommitTransaction() Then m_IsDirty = True
+        End Sub
+
+        ''' <summary>True while a transaction is open.</summary>
+        Public ReadOnly Property IsTransactionOpen As Boolean
+            Get
+                Return m_UndoManager.InTransaction
+            End Get
+        End Property
+
+        ''' <summary>Closes the open transaction keeping its changes but leaving nothing to undo (and raising no event).</summary>
+        Public Sub StopTransaction()
+            If m_UndoManager.StopTransaction() Then m_IsDirty = True
+        End Sub
+
+        ''' <summary>Marks the project as changed since it was saved.</summary>
+        Public Sub InvalidateSave()
+            m_IsDirty = True
         End Sub
 
         ''' <summary>Reverts the changes of the open transaction and closes it.</summary>
