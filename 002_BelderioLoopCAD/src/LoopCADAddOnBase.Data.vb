@@ -78,6 +78,18 @@ Partial Public MustInherit Class LoopCADAddOnBase
         Return String.Empty
     End Function
 
+    ''' <summary>A legend the add-on puts on report for document; the generic add-on puts none.</summary>
+    Public Overridable Function CustomReportLegend(report As IReport, document As CADDocument) As String
+        Return String.Empty
+    End Function
+
+    ''' <summary>The disclaimer of document's heat loss method.</summary>
+    Public Function Disclaimer(document As CADDocument) As String
+        Dim method = SafeGetHeatlossMethod(document)
+        If method Is Nothing Then Return String.Empty
+        Return method.Disclaimer
+    End Function
+
     ''' <summary>A maker's own 3D model of a heat transfer plate; Nothing draws the plain plate.</summary>
     Public Overridable Function GetCustomHTPModel(plate As Object) As Belderio.CAD.Rendering.EntityList3D
         Return Nothing

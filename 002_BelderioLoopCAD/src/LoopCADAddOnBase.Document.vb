@@ -219,6 +219,18 @@ Partial Public MustInherit Class LoopCADAddOnBase
         Return parts.Length > 2 AndAlso String.Equals(parts(2).Trim(), Info.OEMID, StringComparison.OrdinalIgnoreCase)
     End Function
 
+    ''' <summary>True when document is native to the add-on: made for this add-on's maker.</summary>
+    Public Overridable Function IsNativeMode(document As CADDocument) As Boolean
+        Return IsProjectSameOEM(document)
+    End Function
+
+    ''' <summary>
+    ''' An add-on's chance to adjust the outline circuits are laid out in before a room's circuits
+    ''' are made; the generic add-on lays out in the outline as it is.
+    ''' </summary>
+    Public Overridable Sub PreprocessCircuitLayout(room As Belderio.CAD.Document.DrawingEntities.Room, entry As CircuitEntry, loopPolygon As Belderio.CAD.Geometry.Polygon)
+    End Sub
+
     ''' <summary>After heating, cooling or snow melt was switched: the project's settings are checked again.</summary>
     Public Overridable Sub OnRadiantSystemTypeChanged(document As CADDocument)
         ValidateProjectSettings(document)
