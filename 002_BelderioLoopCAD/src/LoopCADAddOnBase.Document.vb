@@ -228,7 +228,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' An add-on's chance to adjust the outline circuits are laid out in before a room's circuits
     ''' are made; the generic add-on lays out in the outline as it is.
     ''' </summary>
-    Public Overridable Sub PreprocessCircuitLayout(room As Belderio.CAD.Document.DrawingEntities.Room, entry As CircuitEntry, loopPolygon As Belderio.CAD.Geometry.Polygon)
+    Public Overridable Sub PreprocessCircuitLayout(room As Belderio.CAD.Document.DrawingEntities.Room, entry As CircuitEntry, loopPolygon As Belderio.CAD.Geometry.GeneralPolygon)
     End Sub
 
     ''' <summary>After heating, cooling or snow melt was switched: the project's settings are checked again.</summary>
