@@ -10,6 +10,13 @@ Partial Public MustInherit Class LoopCADAddOnBase
 #End Region
 
 #Region "Product data"
+    ''' <summary>The edition and feature flags, as the property pages take them (a new copy each call).</summary>
+    Public ReadOnly Property ApplicationConfiguration As Configuration.ApplicationConfiguration
+        Get
+            Return New Configuration.ApplicationConfigurationFactory().Make()
+        End Get
+    End Property
+
     ''' <summary>
     ''' The fluids projects may use: water, and ethylene and propylene glycol from 10% to 60% in
     ''' steps of 10%.
