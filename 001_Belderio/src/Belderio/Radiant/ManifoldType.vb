@@ -31,6 +31,9 @@ Namespace Belderio.Radiant
         ''' <summary>True for the default model of its kind.</summary>
         Public Property IsDefault As Boolean
 
+        ''' <summary>The connection of the supply and return ports (Nothing when unknown).</summary>
+        Public Property InletConnection As SupplyReturn.FittingConnection
+
         ''' <summary>The type name.</summary>
         Public Overrides Function ToString() As String
             Return ManifoldSettings.TypeName

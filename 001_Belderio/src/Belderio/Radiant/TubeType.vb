@@ -83,6 +83,11 @@ Namespace Belderio.Radiant
         Public Property MapToStock As Boolean
 
         ''' <summary>
+        ''' The connections fitting ends take on this tube.
+        ''' </summary>
+        Public ReadOnly Property Connections As New SupplyReturn.FittingConnectionCollection
+
+        ''' <summary>
         ''' Display text: nominal size and family name, for example 5/8" PEX.
         ''' </summary>
         Public ReadOnly Property Text As String

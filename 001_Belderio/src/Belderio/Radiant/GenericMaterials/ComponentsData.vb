@@ -1,3 +1,4 @@
+Imports Belderio.Radiant.SupplyReturn
 Imports Belderio.Quotation
 Imports Belderio.Radiant.GenericMaterials.Radiant.Components
 
@@ -25,8 +26,43 @@ Namespace Belderio.Radiant.GenericMaterials
     ''' </summary>
     Public Class ComponentsData
 
-        ''' <summary>Every component.</summary>
-        Public ReadOnly Property Components As New ComponentCollection
+        ''' <summary>Every component, with its folders.</summary>
+        Public ReadOnly Property Components As New FolderedComponentCollection
+
+        ''' <summary>The top folders of the catalogue.</summary>
+        Public ReadOnly Property Folders As ComponentFolderCollection
+            Get
+                Return Components.Folders
+            End Get
+        End Property
+
+        ''' <summary>Every folder, each before its subfolders.</summary>
+        Public ReadOnly Property AllFolders As ComponentFolderCollection
+            Get
+                Dim result As New ComponentFolderCollection
+                For Each f As ComponentFolder In Folders
+                    f.AddWithSubFolders(result)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The pictures of the parts.</summary>
+        Public ReadOnly Property MediaProvider As New MediaProvider
+
+        ''' <summary>The fitting families of the catalogue.</summary>
+        Public ReadOnly Property FittingFamilies As New FittingFamilyCollection
+
+        ''' <summary>The fitting families of the fitting group.</summary>
+        Public Function FittingFamiliesForGroup(ByVal fittingGroupID As String) As FittingFamilyCollection
+            Return FittingFamilies.QueryByGroup(fittingGroupID)
+        End Function
+
+        ''' <summary>Adds the component to the components and to the folder of the path (folders split by /).</summary>
+        Public Sub AddToFolder(ByVal folderPath As String, ByVal component As Component)
+            Components.Add(component)
+            Components.GetFolder(folderPath).ComponentIDs.Add(component.ID)
+        End Sub
 
         ''' <summary>The tubing parts by kind.</summary>
         Public ReadOnly Property TubingData As New TubingComponentsData
@@ -67,14 +103,16 @@ Namespace Belderio.Radiant.GenericMaterials
             Select Case kind
                 Case "straight"
                     TubingData.StraightLengths.Add(part)
+                    AddToFolder("Tubing/Straight lengths", part)
                 Case "perUnit"
                     TubingData.PerUnitLengthCoilTubing.Add(part)
+                    AddToFolder("Tubing/By length", part)
                 Case "coil"
                     TubingData.Coils.Add(part)
+                    AddToFolder("Tubing/Coils", part)
                 Case Else
                     Throw New ArgumentException("Unknown kind of tubing part: " & kind, "kind")
             End Select
-            Components.Add(part)
         End Sub
 
     End Class

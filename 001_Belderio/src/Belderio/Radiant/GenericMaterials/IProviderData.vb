@@ -61,6 +61,15 @@ Namespace Belderio.Radiant.GenericMaterials
         ''' <summary>Lets the user pick a manifold type, starting from current.</summary>
         Function SelectManifold(ByVal current As ManifoldSettings, ByVal isSnowMelt As Boolean) As ManifoldSelectionDialogResult
 
+        ''' <summary>Supply and return tube types with the fittings that join them on the drawing.</summary>
+        ReadOnly Property SupplyReturnPlumbingData As Fittings.PlumbingData
+
+        ''' <summary>The ways to join the tube to the manifold, of the fitting family (any when empty).</summary>
+        Function GetSRFittingsSelections(ByVal manifoldSettings As ManifoldSettings, ByVal tubeType As TubeType, ByVal fittingFamilyID As String, ByVal projectSettings As Storage) As SupplyReturn.IFittingSelectionCollection
+
+        ''' <summary>True when the fitting family fits the tube type's fitting group.</summary>
+        Function IsFittingFamilyCompatibleWithTubeType(ByVal fittingFamilyID As String, ByVal tubeTypeID As String) As Boolean
+
         ''' <summary>Recommended circuit lengths of the tube in the panel for the kind of project.</summary>
         Function MaxRecommendedCircuitLength(ByVal panelStructure As RadiantPanelStructure, ByVal tubeType As TubeType, ByVal category As ProjectCategoryEnum) As CircuitLengthLimits
 

@@ -280,6 +280,7 @@ Namespace Belderio.Radiant.GenericMaterials
                 If e.@default = "snowmelt" Then m_DefaultSnowMeltManifold = m
                 m_ManifoldTypes.Add(m)
             Next
+            LoadFittings(data)
         End Sub
 
         Friend Shared Function ReadPanelStructure(ByVal e As XElement) As RadiantPanelStructure

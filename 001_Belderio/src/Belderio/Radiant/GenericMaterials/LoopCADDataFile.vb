@@ -4,7 +4,9 @@ Namespace Belderio.Radiant.GenericMaterials
     ''' The generic catalogue that ships with the program: fitting groups, tube families and tube
     ''' types (sizes in inches, circuit lengths in feet), attachment methods, panel structures
     ''' (layers top first; thickness in inches, conductivity k in W/m·K, R in m²K/W) and manifold
-    ''' types (flow in US gpm); tubing parts are coils and straight lengths (length in feet). A file LoopCADData.xml of the same form beside the assembly is read
+    ''' types (flow in US gpm, inlet connection); fitting families, the drawing's fittings generated
+    ''' for each size listed (equivalent length of each end in feet) and the supply and return
+    ''' parts that join tubing to a manifold inlet (K referred to the tube); tubing parts are coils and straight lengths (length in feet). A file LoopCADData.xml of the same form beside the assembly is read
     ''' instead when present.
     ''' </summary>
     Partial Public Class LoopCADData
@@ -76,6 +78,32 @@ Namespace Belderio.Radiant.GenericMaterials
                         <Fastener id="FAST_TIES" text="Wire ties to reinforcement"/>
                     </AttachmentMethod>
                 </AttachmentMethods>
+                <FittingFamilies>
+                    <FittingFamily id="PEX_CRIMP" text="PEX crimp fittings" group="PEX"/>
+                    <FittingFamily id="PEX_EXPANSION" text="PEX cold expansion fittings" group="PEX"/>
+                    <FittingFamily id="CU_SWEAT" text="Copper sweat fittings" group="COPPER"/>
+                </FittingFamilies>
+                <Fittings>
+                    <Fitting family="PEX_CRIMP" kind="Elbow" angle="90" text="90° elbow" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" eqLength="3.0 3.5 4.0 5.0 6.0 7.5 9.5"/>
+                    <Fitting family="PEX_CRIMP" kind="Coupler" reducing="true" text="coupling" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" eqLength="0.8 1.0 1.2 1.5 1.8 2.2 2.8"/>
+                    <Fitting family="PEX_CRIMP" kind="Tee" reducing="true" text="tee" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" eqLength="1.0 1.2 1.5 1.8 2.2 2.8 3.5" branchEqLength="4.0 4.5 5.0 6.5 8.0 10 13"/>
+                    <Fitting family="PEX_CRIMP" kind="InlineValve" text="ball valve" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" eqLength="1.0 1.2 1.4 1.8 2.2 2.6 3.2"/>
+                    <Fitting family="PEX_EXPANSION" kind="Elbow" angle="90" text="90° elbow" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" eqLength="2.0 2.5 3.0 3.8 4.5 5.5 7.0"/>
+                    <Fitting family="PEX_EXPANSION" kind="Coupler" reducing="true" text="coupling" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" eqLength="0.5 0.6 0.8 1.0 1.2 1.5 1.8"/>
+                    <Fitting family="PEX_EXPANSION" kind="Tee" reducing="true" text="tee" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" eqLength="0.7 0.9 1.1 1.3 1.6 2.0 2.5" branchEqLength="3.0 3.5 4.0 5.0 6.0 7.5 10"/>
+                    <Fitting family="CU_SWEAT" kind="Elbow" angle="90" text="90° elbow" sizes="1/2 3/4 1 1-1/4 1-1/2 2 2-1/2 3" eqLength="1.0 2.0 2.5 3.0 4.0 5.5 7.0 9.0"/>
+                    <Fitting family="CU_SWEAT" kind="Elbow" angle="45" text="45° elbow" sizes="1/2 3/4 1 1-1/4 1-1/2 2 2-1/2 3" eqLength="0.5 0.75 1.0 1.2 1.5 2.0 2.5 3.5"/>
+                    <Fitting family="CU_SWEAT" kind="Coupler" reducing="true" text="coupling" sizes="1/2 3/4 1 1-1/4 1-1/2 2 2-1/2 3" eqLength="0.2 0.25 0.3 0.4 0.5 0.6 0.8 1.0"/>
+                    <Fitting family="CU_SWEAT" kind="Tee" reducing="true" text="tee" sizes="1/2 3/4 1 1-1/4 1-1/2 2 2-1/2 3" eqLength="0.5 0.6 0.8 1.0 1.3 1.8 2.2 2.8" branchEqLength="2.0 3.0 4.5 5.5 7.0 9.0 12 15"/>
+                    <Fitting family="CU_SWEAT" kind="InlineValve" text="ball valve" sizes="1/2 3/4 1 1-1/4 1-1/2 2 2-1/2 3" eqLength="0.4 0.5 0.6 0.8 1.0 1.3 1.6 2.0"/>
+                </Fittings>
+                <SupplyReturnParts>
+                    <Part id="PXC_MA" family="PEX_CRIMP" text="PEX crimp male adapter" a="PEX" b="NPT" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" bSizes="1/2 3/4 3/4 1 1-1/4 1-1/2 2" k="1.5"/>
+                    <Part id="PXE_MA" family="PEX_EXPANSION" text="PEX expansion male adapter" a="PEX" b="NPT" sizes="1/2 5/8 3/4 1 1-1/4 1-1/2 2" bSizes="1/2 3/4 3/4 1 1-1/4 1-1/2 2" k="0.8"/>
+                    <Part id="CU_MA" family="CU_SWEAT" text="Copper male adapter" a="COPPER" b="NPT" sizes="1/2 3/4 1 1-1/4 1-1/2 2 2-1/2 3" k="0.1"/>
+                    <Part id="CU_RC" family="CU_SWEAT" text="Copper reducing coupling" a="COPPER" b="COPPER" reducing="true" sizes="1/2 3/4 1 1-1/4 1-1/2 2 2-1/2 3" k="0.5"/>
+                    <Part id="NPT_RB" family="" text="Reducing bushing" a="NPT" b="NPT" reducing="true" sizes="1/2 3/4 1 1-1/4 1-1/2 2" k="0.6"/>
+                </SupplyReturnParts>
                 <PanelStructures>
                     <PanelStructure id="SLAB_ON_GRADE" name="Slab on grade" category="Slab" type="Slab" attachment="ID_EMBEDDED" fastener="FAST_TIES" maxSpacing="24">
                         <TubingLayer name="Concrete" thickness="4" k="1.44" offset="2" offsetFrom="fromTop" spacing="12" texture="CONCRETE"/>
@@ -97,14 +125,14 @@ Namespace Belderio.Radiant.GenericMaterials
                     </PanelStructure>
                 </PanelStructures>
                 <ManifoldTypes>
-                    <ManifoldType id="MANBRASS" name="Brass manifold with flow meters" maxLoops="12" maxFlow="14" actuators="true" default="radiant" picture="MANBRASS"/>
-                    <ManifoldType id="MANSTAINLESSSTEEL" name="Stainless steel manifold with flow meters" maxLoops="12" maxFlow="14" actuators="true" picture="MANSTAINLESSSTEEL"/>
-                    <ManifoldType id="MANMODULARPLASTIC" name="Modular plastic manifold" maxLoops="12" maxFlow="10" actuators="true" picture="MANMODULARPLASTIC"/>
-                    <ManifoldType id="MANASSEMBLEDPANEL" name="Assembled manifold panel with mixing" maxLoops="12" maxFlow="14" actuators="true" circulator="true" waterTempControl="true" picture="MANASSEMBLEDPANEL"/>
-                    <ManifoldType id="MANCOPPER_1" name="1&quot; copper header" maxLoops="10" maxFlow="12" picture="MANCOPPER"/>
-                    <ManifoldType id="MANCOPPER_1_12" name="1-1/2&quot; copper header" maxLoops="12" maxFlow="25" picture="MANCOPPER"/>
-                    <ManifoldType id="MANCOPPER_2" name="2&quot; copper header" maxLoops="16" maxFlow="45" picture="MANCOPPER"/>
-                    <ManifoldType id="MANHIFLOW" name="High flow manifold" maxLoops="12" maxFlow="30" actuators="true" default="snowmelt" picture="MANHIFLOW"/>
+                    <ManifoldType id="MANBRASS" inlet="NPT 1" name="Brass manifold with flow meters" maxLoops="12" maxFlow="14" actuators="true" default="radiant" picture="MANBRASS"/>
+                    <ManifoldType id="MANSTAINLESSSTEEL" inlet="NPT 1" name="Stainless steel manifold with flow meters" maxLoops="12" maxFlow="14" actuators="true" picture="MANSTAINLESSSTEEL"/>
+                    <ManifoldType id="MANMODULARPLASTIC" inlet="NPT 1" name="Modular plastic manifold" maxLoops="12" maxFlow="10" actuators="true" picture="MANMODULARPLASTIC"/>
+                    <ManifoldType id="MANASSEMBLEDPANEL" inlet="NPT 1-1/4" name="Assembled manifold panel with mixing" maxLoops="12" maxFlow="14" actuators="true" circulator="true" waterTempControl="true" picture="MANASSEMBLEDPANEL"/>
+                    <ManifoldType id="MANCOPPER_1" inlet="COPPER 1" name="1&quot; copper header" maxLoops="10" maxFlow="12" picture="MANCOPPER"/>
+                    <ManifoldType id="MANCOPPER_1_12" inlet="COPPER 1-1/2" name="1-1/2&quot; copper header" maxLoops="12" maxFlow="25" picture="MANCOPPER"/>
+                    <ManifoldType id="MANCOPPER_2" inlet="COPPER 2" name="2&quot; copper header" maxLoops="16" maxFlow="45" picture="MANCOPPER"/>
+                    <ManifoldType id="MANHIFLOW" inlet="NPT 1-1/2" name="High flow manifold" maxLoops="12" maxFlow="30" actuators="true" default="snowmelt" picture="MANHIFLOW"/>
                 </ManifoldTypes>
             </LoopCADData>
 
