@@ -105,6 +105,7 @@ Namespace Belderio.Radiant.GenericMaterials
                     TubingData.StraightLengths.Add(part)
                     AddToFolder("Tubing/Straight lengths", part)
                 Case "perUnit"
+                    part.IsPerUnitLengthComponent = True
                     TubingData.PerUnitLengthCoilTubing.Add(part)
                     AddToFolder("Tubing/By length", part)
                 Case "coil"

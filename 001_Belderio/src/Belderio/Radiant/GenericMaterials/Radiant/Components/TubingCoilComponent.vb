@@ -17,6 +17,16 @@ Namespace Belderio.Radiant.GenericMaterials.Radiant.Components
         ''' <summary>The tube type.</summary>
         Public Property TubeType As TubeType
 
+        ''' <summary>True for tubing sold by the unit length rather than by the coil.</summary>
+        Public Property IsPerUnitLengthComponent As Boolean
+
+        ''' <summary>The longest run of tube one part gives without a splice: its length.</summary>
+        Public ReadOnly Property MaxLength As Measure(Of UnitLength)
+            Get
+                Return Length
+            End Get
+        End Property
+
     End Class
 
     ''' <summary>
