@@ -91,9 +91,10 @@ Namespace Application
         Public Valid As Boolean = True
         Public Visible As Boolean = True
         Private ReadOnly m_ID As String
-        Private ReadOnly m_Control As New Panel
-        Public Sub New(id As String)
+        Private ReadOnly m_Control As Control
+        Public Sub New(id As String, Optional control As Control = Nothing)
             m_ID = id
+            m_Control = If(control, New Panel)
         End Sub
         Public ReadOnly Property ID As String Implements IViewInterface.ID
             Get

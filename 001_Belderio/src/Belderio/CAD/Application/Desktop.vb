@@ -256,6 +256,7 @@ Namespace Belderio.CAD.Application
                 Me.MainPanel.Controls.Add(ctrl)
             End If
             ShowToolPalettes(view.ToolPalettes)
+            NoteDrawingView(view)
             Me.StepTitleLabel.Text = view.Title
             Me.StepPictureBox.Image = view.Image
             Me.BelderioHelpProvider1.SetHelpKeyword(Me, App.AW.RootHelpTopic & view.HelpTopicID)
@@ -394,6 +395,7 @@ Namespace Belderio.CAD.Application
             If m_UpdateUIDepth > 0 Then Exit Sub
             UpdateEditMenu()
             RefreshExportMenu()
+            RefreshAnalysisMenu()
             For Each pair In m_StepButtons
                 pair.Value.Visible = pair.Key.IsVisible
                 pair.Value.Enabled = pair.Key.IsEnabled

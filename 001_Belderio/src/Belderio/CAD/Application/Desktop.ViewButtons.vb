@@ -1,0 +1,71 @@
+Namespace Belderio.CAD.Application
+
+    ''' <summary>
+    ''' The view buttons of the main window: Plan View goes back to the last drawing view shown, the
+    ''' data views show the building and manifold grids, and Analysis lists the render views of the
+    ''' drawing view shown, each switched on or off by a click.
+    ''' </summary>
+    Partial Public Class Desktop
+
+        ''' <summary>The ID of the building data grid view.</summary>
+        Public Const BuildingDataViewID As String = "BUILDINGGRID"
+        ''' <summary>The ID of the manifold and circuit data grid view.</summary>
+        Public Const ManifoldDataViewID As String = "MANIFOLDGRID"
+
+        Private m_LastDrawingView As IViewInterface
+
+        ''' <summary>The last view shown that shows the drawing, or Nothing.</summary>
+        Public ReadOnly Property LastDrawingView As IViewInterface
+            Get
+                Return m_LastDrawingView
+            End Get
+        End Property
+
+        ''' <summary>Notes the view shown when it shows the drawing.</summary>
+        Private Sub NoteDrawingView(ByVal view As IViewInterface)
+            If view IsNot Nothing AndAlso TypeOf view.Control Is IOperationHost Then m_LastDrawingView = view
+        End Sub
+
+        Private Sub PlanView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PlanViewButton.Click
+            If m_LastDrawingView IsNot Nothing Then ShowView(m_LastDrawingView)
+        End Sub
+
+        Private Sub BuildingData_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BuildingDataButton.Click
+            ShowViewByName(BuildingDataViewID)
+        End Sub
+
+        Private Sub ManifoldData_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ManifoldDataButton.Click
+            ShowViewByName(ManifoldDataViewID)
+        End Sub
+
+        ''' <summary>
+        ''' The Analysis menu again: a checked item per render view of the drawing view shown (checked
+        ''' while active); none without a drawing view.
+        ''' </summary>
+        Public Sub RefreshAnalysisMenu()
+            Me.ViewsButton.SubItems.Clear()
+            Dim drawingView = TryCast(m_CurrentView, DrawingViewBase)
+            Me.ViewsButton.Enabled = drawingView IsNot Nothing AndAlso drawingView.RenderingViews.Count > 0
+            If drawingView Is Nothing Then Exit Sub
+            For Each renderView As IRenderView In drawingView.RenderingViews
+                Dim item As New DevComponents.DotNetBar.ButtonItem With {.Text = renderView.Name, .Tag = renderView, .Checked = drawingView.ActiveRenderingViews.Contains(renderView)}
+                AddHandler item.Click, AddressOf AnalysisItem_Click
+                Me.ViewsButton.SubItems.Add(item)
+            Next
+        End Sub
+
+        Private Sub AnalysisItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+            Dim drawingView = TryCast(m_CurrentView, DrawingViewBase)
+            If drawingView Is Nothing Then Exit Sub
+            Dim renderView = CType(CType(sender, DevComponents.DotNetBar.BaseItem).Tag, IRenderView)
+            If drawingView.ActiveRenderingViews.Contains(renderView) Then
+                drawingView.ActiveRenderingViews.Remove(renderView)
+            Else
+                drawingView.ActiveRenderingViews.Add(renderView)
+            End If
+            drawingView.RefreshView()
+            RefreshAnalysisMenu()
+        End Sub
+    End Class
+
+End Namespace
