@@ -13,10 +13,10 @@ Imports Belderio.Units
 Public Class ActualSurfaceTempView
     Implements Belderio.CAD.Application.IRenderView
 
-    Public Sub AfterRenderEntity(ByVal entity As CADEntity, ByVal renderlist As Rendering.EntityList2D)
+    Public Sub AfterRenderEntity(ByVal entity As CADEntity, ByVal renderlist As Rendering.EntityList2D) Implements IRenderView.AfterRenderEntity
     End Sub
 
-    Public Sub BeforeRenderEntity(ByVal entity As CADEntity, ByVal renderlist As Rendering.EntityList2D)
+    Public Sub BeforeRenderEntity(ByVal entity As CADEntity, ByVal renderlist As Rendering.EntityList2D) Implements IRenderView.BeforeRenderEntity
         If TypeOf entity Is Room Then
             Dim currentRoom As Room = CType(entity, Room)
             ' A room without radiant heating, a floor panel, or a required surface temperature
@@ -71,7 +71,7 @@ Public Class ActualSurfaceTempView
         End Get
     End Property
 
-    Function IsEntityVisible(ByVal entity As CADEntity)
+    Function IsEntityVisible(ByVal entity As CADEntity) Implements IRenderView.IsEntityVisible
         Return True
     End Function
 

@@ -21,7 +21,7 @@ Public Class AddOnSettingsTab
         _caption = caption
     End Sub
 
-    Public Overridable Sub ApplyProperties()
+    Public Overridable Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
 
     End Sub
 
@@ -37,7 +37,7 @@ Public Class AddOnSettingsTab
         End Get
     End Property
 
-    Public Overridable Sub ReadProperties()
+    Public Overridable Sub ReadProperties() Implements ISettingsTab.ReadProperties
 
 
         Dim mainaddon As ILoopCADAddOn = AW.MainAddOn
@@ -81,7 +81,7 @@ Public Class AddOnSettingsTab
         End Get
     End Property
 
-    Public Function ValidateTab() As Boolean
+    Public Function ValidateTab() As Boolean Implements ISettingsTab.ValidateTab
         Return True
     End Function
 
@@ -91,7 +91,7 @@ Public Class AddOnSettingsTab
         Belderio.UI.ExternalURI.OpenURI("http://" & mainaddon.Info.OEMWebSite)
     End Sub
 
-    Public Sub Clear()
+    Public Sub Clear() Implements ISettingsTab.Clear
 
     End Sub
 

@@ -56,7 +56,7 @@ Public Class BuildingGridStep
         End Get
     End Property
 
-    Public Function ValidateStep() As Boolean
+    Public Function ValidateStep() As Boolean Implements IViewInterface.ValidateStep
 
         Return True
 

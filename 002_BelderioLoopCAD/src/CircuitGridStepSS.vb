@@ -21,6 +21,7 @@ Imports Belderio.Units
 ''' </summary>
 Public Class CircuitGridStepSS
     Implements IViewInterface
+    Implements IPageControl
 
 #Region "Constructor"
     Public Sub New()
@@ -40,7 +41,7 @@ Public Class CircuitGridStepSS
 #End Region
 
 
-    Public Sub HideStep() Implements Belderio.CAD.Application.IPageControl.HideStep
+    Public Sub HideStep() Implements Belderio.CAD.Application.IPageControl.HideStep, Belderio.CAD.Application.IViewInterface.HideStep
         Me.Visible = False
     End Sub
 
@@ -86,7 +87,7 @@ Public Class CircuitGridStepSS
     ''' False. The text box is read-only because the scheme is chosen only through its button, and
     ''' its back colour is set to white so it doesn't look disabled.
     ''' </summary>
-    Public Overridable Sub ShowStep() Implements Belderio.CAD.Application.IPageControl.ShowStep
+    Public Overridable Sub ShowStep() Implements Belderio.CAD.Application.IPageControl.ShowStep, Belderio.CAD.Application.IViewInterface.ShowStep
         If LoopCADAddOnBase.Instance.HasWaterTempControls And ShowWaterTempControls = True Then
             WaterTempControlPanel.Visible = True
             TempControlTextBox.Text = App.AW.CurrentDocument.RadiantDesignDefaults.DefaultWaterTempControlSchemeSettings.SchemeName
@@ -112,7 +113,7 @@ Public Class CircuitGridStepSS
     End Property
 
 
-    Public Overridable Function ValidateStep() As Boolean
+    Public Overridable Function ValidateStep() As Boolean Implements Belderio.CAD.Application.IViewInterface.ValidateStep
         Return True
     End Function
 
@@ -122,7 +123,7 @@ Public Class CircuitGridStepSS
         End Get
     End Property
 
-    Public Overridable Sub LeaveStep()
+    Public Overridable Sub LeaveStep() Implements Belderio.CAD.Application.IViewInterface.LeaveStep
 
     End Sub
     ReadOnly Property ToolPalettes() As Belderio.CAD.Application.ToolPaletteCollection Implements Belderio.CAD.Application.IViewInterface.ToolPalettes
@@ -283,7 +284,7 @@ Public Class CircuitGridStepSS
     ''' filled in. Because the tree is recreated on each call, every refresh leaves all nodes fully
     ''' expanded again.
     ''' </summary>
-    Public Overridable Sub RefreshView()
+    Public Overridable Sub RefreshView() Implements Belderio.CAD.Application.IViewInterface.RefreshView
         m_materialsListProject = MaterialsProjectCreator.CreateMaterialsProject(Belderio.CAD.Application.App.AW.CurrentDocument, LoopCADAddOnBase.RadiantProvider)
 
         If Not Me.CircuitTree.Nodes Is Nothing Then

@@ -11,7 +11,7 @@ Public Class CircuitRefilletAllCommand
     ''' <summary>
     ''' Only a current document is required; the selection is not checked.
     ''' </summary>
-    Public Function CanExecute() As Boolean
+    Public Function CanExecute() As Boolean Implements ICommand.CanExecute
 
         'Ensure that there is a "DocumentWindow" active.  In this way we can avoid the situation where the
         'user essentially edits a document that is open in an editor window, bypassing the Undo Redo management

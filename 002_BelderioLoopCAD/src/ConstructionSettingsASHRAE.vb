@@ -20,7 +20,7 @@ Public Class ConstructionSettingsASHRAE
     ''' <summary>
     ''' Does nothing when there is no working copy, either before ReadProperties or after Clear.
     ''' </summary>
-    Public Sub ApplyProperties()
+    Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
         If mConstructionDefaults IsNot Nothing Then
             ' Runs before the comparison below so foundation edits made through the child control
             ' count toward it.
@@ -52,7 +52,7 @@ Public Class ConstructionSettingsASHRAE
         End Get
     End Property
 
-    Public Sub ReadProperties()
+    Public Sub ReadProperties() Implements ISettingsTab.ReadProperties
         If ToolTip1 Is Nothing Then
             ToolTip1 = New ToolTip
         End If

@@ -22,7 +22,7 @@ Public Class ConstructionSettingsCSA2012
     ''' Writes this tab's edits back to the current document. It does nothing when there is no
     ''' working copy, which is the case before ReadProperties runs and after Clear.
     ''' </summary>
-    Public Sub ApplyProperties()
+    Public Sub ApplyProperties() Implements CAD.Application.ISettingsTab.ApplyProperties
         If Not _constructionDefaults Is Nothing Then
             'If we have a reference to the construction defaults object
             'Apply any changes to the fields if needed
@@ -59,7 +59,7 @@ Public Class ConstructionSettingsCSA2012
         End Get
     End Property
 
-    Public Sub ReadProperties()
+    Public Sub ReadProperties() Implements CAD.Application.ISettingsTab.ReadProperties
         If ToolTip1 Is Nothing Then ToolTip1 = New ToolTip
 
         ' Edits go to a clone, so leaving the tab without applying discards them.
@@ -320,7 +320,7 @@ Public Class ConstructionSettingsCSA2012
     ''' Drops the working copy. ApplyProperties is then a no-op until ReadProperties makes a new
     ''' copy.
     ''' </summary>
-    Public Sub Clear()
+    Public Sub Clear() Implements CAD.Application.ISettingsTab.Clear
         _constructionDefaults = Nothing
     End Sub
 

@@ -83,7 +83,7 @@ Public Class ConstructionSettingsControl
 
     Private _constructionTab As ISettingsTab
 
-    Public Sub Clear()
+    Public Sub Clear() Implements ISettingsTab.Clear
         If _constructionTab IsNot Nothing Then _constructionTab.Clear()
     End Sub
 End Class

@@ -21,7 +21,7 @@ Partial Public Class DesignSettingsControl
         ApplyProperties()
     End Sub
 
-    Public Sub ApplyProperties()
+    Public Sub ApplyProperties() Implements CAD.Application.ISettingsTab.ApplyProperties
 
         If CAD.Application.App.AW.CurrentDocument Is Nothing Then Exit Sub
 
@@ -43,7 +43,7 @@ Partial Public Class DesignSettingsControl
         End Get
     End Property
 
-    Public Sub ReadProperties()
+    Public Sub ReadProperties() Implements CAD.Application.ISettingsTab.ReadProperties
         DesignSettings.ReadProperties()
         ' Snow-melt projects hide the heating panel entirely, while the Hide and Show events only
         ' disable or enable it.
@@ -73,7 +73,7 @@ Partial Public Class DesignSettingsControl
         End Get
     End Property
 
-    Public Function ValidateTab() As Boolean
+    Public Function ValidateTab() As Boolean Implements CAD.Application.ISettingsTab.ValidateTab
 
         ' Nothing is applied unless every child control validates; on failure the tab returns
         ' False and the document is left untouched.

@@ -16,7 +16,7 @@ Public Class DrawingReportOptionControl
     ''' </summary>
     Private Event ReportOptionsChanged() Implements IReportOptionControl.ReportOptionsChanged
 
-    Public Property ReportOptions As DrawingReportOptions Implements IReportOptionControl.ReportOptions
+    Public Property ReportOptions As DrawingReportOptions
         Get
             Return _reportOptions
         End Get
@@ -95,7 +95,7 @@ Public Class DrawingReportOptionControl
 
     End Sub
 
-    Public Sub ReportOptionsEnabled(val As Boolean)
+    Public Sub ReportOptionsEnabled(val As Boolean) Implements IReportOptionControl.ReportOptionsEnabled
 
         ' Only the checkboxes are switched. The combos and buttons stay enabled.
         ColorCheckbox.Enabled = val
@@ -411,7 +411,7 @@ Public Class DrawingReportOptionControl
     ''' using the same keys. Errors are swallowed, so a failure part-way leaves the keys already
     ''' written in place.
     ''' </summary>
-    Public Sub SaveSettings(Optional saveProgramDefault As Boolean = False)
+    Public Sub SaveSettings(Optional saveProgramDefault As Boolean = False) Implements IReportOptionControl.SaveSettings
 
         If saveProgramDefault = True Then
 
@@ -489,7 +489,7 @@ Public Class DrawingReportOptionControl
     ''' Any exception silently skips the rest, keeping the values already assigned. The controls are
     ''' not updated here.
     ''' </summary>
-    Public Sub LoadSettings(Optional loadProgramDefault As Boolean = False)
+    Public Sub LoadSettings(Optional loadProgramDefault As Boolean = False) Implements IReportOptionControl.LoadSettings
 
         Dim layer As CAD.Document.CADLayer
 

@@ -59,11 +59,11 @@ Public Class EditCircuitAreaTools
         End Get
     End Property
 
-    Public Sub Disable()
+    Public Sub Disable() Implements CAD.Application.IToolPalette.Disable
 
     End Sub
 
-    Public Sub Enable()
+    Public Sub Enable() Implements CAD.Application.IToolPalette.Enable
 
     End Sub
 

@@ -13,7 +13,7 @@ Partial Public Class FloorplansControl
 
 	End Sub
 
-    Public Sub ApplyProperties()
+    Public Sub ApplyProperties() Implements CAD.Application.ISettingsTab.ApplyProperties
 
         ' Changes are checked first so an untouched tab opens no transaction and adds no undo
         ' step.
@@ -72,7 +72,7 @@ Partial Public Class FloorplansControl
         End Try
     End Sub
 
-    Public Sub ReadProperties()
+    Public Sub ReadProperties() Implements CAD.Application.ISettingsTab.ReadProperties
         Try
             ' Handlers come off the old controls before they are disposed, so they cannot call
             ' back into this tab; errors here are ignored.
@@ -135,7 +135,7 @@ Partial Public Class FloorplansControl
         End Get
     End Property
 
-    Public Function ValidateTab() As Boolean
+    Public Function ValidateTab() As Boolean Implements CAD.Application.ISettingsTab.ValidateTab
 
         If Me.Validate() Then
             ApplyProperties()

@@ -35,7 +35,7 @@ Public Class MJDiagnosticsControl
 		End Get
 	End Property
 
-	Sub HideStep()
+	Sub HideStep() Implements IViewInterface.HideStep
 		Hide()
 	End Sub
 
@@ -75,7 +75,7 @@ Public Class MJDiagnosticsControl
 	End Property
 
 
-	Sub LeaveStep()
+	Sub LeaveStep() Implements IViewInterface.LeaveStep
 
 
 	End Sub
@@ -140,7 +140,7 @@ Public Class MJDiagnosticsControl
 	End Sub
 
 
-	Sub ShowStep()
+	Sub ShowStep() Implements IViewInterface.ShowStep
 		Show()
 		' Order matters: the season list reads the peak season from this calculation, and
 		' RefreshView reads the season selected in that list.
@@ -161,7 +161,7 @@ Public Class MJDiagnosticsControl
 		End Get
 	End Property
 
-	Function ValidateStep() As Boolean
+	Function ValidateStep() As Boolean Implements IViewInterface.ValidateStep
 
 	End Function
 

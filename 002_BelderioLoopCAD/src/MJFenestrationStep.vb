@@ -538,7 +538,7 @@ Public Class MJFenestrationStep
         End Get
     End Property
 
-    Public Sub HideStep()
+    Public Sub HideStep() Implements IViewInterface.HideStep
         Hide()
     End Sub
 
@@ -580,7 +580,7 @@ Public Class MJFenestrationStep
         End Get
     End Property
 
-    Public Sub LeaveStep()
+    Public Sub LeaveStep() Implements IViewInterface.LeaveStep
 
     End Sub
     ''' <summary>
@@ -588,7 +588,7 @@ Public Class MJFenestrationStep
     ''' handler relies on its Catch to cover.
     ''' </summary>
     Private sortedBindingList As SortedBindingList(Of GlazingView)
-    Public Sub RefreshView()
+    Public Sub RefreshView() Implements IViewInterface.RefreshView
         sortedBindingList = New SortedBindingList(Of GlazingView)
         ' Every bound property is a string, so this method decides how each column sorts.
         sortedBindingList.SetStringSortMethod(SortedBindingList.EStringSearchMethod.Sort_ByNumber)
@@ -663,7 +663,7 @@ Public Class MJFenestrationStep
         EditWindows()
     End Sub
 
-    Public Sub ShowStep()
+    Public Sub ShowStep() Implements IViewInterface.ShowStep
         Show()
         ' Every showing rebuilds the rows and totals.
         RefreshView()
@@ -681,7 +681,7 @@ Public Class MJFenestrationStep
         End Get
     End Property
 
-    Public Function ValidateStep() As Boolean
+    Public Function ValidateStep() As Boolean Implements IViewInterface.ValidateStep
         ' Always False.
         Return False
     End Function

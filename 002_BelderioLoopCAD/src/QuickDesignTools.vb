@@ -71,12 +71,12 @@ Public Class QuickDesignTools
     Private WithEvents m_App As ApplicationWorkspaceClass
 
 
-    Public Sub Disable()
+    Public Sub Disable() Implements IToolPalette.Disable
 
     End Sub
 
 
-    Public Sub Enable()
+    Public Sub Enable() Implements IToolPalette.Enable
 
     End Sub
 

@@ -15,7 +15,7 @@ Public Class RadiantDesignToolPalette
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
-    Public Sub Disable()
+    Public Sub Disable() Implements IToolPalette.Disable
 
     End Sub
 
@@ -23,7 +23,7 @@ Public Class RadiantDesignToolPalette
     ''' Rebuilds every item on each call. If reading the current view fails, the view list is
     ''' skipped, but the tools section is still added.
     ''' </summary>
-    Public Sub Enable()
+    Public Sub Enable() Implements IToolPalette.Enable
         ItemPanel1.Items.Clear()
         Try
             Dim pview As DrawingViewBase = App.AW.CurrentView

@@ -23,7 +23,7 @@ Public Class RadiantModelDiagnosticsStep
         End Get
     End Property
 
-    Public Sub HideStep()
+    Public Sub HideStep() Implements IViewInterface.HideStep
         Hide()
     End Sub
     Private ReadOnly Property ID As String Implements IViewInterface.ID
@@ -48,10 +48,10 @@ Public Class RadiantModelDiagnosticsStep
             Return False
         End Get
     End Property
-    Public Sub LeaveStep()
+    Public Sub LeaveStep() Implements IViewInterface.LeaveStep
 
     End Sub
-    Public Sub RefreshView()
+    Public Sub RefreshView() Implements IViewInterface.RefreshView
         ' With no open document both panes are blanked, and nothing is converted or calculated.
         If App.AW.CurrentDocument Is Nothing Then
             WebBrowser1.DocumentText = String.Empty
@@ -150,7 +150,7 @@ Public Class RadiantModelDiagnosticsStep
         Next
         Return nonEAPartTable
     End Function
-    Public Sub ShowStep()
+    Public Sub ShowStep() Implements IViewInterface.ShowStep
         Show()
         ' Every show rebuilds both panes from the current document.
         RefreshView()
@@ -168,7 +168,7 @@ Public Class RadiantModelDiagnosticsStep
     ''' <summary>
     ''' Always reports the step as not valid.
     ''' </summary>
-    Public Function ValidateStep() As Boolean
+    Public Function ValidateStep() As Boolean Implements IViewInterface.ValidateStep
         Return False
     End Function
 

@@ -27,7 +27,7 @@ Public Class RadiantSettingsControl
         BelowGradePanelSettingsControl.ShowCoveringRow = False
     End Sub
 
-    Public Sub ApplyProperties()
+    Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
         ' The fluid is copied from the combo explicitly as well as through its binding, so the
         ' current selection is saved even if the binding has not pushed it yet.
         If m_radiantDesignDefaults IsNot Nothing Then
@@ -73,7 +73,7 @@ Public Class RadiantSettingsControl
 
     End Sub
 
-    Public Sub ReadProperties()
+    Public Sub ReadProperties() Implements ISettingsTab.ReadProperties
         ' Init on the panel controls below raises SettingsChanged. This flag keeps those handlers
         ' from showing reset links while the page is being filled.
         m_doNotHandleSettingsChangedEvent = True
@@ -441,7 +441,7 @@ Public Class RadiantSettingsControl
     ''' Drops the working copy, so a later ApplyProperties writes nothing until ReadProperties runs
     ''' again.
     ''' </summary>
-    Public Sub Clear()
+    Public Sub Clear() Implements ISettingsTab.Clear
         m_radiantDesignDefaults = Nothing
     End Sub
 

@@ -6,7 +6,7 @@ Imports Belderio.HeatLoss.ManualJ
 Public Class ReviewStep
     Implements IViewInterface
 
-    Public Sub HideStep()
+    Public Sub HideStep() Implements IViewInterface.HideStep
         Me.Hide()
     End Sub
 
@@ -69,7 +69,7 @@ Public Class ReviewStep
         Me.RefreshView()
     End Sub
 
-    Public Sub ShowStep()
+    Public Sub ShowStep() Implements IViewInterface.ShowStep
         Me.Show()
         ' The load is recalculated every time the step is shown, and before SetSeasonUI, which
         ' reads its peak cooling season.
@@ -78,16 +78,16 @@ Public Class ReviewStep
         Me.RefreshView()
     End Sub
 
-    Public Sub LeaveStep()
+    Public Sub LeaveStep() Implements IViewInterface.LeaveStep
 
     End Sub
 
 
-    Public Function ValidateStep() As Boolean
+    Public Function ValidateStep() As Boolean Implements IViewInterface.ValidateStep
         Return False
     End Function
 
-    Public Sub RefreshView()
+    Public Sub RefreshView() Implements IViewInterface.RefreshView
         ' If the combo has no selected item, this cast gives the default pair, so the season is
         ' the enum's zero value.
         Dim kvp = CType(Me.cbSeason.SelectedItem, KeyValuePair(Of Fenestration.CoolingSeason, String))

@@ -41,7 +41,7 @@ Public Class SnowMeltSettingsControl
 
     End Sub
 
-    Public Sub ApplyProperties()
+    Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
 
 
         If Not radiantDesignDefaults Is Nothing Then
@@ -80,7 +80,7 @@ Public Class SnowMeltSettingsControl
 
     End Sub
 
-    Public Sub ReadProperties()
+    Public Sub ReadProperties() Implements ISettingsTab.ReadProperties
 
         'ReadProperties is not longer setting up the Tempoffset values for panels added afterwards
         'it is ok to implement as it has no side effects at present
@@ -263,7 +263,7 @@ Public Class SnowMeltSettingsControl
     ''' <summary>
     ''' After this call, ApplyProperties does nothing until ReadProperties runs again.
     ''' </summary>
-    Sub Clear()
+    Sub Clear() Implements ISettingsTab.Clear
         radiantDesignDefaults = Nothing
 
     End Sub

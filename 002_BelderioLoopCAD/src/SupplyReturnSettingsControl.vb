@@ -44,7 +44,7 @@ Public Class SupplyReturnSettingsControl
         End Get
     End Property
 
-    Public Sub ApplyProperties()
+    Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
         If App.AW.CurrentDocument Is Nothing Then
             Exit Sub
         End If
@@ -62,7 +62,7 @@ Public Class SupplyReturnSettingsControl
         App.AW.CommitTransaction()
     End Sub
 
-    Public Sub ReadProperties()
+    Public Sub ReadProperties() Implements ISettingsTab.ReadProperties
 
         ' A separate copy, so edits in the tab leave the drawing untouched until ApplyProperties.
         ' Unlike ApplyProperties, this assumes an open document.

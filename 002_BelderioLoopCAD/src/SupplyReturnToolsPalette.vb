@@ -118,11 +118,11 @@ Public Class SupplyReturnToolsPalette
 
 #End Region
 
-	Public Sub Disable()
+	Public Sub Disable() Implements IToolPalette.Disable
 
 	End Sub
 
-	Public Sub Enable()
+	Public Sub Enable() Implements IToolPalette.Enable
 
 	End Sub
 

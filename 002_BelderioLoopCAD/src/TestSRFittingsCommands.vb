@@ -165,7 +165,7 @@ Public Class TestSRFittingsCommands
             ShowForm(BuildSrtableText(CurrentOEMSettings()))
         End Sub
 
-        Public Function CanExecute() As Boolean
+        Public Function CanExecute() As Boolean Implements ICommand.CanExecute
             ' Enabled only in prototype mode with supply/return enabled, which keeps these
             ' diagnostics out of normal use.
             If Not (App.AW.PrototypeMode AndAlso LoopCADAddOnBase.Instance().IsSupplyReturnEnabled) Then
@@ -291,7 +291,7 @@ Public Class TestSRFittingsCommands
             ShowForm(BuildNoNoneSelectionsHTMLText(CurrentOEMSettings()))
         End Sub
 
-        Public Function CanExecute() As Boolean
+        Public Function CanExecute() As Boolean Implements ICommand.CanExecute
             If Not (App.AW.PrototypeMode AndAlso LoopCADAddOnBase.Instance().IsSupplyReturnEnabled) Then
                 Return False
             End If
@@ -419,7 +419,7 @@ Public Class TestSRFittingsCommands
             ShowForm(BuildFittingsHTMLText(CurrentOEMSettings()))
         End Sub
 
-        Public Function CanExecute() As Boolean
+        Public Function CanExecute() As Boolean Implements ICommand.CanExecute
             If Not (App.AW.PrototypeMode AndAlso LoopCADAddOnBase.Instance().IsSupplyReturnEnabled) Then
                 Return False
             End If

@@ -11,7 +11,7 @@ Imports Belderio.Duct
 ''' </summary>
 Public Class UnitOptionsControl
     Implements ISettingsTab
-    Public Sub ApplyProperties()
+    Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
         ' The combos hold unit symbol strings, so the settings receive symbols rather than unit
         ' objects.
         LoopCADAddOnBase.Settings.UnitOptions.SICircuitFlowrateUnit = Me.FlowUnitsCombo.SelectedItem
@@ -20,7 +20,7 @@ Public Class UnitOptionsControl
         App.AW.Settings.DefaultUnits = DefaultUnitsCombo.SelectedValue
     End Sub
 
-    Public Sub ReadProperties()
+    Public Sub ReadProperties() Implements ISettingsTab.ReadProperties
 
         ' Clearing first keeps entries from repeating when the tab is read again.
         FlowUnitsCombo.Items.Clear()

@@ -91,7 +91,7 @@ Public Class ZoneGridView
         Next
         Return True
     End Function
-    Public Sub RefreshView()
+    Public Sub RefreshView() Implements IViewInterface.RefreshView
 
         If ZoneTree.Nodes IsNot Nothing Then
             ' SetupZonePanel ends by calling RefreshView, so exiting here avoids filling the

@@ -18,12 +18,12 @@ Public Class MJWallPropertiesAndTabControl
         End Get
     End Property
 
-    Public Sub Initialize(entity As CADEntity)
+    Public Sub Initialize(entity As CADEntity) Implements IEntityPropertyControl.Initialize
         Dim ents As New EntityCollection
         ents.Add(entity)
         Initialize(ents)
     End Sub
-    Public Sub Initialize(entities As EntityCollection)
+    Public Sub Initialize(entities As EntityCollection) Implements IEntityPropertyControl.Initialize
         mEntities = entities
         RefreshDisplay()
     End Sub
@@ -47,7 +47,7 @@ Public Class MJWallPropertiesAndTabControl
         Me.WallSettingsControl1.RefreshDisplay()
 
     End Sub
-    Public Sub DoUpdate()
+    Public Sub DoUpdate() Implements IEntityPropertyControl.DoUpdate
         ' The entities must be opened for write before the wrapper writes values back to them.
         ' Initialize must be called first, or mEntities is Nothing.
         mEntities.OpenAllForWrite()
