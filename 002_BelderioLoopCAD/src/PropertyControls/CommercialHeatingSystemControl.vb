@@ -16,14 +16,14 @@ Public Class CommercialHeatingSystemControl
     End Property
 
     Public Event SignalFinished() Implements IPropertyPageUserControl.SignalFinished
-    Public Sub ApplyProperties() Implements IPropertyPageUserControl.ApplyProperties
+    Public Sub ApplyProperties() Implements ISettingsPropertyPage.ApplyProperties
 
         RadiantSystemTypesControl1.ApplyProperties()
         ManualUnitLoadsControl1.ApplyProperties()
 
     End Sub
 
-    Sub ReadProperties() Implements IPropertyPageUserControl.ReadProperties
+    Sub ReadProperties() Implements ISettingsPropertyPage.ReadProperties
         Me.RadiantSystemTypesControl1.ReadProperties()
 
         Me.ManualUnitLoadsControl1.ReadProperties()
@@ -62,7 +62,7 @@ Public Class CommercialHeatingSystemControl
     End Property
 
 
-    Public ReadOnly Property HelpTopicPage As String Implements ISettingsPropertyPage.HelpTopicPage
+    Public ReadOnly Property HelpTopicPage As String Implements IPropertyPageUserControl.HelpTopicPage
         Get
             ' This page has no help topic.
             Return Nothing

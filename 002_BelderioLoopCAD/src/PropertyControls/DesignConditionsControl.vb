@@ -38,7 +38,7 @@ Public Class DesignConditionsControl
         End Get
     End Property
 
-    Public Sub Initialize(project As CADDocument, ByVal config As Configuration.ApplicationConfiguration, simpleMode As Boolean)
+    Public Sub Initialize(project As CADDocument, ByVal config As Configuration.ApplicationConfiguration, simpleMode As Boolean) Implements IPropertyPageUserControl.Initialize
         Me.project = project
 
         ' Edits go to a clone so the project is untouched until FinalizeProject or ApplyProperties

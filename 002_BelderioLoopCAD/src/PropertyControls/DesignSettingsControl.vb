@@ -23,7 +23,7 @@ Public Class DesignSettingsControl
     Private Const RemoveCalculationsBasicDesignTypeText As String = "No Load or System Calculations"
     Private Const RemoveCalculationsAdvancedDesignTypeText As String = "No Load or System Calculations (Drawing Only)"
 
-    Public Sub Initialize(project As CADDocument, config As ApplicationConfiguration, simpleMode As Boolean)
+    Public Sub Initialize(project As CADDocument, config As ApplicationConfiguration, simpleMode As Boolean) Implements IPropertyPageUserControl.Initialize
         _applicationConfiguration = config
         _projectDocument = project
         _IsWizard = simpleMode
@@ -180,7 +180,7 @@ Public Class DesignSettingsControl
         If unitOptions.ID = _designSettingsPageSettings.Units.ID Then UnitsComboBox.SelectedItem = unitOptions
     End Sub
 
-    Public Function FinalizeProject() As CADDocument
+    Public Function FinalizeProject() As CADDocument Implements IPropertyPageUserControl.FinalizeProject
         'Poor person's data binding
         SetOptionsControlsToSettings(_designSettingsPageSettings)
         ' The controls are copied into the settings first, so the submitted project reflects the

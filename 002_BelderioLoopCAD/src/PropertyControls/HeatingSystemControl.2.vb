@@ -10,7 +10,7 @@ Partial Class HeatingSystemControl
     Inherits System.Windows.Forms.UserControl
     Implements IPropertyPageUserControl, ISettingsPropertyPage
 
-    Public Sub Initialize(project As CADDocument, config As Belderio.LoopCAD.Configuration.ApplicationConfiguration, simpleMode As Boolean)
+    Public Sub Initialize(project As CADDocument, config As Belderio.LoopCAD.Configuration.ApplicationConfiguration, simpleMode As Boolean) Implements IPropertyPageUserControl.Initialize
         _Document = project
         _Config = config
         ' Two clones are taken of each settings object. The controls bind to _DesignSettings and

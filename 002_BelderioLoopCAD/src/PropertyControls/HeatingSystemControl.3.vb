@@ -424,7 +424,7 @@ Partial Public Class HeatingSystemControl
         Return doc
     End Function
 
-    Public Function FinalizeProject() As CADDocument Implements ISettingsPropertyPage.FinalizeProject
+    Public Function FinalizeProject() As CADDocument Implements IPropertyPageUserControl.FinalizeProject
         Return ApplyToDocument(Document)
     End Function
 

@@ -22,7 +22,7 @@ Public Class ManualUnitLoadsControl
     ''' This must be called before UpdateFieldDisplay, because the update methods read _project and
     ''' _config.
     ''' </summary>
-    Public Sub Initialize(project As CADDocument, config As ApplicationConfiguration, simpleMode As Boolean)
+    Public Sub Initialize(project As CADDocument, config As ApplicationConfiguration, simpleMode As Boolean) Implements IPropertyPageUserControl.Initialize
         _project = project
         _config = config
         _simpleMode = simpleMode

@@ -28,7 +28,7 @@ Public Class ProjectTemplateSelectionControl
     ''' </summary>
     ''' <param name="project">the project document</param>
     ''' <param name="config">the application configuration settings</param>
-    Public Sub Initialize(ByVal project As CADDocument, ByVal config As ApplicationConfiguration, ByVal simpleMode As Boolean)
+    Public Sub Initialize(ByVal project As CADDocument, ByVal config As ApplicationConfiguration, ByVal simpleMode As Boolean) Implements IPropertyPageUserControl.Initialize
 
         m_applicationConfiguration = config
         m_caddocument = project
@@ -73,7 +73,7 @@ Public Class ProjectTemplateSelectionControl
     End Function
 
 
-    Public Function FinalizeProject() As Belderio.CAD.Document.CADDocument
+    Public Function FinalizeProject() As Belderio.CAD.Document.CADDocument Implements IPropertyPageUserControl.FinalizeProject
         Dim projectToReturn = CreateProjectWithTemplate(m_caddocument)
         ' Validation runs on the final project, after the template and overrides have been
         ' applied.

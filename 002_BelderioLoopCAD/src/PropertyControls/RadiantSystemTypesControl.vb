@@ -4,7 +4,7 @@ Imports Belderio.CAD.Application
 Namespace PropertyControls
 Public Class RadiantSystemTypesControl
     Implements IPropertyPageUserControl
-    Implements Configuration.ISettingsPropertyPage
+    Implements ISettingsPropertyPage
 
 
     Public Delegate Sub ApplyAllChangesEventHandler()
@@ -93,7 +93,7 @@ Public Class RadiantSystemTypesControl
     End Property
 
 
-    Public Sub ApplyProperties() Implements Configuration.ISettingsPropertyPage.ApplyProperties
+    Public Sub ApplyProperties() Implements ISettingsPropertyPage.ApplyProperties
 
         ' The undo entry, the copy into the document, the heat-loss validation and the commit all
         ' run inside one transaction, so the user sees them as a single undoable edit.
@@ -169,7 +169,7 @@ Public Class RadiantSystemTypesControl
     ''' Returns true to be visible in PropertyPageControl
     ''' </summary>
     ''' <remarks></remarks>
-    Public ReadOnly Property IsVisible As Boolean Implements Configuration.ISettingsPropertyPage.IsVisible
+    Public ReadOnly Property IsVisible As Boolean Implements IPropertyPageUserControl.IsVisible
         Get
             Return True
         End Get
@@ -181,7 +181,7 @@ Public Class RadiantSystemTypesControl
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public ReadOnly Property HelpTopicPage As String Implements Configuration.ISettingsPropertyPage.HelpTopicPage
+    Public ReadOnly Property HelpTopicPage As String Implements IPropertyPageUserControl.HelpTopicPage
         Get
             Return Nothing
         End Get
@@ -191,7 +191,7 @@ Public Class RadiantSystemTypesControl
     ''' In case of using Reset to Factory Settings Button
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub ReadProperties() Implements Configuration.ISettingsPropertyPage.ReadProperties
+    Public Sub ReadProperties() Implements ISettingsPropertyPage.ReadProperties
         ' Rebuilds the working copy from the current document, so any unapplied edits are lost.
         Initialize(App.AW.CurrentDocument, LoopCADAddOnBase.Instance.ApplicationConfiguration, False)
     End Sub
