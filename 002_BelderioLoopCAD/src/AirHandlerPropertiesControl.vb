@@ -5,6 +5,7 @@ Imports Belderio.CAD.Application
 Imports Belderio.Duct
 Imports Belderio.UI
 Imports Belderio.Units
+Imports AirHandler = Belderio.CAD.Document.DrawingEntities.AirHandler
 
 Public Class AirHandlerPropertiesControl
 

@@ -823,8 +823,8 @@ Public MustInherit Class ProjectSettingsValidator
     ''' Builds a fresh SupplyReturnInformation that keeps only the current length, when there is
     ''' one. Every other field takes its constructor default.
     ''' </summary>
-    Protected Overridable Function GetNewSupplyReturnInfo(currentSettings As SupplyReturn.SupplyReturnInformation) As SupplyReturn.SupplyReturnInformation
-        Dim settings As New SupplyReturn.SupplyReturnInformation
+    Protected Overridable Function GetNewSupplyReturnInfo(currentSettings As Radiant.SupplyReturn.SupplyReturnInformation) As Radiant.SupplyReturn.SupplyReturnInformation
+        Dim settings As New Radiant.SupplyReturn.SupplyReturnInformation
         If currentSettings IsNot Nothing Then
             If currentSettings.Length IsNot Nothing Then
                 settings.Length = currentSettings.Length
@@ -837,7 +837,7 @@ Public MustInherit Class ProjectSettingsValidator
     ''' The current settings are ignored, and the add-on's supply/return defaults are always
     ''' returned.
     ''' </summary>
-    Protected Overridable Function GetNewSupplyReturnDefaults(currentSettings As SupplyReturn.SupplyReturnDefaults) As SupplyReturn.SupplyReturnDefaults
+    Protected Overridable Function GetNewSupplyReturnDefaults(currentSettings As CAD.Document.SupplyReturn.SupplyReturnDefaults) As CAD.Document.SupplyReturn.SupplyReturnDefaults
         Dim addOn As LoopCADAddOnBase = LoopCADAddOnBase.Instance
         Return addOn.GetSupplyReturnDefaults
     End Function
@@ -1223,7 +1223,7 @@ Public MustInherit Class ProjectSettingsValidator
     ''' when a drawn length has an unsupported tube or fitting, when the settings are Nothing,
     ''' or when supply/return is disabled.
     ''' </summary>
-    Protected Overridable Function IsSupplyReturnSettingsValid(manifoldSettings As ManifoldSettings, supplyReturnSettings As SupplyReturn.SupplyReturnInformation) As Boolean
+    Protected Overridable Function IsSupplyReturnSettingsValid(manifoldSettings As ManifoldSettings, supplyReturnSettings As Radiant.SupplyReturn.SupplyReturnInformation) As Boolean
         If LoopCADAddOnBase.Instance.IsSupplyReturnEnabled Then
             If supplyReturnSettings IsNot Nothing Then
                 ' Both the tube type and the fitting selection being empty means nothing was
@@ -1290,8 +1290,8 @@ Public MustInherit Class ProjectSettingsValidator
     ''' exception, including Nothing defaults, returns False so the caller replaces the whole
     ''' object.
     ''' </summary>
-    Protected Overridable Function IsSupplyReturnDefaultsValid(supplyReturnDefaults As SupplyReturn.SupplyReturnDefaults) As Boolean
-        Dim defMan As SupplyReturn.SupplyReturnDefaults
+    Protected Overridable Function IsSupplyReturnDefaultsValid(supplyReturnDefaults As CAD.Document.SupplyReturn.SupplyReturnDefaults) As Boolean
+        Dim defMan As CAD.Document.SupplyReturn.SupplyReturnDefaults
         Try
             defMan = GetNewSupplyReturnDefaults(supplyReturnDefaults)
             If supplyReturnDefaults.SRTubeFamilyID = String.Empty And supplyReturnDefaults.SRFittingFamilyPrefs.Count = 0 Then

@@ -11,6 +11,7 @@ Imports Belderio.CAD.Application
 Imports Belderio.LoopCAD.Materials
 Imports Belderio.HeatLoss.UI
 Imports Belderio.CAD
+Imports ReportItemCollection = Belderio.Reports.ReportItemCollection
 
 ''' <summary>
 ''' A landscape report with a design summary header, then one detail for each radiant panel type.

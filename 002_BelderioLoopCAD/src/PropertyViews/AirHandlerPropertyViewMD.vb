@@ -6,6 +6,7 @@ Imports Belderio.CAD.Geometry
 Imports Belderio.Duct
 Imports Belderio.Library
 Imports Belderio.Units
+Imports AirHandler = Belderio.CAD.Document.DrawingEntities.AirHandler
 
 Namespace PropertyViews
 ''' <summary>

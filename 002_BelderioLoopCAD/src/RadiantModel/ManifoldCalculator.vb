@@ -1,4 +1,5 @@
-Namespace RadiantModel
+Imports Belderio.LoopCAD
+Namespace Global.Belderio.Radiant.RadiantModel
 Public Class ManifoldCalculator
 
     Public Overridable Sub CalculateManifold(manifold As Belderio.Radiant.RadiantModel.RadiantManifold)
