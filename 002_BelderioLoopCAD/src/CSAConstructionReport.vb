@@ -2,6 +2,7 @@ Imports System.Collections.ObjectModel
 Imports Belderio.HeatLoss.CSA2012
 Imports Belderio.Reports
 Imports Belderio.Units
+Imports DataDynamics.ActiveReports
 
 ''' <summary>
 ''' Prints one detail per construction type, each holding a table of that type's constructions.

@@ -1,6 +1,7 @@
 Imports Belderio.HeatLoss.CSA2012
 Imports Belderio.Reports
 Imports Belderio.Units
+Imports DataDynamics.ActiveReports
 
 ''' <summary>
 ''' Single-detail report holding one table of the cooled rooms.

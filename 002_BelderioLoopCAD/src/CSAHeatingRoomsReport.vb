@@ -99,7 +99,7 @@ Public Class CSAHeatingRoomsReport
     Private Function GetTable() As Belderio.Reports.TableReport
         Try
 
-            Dim table As Belderio.Reports.TableReport = FormatTableReport(New Belderio.Reports.TableReport)
+            Dim table As Belderio.Reports.TableReport = ReportFunctions.FormatTableReport(New Belderio.Reports.TableReport)
 
             With table
 

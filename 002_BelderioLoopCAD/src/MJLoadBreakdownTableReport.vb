@@ -120,7 +120,7 @@ Public Class MJLoadBreakdownTableReport
 
     End Sub
     Private Function GetHeatingLoadTable(jzoneLoad As JZoneLoad) As TableReport
-        Dim report As TableReport = FormatTableReport(New TableReport)
+        Dim report As TableReport = ReportFunctions.FormatTableReport(New TableReport)
 
         With report
             .DataSource = GetJZoneLoadSummaryList(jzoneLoad)

@@ -76,7 +76,7 @@ Public Class MLZoneHeatingSummaryReport
         Const constructionHeader As String = "Construction"
 
         Dim report As New TableReport
-        report = FormatTableReport(report)
+        report = ReportFunctions.FormatTableReport(report)
         Dim zoneSummaries As New Collection(Of MLZoneSummaryView)
 
         ' This sorts Project.Zones itself before the loop, so the rows come out in zone-name order
@@ -127,7 +127,7 @@ Public Class MLZoneHeatingSummaryReport
         Const zoneHeader As String = "Zone #"
 
         Dim report As New TableReport
-        report = FormatTableReport(report)
+        report = ReportFunctions.FormatTableReport(report)
 
         Dim zoneSummaries As New Collection(Of MLZoneSummaryView)
 

@@ -17,7 +17,7 @@ Public Class RoomUnHeatedDetailsReport
         Me.RoomHeatingSystemInfoLeft.Report = CreateRoomHeatingReport()
     End Sub
     Private Function CreateRoomHeatingReport() As DataDynamics.ActiveReports.ActiveReport
-        Dim rpt1 As ItemTableReport = FormatTableReport(New ItemTableReport(1.5F, 1.5F, 0.7F))
+        Dim rpt1 As ItemTableReport = ReportFunctions.FormatTableReport(New ItemTableReport(1.5F, 1.5F, 0.7F))
 
         Dim rm As New RoomSummary(room)
         With rpt1
