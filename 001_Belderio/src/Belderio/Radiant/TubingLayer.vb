@@ -69,13 +69,17 @@ Namespace Belderio.Radiant
         Public Property AluminumLayer As BuildingLayer
 
         ''' <summary>
-        ''' Depth of the tube centres below the top of the layer.
+        ''' Depth of the tube centres below the top of the layer; setting it sets TubeOffset from the
+        ''' face TubeOffSetMode names.
         ''' </summary>
-        Public ReadOnly Property TubeDepth As Measure(Of UnitLength)
+        Public Property TubeDepth As Measure(Of UnitLength)
             Get
                 If TubeOffSetMode = avTubeOffsetLocation.fromBottom Then Return Thickness - TubeOffset
                 Return TubeOffset
             End Get
+            Set(ByVal value As Measure(Of UnitLength))
+                If TubeOffSetMode = avTubeOffsetLocation.fromBottom Then TubeOffset = Thickness - value Else TubeOffset = value
+            End Set
         End Property
 
         ''' <summary>

@@ -129,6 +129,51 @@ Namespace Belderio.Radiant.ISO11855
         End Function
 
         ''' <summary>
+        ''' K_H of a heated type A floor by the power product of ISO 11855-2 (EN 1264-2):
+        ''' K_H = B a_B a_T^m_T a_u^m_u a_D^m_D with B = 6.7 W/m²K, the covering factor
+        ''' a_B = (1/α + s_u0/λ_u0) / (1/α + s_u0/λ_E + R_λB) (α 10.8, s_u0 0.045 m, λ_u0 1 W/m·K),
+        ''' m_T = 1 − T/0.075, m_u = 100 (0.045 − s_u), m_D = 250 (D − 0.020); a_T from the covering
+        ''' resistance R_λB (covering and layers above the screed), a_u and a_D from the spacing
+        ''' (bare-floor columns of the standard's tables, interpolated). s_u is the screed above the tube.
+        ''' </summary>
+        Public Function KH_Heating_PowerSeriesMethod(ByVal panelStructure As RadiantPanelStructure, ByVal tubeType As TubeType, ByVal spacing As Measure(Of UnitLength), ByVal rvCovering As Measure(Of UnitRValue)) As Measure(Of UnitUValue)
+            Dim layer As TubingLayer = panelStructure.TubingLayer
+            If layer Is Nothing OrElse layer.Material Is Nothing Then Throw New ArgumentException("The panel structure has no tubing layer material.", "panelStructure")
+            Dim t As Double = Math.Min(Math.Max(spacing.ConvertTo(UnitLength.Meters), 0.05), 0.375)
+            Dim d As Double = tubeType.SizeOD.ConvertTo(UnitLength.Meters)
+            Dim su As Double = Math.Max(0.0, layer.TubeDepth.ConvertTo(UnitLength.Meters) - d / 2)
+            Dim lambdaE As Double = layer.Material.Conductivity.ConvertTo(UnitThermalConductivity.k_SI)
+            Dim rB As Double = panelStructure.RvAboveTubingLayer.ConvertTo(UnitRValue.RSI) + If(rvCovering Is Nothing, 0.0, rvCovering.ConvertTo(UnitRValue.RSI))
+            Const alpha As Double = ISO11855Functions.FloorHeatingSurfaceCoefficient
+            Dim aB As Double = (1 / alpha + 0.045 / 1.0) / (1 / alpha + 0.045 / lambdaE + rB)
+            Dim aT As Double = Interpolate({0.0, 0.05, 0.1, 0.15}, {1.23, 1.188, 1.156, 1.134}, rB)
+            Dim aU As Double = Interpolate(s_SpacingTable, {1.069, 1.066, 1.063, 1.057, 1.051, 1.048, 1.04, 1.03}, t)
+            Dim aD As Double = Interpolate(s_SpacingTable, {1.013, 1.013, 1.012, 1.011, 1.009, 1.008, 1.006, 1.004}, t)
+            Dim kh As Double = 6.7 * aB * aT ^ (1 - t / 0.075) * aU ^ (100 * (0.045 - su)) * aD ^ (250 * (d - 0.02))
+            Return kh * UnitUValue.W_per_m2_K
+        End Function
+
+        ''' <summary>
+        ''' K_H of a cooled type A floor: the power-product heating value with the heating surface
+        ''' resistance 1/10.8 replaced by the cooling one 1/7.
+        ''' </summary>
+        Public Function KH_Cooling_PowerSeriesMethod(ByVal panelStructure As RadiantPanelStructure, ByVal tubeType As TubeType, ByVal spacing As Measure(Of UnitLength), ByVal rvCovering As Measure(Of UnitRValue)) As Measure(Of UnitUValue)
+            Dim kh As Double = KH_Heating_PowerSeriesMethod(panelStructure, tubeType, spacing, rvCovering).ConvertTo(UnitUValue.W_per_m2_K)
+            Dim r As Double = 1 / kh - 1 / ISO11855Functions.FloorHeatingSurfaceCoefficient + 1 / ISO11855Functions.FloorCoolingSurfaceCoefficient
+            Return (1 / r) * UnitUValue.W_per_m2_K
+        End Function
+
+        Private Shared ReadOnly s_SpacingTable As Double() = {0.05, 0.075, 0.1, 0.15, 0.2, 0.225, 0.3, 0.375}
+
+        Private Shared Function Interpolate(ByVal xs As Double(), ByVal ys As Double(), ByVal x As Double) As Double
+            If x <= xs(0) Then Return ys(0)
+            For i As Integer = 1 To xs.Length - 1
+                If x <= xs(i) Then Return ys(i - 1) + (ys(i) - ys(i - 1)) * (x - xs(i - 1)) / (xs(i) - xs(i - 1))
+            Next
+            Return ys(ys.Length - 1)
+        End Function
+
+        ''' <summary>
         ''' Resistance per unit floor area from the water to the floor surface: tube wall, the
         ''' conduction layer around the tubes, the layers above the tube plane and the covering.
         ''' </summary>
