@@ -26,7 +26,7 @@ Namespace Belderio.Radiant.GenericMaterials
         ''' <summary>
         ''' The ways to join the tube type to the manifold's inlet, of the fitting family (any
         ''' family when empty): the direct connection when the tube takes the inlet's connection,
-        ''' then single parts, then a part with a reducer. Empty for a manifold of unknown inlet.
+        ''' then single parts, then two parts in a row. Empty for a manifold of unknown inlet.
         ''' </summary>
         Public Function GetSRFittingsSelections(ByVal manifoldSettings As ManifoldSettings, ByVal tubeType As TubeType, ByVal fittingFamilyID As String, ByVal projectSettings As Library.Storage) As IFittingSelectionCollection Implements IProviderData.GetSRFittingsSelections
             Dim result As New IFittingSelectionCollection
@@ -36,16 +36,19 @@ Namespace Belderio.Radiant.GenericMaterials
             Dim parts = m_SRParts.Where(Function(p) String.IsNullOrEmpty(fittingFamilyID) OrElse p.FittingFamilyID = String.Empty OrElse p.FittingFamilyID = fittingFamilyID).ToList()
             For Each tubeEnd As FittingConnection In tubeType.Connections
                 If tubeEnd.ID = inlet.ID Then AddSelection(result, New FittingSelection(tubeType, fittingFamilyID, New FittingComponent() {}))
+            Next
+            For Each tubeEnd As FittingConnection In tubeType.Connections
+                For Each p In parts.Where(Function(c) c.OtherEnd(tubeEnd.ID) = inlet.ID)
+                    AddSelection(result, New FittingSelection(tubeType, FamilyOf(p, Nothing), {p}))
+                Next
+            Next
+            For Each tubeEnd As FittingConnection In tubeType.Connections
                 For Each p In parts
                     Dim other As String = p.OtherEnd(tubeEnd.ID)
-                    If other Is Nothing Then Continue For
-                    If other = inlet.ID Then
-                        AddSelection(result, New FittingSelection(tubeType, FamilyOf(p, Nothing), {p}))
-                    Else
-                        For Each q In parts
-                            If q IsNot p AndAlso q.OtherEnd(other) = inlet.ID Then AddSelection(result, New FittingSelection(tubeType, FamilyOf(p, q), {p, q}))
-                        Next
-                    End If
+                    If other Is Nothing OrElse other = inlet.ID Then Continue For
+                    For Each q In parts
+                        If q IsNot p AndAlso q.OtherEnd(other) = inlet.ID Then AddSelection(result, New FittingSelection(tubeType, FamilyOf(p, q), {p, q}))
+                    Next
                 Next
             Next
             Return result
