@@ -51,7 +51,11 @@ Namespace Application
         Public Function ValidateDocument(document As Belderio.CAD.Document.CADDocument) As Belderio.CAD.Document.DesignValidation.DesignErrorCollection Implements IApplicationAddOn.ValidateDocument
             Return Nothing
         End Function
+        Public MaterialsListed As Integer
         Public Sub UpdateMaterialsList(document As Belderio.CAD.Document.CADDocument) Implements IApplicationAddOn.UpdateMaterialsList
+            MaterialsListed += 1
+            Dim item As New Belderio.Quotation.QuoteItem("PEX-12") With {.Description = "1/2 in tubing", .BasePrice = 2.5, .RequiredIndividualQuantity = 4}
+            document.Quotation.SelectedProducts.Add(item)
         End Sub
     End Class
 
@@ -87,9 +91,10 @@ Namespace Application
         Public Valid As Boolean = True
         Public Visible As Boolean = True
         Private ReadOnly m_ID As String
-        Private ReadOnly m_Control As New Panel
-        Public Sub New(id As String)
+        Private ReadOnly m_Control As Control
+        Public Sub New(id As String, Optional control As Control = Nothing)
             m_ID = id
+            m_Control = If(control, New Panel)
         End Sub
         Public ReadOnly Property ID As String Implements IViewInterface.ID
             Get
@@ -126,9 +131,10 @@ Namespace Application
                 Return Visible
             End Get
         End Property
+        Public ReadOnly Palettes As New ToolPaletteCollection
         Public ReadOnly Property ToolPalettes As ToolPaletteCollection Implements IViewInterface.ToolPalettes
             Get
-                Return New ToolPaletteCollection
+                Return Palettes
             End Get
         End Property
         Public Sub ShowStep() Implements IViewInterface.ShowStep
@@ -227,6 +233,8 @@ Namespace Application
         Public Sub Templates_follow_the_unit_system_and_come_from_the_add_on()
             Dim aw = ApplicationWorkspaceClass.Instance()
             aw.LoadMainAddon(New TestAddOn)
+            aw.CloseDocument()
+            aw.SetOverrideUnits(Nothing)
             aw.UnitSystem = UnitSystem.Metric
             Assert.Equal(UnitSystem.Metric, aw.MeasureDisplayTemplates.UnitSystem)
             Assert.IsType(Of TestInputTemplates)(aw.MeasureInputTemplates)
@@ -234,6 +242,17 @@ Namespace Application
             aw.UnitSystem = UnitSystem.Imperial
             Assert.Equal(UnitSystem.Imperial, aw.UnitSettings.UnitSystem)
             Assert.Equal(UnitSystem.Imperial, aw.MeasureInputTemplates.UnitSystem)
+
+            ' A document's design units win over the default; an override wins over the document.
+            Dim doc = aw.NewDocument()
+            doc.DesignUnits = Belderio.CAD.Document.CADDocument.DesignUnitsCollection.First(Function(u) u.UnitSystem = UnitSystem.Metric)
+            Assert.Equal(UnitSystem.Metric, aw.MeasureDisplayTemplates.UnitSystem)
+            Assert.Equal(UnitSystem.Metric, aw.MeasureInputTemplates.UnitSystem)
+            aw.SetOverrideUnits(Belderio.CAD.Document.CADDocument.DesignUnitsCollection.First(Function(u) u.UnitSystem = UnitSystem.Imperial))
+            Assert.Equal(UnitSystem.Imperial, aw.UnitSettings.UnitSystem)
+            aw.SetOverrideUnits(Nothing)
+            Assert.Equal(UnitSystem.Metric, aw.UnitSettings.UnitSystem)
+            aw.CloseDocument()
         End Sub
 
         <Fact>
@@ -301,6 +320,12 @@ Namespace Application
                 Assert.Contains(c.Control, form.MainPanel.Controls.Cast(Of Control))
                 Assert.DoesNotContain(a.Control, form.MainPanel.Controls.Cast(Of Control))
                 Assert.False(form.NextButton.Enabled)
+                ' The palettes of the view shown are beside it, one tab each.
+                Assert.Empty(form.PaletteHost.TabPages)
+                a.Palettes.Add(New PropertyViewSideBarControl)
+                form.BackButton.RaiseClick()
+                Assert.Same(a, form.CurrentView)
+                Assert.Equal({"Properties"}, form.PaletteHost.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
             End Using
         End Sub
 

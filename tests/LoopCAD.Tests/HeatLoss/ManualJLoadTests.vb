@@ -51,6 +51,16 @@ Namespace HeatLoss
             ' 0.49 ACH of 2400 ft³ = 19.6 CFM; 1.1 × 19.6 × 70.
             Assert.Equal(19.6, r.InfiltrationWinter.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM), 6)
             Assert.Equal(1509.2, Btuh(w.Infiltration_Sensible), 1)
+            Assert.Equal(0.49, b.InfiltrationWinter.NetAirChanges.ConvertTo(UnitRate.PerHour), 6)
+            ' Two average fireplaces add 2 × 20 CFM in winter: 0.49 + 40 × 60 / 2400 = 1.49 ACH.
+            b.Infiltration.NumFirePlaces = 2
+            Assert.Equal(1.49, b.Infiltration.DesignAirChanges(2400, True), 6)
+            ' A blower door test of C = 100, n = 0.65: 1271.6 CFM50 = 31.79 ACH50 over 18.5 for one storey.
+            b.Infiltration.InfiltrationMethod = InfiltrationMethod.Method2
+            b.Infiltration.BlowerDoorData.Test_C_Value = 100
+            Assert.Equal(1271.6 * 60 / 2400 / 18.5, b.Infiltration.DesignAirChanges(2400, True), 3)
+            b.Infiltration.MaxACH = 1.0
+            Assert.Equal(1.0, b.Infiltration.DesignAirChanges(2400, True), 9)
             Assert.Equal(3548.52, Btuh(w.TotalSensibleLoad), 0)
 
             ' Summer: conduction at CTD 20 plus 15 × 0.4 × 109 of sun on the south glass, 10 CFM of
@@ -62,6 +72,11 @@ Namespace HeatLoss
 
             ' The house load is its one room's.
             Assert.Equal(Btuh(w.TotalSensibleLoad), Btuh(b.ZoneLoad().Winter.TotalSensibleLoad), 6)
+
+            ' Drapes over half the glass (0.75) and a fine insect screen (0.6): 1 - 0.5 × 0.25 = 0.875, × 0.6.
+            r.Windows(0).Adjustments = New Fenestration.JGlazingAdjustments With {.InternalShading = Fenestration.InternalShading.Drapes, .InternalShadingCoverage = 0.5, .InsectScreen = Fenestration.InsectScreen.Fine_Mesh}
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(150 + 654 * 0.525, Btuh(r.Windows(0).Load.Summer.HeatGain), 3)
         End Sub
 
         <Fact>
@@ -212,6 +227,11 @@ Namespace HeatLoss
             JLoadCalculation.Calculate(b)
             Dim aed = r.ZoneLoad.Summer.AED
             Assert.False(r.ZoneLoad.Summer.IsAED)
+            Assert.Contains(b.Flags, Function(f) f.Severity = Belderio.Library.ErrorSeverity.Warning AndAlso f.Description.Contains("exposure diversity"))
+            ' A room with no floor area is an error.
+            b.Floorplans(0).Rooms.Add(New JRoom With {.Name = "Closet"})
+            JLoadCalculation.Calculate(b)
+            Assert.Contains(b.Flags, Function(f) f.Severity = Belderio.Library.ErrorSeverity.Err AndAlso f.Scope = "Closet")
             Assert.EndsWith("PM", aed.PeakLoadHrText)
             Assert.Equal(Btuh(aed.PeakLoad) - 1.3 * Btuh(aed.AverageLoad), Btuh(r.ZoneLoad.Summer.AEDLoad), 6)
             ' The window's own curve is the room's (its only glazing).
@@ -242,6 +262,50 @@ Namespace HeatLoss
             ' Summer: the attic 30 °F above outdoors, 20 °F cold supply: 846.3 by conduction, 737.9 by leakage.
             Assert.Equal(1584.2, Btuh(r.ZoneLoad.Summer.DuctLoad), 0)
             Assert.Equal(0.0, Btuh(ds.SummerResults.LatentGain), 9)
+        End Sub
+        <Fact>
+        Public Sub ConstructionSummariesCombineSurfacesOfOneConstruction()
+            Dim b = House()
+            Dim r = Room()
+            r.Walls.Add(New JWall With {.Length = 10.0 * UnitLength.Feet, .Height = 8.0 * UnitLength.Feet, .WallConstruction = r.Walls(0).Construction})
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+
+            JLoadCalculation.Calculate(b)
+
+            Dim walls = b.AllRooms.AllWalls.UniqueConstructions
+            Assert.Single(walls)
+            ' 124 + 80 ft² of R-13 at HTD 70.
+            Assert.Equal(204.0, walls(0).NetArea.ConvertTo(UnitArea.Feet2), 6)
+            Assert.Equal(204.0 / 13 * 70, Btuh(walls(0).Load.Winter.Heatloss), 3)
+            Assert.Equal(70.0 / 13, walls(0).Load.Winter.HTM, 6)
+            ' The walls themselves are untouched.
+            Assert.Equal(124.0, r.Walls(0).NetArea.ConvertTo(UnitArea.Feet2), 6)
+            ' The south window gains more in the fall: that is its peak.
+            Assert.Equal(Btuh(r.Windows(0).Load.Fall.HeatGain), Btuh(r.Windows(0).Load.PeakCoolingLoad.HeatGain), 9)
+        End Sub
+        <Fact>
+        Public Sub OutdoorMoistureAndSupplyAir()
+            ' 89 °F dry bulb / 73 °F wet bulb at sea level: W = 0.013705; indoor 75 °F at 50 %: 0.009210.
+            Dim loc As New JLocation With {.CoolingDryBulb = 89.0 * UnitTemperature.Fahernheit, .WebBulb = 73.0 * UnitTemperature.Fahernheit, .Elevation = 0.0 * UnitLength.Feet}
+            Assert.Equal(7000 * (0.013705 - 0.00921), loc.GrainsDifference_Summer(75.0 * UnitTemperature.Fahernheit, 50), 1)
+            Assert.Equal(0.0, New JLocation().GrainsDifference_Summer(75.0 * UnitTemperature.Fahernheit, 50), 9)
+
+            ' A forced air room's supply air: 3548.5 Btu/h over 1.1 × 50 °F.
+            Dim b = House()
+            Dim r = Room()
+            r.AirHeated = True
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(3548.52 / 55, b.AllRooms.EstimatedHeatingCFM.ConvertTo(UnitVolumetricFlowRate.CFM), 1)
+            Assert.Equal(0.0, r.EstimatedCoolingCFM.ConvertTo(UnitVolumetricFlowRate.CFM), 9)
+
+            ' The blower's heat, where included, goes to the cooled rooms.
+            b.CoolingSystem.BlowerPower = 1000.0 * UnitPower.Btu_per_Hour
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(0.0, Btuh(r.ZoneLoad.Summer.Blower), 9)
+            b.CoolingSystem.IncludeBlowerPower = True
+            JLoadCalculation.Calculate(b)
+            Assert.Equal(1000.0, Btuh(r.ZoneLoad.Summer.Blower), 6)
         End Sub
     End Class
 End Namespace

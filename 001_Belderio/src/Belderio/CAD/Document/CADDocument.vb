@@ -169,6 +169,12 @@ Namespace Belderio.CAD.Document
         Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
+        Private m_Disclaimer As String = ""
+        Private m_RenderingSettings As New RenderingSettings
+        Private m_PlumbingDefaults As New PlumbingDefaults
+        <NonSerialized()> Private m_GenericStorage As New Dictionary(Of String, Object)
+        Private m_GenericStorageSaved As Byte()
+        Private m_Layers As Collections.LayersCollection = Collections.LayersCollection.CreateDefault()
 #End Region
 
 #Region "Events"
@@ -419,6 +425,52 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
+        ''' <summary>The project's layers: which entities are drawn and can be picked.</summary>
+        Public ReadOnly Property Layers As Collections.LayersCollection
+            Get
+                Return m_Layers
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Values other parts of the program keep with the project (report choices ...), by section
+        ''' and name; reading a value never written gives the default.
+        ''' </summary>
+        Public Property GenericStorage(ByVal section As String, ByVal name As String, Optional ByVal defaultValue As Object = Nothing) As Object
+            Get
+                Dim value As Object = Nothing
+                If m_GenericStorage.TryGetValue((section & "." & name).ToLowerInvariant(), value) Then Return value
+                Return defaultValue
+            End Get
+            Set(value As Object)
+                m_GenericStorage((section & "." & name).ToLowerInvariant()) = value
+            End Set
+        End Property
+
+        ''' <summary>How the project is drawn.</summary>
+        Public ReadOnly Property RenderingSettings As RenderingSettings
+            Get
+                Return m_RenderingSettings
+            End Get
+        End Property
+
+        ''' <summary>The defaults of the project's pipe networks.</summary>
+        Public ReadOnly Property PlumbingDefaults As PlumbingDefaults
+            Get
+                Return m_PlumbingDefaults
+            End Get
+        End Property
+
+        ''' <summary>The disclaimer printed on the project's reports.</summary>
+        Public Property Disclaimer As String
+            Get
+                Return m_Disclaimer
+            End Get
+            Set(value As String)
+                m_Disclaimer = value
+            End Set
+        End Property
+
         ''' <summary>True for a snow melt project.</summary>
         Public ReadOnly Property IsSnowMeltProject As Boolean
             Get
@@ -557,6 +609,13 @@ Namespace Belderio.CAD.Document
         Private Shared Function IsAboveGrade(ByVal fp As FloorplanDrawing) As Boolean
             Return fp.StructureType <> HeatLoss.FloorplanStructureType.Basement AndAlso fp.StructureType <> HeatLoss.FloorplanStructureType.CrawlSpace
         End Function
+
+        ''' <summary>The ducts of every floorplan.</summary>
+        Public ReadOnly Property AllDucts As List(Of AirDuct)
+            Get
+                Return m_Floorplans.SelectMany(Function(fp) fp.Entities.OfType(Of AirDuct)()).ToList()
+            End Get
+        End Property
 
         ''' <summary>The pipes of every floorplan.</summary>
         Public ReadOnly Property AllPipes As List(Of Pipe)
@@ -802,8 +861,36 @@ Namespace Belderio.CAD.Document
             Return New NetDataContractSerializer(New StreamingContext(StreamingContextStates.File), Integer.MaxValue, False, Formatters.FormatterAssemblyStyle.Simple, New FieldSurrogateSelector())
         End Function
 
+        ' The values kept by section and name go into the file as a compressed Storage, which keeps
+        ' each value's type.
+        <OnSerializing()>
+        Private Sub OnSerializing(ByVal context As StreamingContext)
+            Dim s As New Library.Storage
+            For Each kv In m_GenericStorage
+                Try
+                    s.WriteValue(kv.Key, kv.Value)
+                Catch ex As ArgumentException
+                    ' A value Storage cannot hold is kept for this session only.
+                End Try
+            Next
+            Using ms As New MemoryStream
+                s.SaveCompressedStream(ms)
+                m_GenericStorageSaved = ms.ToArray()
+            End Using
+        End Sub
+
         <OnDeserialized()>
         Private Sub OnDeserialized(ByVal context As StreamingContext)
+            m_GenericStorage = New Dictionary(Of String, Object)
+            If m_GenericStorageSaved IsNot Nothing Then
+                Dim s As New Library.Storage
+                Using ms As New MemoryStream(m_GenericStorageSaved)
+                    s.LoadCompressedStream(ms)
+                End Using
+                For Each key In s.Keys
+                    m_GenericStorage(key) = s.ReadObject(key)
+                Next
+            End If
             m_UndoManager = New UndoManager.DocumentUndoManager()
             m_Filename = ""
         End Sub

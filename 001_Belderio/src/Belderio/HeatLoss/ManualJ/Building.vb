@@ -7,6 +7,7 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JAirLoad
 
 #Region "Fields"
+        Private m_NetAirChanges As Measure(Of UnitRate) = 0.0 * UnitRate.PerHour
         Private m_Sensible As Measure(Of UnitPower) = UnitPower.Zero
         Private m_Latent As Measure(Of UnitPower) = UnitPower.Zero
         Private m_NetFlow As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
@@ -40,6 +41,16 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As Measure(Of UnitVolumetricFlowRate))
                 m_NetFlow = value
+            End Set
+        End Property
+
+        ''' <summary>Air changes per hour the flow stands for.</summary>
+        Public Property NetAirChanges As Measure(Of UnitRate)
+            Get
+                Return m_NetAirChanges
+            End Get
+            Set(value As Measure(Of UnitRate))
+                m_NetAirChanges = value
             End Set
         End Property
 
@@ -387,6 +398,15 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>Floor area cooled per ton of the peak cooling load; 0 with no load.</summary>
+        Public ReadOnly Property CoolingSqFtPerTon As Double
+            Get
+                Dim tons = PeakCoolingSeasonLoad.TotalTons
+                If tons <= 0 Then Return 0
+                Return m_Rooms.Sum(Function(r) r.Area.ConvertTo(UnitArea.Feet2)) / tons
+            End Get
+        End Property
+
         ''' <summary>Cooling load at the fall (low sun) condition.</summary>
         Public ReadOnly Property Fall As JZoneLoadItem
             Get
@@ -728,6 +748,12 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>Supply air to carry the room's heating load: sensible / (1.1 × ACF × supply temperature rise); zero for rooms not heated by forced air (set by the calculation).</summary>
+        Public Property EstimatedHeatingCFM As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+
+        ''' <summary>Supply air to carry the room's sensible cooling load (set by the calculation).</summary>
+        Public Property EstimatedCoolingCFM As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+
         ''' <summary>Floor area times average height.</summary>
         Public ReadOnly Property Volume As Measure(Of UnitVolume)
             Get
@@ -739,6 +765,126 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>Rooms.</summary>
     Public Class JRoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of JRoom)
+
+        ''' <summary>Every door of the rooms.</summary>
+        Public ReadOnly Property AllDoors As JDoorCollection
+            Get
+                Return AllWalls().AllDoors
+            End Get
+        End Property
+
+        ''' <summary>Every window of the rooms.</summary>
+        Public ReadOnly Property AllWindows As JWindowCollection
+            Get
+                Return AllWalls().AllWindows
+            End Get
+        End Property
+
+        ''' <summary>Every floor of the rooms.</summary>
+        Public ReadOnly Property AllFloors As JFloorCollection
+            Get
+                Dim c As New JFloorCollection
+                For Each r In Me
+                    For Each x In r.Floors
+                        c.Add(x)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Every ceiling of the rooms.</summary>
+        Public ReadOnly Property AllCeilings As JCeilingCollection
+            Get
+                Dim c As New JCeilingCollection
+                For Each r In Me
+                    For Each x In r.Ceilings
+                        c.Add(x)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Every skylight of the rooms.</summary>
+        Public ReadOnly Property AllSkylights As JSkylightCollection
+            Get
+                Dim c As New JSkylightCollection
+                For Each r In Me
+                    For Each x In r.Skylights
+                        c.Add(x)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Heated rooms not heated by forced air.</summary>
+        Public ReadOnly Property NonDuctHeatedRooms As JRoomCollection
+            Get
+                Dim c As New JRoomCollection
+                For Each r In Me
+                    If r.IsHeated AndAlso Not r.AirHeated Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Every wall below grade of the rooms.</summary>
+        Public ReadOnly Property BelowGradeWalls As JWallBelowGradeCollection
+            Get
+                Dim c As New JWallBelowGradeCollection
+                For Each r In Me
+                    For Each w In r.BelowGradeWalls
+                        c.Add(w)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>The heated rooms.</summary>
+        Public ReadOnly Property HeatedRooms As JRoomCollection
+            Get
+                Dim c As New JRoomCollection
+                For Each r In Me
+                    If r.IsHeated Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>The cooled rooms.</summary>
+        Public ReadOnly Property CooledRooms As JRoomCollection
+            Get
+                Dim c As New JRoomCollection
+                For Each r In Me
+                    If r.IsCooled Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>Volume of the rooms above grade: area × (height − depth below grade), not below zero.</summary>
+        Public ReadOnly Property TotalVolumeAboveGrade As Measure(Of UnitVolume)
+            Get
+                Return Me.Sum(Function(r) SI.M2(r.Area) * Math.Max(0, SI.M(r.AverageHeight) - SI.M(r.AverageDepthBelowGrade))) * UnitVolume.Meters3
+            End Get
+        End Property
+
+        ''' <summary>Heating supply air of the rooms.</summary>
+        Public ReadOnly Property EstimatedHeatingCFM As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return Me.Sum(Function(r) r.EstimatedHeatingCFM.ConvertTo(UnitVolumetricFlowRate.CFM)) * UnitVolumetricFlowRate.CFM
+            End Get
+        End Property
+
+        ''' <summary>Cooling supply air of the rooms.</summary>
+        Public ReadOnly Property EstimatedCoolingCFM As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return Me.Sum(Function(r) r.EstimatedCoolingCFM.ConvertTo(UnitVolumetricFlowRate.CFM)) * UnitVolumetricFlowRate.CFM
+            End Get
+        End Property
 
         ''' <summary>Sum of the rooms' floor areas.</summary>
         Public ReadOnly Property TotalArea As Measure(Of UnitArea)
@@ -927,6 +1073,44 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
 
 #End Region
+
+        ''' <summary>Air pressure at the site's elevation (standard atmosphere), kPa.</summary>
+        Private Function PressureKPa() As Double
+            Dim z = If(m_Elevation Is Nothing, 0, m_Elevation.ConvertTo(UnitLength.Meters))
+            Return 101.325 * Math.Pow(1 - 0.0000225577 * z, 5.2559)
+        End Function
+
+        ''' <summary>Humidity ratio (kg/kg) at a temperature and relative humidity (fraction).</summary>
+        Private Function HumidityRatio(celsius As Double, rh As Double) As Double
+            Dim pws = If(celsius < 0, 0.6112 * Math.Exp(22.46 * celsius / (272.62 + celsius)), 0.6112 * Math.Exp(17.62 * celsius / (243.12 + celsius)))
+            Dim pw = Math.Max(0, Math.Min(1, rh)) * pws
+            Return 0.622 * pw / (PressureKPa() - pw)
+        End Function
+
+        ''' <summary>
+        ''' Moisture the cooling must remove from outdoor air, grains per pound: the outdoor
+        ''' humidity ratio at the design dry and wet bulb, W = ((2501 − 2.326 twb) Ws(twb) − 1.006 (tdb − twb)) / (2501 + 1.86 tdb − 4.186 twb),
+        ''' less the indoor one at <paramref name="indoorRhPercent"/>, × 7000. Zero with no wet bulb.
+        ''' </summary>
+        Public Function GrainsDifference_Summer(indoor As Measure(Of UnitTemperature), indoorRhPercent As Double) As Double
+            If m_CoolingDryBulb Is Nothing OrElse m_WebBulb Is Nothing Then Return 0
+            Dim tdb = m_CoolingDryBulb.ConvertTo(UnitTemperature.Celcius), twb = m_WebBulb.ConvertTo(UnitTemperature.Celcius)
+            Dim wsWb = HumidityRatio(twb, 1)
+            Dim wOut = ((2501 - 2.326 * twb) * wsWb - 1.006 * (tdb - twb)) / (2501 + 1.86 * tdb - 4.186 * twb)
+            Dim wIn = HumidityRatio(indoor.ConvertTo(UnitTemperature.Celcius), indoorRhPercent / 100)
+            Return 7000 * (wOut - wIn)
+        End Function
+
+        ''' <summary>
+        ''' Moisture humidification must add to outdoor air, grains per pound: the indoor humidity
+        ''' ratio at <paramref name="indoorRhPercent"/> less that of saturated air at the heating design temperature, × 7000.
+        ''' </summary>
+        Public Function GrainsDifference_Winter(indoor As Measure(Of UnitTemperature), indoorRhPercent As Double) As Double
+            If m_HeatingDryBulb Is Nothing Then Return 0
+            Dim wOut = HumidityRatio(m_HeatingDryBulb.ConvertTo(UnitTemperature.Celcius), 1)
+            Dim wIn = HumidityRatio(indoor.ConvertTo(UnitTemperature.Celcius), indoorRhPercent / 100)
+            Return 7000 * (wIn - wOut)
+        End Function
     End Class
 
     ''' <summary>
@@ -935,6 +1119,11 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JInfiltration
 
 #Region "Fields"
+        Private m_FireplaceCategory As JFireplaceCategory = JFireplaceCategory.Average
+        Private m_BlowerDoorData As JBlowerDoorData = New JBlowerDoorData
+        Private m_MaxACH50 As Measure(Of UnitRate) = 0.0 * UnitRate.PerHour
+        Private m_InfiltrationMethod As InfiltrationMethod
+        Private m_MaxACH As Double
         Private m_ExposureCategory As InfiltrationExposures
         Private m_ConstructionCategory As ConstructionTightness = ConstructionTightness.Average
         Private m_Storeys As Integer = 1
@@ -973,7 +1162,7 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Fireplaces (each adds 20 CFM in winter, 10 in summer).</summary>
+        ''' <summary>Fireplaces; each adds the leakage of its category (construction tightness method).</summary>
         Public Property NumFirePlaces As Integer
             Get
                 Return m_NumFirePlaces
@@ -993,6 +1182,56 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
+        ''' <summary>How the leakage is estimated.</summary>
+        Public Property InfiltrationMethod As InfiltrationMethod
+            Get
+                Return m_InfiltrationMethod
+            End Get
+            Set(value As InfiltrationMethod)
+                m_InfiltrationMethod = value
+            End Set
+        End Property
+
+        ''' <summary>Upper limit of the air change rates; 0 for none.</summary>
+        Public Property MaxACH As Double
+            Get
+                Return m_MaxACH
+            End Get
+            Set(value As Double)
+                m_MaxACH = value
+            End Set
+        End Property
+
+        ''' <summary>How tight the fireplaces are.</summary>
+        Public Property FireplaceCategory As JFireplaceCategory
+            Get
+                Return m_FireplaceCategory
+            End Get
+            Set(value As JFireplaceCategory)
+                m_FireplaceCategory = value
+            End Set
+        End Property
+
+        ''' <summary>Blower door test of the house (for the blower door method).</summary>
+        Public Property BlowerDoorData As JBlowerDoorData
+            Get
+                Return m_BlowerDoorData
+            End Get
+            Set(value As JBlowerDoorData)
+                m_BlowerDoorData = value
+            End Set
+        End Property
+
+        ''' <summary>Air changes at 50 Pa the house is built to (for the ASHRAE 2017 method).</summary>
+        Public Property MaxACH50 As Measure(Of UnitRate)
+            Get
+                Return m_MaxACH50
+            End Get
+            Set(value As Measure(Of UnitRate))
+                m_MaxACH50 = value
+            End Set
+        End Property
+
 #End Region
 
         ''' <summary>
@@ -1003,7 +1242,7 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property WinterACH As Double
             Get
                 Dim baseAch() As Double = {0.21, 0.35, 0.49, 0.63, 0.77}
-                Return baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor()
+                Return Capped(baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor())
             End Get
         End Property
 
@@ -1011,9 +1250,13 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property SummerACH As Double
             Get
                 Dim baseAch() As Double = {0.11, 0.18, 0.25, 0.32, 0.39}
-                Return baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor()
+                Return Capped(baseAch(CInt(m_ConstructionCategory)) * StoreyFactor() * ShieldingFactor())
             End Get
         End Property
+
+        Private Function Capped(ach As Double) As Double
+            Return If(m_MaxACH > 0, Math.Min(ach, m_MaxACH), ach)
+        End Function
 
         Private Function StoreyFactor() As Double
             If m_Storeys >= 3 Then Return 1.2
@@ -1024,6 +1267,37 @@ Namespace Belderio.HeatLoss.ManualJ
         Private Function ShieldingFactor() As Double
             Dim f() As Double = {1.2, 1.1, 1.0, 0.9, 0.8}
             Return f(CInt(m_WindShielding))
+        End Function
+
+        ''' <summary>
+        ''' Design air changes per hour of a house of <paramref name="volume"/> (ft³) for the chosen
+        ''' method: construction tightness rates plus the fireplaces' leakage (10, 20 or 30 CFM each
+        ''' winter, half in summer); or, from air changes at 50 Pa (a blower door test C·50ⁿ CFM, or
+        ''' the ACH50 the house is built to), ACH50 / N with N 18.5, 14.8, 13.0 and 11.5 for one to
+        ''' four storeys over the wind shielding factor, the summer rate 0.51 of the winter one.
+        ''' The cap applies to all.
+        ''' </summary>
+        Public Function DesignAirChanges(volume As Double, winter As Boolean) As Double
+            Dim ach As Double
+            Select Case m_InfiltrationMethod
+                Case InfiltrationMethod.Method2, InfiltrationMethod.AshraeFundementals2017
+                    Dim ach50 As Double
+                    If m_InfiltrationMethod = InfiltrationMethod.Method2 Then
+                        ach50 = If(volume > 0, m_BlowerDoorData.CFM50 * 60 / volume, 0)
+                    Else
+                        ach50 = If(m_MaxACH50 Is Nothing, 0, m_MaxACH50.ConvertTo(UnitRate.PerHour))
+                    End If
+                    Dim n() As Double = {18.5, 14.8, 13.0, 11.5}
+                    Dim storeyN = n(Math.Max(0, Math.Min(3, m_Storeys - 1)))
+                    ach = ach50 / storeyN * ShieldingFactor() * If(winter, 1.0, 0.51)
+                    Return If(m_MaxACH > 0, Math.Min(ach, m_MaxACH), ach)
+                Case Else
+                    ach = If(winter, WinterACH, SummerACH)
+                    Dim perFireplace() As Double = {10, 20, 30}
+                    Dim cfm = Math.Max(0, m_NumFirePlaces) * perFireplace(CInt(m_FireplaceCategory)) * If(winter, 1.0, 0.5)
+                    If volume > 0 Then ach += cfm * 60 / volume
+                    Return If(m_MaxACH > 0, Math.Min(ach, m_MaxACH), ach)
+            End Select
         End Function
 
         ''' <summary>A copy of the settings.</summary>
@@ -1038,6 +1312,9 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JBuilding
 
 #Region "Fields"
+        Private m_Flags As JFlagCollection = New JFlagCollection
+        Private m_RoomLoadMethod As JLoadMethod = JLoadMethod.Peak
+        Private m_InfiltrationFall As JAirLoad = New JAirLoad
         Private m_CodeFreshAirRequirements As JCodeFreshAirRequirements = New JCodeFreshAirRequirements
         Private m_DuctSystems As JDuctSystemCollection = New JDuctSystemCollection
         Private m_InternalLoadsMode As JLoadScope = JLoadScope.Room
@@ -1300,6 +1577,33 @@ Namespace Belderio.HeatLoss.ManualJ
             Set(value As JCodeFreshAirRequirements)
                 m_CodeFreshAirRequirements = value
             End Set
+        End Property
+
+        ''' <summary>Which cooling load the room figures show.</summary>
+        Public Property RoomLoadMethod As JLoadMethod
+            Get
+                Return m_RoomLoadMethod
+            End Get
+            Set(value As JLoadMethod)
+                m_RoomLoadMethod = value
+            End Set
+        End Property
+
+        ''' <summary>The house's air leakage at the fall condition (set by the calculation).</summary>
+        Public Property InfiltrationFall As JAirLoad
+            Get
+                Return m_InfiltrationFall
+            End Get
+            Set(value As JAirLoad)
+                m_InfiltrationFall = value
+            End Set
+        End Property
+
+        ''' <summary>What the last calculation found worth telling (set by the calculation).</summary>
+        Public ReadOnly Property Flags As JFlagCollection
+            Get
+                Return m_Flags
+            End Get
         End Property
 
 #End Region

@@ -272,6 +272,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Inherits CADEntity
 
         Private m_Point As PointG
+        Private m_Domain As ConnectorSystemDomain = ConnectorSystemDomain.SupplyReturn
+
+        ''' <summary>The system the source feeds.</summary>
+        Public Property Domain As ConnectorSystemDomain
+            Get
+                Return m_Domain
+            End Get
+            Set(value As ConnectorSystemDomain)
+                m_Domain = value
+            End Set
+        End Property
 
         ''' <summary>Makes a water source at the given point.</summary>
         Public Sub New(ByVal point As PointG)
@@ -305,6 +316,54 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_LayoutSettings As New CircuitLayoutSettings
         Private m_CircuitEntry As CircuitEntry
         Private m_IsHeated As Boolean = True
+        Private m_QuickDesignManifold As Manifold
+        Private m_FloorRadiantPanel As RoomFloorRadiantPanel
+
+        ''' <summary>The area's radiant (snow melt) panel and its design values.</summary>
+        Public ReadOnly Property RadiantPanel As RoomFloorRadiantPanel Implements IRadiantArea.RadiantPanel
+            Get
+                If m_FloorRadiantPanel Is Nothing Then m_FloorRadiantPanel = New RoomFloorRadiantPanel(Me)
+                Return m_FloorRadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property FloorRadiantPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property FloorHeatingPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's main heating panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property MainHeatingPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property SnowMeltPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The manifold the quick design gives the area's circuits, or Nothing.</summary>
+        Public Property QuickDesignManifold As Manifold Implements IRadiantArea.QuickDesignManifold
+            Get
+                Return m_QuickDesignManifold
+            End Get
+            Set(value As Manifold)
+                m_QuickDesignManifold = value
+            End Set
+        End Property
 
         ''' <summary>Makes a snow melt area with an empty outline.</summary>
         Public Sub New()
@@ -412,6 +471,18 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private ReadOnly Property LayoutDocument As CADDocument Implements ICircuitLayoutArea.Document
             Get
                 Return Document
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutDrawing As CADDrawing Implements ICircuitLayoutArea.Drawing
+            Get
+                Return ParentDrawing
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutIsInDocument As Boolean Implements ICircuitLayoutArea.IsInDocument
+            Get
+                Return Document IsNot Nothing
             End Get
         End Property
 
