@@ -65,6 +65,24 @@ Namespace Radiant
         End Sub
 
         <Fact>
+        Public Sub CataloguePartsFoundByRule()
+            Dim parts = CType(LoopCADData.Instance.ComponentsData, Belderio.Radiant.GenericMaterials.Radiant.GenericComponenData)
+            ' The smallest manifold that serves the circuits; a made-to-order header serves any count.
+            Assert.Equal("MANBRASS-7", parts.Manifolds.Query("MANBRASS").SelectOnPortCount("7").ID)
+            Assert.Null(parts.Manifolds.Query("MANBRASS").SelectOnPortCount("13"))
+            Assert.Equal("MANCOPPER_1", parts.Manifolds.Query("MANCOPPER_1").SelectOnPortCount("20").ID)
+            Assert.Equal(1, parts.Fittings.Query(LoopCADData.Instance.SafeGetTubeType("PEX_1_2")).Count)
+            ' A folder's own parts, or with its subfolders'.
+            Dim fittingsFolder = parts.Folders("Fittings")
+            Dim own As New Belderio.Quotation.ComponentCollection, all As New Belderio.Quotation.ComponentCollection
+            parts.Components.GetFolderComps(fittingsFolder, False, own)
+            parts.Components.GetFolderComps(fittingsFolder, True, all)
+            Assert.Empty(own)
+            Assert.Contains("UNION_PEX_CRIMP_1/2""", all.Select(Function(c) c.ID))
+            Assert.True(parts.AllFolders.Contains("Fittings/Repair couplings"))
+        End Sub
+
+        <Fact>
         Public Sub FiniteVolumeModelMatchesOneDimensionalConduction()
             ' 50 mm of k = 1 W/m·K over water held at 40 °C, room at 20 °C above:
             ' q = 20 / (0.05 / 1 + 1 / 10.8) = 140.3 W/m², surface 20 + 140.3 / 10.8 = 33.0 °C.

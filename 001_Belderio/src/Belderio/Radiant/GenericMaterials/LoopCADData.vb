@@ -26,7 +26,7 @@ Namespace Belderio.Radiant.GenericMaterials
         Private ReadOnly m_AttachmentMethods As New AttachmentMethodCollection
         Private ReadOnly m_ManifoldTypes As New ManifoldTypeCollection
         Private ReadOnly m_Lengths As New Dictionary(Of String, CircuitLengthLimits)
-        Private ReadOnly m_ComponentsData As New ComponentsData
+        Private ReadOnly m_ComponentsData As New Radiant.GenericComponenData
         Private m_DefaultRadiantManifold As ManifoldType
         Private m_DefaultSnowMeltManifold As ManifoldType
 #End Region

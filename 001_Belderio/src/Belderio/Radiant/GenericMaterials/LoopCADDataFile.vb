@@ -6,7 +6,8 @@ Namespace Belderio.Radiant.GenericMaterials
     ''' (layers top first; thickness in inches, conductivity k in W/m·K, R in m²K/W) and manifold
     ''' types (flow in US gpm, inlet connection); fitting families, the drawing's fittings generated
     ''' for each size listed (equivalent length of each end in feet) and the supply and return
-    ''' parts that join tubing to a manifold inlet (K referred to the tube); tubing parts are coils and straight lengths (length in feet). A file LoopCADData.xml of the same form beside the assembly is read
+    ''' parts that join tubing to a manifold inlet (K referred to the tube), other parts (manifolds by port
+    ''' count, actuators, repair couplings); tubing parts are coils and straight lengths (length in feet). A file LoopCADData.xml of the same form beside the assembly is read
     ''' instead when present.
     ''' </summary>
     Partial Public Class LoopCADData
@@ -104,6 +105,21 @@ Namespace Belderio.Radiant.GenericMaterials
                     <Part id="CU_RC" family="CU_SWEAT" text="Copper reducing coupling" a="COPPER" b="COPPER" reducing="true" sizes="1/2 3/4 1 1-1/4 1-1/2 2 2-1/2 3" k="0.5"/>
                     <Part id="NPT_RB" family="" text="Reducing bushing" a="NPT" b="NPT" reducing="true" sizes="1/2 3/4 1 1-1/4 1-1/2 2" k="0.6"/>
                 </SupplyReturnParts>
+                <Parts>
+                    <ManifoldPart manifold="MANBRASS" text="Brass manifold with flow meters" minPorts="2" maxPorts="12"/>
+                    <ManifoldPart manifold="MANSTAINLESSSTEEL" text="Stainless steel manifold with flow meters" minPorts="2" maxPorts="12"/>
+                    <ManifoldPart manifold="MANMODULARPLASTIC" text="Modular plastic manifold" minPorts="2" maxPorts="12"/>
+                    <ManifoldPart manifold="MANASSEMBLEDPANEL" text="Assembled manifold panel with mixing" minPorts="2" maxPorts="12"/>
+                    <ManifoldPart manifold="MANHIFLOW" text="High flow manifold" minPorts="2" maxPorts="12"/>
+                    <ManifoldPart manifold="MANCOPPER_1" text="1&quot; copper header, made to order" anyPorts="true"/>
+                    <ManifoldPart manifold="MANCOPPER_1_12" text="1-1/2&quot; copper header, made to order" anyPorts="true"/>
+                    <ManifoldPart manifold="MANCOPPER_2" text="2&quot; copper header, made to order" anyPorts="true"/>
+                    <Actuator id="ACT_24V" text="24 V thermal actuator" default="true"/>
+                    <Actuator id="ACT_230V" text="230 V thermal actuator"/>
+                    <Union family="PEX_CRIMP" text="PEX repair coupling" sizes="3/8 1/2 5/8 3/4 1" k="1.5"/>
+                    <Part id="CIRCULATOR" text="Circulator pump"/>
+                    <Part id="ZONECONTROLBOX" text="Zone control box"/>
+                </Parts>
                 <PanelStructures>
                     <PanelStructure id="SLAB_ON_GRADE" name="Slab on grade" category="Slab" type="Slab" attachment="ID_EMBEDDED" fastener="FAST_TIES" maxSpacing="24">
                         <TubingLayer name="Concrete" thickness="4" k="1.44" offset="2" offsetFrom="fromTop" spacing="12" texture="CONCRETE"/>

@@ -1,5 +1,6 @@
 Imports System.Globalization
 Imports Belderio.Radiant.Fittings
+Imports Belderio.Radiant.GenericMaterials.Radiant
 Imports Belderio.Radiant.GenericMaterials.SupplyReturn
 Imports Belderio.Radiant.SupplyReturn
 Imports Belderio.Units
@@ -151,6 +152,36 @@ Namespace Belderio.Radiant.GenericMaterials
                 Next
             Next
             m_ComponentsData.HasSupplyReturnFittings = m_SRParts.Count > 0
+            Dim parts As GenericComponenData = m_ComponentsData
+            For Each e In data.<Parts>.Elements()
+                Select Case e.Name.LocalName
+                    Case "ManifoldPart"
+                        Dim counts As IEnumerable(Of Integer) = If(e.@anyPorts = "true", {1000}, Enumerable.Range(CInt(e.@minPorts), CInt(e.@maxPorts) - CInt(e.@minPorts) + 1))
+                        For Each n As Integer In counts
+                            Dim m As New Radiant.Components.GenericManifoldComponent With {.ManifoldTypeID = e.@manifold, .MaxNumCircuits = n,
+                                .ID = e.@manifold & If(n = 1000, String.Empty, "-" & n.ToString()), .Description = e.@text & If(n = 1000, String.Empty, ", " & n.ToString() & " ports")}
+                            m.PartNumber = m.ID
+                            parts.Manifolds.Add(m)
+                            m_ComponentsData.AddToFolder("Manifolds", m)
+                        Next
+                    Case "Actuator"
+                        Dim a As New Radiant.Components.ActuatorComponent With {.ID = e.@id, .PartNumber = e.@id, .Description = e.@text, .IsDefault = e.@default = "true"}
+                        parts.Actuators.Add(a)
+                        m_ComponentsData.AddToFolder("Actuators", a)
+                    Case "Union"
+                        Dim group As String = m_ComponentsData.FittingFamilies(e.@family).FittingGroupID
+                        For Each size In Sizes(e.@sizes)
+                            Dim u As New FittingComponent With {.FittingFamilyID = e.@family, .KFactor = Double.Parse(e.@k, CultureInfo.InvariantCulture),
+                                .ConnectionA = ConnectionID(group, size), .ConnectionB = ConnectionID(group, size), .Description = e.@text & " " & size.Text}
+                            u.ID = "UNION_" & e.@family & "_" & size.Text.Replace(" ", String.Empty)
+                            u.PartNumber = u.ID
+                            parts.Fittings.Add(u)
+                            m_ComponentsData.AddToFolder("Fittings/Repair couplings", u)
+                        Next
+                    Case Else
+                        m_ComponentsData.AddToFolder("Other", New Quotation.Component With {.ID = e.@id, .PartNumber = e.@id, .Description = e.@text})
+                End Select
+            Next
             For Each e In data.<ManifoldTypes>.<ManifoldType>
                 If e.@inlet IsNot Nothing Then m_ManifoldTypes(e.@id).InletConnection = ParseConnection(e.@inlet)
             Next
