@@ -19,6 +19,10 @@ Namespace Belderio.Radiant
             fromBottom = 1
             FacingFloorFromRoom = 0
             FacingPanelFromFloor = 1
+            ''' <summary>Depth measured to the bottom of the tube (its centre one radius higher).</summary>
+            Top = 2
+            ''' <summary>Depth measured to the top of the tube (its centre one radius lower).</summary>
+            Bottom = 3
         End Enum
 #End Region
 

@@ -55,6 +55,7 @@ Namespace Belderio.Radiant.PanelNumericalModel
         Private m_Data As FVMNode(,)
         Private m_MaxDiff As Double
         Private m_Room As Double
+        Private m_Sweeps As Integer
 
         ''' <summary>A model over the regions.</summary>
         Public Sub New(ByVal areas As MaterialAreasCollection)
@@ -114,6 +115,7 @@ Namespace Belderio.Radiant.PanelNumericalModel
                     m_Data(i, j) = n
                 Next
             Next
+            m_Sweeps = 0
         End Sub
 
         ' Grid lines along one axis: every region edge, with the spans between split into cells of
@@ -157,6 +159,7 @@ Namespace Belderio.Radiant.PanelNumericalModel
         ''' </summary>
         Public Sub DoInteration()
             m_MaxDiff = 0
+            m_Sweeps += 1
             Dim nx As Integer = NumWidth, ny As Integer = NumHeight
             For j As Integer = 0 To ny - 1
                 For i As Integer = 0 To nx - 1
@@ -213,6 +216,23 @@ Namespace Belderio.Radiant.PanelNumericalModel
                                                          Dim n As FVMNode = m_Data(i, 0)
                                                          Return (n.T - n.qt * n.dy / 1000.0 / (2 * n.MaterialArea.Conductivity)) * n.dx
                                                      End Function) / PhysicalWidth
+        End Function
+
+        ''' <summary>Sweeps run since Initialize (the solver's pseudo time).</summary>
+        Public ReadOnly Property CurrentTime As Double
+            Get
+                Return m_Sweeps
+            End Get
+        End Property
+
+        ''' <summary>Highest temperature of the top cells, °C.</summary>
+        Public Function MaxTopTemp() As Double
+            Return Enumerable.Range(0, NumWidth).Max(Function(i) m_Data(i, 0).T)
+        End Function
+
+        ''' <summary>Lowest temperature of the top cells, °C.</summary>
+        Public Function MinTopTemp() As Double
+            Return Enumerable.Range(0, NumWidth).Min(Function(i) m_Data(i, 0).T)
         End Function
 
         ''' <summary>Temperature (°C) of the cell whose centre is nearest the point (mm).</summary>
