@@ -54,9 +54,9 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
     Public Class MLPipeNode
 
         ''' <summary>The fitting at the node, or Nothing.</summary>
-        Public Property Fitting As Object
+        Public Property Fitting As Fittings.IPipeFitting
         ''' <summary>Components added at the node.</summary>
-        Public ReadOnly Property AdditionalComponents As New List(Of Object)
+        Public ReadOnly Property AdditionalComponents As New List(Of Quotation.Component)
         ''' <summary>The pipes meeting at the node.</summary>
         Public ReadOnly Property Pipes As New MLPipeCollection
         ''' <summary>Text of the node.</summary>
