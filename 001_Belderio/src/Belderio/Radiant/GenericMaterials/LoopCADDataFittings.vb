@@ -27,7 +27,8 @@ Namespace Belderio.Radiant.GenericMaterials
         ''' <summary>
         ''' The ways to join the tube type to the manifold's inlet, of the fitting family (any
         ''' family when empty): the direct connection when the tube takes the inlet's connection,
-        ''' then single parts, then two parts in a row. Empty for a manifold of unknown inlet.
+        ''' then single parts, then two parts in a row. Empty for a manifold of unknown inlet. The generic
+        ''' catalogue has no project settings that narrow the choice.
         ''' </summary>
         Public Function GetSRFittingsSelections(ByVal manifoldSettings As ManifoldSettings, ByVal tubeType As TubeType, ByVal fittingFamilyID As String, ByVal projectSettings As Library.Storage) As IFittingSelectionCollection Implements IProviderData.GetSRFittingsSelections
             Dim result As New IFittingSelectionCollection
