@@ -23,6 +23,21 @@ Namespace Belderio.HeatLoss
         Private m_MJDailyRange As ManualJ.DailyRange = ManualJ.DailyRange.Medium
         Private m_Permafrost As Boolean
         Private m_BaseLocation As DesignLocation
+        Private m_Country As String = ""
+        Private m_DegDay As Double
+        Private m_JanWind As Measure(Of UnitVelocity)
+        Private m_JulWind As Measure(Of UnitVelocity)
+        Private m_AvgAirTempJan As Measure(Of UnitTemperature)
+        Private m_AvgAirTempFeb As Measure(Of UnitTemperature)
+        Private m_AvgAirTempMarch As Measure(Of UnitTemperature)
+        Private m_AvgAirTempApr As Measure(Of UnitTemperature)
+        Private m_AvgAirTempJun As Measure(Of UnitTemperature)
+        Private m_AvgAirTempJuly As Measure(Of UnitTemperature)
+        Private m_AvgAirTempAug As Measure(Of UnitTemperature)
+        Private m_AvgAirTempSept As Measure(Of UnitTemperature)
+        Private m_AvgAirTempOct As Measure(Of UnitTemperature)
+        Private m_AvgAirTempNov As Measure(Of UnitTemperature)
+        Private m_AvgAirTempDec As Measure(Of UnitTemperature)
 #End Region
 
 #Region "Properties"
@@ -191,6 +206,179 @@ Namespace Belderio.HeatLoss
                 Return b.Name & ", " & b.ProvState
             End Get
         End Property
+
+        ''' <summary>Country: the one set, else Canada for a Canadian province or territory code and USA for any other code.</summary>
+        Public Property Country As String
+            Get
+                If Not String.IsNullOrEmpty(m_Country) Then Return m_Country
+                If String.IsNullOrEmpty(m_ProvState) Then Return ""
+                Return If(Array.IndexOf(CanadianCodes, m_ProvState.ToUpperInvariant()) >= 0, "Canada", "USA")
+            End Get
+            Set(value As String)
+                m_Country = value
+            End Set
+        End Property
+
+        ''' <summary>Air pressure of the standard atmosphere at the altitude: 101.325 (1 − 2.25577e-5 z)^5.2559 kPa.</summary>
+        Public ReadOnly Property StandardPressure As Measure(Of UnitPressure)
+            Get
+                Return PressureKPa() * UnitPressure.kPa
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Humidity ratio of the outdoor air at the cooling design dry and wet bulb (lb water per lb dry air),
+        ''' W = ((2501 − 2.326 twb) Ws(twb) − 1.006 (tdb − twb)) / (2501 + 1.86 tdb − 4.186 twb); zero without a wet bulb.
+        ''' </summary>
+        Public ReadOnly Property HumidityRatio As Double
+            Get
+                If m_OutdoorCoolingDesignTemp Is Nothing OrElse m_WetBulb Is Nothing Then Return 0
+                Dim tdb = m_OutdoorCoolingDesignTemp.ConvertTo(UnitTemperature.Celcius), twb = m_WetBulb.ConvertTo(UnitTemperature.Celcius)
+                Dim pws = 0.6112 * Math.Exp(17.62 * twb / (243.12 + twb))
+                Dim wsWb = 0.621945 * pws / (PressureKPa() - pws)
+                Return Math.Round(((2501 - 2.326 * twb) * wsWb - 1.006 * (tdb - twb)) / (2501 + 1.86 * tdb - 4.186 * twb), 5)
+            End Get
+        End Property
+
+        ''' <summary>Heating degree days (not in the shipped data; zero unless set).</summary>
+        Public Property DegDay As Double
+            Get
+                Return m_DegDay
+            End Get
+            Set(value As Double)
+                m_DegDay = value
+            End Set
+        End Property
+
+        ''' <summary>Mean January wind speed (not in the shipped data; Nothing unless set).</summary>
+        Public Property JanWind As Measure(Of UnitVelocity)
+            Get
+                Return m_JanWind
+            End Get
+            Set(value As Measure(Of UnitVelocity))
+                m_JanWind = value
+            End Set
+        End Property
+
+        ''' <summary>Mean July wind speed (not in the shipped data; Nothing unless set).</summary>
+        Public Property JulWind As Measure(Of UnitVelocity)
+            Get
+                Return m_JulWind
+            End Get
+            Set(value As Measure(Of UnitVelocity))
+                m_JulWind = value
+            End Set
+        End Property
+
+        ''' <summary>Mean January air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempJan As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempJan
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempJan = value
+            End Set
+        End Property
+
+        ''' <summary>Mean February air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempFeb As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempFeb
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempFeb = value
+            End Set
+        End Property
+
+        ''' <summary>Mean March air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempMarch As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempMarch
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempMarch = value
+            End Set
+        End Property
+
+        ''' <summary>Mean April air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempApr As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempApr
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempApr = value
+            End Set
+        End Property
+
+        ''' <summary>Mean June air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempJun As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempJun
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempJun = value
+            End Set
+        End Property
+
+        ''' <summary>Mean July air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempJuly As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempJuly
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempJuly = value
+            End Set
+        End Property
+
+        ''' <summary>Mean August air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempAug As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempAug
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempAug = value
+            End Set
+        End Property
+
+        ''' <summary>Mean September air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempSept As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempSept
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempSept = value
+            End Set
+        End Property
+
+        ''' <summary>Mean October air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempOct As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempOct
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempOct = value
+            End Set
+        End Property
+
+        ''' <summary>Mean November air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempNov As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempNov
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempNov = value
+            End Set
+        End Property
+
+        ''' <summary>Mean December air temperature (not in the shipped data; Nothing unless set).</summary>
+        Public Property AvgAirTempDec As Measure(Of UnitTemperature)
+            Get
+                Return m_AvgAirTempDec
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_AvgAirTempDec = value
+            End Set
+        End Property
 #End Region
 
 #Region "Methods"
@@ -208,6 +396,13 @@ Namespace Belderio.HeatLoss
         ''' <summary>A copy of the location.</summary>
         Public Function Clone() As DesignLocation
             Return DirectCast(MemberwiseClone(), DesignLocation)
+        End Function
+
+        Private Shared ReadOnly CanadianCodes As String() = {"AB", "BC", "MB", "NB", "NL", "NS", "NT", "NU", "ON", "PE", "QC", "SK", "YT"}
+
+        Private Function PressureKPa() As Double
+            Dim z = If(m_Altitude Is Nothing, 0, m_Altitude.ConvertTo(UnitLength.Meters))
+            Return 101.325 * Math.Pow(1 - 0.0000225577 * z, 5.2559)
         End Function
 
         Public Overrides Function ToString() As String

@@ -28,6 +28,28 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
             <Description("Present (2.5 ACH50)")> Present = 2
             <Description("Average (3.57 ACH50)")> Average = 3
             <Description("Loose (4.55 ACH50)")> Loose = 4
+            <Description("Assumed (average, 3.57 ACH50)")> Assumed = 5
+        End Enum
+
+        ''' <summary>Terrain around the building site.</summary>
+        Public Enum Site
+            <Description("Open flat terrain")> OpenFlat = 0
+            <Description("Rural, scattered obstacles")> Rural = 1
+            <Description("Suburban or forest")> Suburban = 2
+            <Description("City centre")> Urban = 3
+        End Enum
+
+        ''' <summary>Foundation kind of the house.</summary>
+        Public Enum Foundation
+            <Description("Basement")> Basement = 0
+            <Description("Crawl space")> CrawlSpace = 1
+            <Description("Slab on grade")> Slab = 2
+        End Enum
+
+        ''' <summary>Reference pressure of an entered equivalent leakage area.</summary>
+        Public Enum ELAPressure
+            <Description("10 Pa")> Pa10 = 0
+            <Description("4 Pa")> Pa4 = 1
         End Enum
 
         ''' <summary>Wind shielding of the walls.</summary>
@@ -49,9 +71,18 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
         Private m_NumStories As NumberOfStories = NumberOfStories.OneStory
         Private m_ProjectBuildingType As BuildingType = BuildingType.Detached
         Private m_BuildingAirTightness As AirTightness = AirTightness.Average
-        Private m_ACH As Double = 3.57
+        Private m_ACH50Pa As Double = 3.57
         Private m_WallsShielding As Shielding = Shielding.Normal
         Private m_HighestCeilingHeight As Measure(Of UnitLength) = 2.44 * UnitLength.Meters
+        Private m_BuildingSite As Site = Site.Suburban
+        Private m_FlueShielding As Shielding = Shielding.Normal
+        Private m_BuildingFoundation As Foundation = Foundation.Basement
+        Private m_ELAPressureOption As ELAPressure = ELAPressure.Pa10
+        Private m_ELAUser As Measure(Of UnitArea) = UnitArea.Zero
+        Private m_Flue1Diameter As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Flue2Diameter As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Flue3Diameter As Measure(Of UnitLength) = UnitLength.Zero
+        Private m_Flue4Diameter As Measure(Of UnitLength) = UnitLength.Zero
 #End Region
 
         ''' <summary>Storeys above grade.</summary>
@@ -85,12 +116,12 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
         End Property
 
         ''' <summary>Air changes per hour at 50 Pa used with the Custom class.</summary>
-        Public Property ACH_ As Double
+        Public Property ACH_50Pa As Double
             Get
-                Return m_ACH
+                Return m_ACH50Pa
             End Get
             Set(value As Double)
-                m_ACH = value
+                m_ACH50Pa = value
             End Set
         End Property
 
@@ -114,15 +145,105 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
             End Set
         End Property
 
+        ''' <summary>Terrain around the site (reported with the inputs).</summary>
+        Public Property BuildingSite As Site
+            Get
+                Return m_BuildingSite
+            End Get
+            Set(value As Site)
+                m_BuildingSite = value
+            End Set
+        End Property
+
+        ''' <summary>Wind shielding of the flues (reported with the inputs).</summary>
+        Public Property FlueShielding As Shielding
+            Get
+                Return m_FlueShielding
+            End Get
+            Set(value As Shielding)
+                m_FlueShielding = value
+            End Set
+        End Property
+
+        ''' <summary>Foundation kind (reported with the inputs).</summary>
+        Public Property BuildingFoundation As Foundation
+            Get
+                Return m_BuildingFoundation
+            End Get
+            Set(value As Foundation)
+                m_BuildingFoundation = value
+            End Set
+        End Property
+
+        ''' <summary>Reference pressure of the entered leakage area.</summary>
+        Public Property ELAPressureOption As ELAPressure
+            Get
+                Return m_ELAPressureOption
+            End Get
+            Set(value As ELAPressure)
+                m_ELAPressureOption = value
+            End Set
+        End Property
+
+        ''' <summary>Equivalent leakage area entered with a Custom tightness.</summary>
+        Public Property ELAUser As Measure(Of UnitArea)
+            Get
+                Return m_ELAUser
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_ELAUser = value
+            End Set
+        End Property
+
+        ''' <summary>Diameter of flue 1; zero for none.</summary>
+        Public Property Flue1Diameter As Measure(Of UnitLength)
+            Get
+                Return m_Flue1Diameter
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Flue1Diameter = value
+            End Set
+        End Property
+
+        ''' <summary>Diameter of flue 2; zero for none.</summary>
+        Public Property Flue2Diameter As Measure(Of UnitLength)
+            Get
+                Return m_Flue2Diameter
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Flue2Diameter = value
+            End Set
+        End Property
+
+        ''' <summary>Diameter of flue 3; zero for none.</summary>
+        Public Property Flue3Diameter As Measure(Of UnitLength)
+            Get
+                Return m_Flue3Diameter
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Flue3Diameter = value
+            End Set
+        End Property
+
+        ''' <summary>Diameter of flue 4; zero for none.</summary>
+        Public Property Flue4Diameter As Measure(Of UnitLength)
+            Get
+                Return m_Flue4Diameter
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Flue4Diameter = value
+            End Set
+        End Property
+
         ''' <summary>Air changes per hour at 50 Pa of the tightness class (the entered value for Custom).</summary>
         Public ReadOnly Property ACH50 As Double
             Get
                 Select Case m_BuildingAirTightness
                     Case AirTightness.EnergyTight : Return 1.5
                     Case AirTightness.Present : Return 2.5
-                    Case AirTightness.Average : Return 3.57
+                    Case AirTightness.Average, AirTightness.Assumed : Return 3.57
                     Case AirTightness.Loose : Return 4.55
-                    Case Else : Return m_ACH
+                    Case Else : Return m_ACH50Pa
                 End Select
             End Get
         End Property
@@ -158,9 +279,18 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
             st.WriteValue("NumStories", CInt(m_NumStories))
             st.WriteValue("BuildingType", CInt(m_ProjectBuildingType))
             st.WriteValue("BuildingAirTightness", CInt(m_BuildingAirTightness))
-            st.WriteValue("ACH", m_ACH)
+            st.WriteValue("ACH", m_ACH50Pa)
             st.WriteValue("WallsShielding", CInt(m_WallsShielding))
             st.WriteValue("HighestCeilingHeight", SI.M(m_HighestCeilingHeight))
+            st.WriteValue("BuildingSite", CInt(m_BuildingSite))
+            st.WriteValue("FlueShielding", CInt(m_FlueShielding))
+            st.WriteValue("BuildingFoundation", CInt(m_BuildingFoundation))
+            st.WriteValue("ELAPressureOption", CInt(m_ELAPressureOption))
+            st.WriteValue("ELAUser", m_ELAUser.ConvertTo(UnitArea.Meters2))
+            st.WriteValue("Flue1Diameter", SI.M(m_Flue1Diameter))
+            st.WriteValue("Flue2Diameter", SI.M(m_Flue2Diameter))
+            st.WriteValue("Flue3Diameter", SI.M(m_Flue3Diameter))
+            st.WriteValue("Flue4Diameter", SI.M(m_Flue4Diameter))
             Return st
         End Function
 
@@ -169,9 +299,18 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
             m_NumStories = CType(storage.ReadInteger("NumStories", CInt(NumberOfStories.OneStory)), NumberOfStories)
             m_ProjectBuildingType = CType(storage.ReadInteger("BuildingType", CInt(BuildingType.Detached)), BuildingType)
             m_BuildingAirTightness = CType(storage.ReadInteger("BuildingAirTightness", CInt(AirTightness.Average)), AirTightness)
-            m_ACH = storage.ReadDouble("ACH", 3.57)
+            m_ACH50Pa = storage.ReadDouble("ACH", 3.57)
             m_WallsShielding = CType(storage.ReadInteger("WallsShielding", CInt(Shielding.Normal)), Shielding)
             m_HighestCeilingHeight = storage.ReadDouble("HighestCeilingHeight", 2.44) * UnitLength.Meters
+            m_BuildingSite = CType(storage.ReadInteger("BuildingSite", CInt(Site.Suburban)), Site)
+            m_FlueShielding = CType(storage.ReadInteger("FlueShielding", CInt(Shielding.Normal)), Shielding)
+            m_BuildingFoundation = CType(storage.ReadInteger("BuildingFoundation", CInt(Foundation.Basement)), Foundation)
+            m_ELAPressureOption = CType(storage.ReadInteger("ELAPressureOption", CInt(ELAPressure.Pa10)), ELAPressure)
+            m_ELAUser = storage.ReadDouble("ELAUser", 0) * UnitArea.Meters2
+            m_Flue1Diameter = storage.ReadDouble("Flue1Diameter", 0) * UnitLength.Meters
+            m_Flue2Diameter = storage.ReadDouble("Flue2Diameter", 0) * UnitLength.Meters
+            m_Flue3Diameter = storage.ReadDouble("Flue3Diameter", 0) * UnitLength.Meters
+            m_Flue4Diameter = storage.ReadDouble("Flue4Diameter", 0) * UnitLength.Meters
         End Sub
 
         ''' <summary>A copy of the settings.</summary>

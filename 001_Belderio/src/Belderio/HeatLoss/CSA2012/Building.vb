@@ -478,6 +478,7 @@ Namespace Belderio.HeatLoss.CSA2012
         Private m_AutoRotateForMaxCoolingLoad As Boolean
         Private m_Floorplans As FloorplanCollection = New FloorplanCollection
         Private m_InfiltrationHeatLoss As InfiltrationHeatLoss = New InfiltrationHeatLoss
+        Private m_InfiltrationHeatGain As InfiltrationHeatLoss = New InfiltrationHeatLoss
         Private m_HeatLoss As CSALoad = New CSALoad
         Private m_HeatGain As CSALoad = New CSALoad
         Private m_LatentGainMultiplier As Double
@@ -640,6 +641,16 @@ Namespace Belderio.HeatLoss.CSA2012
             End Get
             Set(value As InfiltrationHeatLoss)
                 m_InfiltrationHeatLoss = value
+            End Set
+        End Property
+
+        ''' <summary>The house's infiltration at the cooling design condition (set by the calculation).</summary>
+        Public Property InfiltrationHeatGain As InfiltrationHeatLoss
+            Get
+                Return m_InfiltrationHeatGain
+            End Get
+            Set(value As InfiltrationHeatLoss)
+                m_InfiltrationHeatGain = value
             End Set
         End Property
 

@@ -132,6 +132,15 @@ Namespace Belderio.HeatLoss.CSA2012
                 .InfiltrationFlowRate = houseFlowLs * UnitVolumetricFlowRate.Liters_Per_s
                 .AirChanges = ach
             End With
+            With building.InfiltrationHeatGain
+                .Clear()
+                .SensibleHeatloss = building.HeatGain.Infiltration
+                .InfiltrationFlowRate = houseFlowLs * UnitVolumetricFlowRate.Liters_Per_s
+                .AirChanges = ach
+            End With
+            Dim houseL = totalVolume * 1000.0
+            building.VentilationHeating.AirChanges = If(houseL > 0, building.VentilationHeating.TotalFlowRate().ConvertTo(UnitVolumetricFlowRate.Liters_Per_s) * 3600.0 / houseL, 0)
+            building.VentilationCooling.AirChanges = If(houseL > 0, building.VentilationCooling.TotalFlowRate().ConvertTo(UnitVolumetricFlowRate.Liters_Per_s) * 3600.0 / houseL, 0)
         End Sub
 
         Private Shared Sub CalculateRoom(rm As Room, building As CSABuilding, volumeShare As Double, houseFlowLs As Double)

@@ -14,6 +14,7 @@ Namespace Belderio.HeatLoss.CSA2012
         Private m_SupplyOnly As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
         Private m_ExhaustOnly As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
         Private m_TotalLoad As Measure(Of UnitPower) = UnitPower.Zero
+        Private m_AirChanges As Double
 #End Region
 
 #Region "Properties"
@@ -88,6 +89,33 @@ Namespace Belderio.HeatLoss.CSA2012
         End Property
 
 #End Region
+
+        ''' <summary>Air changes per hour of the ventilation air over the house volume (set by the calculation).</summary>
+        Public Property AirChanges As Double
+            Get
+                Return m_AirChanges
+            End Get
+            Set(value As Double)
+                m_AirChanges = value
+            End Set
+        End Property
+
+        ''' <summary>Whether any supply-only or exhaust-only air is given.</summary>
+        Public ReadOnly Property HasAnySupplyOrExhaust As Boolean
+            Get
+                Return (m_SupplyOnly IsNot Nothing AndAlso m_SupplyOnly > UnitVolumetricFlowRate.Zero) OrElse
+                    (m_ExhaustOnly IsNot Nothing AndAlso m_ExhaustOnly > UnitVolumetricFlowRate.Zero)
+            End Get
+        End Property
+
+        ''' <summary>Ventilation air flow: the ventilator's (when one is set) plus supply-only and exhaust-only air.</summary>
+        Public Function TotalFlowRate() As Measure(Of UnitVolumetricFlowRate)
+            Dim ls As Double = 0
+            If m_VentilationMode <> CSAVentilationMode.None AndAlso m_HRVFlowRate IsNot Nothing Then ls += m_HRVFlowRate.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s)
+            If m_SupplyOnly IsNot Nothing Then ls += m_SupplyOnly.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s)
+            If m_ExhaustOnly IsNot Nothing Then ls += m_ExhaustOnly.ConvertTo(UnitVolumetricFlowRate.Liters_Per_s)
+            Return ls * UnitVolumetricFlowRate.Liters_Per_s
+        End Function
 
         ''' <summary>
         ''' Sensible load of the ventilation air for a temperature difference: the ventilator's
