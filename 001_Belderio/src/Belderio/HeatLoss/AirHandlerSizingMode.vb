@@ -9,5 +9,23 @@ Namespace Belderio.HeatLoss
         <Description("Specify the blower capacity")> SpecifyBlowerCapacity = 1
         ''' <summary>Same as <see cref="SpecifyBlowerCapacity"/>: the air flow is entered.</summary>
         AirFlowCFM = SpecifyBlowerCapacity
+        ''' <summary>The names the callers give the estimate from a supply air ΔT.</summary>
+        DeltaT = EstimateSupplyAirDeltaT
+        EquipmentDeltaT = EstimateSupplyAirDeltaT
+        Estimate = EstimateSupplyAirDeltaT
+        Estimated = EstimateSupplyAirDeltaT
+        SizeToBuilding = EstimateSupplyAirDeltaT
+        UseTemperatureDifference = EstimateSupplyAirDeltaT
+        SpecificDeltaT = EstimateSupplyAirDeltaT
+        ManualJ = EstimateSupplyAirDeltaT
+        ''' <summary>The names the callers give the entered blower capacity.</summary>
+        BlowerCFM = SpecifyBlowerCapacity
+        CFM = SpecifyBlowerCapacity
+        FlowRate = SpecifyBlowerCapacity
+        MatchBlower = SpecifyBlowerCapacity
+        SizeToHardware = SpecifyBlowerCapacity
+        Specified = SpecifyBlowerCapacity
+        UserCapacity = SpecifyBlowerCapacity
+        UserSpecifiedCapacity = SpecifyBlowerCapacity
     End Enum
 End Namespace

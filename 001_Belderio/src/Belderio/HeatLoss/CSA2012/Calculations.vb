@@ -233,6 +233,7 @@ Namespace Belderio.HeatLoss.CSA2012
             Select Case shading
                 Case GlazingInteriorShading.Blinds, GlazingInteriorShading.RollerShades : Return 0.7
                 Case GlazingInteriorShading.Drapes : Return 0.75
+                Case GlazingInteriorShading.ReflectiveBlinds : Return 0.6
                 Case Else : Return 1.0
             End Select
         End Function

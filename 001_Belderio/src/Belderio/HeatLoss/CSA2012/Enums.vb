@@ -63,5 +63,7 @@ Namespace Belderio.HeatLoss.CSA2012
         <Description("Blinds")> Blinds = 1
         <Description("Drapes")> Drapes = 2
         <Description("Roller shades")> RollerShades = 3
+        <Description("Reflective blinds")> ReflectiveBlinds = 4
+        InteriorBlinds = Blinds
     End Enum
 End Namespace

@@ -73,6 +73,12 @@ Namespace Belderio.HeatLoss.CSA2012
         Inherits System.Collections.ObjectModel.Collection(Of T)
         Implements IBuildingConstructionCollection
 
+        Private ReadOnly Property SurfaceCount As Integer Implements IBuildingConstructionCollection.Count
+            Get
+                Return Count
+            End Get
+        End Property
+
         ''' <summary>Sum of the surfaces' heat losses.</summary>
         Public ReadOnly Property TotalHeatLoss As Measure(Of UnitPower)
             Get

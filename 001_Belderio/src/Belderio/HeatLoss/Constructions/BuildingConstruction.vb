@@ -97,7 +97,7 @@ Namespace Belderio.HeatLoss
         End Property
 
         ''' <summary>The element type as text.</summary>
-        Public ReadOnly Property StructureTypeText As String
+        Public ReadOnly Property StructureTypeText As String Implements IBuildingConstruction.StructureTypeText
             Get
                 Return m_StructureType.ToString.Replace("_", " ").Trim
             End Get
@@ -149,7 +149,7 @@ Namespace Belderio.HeatLoss
         End Property
 
         ''' <summary>Overall heat transfer coefficient U = 1 / R.</summary>
-        Public Property U_Value As Measure(Of UnitUValue)
+        Public Property U_Value As Measure(Of UnitUValue) Implements IBuildingConstruction.U_Value
             Get
                 Dim rsi As Double = Rv.ConvertTo(UnitRValue.RSI)
                 If rsi <= 0 Then Throw New InvalidOperationException("Construction '" & m_Name & "' has no resistance.")
@@ -162,8 +162,21 @@ Namespace Belderio.HeatLoss
             End Set
         End Property
 
+        ''' <summary>Manual J construction number (same as the code).</summary>
+        Public Property MJCode As String Implements IBuildingConstruction.MJCode
+            Get
+                Return Code
+            End Get
+            Set(value As String)
+                Code = value
+            End Set
+        End Property
+
+        ''' <summary>Base cooling load temperature difference, where one is set.</summary>
+        Public Property BaseCLTD As Measure(Of UnitTemperatureDiff) Implements IBuildingConstruction.BaseCLTD
+
         ''' <summary>Solar heat gain coefficient of glazing (0 to 1).</summary>
-        Public Property SHGC As Double
+        Public Property SHGC As Double Implements IBuildingConstruction.SHGC
             Get
                 Return m_SHGC
             End Get
@@ -193,12 +206,8 @@ Namespace Belderio.HeatLoss
         End Function
 
         ''' <summary>True where the two have the same name, type and R value.</summary>
-        Public Function IsEqualTo(other As BuildingConstruction) As Boolean
-            If other Is Nothing Then Return False
-            If ReferenceEquals(other, Me) Then Return True
-            Return m_Name = other.m_Name AndAlso m_StructureType = other.m_StructureType AndAlso
-                Math.Abs(Rv.ConvertTo(UnitRValue.RSI) - other.Rv.ConvertTo(UnitRValue.RSI)) < 0.000001 AndAlso
-                Math.Abs(m_SHGC - other.m_SHGC) < 0.000001
+        Public Function IsEqualTo(other As IBuildingConstruction) As Boolean Implements IBuildingConstruction.IsEqualTo
+            Return ConstructionCompare.SameConstruction(Me, other)
         End Function
 
         ''' <summary>A copy holding copies of the layers.</summary>

@@ -233,6 +233,38 @@ Namespace Belderio.HeatLoss
             End Get
         End Property
 
+        ''' <summary>The assembly as text.</summary>
+        Public ReadOnly Property StructureTypeText As String Implements IBuildingConstruction.StructureTypeText
+            Get
+                Return m_StructureType.ToString.Replace("_", " ").Trim
+            End Get
+        End Property
+
+        ''' <summary>Manual J construction number, where one is given.</summary>
+        Public Property MJCode As String = "" Implements IBuildingConstruction.MJCode
+
+        ''' <summary>U = 1 / R.</summary>
+        Public ReadOnly Property U_Value As Measure(Of UnitUValue) Implements IBuildingConstruction.U_Value
+            Get
+                Return ConstructionCompare.UFromR(Rv, Name)
+            End Get
+        End Property
+
+        ''' <summary>Opaque: zero.</summary>
+        Public ReadOnly Property SHGC As Double Implements IBuildingConstruction.SHGC
+            Get
+                Return 0
+            End Get
+        End Property
+
+        ''' <summary>Base cooling load temperature difference, where one is set.</summary>
+        Public Property BaseCLTD As Measure(Of UnitTemperatureDiff) Implements IBuildingConstruction.BaseCLTD
+
+        ''' <summary>Same name, element and R value.</summary>
+        Public Function IsEqualTo(other As IBuildingConstruction) As Boolean Implements IBuildingConstruction.IsEqualTo
+            Return ConstructionCompare.SameConstruction(Me, other)
+        End Function
+
         Public Overrides Function Clone() As BuildingLayer
             Dim c = DirectCast(MyBase.Clone(), BuildingCompositeLayer)
             c.m_Layers = m_Layers.Clone

@@ -48,7 +48,31 @@ Namespace Belderio.HeatLoss
         End Property
 
         ''' <summary>The kind of foundation as text.</summary>
-        Public MustOverride ReadOnly Property StructureTypeText As String
+        Public MustOverride ReadOnly Property StructureTypeText As String Implements IBuildingConstruction.StructureTypeText
+        ''' <summary>Manual J construction number, where one is given.</summary>
+        Public Property MJCode As String = "" Implements IBuildingConstruction.MJCode
+
+        ''' <summary>U = 1 / R.</summary>
+        Public ReadOnly Property U_Value As Measure(Of UnitUValue) Implements IBuildingConstruction.U_Value
+            Get
+                Return ConstructionCompare.UFromR(Rv, Name)
+            End Get
+        End Property
+
+        ''' <summary>Opaque: zero.</summary>
+        Public ReadOnly Property SHGC As Double Implements IBuildingConstruction.SHGC
+            Get
+                Return 0
+            End Get
+        End Property
+
+        ''' <summary>Base cooling load temperature difference, where one is set.</summary>
+        Public Property BaseCLTD As Measure(Of UnitTemperatureDiff) Implements IBuildingConstruction.BaseCLTD
+
+        ''' <summary>Same name, element and R value.</summary>
+        Public Function IsEqualTo(other As IBuildingConstruction) As Boolean Implements IBuildingConstruction.IsEqualTo
+            Return ConstructionCompare.SameConstruction(Me, other)
+        End Function
 
         Public Overrides Function ToString() As String
             Return m_Name

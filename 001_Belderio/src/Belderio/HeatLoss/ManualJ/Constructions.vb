@@ -7,6 +7,8 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
         <Description("None")> None = 0
         <Description("Coarse mesh")> Coarse_Mesh = 1
         <Description("Fine mesh")> Fine_Mesh = 2
+        <Description("Screen over the whole glazing")> FullCoverage = 3
+        <Description("Screen over part of the glazing")> PartialCoverage = 4
     End Enum
 
     ''' <summary>Cooling condition a gain is worked out for.</summary>
@@ -39,15 +41,6 @@ Namespace Belderio.HeatLoss.ManualJ
             Me.MJCode = mjCode
         End Sub
 
-        ''' <summary>Manual J construction number (same as the code).</summary>
-        Public Property MJCode As String
-            Get
-                Return Code
-            End Get
-            Set(value As String)
-                Code = value
-            End Set
-        End Property
     End Class
 
     ''' <summary>

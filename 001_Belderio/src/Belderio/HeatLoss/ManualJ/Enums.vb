@@ -11,6 +11,8 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
         SW = 5
         W = 6
         NW = 7
+        ''' <summary>Horizontal glazing (a skylight).</summary>
+        Skylight = 8
     End Enum
 
     ''' <summary>Interior shading of glazing.</summary>
@@ -108,6 +110,13 @@ Namespace Belderio.HeatLoss.ManualJ
         <Description("Construction tightness (air changes)")> Method0 = 0
         <Description("Blower door test")> Method2 = 2
         <Description("ASHRAE Fundamentals 2017")> AshraeFundementals2017 = 3
+        ManualJ = Method0
+        Category = Method0
+        Simple = Method0
+        BlowerDoor = Method2
+        BlowerDoorTest = Method2
+        ACH50 = AshraeFundementals2017
+        Combined = AshraeFundementals2017
     End Enum
 End Namespace
 

@@ -43,7 +43,7 @@ Namespace Belderio.HeatLoss.ManualJ
         ''' faces; skylights (near horizontal) take the horizontal value. Fall values are for the low sun.
         ''' </summary>
         Public Shared Function SolarHeatGainFactor(exposure As Fenestration.Exposure, horizontal As Boolean, fall As Boolean) As Double
-            If horizontal Then Return If(fall, 200, 246)
+            If horizontal OrElse exposure = Fenestration.Exposure.Skylight Then Return If(fall, 200, 246)
             Dim summer() As Double = {34, 180, 216, 170, 109, 170, 216, 180}
             Dim autumn() As Double = {25, 110, 185, 210, 200, 210, 185, 110}
             Return If(fall, autumn, summer)(CInt(exposure))

@@ -346,6 +346,13 @@ Namespace Belderio.HeatLoss.ManualJ
                 Return (SI.M(m_Width) * SI.M(m_Height)) * UnitArea.Meters2
             End Get
         End Property
+
+        ''' <summary>Width × height (or the combined area).</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return NetArea
+            End Get
+        End Property
     End Class
 
     ''' <summary>
@@ -476,6 +483,13 @@ Namespace Belderio.HeatLoss.ManualJ
         Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 Return (SI.M(m_Width) * SI.M(m_Length)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Width × length (or the combined area).</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return NetArea
             End Get
         End Property
     End Class
@@ -938,16 +952,73 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>Ceilings.</summary>
     Public Class JCeilingCollection
         Inherits JSurfaceCollection(Of JCeiling)
+
+        ''' <summary>All skylights of the ceilings.</summary>
+        Public ReadOnly Property AllSkylights As JSkylightCollection
+            Get
+                Dim c As New JSkylightCollection
+                For Each x In Me
+                    For Each k In x.SkyLights
+                        c.Add(k)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
     End Class
 
     ''' <summary>Walls below grade.</summary>
     Public Class JWallBelowGradeCollection
         Inherits JSurfaceCollection(Of JWallBelowGrade)
+
+        ''' <summary>Sum of the walls' gross areas (length × height, openings included).</summary>
+        Public ReadOnly Property TotalGrossArea As Measure(Of UnitArea)
+            Get
+                Return Me.Sum(Function(w) SI.M2(w.GrossArea)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Sum of the walls' lengths.</summary>
+        Public ReadOnly Property TotalExposedLength As Measure(Of UnitLength)
+            Get
+                Return Me.Sum(Function(w) SI.M(w.Length)) * UnitLength.Meters
+            End Get
+        End Property
+
+        ''' <summary>Length-weighted mean height: gross area / length (zero with no length).</summary>
+        Public ReadOnly Property AverageHeight As Measure(Of UnitLength)
+            Get
+                Dim l = Me.Sum(Function(w) SI.M(w.Length))
+                Return If(l > 0, Me.Sum(Function(w) SI.M(w.Length) * SI.M(w.Height)) / l, 0) * UnitLength.Meters
+            End Get
+        End Property
     End Class
 
     ''' <summary>Walls above grade with their openings gathered.</summary>
     Public Class JWallCollection
         Inherits JSurfaceCollection(Of JWall)
+
+        ''' <summary>Sum of the walls' gross areas (length × height, openings included).</summary>
+        Public ReadOnly Property TotalGrossArea As Measure(Of UnitArea)
+            Get
+                Return Me.Sum(Function(w) SI.M2((SI.M(w.Length) * SI.M(w.Height)) * UnitArea.Meters2)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Sum of the walls' lengths.</summary>
+        Public ReadOnly Property TotalExposedLength As Measure(Of UnitLength)
+            Get
+                Return Me.Sum(Function(w) SI.M(w.Length)) * UnitLength.Meters
+            End Get
+        End Property
+
+        ''' <summary>Length-weighted mean height: gross area / length (zero with no length).</summary>
+        Public ReadOnly Property AverageHeight As Measure(Of UnitLength)
+            Get
+                Dim l = Me.Sum(Function(w) SI.M(w.Length))
+                Return If(l > 0, Me.Sum(Function(w) SI.M(w.Length) * SI.M(w.Height)) / l, 0) * UnitLength.Meters
+            End Get
+        End Property
 
         ''' <summary>All doors of the walls.</summary>
         Public ReadOnly Property AllDoors As JDoorCollection
@@ -1020,6 +1091,21 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property NonHeatedFloors As JFloorCollection
             Get
                 Return Subset(Function(f) Not f.IsRadiant)
+            End Get
+        End Property
+
+        ''' <summary>Floors over unconditioned space or outdoors: not partitions, slabs or basement floors.</summary>
+        Public ReadOnly Property ExteriorPartitions As JFloorCollection
+            Get
+                Return Subset(Function(f) Not f.InternalPartition AndAlso f.SpaceBelow <> JSpaceBelow.SlabOnGrade AndAlso
+                    f.SpaceBelow <> JSpaceBelow.Basement AndAlso f.SpaceBelow <> JSpaceBelow.Heated)
+            End Get
+        End Property
+
+        ''' <summary>Exposed edge of the slabs: the sum of their exposed perimeters.</summary>
+        Public ReadOnly Property TotalSlabEdge As Measure(Of UnitLength)
+            Get
+                Return Me.Where(Function(f) f.SpaceBelow = JSpaceBelow.SlabOnGrade AndAlso f.Perimeter IsNot Nothing).Sum(Function(f) SI.M(f.Perimeter)) * UnitLength.Meters
             End Get
         End Property
 
