@@ -83,9 +83,26 @@ Namespace Belderio.HeatLoss
     Public Class SlabConstructionAdapter
         Inherits FoundationConstructionAdapter
 
+        Private ReadOnly m_Slab As CSASlab
+
         Public Sub New(slab As CSASlab)
             MyBase.New(slab.Description, slab.Insulation, StructureConstructionTypes.Floor)
+            m_Slab = slab
         End Sub
+
+        ''' <summary>Where the construction comes from.</summary>
+        Public ReadOnly Property Source As String
+            Get
+                Return "CSA F280-M90"
+            End Get
+        End Property
+
+        ''' <summary>The slab's insulation.</summary>
+        Public ReadOnly Property InsulationRv As Measure(Of UnitRValue)
+            Get
+                Return m_Slab.Insulation
+            End Get
+        End Property
 
         Public Overrides ReadOnly Property StructureTypeText As String
             Get
@@ -98,9 +115,33 @@ Namespace Belderio.HeatLoss
     Public Class BasementConstructionAdapter
         Inherits FoundationConstructionAdapter
 
+        Private ReadOnly m_Basement As CSABasement
+
         Public Sub New(basement As CSABasement)
             MyBase.New(basement.Description, basement.WallInsulation, StructureConstructionTypes.BasementConstruction)
+            m_Basement = basement
         End Sub
+
+        ''' <summary>Where the construction comes from.</summary>
+        Public ReadOnly Property Source As String
+            Get
+                Return "CSA F280-M90"
+            End Get
+        End Property
+
+        ''' <summary>The basement's wall insulation.</summary>
+        Public ReadOnly Property WallInsulationRv As Measure(Of UnitRValue)
+            Get
+                Return m_Basement.WallInsulation
+            End Get
+        End Property
+
+        ''' <summary>The basement's floor insulation.</summary>
+        Public ReadOnly Property FloorInsulationRv As Measure(Of UnitRValue)
+            Get
+                Return m_Basement.FloorInsulation
+            End Get
+        End Property
 
         Public Overrides ReadOnly Property StructureTypeText As String
             Get
@@ -113,9 +154,24 @@ Namespace Belderio.HeatLoss
     Public Class CSASlabConstructionAdapter
         Inherits FoundationConstructionAdapter
 
+        Private ReadOnly m_Settings As CSAFoundationSettings
+
         Public Sub New(settings As CSAFoundationSettings)
             MyBase.New(settings.Description, settings.EdgeInsulation, StructureConstructionTypes.Floor)
+            m_Settings = settings
         End Sub
+
+        ''' <summary>Where the construction comes from.</summary>
+        Public ReadOnly Property Source As String
+            Get
+                Return "CSA F280-12"
+            End Get
+        End Property
+
+        ''' <summary>The foundation's settings as "label: text" pairs joined by commas.</summary>
+        Public Function Options(insulation As MeasureInputTemplate(Of UnitRValue), length As MeasureInputTemplate(Of UnitLength)) As String
+            Return String.Join(", ", m_Settings.SettingsTextList(insulation, length).Select(Function(kv) kv.Key & ": " & kv.Value))
+        End Function
 
         Public Overrides ReadOnly Property StructureTypeText As String
             Get
@@ -128,9 +184,24 @@ Namespace Belderio.HeatLoss
     Public Class CSABasementConstructionAdapter
         Inherits FoundationConstructionAdapter
 
+        Private ReadOnly m_Settings As CSAFoundationSettings
+
         Public Sub New(settings As CSAFoundationSettings)
             MyBase.New(settings.Description, settings.WallInsulation, StructureConstructionTypes.BasementConstruction)
+            m_Settings = settings
         End Sub
+
+        ''' <summary>Where the construction comes from.</summary>
+        Public ReadOnly Property Source As String
+            Get
+                Return "CSA F280-12"
+            End Get
+        End Property
+
+        ''' <summary>The foundation's settings as "label: text" pairs joined by commas.</summary>
+        Public Function Options(insulation As MeasureInputTemplate(Of UnitRValue), length As MeasureInputTemplate(Of UnitLength)) As String
+            Return String.Join(", ", m_Settings.SettingsTextList(insulation, length).Select(Function(kv) kv.Key & ": " & kv.Value))
+        End Function
 
         Public Overrides ReadOnly Property StructureTypeText As String
             Get

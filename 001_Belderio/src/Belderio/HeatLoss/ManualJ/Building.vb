@@ -63,6 +63,7 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' </summary>
     Public Class JZoneLoadItem
         Friend Parts As New Dictionary(Of String, Double)
+        Friend LatentParts As New Dictionary(Of String, Double)
         Private m_Latent As Double
         Private m_AED As New JAEDCurve
         Private Shared ReadOnly s_NotSensible As String() = {"Humidity", "RadiantPanelLossInternal"}
@@ -78,6 +79,46 @@ Namespace Belderio.HeatLoss.ManualJ
         Private Sub SetPart(name As String, value As Measure(Of UnitPower))
             Parts(name) = If(value Is Nothing, 0, value.ConvertTo(UnitPower.Btu_per_Hour))
         End Sub
+
+        Friend Sub AddLatent(name As String, btuh As Double)
+            Dim v As Double
+            LatentParts.TryGetValue(name, v)
+            LatentParts(name) = v + btuh
+        End Sub
+
+        Private Function LatentPart(name As String) As Measure(Of UnitPower)
+            Dim v As Double
+            LatentParts.TryGetValue(name, v)
+            Return v * UnitPower.Btu_per_Hour
+        End Function
+
+        ''' <summary>Latent load of the infiltration air.</summary>
+        Public ReadOnly Property Infiltration_Latent As Measure(Of UnitPower)
+            Get
+                Return LatentPart("Infiltration")
+            End Get
+        End Property
+
+        ''' <summary>Latent load of people and internal gains.</summary>
+        Public ReadOnly Property Internal_Latent As Measure(Of UnitPower)
+            Get
+                Return LatentPart("Internal")
+            End Get
+        End Property
+
+        ''' <summary>Latent load of the ventilation air.</summary>
+        Public ReadOnly Property Ventilation_Latent As Measure(Of UnitPower)
+            Get
+                Return LatentPart("Ventilation")
+            End Get
+        End Property
+
+        ''' <summary>Latent gain of humid air leaking into the return ducts.</summary>
+        Public ReadOnly Property DuctLoad_Latent As Measure(Of UnitPower)
+            Get
+                Return LatentPart("DuctLoad")
+            End Get
+        End Property
 
         Friend Sub AddPart(name As String, btuh As Double)
             Dim v As Double
@@ -314,17 +355,21 @@ Namespace Belderio.HeatLoss.ManualJ
         ''' <summary>Latent load (cooling: outdoor air and internal gains).</summary>
         Public Property TotalLatentLoad As Measure(Of UnitPower)
             Get
-                Return m_Latent * UnitPower.Btu_per_Hour
+                Return LatentBtuh() * UnitPower.Btu_per_Hour
             End Get
             Set(value As Measure(Of UnitPower))
-                m_Latent = If(value Is Nothing, 0, value.ConvertTo(UnitPower.Btu_per_Hour))
+                m_Latent = If(value Is Nothing, 0, value.ConvertTo(UnitPower.Btu_per_Hour)) - LatentParts.Values.Sum()
             End Set
         End Property
+
+        Private Function LatentBtuh() As Double
+            Return m_Latent + LatentParts.Values.Sum()
+        End Function
 
         ''' <summary>Sensible plus latent in tons of cooling (12,000 Btu/h).</summary>
         Public ReadOnly Property TotalTons As Double
             Get
-                Return (TotalSensibleLoad.ConvertTo(UnitPower.Btu_per_Hour) + m_Latent) / 12000.0
+                Return (TotalSensibleLoad.ConvertTo(UnitPower.Btu_per_Hour) + LatentBtuh()) / 12000.0
             End Get
         End Property
 
@@ -332,8 +377,8 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property SHR As Double
             Get
                 Dim sens = TotalSensibleLoad.ConvertTo(UnitPower.Btu_per_Hour)
-                If sens + m_Latent <= 0 Then Return 1
-                Return sens / (sens + m_Latent)
+                If sens + LatentBtuh() <= 0 Then Return 1
+                Return sens / (sens + LatentBtuh())
             End Get
         End Property
 
@@ -363,6 +408,9 @@ Namespace Belderio.HeatLoss.ManualJ
                 AddPart(kv.Key, kv.Value)
             Next
             m_Latent += other.m_Latent
+            For Each kv In other.LatentParts
+                AddLatent(kv.Key, kv.Value)
+            Next
             m_AED.Add(other.m_AED)
         End Sub
     End Class
@@ -766,6 +814,17 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JRoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of JRoom)
 
+        ''' <summary>The rooms' loads summed.</summary>
+        Public ReadOnly Property ZoneLoad As JZoneLoad
+            Get
+                Dim z As New JZoneLoad
+                For Each r In Me
+                    If r.ZoneLoad IsNot Nothing Then z.Add(r.ZoneLoad)
+                Next
+                Return z
+            End Get
+        End Property
+
         ''' <summary>Every door of the rooms.</summary>
         Public ReadOnly Property AllDoors As JDoorCollection
             Get
@@ -955,6 +1014,13 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property Rooms As JRoomCollection
             Get
                 Return m_Rooms
+            End Get
+        End Property
+
+        ''' <summary>Floor area of the level's rooms.</summary>
+        Public ReadOnly Property TotalArea As Measure(Of UnitArea)
+            Get
+                Return m_Rooms.Sum(Function(r) SI.M2(r.Area)) * UnitArea.Meters2
             End Get
         End Property
     End Class

@@ -11,6 +11,12 @@ Namespace Belderio.HeatLoss.ManualJ
 
         ''' <summary>What the flag is about (the house or a room's name).</summary>
         Public ReadOnly Property Scope As String
+        ''' <summary>The flag's subject, as the review page looks it up (the scope).</summary>
+        Public ReadOnly Property Name As String
+            Get
+                Return Scope
+            End Get
+        End Property
         ''' <summary>What was found.</summary>
         Public ReadOnly Property Description As String
         ''' <summary>How serious it is.</summary>

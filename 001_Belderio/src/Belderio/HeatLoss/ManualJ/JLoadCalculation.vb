@@ -266,7 +266,8 @@ Namespace Belderio.HeatLoss.ManualJ
                 Dim dSupplyW = Outside(sp) * rise_h + WinterShare(sp) * htd
                 Dim dReturnW = WinterShare(rp) * htd
                 Dim lossW = areaS / rDuct * dSupplyW + areaR / rDuct * dReturnW + 1.08 * cfmH * (fS * dSupplyW + fR * dReturnW)
-                ds.WinterResults = New JDuctResults With {.DuctLoad = Btuh(lossW), .HeatLossFactor = If(qHeat > 0, lossW / qHeat, 0),
+                Dim saa = If(floorArea > 0, areaS / (0.27 * floorArea), 0)
+                ds.WinterResults = New JDuctResults With {.DuctLoad = Btuh(lossW), .HeatLossFactor = If(qHeat > 0, lossW / qHeat, 0), .Ks = fS, .Kr = fR, .SAA = saa,
                                                           .SupplySurfaceArea = areaS * UnitArea.Feet2, .ReturnSurfaceArea = areaR * UnitArea.Feet2}
                 For Each r In heated
                     Dim own = r.ZoneLoad.Winter.TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour)
@@ -285,13 +286,14 @@ Namespace Belderio.HeatLoss.ManualJ
                     Dim gain = areaS / rDuct * dSupplyS + areaR / rDuct * dReturnS + 1.08 * cfmC * (fS * dSupplyS + fR * dReturnS)
                     Dim latent = 0.68 * cfmC * fR * Outside(rp) * Math.Max(0, b.CoolingGrainsDifference_Summer)
                     Dim res As New JDuctResults With {.DuctLoad = Btuh(gain), .SensibleFactor = If(qCool > 0, gain / qCool, 0), .LatentGain = Btuh(latent),
+                                                      .Ks = fS, .Kr = fR, .SAA = saa, .LGA = If(qCool > 0, latent / qCool, 0),
                                                       .SupplySurfaceArea = areaS * UnitArea.Feet2, .ReturnSurfaceArea = areaR * UnitArea.Feet2}
                     If fall Then ds.FallResults = res Else ds.SummerResults = res
                     For Each r In cooled
                         Dim z = season(r)
                         Dim own = z.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)
                         z.AddPart("DuctLoad_Sensible", own * res.SensibleFactor)
-                        If cooledArea > 0 Then z.TotalLatentLoad = Btuh(z.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + latent * Ft2(r.Area) / cooledArea)
+                        If cooledArea > 0 Then z.AddLatent("DuctLoad", latent * Ft2(r.Area) / cooledArea)
                     Next
                 Next
             Next
@@ -335,9 +337,9 @@ Namespace Belderio.HeatLoss.ManualJ
                 r.ZoneLoad.Winter.Ventilation_Sensible = r.VentilationWinter.Sensible
                 r.ZoneLoad.Winter.Humidity = Btuh(r.ZoneLoad.Winter.Humidity.ConvertTo(UnitPower.Btu_per_Hour) + r.VentilationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour))
                 r.ZoneLoad.Summer.AddPart("Ventilation_Sensible", cv.LoadSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
-                r.ZoneLoad.Summer.TotalLatentLoad = Btuh(r.ZoneLoad.Summer.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Summer.AddLatent("Ventilation", cv.LoadSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
                 r.ZoneLoad.Fall.AddPart("Ventilation_Sensible", cv.LoadFall.Sensible.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
-                r.ZoneLoad.Fall.TotalLatentLoad = Btuh(r.ZoneLoad.Fall.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour) + cv.LoadFall.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
+                r.ZoneLoad.Fall.AddLatent("Ventilation", cv.LoadFall.Latent.ConvertTo(UnitPower.Btu_per_Hour) * cShare)
             Next
         End Sub
 #End Region
@@ -526,14 +528,17 @@ Namespace Belderio.HeatLoss.ManualJ
             End With
             z.Summer.AddPart("Infiltration_Sensible", r.InfiltrationSummer.Sensible.ConvertTo(UnitPower.Btu_per_Hour))
             z.Summer.AddPart("Internal_Sensible", If(cool, internalSensible, 0))
-            z.Summer.TotalLatentLoad = Btuh(r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour) + If(cool, internalLatent, 0))
+            z.Summer.AddLatent("Infiltration", r.InfiltrationSummer.Latent.ConvertTo(UnitPower.Btu_per_Hour))
+            z.Summer.AddLatent("Internal", If(cool, internalLatent, 0))
             ' Fall: the same gains but for the glazing under the low sun.
             For Each kv In z.Summer.Parts
                 If kv.Key <> "Windows" AndAlso kv.Key <> "Skylights" Then z.Fall.AddPart(kv.Key, kv.Value)
             Next
             z.Fall.AddPart("Windows", r.Windows.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
             z.Fall.AddPart("Skylights", r.Skylights.Sum(Function(x) x.Load.Fall.HeatGain.ConvertTo(UnitPower.Btu_per_Hour)))
-            z.Fall.TotalLatentLoad = z.Summer.TotalLatentLoad
+            For Each kv In z.Summer.LatentParts
+                z.Fall.AddLatent(kv.Key, kv.Value)
+            Next
             r.ZoneLoad = z
         End Sub
 

@@ -96,6 +96,40 @@ Namespace Belderio.HeatLoss.CSA2012.Basements
             m_InsulationDepth = If(depth < 0, Nothing, depth * UnitLength.Meters)
         End Sub
 
+        ''' <summary>True for a basement's settings.</summary>
+        Public ReadOnly Property IsBasement As Boolean
+            Get
+                Return TypeOf Me Is CSABasementSettings
+            End Get
+        End Property
+
+        ''' <summary>True for a slab on grade's settings.</summary>
+        Public ReadOnly Property IsSlabOnGrade As Boolean
+            Get
+                Return TypeOf Me Is CSASlabSettings
+            End Get
+        End Property
+
+        ''' <summary>The foundation these settings make up, with its code, description and section picture.</summary>
+        Public ReadOnly Property CurrentFoundation As CSAFoundationConfiguration
+            Get
+                Return New CSAFoundationConfiguration(Me)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The settings as label and text pairs: the insulations the foundation kind uses, written
+        ''' with <paramref name="insulation"/>, and the insulation depth with <paramref name="length"/>.
+        ''' </summary>
+        Public Function SettingsTextList(insulation As MeasureInputTemplate(Of UnitRValue), length As MeasureInputTemplate(Of UnitLength)) As List(Of KeyValuePair(Of String, String))
+            Dim list As New List(Of KeyValuePair(Of String, String))
+            If Not IsSlabOnGrade Then list.Add(New KeyValuePair(Of String, String)("Wall insulation", insulation.ValueUnitsText(m_WallInsulation)))
+            list.Add(New KeyValuePair(Of String, String)("Floor insulation", insulation.ValueUnitsText(m_FloorInsulation)))
+            If Not IsBasement Then list.Add(New KeyValuePair(Of String, String)("Edge insulation", insulation.ValueUnitsText(m_EdgeInsulation)))
+            If m_InsulationDepth IsNot Nothing Then list.Add(New KeyValuePair(Of String, String)("Insulation depth", length.ValueUnitsText(m_InsulationDepth)))
+            Return list
+        End Function
+
         ''' <summary>A copy of the settings.</summary>
         Public Function Clone() As CSAFoundationSettings
             Return DirectCast(MemberwiseClone(), CSAFoundationSettings)
@@ -112,5 +146,70 @@ Namespace Belderio.HeatLoss.CSA2012.Basements
     ''' <summary>Insulation of a slab on grade foundation.</summary>
     Public Class CSASlabSettings
         Inherits CSAFoundationSettings
+    End Class
+End Namespace
+
+Namespace Belderio.HeatLoss.CSA2012.Basements
+    ''' <summary>
+    ''' A foundation as the reports name and draw it: a code for its kind and the insulated parts
+    ''' (B basement or S slab, then W wall, F floor, E edge), a description and a section sketch.
+    ''' </summary>
+    Public Class CSAFoundationConfiguration
+        Private ReadOnly m_Settings As CSAFoundationSettings
+
+        Public Sub New(settings As CSAFoundationSettings)
+            m_Settings = settings
+        End Sub
+
+        Private Function Has(r As Measure(Of UnitRValue)) As Boolean
+            Return r IsNot Nothing AndAlso SI.Rsi(r) > 0
+        End Function
+
+        ''' <summary>Code of the kind and its insulated parts, such as BWF or SE.</summary>
+        Public ReadOnly Property CSAID As String
+            Get
+                Dim id = If(m_Settings.IsSlabOnGrade, "S", "B")
+                If Not m_Settings.IsSlabOnGrade AndAlso Has(m_Settings.WallInsulation) Then id &= "W"
+                If Has(m_Settings.FloorInsulation) Then id &= "F"
+                If Not m_Settings.IsBasement AndAlso Has(m_Settings.EdgeInsulation) Then id &= "E"
+                Return id
+            End Get
+        End Property
+
+        ''' <summary>The description, then which parts are insulated.</summary>
+        Public ReadOnly Property DetailedDescriptionFormatted As String
+            Get
+                Dim parts As New List(Of String)
+                If Not m_Settings.IsSlabOnGrade AndAlso Has(m_Settings.WallInsulation) Then parts.Add("insulated walls")
+                If Has(m_Settings.FloorInsulation) Then parts.Add("insulated floor")
+                If Not m_Settings.IsBasement AndAlso Has(m_Settings.EdgeInsulation) Then parts.Add("insulated edge")
+                Dim kind = If(m_Settings.IsSlabOnGrade, "Slab on grade", "Basement")
+                Dim text = If(String.IsNullOrEmpty(m_Settings.Description), kind, m_Settings.Description)
+                Return text & If(parts.Count = 0, ", uninsulated", ", " & String.Join(", ", parts))
+            End Get
+        End Property
+
+        ''' <summary>A section sketch: grade, the wall (basement) and floor, insulated parts in yellow.</summary>
+        Public Function GetFoundationImage() As System.Drawing.Image
+            Dim bmp As New System.Drawing.Bitmap(120, 80)
+            Using g = System.Drawing.Graphics.FromImage(bmp)
+                g.Clear(System.Drawing.Color.White)
+                Dim concrete = System.Drawing.Brushes.Gray, ins = System.Drawing.Brushes.Gold
+                Dim grade As Integer = If(m_Settings.IsSlabOnGrade, 40, 15)
+                g.FillRectangle(System.Drawing.Brushes.Tan, 0, grade, 40, 80 - grade)
+                g.DrawLine(System.Drawing.Pens.Black, 0, grade, 40, grade)
+                If m_Settings.IsSlabOnGrade Then
+                    g.FillRectangle(concrete, 40, 36, 80, 8)
+                    If Has(m_Settings.FloorInsulation) Then g.FillRectangle(ins, 40, 44, 80, 4)
+                    If Has(m_Settings.EdgeInsulation) Then g.FillRectangle(ins, 36, 36, 4, 24)
+                Else
+                    g.FillRectangle(concrete, 40, 5, 8, 65)
+                    g.FillRectangle(concrete, 48, 64, 72, 6)
+                    If Has(m_Settings.WallInsulation) Then g.FillRectangle(ins, 48, 5, 4, 59)
+                    If Has(m_Settings.FloorInsulation) Then g.FillRectangle(ins, 52, 60, 68, 4)
+                End If
+            End Using
+            Return bmp
+        End Function
     End Class
 End Namespace

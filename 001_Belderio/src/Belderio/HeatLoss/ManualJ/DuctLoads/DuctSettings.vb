@@ -262,5 +262,13 @@ Namespace Belderio.HeatLoss.ManualJ.DuctLoads
         Public Property SupplySurfaceArea As Measure(Of UnitArea) = UnitArea.Zero
         ''' <summary>Return duct surface area.</summary>
         Public Property ReturnSurfaceArea As Measure(Of UnitArea) = UnitArea.Zero
+        ''' <summary>Supply leakage: the share of the system air leaking from the supply ducts.</summary>
+        Public Property Ks As Double
+        ''' <summary>Return leakage: the share of the system air drawn into the return ducts.</summary>
+        Public Property Kr As Double
+        ''' <summary>Supply surface area adjustment: the supply duct area over its default (0.27 × the floor area served).</summary>
+        Public Property SAA As Double
+        ''' <summary>Latent gain adjustment: the ducts' latent gain over the sensible cooling load served.</summary>
+        Public Property LGA As Double
     End Class
 End Namespace
