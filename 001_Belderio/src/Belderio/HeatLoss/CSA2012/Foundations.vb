@@ -193,6 +193,9 @@ Namespace Belderio.HeatLoss.CSA2012
             End Set
         End Property
 
+        ''' <summary>The basement floor's whole perimeter, exposed or not (for the reports).</summary>
+        Public Property TotalPerimeter As Measure(Of UnitLength) = UnitLength.Zero
+
         ''' <summary>Height of the basement wall, floor to top.</summary>
         Public Property TotalHeight As Measure(Of UnitLength)
             Get

@@ -236,5 +236,8 @@ Namespace Belderio.HeatLoss
         Public Sub New(name As String, rv As Measure(Of UnitRValue))
             MyBase.New(name, rv)
         End Sub
+
+        ''' <summary>Name to show for the construction's layer in place of its own; empty for none.</summary>
+        Public Property LayerNameOverride As String = ""
     End Class
 End Namespace

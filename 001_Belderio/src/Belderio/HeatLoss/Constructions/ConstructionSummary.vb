@@ -5,6 +5,8 @@ Namespace Belderio.HeatLoss
     Public Interface IGlazingConstruction
         ''' <summary>Solar heat gain coefficient (0 to 1).</summary>
         ReadOnly Property SHGC As Double
+        ''' <summary>True where it carries what a cooling load needs.</summary>
+        ReadOnly Property HasCoolingData As Boolean
     End Interface
 
     ''' <summary>
@@ -18,6 +20,12 @@ Namespace Belderio.HeatLoss
         Private ReadOnly Property GlazingSHGC As Double Implements IGlazingConstruction.SHGC
             Get
                 Return SHGC
+            End Get
+        End Property
+
+        Private ReadOnly Property GlazingHasCoolingData As Boolean Implements IGlazingConstruction.HasCoolingData
+            Get
+                Return HasCoolingData
             End Get
         End Property
 

@@ -77,6 +77,12 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        Private ReadOnly Property GlazingHasCoolingData As Boolean Implements IGlazingConstruction.HasCoolingData
+            Get
+                Return HasCoolingData
+            End Get
+        End Property
+
         Private m_WindowStyle As WindowStyle = WindowStyle.Window
 
         ''' <summary>Kind of window unit.</summary>

@@ -128,6 +128,42 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>Sum of the runs' losses (same as <see cref="TotalHeatLoss"/>).</summary>
+        Public ReadOnly Property Heatloss As Measure(Of UnitPower)
+            Get
+                Return TotalHeatLoss
+            End Get
+        End Property
+
+        ''' <summary>True where both hold the same runs in the same order.</summary>
+        Public Function IsEqualTo(other As JHotWaterPipingCollection) As Boolean
+            If other Is Nothing OrElse other.Count <> Count Then Return False
+            For i = 0 To Count - 1
+                Dim a = Me(i), b = other(i)
+                If a.Name <> b.Name OrElse a.PipeType <> b.PipeType OrElse a.Insulated <> b.Insulated Then Return False
+                If Math.Abs(a.Length.ConvertTo(UnitLength.Feet) - b.Length.ConvertTo(UnitLength.Feet)) > 0.000001 Then Return False
+                If Math.Abs(a.FluidTemp.ConvertTo(UnitTemperature.Fahernheit) - b.FluidTemp.ConvertTo(UnitTemperature.Fahernheit)) > 0.000001 Then Return False
+                If Math.Abs(a.AmbientTemp.ConvertTo(UnitTemperature.Fahernheit) - b.AmbientTemp.ConvertTo(UnitTemperature.Fahernheit)) > 0.000001 Then Return False
+            Next
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' The runs as a tab separated table for the review page: a header line, then name, size,
+        ''' length (ft), insulated, and loss (Btu/h) of each run, lines ending with CR LF.
+        ''' </summary>
+        Public ReadOnly Property ReviewStepValues As String
+            Get
+                Dim sb As New Text.StringBuilder
+                sb.Append("Name" & vbTab & "Size" & vbTab & "Length (ft)" & vbTab & "Insulated" & vbTab & "Heat Loss (Btu/h)" & vbCrLf)
+                For Each p In Me
+                    sb.Append(p.Name & vbTab & EnumHelper.EnumHelper.GetDescription(p.PipeType) & vbTab & p.Length.ConvertTo(UnitLength.Feet).ToString("0.0") & vbTab &
+                              If(p.Insulated, "Yes", "No") & vbTab & p.HeatLoss.ConvertTo(UnitPower.Btu_per_Hour).ToString("0") & vbCrLf)
+                Next
+                Return sb.ToString
+            End Get
+        End Property
+
         ''' <summary>A copy holding copies of the runs.</summary>
         Public Function Clone() As JHotWaterPipingCollection
             Dim c As New JHotWaterPipingCollection

@@ -63,6 +63,7 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' (latent only: 10, 20 and 40 Btu/h for small, medium and large) and appliances.
     ''' </summary>
     Public Class JInternalLoadsRoomSettings
+        Implements Library.IObjectState
         Private m_NumOccupants As Integer
         Private m_SmallPlants As Integer
         Private m_MediumPlants As Integer
@@ -184,6 +185,38 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
+        ''' <summary>The settings as stored values (loads in Btu/h, one nested storage an item).</summary>
+        Public Overridable Function SaveState() As Library.Storage Implements Library.IObjectState.SaveState
+            Dim st As New Library.Storage
+            st.WriteValue("NumOccupants", m_NumOccupants)
+            st.WriteValue("SmallPlants", m_SmallPlants)
+            st.WriteValue("MediumPlants", m_MediumPlants)
+            st.WriteValue("LargePlants", m_LargePlants)
+            st.WriteValue("LoadCount", m_Loads.Count)
+            For i = 0 To m_Loads.Count - 1
+                Dim item As New Library.Storage
+                item.WriteValue("Text", m_Loads(i).Text)
+                item.WriteValue("Sensible", m_Loads(i).TotalSensible.ConvertTo(UnitPower.Btu_per_Hour))
+                item.WriteValue("Latent", m_Loads(i).TotalLatent.ConvertTo(UnitPower.Btu_per_Hour))
+                st.WriteValue("Load" & i, item)
+            Next
+            Return st
+        End Function
+
+        ''' <summary>Takes the settings from stored values; missing values read as none.</summary>
+        Public Overridable Sub RestoreState(storage As Library.Storage) Implements Library.IObjectState.RestoreState
+            m_NumOccupants = storage.ReadInteger("NumOccupants", 0)
+            m_SmallPlants = storage.ReadInteger("SmallPlants", 0)
+            m_MediumPlants = storage.ReadInteger("MediumPlants", 0)
+            m_LargePlants = storage.ReadInteger("LargePlants", 0)
+            m_Loads = New JInternalLoadItemCollection
+            For i = 0 To storage.ReadInteger("LoadCount", 0) - 1
+                Dim item = TryCast(storage.ReadValue("Load" & i), Library.Storage)
+                If item Is Nothing Then Continue For
+                m_Loads.Add(New JInternalLoadItem(item.ReadString("Text", ""), item.ReadDouble("Sensible", 0), item.ReadDouble("Latent", 0)))
+            Next
+        End Sub
+
         ''' <summary>A copy with its own item list.</summary>
         Public Overridable Function Clone() As JInternalLoadsRoomSettings
             Dim c = DirectCast(MemberwiseClone(), JInternalLoadsRoomSettings)
@@ -230,5 +263,18 @@ Namespace Belderio.HeatLoss.ManualJ
                 Return ScenarioLoad.ConvertTo(UnitPower.Btu_per_Hour)
             End Get
         End Property
+
+        ''' <summary>The room settings' values and the appliance allowance.</summary>
+        Public Overrides Function SaveState() As Library.Storage
+            Dim st = MyBase.SaveState()
+            st.WriteValue("Scenario", CInt(m_Scenario))
+            Return st
+        End Function
+
+        ''' <summary>Takes the settings and the allowance from stored values.</summary>
+        Public Overrides Sub RestoreState(storage As Library.Storage)
+            MyBase.RestoreState(storage)
+            m_Scenario = CType(storage.ReadInteger("Scenario", CInt(JInternalLoadScenario.Standard)), JInternalLoadScenario)
+        End Sub
     End Class
 End Namespace
