@@ -877,6 +877,55 @@ Namespace Belderio.HeatLoss.ManualJ
     End Class
 
     ''' <summary>A list of surfaces and their summed load.</summary>
+    ''' <summary>
+    ''' Surfaces, one a construction, with the tables the review page shows: tab separated, a
+    ''' header line then one line a surface (construction, R value, area, winter loss and the
+    ''' season's gain), lines ending with CR LF; R in h·ft²·°F/Btu, area in ft², loads in Btu/h.
+    ''' </summary>
+    Public Class JSurfaceList(Of T As JSurface)
+        Inherits List(Of T)
+
+        Private Shared Function Table(items As IEnumerable(Of T), season As Fenestration.CoolingSeason) As String
+            Dim sb As New Text.StringBuilder
+            sb.Append("Construction" & vbTab & "R-Value" & vbTab & "Area (ft²)" & vbTab & "Heat Loss (Btu/h)" & vbTab & "Heat Gain (Btu/h)" & vbCrLf)
+            For Each x In items
+                Dim c = x.Construction
+                Dim name = If(c Is Nothing, x.Name, If(String.IsNullOrEmpty(c.MJCode), c.Name, c.MJCode & " " & c.Name))
+                Dim r = If(c Is Nothing, "", c.Rv.ConvertTo(UnitRValue.R).ToString("0.00"))
+                Dim gain = If(x.Load Is Nothing, UnitPower.Zero, If(season = Fenestration.CoolingSeason.Fall, x.Load.Fall.HeatGain, x.Load.Summer.HeatGain))
+                Dim loss = If(x.Load Is Nothing, UnitPower.Zero, x.Load.Winter.Heatloss)
+                sb.Append(name & vbTab & r & vbTab & x.NetArea.ConvertTo(UnitArea.Feet2).ToString("0.0") & vbTab &
+                          loss.ConvertTo(UnitPower.Btu_per_Hour).ToString("0") & vbTab & gain.ConvertTo(UnitPower.Btu_per_Hour).ToString("0") & vbCrLf)
+            Next
+            Return sb.ToString
+        End Function
+
+        Private Function Floors(test As Func(Of JFloor, Boolean)) As IEnumerable(Of T)
+            Return Me.Where(Function(x) TypeOf x Is JFloor AndAlso test(DirectCast(DirectCast(x, JSurface), JFloor)))
+        End Function
+
+        ''' <summary>The table of all the surfaces.</summary>
+        Public Function ReviewStepValues(season As Fenestration.CoolingSeason) As String
+            Return Table(Me, season)
+        End Function
+
+        ''' <summary>The table of the basement floors.</summary>
+        Public Function ReviewStepValues_Base(season As Fenestration.CoolingSeason) As String
+            Return Table(Floors(Function(f) f.SpaceBelow = JSpaceBelow.Basement), season)
+        End Function
+
+        ''' <summary>The table of the slabs on grade.</summary>
+        Public Function ReviewStepValues_Slab(season As Fenestration.CoolingSeason) As String
+            Return Table(Floors(Function(f) f.SpaceBelow = JSpaceBelow.SlabOnGrade), season)
+        End Function
+
+        ''' <summary>The table of the floors over unconditioned space or outdoors.</summary>
+        Public Function ReviewStepValues_Part(season As Fenestration.CoolingSeason) As String
+            Return Table(Floors(Function(f) Not f.InternalPartition AndAlso f.SpaceBelow <> JSpaceBelow.SlabOnGrade AndAlso
+                f.SpaceBelow <> JSpaceBelow.Basement AndAlso f.SpaceBelow <> JSpaceBelow.Heated), season)
+        End Function
+    End Class
+
     Public Class JSurfaceCollection(Of T As JSurface)
         Inherits System.Collections.ObjectModel.Collection(Of T)
 
@@ -892,9 +941,9 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
 
         ''' <summary>One surface a construction, standing for all the surfaces built with it (areas and loads summed), in first-seen order.</summary>
-        Public ReadOnly Property UniqueConstructions As List(Of T)
+        Public ReadOnly Property UniqueConstructions As JSurfaceList(Of T)
             Get
-                Dim result As New List(Of T)
+                Dim result As New JSurfaceList(Of T)
                 Dim seen As New List(Of IBuildingConstruction)
                 For Each s In Me
                     If seen.Contains(s.Construction) Then Continue For

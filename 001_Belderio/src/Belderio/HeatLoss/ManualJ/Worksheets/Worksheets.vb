@@ -1,0 +1,86 @@
+Imports System.Net
+Imports Belderio.Units
+
+Namespace Belderio.HeatLoss.ManualJ.Worksheets
+    ''' <summary>
+    ''' HTML for the Manual J pages: the page frame and style, tab separated tables turned into
+    ''' HTML tables, and the load summary table of a zone.
+    ''' </summary>
+    Public NotInheritable Class Worksheets
+        Private Sub New()
+        End Sub
+
+        ''' <summary>The style block the pages share (tables, headings, the review classes).</summary>
+        Public Shared ReadOnly Property CSSHeader As String
+            Get
+                Return "<style type='text/css'>" &
+                    "body{font-family:Arial,Helvetica,sans-serif;font-size:9pt;}" &
+                    "h1{font-size:13pt;}h2{font-size:11pt;}" &
+                    "table{border-collapse:collapse;}td,th{border:1px solid #999;padding:2px 6px;}" &
+                    "th{background:#ddd;text-align:left;}.center{text-align:center;}.right{text-align:right;}" &
+                    ".bold{font-weight:bold;}.error{color:#b00;}.warning{color:#a60;}" &
+                    ".constrtable td{text-align:right;}.constrtable td:first-child{text-align:left;}" &
+                    "</style>"
+            End Get
+        End Property
+
+        ''' <summary>A whole HTML page: the style in the head and <paramref name="body"/> as the body.</summary>
+        Public Shared Function GenerateHTML(body As String) As String
+            Return "<!DOCTYPE html><html><head><meta charset='utf-8'>" & CSSHeader & "</head><body>" & body & "</body></html>"
+        End Function
+
+        ''' <summary>
+        ''' Tab separated text as an HTML table opened with <paramref name="tableTag"/>: the first
+        ''' line as header cells, each further non-empty line as a row; cell text is HTML encoded.
+        ''' </summary>
+        Public Shared Function ConvertTabToTable(text As String, tableTag As String) As String
+            Dim sb As New Text.StringBuilder(tableTag)
+            Dim first = True
+            For Each line In If(text, "").Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                Dim cell = If(first, "th", "td")
+                sb.Append("<tr>")
+                For Each c In line.Split(ControlChars.Tab)
+                    sb.Append("<" & cell & ">" & WebUtility.HtmlEncode(c) & "</" & cell & ">")
+                Next
+                sb.Append("</tr>")
+                first = False
+            Next
+            sb.Append("</table>")
+            Return sb.ToString
+        End Function
+
+        ''' <summary>
+        ''' The zone's load by part: heating loss, and the sensible and latent gains of the peak
+        ''' cooling season, then the totals and the floor area per ton of cooling.
+        ''' </summary>
+        Public Shared Function MJSummaryTable(load As JZoneLoad, power As MeasureTemplate(Of UnitPower), area As MeasureTemplate(Of UnitArea)) As String
+            If load Is Nothing Then Return ""
+            Dim w = load.Winter, c = load.PeakCoolingSeasonLoad
+            Dim sb As New Text.StringBuilder("<table><tr><th>Component</th><th>Heating</th><th>Cooling Sensible</th><th>Cooling Latent</th></tr>")
+            Dim row = Sub(label As String, h As Measure(Of UnitPower), s As Measure(Of UnitPower), l As Measure(Of UnitPower))
+                          sb.Append("<tr><td>" & WebUtility.HtmlEncode(label) & "</td><td class='right'>" & If(h Is Nothing, "", power.ValueText(h)) &
+                                    "</td><td class='right'>" & If(s Is Nothing, "", power.ValueText(s)) & "</td><td class='right'>" & If(l Is Nothing, "", power.ValueText(l)) & "</td></tr>")
+                      End Sub
+            row("Walls above grade", w.AboveGradeWalls, c.AboveGradeWalls, Nothing)
+            row("Walls below grade", w.BelowGradeWalls, c.BelowGradeWalls, Nothing)
+            row("Windows", w.Windows, c.Windows, Nothing)
+            row("Doors", w.Doors, c.Doors, Nothing)
+            row("Skylights", w.Skylights, c.Skylights, Nothing)
+            row("Ceilings", w.Ceilings, c.Ceilings, Nothing)
+            row("Floors", w.Floors, c.Floors, Nothing)
+            row("Infiltration", w.Infiltration_Sensible, c.Infiltration_Sensible, c.Infiltration_Latent)
+            row("Ventilation", w.Ventilation_Sensible, c.Ventilation_Sensible, c.Ventilation_Latent)
+            row("Internal", Nothing, c.Internal_Sensible, c.Internal_Latent)
+            row("Duct loads", w.DuctLoad_Sensible, c.DuctLoad_Sensible, c.DuctLoad_Latent)
+            row("Piping", w.PipingLoad, Nothing, Nothing)
+            row("Blower", w.Blower, c.Blower, Nothing)
+            row("Other", w.Other_Sensible, c.Other_Sensible, Nothing)
+            sb.Append("<tr class='bold'><td>Total</td><td class='right'>" & power.ValueUnitsText(w.TotalSensibleLoad) & "</td><td class='right'>" &
+                      power.ValueUnitsText(c.TotalSensibleLoad) & "</td><td class='right'>" & power.ValueUnitsText(c.TotalLatentLoad) & "</td></tr>")
+            Dim floor = load.Rooms.Sum(Function(r) r.Area.ConvertTo(UnitArea.Meters2)) * UnitArea.Meters2
+            sb.Append("<tr><td>Floor area</td><td colspan='3'>" & area.ValueUnitsText(floor) & If(load.CoolingSqFtPerTon > 0, " (" & load.CoolingSqFtPerTon.ToString("0") & " ft²/ton)", "") & "</td></tr>")
+            sb.Append("</table>")
+            Return sb.ToString
+        End Function
+    End Class
+End Namespace
