@@ -177,6 +177,8 @@ Namespace HeatLoss
             ' 1.2 × 1006 × 0.030 × 50 × (1 - 0.75) = 452.7 W, all of it on the house's only room.
             Assert.Equal(452.7, W(b.VentilationHeating.TotalLoad), 1)
             Assert.Equal(452.7, W(rm.VentilationLoss), 1)
+            ' 30 L/s through the 50 m³ house: 30 × 3.6 / 50 = 2.16 air changes an hour.
+            Assert.Equal(2.16, b.VentilationHeating.AirChanges, 6)
 
             b.VentilationHeating.HRVSensibleEffectiveness = 150
             Assert.Throws(Of InvalidOperationException)(Sub() Calculations.Calculate(b))

@@ -54,6 +54,21 @@ Namespace HeatLoss
         End Sub
 
         <Fact>
+        Public Sub LocationPressureHumidityRatioAndCountry()
+            ' Standard atmosphere at 1500 m: 101.325 × (1 - 2.25577e-5 × 1500)^5.2559 = 84.556 kPa.
+            Dim high As New DesignLocation With {.Altitude = 1500.0 * UnitLength.Meters, .ProvState = "AB"}
+            Assert.Equal(84.556, high.StandardPressure.ConvertTo(UnitPressure.kPa), 3)
+            Assert.Equal("Canada", high.Country)
+            ' 35 °C dry bulb / 25 °C wet bulb at sea level: pws(25) = 3.160 kPa, Ws = 0.02002,
+            ' W = ((2501 - 2.326 × 25) × 0.02002 - 1.006 × 10) / (2501 + 1.86 × 35 - 4.186 × 25) = 0.01578.
+            Dim hot As New DesignLocation With {.Altitude = 0.0 * UnitLength.Meters, .ProvState = "TX",
+                .OutdoorCoolingDesignTemp = 35.0 * UnitTemperature.Celcius, .WetBulb = 25.0 * UnitTemperature.Celcius}
+            Assert.Equal(0.01578, hot.HumidityRatio, 5)
+            Assert.Equal("USA", hot.Country)
+            Assert.Equal(0.0, high.HumidityRatio, 9)
+        End Sub
+
+        <Fact>
         Public Sub LocationLinesAreParsedAndBadLinesRejected()
             Dim parsed = DesignLocationData.Parse("# comment" & vbLf & "User,U1,Town,ST,45.5,,10,,,L,50,,,0" & vbLf)
             Assert.Equal(1, parsed.Count)

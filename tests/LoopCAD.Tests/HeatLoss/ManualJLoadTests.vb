@@ -68,6 +68,8 @@ Namespace HeatLoss
             Assert.Equal(804.0, Btuh(r.Windows(0).Load.Summer.HeatGain), 3)
             Assert.Equal(190.77 + 804 + 84 + 157.89 + 220 + 460, Btuh(s.HeatGain), 0)
             Assert.Equal(204.0 + 400.0, Btuh(s.TotalLatentLoad), 3)
+            Assert.Equal(204.0, Btuh(s.Infiltration_Latent), 3)
+            Assert.Equal(400.0, Btuh(s.Internal_Latent), 3)
             Assert.Equal((1916.66 + 604) / 12000, s.TotalTons, 3)
 
             ' The house load is its one room's.
