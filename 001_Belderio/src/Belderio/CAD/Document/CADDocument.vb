@@ -13,11 +13,20 @@ Namespace Belderio.CAD.Document
         Inherits EventArgs
 
         Private ReadOnly m_Name As String
+        Private ReadOnly m_ViewID As Object
 
         ''' <summary>Makes the event data for the named transaction.</summary>
-        Public Sub New(ByVal name As String)
+        Public Sub New(ByVal name As String, Optional ByVal viewID As Object = Nothing)
             m_Name = name
+            m_ViewID = viewID
         End Sub
+
+        ''' <summary>The ID of the view the transaction was started from, or Nothing.</summary>
+        Public ReadOnly Property ViewID As Object
+            Get
+                Return m_ViewID
+            End Get
+        End Property
 
         ''' <summary>The name of the committed transaction.</summary>
         Public ReadOnly Property Name As String
@@ -164,6 +173,7 @@ Namespace Belderio.CAD.Document
         <NonSerialized()> Private m_IsReadOnly As Boolean
         <NonSerialized()> Private WithEvents m_UndoManager As UndoManager.DocumentUndoManager
         <NonSerialized()> Private m_TransactionName As String
+        <NonSerialized()> Private m_TransactionViewID As Object
         <NonSerialized()> Private m_SelectedObjects As EntityCollection
         <NonSerialized()> Private m_Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
         Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
@@ -643,12 +653,20 @@ Namespace Belderio.CAD.Document
             m_UndoManager.BeginTransaction(name)
         End Sub
 
+        ''' <summary>Opens a named transaction started from the given view (the view's ID is reported with it).</summary>
+        Public Sub BeginTransaction(ByVal name As String, ByVal viewID As Object)
+            If Not m_UndoManager.InTransaction Then m_TransactionViewID = viewID
+            BeginTransaction(name)
+        End Sub
+
         ''' <summary>Closes the open transaction; if it changed anything the project is dirty and TransactionComplete is raised.</summary>
         Public Sub CommitTransaction()
             Dim name = m_TransactionName
+            Dim viewID = m_TransactionViewID
+            m_TransactionViewID = Nothing
             If m_UndoManager.CommitTransaction() Then
                 m_IsDirty = True
-                If Not m_UndoManager.SuspendTransactionEvents Then RaiseEvent TransactionComplete(Me, New TransactionEventArgs(name))
+                If Not m_UndoManager.SuspendTransactionEvents Then RaiseEvent TransactionComplete(Me, New TransactionEventArgs(name, viewID))
             End If
         End Sub
 

@@ -114,6 +114,17 @@ Namespace Belderio.CAD.Document
     Public Class CircuitVectorCollection
         Inherits Collection(Of CircuitVector)
 
+        ''' <summary>Makes an empty list.</summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>Makes a list of the circuit segments among the given entities.</summary>
+        Public Sub New(ByVal entities As IEnumerable)
+            For Each e In entities
+                If TypeOf e Is CircuitVector Then Add(DirectCast(e, CircuitVector))
+            Next
+        End Sub
+
         ''' <summary>True when every segment is the first or last of its circuit.</summary>
         Public Function AreAllCircuitEnds() As Boolean
             Return Me.All(Function(v) v.IsLoopEnd)

@@ -38,6 +38,13 @@ Namespace Belderio.CAD.Document
             Return Me.Any(Function(c) c.ID = id)
         End Function
 
+        ''' <summary>The circuit with the ID, or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal id As Guid) As Circuit
+            Get
+                Return Me.FirstOrDefault(Function(c) c.ID = id)
+            End Get
+        End Property
+
         ''' <summary>Sorts the circuits by manifold name, then by number.</summary>
         Public Sub SortByNumber()
             Dim list = DirectCast(Me.Items, List(Of Circuit))
@@ -254,7 +261,7 @@ Namespace Belderio.CAD.Document
         Public Sub RenumberCircuits()
             Dim next1 As New Dictionary(Of Guid, Integer)
             For Each c In Me
-                Dim key = c.ManifoldID
+                Dim key = If(c.ManifoldID, Guid.Empty)
                 Dim n As Integer
                 next1.TryGetValue(key, n)
                 n += 1
@@ -295,9 +302,26 @@ Namespace Belderio.CAD.Document
         ''' <summary>The manifold with the given ID, or Nothing.</summary>
         Default Public Overloads ReadOnly Property Item(ByVal id As Guid) As Manifold
             Get
-                Return Me.FirstOrDefault(Function(m) m.ID = id OrElse (TypeOf m Is QuickDesignManifold AndAlso DirectCast(m, QuickDesignManifold).ManifoldID = id))
+                Return Me.FirstOrDefault(Function(m) m.ID = id)
             End Get
         End Property
+
+        ''' <summary>The quick design manifold with the given manifold ID (ignoring case), or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal manifoldID As String) As Manifold
+            Get
+                Return Me.OfType(Of QuickDesignManifold)().FirstOrDefault(Function(m) String.Equals(m.ManifoldID, manifoldID, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+
+        ''' <summary>True when a quick design manifold has the given manifold ID (ignoring case).</summary>
+        Public Overloads Function Contains(ByVal manifoldID As String) As Boolean
+            Return Item(manifoldID) IsNot Nothing
+        End Function
+
+        ''' <summary>True when a manifold has the given ID.</summary>
+        Public Overloads Function Contains(ByVal id As Guid?) As Boolean
+            Return id.HasValue AndAlso Item(id.Value) IsNot Nothing
+        End Function
 
         ''' <summary>The manifold with the given name (ignoring case), or Nothing.</summary>
         Public Function FindByName(ByVal name As String) As Manifold

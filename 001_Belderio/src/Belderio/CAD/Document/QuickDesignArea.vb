@@ -220,7 +220,7 @@ Namespace Belderio.CAD.Document
         Inherits Manifold
 
         Private m_Document As CADDocument
-        Private m_ManifoldID As Guid = Guid.NewGuid()
+        Private m_ManifoldID As String = ""
 
         ''' <summary>Makes a quick design manifold of the document.</summary>
         Public Sub New(ByVal document As CADDocument)
@@ -235,11 +235,11 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The manifold location the quick design's circuits name.</summary>
-        Public Property ManifoldID As Guid
+        Public Property ManifoldID As String
             Get
                 Return m_ManifoldID
             End Get
-            Set(value As Guid)
+            Set(value As String)
                 m_ManifoldID = value
             End Set
         End Property

@@ -25,6 +25,18 @@ Namespace Belderio.CAD.Document
             item.Document = m_Document
         End Sub
 
+        ''' <summary>The supply with the ID, or Nothing.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal id As Guid) As WaterTemperatureSupply
+            Get
+                Return Me.FirstOrDefault(Function(w) w.ID = id)
+            End Get
+        End Property
+
+        ''' <summary>True when a supply has the ID.</summary>
+        Public Overloads Function Contains(ByVal id As Guid?) As Boolean
+            Return id.HasValue AndAlso Item(id.Value) IsNot Nothing
+        End Function
+
         ''' <summary>True when the user has mapped manifolds to supplies by hand.</summary>
         Public Property IsLocked As Boolean
             Get

@@ -263,6 +263,14 @@ Namespace Belderio.CAD.Document.DesignValidation
             m_Severity = severity
         End Sub
 
+        ''' <summary>Makes an error about no particular object, with its key, name, description and severity.</summary>
+        Public Sub New(ByVal key As String, ByVal name As String, ByVal description As String, ByVal severity As ErrorSeverity)
+            m_Key = key
+            m_Name = name
+            m_Description = description
+            m_Severity = severity
+        End Sub
+
         ''' <summary>Offers one more solution.</summary>
         Public Sub AddSolution(ByVal solution As IDesignErrorSolution)
             m_Solutions.Add(solution)

@@ -15,7 +15,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #Region "Fields"
         Private m_Polyline As Polyline
         Private m_Manifold As Manifold
-        Private m_ManifoldID As Guid
+        Private m_ManifoldID As Guid?
         Private m_Number As Integer
         Private m_Zone As Zone
         Private m_Color As Color = Color.Blue
@@ -110,20 +110,23 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
             Set(value As Manifold)
                 m_Manifold = value
-                m_ManifoldID = If(value Is Nothing, Guid.Empty, value.ID)
+                m_ManifoldID = If(value Is Nothing, CType(Nothing, Guid?), value.ID)
             End Set
         End Property
 
-        ''' <summary>The ID of the manifold, or Guid.Empty when the circuit has none.</summary>
-        Public Property ManifoldID As Guid
+        ''' <summary>
+        ''' The ID of the manifold the circuit runs from, or Nothing. Setting it connects the circuit
+        ''' to the document's manifold of that ID when there is one; the ID is kept either way.
+        ''' </summary>
+        Public Property ManifoldID As Guid?
             Get
                 If m_Manifold Is Nothing Then Return m_ManifoldID
                 Return m_Manifold.ID
             End Get
-            Set(value As Guid)
+            Set(value As Guid?)
                 m_ManifoldID = value
                 m_Manifold = Nothing
-                If value <> Guid.Empty AndAlso Document IsNot Nothing Then m_Manifold = Document.ManifoldsAll.FirstOrDefault(Function(m) m.ID = value)
+                If value.HasValue AndAlso Document IsNot Nothing Then m_Manifold = Document.ManifoldsAll.FirstOrDefault(Function(m) m.ID = value.Value)
             End Set
         End Property
 
@@ -137,7 +140,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>Disconnects the circuit from its manifold.</summary>
         Public Sub DisconnectManifold()
             m_Manifold = Nothing
-            m_ManifoldID = Guid.Empty
+            m_ManifoldID = Nothing
         End Sub
 
         ''' <summary>The circuit's number at its manifold.</summary>
@@ -261,10 +264,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The ID of the supply feeding this manifold, or Guid.Empty.</summary>
-        Public ReadOnly Property WaterTempID As Guid
+        ''' <summary>The ID of the supply feeding this manifold, or Nothing.</summary>
+        Public ReadOnly Property WaterTempID As Guid?
             Get
-                If m_WaterTemperatureSupply Is Nothing Then Return Guid.Empty
+                If m_WaterTemperatureSupply Is Nothing Then Return Nothing
                 Return m_WaterTemperatureSupply.ID
             End Get
         End Property
