@@ -321,6 +321,28 @@ Namespace Belderio.HeatLoss.CSA2012
     Public Class RoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of Room)
 
+        ''' <summary>The rooms heated by forced air.</summary>
+        Public ReadOnly Property AirHeatedRooms As RoomCollection
+            Get
+                Dim c As New RoomCollection
+                For Each r In Me
+                    If r.IsHeated AndAlso r.IsAirHeated Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
+        ''' <summary>The rooms cooled by forced air.</summary>
+        Public ReadOnly Property AirCooledRooms As RoomCollection
+            Get
+                Dim c As New RoomCollection
+                For Each r In Me
+                    If r.IsCooled AndAlso r.IsAirCooled Then c.Add(r)
+                Next
+                Return c
+            End Get
+        End Property
+
         ''' <summary>The room made from this drawing object, or Nothing.</summary>
         Public Function FindRoom(sourceObject As Object) As Room
             For Each r In Me
@@ -439,6 +461,7 @@ Namespace Belderio.HeatLoss.CSA2012
     Public Class CSABuilding
 
 #Region "Fields"
+        Private m_FrontDoorWall As AboveGradeWall
         Private m_DesignLocation As DesignLocation
         Private m_SoilType As SoilType = SoilType.NormalConductivity
         Private m_WaterTable As WaterTableType = WaterTableType.Normal
@@ -670,6 +693,16 @@ Namespace Belderio.HeatLoss.CSA2012
             End Set
         End Property
 
+        ''' <summary>The wall holding the front door, where known.</summary>
+        Public Property FrontDoorWall As AboveGradeWall
+            Get
+                Return m_FrontDoorWall
+            End Get
+            Set(value As AboveGradeWall)
+                m_FrontDoorWall = value
+            End Set
+        End Property
+
 #End Region
 
         ''' <summary>Every room of every level.</summary>
@@ -682,6 +715,29 @@ Namespace Belderio.HeatLoss.CSA2012
                     Next
                 Next
                 Return c
+            End Get
+        End Property
+
+        ''' <summary>True where the house has mechanical ventilation (a ventilator or supply or exhaust air).</summary>
+        Public ReadOnly Property IsVentilated As Boolean
+            Get
+                Dim v = m_VentilationHeating
+                Return (v.VentilationMode <> CSAVentilationMode.None AndAlso SI.Ls(v.HRVFlowRate) > 0) OrElse SI.Ls(v.SupplyOnly) > 0 OrElse SI.Ls(v.ExhaustOnly) > 0
+            End Get
+        End Property
+
+        ''' <summary>Design heating temperature difference: indoor minus outdoor.</summary>
+        Public ReadOnly Property DHTD As Measure(Of UnitTemperatureDiff)
+            Get
+                Return HeatTransfer.Difference(m_IndoorHeatingTemp, m_DesignLocation.OutdoorHeatingDesignTemp)
+            End Get
+        End Property
+
+        ''' <summary>Design cooling temperature difference: outdoor minus indoor (zero with no outdoor cooling temperature).</summary>
+        Public ReadOnly Property DCTD As Measure(Of UnitTemperatureDiff)
+            Get
+                If m_DesignLocation.OutdoorCoolingDesignTemp Is Nothing Then Return UnitTemperatureDiff.Zero
+                Return HeatTransfer.Difference(m_DesignLocation.OutdoorCoolingDesignTemp, m_IndoorCoolingTemp)
             End Get
         End Property
 

@@ -13,6 +13,8 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
     Public Enum CoolingSeason
         <Description("Summer")> Summer = 0
         <Description("Fall")> Fall = 1
+        FallSeason = Fall
+        <Description("Winter")> Winter = 2
     End Enum
 End Namespace
 
@@ -73,6 +75,14 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>Glazing with its Manual J number, style and solar heat gain coefficient.</summary>
     Public Class JWindowConstruction
         Inherits JConstruction
+        Implements IGlazingConstruction
+
+        ''' <summary>Solar heat gain coefficient.</summary>
+        Private ReadOnly Property GlazingSHGC As Double Implements IGlazingConstruction.SHGC
+            Get
+                Return SHGC
+            End Get
+        End Property
 
         Private m_WindowStyle As WindowStyle = WindowStyle.Window
 
@@ -85,6 +95,11 @@ Namespace Belderio.HeatLoss.ManualJ
                 m_WindowStyle = value
             End Set
         End Property
+    End Class
+
+    ''' <summary>Skylight glazing.</summary>
+    Public Class JSkylightConstruction
+        Inherits JWindowConstruction
     End Class
 
     ''' <summary>The constructions a new Manual J project starts from.</summary>

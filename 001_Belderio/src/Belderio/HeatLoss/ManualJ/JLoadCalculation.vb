@@ -84,6 +84,32 @@ Namespace Belderio.HeatLoss.ManualJ
                 Rotate(building, 1 + best)
             End If
             CalculateRooms(building)
+            CheckInputs(building)
+        End Sub
+
+        ''' <summary>
+        ''' Flags what the designer should know: rooms with no floor area (error), cooling with no
+        ''' outdoor cooling temperature, glazing of cooled rooms with no SHGC, and glazing gain
+        ''' without adequate exposure diversity (warnings).
+        ''' </summary>
+        Private Shared Sub CheckInputs(b As JBuilding)
+            b.Flags.Clear()
+            Dim anyCooled = False
+            For Each r In b.AllRooms
+                Dim name = If(String.IsNullOrEmpty(r.Name), "(unnamed room)", r.Name)
+                If (r.IsHeated OrElse r.IsCooled) AndAlso Ft2(r.Area) <= 0 Then b.Flags.Add(New JFlag(name, name & " has no floor area.", Library.ErrorSeverity.Err))
+                If r.IsCooled Then
+                    anyCooled = True
+                    Dim glass = r.Windows.Cast(Of JSurface).Concat(r.Skylights.Cast(Of JSurface))
+                    If glass.Any(Function(g) Shgc(g.Construction) <= 0) Then b.Flags.Add(New JFlag(name, name & " has glazing with no solar heat gain coefficient; its sun gain is left out.", Library.ErrorSeverity.Warning))
+                End If
+            Next
+            If anyCooled AndAlso b.LocationData.CoolingDryBulb Is Nothing Then
+                b.Flags.Add(New JFlag("House", "The location has no cooling design temperature; cooling conduction and air loads are zero.", Library.ErrorSeverity.Warning))
+            End If
+            If anyCooled AndAlso Not b.ZoneLoad().PeakCoolingSeasonLoad.IsAED Then
+                b.Flags.Add(New JFlag("House", "The glazing gain lacks adequate exposure diversity: its afternoon peak exceeds 1.3 times its daily average.", Library.ErrorSeverity.Warning))
+            End If
         End Sub
 
         Private Shared Sub Rotate(building As JBuilding, eighths As Integer)
@@ -121,6 +147,9 @@ Namespace Belderio.HeatLoss.ManualJ
             Dim winter As New JAirLoad
             Dim summer As New JAirLoad
             Dim wS, wL, wF, sS, sL, sF As Double
+            Dim totalVolume = rooms.Sum(Function(x) x.Volume.ConvertTo(UnitVolume.Feet3))
+            Dim achW = building.Infiltration.DesignAirChanges(totalVolume, True)
+            Dim achS = building.Infiltration.DesignAirChanges(totalVolume, False)
             For Each r In rooms
                 ' Internal gains: the house's block shared by floor area, the room's own, or the
                 ' house's occupants shared by floor area (230 / 200 Btu/h each).
@@ -137,7 +166,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     gainS = people * PersonSensible
                     gainL = people * PersonLatent
                 End If
-                CalculateRoom(r, building, gainS, gainL)
+                CalculateRoom(r, building, gainS, gainL, achW, achS)
                 wS += r.InfiltrationWinter.Sensible.ConvertTo(UnitPower.Btu_per_Hour)
                 wL += r.InfiltrationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour)
                 wF += r.InfiltrationWinter.NetFlow.ConvertTo(UnitVolumetricFlowRate.CFM)
@@ -147,8 +176,56 @@ Namespace Belderio.HeatLoss.ManualJ
             Next
             building.InfiltrationWinter = New JAirLoad With {.Sensible = wS * UnitPower.Btu_per_Hour, .Latent = wL * UnitPower.Btu_per_Hour, .NetFlow = wF * UnitVolumetricFlowRate.CFM}
             building.InfiltrationSummer = New JAirLoad With {.Sensible = sS * UnitPower.Btu_per_Hour, .Latent = sL * UnitPower.Btu_per_Hour, .NetFlow = sF * UnitVolumetricFlowRate.CFM}
+            ' The fall condition uses the summer design temperatures.
+            building.InfiltrationFall = New JAirLoad With {.Sensible = sS * UnitPower.Btu_per_Hour, .Latent = sL * UnitPower.Btu_per_Hour, .NetFlow = sF * UnitVolumetricFlowRate.CFM}
+            Dim houseVolume = rooms.Sum(Function(r) r.Volume.ConvertTo(UnitVolume.Feet3))
+            If houseVolume > 0 Then
+                building.InfiltrationWinter.NetAirChanges = (wF * 60 / houseVolume) * UnitRate.PerHour
+                building.InfiltrationSummer.NetAirChanges = (sF * 60 / houseVolume) * UnitRate.PerHour
+                building.InfiltrationFall.NetAirChanges = building.InfiltrationSummer.NetAirChanges
+            End If
             CalculateVentilation(building)
             CalculateDucts(building)
+            EquipmentLoads(building)
+            SupplyAir(building)
+        End Sub
+
+        ''' <summary>
+        ''' Loads of the equipment itself, shared by floor area: the blower motor's heat (where
+        ''' included) among the cooled rooms, the air an atmospheric burner draws (where there is
+        ''' one) among the heated rooms.
+        ''' </summary>
+        Private Shared Sub EquipmentLoads(b As JBuilding)
+            Dim rooms = b.AllRooms
+            Dim cooledArea = rooms.Where(Function(r) r.IsCooled).Sum(Function(r) Ft2(r.Area))
+            Dim heatedArea = rooms.Where(Function(r) r.IsHeated).Sum(Function(r) Ft2(r.Area))
+            Dim blower = If(b.CoolingSystem.IncludeBlowerPower AndAlso b.CoolingSystem.BlowerPower IsNot Nothing, b.CoolingSystem.BlowerPower.ConvertTo(UnitPower.Btu_per_Hour), 0)
+            Dim combustion = If(b.HeatingSystem.AtmosphericCombustion AndAlso b.HeatingSystem.AtmosphericCombustionLoad IsNot Nothing, b.HeatingSystem.AtmosphericCombustionLoad.ConvertTo(UnitPower.Btu_per_Hour), 0)
+            For Each r In rooms
+                If r.IsCooled AndAlso cooledArea > 0 AndAlso blower > 0 Then
+                    r.ZoneLoad.Summer.AddPart("Blower", blower * Ft2(r.Area) / cooledArea)
+                    r.ZoneLoad.Fall.AddPart("Blower", blower * Ft2(r.Area) / cooledArea)
+                End If
+                If r.IsHeated AndAlso heatedArea > 0 AndAlso combustion > 0 Then
+                    r.ZoneLoad.Winter.Other_Sensible = Btuh(r.ZoneLoad.Winter.Other_Sensible.ConvertTo(UnitPower.Btu_per_Hour) + combustion * Ft2(r.Area) / heatedArea)
+                End If
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Each forced air room's supply air: its sensible load over 1.1 × ACF × the supply
+        ''' temperature difference (the system's, else a 50 °F rise heating and a 20 °F drop cooling).
+        ''' </summary>
+        Private Shared Sub SupplyAir(b As JBuilding)
+            Dim acf = AltitudeCorrection(b.LocationData.Elevation)
+            Dim dh = If(b.HeatingSystem.DesignDeltaT Is Nothing, 50.0, b.HeatingSystem.DesignDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit))
+            Dim dc = If(b.CoolingSystem.DesignDeltaT Is Nothing, 20.0, b.CoolingSystem.DesignDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit))
+            For Each r In b.AllRooms
+                Dim h = If(r.IsHeated AndAlso r.AirHeated AndAlso dh > 0, r.ZoneLoad.Winter.TotalSensibleLessRadiantLoad.ConvertTo(UnitPower.Btu_per_Hour) / (1.1 * acf * dh), 0)
+                Dim c = If(r.IsCooled AndAlso r.AirCooled AndAlso dc > 0, r.ZoneLoad.PeakCoolingSeasonLoad.HeatGain.ConvertTo(UnitPower.Btu_per_Hour) / (1.1 * acf * dc), 0)
+                r.EstimatedHeatingCFM = h * UnitVolumetricFlowRate.CFM
+                r.EstimatedCoolingCFM = c * UnitVolumetricFlowRate.CFM
+            Next
         End Sub
 
         ''' <summary>
@@ -242,6 +319,7 @@ Namespace Belderio.HeatLoss.ManualJ
             If hv.UseDefaultVentilation Then hv.Rate = defaultRate
             If cv.UseDefaultVentilation Then cv.Rate = defaultRate
             hv.Load = hv.AirLoad(b.HTD.ConvertTo(UnitTemperatureDiff.Fahernheit), If(b.HeatingSystem.IncludeHumidification, b.HeatingGrainsDifference_Winter, 0), acf)
+            b.HeatingSystem.HumidityLoad = If(b.HeatingSystem.IncludeHumidification, Btuh(hv.Load.Latent.ConvertTo(UnitPower.Btu_per_Hour) + b.InfiltrationWinter.Latent.ConvertTo(UnitPower.Btu_per_Hour)), UnitPower.Zero)
             cv.LoadSummer = cv.AirLoad(b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit), b.CoolingGrainsDifference_Summer, acf)
             cv.LoadFall = cv.AirLoad(b.CTD.ConvertTo(UnitTemperatureDiff.Fahernheit), b.CoolingGrainsDifference_Summer, acf)
 
@@ -305,6 +383,9 @@ Namespace Belderio.HeatLoss.ManualJ
 
         ''' <summary>Sets a surface's summer and fall gains and the summer HTM.</summary>
         Private Shared Sub SetSummer(s As JSurface, summerBtuh As Double, fallBtuh As Double)
+            ' The hourly curves are rebuilt after this (glazing only), so earlier runs' hours go.
+            s.Load.Summer.AEDCurve.Clear()
+            s.Load.Fall.AEDCurve.Clear()
             s.Load.Summer.HeatGain = Btuh(summerBtuh)
             s.Load.Fall.HeatGain = Btuh(fallBtuh)
             Dim a = Ft2(s.NetArea)
@@ -312,7 +393,7 @@ Namespace Belderio.HeatLoss.ManualJ
             s.Load.Fall.HTM = If(a > 0, fallBtuh / a, 0)
         End Sub
 
-        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, internalSensible As Double, internalLatent As Double)
+        Private Shared Sub CalculateRoom(r As JRoom, b As JBuilding, internalSensible As Double, internalLatent As Double, achWinter As Double, achSummer As Double)
             Dim ti = F(If(r.TempHeating, b.HeatingDesignTemp))
             Dim tc = F(If(r.TempCooling, b.CoolingDesignTemp))
             Dim tOut = F(b.LocationData.HeatingDryBulb)
@@ -339,7 +420,7 @@ Namespace Belderio.HeatLoss.ManualJ
                 For Each x In w.Windows
                     Dim ux = 1 / RIP(x.Construction)
                     Dim a = Ft2(x.NetArea)
-                    Dim solar = If(cool AndAlso w.IncludeCooling AndAlso Not w.IsPartition, a * Shgc(x.Construction) * ShadingFactor(x.InternalShading), 0)
+                    Dim solar = If(cool AndAlso w.IncludeCooling AndAlso Not w.IsPartition, a * Shgc(x.Construction) * If(x.Adjustments Is Nothing, ShadingFactor(x.InternalShading), x.Adjustments.SolarFactor()), 0)
                     SetWinter(x, ux * a * htd)
                     SetSummer(x, ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, False), ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, True))
                     HourlyGlazing(x, ux * a * ctd, solar, x.Exposure, False, latitude, z)
@@ -384,7 +465,7 @@ Namespace Belderio.HeatLoss.ManualJ
                     Dim a = Ft2(s.NetArea)
                     Dim hdt = If(heat, Math.Max(0, ti - tOut), 0)
                     Dim cdt = If(cool, Math.Max(0, tOutSummer - tc), 0)
-                    Dim solar = If(cool, a * Shgc(s.Construction), 0)
+                    Dim solar = If(cool, a * Shgc(s.Construction) * (1 - Math.Max(0, Math.Min(1, s.InternalShadingCoverage)) * (1 - ShadingFactor(s.InternalShading))), 0)
                     Dim flat = s.Tilt < 30
                     SetWinter(s, us * a * hdt)
                     SetSummer(s, us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, False), us * a * cdt + solar * SolarHeatGainFactor(s.Exposure, flat, True))
@@ -417,14 +498,14 @@ Namespace Belderio.HeatLoss.ManualJ
 
             ' Air leakage of the room's own volume.
             Dim volume = r.Volume.ConvertTo(UnitVolume.Feet3)
-            Dim cfmW = If(heat, b.Infiltration.WinterACH * volume / 60.0, 0)
-            Dim cfmS = If(cool, b.Infiltration.SummerACH * volume / 60.0, 0)
+            Dim cfmW = If(heat, achWinter * volume / 60.0, 0)
+            Dim cfmS = If(cool, achSummer * volume / 60.0, 0)
             r.InfiltrationWinter = New JAirLoad With {
-                .NetFlow = cfmW * UnitVolumetricFlowRate.CFM,
+                .NetFlow = cfmW * UnitVolumetricFlowRate.CFM, .NetAirChanges = If(heat, achWinter, 0) * UnitRate.PerHour,
                 .Sensible = Btuh(1.1 * acf * cfmW * Math.Max(0, ti - tOut)),
                 .Latent = Btuh(0.68 * acf * cfmW * Math.Max(0, b.HeatingGrainsDifference_Winter))}
             r.InfiltrationSummer = New JAirLoad With {
-                .NetFlow = cfmS * UnitVolumetricFlowRate.CFM,
+                .NetFlow = cfmS * UnitVolumetricFlowRate.CFM, .NetAirChanges = If(cool, achSummer, 0) * UnitRate.PerHour,
                 .Sensible = Btuh(1.1 * acf * cfmS * Math.Max(0, tOutSummer - tc)),
                 .Latent = Btuh(0.68 * acf * cfmS * Math.Max(0, b.CoolingGrainsDifference_Summer))}
 
