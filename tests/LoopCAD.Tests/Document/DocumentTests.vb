@@ -92,6 +92,15 @@ Namespace Document
             Assert.Equal(204.0, doc.StackHeightAboveGrade.ConvertTo(UnitLength.Inches), 6)
             Assert.Equal(108.0, upper.ElevationWorld - main.ElevationWorld, 6)
 
+            ' A snow melt area's load is its unit load over its outline plus its back loss; the user's unit load wins when chosen.
+            Dim drive As New SnowMeltArea(Rect(0, 200, 120, 120)) With {.CalculatedUnitLoad = 100 * UnitPowerFlux.Btu_per_Hour_per_ft2, .Backloss = 500 * UnitPower.Btu_per_Hour}
+            main.Entities.Add(drive)
+            Assert.Equal(10500.0, drive.TotalLoad.ConvertTo(UnitPower.Btu_per_Hour), 2)
+            drive.UserUnitLoad = 150 * UnitPowerFlux.Btu_per_Hour_per_ft2
+            Assert.Equal(10500.0, drive.TotalLoad.ConvertTo(UnitPower.Btu_per_Hour), 2)
+            drive.IsUserUnitLoad = True
+            Assert.Equal(15500.0, drive.TotalLoad.ConvertTo(UnitPower.Btu_per_Hour), 2)
+
             ' Rooms are heated to the project's temperature for their level unless given their own.
             Dim rec = basement.Rooms(0), living = main.Rooms(0)
             doc.DesignSettings.RoomTempBasement = New Measure(Of UnitTemperature)(64, UnitTemperature.Fahernheit)

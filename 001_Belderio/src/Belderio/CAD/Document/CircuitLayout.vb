@@ -281,6 +281,8 @@ Namespace Belderio.CAD.Document
         ReadOnly Property IsRadiantConditioned As Boolean
         ''' <summary>The area's floor radiant panel.</summary>
         ReadOnly Property RadiantPanel As RoomFloorRadiantPanel
+        ''' <summary>Whether the area is heated by radiant tubing.</summary>
+        ReadOnly Property IsRadiantHeating As Boolean
         ''' <summary>The manifold the quick design gives the area's circuits, or Nothing.</summary>
         Property QuickDesignManifold As Manifold
     End Interface

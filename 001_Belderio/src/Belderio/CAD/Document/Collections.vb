@@ -372,6 +372,17 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The flow through all the manifolds.</summary>
+        Public ReadOnly Property TotalFlowrate As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                For Each m In Me
+                    total = total + m.FlowRate
+                Next
+                Return total
+            End Get
+        End Property
+
         ''' <summary>Where the manifolds are.</summary>
         Public ReadOnly Property Points As PointCollection
             Get

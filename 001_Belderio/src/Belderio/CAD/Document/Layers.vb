@@ -192,6 +192,20 @@ Namespace Belderio.CAD.Document.Collections
             Next
         End Sub
 
+        ''' <summary>Sets whether every layer of the list can be picked.</summary>
+        Public Sub SetEnabled(ByVal enabled As Boolean)
+            For Each l In Me
+                l.Enabled = enabled
+            Next
+        End Sub
+
+        ''' <summary>Sets whether every layer of the list is drawn.</summary>
+        Public Sub SetVisible(ByVal visible As Boolean)
+            For Each l In Me
+                l.Visible = visible
+            Next
+        End Sub
+
         ''' <summary>Sets how every layer of the list is picked.</summary>
         Public Sub SetSelectionMode(ByVal mode As EnititySelectionMode)
             For Each l In Me

@@ -77,6 +77,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_TubeFamilyID As String = ""
         Private m_AutoSize As Boolean = True
         Private m_SuppliedByOthers As Boolean
+
+        ''' <summary>True for flexible pipe (no fittings at bends).</summary>
+        Public Property IsFlexPipe As Boolean
+
+        ''' <summary>Whether the pipe's height follows its ends automatically.</summary>
+        Public Property AutoHeight As Boolean = True
         Private m_FlowRate As Double
 
         ''' <summary>The tube the pipe is made of (its ID).</summary>
@@ -318,6 +324,57 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_IsHeated As Boolean = True
         Private m_QuickDesignManifold As Manifold
         Private m_FloorRadiantPanel As RoomFloorRadiantPanel
+
+        ''' <summary>Whether the user's unit load is used instead of the worked-out one.</summary>
+        Public Property IsUserUnitLoad As Boolean
+
+        ''' <summary>The snow melting load per area the user set, or Nothing.</summary>
+        Public Property UserUnitLoad As Measure(Of UnitPowerFlux)
+
+        ''' <summary>The snow melting load per area worked out by the snow melt method.</summary>
+        Public Property CalculatedUnitLoad As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The snow melting load per area: the user's when chosen and set, else the worked-out one.</summary>
+        Public ReadOnly Property UnitLoad As Measure(Of UnitPowerFlux)
+            Get
+                If IsUserUnitLoad AndAlso UserUnitLoad IsNot Nothing Then Return UserUnitLoad
+                Return CalculatedUnitLoad
+            End Get
+        End Property
+
+        ''' <summary>The snow melting load: unit load x area.</summary>
+        Public ReadOnly Property SnowMeltLoad As Measure(Of UnitPower)
+            Get
+                Return UnitLoad * Area
+            End Get
+        End Property
+
+        ''' <summary>The heat lost downward from the slab.</summary>
+        Public Property Backloss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The back loss as a percentage of the snow melting load, when set by hand.</summary>
+        Public Property ManualBacklossPercent As Double
+
+        ''' <summary>The load the tubing must supply: snow melting load + back loss.</summary>
+        Public ReadOnly Property TotalLoad As Measure(Of UnitPower)
+            Get
+                Return SnowMeltLoad + Backloss
+            End Get
+        End Property
+
+        ''' <summary>The heated area of the slab (its panel's heated area).</summary>
+        Public ReadOnly Property HeatedArea As Measure(Of UnitArea)
+            Get
+                Return RadiantPanel.HeatedArea
+            End Get
+        End Property
+
+        ''' <summary>True when the area is heated: snow melt areas are heated by tubing only.</summary>
+        Public ReadOnly Property IsRadiantHeating As Boolean Implements IRadiantArea.IsRadiantHeating
+            Get
+                Return m_IsHeated
+            End Get
+        End Property
 
         ''' <summary>The area's radiant (snow melt) panel and its design values.</summary>
         Public ReadOnly Property RadiantPanel As RoomFloorRadiantPanel Implements IRadiantArea.RadiantPanel

@@ -253,7 +253,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>True when the room is heated by radiant tubing.</summary>
-        Public ReadOnly Property IsRadiantHeating As Boolean
+        Public ReadOnly Property IsRadiantHeating As Boolean Implements IRadiantArea.IsRadiantHeating
             Get
                 Return m_IsHeated AndAlso m_HeatingTypeID = HeatLoss.HeatingType.Radiant.ID
             End Get
