@@ -39,6 +39,12 @@ Namespace Document
             room.FloorRadiantPanel.Heating_RequiredUnitPanelOutput = 20 * UnitPowerFlux.Btu_per_Hour_per_ft2
             Assert.Equal(1600.0, room.FloorRadiantPanel.Heating_RequiredPanelOutput.ConvertTo(UnitPower.Btu_per_Hour), 3)
             room.FloorRadiantPanel.ActiveHeatTransferArea = 60 * UnitArea.Feet2
+            ' A room's heat loss is its conduction plus the sensible part of its infiltration; typed-in cooling spreads over its floor.
+            room.ConductiveHeatloss = 3000 * UnitPower.Btu_per_Hour
+            room.InfiltrationHeatloss.SensibleHeatloss = 500 * UnitPower.Btu_per_Hour
+            Assert.Equal(3500.0, room.HeatLoss.ConvertTo(UnitPower.Btu_per_Hour), 3)
+            room.ManualUnitCoolingLoss = 10 * UnitPowerFlux.Btu_per_Hour_per_ft2
+            Assert.Equal(800.0, room.ManualCoolingLossTotal.ConvertTo(UnitPower.Btu_per_Hour), 3)
             Assert.Equal(1200.0, room.FloorRadiantPanel.Heating_RequiredPanelOutput.ConvertTo(UnitPower.Btu_per_Hour), 3)
             ' A wall along the room's bottom edge has the room on its left only: it is exposed.
             Dim outside = fp.AddWall(New PointG(0, 0), New PointG(120, 0))

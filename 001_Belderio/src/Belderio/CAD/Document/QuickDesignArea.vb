@@ -101,6 +101,84 @@ Namespace Belderio.CAD.Document
         Private m_HeatingTypeID As String = HeatingType.Radiant.ID
 #End Region
 
+
+#Region "Heat loss values"
+        ''' <summary>The heat lost to infiltration, as worked out.</summary>
+        Public Property InfiltrationHeatloss As Global.Belderio.HeatLoss.InfiltrationHeatLoss = New Global.Belderio.HeatLoss.InfiltrationHeatLoss
+
+        ''' <summary>The heat lost through the floor, as worked out.</summary>
+        Public Property FloorLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through walls below grade, as worked out.</summary>
+        Public Property BelowGradeWallLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through walls above grade, as worked out.</summary>
+        Public Property AboveGradeWallLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through the ceiling, as worked out.</summary>
+        Public Property CeilingLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through windows, as worked out.</summary>
+        Public Property WindowLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through doors, as worked out.</summary>
+        Public Property DoorLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through skylights, as worked out.</summary>
+        Public Property SkylightLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost by conduction through all surfaces, as worked out.</summary>
+        Public Property ConductiveHeatloss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The total sensible heat loss: conduction plus the sensible part of infiltration.</summary>
+        Public ReadOnly Property HeatLoss As Measure(Of UnitPower)
+            Get
+                If InfiltrationHeatloss Is Nothing OrElse InfiltrationHeatloss.SensibleHeatloss Is Nothing Then Return ConductiveHeatloss
+                Return ConductiveHeatloss + InfiltrationHeatloss.SensibleHeatloss
+            End Get
+        End Property
+
+        ''' <summary>True when the loads are typed in rather than worked out.</summary>
+        Public Property IsManualHeatloss As Boolean
+
+        ''' <summary>The heating load per floor area typed in.</summary>
+        Public Property ManualUnitHeatLoss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling load per floor area typed in.</summary>
+        Public Property ManualUnitCoolingLoss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling load typed in, over the whole floor: unit load x area.</summary>
+        Public ReadOnly Property ManualCoolingLossTotal As Measure(Of UnitPower)
+            Get
+                Return ManualUnitCoolingLoss * Area
+            End Get
+        End Property
+
+        ''' <summary>The heat supplied by other means than the floor, as worked out or typed in.</summary>
+        Public Property SupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The cooling supplied by other means than the floor.</summary>
+        Public Property Cooling_Supplemental As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>Whether the supplemental heat is worked out (True) or typed in.</summary>
+        Public Property AutoSupplementalHeat As Boolean = True
+
+        ''' <summary>The back loss as a percentage of the panel's output, when set by hand.</summary>
+        Public Property BacklossPercent As Double
+
+        ''' <summary>The floor covering over the radiant panel (bare floor, R-0, unless set).</summary>
+        Public Property FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
+            Get
+                If m_FloorCovering Is Nothing Then m_FloorCovering = New Global.Belderio.HeatLoss.BuildingRv("Bare floor", 0 * UnitRValue.R)
+                Return m_FloorCovering
+            End Get
+            Set(value As Global.Belderio.HeatLoss.BuildingConstruction)
+                m_FloorCovering = value
+            End Set
+        End Property
+        Private m_FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
+#End Region
+
         ''' <summary>The room's ceiling height.</summary>
         Public Property Height As Measure(Of UnitLength)
             Get

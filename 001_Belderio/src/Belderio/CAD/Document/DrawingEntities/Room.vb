@@ -76,7 +76,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_IsCooled As Boolean
         Private m_CircuitEntry As CircuitEntry
         Private m_LayoutSettings As New CircuitLayoutSettings
-        Private m_HeatingTypeID As String = HeatLoss.HeatingType.Radiant.ID
+        Private m_HeatingTypeID As String = Global.Belderio.HeatLoss.HeatingType.Radiant.ID
         Private m_Skylights As New List(Of Skylight)
         Private m_AdditionalHeatlossSurfaces As New HeatlossSurfaces.AdditionalHeatlossSurfaces
         Private m_QuickDesignManifold As Manifold
@@ -243,11 +243,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>How the room is heated.</summary>
-        Public Property HeatingType As HeatLoss.HeatingType
+        Public Property HeatingType As Global.Belderio.HeatLoss.HeatingType
             Get
-                Return HeatLoss.HeatingType.FromID(m_HeatingTypeID)
+                Return Global.Belderio.HeatLoss.HeatingType.FromID(m_HeatingTypeID)
             End Get
-            Set(value As HeatLoss.HeatingType)
+            Set(value As Global.Belderio.HeatLoss.HeatingType)
                 m_HeatingTypeID = If(value Is Nothing, Nothing, value.ID)
             End Set
         End Property
@@ -255,14 +255,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>True when the room is heated by radiant tubing.</summary>
         Public ReadOnly Property IsRadiantHeating As Boolean Implements IRadiantArea.IsRadiantHeating
             Get
-                Return m_IsHeated AndAlso m_HeatingTypeID = HeatLoss.HeatingType.Radiant.ID
+                Return m_IsHeated AndAlso m_HeatingTypeID = Global.Belderio.HeatLoss.HeatingType.Radiant.ID
             End Get
         End Property
 
         ''' <summary>True when the room is cooled by its radiant tubing (the project's radiant system cools).</summary>
         Public ReadOnly Property IsRadiantCooling As Boolean
             Get
-                Return m_IsCooled AndAlso m_HeatingTypeID = HeatLoss.HeatingType.Radiant.ID AndAlso Document IsNot Nothing AndAlso Document.RadiantDesignDefaults.IsCoolingEnabled
+                Return m_IsCooled AndAlso m_HeatingTypeID = Global.Belderio.HeatLoss.HeatingType.Radiant.ID AndAlso Document IsNot Nothing AndAlso Document.RadiantDesignDefaults.IsCoolingEnabled
             End Get
         End Property
 
@@ -322,7 +322,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>True for a room on a basement or crawl space level.</summary>
         Private ReadOnly Property IsBelowGrade As Boolean
             Get
-                Return Floorplan IsNot Nothing AndAlso (Floorplan.StructureType = HeatLoss.FloorplanStructureType.Basement OrElse Floorplan.StructureType = HeatLoss.FloorplanStructureType.CrawlSpace)
+                Return Floorplan IsNot Nothing AndAlso (Floorplan.StructureType = Global.Belderio.HeatLoss.FloorplanStructureType.Basement OrElse Floorplan.StructureType = Global.Belderio.HeatLoss.FloorplanStructureType.CrawlSpace)
             End Get
         End Property
 
@@ -367,20 +367,20 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The room's second heating type, or Nothing.</summary>
-        Public Property SecondaryHeatingType As HeatLoss.HeatingType
+        Public Property SecondaryHeatingType As Global.Belderio.HeatLoss.HeatingType
             Get
                 If m_SecondaryHeatingTypeID Is Nothing Then Return Nothing
-                Return HeatLoss.HeatingType.FromID(m_SecondaryHeatingTypeID)
+                Return Global.Belderio.HeatLoss.HeatingType.FromID(m_SecondaryHeatingTypeID)
             End Get
-            Set(value As HeatLoss.HeatingType)
+            Set(value As Global.Belderio.HeatLoss.HeatingType)
                 m_SecondaryHeatingTypeID = If(value Is Nothing, Nothing, value.ID)
             End Set
         End Property
 
         ''' <summary>The kind of level the room is on.</summary>
-        Public ReadOnly Property StructureType As HeatLoss.FloorplanStructureType
+        Public ReadOnly Property StructureType As Global.Belderio.HeatLoss.FloorplanStructureType
             Get
-                If Floorplan Is Nothing Then Return HeatLoss.FloorplanStructureType.AboveGrade
+                If Floorplan Is Nothing Then Return Global.Belderio.HeatLoss.FloorplanStructureType.AboveGrade
                 Return Floorplan.StructureType
             End Get
         End Property
@@ -388,7 +388,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The kind of level the room is on, in words.</summary>
         Public ReadOnly Property StructureTypeText As String
             Get
-                If Floorplan Is Nothing Then Return HeatLoss.FloorplanStructureType.AboveGrade.ToString()
+                If Floorplan Is Nothing Then Return Global.Belderio.HeatLoss.FloorplanStructureType.AboveGrade.ToString()
                 Return Floorplan.StructureTypeText
             End Get
         End Property
@@ -462,6 +462,84 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Return Walls.Where(Function(w) w.IsExposed).ToList()
             End Get
         End Property
+#End Region
+
+
+#Region "Heat loss values"
+        ''' <summary>The heat lost to infiltration, as worked out.</summary>
+        Public Property InfiltrationHeatloss As Global.Belderio.HeatLoss.InfiltrationHeatLoss = New Global.Belderio.HeatLoss.InfiltrationHeatLoss
+
+        ''' <summary>The heat lost through the floor, as worked out.</summary>
+        Public Property FloorLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through walls below grade, as worked out.</summary>
+        Public Property BelowGradeWallLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through walls above grade, as worked out.</summary>
+        Public Property AboveGradeWallLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through the ceiling, as worked out.</summary>
+        Public Property CeilingLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through windows, as worked out.</summary>
+        Public Property WindowLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through doors, as worked out.</summary>
+        Public Property DoorLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through skylights, as worked out.</summary>
+        Public Property SkylightLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost by conduction through all surfaces, as worked out.</summary>
+        Public Property ConductiveHeatloss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The total sensible heat loss: conduction plus the sensible part of infiltration.</summary>
+        Public ReadOnly Property HeatLoss As Measure(Of UnitPower)
+            Get
+                If InfiltrationHeatloss Is Nothing OrElse InfiltrationHeatloss.SensibleHeatloss Is Nothing Then Return ConductiveHeatloss
+                Return ConductiveHeatloss + InfiltrationHeatloss.SensibleHeatloss
+            End Get
+        End Property
+
+        ''' <summary>True when the loads are typed in rather than worked out.</summary>
+        Public Property IsManualHeatloss As Boolean
+
+        ''' <summary>The heating load per floor area typed in.</summary>
+        Public Property ManualUnitHeatLoss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling load per floor area typed in.</summary>
+        Public Property ManualUnitCoolingLoss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling load typed in, over the whole floor: unit load x area.</summary>
+        Public ReadOnly Property ManualCoolingLossTotal As Measure(Of UnitPower)
+            Get
+                Return ManualUnitCoolingLoss * InteriorArea
+            End Get
+        End Property
+
+        ''' <summary>The heat supplied by other means than the floor, as worked out or typed in.</summary>
+        Public Property SupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The cooling supplied by other means than the floor.</summary>
+        Public Property Cooling_Supplemental As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>Whether the supplemental heat is worked out (True) or typed in.</summary>
+        Public Property AutoSupplementalHeat As Boolean = True
+
+        ''' <summary>The back loss as a percentage of the panel's output, when set by hand.</summary>
+        Public Property BacklossPercent As Double
+
+        ''' <summary>The floor covering over the radiant panel (bare floor, R-0, unless set).</summary>
+        Public Property FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
+            Get
+                If m_FloorCovering Is Nothing Then m_FloorCovering = New Global.Belderio.HeatLoss.BuildingRv("Bare floor", 0 * UnitRValue.R)
+                Return m_FloorCovering
+            End Get
+            Set(value As Global.Belderio.HeatLoss.BuildingConstruction)
+                m_FloorCovering = value
+            End Set
+        End Property
+        Private m_FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
 #End Region
 
 #Region "Interfaces"
