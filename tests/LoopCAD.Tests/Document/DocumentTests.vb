@@ -295,6 +295,14 @@ Namespace Document
             win.Construction = triple
             Assert.Same(triple, win.Construction)
             Assert.Equal(12.0, win.Area.ConvertTo(UnitArea.Feet2), 6)
+            ' A quick design room's constructions follow the project's until given its own.
+            Dim qda As New QuickDesignArea With {.Area = 200 * UnitArea.Feet2}
+            qda.SetFloorplan(fp)
+            Assert.Same(doc.ConstructionDefaults.Window, qda.Constructions.Window)
+            qda.Constructions.Window = triple
+            Assert.Same(triple, qda.Constructions.Window)
+            qda.Constructions.Window = Nothing
+            Assert.Same(doc.ConstructionDefaults.Window, qda.Constructions.Window)
             Assert.Single(wall.Windows)
 
             ' A view hides every layer, then shows its groups: a group takes in the layers named after it.

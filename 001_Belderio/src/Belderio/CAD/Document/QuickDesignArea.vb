@@ -17,6 +17,32 @@ Namespace Belderio.CAD.Document
         Private m_Zone As Zone
         Private m_IsHeated As Boolean = True
         Private m_FloorHeatingPanel As RoomFloorRadiantPanel
+        Private m_Constructions As Building.ConstructionDefaults
+        Private m_HeatingDesignTemperature As Measure(Of UnitTemperature)
+
+        ''' <summary>The area's constructions; each follows the project's default until set.</summary>
+        Public ReadOnly Property Constructions As Building.ConstructionDefaults
+            Get
+                If m_Constructions Is Nothing Then m_Constructions = New Building.ConstructionDefaults(Me)
+                Return m_Constructions
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The indoor temperature the area is heated to: its own when set, else the project's for its
+        ''' level (basement or above grade), else 70 °F.
+        ''' </summary>
+        Public Property HeatingDesignTemperature As Measure(Of UnitTemperature)
+            Get
+                If m_HeatingDesignTemperature IsNot Nothing Then Return m_HeatingDesignTemperature
+                If Document Is Nothing Then Return New Measure(Of UnitTemperature)(70, UnitTemperature.Fahernheit)
+                Dim below = StructureType = Global.Belderio.HeatLoss.FloorplanStructureType.Basement OrElse StructureType = Global.Belderio.HeatLoss.FloorplanStructureType.CrawlSpace
+                Return If(below, Document.DesignSettings.RoomTempBasement, Document.DesignSettings.RoomTempAboveGrade)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_HeatingDesignTemperature = value
+            End Set
+        End Property
 
         ''' <summary>The area's floor radiant panel and its design values.</summary>
         Public ReadOnly Property FloorHeatingPanel As RoomFloorRadiantPanel

@@ -7,7 +7,8 @@ Namespace Belderio.CAD.Document.Building
     ''' The constructions new walls, windows, doors, roofs, skylights and floors get, and the joist
     ''' spacing of new floors. New defaults carry common R values: 2x4 wall with batts R-13, double
     ''' glazing R-2, insulated door R-2.5, attic R-38, skylight R-1.6, floor over unheated space R-19,
-    ''' basement wall R-10.
+    ''' basement wall R-10. A quick design area's own set follows the project's for every
+    ''' construction it has not been given.
     ''' </summary>
     <Serializable()>
     Public Class ConstructionDefaults
@@ -23,7 +24,35 @@ Namespace Belderio.CAD.Document.Building
         Private m_UnheatedFloor As BuildingConstruction = New BuildingConstruction("Floor over unheated space", 19 * UnitRValue.R)
         Private m_BasementWall As BuildingConstruction = New BuildingConstruction("Basement wall", 10 * UnitRValue.R)
         Private m_JoistSpacing As Double = 16
+        Private m_Area As QuickDesignAreaBase
 #End Region
+
+        ''' <summary>Makes a project's defaults, with the common constructions.</summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>
+        ''' Makes the constructions of one quick design area: none of its own at first, so each
+        ''' follows the project's default until set.
+        ''' </summary>
+        Public Sub New(ByVal area As QuickDesignAreaBase)
+            m_Area = area
+            m_Wall = Nothing
+            m_Window = Nothing
+            m_Door = Nothing
+            m_Roof = Nothing
+            m_Skylight = Nothing
+            m_UnheatedFloor = Nothing
+            m_BasementWall = Nothing
+        End Sub
+
+        ' The project's defaults an area's constructions fall back to, or Nothing.
+        Private ReadOnly Property Fallback As ConstructionDefaults
+            Get
+                If m_Area Is Nothing OrElse m_Area.Document Is Nothing Then Return Nothing
+                Return m_Area.Document.ConstructionDefaults
+            End Get
+        End Property
 
         ''' <summary>The document these defaults belong to, or Nothing.</summary>
         Public Overrides ReadOnly Property Document As CADDocument
@@ -41,6 +70,7 @@ Namespace Belderio.CAD.Document.Building
         ''' <summary>The construction of new above-grade walls.</summary>
         Public Property Wall As BuildingConstruction
             Get
+                If m_Wall Is Nothing AndAlso Fallback IsNot Nothing Then Return Fallback.Wall
                 Return m_Wall
             End Get
             Set(value As BuildingConstruction)
@@ -51,6 +81,7 @@ Namespace Belderio.CAD.Document.Building
         ''' <summary>The construction of new windows.</summary>
         Public Property Window As BuildingConstruction
             Get
+                If m_Window Is Nothing AndAlso Fallback IsNot Nothing Then Return Fallback.Window
                 Return m_Window
             End Get
             Set(value As BuildingConstruction)
@@ -61,6 +92,7 @@ Namespace Belderio.CAD.Document.Building
         ''' <summary>The construction of new doors.</summary>
         Public Property Door As BuildingConstruction
             Get
+                If m_Door Is Nothing AndAlso Fallback IsNot Nothing Then Return Fallback.Door
                 Return m_Door
             End Get
             Set(value As BuildingConstruction)
@@ -71,6 +103,7 @@ Namespace Belderio.CAD.Document.Building
         ''' <summary>The construction of new roofs and ceilings under them.</summary>
         Public Property Roof As BuildingConstruction
             Get
+                If m_Roof Is Nothing AndAlso Fallback IsNot Nothing Then Return Fallback.Roof
                 Return m_Roof
             End Get
             Set(value As BuildingConstruction)
@@ -81,6 +114,7 @@ Namespace Belderio.CAD.Document.Building
         ''' <summary>The construction of new skylights.</summary>
         Public Property Skylight As BuildingConstruction
             Get
+                If m_Skylight Is Nothing AndAlso Fallback IsNot Nothing Then Return Fallback.Skylight
                 Return m_Skylight
             End Get
             Set(value As BuildingConstruction)
@@ -91,6 +125,7 @@ Namespace Belderio.CAD.Document.Building
         ''' <summary>The construction of new floors over unheated space.</summary>
         Public Property UnheatedFloor As BuildingConstruction
             Get
+                If m_UnheatedFloor Is Nothing AndAlso Fallback IsNot Nothing Then Return Fallback.UnheatedFloor
                 Return m_UnheatedFloor
             End Get
             Set(value As BuildingConstruction)
@@ -101,6 +136,7 @@ Namespace Belderio.CAD.Document.Building
         ''' <summary>The construction of new basement walls.</summary>
         Public Property BasementWall As BuildingConstruction
             Get
+                If m_BasementWall Is Nothing AndAlso Fallback IsNot Nothing Then Return Fallback.BasementWall
                 Return m_BasementWall
             End Get
             Set(value As BuildingConstruction)
