@@ -327,6 +327,52 @@ Namespace Belderio.CAD.Document
             Return result
         End Function
 
+        ''' <summary>The obstacles in rooms on this level.</summary>
+        Public ReadOnly Property RoomObjects As RoomObjectCollection
+            Get
+                Return New RoomObjectCollection(m_Entities.OfType(Of RoomObject)())
+            End Get
+        End Property
+
+        ''' <summary>The rectangle around every circuit of the level, grown by the margin (world units), as a polygon; Nothing with no circuits.</summary>
+        Public Function GetCircuitBounds(ByVal margin As Double) As Polygon
+            Dim pts = Circuits.SelectMany(Function(c) c.Polyline.Points.AsEnumerable()).ToList()
+            If pts.Count = 0 Then Return Nothing
+            Dim x0 = pts.Min(Function(p) p.X) - margin, x1 = pts.Max(Function(p) p.X) + margin
+            Dim y0 = pts.Min(Function(p) p.Y) - margin, y1 = pts.Max(Function(p) p.Y) + margin
+            Return New RectangleG(x0, y0, x1 - x0, y1 - y0).Polygon
+        End Function
+
+        ''' <summary>
+        ''' The entities at the point (world coordinates): outlines that hold it, paths and lines that
+        ''' pass within the tolerance, and points within the tolerance.
+        ''' </summary>
+        Public Function FindObjectsAtPoint(ByVal p As PointG, ByVal tolerance As Double) As EntityCollection
+            Dim result As New EntityCollection
+            For Each e In m_Entities
+                Dim hit = False
+                If TypeOf e Is ICircuitLayoutArea Then
+                    Dim pg = DirectCast(e, ICircuitLayoutArea).Polygon
+                    hit = pg IsNot Nothing AndAlso pg.IsPointInside(p)
+                ElseIf TypeOf e Is RoomObject Then
+                    hit = DirectCast(e, RoomObject).Polygon.IsPointInside(p)
+                ElseIf TypeOf e Is Circuit Then
+                    hit = PathEntityCollection.DistanceToPath(p, DirectCast(e, Circuit).Polyline) <= tolerance
+                ElseIf TypeOf e Is PathEntityBase Then
+                    hit = PathEntityCollection.DistanceToPath(p, DirectCast(e, PathEntityBase).Path) <= tolerance
+                ElseIf TypeOf e Is EdgeBase Then
+                    Dim v = DirectCast(e, EdgeBase).Vector
+                    hit = PathEntityCollection.DistanceToPath(p, New Polyline({v.Point1, v.Point2})) <= tolerance
+                ElseIf TypeOf e Is Manifold Then
+                    hit = DirectCast(e, Manifold).Point.DistancePointToPoint(p) <= tolerance
+                ElseIf TypeOf e Is WaterSource Then
+                    hit = DirectCast(e, WaterSource).Point.DistancePointToPoint(p) <= tolerance
+                End If
+                If hit Then result.Add(e)
+            Next
+            Return result
+        End Function
+
         ''' <summary>The quick design rooms on this level, by name.</summary>
         Public ReadOnly Property QuickDesignAreas_Sorted As List(Of QuickDesignArea)
             Get

@@ -17,6 +17,44 @@ Namespace Belderio.CAD.Document
         Private m_GeneratedCircuits As New List(Of Circuit)
         Private m_EntrySpacing As Double = 2
 
+        ''' <summary>The colour index of the entry's circuits (see RenderingSettings.GetNextCircuitColorIndex).</summary>
+        Public Property ColorIndex As Integer
+
+        ''' <summary>The tube spacing of the layout from this entry, or Nothing to use the area's settings.</summary>
+        Public Property LayoutSpacing As Units.Measure(Of Units.UnitLength)
+
+        ''' <summary>The ID of the manifold the entry's circuits are meant for before any is drawn, or Nothing.</summary>
+        Public Property VirtualManifoldID As Guid?
+
+        ''' <summary>True when any of the entry's circuits has a leader run to its manifold.</summary>
+        Public ReadOnly Property HasLeaders As Boolean
+            Get
+                Return GetAttachedCircuits().Any(Function(c) c.LeaderLength > 0)
+            End Get
+        End Property
+
+        ''' <summary>The manifold of the entry's floorplan nearest the middle of the entry line, or Nothing.</summary>
+        Public Function GetNearestManifold() As Manifold
+            If Floorplan Is Nothing OrElse m_Vector Is Nothing Then Return Nothing
+            Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
+            Return Floorplan.Manifolds.OrderBy(Function(m) m.Point.DistancePointToPoint(mid)).FirstOrDefault()
+        End Function
+
+        ''' <summary>The straight distance from the middle of the entry line to the nearest manifold, or Nothing with no manifold.</summary>
+        Public Function EstimatedDistanceToManifold() As Units.Measure(Of Units.UnitLength)
+            Dim m = GetNearestManifold()
+            If m Is Nothing Then Return Nothing
+            Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
+            Return Floorplan.ConvertFromWorld(mid.DistancePointToPoint(m.Point))
+        End Function
+
+        ''' <summary>The area circuits are laid out in at the point: a circuit area first, else a room or snow melt area; Nothing when none.</summary>
+        Public Shared Function FindCircuitArea(ByVal floorplan As FloorplanDrawing, ByVal p As PointG) As ICircuitLayoutArea
+            Dim area = floorplan.CircuitAreaEntities.FindAreaAtPoint(p)
+            If area IsNot Nothing Then Return area
+            Return floorplan.CircuitLayoutAreas.FindAreaAtPoint(p)
+        End Function
+
         ''' <summary>Makes an entry with no line and no room.</summary>
         Public Sub New()
         End Sub

@@ -32,6 +32,7 @@ Namespace Belderio.CAD.Document
         Private m_MinCoolingSupplyWaterTemp As Double = 55
         Private m_MinCoolingFloorSurfaceTemp As Double = 66
         Private m_Cooling_DefaultDeltaT As Double = 5
+        Private m_Heating_DefaultDeltaT As Double = 20
         Private m_MinCircuitFlowMode As CircuitMinFlowMode = CircuitMinFlowMode.MinCircuitFlow
         Private m_MinCircuitFlow As Double = 0.2
         Private m_MinCircuitVelocity As Double = 0.5
@@ -232,6 +233,16 @@ Namespace Belderio.CAD.Document
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_MinCoolingFloorSurfaceTemp = value.ConvertTo(UnitTemperature.Fahernheit)
+            End Set
+        End Property
+
+        ''' <summary>The supply-to-return temperature drop of heating circuits.</summary>
+        Public Property Heating_DefaultDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_Heating_DefaultDeltaT * UnitTemperatureDiff.Fahernheit
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Heating_DefaultDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
             End Set
         End Property
 

@@ -22,6 +22,18 @@ Namespace Belderio.CAD.Document
         Private m_IsUserCoolingTemp As Boolean
         Private m_Fluid As Radiant.Fluid
         Private m_IsSnowMelt As Boolean
+
+        ''' <summary>A fluid set for this supply instead of the project's default, or Nothing.</summary>
+        Public Property FluidOverride As Radiant.Fluid
+
+        ''' <summary>The pump chosen for the supply (its model ID), or empty.</summary>
+        Public Property PumpModelID As String = ""
+
+        ''' <summary>The mixing valve chosen for the supply (its ID), or empty.</summary>
+        Public Property ValveID As String = ""
+
+        ''' <summary>The heat exchanger chosen for the supply (its ID), or empty.</summary>
+        Public Property HeatExchangerID As String = ""
         Private m_ControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
 
         ''' <summary>How the supply controls its water temperature.</summary>

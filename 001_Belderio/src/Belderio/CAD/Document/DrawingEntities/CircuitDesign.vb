@@ -300,6 +300,65 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_IsSnowMelt As Boolean
         Private m_UserFlowRate As Double
         Private m_HeightAboveFloor As Double = 24
+        Private m_Heating_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+        Private m_Cooling_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+
+        ''' <summary>The heating temperature drop the manifold's circuits are designed for: its own when set, else the project's (20 °F with no project).</summary>
+        Public Property Heating_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                If m_Heating_DesignDeltaT IsNot Nothing Then Return m_Heating_DesignDeltaT
+                If Document Is Nothing Then Return 20 * UnitTemperatureDiff.Fahernheit
+                Return Document.RadiantDesignDefaults.Heating_DefaultDeltaT
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Heating_DesignDeltaT = value
+            End Set
+        End Property
+
+        ''' <summary>The cooling temperature rise the manifold's circuits are designed for: its own when set, else the project's (5 °F with no project).</summary>
+        Public Property Cooling_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                If m_Cooling_DesignDeltaT IsNot Nothing Then Return m_Cooling_DesignDeltaT
+                If Document Is Nothing Then Return 5 * UnitTemperatureDiff.Fahernheit
+                Return Document.RadiantDesignDefaults.Cooling_DefaultDeltaT
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Cooling_DesignDeltaT = value
+            End Set
+        End Property
+
+        ''' <summary>True when the manifold has its own heating design temperature drop.</summary>
+        Public ReadOnly Property Heating_HasCustomDesignDeltaT As Boolean
+            Get
+                Return m_Heating_DesignDeltaT IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>True when the manifold has its own cooling design temperature rise.</summary>
+        Public ReadOnly Property Cooling_HasCustomDesignDeltaT As Boolean
+            Get
+                Return m_Cooling_DesignDeltaT IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>Drops the manifold's own design temperature differences: it follows the project's again.</summary>
+        Public Sub ResetDesignDeltaT()
+            m_Heating_DesignDeltaT = Nothing
+            m_Cooling_DesignDeltaT = Nothing
+        End Sub
+
+        ''' <summary>The rooms the manifold's circuits run through.</summary>
+        Public ReadOnly Property RoomsServed As Building.RoomCollection
+            Get
+                Dim result As New Building.RoomCollection
+                For Each c In Circuits
+                    For Each r In c.RoomsServed
+                        If Not result.Contains(r) Then result.Add(r)
+                    Next
+                Next
+                Return result
+            End Get
+        End Property
         Private m_SupplyReturnInfo As New Radiant.SupplyReturn.SupplyReturnInformation
         Private m_ManifoldSettings As New ManifoldSettings
 

@@ -705,6 +705,48 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     End Class
 
+    ''' <summary>An obstacle in a room that circuits keep out of (an island, a tub ...), drawn as a polygon.</summary>
+    <Serializable()>
+    Public Class RoomObject
+        Inherits CADEntity
+
+        Private m_Polygon As Polygon
+
+        ''' <summary>Makes an obstacle with the given outline.</summary>
+        Public Sub New(ByVal polygon As Polygon)
+            m_Polygon = polygon
+        End Sub
+
+        ''' <summary>The obstacle's outline, in world coordinates.</summary>
+        Public Property Polygon As Polygon
+            Get
+                Return m_Polygon
+            End Get
+            Set(value As Polygon)
+                m_Polygon = value
+            End Set
+        End Property
+
+        ''' <summary>The outline's points (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return m_Polygon.Points
+        End Function
+
+    End Class
+
+    ''' <summary>A list of room obstacles.</summary>
+    Public Class RoomObjectCollection
+        Inherits ObjectModel.Collection(Of RoomObject)
+
+        ''' <summary>Makes a list of the given obstacles.</summary>
+        Public Sub New(ByVal items As IEnumerable(Of RoomObject))
+            For Each o In items
+                Add(o)
+            Next
+        End Sub
+
+    End Class
+
     ''' <summary>A note with a leader line pointing at something on the drawing.</summary>
     <Serializable()>
     Public Class LeaderEntity
