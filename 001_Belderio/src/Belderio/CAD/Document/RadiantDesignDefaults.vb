@@ -41,6 +41,7 @@ Namespace Belderio.CAD.Document
         Private m_MaxNumCircuits_SSMode As Integer = 12
         Private m_SupplyReturnDefaults As New SupplyReturn.SupplyReturnDefaults
         Private m_DefaultHeatingFluid As Radiant.Fluid
+        Private m_SnowMeltSettings As New SnowMeltSettings
         Private m_DefaultManifoldSettings As New Radiant.ManifoldSettings
         Private m_DefaultSnowMeltManifoldSettings As New Radiant.ManifoldSettings
         Private m_DefaultWaterTempControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
@@ -344,6 +345,16 @@ Namespace Belderio.CAD.Document
             Get
                 Return m_AutoPipeSizingSettings
             End Get
+        End Property
+
+        ''' <summary>The snow melt design settings.</summary>
+        Public Property SnowMeltSettings As SnowMeltSettings
+            Get
+                Return m_SnowMeltSettings
+            End Get
+            Set(value As SnowMeltSettings)
+                m_SnowMeltSettings = value
+            End Set
         End Property
 
         ''' <summary>The defaults of the supply and return piping.</summary>
