@@ -96,38 +96,6 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The kind of level the area is on (from its floorplan).</summary>
-        Public ReadOnly Property StructureType As FloorplanStructureType
-            Get
-                If Floorplan Is Nothing Then Return FloorplanStructureType.Floating
-                Return Floorplan.StructureType
-            End Get
-        End Property
-
-        ''' <summary>Moves the area to the given floorplan (off the one it was on).</summary>
-        Public Sub SetFloorplan(ByVal floorplan As FloorplanDrawing)
-            If ParentDrawing Is floorplan Then Return
-            If ParentDrawing IsNot Nothing Then ParentDrawing.Entities.Remove(Me)
-            If floorplan IsNot Nothing Then floorplan.Entities.Add(Me)
-        End Sub
-
-    End Class
-
-    ''' <summary>A room of a quick design: its floor area, height, and the areas and lengths of its outside surfaces.</summary>
-    <Serializable()>
-    Public Class QuickDesignArea
-        Inherits QuickDesignAreaBase
-
-#Region "Fields"
-        Private m_Height As Double = 96
-        Private m_ExposedWallLength As Double
-        Private m_WindowArea As Double
-        Private m_DoorArea As Double
-        Private m_SkylightArea As Double
-        Private m_HeatingTypeID As String = HeatingType.Radiant.ID
-#End Region
-
-
 #Region "Heat loss values"
         ''' <summary>The heat lost to infiltration, as worked out.</summary>
         Public Property InfiltrationHeatloss As Global.Belderio.HeatLoss.InfiltrationHeatLoss = New Global.Belderio.HeatLoss.InfiltrationHeatLoss
@@ -204,6 +172,39 @@ Namespace Belderio.CAD.Document
         End Property
         Private m_FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
 #End Region
+
+        ''' <summary>The kind of level the area is on (from its floorplan).</summary>
+        Public ReadOnly Property StructureType As FloorplanStructureType
+            Get
+                If Floorplan Is Nothing Then Return FloorplanStructureType.Floating
+                Return Floorplan.StructureType
+            End Get
+        End Property
+
+        ''' <summary>Moves the area to the given floorplan (off the one it was on).</summary>
+        Public Sub SetFloorplan(ByVal floorplan As FloorplanDrawing)
+            If ParentDrawing Is floorplan Then Return
+            If ParentDrawing IsNot Nothing Then ParentDrawing.Entities.Remove(Me)
+            If floorplan IsNot Nothing Then floorplan.Entities.Add(Me)
+        End Sub
+
+    End Class
+
+    ''' <summary>A room of a quick design: its floor area, height, and the areas and lengths of its outside surfaces.</summary>
+    <Serializable()>
+    Public Class QuickDesignArea
+        Inherits QuickDesignAreaBase
+
+#Region "Fields"
+        Private m_Height As Double = 96
+        Private m_ExposedWallLength As Double
+        Private m_WindowArea As Double
+        Private m_DoorArea As Double
+        Private m_SkylightArea As Double
+        Private m_HeatingTypeID As String = HeatingType.Radiant.ID
+#End Region
+
+
 
         ''' <summary>The room's ceiling height.</summary>
         Public Property Height As Measure(Of UnitLength)
