@@ -60,7 +60,7 @@ Namespace Belderio.CAD.Document
 
     ''' <summary>The project's title block: name, number and notes.</summary>
     <Serializable()>
-    Public Class DocumentHeader
+    Public Class DocumentFileHeader
 
         Private m_Name As String = ""
         Private m_Number As String = ""
@@ -153,8 +153,8 @@ Namespace Belderio.CAD.Document
         Private m_DocumentType As DocumentType = DocumentType.Floorplan
         Private m_Floorplans As DocumentFloorplanCollection
         Private m_CurrentFloorplan As FloorplanDrawing
-        Private m_Zones As ZoneCollection
-        Private m_Header As New DocumentHeader
+        Private m_Zones As DocumentZoneCollection
+        Private m_Header As New DocumentFileHeader
         Private m_CreatedUsing As String = ""
         Private m_DesignSettings As New DesignSettings
         Private m_RadiantDesignDefaults As New RadiantDesignDefaults
@@ -201,7 +201,7 @@ Namespace Belderio.CAD.Document
         ''' <summary>Makes an empty project with no floorplans.</summary>
         Public Sub New()
             m_Floorplans = New DocumentFloorplanCollection(Me)
-            m_Zones = New ZoneCollection(Me)
+            m_Zones = New DocumentZoneCollection(Me)
             m_UndoManager = New UndoManager.DocumentUndoManager()
             m_DesignSettings.AttachDocument(Me)
             m_RadiantDesignDefaults.AttachDocument(Me)
@@ -349,14 +349,14 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The zones of the project.</summary>
-        Public ReadOnly Property Zones As ZoneCollection
+        Public ReadOnly Property Zones As DocumentZoneCollection
             Get
                 Return m_Zones
             End Get
         End Property
 
         ''' <summary>The project's title block.</summary>
-        Public ReadOnly Property Header As DocumentHeader
+        Public ReadOnly Property Header As DocumentFileHeader
             Get
                 Return m_Header
             End Get

@@ -327,6 +327,13 @@ Namespace Belderio.CAD.Document
             Return result
         End Function
 
+        ''' <summary>The windows and doors on this level.</summary>
+        Public ReadOnly Property WallOpenings As List(Of WallOpening)
+            Get
+                Return m_Entities.OfType(Of WallOpening)().ToList()
+            End Get
+        End Property
+
         ''' <summary>The obstacles in rooms on this level.</summary>
         Public ReadOnly Property RoomObjects As RoomObjectCollection
             Get

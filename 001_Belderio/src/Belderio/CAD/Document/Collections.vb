@@ -553,6 +553,18 @@ Namespace Belderio.CAD.Document
 
     End Class
 
+    ''' <summary>The zones of a document (the list the document itself holds).</summary>
+    <Serializable()>
+    Public Class DocumentZoneCollection
+        Inherits ZoneCollection
+
+        ''' <summary>Makes the zone list of a document.</summary>
+        Public Sub New(ByVal document As CADDocument)
+            MyBase.New(document)
+        End Sub
+
+    End Class
+
     ''' <summary>The zones of a document.</summary>
     <Serializable()>
     Public Class ZoneCollection

@@ -11,7 +11,7 @@ Namespace Belderio.CAD.Document
     ''' </summary>
     <Serializable()>
     Public MustInherit Class QuickDesignAreaBase
-        Inherits CADEntity
+        Inherits FloorplanEntity
 
         Private m_Area As Double
         Private m_Zone As Zone
@@ -387,6 +387,23 @@ Namespace Belderio.CAD.Document
                 m_WaterTempsLocked = value
             End Set
         End Property
+
+    End Class
+
+    ''' <summary>A list of drawings (floorplans ...).</summary>
+    Public Class DrawingCollection
+        Inherits Collection(Of CADDrawing)
+
+        ''' <summary>Makes an empty list.</summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>Makes a list of the given drawings.</summary>
+        Public Sub New(ByVal drawings As IEnumerable)
+            For Each d As CADDrawing In drawings
+                Add(d)
+            Next
+        End Sub
 
     End Class
 

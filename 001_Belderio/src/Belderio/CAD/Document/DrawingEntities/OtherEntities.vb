@@ -315,7 +315,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' <summary>An outdoor area kept free of snow by radiant tubing, drawn as a polygon.</summary>
     <Serializable()>
     Public Class SnowMeltArea
-        Inherits CADEntity
+        Inherits FloorplanEntity
         Implements IRadiantArea, ICircuitLayoutArea
 
         Private m_Polygon As Polygon

@@ -65,7 +65,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' </summary>
     <Serializable()>
     Public Class Room
-        Inherits CADEntity
+        Inherits FloorplanEntity
         Implements IRadiantArea, ICircuitLayoutArea
 
 #Region "Fields"

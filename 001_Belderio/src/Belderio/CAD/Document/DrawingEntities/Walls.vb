@@ -3,10 +3,16 @@ Imports Belderio.Units
 
 Namespace Belderio.CAD.Document.DrawingEntities
 
+    ''' <summary>An entity that belongs to a floorplan's building: rooms, walls, openings, areas.</summary>
+    <Serializable()>
+    Public MustInherit Class FloorplanEntity
+        Inherits CADEntity
+    End Class
+
     ''' <summary>An edge drawn on a floorplan: a straight line between two points.</summary>
     <Serializable()>
     Public MustInherit Class EdgeBase
-        Inherits CADEntity
+        Inherits FloorplanEntity
 
         Protected m_Vector As Vector
 
@@ -197,10 +203,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The windows and doors in this wall.</summary>
-        Public ReadOnly Property WallOpenings As List(Of WallOpeningBase)
+        Public ReadOnly Property WallOpenings As List(Of WallOpening)
             Get
-                If ParentDrawing Is Nothing Then Return New List(Of WallOpeningBase)
-                Return ParentDrawing.Entities.OfType(Of WallOpeningBase)().Where(Function(o) o.ParentWall Is Me).ToList()
+                If ParentDrawing Is Nothing Then Return New List(Of WallOpening)
+                Return ParentDrawing.Entities.OfType(Of WallOpening)().Where(Function(o) o.ParentWall Is Me).ToList()
             End Get
         End Property
 
@@ -235,8 +241,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     ''' <summary>An opening in a wall (window or door): its width and height.</summary>
     <Serializable()>
-    Public MustInherit Class WallOpeningBase
-        Inherits CADEntity
+    Public MustInherit Class WallOpening
+        Inherits FloorplanEntity
 
         Protected m_ParentWall As Wall
         Protected m_Width As Double
@@ -283,6 +289,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
+        ''' <summary>The opening's construction; the document's default for its kind when none is set.</summary>
+        Public MustOverride Property Construction As HeatLoss.BuildingConstruction
+
         ''' <summary>The opening's area: width times height.</summary>
         Public ReadOnly Property Area As Measure(Of UnitArea)
             Get
@@ -295,12 +304,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' <summary>A window in a wall.</summary>
     <Serializable()>
     Public Class Window
-        Inherits WallOpeningBase
+        Inherits WallOpening
 
         Private m_Construction As HeatLoss.BuildingConstruction
 
         ''' <summary>The window's construction; the document's default window when none is set.</summary>
-        Public Property Construction As HeatLoss.BuildingConstruction
+        Public Overrides Property Construction As HeatLoss.BuildingConstruction
             Get
                 If m_Construction Is Nothing AndAlso Document IsNot Nothing Then Return Document.ConstructionDefaults.Window
                 Return m_Construction
@@ -322,12 +331,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' <summary>A door in a wall.</summary>
     <Serializable()>
     Public Class Door
-        Inherits WallOpeningBase
+        Inherits WallOpening
 
         Private m_Construction As HeatLoss.BuildingConstruction
 
         ''' <summary>The door's construction; the document's default door when none is set.</summary>
-        Public Property Construction As HeatLoss.BuildingConstruction
+        Public Overrides Property Construction As HeatLoss.BuildingConstruction
             Get
                 If m_Construction Is Nothing AndAlso Document IsNot Nothing Then Return Document.ConstructionDefaults.Door
                 Return m_Construction
