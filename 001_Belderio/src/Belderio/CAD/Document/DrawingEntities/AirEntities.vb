@@ -69,6 +69,16 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
+        ''' <summary>The supply connector (middle of the right side, air out) and the return connector (middle of the left side, air in).</summary>
+        Public Overrides ReadOnly Property Connectors As ConnectorCollection
+            Get
+                Dim sp As New PointG(m_Point.X + m_Width / 2, m_Point.Y), rp As New PointG(m_Point.X - m_Width / 2, m_Point.Y)
+                Return New ConnectorCollection From {
+                    New Connector(Me, sp, New Vector(sp, New PointG(sp.X + 1, sp.Y)), ConnectorSystemDomain.Ducting, ConnectorSystemSubType.DuctSupply, ConnectorFlowDirection.FlowOutOfNode),
+                    New Connector(Me, rp, New Vector(rp, New PointG(rp.X - 1, rp.Y)), ConnectorSystemDomain.Ducting, ConnectorSystemSubType.DuctReturn, ConnectorFlowDirection.FlowIntoNode)}
+            End Get
+        End Property
+
         ''' <summary>True when the point (world coordinates) is on the air handler's footprint.</summary>
         Public Function ContainsPoint(ByVal p As PointG) As Boolean
             Return Math.Abs(p.X - m_Point.X) <= m_Width / 2 AndAlso Math.Abs(p.Y - m_Point.Y) <= m_Depth / 2
@@ -139,6 +149,18 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property Area As Measure(Of UnitArea)
             Get
                 Return (m_Width * m_Length) * UnitArea.Inches2
+            End Get
+        End Property
+
+        ''' <summary>The grill's one connector, at its centre: air comes in to a supply grill, leaves a return grill.</summary>
+        Public Overrides ReadOnly Property Connectors As ConnectorCollection
+            Get
+                Dim a = m_RotationDeg * Math.PI / 180
+                Dim isSupply = TypeOf Me Is SupplyAirGrill
+                Return New ConnectorCollection From {
+                    New Connector(Me, m_Point, New Vector(m_Point, New PointG(m_Point.X + Math.Cos(a), m_Point.Y + Math.Sin(a))), ConnectorSystemDomain.Ducting,
+                                  If(isSupply, ConnectorSystemSubType.DuctSupply, ConnectorSystemSubType.DuctReturn),
+                                  If(isSupply, ConnectorFlowDirection.FlowIntoNode, ConnectorFlowDirection.FlowOutOfNode))}
             End Get
         End Property
 

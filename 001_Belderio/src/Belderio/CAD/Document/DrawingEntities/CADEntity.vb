@@ -62,6 +62,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #End Region
 
 #Region "Methods"
+        ''' <summary>The points where pipes or ducts connect to this entity (none unless the entity has some).</summary>
+        Public Overridable ReadOnly Property Connectors As ConnectorCollection
+            Get
+                Return New ConnectorCollection
+            End Get
+        End Property
+
         ''' <summary>Removes this entity from its drawing (undoable).</summary>
         Public Overridable Sub Delete()
             If m_ParentDrawing IsNot Nothing Then m_ParentDrawing.Entities.Remove(Me)

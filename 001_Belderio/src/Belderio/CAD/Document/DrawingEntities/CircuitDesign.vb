@@ -392,6 +392,16 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
+        ''' <summary>The supply connector (at the first end of the port line) and the return connector (at the other).</summary>
+        Public Overrides ReadOnly Property Connectors As ConnectorCollection
+            Get
+                Dim v = Vector
+                Return New ConnectorCollection From {
+                    New Connector(Me, v.Point1, New CAD.Geometry.Vector(v.Point1, New CAD.Geometry.PointG(2 * v.X1 - v.X2, 2 * v.Y1 - v.Y2)), ConnectorSystemDomain.SupplyReturn, ConnectorSystemSubType.DuctSupply, ConnectorFlowDirection.FlowIntoNode),
+                    New Connector(Me, v.Point2, New CAD.Geometry.Vector(v.Point2, New CAD.Geometry.PointG(2 * v.X2 - v.X1, 2 * v.Y2 - v.Y1)), ConnectorSystemDomain.SupplyReturn, ConnectorSystemSubType.DuctReturn, ConnectorFlowDirection.FlowOutOfNode)}
+            End Get
+        End Property
+
         ''' <summary>The connected circuits by number.</summary>
         Public ReadOnly Property SortedCircuits As CircuitsCollection
             Get
