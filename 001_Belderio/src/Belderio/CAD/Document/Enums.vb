@@ -71,6 +71,8 @@ Namespace Belderio.CAD.Document
         DuctReturn
         DuctHVACSupply = DuctSupply
         DuctHVACReturn = DuctReturn
+        SupplyAir = DuctSupply
+        ReturnAir = DuctReturn
     End Enum
 
     ''' <summary>How the heat a radiant panel loses downward (or to its back) is set.</summary>

@@ -34,6 +34,46 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     End Class
 
+    ''' <summary>A duct riser: a vertical duct at a point, carrying supply or return air between levels.</summary>
+    <Serializable()>
+    Public Class DuctRiser
+        Inherits CADEntity
+
+        Private m_Point As PointG = New PointG(0, 0)
+        Private m_SystemType As ConnectorSystemSubType
+
+        ''' <summary>Makes a riser of the given side of the air system.</summary>
+        Public Sub New(ByVal systemType As ConnectorSystemSubType)
+            m_SystemType = systemType
+        End Sub
+
+        ''' <summary>Where the riser is, in world coordinates.</summary>
+        Public Property Point As PointG
+            Get
+                Return m_Point
+            End Get
+            Set(value As PointG)
+                m_Point = value
+            End Set
+        End Property
+
+        ''' <summary>The side of the air system the riser carries.</summary>
+        Public Property SystemType As ConnectorSystemSubType
+            Get
+                Return m_SystemType
+            End Get
+            Set(value As ConnectorSystemSubType)
+                m_SystemType = value
+            End Set
+        End Property
+
+        ''' <summary>The riser's point (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return {m_Point}
+        End Function
+
+    End Class
+
     ''' <summary>The air handler (furnace, fan coil) of a forced-air system, with the ducts it feeds.</summary>
     <Serializable()>
     Public Class AirHandler
