@@ -1,3 +1,5 @@
+' Part of the stand-in for the drawing engine's background viewer: the plain list type it hands
+' out (the background drawing's layer names).
 Imports System.Collections.ObjectModel
 
 Namespace Belderio.CAD.MainSheet
