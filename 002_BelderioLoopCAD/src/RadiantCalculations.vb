@@ -317,7 +317,7 @@ Partial Public Class RadiantCalculations
         ' These run after every design pass because manifold supply temps are read from the
         ' circuit results.
         CalculateCircuitsWaterTemp(Belderio.CAD.Application.App.AW.CurrentDocument)
-        CalculateProjectSupplyReturn(Belderio.CAD.Application.App.AW.CurrentDocument)
+        CalculateProjectSupplies(Belderio.CAD.Application.App.AW.CurrentDocument)
 
         'post project
         PostProcessProject(Belderio.CAD.Application.App.AW.CurrentDocument)
@@ -344,7 +344,7 @@ Partial Public Class RadiantCalculations
 
     End Sub
 
-    Private Sub CalculateProjectSupplyReturn(ByVal caddocument As CADDocument)
+    Private Sub CalculateProjectSupplies(ByVal caddocument As CADDocument)
         'calculate all the fields for project supplies
 
         For Each fp As FloorplanDrawing In caddocument.Floorplans
