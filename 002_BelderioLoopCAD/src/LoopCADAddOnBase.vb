@@ -227,7 +227,8 @@ Partial Public MustInherit Class LoopCADAddOnBase
 
     ''' <summary>
     ''' Called once the main window exists: makes the provider; with a main window, also the
-    ''' settings step with the add-on's settings tabs, shown among the window's views.
+    ''' settings step with the add-on's settings tabs, shown among the window's views, and the
+    ''' add-on's menu commands.
     ''' </summary>
     Public Overridable Sub Start() Implements IApplicationAddOn.Start
         InitProvider()
@@ -235,6 +236,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
             m_SettingsStep = New SettingsStep
             AddSettingTabs(m_SettingsStep)
             App.AW.MainForm.AddView(m_SettingsStep)
+            AddMenuCommands(App.AW.MainForm.MenuSites)
         End If
     End Sub
 

@@ -10,6 +10,7 @@ Namespace LoopCAD
     ''' edition without a licence and the feature flags per edition, and the carrying forward of an
     ''' earlier version's settings.
     ''' </summary>
+    <Collection("Workspace")>
     Public Class LoopCADAddOnBaseTests
 
         ''' <summary>A heat loss method that only has an ID and a legacy flag.</summary>
@@ -319,6 +320,32 @@ Namespace LoopCAD
                 Assert.Equal("mine", File.ReadAllText(Path.Combine(root, "2024", "sub", "a.xml")))
             Finally
                 Directory.Delete(root, True)
+            End Try
+        End Sub
+
+        Private Shared Function Texts(site As Belderio.CAD.Application.MenuSite) As List(Of String)
+            Return site.Items.Cast(Of DevComponents.DotNetBar.BaseItem)().Select(Function(i) i.Text).ToList()
+        End Function
+
+        <Fact>
+        Public Sub Start_PutsTheMenuCommandsInTheWindowsMenus_TestCommandsOnlyInPrototypeMode()
+            Dim aw = Belderio.CAD.Application.App.AW
+            Dim addOn As New TestAddOn(Nothing)
+            Try
+                For Each prototype In {False, True}
+                    aw.PrototypeMode = prototype
+                    Using form As New LoopCADDesktop
+                        aw.MainForm = form
+                        addOn.Start()
+                        Assert.Contains("Open from Template...", Texts(form.MenuSites.ToolsMenu))
+                        Assert.Contains("Select All Circuits", Texts(form.MenuSites.EditMenu))
+                        Assert.Contains("Create Price List File Report", Texts(form.MenuSites.AdvancedMenu))
+                        Assert.Equal(prototype, Texts(form.MenuSites.AdvancedMenu).Contains("Test Project Search"))
+                    End Using
+                Next
+            Finally
+                aw.MainForm = Nothing
+                aw.PrototypeMode = False
             End Try
         End Sub
 
