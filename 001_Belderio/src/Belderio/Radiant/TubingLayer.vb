@@ -19,6 +19,10 @@ Namespace Belderio.Radiant
             fromBottom = 1
             FacingFloorFromRoom = 0
             FacingPanelFromFloor = 1
+            ''' <summary>Depth measured to the bottom of the tube (its centre one radius higher).</summary>
+            Top = 2
+            ''' <summary>Depth measured to the top of the tube (its centre one radius lower).</summary>
+            Bottom = 3
         End Enum
 #End Region
 
@@ -69,13 +73,17 @@ Namespace Belderio.Radiant
         Public Property AluminumLayer As BuildingLayer
 
         ''' <summary>
-        ''' Depth of the tube centres below the top of the layer.
+        ''' Depth of the tube centres below the top of the layer; setting it sets TubeOffset from the
+        ''' face TubeOffSetMode names.
         ''' </summary>
-        Public ReadOnly Property TubeDepth As Measure(Of UnitLength)
+        Public Property TubeDepth As Measure(Of UnitLength)
             Get
                 If TubeOffSetMode = avTubeOffsetLocation.fromBottom Then Return Thickness - TubeOffset
                 Return TubeOffset
             End Get
+            Set(ByVal value As Measure(Of UnitLength))
+                If TubeOffSetMode = avTubeOffsetLocation.fromBottom Then TubeOffset = Thickness - value Else TubeOffset = value
+            End Set
         End Property
 
         ''' <summary>

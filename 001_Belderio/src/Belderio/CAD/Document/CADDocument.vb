@@ -13,11 +13,20 @@ Namespace Belderio.CAD.Document
         Inherits EventArgs
 
         Private ReadOnly m_Name As String
+        Private ReadOnly m_ViewID As Object
 
         ''' <summary>Makes the event data for the named transaction.</summary>
-        Public Sub New(ByVal name As String)
+        Public Sub New(ByVal name As String, Optional ByVal viewID As Object = Nothing)
             m_Name = name
+            m_ViewID = viewID
         End Sub
+
+        ''' <summary>The ID of the view the transaction was started from, or Nothing.</summary>
+        Public ReadOnly Property ViewID As Object
+            Get
+                Return m_ViewID
+            End Get
+        End Property
 
         ''' <summary>The name of the committed transaction.</summary>
         Public ReadOnly Property Name As String
@@ -51,7 +60,7 @@ Namespace Belderio.CAD.Document
 
     ''' <summary>The project's title block: name, number and notes.</summary>
     <Serializable()>
-    Public Class DocumentHeader
+    Public Class DocumentFileHeader
 
         Private m_Name As String = ""
         Private m_Number As String = ""
@@ -144,8 +153,8 @@ Namespace Belderio.CAD.Document
         Private m_DocumentType As DocumentType = DocumentType.Floorplan
         Private m_Floorplans As DocumentFloorplanCollection
         Private m_CurrentFloorplan As FloorplanDrawing
-        Private m_Zones As ZoneCollection
-        Private m_Header As New DocumentHeader
+        Private m_Zones As DocumentZoneCollection
+        Private m_Header As New DocumentFileHeader
         Private m_CreatedUsing As String = ""
         Private m_DesignSettings As New DesignSettings
         Private m_RadiantDesignDefaults As New RadiantDesignDefaults
@@ -164,6 +173,7 @@ Namespace Belderio.CAD.Document
         <NonSerialized()> Private m_IsReadOnly As Boolean
         <NonSerialized()> Private WithEvents m_UndoManager As UndoManager.DocumentUndoManager
         <NonSerialized()> Private m_TransactionName As String
+        <NonSerialized()> Private m_TransactionViewID As Object
         <NonSerialized()> Private m_SelectedObjects As EntityCollection
         <NonSerialized()> Private m_Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
         Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
@@ -191,7 +201,7 @@ Namespace Belderio.CAD.Document
         ''' <summary>Makes an empty project with no floorplans.</summary>
         Public Sub New()
             m_Floorplans = New DocumentFloorplanCollection(Me)
-            m_Zones = New ZoneCollection(Me)
+            m_Zones = New DocumentZoneCollection(Me)
             m_UndoManager = New UndoManager.DocumentUndoManager()
             m_DesignSettings.AttachDocument(Me)
             m_RadiantDesignDefaults.AttachDocument(Me)
@@ -339,14 +349,14 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The zones of the project.</summary>
-        Public ReadOnly Property Zones As ZoneCollection
+        Public ReadOnly Property Zones As DocumentZoneCollection
             Get
                 Return m_Zones
             End Get
         End Property
 
         ''' <summary>The project's title block.</summary>
-        Public ReadOnly Property Header As DocumentHeader
+        Public ReadOnly Property Header As DocumentFileHeader
             Get
                 Return m_Header
             End Get
@@ -643,12 +653,20 @@ Namespace Belderio.CAD.Document
             m_UndoManager.BeginTransaction(name)
         End Sub
 
+        ''' <summary>Opens a named transaction started from the given view (the view's ID is reported with it).</summary>
+        Public Sub BeginTransaction(ByVal name As String, ByVal viewID As Object)
+            If Not m_UndoManager.InTransaction Then m_TransactionViewID = viewID
+            BeginTransaction(name)
+        End Sub
+
         ''' <summary>Closes the open transaction; if it changed anything the project is dirty and TransactionComplete is raised.</summary>
         Public Sub CommitTransaction()
             Dim name = m_TransactionName
+            Dim viewID = m_TransactionViewID
+            m_TransactionViewID = Nothing
             If m_UndoManager.CommitTransaction() Then
                 m_IsDirty = True
-                If Not m_UndoManager.SuspendTransactionEvents Then RaiseEvent TransactionComplete(Me, New TransactionEventArgs(name))
+                If Not m_UndoManager.SuspendTransactionEvents Then RaiseEvent TransactionComplete(Me, New TransactionEventArgs(name, viewID))
             End If
         End Sub
 

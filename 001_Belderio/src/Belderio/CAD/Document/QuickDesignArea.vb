@@ -11,12 +11,38 @@ Namespace Belderio.CAD.Document
     ''' </summary>
     <Serializable()>
     Public MustInherit Class QuickDesignAreaBase
-        Inherits CADEntity
+        Inherits FloorplanEntity
 
         Private m_Area As Double
         Private m_Zone As Zone
         Private m_IsHeated As Boolean = True
         Private m_FloorHeatingPanel As RoomFloorRadiantPanel
+        Private m_Constructions As Building.ConstructionDefaults
+        Private m_HeatingDesignTemperature As Measure(Of UnitTemperature)
+
+        ''' <summary>The area's constructions; each follows the project's default until set.</summary>
+        Public ReadOnly Property Constructions As Building.ConstructionDefaults
+            Get
+                If m_Constructions Is Nothing Then m_Constructions = New Building.ConstructionDefaults(Me)
+                Return m_Constructions
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The indoor temperature the area is heated to: its own when set, else the project's for its
+        ''' level (basement or above grade), else 70 °F.
+        ''' </summary>
+        Public Property HeatingDesignTemperature As Measure(Of UnitTemperature)
+            Get
+                If m_HeatingDesignTemperature IsNot Nothing Then Return m_HeatingDesignTemperature
+                If Document Is Nothing Then Return New Measure(Of UnitTemperature)(70, UnitTemperature.Fahernheit)
+                Dim below = StructureType = Global.Belderio.HeatLoss.FloorplanStructureType.Basement OrElse StructureType = Global.Belderio.HeatLoss.FloorplanStructureType.CrawlSpace
+                Return If(below, Document.DesignSettings.RoomTempBasement, Document.DesignSettings.RoomTempAboveGrade)
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_HeatingDesignTemperature = value
+            End Set
+        End Property
 
         ''' <summary>The area's floor radiant panel and its design values.</summary>
         Public ReadOnly Property FloorHeatingPanel As RoomFloorRadiantPanel
@@ -70,6 +96,83 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
+#Region "Heat loss values"
+        ''' <summary>The heat lost to infiltration, as worked out.</summary>
+        Public Property InfiltrationHeatloss As Global.Belderio.HeatLoss.InfiltrationHeatLoss = New Global.Belderio.HeatLoss.InfiltrationHeatLoss
+
+        ''' <summary>The heat lost through the floor, as worked out.</summary>
+        Public Property FloorLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through walls below grade, as worked out.</summary>
+        Public Property BelowGradeWallLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through walls above grade, as worked out.</summary>
+        Public Property AboveGradeWallLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through the ceiling, as worked out.</summary>
+        Public Property CeilingLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through windows, as worked out.</summary>
+        Public Property WindowLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through doors, as worked out.</summary>
+        Public Property DoorLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost through skylights, as worked out.</summary>
+        Public Property SkylightLoss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The heat lost by conduction through all surfaces, as worked out.</summary>
+        Public Property ConductiveHeatloss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The total sensible heat loss: conduction plus the sensible part of infiltration.</summary>
+        Public ReadOnly Property HeatLoss As Measure(Of UnitPower)
+            Get
+                If InfiltrationHeatloss Is Nothing OrElse InfiltrationHeatloss.SensibleHeatloss Is Nothing Then Return ConductiveHeatloss
+                Return ConductiveHeatloss + InfiltrationHeatloss.SensibleHeatloss
+            End Get
+        End Property
+
+        ''' <summary>True when the loads are typed in rather than worked out.</summary>
+        Public Property IsManualHeatloss As Boolean
+
+        ''' <summary>The heating load per floor area typed in.</summary>
+        Public Property ManualUnitHeatLoss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling load per floor area typed in.</summary>
+        Public Property ManualUnitCoolingLoss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The cooling load typed in, over the whole floor: unit load x area.</summary>
+        Public ReadOnly Property ManualCoolingLossTotal As Measure(Of UnitPower)
+            Get
+                Return ManualUnitCoolingLoss * Area
+            End Get
+        End Property
+
+        ''' <summary>The heat supplied by other means than the floor, as worked out or typed in.</summary>
+        Public Property SupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The cooling supplied by other means than the floor.</summary>
+        Public Property Cooling_Supplemental As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>Whether the supplemental heat is worked out (True) or typed in.</summary>
+        Public Property AutoSupplementalHeat As Boolean = True
+
+        ''' <summary>The back loss as a percentage of the panel's output, when set by hand.</summary>
+        Public Property BacklossPercent As Double
+
+        ''' <summary>The floor covering over the radiant panel (bare floor, R-0, unless set).</summary>
+        Public Property FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
+            Get
+                If m_FloorCovering Is Nothing Then m_FloorCovering = New Global.Belderio.HeatLoss.BuildingRv("Bare floor", 0 * UnitRValue.R)
+                Return m_FloorCovering
+            End Get
+            Set(value As Global.Belderio.HeatLoss.BuildingConstruction)
+                m_FloorCovering = value
+            End Set
+        End Property
+        Private m_FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
+#End Region
+
         ''' <summary>The kind of level the area is on (from its floorplan).</summary>
         Public ReadOnly Property StructureType As FloorplanStructureType
             Get
@@ -100,6 +203,8 @@ Namespace Belderio.CAD.Document
         Private m_SkylightArea As Double
         Private m_HeatingTypeID As String = HeatingType.Radiant.ID
 #End Region
+
+
 
         ''' <summary>The room's ceiling height.</summary>
         Public Property Height As Measure(Of UnitLength)
@@ -220,7 +325,7 @@ Namespace Belderio.CAD.Document
         Inherits Manifold
 
         Private m_Document As CADDocument
-        Private m_ManifoldID As Guid = Guid.NewGuid()
+        Private m_ManifoldID As String = ""
 
         ''' <summary>Makes a quick design manifold of the document.</summary>
         Public Sub New(ByVal document As CADDocument)
@@ -235,11 +340,11 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The manifold location the quick design's circuits name.</summary>
-        Public Property ManifoldID As Guid
+        Public Property ManifoldID As String
             Get
                 Return m_ManifoldID
             End Get
-            Set(value As Guid)
+            Set(value As String)
                 m_ManifoldID = value
             End Set
         End Property
@@ -282,6 +387,23 @@ Namespace Belderio.CAD.Document
                 m_WaterTempsLocked = value
             End Set
         End Property
+
+    End Class
+
+    ''' <summary>A list of drawings (floorplans ...).</summary>
+    Public Class DrawingCollection
+        Inherits Collection(Of CADDrawing)
+
+        ''' <summary>Makes an empty list.</summary>
+        Public Sub New()
+        End Sub
+
+        ''' <summary>Makes a list of the given drawings.</summary>
+        Public Sub New(ByVal drawings As IEnumerable)
+            For Each d As CADDrawing In drawings
+                Add(d)
+            Next
+        End Sub
 
     End Class
 

@@ -346,6 +346,13 @@ Namespace Belderio.HeatLoss.ManualJ
                 Return (SI.M(m_Width) * SI.M(m_Height)) * UnitArea.Meters2
             End Get
         End Property
+
+        ''' <summary>Width × height (or the combined area).</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return NetArea
+            End Get
+        End Property
     End Class
 
     ''' <summary>
@@ -476,6 +483,13 @@ Namespace Belderio.HeatLoss.ManualJ
         Protected Overrides ReadOnly Property SurfaceArea As Measure(Of UnitArea)
             Get
                 Return (SI.M(m_Width) * SI.M(m_Length)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Width × length (or the combined area).</summary>
+        Public ReadOnly Property Area As Measure(Of UnitArea)
+            Get
+                Return NetArea
             End Get
         End Property
     End Class
@@ -863,6 +877,55 @@ Namespace Belderio.HeatLoss.ManualJ
     End Class
 
     ''' <summary>A list of surfaces and their summed load.</summary>
+    ''' <summary>
+    ''' Surfaces, one a construction, with the tables the review page shows: tab separated, a
+    ''' header line then one line a surface (construction, R value, area, winter loss and the
+    ''' season's gain), lines ending with CR LF; R in h·ft²·°F/Btu, area in ft², loads in Btu/h.
+    ''' </summary>
+    Public Class JSurfaceList(Of T As JSurface)
+        Inherits List(Of T)
+
+        Private Shared Function Table(items As IEnumerable(Of T), season As Fenestration.CoolingSeason) As String
+            Dim sb As New Text.StringBuilder
+            sb.Append("Construction" & vbTab & "R-Value" & vbTab & "Area (ft²)" & vbTab & "Heat Loss (Btu/h)" & vbTab & "Heat Gain (Btu/h)" & vbCrLf)
+            For Each x In items
+                Dim c = x.Construction
+                Dim name = If(c Is Nothing, x.Name, If(String.IsNullOrEmpty(c.MJCode), c.Name, c.MJCode & " " & c.Name))
+                Dim r = If(c Is Nothing, "", c.Rv.ConvertTo(UnitRValue.R).ToString("0.00"))
+                Dim gain = If(x.Load Is Nothing, UnitPower.Zero, If(season = Fenestration.CoolingSeason.Fall, x.Load.Fall.HeatGain, x.Load.Summer.HeatGain))
+                Dim loss = If(x.Load Is Nothing, UnitPower.Zero, x.Load.Winter.Heatloss)
+                sb.Append(name & vbTab & r & vbTab & x.NetArea.ConvertTo(UnitArea.Feet2).ToString("0.0") & vbTab &
+                          loss.ConvertTo(UnitPower.Btu_per_Hour).ToString("0") & vbTab & gain.ConvertTo(UnitPower.Btu_per_Hour).ToString("0") & vbCrLf)
+            Next
+            Return sb.ToString
+        End Function
+
+        Private Function Floors(test As Func(Of JFloor, Boolean)) As IEnumerable(Of T)
+            Return Me.Where(Function(x) TypeOf x Is JFloor AndAlso test(DirectCast(DirectCast(x, JSurface), JFloor)))
+        End Function
+
+        ''' <summary>The table of all the surfaces.</summary>
+        Public Function ReviewStepValues(season As Fenestration.CoolingSeason) As String
+            Return Table(Me, season)
+        End Function
+
+        ''' <summary>The table of the basement floors.</summary>
+        Public Function ReviewStepValues_Base(season As Fenestration.CoolingSeason) As String
+            Return Table(Floors(Function(f) f.SpaceBelow = JSpaceBelow.Basement), season)
+        End Function
+
+        ''' <summary>The table of the slabs on grade.</summary>
+        Public Function ReviewStepValues_Slab(season As Fenestration.CoolingSeason) As String
+            Return Table(Floors(Function(f) f.SpaceBelow = JSpaceBelow.SlabOnGrade), season)
+        End Function
+
+        ''' <summary>The table of the floors over unconditioned space or outdoors.</summary>
+        Public Function ReviewStepValues_Part(season As Fenestration.CoolingSeason) As String
+            Return Table(Floors(Function(f) Not f.InternalPartition AndAlso f.SpaceBelow <> JSpaceBelow.SlabOnGrade AndAlso
+                f.SpaceBelow <> JSpaceBelow.Basement AndAlso f.SpaceBelow <> JSpaceBelow.Heated), season)
+        End Function
+    End Class
+
     Public Class JSurfaceCollection(Of T As JSurface)
         Inherits System.Collections.ObjectModel.Collection(Of T)
 
@@ -878,9 +941,9 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
 
         ''' <summary>One surface a construction, standing for all the surfaces built with it (areas and loads summed), in first-seen order.</summary>
-        Public ReadOnly Property UniqueConstructions As List(Of T)
+        Public ReadOnly Property UniqueConstructions As JSurfaceList(Of T)
             Get
-                Dim result As New List(Of T)
+                Dim result As New JSurfaceList(Of T)
                 Dim seen As New List(Of IBuildingConstruction)
                 For Each s In Me
                     If seen.Contains(s.Construction) Then Continue For
@@ -938,16 +1001,73 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>Ceilings.</summary>
     Public Class JCeilingCollection
         Inherits JSurfaceCollection(Of JCeiling)
+
+        ''' <summary>All skylights of the ceilings.</summary>
+        Public ReadOnly Property AllSkylights As JSkylightCollection
+            Get
+                Dim c As New JSkylightCollection
+                For Each x In Me
+                    For Each k In x.SkyLights
+                        c.Add(k)
+                    Next
+                Next
+                Return c
+            End Get
+        End Property
     End Class
 
     ''' <summary>Walls below grade.</summary>
     Public Class JWallBelowGradeCollection
         Inherits JSurfaceCollection(Of JWallBelowGrade)
+
+        ''' <summary>Sum of the walls' gross areas (length × height, openings included).</summary>
+        Public ReadOnly Property TotalGrossArea As Measure(Of UnitArea)
+            Get
+                Return Me.Sum(Function(w) SI.M2(w.GrossArea)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Sum of the walls' lengths.</summary>
+        Public ReadOnly Property TotalExposedLength As Measure(Of UnitLength)
+            Get
+                Return Me.Sum(Function(w) SI.M(w.Length)) * UnitLength.Meters
+            End Get
+        End Property
+
+        ''' <summary>Length-weighted mean height: gross area / length (zero with no length).</summary>
+        Public ReadOnly Property AverageHeight As Measure(Of UnitLength)
+            Get
+                Dim l = Me.Sum(Function(w) SI.M(w.Length))
+                Return If(l > 0, Me.Sum(Function(w) SI.M(w.Length) * SI.M(w.Height)) / l, 0) * UnitLength.Meters
+            End Get
+        End Property
     End Class
 
     ''' <summary>Walls above grade with their openings gathered.</summary>
     Public Class JWallCollection
         Inherits JSurfaceCollection(Of JWall)
+
+        ''' <summary>Sum of the walls' gross areas (length × height, openings included).</summary>
+        Public ReadOnly Property TotalGrossArea As Measure(Of UnitArea)
+            Get
+                Return Me.Sum(Function(w) SI.M2((SI.M(w.Length) * SI.M(w.Height)) * UnitArea.Meters2)) * UnitArea.Meters2
+            End Get
+        End Property
+
+        ''' <summary>Sum of the walls' lengths.</summary>
+        Public ReadOnly Property TotalExposedLength As Measure(Of UnitLength)
+            Get
+                Return Me.Sum(Function(w) SI.M(w.Length)) * UnitLength.Meters
+            End Get
+        End Property
+
+        ''' <summary>Length-weighted mean height: gross area / length (zero with no length).</summary>
+        Public ReadOnly Property AverageHeight As Measure(Of UnitLength)
+            Get
+                Dim l = Me.Sum(Function(w) SI.M(w.Length))
+                Return If(l > 0, Me.Sum(Function(w) SI.M(w.Length) * SI.M(w.Height)) / l, 0) * UnitLength.Meters
+            End Get
+        End Property
 
         ''' <summary>All doors of the walls.</summary>
         Public ReadOnly Property AllDoors As JDoorCollection
@@ -1020,6 +1140,21 @@ Namespace Belderio.HeatLoss.ManualJ
         Public ReadOnly Property NonHeatedFloors As JFloorCollection
             Get
                 Return Subset(Function(f) Not f.IsRadiant)
+            End Get
+        End Property
+
+        ''' <summary>Floors over unconditioned space or outdoors: not partitions, slabs or basement floors.</summary>
+        Public ReadOnly Property ExteriorPartitions As JFloorCollection
+            Get
+                Return Subset(Function(f) Not f.InternalPartition AndAlso f.SpaceBelow <> JSpaceBelow.SlabOnGrade AndAlso
+                    f.SpaceBelow <> JSpaceBelow.Basement AndAlso f.SpaceBelow <> JSpaceBelow.Heated)
+            End Get
+        End Property
+
+        ''' <summary>Exposed edge of the slabs: the sum of their exposed perimeters.</summary>
+        Public ReadOnly Property TotalSlabEdge As Measure(Of UnitLength)
+            Get
+                Return Me.Where(Function(f) f.SpaceBelow = JSpaceBelow.SlabOnGrade AndAlso f.Perimeter IsNot Nothing).Sum(Function(f) SI.M(f.Perimeter)) * UnitLength.Meters
             End Get
         End Property
 
