@@ -9,6 +9,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Inherits PathEntityBase
 
         Private m_IsBypassDuct As Boolean
+        Private m_DuctSize As Duct.DuctSize
 
         ''' <summary>Makes a duct along the given path (world coordinates).</summary>
         Public Sub New(ByVal path As Polyline)
@@ -22,6 +23,16 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
             Set(value As Boolean)
                 m_IsBypassDuct = value
+            End Set
+        End Property
+
+        ''' <summary>The duct's size (round or rectangular), Nothing until it is sized.</summary>
+        Public Property DuctSize As Duct.DuctSize
+            Get
+                Return m_DuctSize
+            End Get
+            Set(value As Duct.DuctSize)
+                m_DuctSize = value
             End Set
         End Property
 
@@ -41,6 +52,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         Private m_Point As PointG = New PointG(0, 0)
         Private m_SystemType As ConnectorSystemSubType
+        Private m_DuctSize_Up As Duct.DuctSize
+        Private m_DuctSize_Down As Duct.DuctSize
 
         ''' <summary>Makes a riser of the given side of the air system.</summary>
         Public Sub New(ByVal systemType As ConnectorSystemSubType)
@@ -64,6 +77,26 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
             Set(value As ConnectorSystemSubType)
                 m_SystemType = value
+            End Set
+        End Property
+
+        ''' <summary>The size of the duct leaving the riser upwards.</summary>
+        Public Property DuctSize_Up As Duct.DuctSize
+            Get
+                Return m_DuctSize_Up
+            End Get
+            Set(value As Duct.DuctSize)
+                m_DuctSize_Up = value
+            End Set
+        End Property
+
+        ''' <summary>The size of the duct leaving the riser downwards.</summary>
+        Public Property DuctSize_Down As Duct.DuctSize
+            Get
+                Return m_DuctSize_Down
+            End Get
+            Set(value As Duct.DuctSize)
+                m_DuctSize_Down = value
             End Set
         End Property
 

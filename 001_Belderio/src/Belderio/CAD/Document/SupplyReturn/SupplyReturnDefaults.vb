@@ -8,6 +8,8 @@ Namespace Belderio.CAD.Document.SupplyReturn
         Private m_SRTubeFamilyID As String = ""
         Private m_IncludeStraightLengths As Boolean = True
         Private m_SRPipeFactor As Double = 1.0
+        Private m_SRFittingFamilyPrefs As New Radiant.SupplyReturn.FittingGroupFittingFamilyKeyCollection
+        Private m_SRDrawingFittingFamilyPrefs As New Radiant.SupplyReturn.FittingGroupFittingFamilyKeyCollection
 
         ''' <summary>Supply and return defaults belong to the radiant defaults, not to a document directly.</summary>
         Public Overrides ReadOnly Property Document As CADDocument
@@ -43,6 +45,26 @@ Namespace Belderio.CAD.Document.SupplyReturn
             End Get
             Set(value As Double)
                 m_SRPipeFactor = value
+            End Set
+        End Property
+
+        ''' <summary>The preferred fitting family of each fitting group for the supply and return materials.</summary>
+        Public Property SRFittingFamilyPrefs As Radiant.SupplyReturn.FittingGroupFittingFamilyKeyCollection
+            Get
+                Return m_SRFittingFamilyPrefs
+            End Get
+            Set(value As Radiant.SupplyReturn.FittingGroupFittingFamilyKeyCollection)
+                m_SRFittingFamilyPrefs = value
+            End Set
+        End Property
+
+        ''' <summary>The preferred fitting family of each fitting group for the drawn supply and return pipes.</summary>
+        Public Property SRDrawingFittingFamilyPrefs As Radiant.SupplyReturn.FittingGroupFittingFamilyKeyCollection
+            Get
+                Return m_SRDrawingFittingFamilyPrefs
+            End Get
+            Set(value As Radiant.SupplyReturn.FittingGroupFittingFamilyKeyCollection)
+                m_SRDrawingFittingFamilyPrefs = value
             End Set
         End Property
 
