@@ -4,6 +4,7 @@ Imports Belderio.CAD.Application
 Imports Belderio.HeatLoss.CSA2012
 Imports DevComponents.AdvTree
 Imports System.Text
+Imports Room = Belderio.CAD.Document.DrawingEntities.Room
 
 Public Class CSAInternalLoadsControl
     Implements ISettingsTab

@@ -10,6 +10,7 @@ Imports Belderio.HeatLoss.ManualJ
 Imports Belderio.Units
 Imports DevComponents.DotNetBar
 Imports Belderio.UI
+Imports Room = Belderio.CAD.Document.DrawingEntities.Room
 
 Public Class DebugRenderingView
     Implements IRenderView

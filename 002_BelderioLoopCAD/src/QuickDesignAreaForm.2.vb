@@ -27,7 +27,7 @@ Partial Public Class QuickDesignAreaForm
         Me.quickDesignArea = roomArea
         ' This snapshot is what Cancel (or any result other than OK) reloads, undoing every edit
         ' made through the bound inputs.
-        _storage = roomArea.Save
+        storage = roomArea.Save
         ' The dialog edits a clone of the panel structure. The live panel only takes it on OK, and
         ' only when its save state differs.
         radiantPanelStructure = CType(quickDesignArea.FloorHeatingPanel.RadiantPanel.PanelStructure.Clone, RadiantPanelStructure)
@@ -58,7 +58,7 @@ Partial Public Class QuickDesignAreaForm
         Else
             ' Any result other than OK restores the room from the snapshot taken on entry,
             ' including the bound name, areas and temperatures.
-            quickDesignArea.Load(_storage)
+            quickDesignArea.Load(storage)
         End If
         Return result
     End Function

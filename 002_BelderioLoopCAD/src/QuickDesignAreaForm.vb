@@ -118,9 +118,9 @@ Partial Public Class QuickDesignAreaForm
     ''' These state fields hold Nothing until something assigns them. Code that reads them before
     ''' the dialog is given its data must handle Nothing.
     ''' </summary>
-    Private _quickDesignArea As QuickDesignArea
-    Private _storage As Belderio.Library.Storage
-    Private _radiantPanelStructure As RadiantPanelStructure
+    Private quickDesignArea As QuickDesignArea
+    Private storage As Belderio.Library.Storage
+    Private radiantPanelStructure As RadiantPanelStructure
     Private _constructionHeatLoss_Roof As Measure(Of UnitRValue)
     Private _constructionHeatLoss_Wall As Measure(Of UnitRValue)
     ''' <summary>
