@@ -23,7 +23,7 @@ Namespace Belderio.HeatLoss.CSAF28012
     ''' </summary>
     Public Class CSADefaultConstructions
         ''' <summary>Double glazed low-e window, USI 1.8 (RSI 0.56), SHGC 0.4.</summary>
-        Public Property Window As BuildingConstruction = New BuildingGlazingConstruction("Double glazed low-e", 0.56 * UnitRValue.RSI, 0.4) With {.StructureType = StructureConstructionTypes.Window}
+        Public Property Window As BuildingConstruction = New WindowConstruction("Double glazed low-e", 0.56 * UnitRValue.RSI, 0.4) With {.StructureType = StructureConstructionTypes.Window}
         ''' <summary>Insulated steel door, RSI 0.7.</summary>
         Public Property Door As BuildingConstruction = New BuildingConstruction("Insulated steel door", 0.7 * UnitRValue.RSI) With {.StructureType = StructureConstructionTypes.Door}
         ''' <summary>2x6 wood frame with RSI 3.5 batts, RSI 3.08 effective.</summary>

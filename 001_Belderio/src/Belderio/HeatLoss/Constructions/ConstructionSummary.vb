@@ -39,6 +39,19 @@ Namespace Belderio.HeatLoss
         End Sub
     End Class
 
+    ''' <summary>The glazing of a window (as distinct from a skylight's).</summary>
+    Public Class WindowConstruction
+        Inherits BuildingGlazingConstruction
+
+        Public Sub New()
+        End Sub
+
+        ''' <summary>Window glazing with this name, R value and SHGC.</summary>
+        Public Sub New(name As String, rv As Measure(Of UnitRValue), shgc As Double)
+            MyBase.New(name, rv, shgc)
+        End Sub
+    End Class
+
     ''' <summary>
     ''' One construction's share of a set of surfaces: the area built with it and the loss and
     ''' gain through that area.

@@ -62,7 +62,46 @@ Namespace Belderio.HeatLoss.ManualJ
 
     ''' <summary>A basement wall construction.</summary>
     Public Class JWallBelowGradeConstruction
+        Inherits JWallConstruction
+    End Class
+
+    ''' <summary>A wall construction with its Manual J number.</summary>
+    Public Class JWallConstruction
         Inherits JConstruction
+
+        Public Sub New()
+        End Sub
+
+        ''' <summary>A wall construction with this Manual J number, name and R value.</summary>
+        Public Sub New(mjCode As String, name As String, rv As Measure(Of UnitRValue))
+            MyBase.New(mjCode, name, rv)
+        End Sub
+    End Class
+
+    ''' <summary>A ceiling or roof construction with its Manual J number.</summary>
+    Public Class JCeilingConstruction
+        Inherits JConstruction
+
+        Public Sub New()
+        End Sub
+
+        ''' <summary>A ceiling construction with this Manual J number, name and R value.</summary>
+        Public Sub New(mjCode As String, name As String, rv As Measure(Of UnitRValue))
+            MyBase.New(mjCode, name, rv)
+        End Sub
+    End Class
+
+    ''' <summary>An opaque door construction with its Manual J number.</summary>
+    Public Class JDoorConstruction
+        Inherits JConstruction
+
+        Public Sub New()
+        End Sub
+
+        ''' <summary>A door construction with this Manual J number, name and R value.</summary>
+        Public Sub New(mjCode As String, name As String, rv As Measure(Of UnitRValue))
+            MyBase.New(mjCode, name, rv)
+        End Sub
     End Class
 
     ''' <summary>Glazing with its Manual J number, style and solar heat gain coefficient.</summary>
@@ -106,13 +145,13 @@ Namespace Belderio.HeatLoss.ManualJ
         ''' <summary>Double glazed clear window, U-0.49, SHGC 0.6.</summary>
         Public Property Window As BuildingConstruction = New JWindowConstruction With {.Name = "Double glazed clear", .Rv = (1 / 0.49) * UnitRValue.R, .SHGC = 0.6, .StructureType = StructureConstructionTypes.Window}
         ''' <summary>Insulated steel door, R-5.</summary>
-        Public Property Door As BuildingConstruction = New JConstruction With {.Name = "Insulated steel door", .Rv = 5.0 * UnitRValue.R, .StructureType = StructureConstructionTypes.Door}
+        Public Property Door As BuildingConstruction = New JDoorConstruction With {.Name = "Insulated steel door", .Rv = 5.0 * UnitRValue.R, .StructureType = StructureConstructionTypes.Door}
         ''' <summary>2x4 wood frame wall with R-13 batts, R-14 overall.</summary>
-        Public Property Wall As BuildingConstruction = New JConstruction With {.Name = "2x4 wood frame, R-13 batt", .Rv = 14.0 * UnitRValue.R, .StructureType = StructureConstructionTypes.Wall}
+        Public Property Wall As BuildingConstruction = New JWallConstruction With {.Name = "2x4 wood frame, R-13 batt", .Rv = 14.0 * UnitRValue.R, .StructureType = StructureConstructionTypes.Wall}
         ''' <summary>8 in concrete basement wall with R-10 board.</summary>
         Public Property BasementWall As BuildingConstruction = New JWallBelowGradeConstruction With {.Name = "8 in concrete + R-10 board", .Rv = 11.4 * UnitRValue.R, .StructureType = StructureConstructionTypes.BasementWall}
         ''' <summary>Ceiling under a vented attic with R-38 insulation.</summary>
-        Public Property Roof As BuildingConstruction = New JConstruction With {.Name = "Attic, R-38 insulation", .Rv = 39.0 * UnitRValue.R, .StructureType = StructureConstructionTypes.Roof}
+        Public Property Roof As BuildingConstruction = New JCeilingConstruction With {.Name = "Attic, R-38 insulation", .Rv = 39.0 * UnitRValue.R, .StructureType = StructureConstructionTypes.Roof}
         ''' <summary>Double glazed skylight, U-0.55, SHGC 0.5.</summary>
         Public Property Skylight As BuildingConstruction = New JWindowConstruction With {.Name = "Double glazed skylight", .Rv = (1 / 0.55) * UnitRValue.R, .SHGC = 0.5, .StructureType = StructureConstructionTypes.Skylight}
         ''' <summary>Wood floor over an unheated space with R-19 batts.</summary>

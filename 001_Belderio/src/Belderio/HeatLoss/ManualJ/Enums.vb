@@ -102,6 +102,26 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
         <Description("Water")> Water = 2
         <Description("Sand or snow")> SandOrSnow = 3
     End Enum
+
+    ''' <summary>The foreground surfaces under the names the reports give them (None is the default ground).</summary>
+    Public NotInheritable Class ForegroundType
+        Private Sub New()
+        End Sub
+        Public Const None As ForegroundSurfaceType = ForegroundSurfaceType.Default
+        Public Const Concrete As ForegroundSurfaceType = ForegroundSurfaceType.Concrete
+        Public Const Water As ForegroundSurfaceType = ForegroundSurfaceType.Water
+        Public Const SandOrSnow As ForegroundSurfaceType = ForegroundSurfaceType.SandOrSnow
+    End Class
+
+    ''' <summary>The interior shadings under the names the reports give them.</summary>
+    Public NotInheritable Class WindowShadingInternalType
+        Private Sub New()
+        End Sub
+        Public Const None As InternalShading = InternalShading.None
+        Public Const InsectScreen As InternalShading = InternalShading.InsectScreen
+        Public Const Blinds As InternalShading = InternalShading.Blinds
+        Public Const Drapes As InternalShading = InternalShading.Drapes
+    End Class
 End Namespace
 
 Namespace Belderio.HeatLoss.ManualJ

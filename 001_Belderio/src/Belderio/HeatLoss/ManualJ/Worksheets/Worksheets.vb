@@ -24,6 +24,14 @@ Namespace Belderio.HeatLoss.ManualJ.Worksheets
             End Get
         End Property
 
+        ''' <summary>The review page's note on moisture migration through the envelope.</summary>
+        Public Shared ReadOnly Property MoistureMigrationNotesText As String
+            Get
+                Return "Moisture migration: vapour diffusion through walls, ceilings and floors is taken as negligible, so it adds no latent load. " &
+                    "The latent loads come from infiltration, ventilation, people, plants and appliances, and return duct leakage."
+            End Get
+        End Property
+
         ''' <summary>A whole HTML page: the style in the head and <paramref name="body"/> as the body.</summary>
         Public Shared Function GenerateHTML(body As String) As String
             Return "<!DOCTYPE html><html><head><meta charset='utf-8'>" & CSSHeader & "</head><body>" & body & "</body></html>"
@@ -79,6 +87,37 @@ Namespace Belderio.HeatLoss.ManualJ.Worksheets
                       power.ValueUnitsText(c.TotalSensibleLoad) & "</td><td class='right'>" & power.ValueUnitsText(c.TotalLatentLoad) & "</td></tr>")
             Dim floor = load.Rooms.Sum(Function(r) r.Area.ConvertTo(UnitArea.Meters2)) * UnitArea.Meters2
             sb.Append("<tr><td>Floor area</td><td colspan='3'>" & area.ValueUnitsText(floor) & If(load.CoolingSqFtPerTon > 0, " (" & load.CoolingSqFtPerTon.ToString("0") & " ft²/ton)", "") & "</td></tr>")
+            sb.Append("</table>")
+            Return sb.ToString
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' Form J1: one row a room with its floor area, heating load and the season's sensible and
+    ''' latent cooling gains, then (for a house report) the totals of the rooms.
+    ''' </summary>
+    Public NotInheritable Class FormJ1
+        Private Sub New()
+        End Sub
+
+        Public Shared Function BuildText(building As JBuilding, rooms As JRoomCollection, season As Fenestration.CoolingSeason, isRoomReport As Boolean) As String
+            Dim Cool = Function(z As JZoneLoad) If(season = Fenestration.CoolingSeason.Fall, z.Fall, If(season = Fenestration.CoolingSeason.Summer, z.Summer, z.PeakCoolingSeasonLoad))
+            Dim sb As New Text.StringBuilder
+            sb.Append("<h2>Form J1" & If(isRoomReport, " - Rooms", "") & "</h2>")
+            sb.Append("<table><tr><th>Room</th><th>Area (ft²)</th><th>Heating (Btu/h)</th><th>Sensible Gain (Btu/h)</th><th>Latent Gain (Btu/h)</th></tr>")
+            Dim area, heat, sens, lat As Double
+            For Each r In rooms
+                Dim z = If(r.ZoneLoad, New JZoneLoad)
+                Dim a = r.Area.ConvertTo(UnitArea.Feet2), h = z.Winter.TotalSensibleLoad.ConvertTo(UnitPower.Btu_per_Hour)
+                Dim c = Cool(z), s = c.TotalSensibleLoad.ConvertTo(UnitPower.Btu_per_Hour), l = c.TotalLatentLoad.ConvertTo(UnitPower.Btu_per_Hour)
+                area += a : heat += h : sens += s : lat += l
+                sb.Append("<tr><td>" & WebUtility.HtmlEncode(r.Name) & "</td><td class='right'>" & a.ToString("0") & "</td><td class='right'>" & h.ToString("0") &
+                          "</td><td class='right'>" & s.ToString("0") & "</td><td class='right'>" & l.ToString("0") & "</td></tr>")
+            Next
+            If Not isRoomReport Then
+                sb.Append("<tr class='bold'><td>Total</td><td class='right'>" & area.ToString("0") & "</td><td class='right'>" & heat.ToString("0") &
+                          "</td><td class='right'>" & sens.ToString("0") & "</td><td class='right'>" & lat.ToString("0") & "</td></tr>")
+            End If
             sb.Append("</table>")
             Return sb.ToString
         End Function
