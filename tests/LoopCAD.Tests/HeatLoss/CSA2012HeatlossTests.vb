@@ -164,6 +164,25 @@ Namespace HeatLoss
         End Sub
 
         <Fact>
+        Public Sub WholeHeatedSlabLosesThroughItsEdgeAndIntoTheGround()
+            ' 10 m × 10 m slab at 30 °C, -20 °C outside, 10 °C ground, k = 1 W/m·K, no insulation.
+            Dim loc As New DesignLocation With {.OutdoorHeatingDesignTemp = -20.0 * UnitTemperature.Celcius}
+            Dim Slab = Function(settings As CSAFoundationSettings, waterTable As Double) CSASlabCalculation.CalculateSlabHeating(
+                loc, settings, 10.0 * UnitTemperature.Celcius, 1.0 * UnitThermalConductivity.k_SI, waterTable * UnitLength.Meters,
+                100.0 * UnitArea.Meters2, 40.0 * UnitLength.Meters, 40.0 * UnitLength.Meters, 30.0 * UnitTemperature.Celcius, 21.0 * UnitTemperature.Celcius)
+            Dim r = Slab(New CSASlabSettings, 10)
+            ' Edge: 1.26 × 40 m × 50 K. Ground: width 4 × 100 / 40 = 10 m, R = 0.1/1.4 + 0.16 = 0.2314,
+            ' c = kR/π = 0.07367, U = 2/(10π) × [ln(5 + c) - ln(c)] = 0.26944, × 100 m² × 20 K.
+            Assert.Equal(2520.0, W(r.EdgeLoss), 3)
+            Assert.Equal(538.87, W(r.GroundLoss), 1)
+            Assert.Equal(3058.87, W(r.HeatLoad), 1)
+            ' A water table within 2 m wets the soil: the ground loss rises.
+            Assert.True(W(Slab(New CSASlabSettings, 1.5).GroundLoss) > 538.87)
+            ' RSI 1.76 on the edge: F = 0.69.
+            Assert.Equal(0.69 * 40 * 50, W(Slab(New CSASlabSettings With {.EdgeInsulation = 1.76 * UnitRValue.RSI}, 10).EdgeLoss), 3)
+        End Sub
+
+        <Fact>
         Public Sub HeatRecoveryVentilationLosesTheUnrecoveredShare()
             Dim b = House()
             b.VentilationHeating.VentilationMode = CSAVentilationMode.HRV

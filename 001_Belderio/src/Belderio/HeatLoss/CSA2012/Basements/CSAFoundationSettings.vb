@@ -213,3 +213,46 @@ Namespace Belderio.HeatLoss.CSA2012.Basements
         End Function
     End Class
 End Namespace
+
+Namespace Belderio.HeatLoss.CSA2012.Basements
+    ''' <summary>A whole heated slab's loss: to outdoors through its exposed edge and to the ground below.</summary>
+    Public Class CSASlabHeatingResult
+        ''' <summary>Edge loss plus ground loss.</summary>
+        Public Property HeatLoad As Measure(Of UnitPower) = UnitPower.Zero
+        ''' <summary>Loss through the exposed edge.</summary>
+        Public Property EdgeLoss As Measure(Of UnitPower) = UnitPower.Zero
+        ''' <summary>Loss down into the ground.</summary>
+        Public Property GroundLoss As Measure(Of UnitPower) = UnitPower.Zero
+    End Class
+
+    ''' <summary>
+    ''' The loss of a whole slab on grade held at one temperature: F·P·(Tslab − Tout) through the
+    ''' exposed edge (F for the edge insulation) and U·A·(Tslab − Tground) down into the ground, U the
+    ''' ground path mean for a width of 4·area/perimeter through the floor insulation and concrete.
+    ''' Soil within 2 m of a water table counts as wet (high conductivity).
+    ''' </summary>
+    Public NotInheritable Class CSASlabCalculation
+        Private Sub New()
+        End Sub
+
+        ''' <param name="slabTemp">The slab's temperature; Nothing for an unheated slab at <paramref name="spaceTemp"/>.</param>
+        Public Shared Function CalculateSlabHeating(location As DesignLocation, settings As CSAFoundationSettings, groundTemp As Measure(Of UnitTemperature),
+                                                    soilK As Measure(Of UnitThermalConductivity), waterTableDepth As Measure(Of UnitLength),
+                                                    area As Measure(Of UnitArea), exposedLength As Measure(Of UnitLength), perimeter As Measure(Of UnitLength),
+                                                    slabTemp As Measure(Of UnitTemperature), spaceTemp As Measure(Of UnitTemperature)) As CSASlabHeatingResult
+            If location Is Nothing OrElse location.OutdoorHeatingDesignTemp Is Nothing Then Throw New ArgumentException("The location has no heating design temperature.", NameOf(location))
+            Dim t = SI.C(If(slabTemp, spaceTemp))
+            Dim tOut = SI.C(location.OutdoorHeatingDesignTemp)
+            Dim tGround = If(groundTemp Is Nothing, tOut, SI.C(groundTemp))
+            Dim a = SI.M2(area), p = SI.M(exposedLength), perim = SI.M(perimeter)
+            Dim edgeRsi = If(settings Is Nothing, 0, SI.Rsi(settings.EdgeInsulation))
+            Dim floorRsi = If(settings Is Nothing, 0, SI.Rsi(settings.FloorInsulation))
+            Dim k = soilK.ConvertTo(UnitThermalConductivity.k_SI)
+            If waterTableDepth IsNot Nothing AndAlso SI.M(waterTableDepth) <= 2.0 Then k = Calculations.GetSoilKValue(SoilType.HighConductivity).ConvertTo(UnitThermalConductivity.k_SI)
+            Dim edge = Math.Max(0, Calculations.SlabEdgeFactor(edgeRsi) * p * (t - tOut))
+            Dim width = If(perim > 0, 4 * a / perim, Math.Sqrt(Math.Max(0, a)))
+            Dim ground = Math.Max(0, Calculations.BasementFloorU(width, 0, k, floorRsi + Calculations.ConcreteFloorRsi) * a * (t - tGround))
+            Return New CSASlabHeatingResult With {.EdgeLoss = SI.Power(edge), .GroundLoss = SI.Power(ground), .HeatLoad = SI.Power(edge + ground)}
+        End Function
+    End Class
+End Namespace
