@@ -32,6 +32,24 @@ Namespace HeatLoss
         End Sub
 
         <Fact>
+        Public Sub FramedLayerConductsThroughMembersAndBaysSideBySide()
+            ' 9.25 in joists, 1.5 in wide at 16 in (f = 0.09375, k 0.12: R = 0.23495 / 0.12 = 1.958)
+            ' filled with an RSI 5.28 batt: 1 / (0.09375 / 1.958 + 0.90625 / 5.28) = 4.555.
+            Dim joists As New FramedLayer With {.Name = "Joists", .Thickness = 9.25 * UnitLength.Inches}
+            joists.InsideLayer.Layers.Add(New BuildingLayerSimple("Insulation", 9.25 * UnitLength.Inches, 5.28 * UnitRValue.RSI))
+            Assert.Equal(4.555, joists.Rv.ConvertTo(UnitRValue.RSI), 3)
+            ' A thinner RSI 2 batt leaves an air gap (RSI 0.18) in the bays: 1 / (0.04788 + 0.90625 / 2.18) = 2.157.
+            joists.InsideLayer.Layers(0) = New BuildingLayerSimple("Insulation", 3.5 * UnitLength.Inches, 2.0 * UnitRValue.RSI)
+            Assert.Equal(2.157, joists.Rv.ConvertTo(UnitRValue.RSI), 3)
+            ' The panel assembly finds its joists and the insulation in them by name.
+            Dim assembly As New BuildingCompositeLayer
+            assembly.Layers.Add(New BuildingLayerSimple("Subfloor", 0.75 * UnitLength.Inches, 0.16 * UnitRValue.RSI))
+            assembly.Layers.Add(joists)
+            Assert.Same(joists, assembly.JoistLayer)
+            Assert.Equal(2.0, assembly.JoistLayer.InsideLayer.Layers.FindLayerByName("insulation").Rv.ConvertTo(UnitRValue.RSI), 9)
+        End Sub
+
+        <Fact>
         Public Sub LocationsComeFromTheShippedFileBySource()
             Dim chicago = Belderio.HeatLoss.ASHRAE.ClimateData.Locations().FilterByCity("chicago")
             Assert.Equal(1, chicago.Count)

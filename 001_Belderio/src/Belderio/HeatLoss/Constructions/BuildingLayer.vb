@@ -5,6 +5,7 @@ Namespace Belderio.HeatLoss
     ''' One layer of a construction: a thickness with a thermal resistance.
     ''' </summary>
     Public MustInherit Class BuildingLayer
+        Implements Library.IObjectState
 
 #Region "Fields"
         Private m_Name As String = ""
@@ -68,6 +69,24 @@ Namespace Belderio.HeatLoss
         Public MustOverride ReadOnly Property Rv As Measure(Of UnitRValue)
 
         ''' <summary>A copy of the layer.</summary>
+        ''' <summary>The layer's name, thickness (m), colour and texture as stored values.</summary>
+        Public Overridable Function SaveState() As Library.Storage Implements Library.IObjectState.SaveState
+            Dim st As New Library.Storage
+            st.WriteValue("Name", m_Name)
+            st.WriteValue("Thickness", SI.M(m_Thickness))
+            st.WriteValue("Color", m_Color.ToArgb())
+            st.WriteValue("TextureName", m_TextureName)
+            Return st
+        End Function
+
+        ''' <summary>Takes the layer's values from stored values; missing ones keep their present value.</summary>
+        Public Overridable Sub RestoreState(storage As Library.Storage) Implements Library.IObjectState.RestoreState
+            m_Name = storage.ReadString("Name", m_Name)
+            m_Thickness = storage.ReadDouble("Thickness", SI.M(m_Thickness)) * UnitLength.Meters
+            m_Color = Color.FromArgb(storage.ReadInteger("Color", m_Color.ToArgb()))
+            m_TextureName = storage.ReadString("TextureName", m_TextureName)
+        End Sub
+
         Public Overridable Function Clone() As BuildingLayer
             Return DirectCast(MemberwiseClone(), BuildingLayer)
         End Function
@@ -101,6 +120,19 @@ Namespace Belderio.HeatLoss
                 Return m_Rv
             End Get
         End Property
+
+        ''' <summary>The layer's values with its resistance (RSI).</summary>
+        Public Overrides Function SaveState() As Library.Storage
+            Dim st = MyBase.SaveState()
+            st.WriteValue("Rv", SI.Rsi(m_Rv))
+            Return st
+        End Function
+
+        ''' <summary>Takes the layer's values and resistance from stored values.</summary>
+        Public Overrides Sub RestoreState(storage As Library.Storage)
+            MyBase.RestoreState(storage)
+            m_Rv = storage.ReadDouble("Rv", SI.Rsi(m_Rv)) * UnitRValue.RSI
+        End Sub
 
         ''' <summary>Sets the resistance.</summary>
         Public Sub SetRv(value As Measure(Of UnitRValue))
@@ -181,6 +213,16 @@ Namespace Belderio.HeatLoss
         End Property
 
         ''' <summary>A copy holding copies of the layers.</summary>
+        ''' <summary>The first layer of this name (case ignored), Nothing where none.</summary>
+        Public Function FindLayerByName(name As String) As BuildingLayer
+            Return Me.FirstOrDefault(Function(l) String.Equals(l.Name, name, StringComparison.OrdinalIgnoreCase))
+        End Function
+
+        ''' <summary>True where a layer of this name (case ignored) is in the list.</summary>
+        Public Overloads Function Contains(name As String) As Boolean
+            Return FindLayerByName(name) IsNot Nothing
+        End Function
+
         Public Function Clone() As BuildingLayerCollection
             Dim c As New BuildingLayerCollection
             For Each l In Me
@@ -226,6 +268,13 @@ Namespace Belderio.HeatLoss
             End Set
         End Property
 
+        ''' <summary>The first framed layer (the joists of a panel assembly), Nothing where none.</summary>
+        Public ReadOnly Property JoistLayer As FramedLayer
+            Get
+                Return m_Layers.OfType(Of FramedLayer)().FirstOrDefault()
+            End Get
+        End Property
+
         ''' <summary>Sum of the layers' resistances.</summary>
         Public Overrides ReadOnly Property Rv As Measure(Of UnitRValue) Implements IBuildingConstruction.Rv
             Get
@@ -268,6 +317,91 @@ Namespace Belderio.HeatLoss
         Public Overrides Function Clone() As BuildingLayer
             Dim c = DirectCast(MyBase.Clone(), BuildingCompositeLayer)
             c.m_Layers = m_Layers.Clone
+            Return c
+        End Function
+    End Class
+
+    ''' <summary>Which face of a framed layer its inside layers lie against.</summary>
+    Public Enum FrameInsideLayerAlignment
+        Bottom = 0
+        Top = 1
+    End Enum
+
+    ''' <summary>A framing member's cross-section and conductivity (softwood by default).</summary>
+    Public Class BuildingFramingMember
+        ''' <summary>Width across the layer (1.5 in for dimension lumber).</summary>
+        Public Property Width As Measure(Of UnitLength) = 1.5 * UnitLength.Inches
+        ''' <summary>Thermal conductivity of the member (softwood 0.12 W/m·K).</summary>
+        Public Property Conductivity As Measure(Of UnitThermalConductivity) = 0.12 * UnitThermalConductivity.k_SI
+    End Class
+
+    ''' <summary>Framing members at a spacing, centre to centre.</summary>
+    Public Class BuildingFraming
+        Public Property Spacing As Measure(Of UnitLength) = 16.0 * UnitLength.Inches
+        Public Property FramingMember As BuildingFramingMember = New BuildingFramingMember
+
+        ''' <summary>Share of the area the members take: width / spacing (at most 1).</summary>
+        Public ReadOnly Property FramingFraction As Double
+            Get
+                Dim sp = SI.M(Spacing)
+                If sp <= 0 Then Return 1
+                Return Math.Min(1, SI.M(FramingMember.Width) / sp)
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>
+    ''' A layer of framing with other layers between the members (joists with insulation): the
+    ''' members and the bays conduct side by side, so 1/R = f / R_frame + (1 − f) / R_bay, with f
+    ''' the framing fraction, R_frame = thickness / k of the members, and R_bay the inside layers'
+    ''' resistance (an air gap filling any depth they leave counts as RSI 0.18).
+    ''' </summary>
+    Public Class FramedLayer
+        Inherits BuildingLayer
+
+        Private m_Framing As New BuildingFraming
+        Private m_InsideLayer As New BuildingCompositeLayer
+
+        Public Property Framing As BuildingFraming
+            Get
+                Return m_Framing
+            End Get
+            Set(value As BuildingFraming)
+                m_Framing = value
+            End Set
+        End Property
+
+        ''' <summary>The layers between the members.</summary>
+        Public Property InsideLayer As BuildingCompositeLayer
+            Get
+                Return m_InsideLayer
+            End Get
+            Set(value As BuildingCompositeLayer)
+                m_InsideLayer = value
+            End Set
+        End Property
+
+        Public Property InsideLayerAlignment As FrameInsideLayerAlignment
+
+        Public Overrides ReadOnly Property Rv As Measure(Of UnitRValue)
+            Get
+                Dim t = SI.M(Thickness)
+                If t <= 0 Then Return 0.0 * UnitRValue.RSI
+                Dim k = m_Framing.FramingMember.Conductivity.ConvertTo(UnitThermalConductivity.k_SI)
+                Dim rFrame = t / k
+                Dim inside = If(m_InsideLayer Is Nothing, 0, SI.Rsi(m_InsideLayer.Layers.TotalRv))
+                Dim gap = t - If(m_InsideLayer Is Nothing, 0, SI.M(m_InsideLayer.Layers.TotalThickness))
+                Dim rBay = inside + If(gap > 0.000001, 0.18, 0)
+                Dim f = m_Framing.FramingFraction
+                Dim u = f / rFrame + If(rBay > 0, (1 - f) / rBay, If(f < 1, Double.PositiveInfinity, 0))
+                Return (1 / u) * UnitRValue.RSI
+            End Get
+        End Property
+
+        Public Overrides Function Clone() As BuildingLayer
+            Dim c = DirectCast(MyBase.Clone(), FramedLayer)
+            c.m_InsideLayer = If(m_InsideLayer Is Nothing, Nothing, DirectCast(m_InsideLayer.Clone(), BuildingCompositeLayer))
+            c.m_Framing = New BuildingFraming With {.Spacing = m_Framing.Spacing, .FramingMember = New BuildingFramingMember With {.Width = m_Framing.FramingMember.Width, .Conductivity = m_Framing.FramingMember.Conductivity}}
             Return c
         End Function
     End Class
