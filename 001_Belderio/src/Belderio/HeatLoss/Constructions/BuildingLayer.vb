@@ -65,6 +65,12 @@ Namespace Belderio.HeatLoss
             End Set
         End Property
 
+        ''' <summary>Texture of the layer's top face where it differs from the sides; empty for none.</summary>
+        Public Property TopTextureName As String = ""
+
+        ''' <summary>Texture of the layer's bottom face where it differs from the sides; empty for none.</summary>
+        Public Property BottomTextureName As String = ""
+
         ''' <summary>Thermal resistance of the layer.</summary>
         Public MustOverride ReadOnly Property Rv As Measure(Of UnitRValue)
 
