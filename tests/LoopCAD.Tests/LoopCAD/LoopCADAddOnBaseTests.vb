@@ -10,6 +10,7 @@ Namespace LoopCAD
     ''' edition without a licence and the feature flags per edition, and the carrying forward of an
     ''' earlier version's settings.
     ''' </summary>
+    <Collection("Workspace")>
     Public Class LoopCADAddOnBaseTests
 
         ''' <summary>A heat loss method that only has an ID and a legacy flag.</summary>
@@ -105,6 +106,7 @@ Namespace LoopCAD
                 End Get
             End Property
             Protected Overrides Sub InitProvider()
+                m_RadiantProvider = Belderio.Radiant.GenericMaterials.LoopCADData.Instance
             End Sub
             Public Overrides Function SelectWaterTempControlScheme(settings As Belderio.Radiant.WaterTempControlSchemeSettings, document As Belderio.CAD.Document.CADDocument) As WaterTempControlSelectionDialogResult
                 Return Nothing
@@ -229,6 +231,44 @@ Namespace LoopCAD
         End Sub
 
         <Fact>
+        Public Sub GetMaxCircuitsPerManifold_TakesTheModelsLoopsElseTheDefaultModels()
+            Dim addOn As New TestAddOn(Nothing)
+            addOn.Start()
+            Dim provider = Belderio.Radiant.GenericMaterials.LoopCADData.Instance
+            Dim doc As New CADDocument
+            Assert.Equal(provider.ManifoldTypes("MANCOPPER_2").MaxLoops, addOn.GetMaxCircuitsPerManifold("MANCOPPER_2", doc, Nothing))
+            Assert.Equal(provider.GetDefaultRadiantManifoldType().MaxLoops, addOn.GetMaxCircuitsPerManifold("GONE", doc, Nothing))
+            doc.RadiantDesignDefaults.IsSnowMeltProject = True
+            Assert.Equal(provider.GetDefaultSnowMeltManifoldType().MaxLoops, addOn.GetMaxCircuitsPerManifold(Nothing, doc, Nothing))
+        End Sub
+
+        <Fact>
+        Public Sub ResetPanelSettings_RestoresStructureSpacingAndTheCategorysLengths()
+            Dim addOn As New TestAddOn(Nothing)
+            addOn.Start()
+            Dim provider = Belderio.Radiant.GenericMaterials.LoopCADData.Instance
+            Dim original = provider.SafeGetPanelStructure("SLAB_ON_GRADE")
+            Dim panel As New Belderio.Radiant.RadiantPanel With {.PanelStructure = original.Clone(), .TubeTypeID = "PEX_1_2"}
+            panel.PanelStructure.Name = "Edited"
+            panel.DefaultSpacing = Nothing
+            panel.TargetLength = Nothing
+
+            addOn.ResetPanelSettings(panel, Belderio.Radiant.ProjectCategoryEnum.Commercial)
+            Dim commercial = provider.MaxRecommendedCircuitLength(original, provider.SafeGetTubeType("PEX_1_2"), Belderio.Radiant.ProjectCategoryEnum.Commercial)
+            Assert.Equal(original.Name, panel.PanelStructure.Name)
+            Assert.NotSame(original, panel.PanelStructure)
+            Assert.Equal(panel.GetResetSpacing(), panel.DefaultSpacing)
+            Assert.NotNull(panel.DefaultSpacing)
+            Assert.Equal(commercial.TargetLength.Value, panel.TargetLength.Value, 6)
+            Assert.Equal(commercial.MaxLength.Value, panel.CircuitWarningLimit.Value, 6)
+
+            addOn.ResetPanelSettings(panel, Belderio.Radiant.ProjectCategoryEnum.Residential)
+            Dim residential = provider.MaxRecommendedCircuitLength(original, provider.SafeGetTubeType("PEX_1_2"), Belderio.Radiant.ProjectCategoryEnum.Residential)
+            Assert.NotEqual(commercial.TargetLength.Value, residential.TargetLength.Value)
+            Assert.Equal(residential.TargetLength.Value, panel.TargetLength.Value, 6)
+        End Sub
+
+        <Fact>
         Public Sub HeatlossMethods_LeavesOutLegacyOnlyWhenAsked()
             Dim addOn As New TestAddOn(Nothing, New FakeMethod("CSA F280-90", legacy:=True), New FakeMethod("ASHRAE"))
             Assert.Equal(2, LoopCADAddOnBase.HeatlossMethods(True).Count)
@@ -280,6 +320,32 @@ Namespace LoopCAD
                 Assert.Equal("mine", File.ReadAllText(Path.Combine(root, "2024", "sub", "a.xml")))
             Finally
                 Directory.Delete(root, True)
+            End Try
+        End Sub
+
+        Private Shared Function Texts(site As Belderio.CAD.Application.MenuSite) As List(Of String)
+            Return site.Items.Cast(Of DevComponents.DotNetBar.BaseItem)().Select(Function(i) i.Text).ToList()
+        End Function
+
+        <Fact>
+        Public Sub Start_PutsTheMenuCommandsInTheWindowsMenus_TestCommandsOnlyInPrototypeMode()
+            Dim aw = Belderio.CAD.Application.App.AW
+            Dim addOn As New TestAddOn(Nothing)
+            Try
+                For Each prototype In {False, True}
+                    aw.PrototypeMode = prototype
+                    Using form As New LoopCADDesktop
+                        aw.MainForm = form
+                        addOn.Start()
+                        Assert.Contains("Open from Template...", Texts(form.MenuSites.ToolsMenu))
+                        Assert.Contains("Select All Circuits", Texts(form.MenuSites.EditMenu))
+                        Assert.Contains("Create Price List File Report", Texts(form.MenuSites.AdvancedMenu))
+                        Assert.Equal(prototype, Texts(form.MenuSites.AdvancedMenu).Contains("Test Project Search"))
+                    End Using
+                Next
+            Finally
+                aw.MainForm = Nothing
+                aw.PrototypeMode = False
             End Try
         End Sub
 

@@ -13,11 +13,20 @@ Namespace Belderio.CAD.Document
         Inherits EventArgs
 
         Private ReadOnly m_Name As String
+        Private ReadOnly m_ViewID As Object
 
         ''' <summary>Makes the event data for the named transaction.</summary>
-        Public Sub New(ByVal name As String)
+        Public Sub New(ByVal name As String, Optional ByVal viewID As Object = Nothing)
             m_Name = name
+            m_ViewID = viewID
         End Sub
+
+        ''' <summary>The ID of the view the transaction was started from, or Nothing.</summary>
+        Public ReadOnly Property ViewID As Object
+            Get
+                Return m_ViewID
+            End Get
+        End Property
 
         ''' <summary>The name of the committed transaction.</summary>
         Public ReadOnly Property Name As String
@@ -51,7 +60,7 @@ Namespace Belderio.CAD.Document
 
     ''' <summary>The project's title block: name, number and notes.</summary>
     <Serializable()>
-    Public Class DocumentHeader
+    Public Class DocumentFileHeader
 
         Private m_Name As String = ""
         Private m_Number As String = ""
@@ -144,8 +153,8 @@ Namespace Belderio.CAD.Document
         Private m_DocumentType As DocumentType = DocumentType.Floorplan
         Private m_Floorplans As DocumentFloorplanCollection
         Private m_CurrentFloorplan As FloorplanDrawing
-        Private m_Zones As ZoneCollection
-        Private m_Header As New DocumentHeader
+        Private m_Zones As DocumentZoneCollection
+        Private m_Header As New DocumentFileHeader
         Private m_CreatedUsing As String = ""
         Private m_DesignSettings As New DesignSettings
         Private m_RadiantDesignDefaults As New RadiantDesignDefaults
@@ -164,11 +173,18 @@ Namespace Belderio.CAD.Document
         <NonSerialized()> Private m_IsReadOnly As Boolean
         <NonSerialized()> Private WithEvents m_UndoManager As UndoManager.DocumentUndoManager
         <NonSerialized()> Private m_TransactionName As String
+        <NonSerialized()> Private m_TransactionViewID As Object
         <NonSerialized()> Private m_SelectedObjects As EntityCollection
         <NonSerialized()> Private m_Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
         Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
+        Private m_Disclaimer As String = ""
+        Private m_RenderingSettings As New RenderingSettings
+        Private m_PlumbingDefaults As New PlumbingDefaults
+        <NonSerialized()> Private m_GenericStorage As New Dictionary(Of String, Object)
+        Private m_GenericStorageSaved As Byte()
+        Private m_Layers As Collections.LayersCollection = Collections.LayersCollection.CreateDefault()
 #End Region
 
 #Region "Events"
@@ -185,7 +201,7 @@ Namespace Belderio.CAD.Document
         ''' <summary>Makes an empty project with no floorplans.</summary>
         Public Sub New()
             m_Floorplans = New DocumentFloorplanCollection(Me)
-            m_Zones = New ZoneCollection(Me)
+            m_Zones = New DocumentZoneCollection(Me)
             m_UndoManager = New UndoManager.DocumentUndoManager()
             m_DesignSettings.AttachDocument(Me)
             m_RadiantDesignDefaults.AttachDocument(Me)
@@ -333,14 +349,14 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The zones of the project.</summary>
-        Public ReadOnly Property Zones As ZoneCollection
+        Public ReadOnly Property Zones As DocumentZoneCollection
             Get
                 Return m_Zones
             End Get
         End Property
 
         ''' <summary>The project's title block.</summary>
-        Public ReadOnly Property Header As DocumentHeader
+        Public ReadOnly Property Header As DocumentFileHeader
             Get
                 Return m_Header
             End Get
@@ -416,6 +432,52 @@ Namespace Belderio.CAD.Document
             End Get
             Set(value As String)
                 m_CurrentViewName = value
+            End Set
+        End Property
+
+        ''' <summary>The project's layers: which entities are drawn and can be picked.</summary>
+        Public ReadOnly Property Layers As Collections.LayersCollection
+            Get
+                Return m_Layers
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Values other parts of the program keep with the project (report choices ...), by section
+        ''' and name; reading a value never written gives the default.
+        ''' </summary>
+        Public Property GenericStorage(ByVal section As String, ByVal name As String, Optional ByVal defaultValue As Object = Nothing) As Object
+            Get
+                Dim value As Object = Nothing
+                If m_GenericStorage.TryGetValue((section & "." & name).ToLowerInvariant(), value) Then Return value
+                Return defaultValue
+            End Get
+            Set(value As Object)
+                m_GenericStorage((section & "." & name).ToLowerInvariant()) = value
+            End Set
+        End Property
+
+        ''' <summary>How the project is drawn.</summary>
+        Public ReadOnly Property RenderingSettings As RenderingSettings
+            Get
+                Return m_RenderingSettings
+            End Get
+        End Property
+
+        ''' <summary>The defaults of the project's pipe networks.</summary>
+        Public ReadOnly Property PlumbingDefaults As PlumbingDefaults
+            Get
+                Return m_PlumbingDefaults
+            End Get
+        End Property
+
+        ''' <summary>The disclaimer printed on the project's reports.</summary>
+        Public Property Disclaimer As String
+            Get
+                Return m_Disclaimer
+            End Get
+            Set(value As String)
+                m_Disclaimer = value
             End Set
         End Property
 
@@ -558,6 +620,13 @@ Namespace Belderio.CAD.Document
             Return fp.StructureType <> HeatLoss.FloorplanStructureType.Basement AndAlso fp.StructureType <> HeatLoss.FloorplanStructureType.CrawlSpace
         End Function
 
+        ''' <summary>The ducts of every floorplan.</summary>
+        Public ReadOnly Property AllDucts As List(Of AirDuct)
+            Get
+                Return m_Floorplans.SelectMany(Function(fp) fp.Entities.OfType(Of AirDuct)()).ToList()
+            End Get
+        End Property
+
         ''' <summary>The pipes of every floorplan.</summary>
         Public ReadOnly Property AllPipes As List(Of Pipe)
             Get
@@ -584,12 +653,20 @@ Namespace Belderio.CAD.Document
             m_UndoManager.BeginTransaction(name)
         End Sub
 
+        ''' <summary>Opens a named transaction started from the given view (the view's ID is reported with it).</summary>
+        Public Sub BeginTransaction(ByVal name As String, ByVal viewID As Object)
+            If Not m_UndoManager.InTransaction Then m_TransactionViewID = viewID
+            BeginTransaction(name)
+        End Sub
+
         ''' <summary>Closes the open transaction; if it changed anything the project is dirty and TransactionComplete is raised.</summary>
         Public Sub CommitTransaction()
             Dim name = m_TransactionName
+            Dim viewID = m_TransactionViewID
+            m_TransactionViewID = Nothing
             If m_UndoManager.CommitTransaction() Then
                 m_IsDirty = True
-                If Not m_UndoManager.SuspendTransactionEvents Then RaiseEvent TransactionComplete(Me, New TransactionEventArgs(name))
+                If Not m_UndoManager.SuspendTransactionEvents Then RaiseEvent TransactionComplete(Me, New TransactionEventArgs(name, viewID))
             End If
         End Sub
 
@@ -802,8 +879,36 @@ Namespace Belderio.CAD.Document
             Return New NetDataContractSerializer(New StreamingContext(StreamingContextStates.File), Integer.MaxValue, False, Formatters.FormatterAssemblyStyle.Simple, New FieldSurrogateSelector())
         End Function
 
+        ' The values kept by section and name go into the file as a compressed Storage, which keeps
+        ' each value's type.
+        <OnSerializing()>
+        Private Sub OnSerializing(ByVal context As StreamingContext)
+            Dim s As New Library.Storage
+            For Each kv In m_GenericStorage
+                Try
+                    s.WriteValue(kv.Key, kv.Value)
+                Catch ex As ArgumentException
+                    ' A value Storage cannot hold is kept for this session only.
+                End Try
+            Next
+            Using ms As New MemoryStream
+                s.SaveCompressedStream(ms)
+                m_GenericStorageSaved = ms.ToArray()
+            End Using
+        End Sub
+
         <OnDeserialized()>
         Private Sub OnDeserialized(ByVal context As StreamingContext)
+            m_GenericStorage = New Dictionary(Of String, Object)
+            If m_GenericStorageSaved IsNot Nothing Then
+                Dim s As New Library.Storage
+                Using ms As New MemoryStream(m_GenericStorageSaved)
+                    s.LoadCompressedStream(ms)
+                End Using
+                For Each key In s.Keys
+                    m_GenericStorage(key) = s.ReadObject(key)
+                Next
+            End If
             m_UndoManager = New UndoManager.DocumentUndoManager()
             m_Filename = ""
         End Sub

@@ -15,6 +15,45 @@ Namespace Belderio.CAD.Document
         Private m_Room As Room
         Private m_NumCircuits As Integer = 1
         Private m_GeneratedCircuits As New List(Of Circuit)
+        Private m_EntrySpacing As Double = 2
+
+        ''' <summary>The colour index of the entry's circuits (see RenderingSettings.GetNextCircuitColorIndex).</summary>
+        Public Property ColorIndex As Integer
+
+        ''' <summary>The tube spacing of the layout from this entry, or Nothing to use the area's settings.</summary>
+        Public Property LayoutSpacing As Units.Measure(Of Units.UnitLength)
+
+        ''' <summary>The ID of the manifold the entry's circuits are meant for before any is drawn, or Nothing.</summary>
+        Public Property VirtualManifoldID As Guid?
+
+        ''' <summary>True when any of the entry's circuits has a leader run to its manifold.</summary>
+        Public ReadOnly Property HasLeaders As Boolean
+            Get
+                Return GetAttachedCircuits().Any(Function(c) c.LeaderLength > 0)
+            End Get
+        End Property
+
+        ''' <summary>The manifold of the entry's floorplan nearest the middle of the entry line, or Nothing.</summary>
+        Public Function GetNearestManifold() As Manifold
+            If Floorplan Is Nothing OrElse m_Vector Is Nothing Then Return Nothing
+            Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
+            Return Floorplan.Manifolds.OrderBy(Function(m) m.Point.DistancePointToPoint(mid)).FirstOrDefault()
+        End Function
+
+        ''' <summary>The straight distance from the middle of the entry line to the nearest manifold, or Nothing with no manifold.</summary>
+        Public Function EstimatedDistanceToManifold() As Units.Measure(Of Units.UnitLength)
+            Dim m = GetNearestManifold()
+            If m Is Nothing Then Return Nothing
+            Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
+            Return Floorplan.ConvertFromWorld(mid.DistancePointToPoint(m.Point))
+        End Function
+
+        ''' <summary>The area circuits are laid out in at the point: a circuit area first, else a room or snow melt area; Nothing when none.</summary>
+        Public Shared Function FindCircuitArea(ByVal floorplan As FloorplanDrawing, ByVal p As PointG) As ICircuitLayoutArea
+            Dim area = floorplan.CircuitAreaEntities.FindAreaAtPoint(p)
+            If area IsNot Nothing Then Return area
+            Return floorplan.CircuitLayoutAreas.FindAreaAtPoint(p)
+        End Function
 
         ''' <summary>Makes an entry with no line and no room.</summary>
         Public Sub New()
@@ -63,6 +102,28 @@ Namespace Belderio.CAD.Document
                 Return m_GeneratedCircuits.Count > 0
             End Get
         End Property
+
+        ''' <summary>The spacing of the tubes where they enter.</summary>
+        Public Property EntrySpacing As Units.Measure(Of Units.UnitLength)
+            Get
+                Return m_EntrySpacing * Units.UnitLength.Inches
+            End Get
+            Set(value As Units.Measure(Of Units.UnitLength))
+                m_EntrySpacing = value.ConvertTo(Units.UnitLength.Inches)
+            End Set
+        End Property
+
+        ''' <summary>The room of the entry's floorplan that holds the middle of the entry line (or touches it), or Nothing.</summary>
+        Public Function FindRoom() As Room
+            If Floorplan Is Nothing OrElse m_Vector Is Nothing Then Return Nothing
+            Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
+            Return Floorplan.Rooms.FindRoomAtPoint(mid)
+        End Function
+
+        ''' <summary>Makes the entry's room the one its line is in now.</summary>
+        Public Sub UpdateRoomRef()
+            m_Room = FindRoom()
+        End Sub
 
         ''' <summary>How circuits are laid out from this entry: its room's settings.</summary>
         Public ReadOnly Property LayoutSettings As CircuitLayoutSettings

@@ -32,6 +32,7 @@ Namespace Belderio.CAD.Document
         Private m_MinCoolingSupplyWaterTemp As Double = 55
         Private m_MinCoolingFloorSurfaceTemp As Double = 66
         Private m_Cooling_DefaultDeltaT As Double = 5
+        Private m_Heating_DefaultDeltaT As Double = 20
         Private m_MinCircuitFlowMode As CircuitMinFlowMode = CircuitMinFlowMode.MinCircuitFlow
         Private m_MinCircuitFlow As Double = 0.2
         Private m_MinCircuitVelocity As Double = 0.5
@@ -40,6 +41,14 @@ Namespace Belderio.CAD.Document
         Private m_MaxNumCircuits_SSMode As Integer = 12
         Private m_SupplyReturnDefaults As New SupplyReturn.SupplyReturnDefaults
         Private m_DefaultHeatingFluid As Radiant.Fluid
+        Private m_SnowMeltSettings As New SnowMeltSettings
+        Private m_DefaultManifoldSettings As New Radiant.ManifoldSettings
+        Private m_DefaultSnowMeltManifoldSettings As New Radiant.ManifoldSettings
+        Private m_DefaultWaterTempControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
+        Private m_DefaultSnowMeltWaterTempControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
+        Private m_CoilMappingSettings As New Radiant.CoilMappingSettings
+        Private m_MaterialsSettings As New Radiant.MaterialsSettings
+        Private m_AutoPipeSizingSettings As New Radiant.Calculations.PipeSizingSettings
         Private m_DefaultSnowMeltFluid As Radiant.Fluid
 #End Region
 
@@ -228,6 +237,16 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
+        ''' <summary>The supply-to-return temperature drop of heating circuits.</summary>
+        Public Property Heating_DefaultDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return m_Heating_DefaultDeltaT * UnitTemperatureDiff.Fahernheit
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Heating_DefaultDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+            End Set
+        End Property
+
         ''' <summary>The supply-to-return temperature difference of cooling circuits.</summary>
         Public Property Cooling_DefaultDeltaT As Measure(Of UnitTemperatureDiff)
             Get
@@ -261,6 +280,83 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
+        ''' <summary>The manifold model and fittings new heating and cooling manifolds get.</summary>
+        Public Property DefaultManifoldSettings As Radiant.ManifoldSettings
+            Get
+                Return m_DefaultManifoldSettings
+            End Get
+            Set(value As Radiant.ManifoldSettings)
+                m_DefaultManifoldSettings = value
+            End Set
+        End Property
+
+        ''' <summary>The manifold model and fittings new snow melt manifolds get.</summary>
+        Public Property DefaultSnowMeltManifoldSettings As Radiant.ManifoldSettings
+            Get
+                Return m_DefaultSnowMeltManifoldSettings
+            End Get
+            Set(value As Radiant.ManifoldSettings)
+                m_DefaultSnowMeltManifoldSettings = value
+            End Set
+        End Property
+
+        ''' <summary>How new heating and cooling supplies control their water temperature.</summary>
+        Public Property DefaultWaterTempControlSchemeSettings As Radiant.WaterTempControlSchemeSettings
+            Get
+                Return m_DefaultWaterTempControlSchemeSettings
+            End Get
+            Set(value As Radiant.WaterTempControlSchemeSettings)
+                m_DefaultWaterTempControlSchemeSettings = value
+            End Set
+        End Property
+
+        ''' <summary>How new snow melt supplies control their water temperature.</summary>
+        Public Property DefaultSnowMeltWaterTempControlSchemeSettings As Radiant.WaterTempControlSchemeSettings
+            Get
+                Return m_DefaultSnowMeltWaterTempControlSchemeSettings
+            End Get
+            Set(value As Radiant.WaterTempControlSchemeSettings)
+                m_DefaultSnowMeltWaterTempControlSchemeSettings = value
+            End Set
+        End Property
+
+        ''' <summary>How circuits are mapped to tubing coils.</summary>
+        Public Property CoilMappingSettings As Radiant.CoilMappingSettings
+            Get
+                Return m_CoilMappingSettings
+            End Get
+            Set(value As Radiant.CoilMappingSettings)
+                m_CoilMappingSettings = value
+            End Set
+        End Property
+
+        ''' <summary>The materials list settings.</summary>
+        Public Property MaterialsSettings As Radiant.MaterialsSettings
+            Get
+                Return m_MaterialsSettings
+            End Get
+            Set(value As Radiant.MaterialsSettings)
+                m_MaterialsSettings = value
+            End Set
+        End Property
+
+        ''' <summary>How pipes are sized automatically.</summary>
+        Public ReadOnly Property AutoPipeSizingSettings As Radiant.Calculations.PipeSizingSettings
+            Get
+                Return m_AutoPipeSizingSettings
+            End Get
+        End Property
+
+        ''' <summary>The snow melt design settings.</summary>
+        Public Property SnowMeltSettings As SnowMeltSettings
+            Get
+                Return m_SnowMeltSettings
+            End Get
+            Set(value As SnowMeltSettings)
+                m_SnowMeltSettings = value
+            End Set
+        End Property
+
         ''' <summary>The defaults of the supply and return piping.</summary>
         Public ReadOnly Property SupplyReturnDefaults As SupplyReturn.SupplyReturnDefaults
             Get
@@ -277,58 +373,6 @@ Namespace Belderio.CAD.Document
             c.m_SupplyReturnDefaults.RestoreState(m_SupplyReturnDefaults.SaveState())
             Return c
         End Function
-
-    End Class
-
-End Namespace
-
-Namespace Belderio.CAD.Document.SupplyReturn
-
-    ''' <summary>The defaults of the supply and return piping between source and manifolds.</summary>
-    <Serializable()>
-    Public Class SupplyReturnDefaults
-        Inherits CADObjectBase
-
-        Private m_SRTubeFamilyID As String = ""
-        Private m_IncludeStraightLengths As Boolean = True
-        Private m_SRPipeFactor As Double = 1.0
-
-        ''' <summary>Supply and return defaults belong to the radiant defaults, not to a document directly.</summary>
-        Public Overrides ReadOnly Property Document As CADDocument
-            Get
-                Return Nothing
-            End Get
-        End Property
-
-        ''' <summary>The tube family the supply and return pipes are made of (its ID).</summary>
-        Public Property SRTubeFamilyID As String
-            Get
-                Return m_SRTubeFamilyID
-            End Get
-            Set(value As String)
-                m_SRTubeFamilyID = value
-            End Set
-        End Property
-
-        ''' <summary>Whether straight pipe lengths are listed in the materials.</summary>
-        Public Property IncludeStraightLengths As Boolean
-            Get
-                Return m_IncludeStraightLengths
-            End Get
-            Set(value As Boolean)
-                m_IncludeStraightLengths = value
-            End Set
-        End Property
-
-        ''' <summary>The factor drawn pipe lengths are multiplied by for the materials (fittings, waste).</summary>
-        Public Property SRPipeFactor As Double
-            Get
-                Return m_SRPipeFactor
-            End Get
-            Set(value As Double)
-                m_SRPipeFactor = value
-            End Set
-        End Property
 
     End Class
 

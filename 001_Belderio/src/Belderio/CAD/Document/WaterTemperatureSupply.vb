@@ -22,6 +22,29 @@ Namespace Belderio.CAD.Document
         Private m_IsUserCoolingTemp As Boolean
         Private m_Fluid As Radiant.Fluid
         Private m_IsSnowMelt As Boolean
+
+        ''' <summary>A fluid set for this supply instead of the project's default, or Nothing.</summary>
+        Public Property FluidOverride As Radiant.Fluid
+
+        ''' <summary>The pump chosen for the supply (its model ID), or empty.</summary>
+        Public Property PumpModelID As String = ""
+
+        ''' <summary>The mixing valve chosen for the supply (its ID), or empty.</summary>
+        Public Property ValveID As String = ""
+
+        ''' <summary>The heat exchanger chosen for the supply (its ID), or empty.</summary>
+        Public Property HeatExchangerID As String = ""
+        Private m_ControlSchemeSettings As New Radiant.WaterTempControlSchemeSettings
+
+        ''' <summary>How the supply controls its water temperature.</summary>
+        Public Property ControlSchemeSettings As Radiant.WaterTempControlSchemeSettings
+            Get
+                Return m_ControlSchemeSettings
+            End Get
+            Set(value As Radiant.WaterTempControlSchemeSettings)
+                m_ControlSchemeSettings = value
+            End Set
+        End Property
 #End Region
 
         ''' <summary>Makes an unnamed supply.</summary>
@@ -119,6 +142,14 @@ Namespace Belderio.CAD.Document
             Set(value As Boolean)
                 m_IsUserCoolingTemp = value
             End Set
+        End Property
+
+        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
+        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
+            Get
+                If m_Document Is Nothing Then Return RadiantDesignMode.Heating
+                Return m_Document.RadiantDesignDefaults.PrimaryDesignMode
+            End Get
         End Property
 
         ''' <summary>True for a supply of snow melt manifolds.</summary>

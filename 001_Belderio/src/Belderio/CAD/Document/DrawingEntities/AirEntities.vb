@@ -34,6 +34,46 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     End Class
 
+    ''' <summary>A duct riser: a vertical duct at a point, carrying supply or return air between levels.</summary>
+    <Serializable()>
+    Public Class DuctRiser
+        Inherits CADEntity
+
+        Private m_Point As PointG = New PointG(0, 0)
+        Private m_SystemType As ConnectorSystemSubType
+
+        ''' <summary>Makes a riser of the given side of the air system.</summary>
+        Public Sub New(ByVal systemType As ConnectorSystemSubType)
+            m_SystemType = systemType
+        End Sub
+
+        ''' <summary>Where the riser is, in world coordinates.</summary>
+        Public Property Point As PointG
+            Get
+                Return m_Point
+            End Get
+            Set(value As PointG)
+                m_Point = value
+            End Set
+        End Property
+
+        ''' <summary>The side of the air system the riser carries.</summary>
+        Public Property SystemType As ConnectorSystemSubType
+            Get
+                Return m_SystemType
+            End Get
+            Set(value As ConnectorSystemSubType)
+                m_SystemType = value
+            End Set
+        End Property
+
+        ''' <summary>The riser's point (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return {m_Point}
+        End Function
+
+    End Class
+
     ''' <summary>The air handler (furnace, fan coil) of a forced-air system, with the ducts it feeds.</summary>
     <Serializable()>
     Public Class AirHandler
@@ -66,6 +106,16 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public ReadOnly Property ReturnDucts As List(Of AirDuct)
             Get
                 Return m_ReturnDucts
+            End Get
+        End Property
+
+        ''' <summary>The supply connector (middle of the right side, air out) and the return connector (middle of the left side, air in).</summary>
+        Public Overrides ReadOnly Property Connectors As ConnectorCollection
+            Get
+                Dim sp As New PointG(m_Point.X + m_Width / 2, m_Point.Y), rp As New PointG(m_Point.X - m_Width / 2, m_Point.Y)
+                Return New ConnectorCollection From {
+                    New Connector(Me, sp, New Vector(sp, New PointG(sp.X + 1, sp.Y)), ConnectorSystemDomain.Ducting, ConnectorSystemSubType.DuctSupply, ConnectorFlowDirection.FlowOutOfNode),
+                    New Connector(Me, rp, New Vector(rp, New PointG(rp.X - 1, rp.Y)), ConnectorSystemDomain.Ducting, ConnectorSystemSubType.DuctReturn, ConnectorFlowDirection.FlowIntoNode)}
             End Get
         End Property
 
@@ -139,6 +189,18 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property Area As Measure(Of UnitArea)
             Get
                 Return (m_Width * m_Length) * UnitArea.Inches2
+            End Get
+        End Property
+
+        ''' <summary>The grill's one connector, at its centre: air comes in to a supply grill, leaves a return grill.</summary>
+        Public Overrides ReadOnly Property Connectors As ConnectorCollection
+            Get
+                Dim a = m_RotationDeg * Math.PI / 180
+                Dim isSupply = TypeOf Me Is SupplyAirGrill
+                Return New ConnectorCollection From {
+                    New Connector(Me, m_Point, New Vector(m_Point, New PointG(m_Point.X + Math.Cos(a), m_Point.Y + Math.Sin(a))), ConnectorSystemDomain.Ducting,
+                                  If(isSupply, ConnectorSystemSubType.DuctSupply, ConnectorSystemSubType.DuctReturn),
+                                  If(isSupply, ConnectorFlowDirection.FlowIntoNode, ConnectorFlowDirection.FlowOutOfNode))}
             End Get
         End Property
 

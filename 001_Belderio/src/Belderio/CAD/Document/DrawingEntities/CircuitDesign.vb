@@ -22,6 +22,66 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_ValveSetting As String = ""
         Private m_GeneratedByID As Guid
         Private m_IsVirtualManifold As Boolean
+        Private m_ValidateFlag As Boolean
+        Private m_DeltaTMode As CircuitDeltaTMode = CircuitDeltaTMode.DefaultDeltaT
+#End Region
+
+        ''' <summary>How the circuit's temperature drop is set.</summary>
+        Public Property DeltaTMode As CircuitDeltaTMode
+            Get
+                Return m_DeltaTMode
+            End Get
+            Set(value As CircuitDeltaTMode)
+                m_DeltaTMode = value
+            End Set
+        End Property
+
+#Region "Path-derived"
+        ''' <summary>The region the circuit covers: the polygon through its path's points.</summary>
+        Public ReadOnly Property PermimeterPolygon As CAD.Geometry.Polygon
+            Get
+                Return New CAD.Geometry.Polygon(m_Polyline.Points.Select(Function(p) p.Clone()))
+            End Get
+        End Property
+
+        ''' <summary>Where errors about the circuit are marked: the start of its path (the origin for an empty path).</summary>
+        Public ReadOnly Property DefaultErrorLocation As CAD.Geometry.PointG
+            Get
+                If m_Polyline.Points.Count = 0 Then Return New CAD.Geometry.PointG(0, 0)
+                Return m_Polyline.StartPoint
+            End Get
+        End Property
+
+        ''' <summary>Tidies the path after an edit (repeated points dropped) and marks the document's circuit split out of date.</summary>
+        Public Sub Regen()
+            m_Polyline.RemoveSequentialDuplicatePoints()
+            If Document IsNot Nothing Then Document.RadiantHeatingSystem.InvalidateCircuitSegments()
+        End Sub
+
+        ''' <summary>Gives another circuit this one's manifold, zone, colour, tube, fluid and design values (not its path or number).</summary>
+        Public Sub CopyPropertiesTo(ByVal other As Circuit)
+            other.m_Manifold = m_Manifold
+            other.m_ManifoldID = m_ManifoldID
+            other.m_IsVirtualManifold = m_IsVirtualManifold
+            other.m_Zone = m_Zone
+            other.m_Color = m_Color
+            other.m_TubeTypeID = m_TubeTypeID
+            other.m_Fluid = m_Fluid
+            other.m_Heating_DesignDeltaT = m_Heating_DesignDeltaT
+            other.m_Cooling_DesignDeltaT = m_Cooling_DesignDeltaT
+            other.m_HasActuator = m_HasActuator
+            other.m_GeneratedByID = m_GeneratedByID
+        End Sub
+
+        ''' <summary>A mark set by validation on circuits it found in error.</summary>
+        Public Property ValidateFlag As Boolean
+            Get
+                Return m_ValidateFlag
+            End Get
+            Set(value As Boolean)
+                m_ValidateFlag = value
+            End Set
+        End Property
 #End Region
 
 #Region "Design values"
@@ -240,6 +300,87 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_IsSnowMelt As Boolean
         Private m_UserFlowRate As Double
         Private m_HeightAboveFloor As Double = 24
+        Private m_Heating_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+        Private m_Cooling_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+
+        ''' <summary>The heating temperature drop the manifold's circuits are designed for: its own when set, else the project's (20 °F with no project).</summary>
+        Public Property Heating_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                If m_Heating_DesignDeltaT IsNot Nothing Then Return m_Heating_DesignDeltaT
+                If Document Is Nothing Then Return 20 * UnitTemperatureDiff.Fahernheit
+                Return Document.RadiantDesignDefaults.Heating_DefaultDeltaT
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Heating_DesignDeltaT = value
+            End Set
+        End Property
+
+        ''' <summary>The cooling temperature rise the manifold's circuits are designed for: its own when set, else the project's (5 °F with no project).</summary>
+        Public Property Cooling_DesignDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                If m_Cooling_DesignDeltaT IsNot Nothing Then Return m_Cooling_DesignDeltaT
+                If Document Is Nothing Then Return 5 * UnitTemperatureDiff.Fahernheit
+                Return Document.RadiantDesignDefaults.Cooling_DefaultDeltaT
+            End Get
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Cooling_DesignDeltaT = value
+            End Set
+        End Property
+
+        ''' <summary>True when the manifold has its own heating design temperature drop.</summary>
+        Public ReadOnly Property Heating_HasCustomDesignDeltaT As Boolean
+            Get
+                Return m_Heating_DesignDeltaT IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>True when the manifold has its own cooling design temperature rise.</summary>
+        Public ReadOnly Property Cooling_HasCustomDesignDeltaT As Boolean
+            Get
+                Return m_Cooling_DesignDeltaT IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>Drops the manifold's own design temperature differences: it follows the project's again.</summary>
+        Public Sub ResetDesignDeltaT()
+            m_Heating_DesignDeltaT = Nothing
+            m_Cooling_DesignDeltaT = Nothing
+        End Sub
+
+        ''' <summary>The rooms the manifold's circuits run through.</summary>
+        Public ReadOnly Property RoomsServed As Building.RoomCollection
+            Get
+                Dim result As New Building.RoomCollection
+                For Each c In Circuits
+                    For Each r In c.RoomsServed
+                        If Not result.Contains(r) Then result.Add(r)
+                    Next
+                Next
+                Return result
+            End Get
+        End Property
+        Private m_SupplyReturnInfo As New Radiant.SupplyReturn.SupplyReturnInformation
+        Private m_ManifoldSettings As New ManifoldSettings
+
+        ''' <summary>The supply and return piping from the source to this manifold.</summary>
+        Public Property SupplyReturnInfo As Radiant.SupplyReturn.SupplyReturnInformation
+            Get
+                Return m_SupplyReturnInfo
+            End Get
+            Set(value As Radiant.SupplyReturn.SupplyReturnInformation)
+                m_SupplyReturnInfo = value
+            End Set
+        End Property
+
+        ''' <summary>The manifold's model and fittings.</summary>
+        Public Property ManifoldSettings As ManifoldSettings
+            Get
+                Return m_ManifoldSettings
+            End Get
+            Set(value As ManifoldSettings)
+                m_ManifoldSettings = value
+            End Set
+        End Property
 
         ''' <summary>The height of the manifold's ports above the floor.</summary>
         Public Property HeightAboveFloor As Measure(Of UnitLength)
@@ -249,6 +390,16 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Set(value As Measure(Of UnitLength))
                 m_HeightAboveFloor = value.ConvertTo(UnitLength.Inches)
             End Set
+        End Property
+
+        ''' <summary>The supply connector (at the first end of the port line) and the return connector (at the other).</summary>
+        Public Overrides ReadOnly Property Connectors As ConnectorCollection
+            Get
+                Dim v = Vector
+                Return New ConnectorCollection From {
+                    New Connector(Me, v.Point1, New CAD.Geometry.Vector(v.Point1, New CAD.Geometry.PointG(2 * v.X1 - v.X2, 2 * v.Y1 - v.Y2)), ConnectorSystemDomain.SupplyReturn, ConnectorSystemSubType.DuctSupply, ConnectorFlowDirection.FlowIntoNode),
+                    New Connector(Me, v.Point2, New CAD.Geometry.Vector(v.Point2, New CAD.Geometry.PointG(2 * v.X2 - v.X1, 2 * v.Y2 - v.Y1)), ConnectorSystemDomain.SupplyReturn, ConnectorSystemSubType.DuctReturn, ConnectorFlowDirection.FlowOutOfNode)}
+            End Get
         End Property
 
         ''' <summary>The connected circuits by number.</summary>
@@ -300,6 +451,59 @@ Namespace Belderio.CAD.Document.DrawingEntities
                     total = total + c.FlowRate
                 Next
                 Return total
+            End Get
+        End Property
+
+        ''' <summary>The line of the manifold's ports: 24 in long, centred on its point, turned by its rotation.</summary>
+        Public ReadOnly Property Vector As CAD.Geometry.Vector
+            Get
+                Dim a = m_Rotation * Math.PI / 180, h = 12.0
+                Return New CAD.Geometry.Vector(m_Point.X - h * Math.Cos(a), m_Point.Y - h * Math.Sin(a), m_Point.X + h * Math.Cos(a), m_Point.Y + h * Math.Sin(a))
+            End Get
+        End Property
+
+        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
+        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
+            Get
+                If Document Is Nothing Then Return RadiantDesignMode.Heating
+                Return Document.RadiantDesignDefaults.PrimaryDesignMode
+            End Get
+        End Property
+
+        ''' <summary>True when the supply feeding the manifold heats (or, with no supply, the project's system does).</summary>
+        Public ReadOnly Property IsRadiantHeating As Boolean
+            Get
+                If m_WaterTemperatureSupply IsNot Nothing Then Return m_WaterTemperatureSupply.IsHeatingEnabled
+                Return Document Is Nothing OrElse Document.RadiantDesignDefaults.IsHeatingEnabled
+            End Get
+        End Property
+
+        ''' <summary>True when the supply feeding the manifold cools (or, with no supply, the project's system does).</summary>
+        Public ReadOnly Property IsRadiantCooling As Boolean
+            Get
+                If m_WaterTemperatureSupply IsNot Nothing Then Return m_WaterTemperatureSupply.IsCoolingEnabled
+                Return Document IsNot Nothing AndAlso Document.RadiantDesignDefaults.IsCoolingEnabled
+            End Get
+        End Property
+
+        ''' <summary>The largest head loss of the manifold's circuits.</summary>
+        Public ReadOnly Property MaxCircuitHeadloss As Measure(Of UnitPressure)
+            Get
+                Return Circuits.MaxHeadloss
+            End Get
+        End Property
+
+        ''' <summary>The largest heating temperature drop of the manifold's circuits.</summary>
+        Public ReadOnly Property Heating_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return Circuits.MaxDeltaT
+            End Get
+        End Property
+
+        ''' <summary>The largest cooling temperature rise of the manifold's circuits.</summary>
+        Public ReadOnly Property Cooling_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Return Circuits.Cooling_MaxDeltaT
             End Get
         End Property
 

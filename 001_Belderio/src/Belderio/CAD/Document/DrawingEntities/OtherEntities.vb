@@ -77,6 +77,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_TubeFamilyID As String = ""
         Private m_AutoSize As Boolean = True
         Private m_SuppliedByOthers As Boolean
+
+        ''' <summary>True for flexible pipe (no fittings at bends).</summary>
+        Public Property IsFlexPipe As Boolean
+
+        ''' <summary>Whether the pipe's height follows its ends automatically.</summary>
+        Public Property AutoHeight As Boolean = True
         Private m_FlowRate As Double
 
         ''' <summary>The tube the pipe is made of (its ID).</summary>
@@ -272,6 +278,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Inherits CADEntity
 
         Private m_Point As PointG
+        Private m_Domain As ConnectorSystemDomain = ConnectorSystemDomain.SupplyReturn
+
+        ''' <summary>The system the source feeds.</summary>
+        Public Property Domain As ConnectorSystemDomain
+            Get
+                Return m_Domain
+            End Get
+            Set(value As ConnectorSystemDomain)
+                m_Domain = value
+            End Set
+        End Property
 
         ''' <summary>Makes a water source at the given point.</summary>
         Public Sub New(ByVal point As PointG)
@@ -298,13 +315,112 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' <summary>An outdoor area kept free of snow by radiant tubing, drawn as a polygon.</summary>
     <Serializable()>
     Public Class SnowMeltArea
-        Inherits CADEntity
+        Inherits FloorplanEntity
         Implements IRadiantArea, ICircuitLayoutArea
 
         Private m_Polygon As Polygon
         Private m_LayoutSettings As New CircuitLayoutSettings
         Private m_CircuitEntry As CircuitEntry
         Private m_IsHeated As Boolean = True
+        Private m_QuickDesignManifold As Manifold
+        Private m_FloorRadiantPanel As RoomFloorRadiantPanel
+
+        ''' <summary>Whether the user's unit load is used instead of the worked-out one.</summary>
+        Public Property IsUserUnitLoad As Boolean
+
+        ''' <summary>The snow melting load per area the user set, or Nothing.</summary>
+        Public Property UserUnitLoad As Measure(Of UnitPowerFlux)
+
+        ''' <summary>The snow melting load per area worked out by the snow melt method.</summary>
+        Public Property CalculatedUnitLoad As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+
+        ''' <summary>The snow melting load per area: the user's when chosen and set, else the worked-out one.</summary>
+        Public ReadOnly Property UnitLoad As Measure(Of UnitPowerFlux)
+            Get
+                If IsUserUnitLoad AndAlso UserUnitLoad IsNot Nothing Then Return UserUnitLoad
+                Return CalculatedUnitLoad
+            End Get
+        End Property
+
+        ''' <summary>The snow melting load: unit load x area.</summary>
+        Public ReadOnly Property SnowMeltLoad As Measure(Of UnitPower)
+            Get
+                Return UnitLoad * Area
+            End Get
+        End Property
+
+        ''' <summary>The heat lost downward from the slab.</summary>
+        Public Property Backloss As Measure(Of UnitPower) = UnitPower.Zero
+
+        ''' <summary>The back loss as a percentage of the snow melting load, when set by hand.</summary>
+        Public Property ManualBacklossPercent As Double
+
+        ''' <summary>The load the tubing must supply: snow melting load + back loss.</summary>
+        Public ReadOnly Property TotalLoad As Measure(Of UnitPower)
+            Get
+                Return SnowMeltLoad + Backloss
+            End Get
+        End Property
+
+        ''' <summary>The heated area of the slab (its panel's heated area).</summary>
+        Public ReadOnly Property HeatedArea As Measure(Of UnitArea)
+            Get
+                Return RadiantPanel.HeatedArea
+            End Get
+        End Property
+
+        ''' <summary>True when the area is heated: snow melt areas are heated by tubing only.</summary>
+        Public ReadOnly Property IsRadiantHeating As Boolean Implements IRadiantArea.IsRadiantHeating
+            Get
+                Return m_IsHeated
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant (snow melt) panel and its design values.</summary>
+        Public ReadOnly Property RadiantPanel As RoomFloorRadiantPanel Implements IRadiantArea.RadiantPanel
+            Get
+                If m_FloorRadiantPanel Is Nothing Then m_FloorRadiantPanel = New RoomFloorRadiantPanel(Me)
+                Return m_FloorRadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property FloorRadiantPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property FloorHeatingPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's main heating panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property MainHeatingPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The area's radiant panel (same as RadiantPanel).</summary>
+        Public ReadOnly Property SnowMeltPanel As RoomFloorRadiantPanel
+            Get
+                Return RadiantPanel
+            End Get
+        End Property
+
+        ''' <summary>The manifold the quick design gives the area's circuits, or Nothing.</summary>
+        Public Property QuickDesignManifold As Manifold Implements IRadiantArea.QuickDesignManifold
+            Get
+                Return m_QuickDesignManifold
+            End Get
+            Set(value As Manifold)
+                m_QuickDesignManifold = value
+            End Set
+        End Property
 
         ''' <summary>Makes a snow melt area with an empty outline.</summary>
         Public Sub New()
@@ -412,6 +528,18 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private ReadOnly Property LayoutDocument As CADDocument Implements ICircuitLayoutArea.Document
             Get
                 Return Document
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutDrawing As CADDrawing Implements ICircuitLayoutArea.Drawing
+            Get
+                Return ParentDrawing
+            End Get
+        End Property
+
+        Private ReadOnly Property LayoutIsInDocument As Boolean Implements ICircuitLayoutArea.IsInDocument
+            Get
+                Return Document IsNot Nothing
             End Get
         End Property
 
@@ -574,6 +702,48 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Return result
             End Get
         End Property
+
+    End Class
+
+    ''' <summary>An obstacle in a room that circuits keep out of (an island, a tub ...), drawn as a polygon.</summary>
+    <Serializable()>
+    Public Class RoomObject
+        Inherits CADEntity
+
+        Private m_Polygon As Polygon
+
+        ''' <summary>Makes an obstacle with the given outline.</summary>
+        Public Sub New(ByVal polygon As Polygon)
+            m_Polygon = polygon
+        End Sub
+
+        ''' <summary>The obstacle's outline, in world coordinates.</summary>
+        Public Property Polygon As Polygon
+            Get
+                Return m_Polygon
+            End Get
+            Set(value As Polygon)
+                m_Polygon = value
+            End Set
+        End Property
+
+        ''' <summary>The outline's points (moved by Translate and Transform).</summary>
+        Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
+            Return m_Polygon.Points
+        End Function
+
+    End Class
+
+    ''' <summary>A list of room obstacles.</summary>
+    Public Class RoomObjectCollection
+        Inherits ObjectModel.Collection(Of RoomObject)
+
+        ''' <summary>Makes a list of the given obstacles.</summary>
+        Public Sub New(ByVal items As IEnumerable(Of RoomObject))
+            For Each o In items
+                Add(o)
+            Next
+        End Sub
 
     End Class
 
