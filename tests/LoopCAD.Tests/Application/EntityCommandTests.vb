@@ -101,6 +101,8 @@ Namespace Application
             End Sub
             Public Sub DoUpdate() Implements IEntityPropertyControl.DoUpdate
             End Sub
+            Public Sub RefreshDisplay() Implements IEntityPropertyControl.RefreshDisplay
+            End Sub
         End Class
 
     End Class

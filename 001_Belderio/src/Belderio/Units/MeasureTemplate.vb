@@ -6,7 +6,7 @@ Namespace Belderio.Units
     ''' unit of the kind is in that unit (e.g. "12", "12 in", "1 ft").
     ''' </summary>
     Public Class MeasureTemplate(Of TUnit As Unit)
-        Implements IMeasureViewTemplate
+        Implements IMeasureViewTemplate, Belderio.CAD.Application.IMeasureDisplayTemplate
 
 #Region "Fields"
         Private ReadOnly m_Unit As TUnit
@@ -69,6 +69,10 @@ Namespace Belderio.Units
         Public Function ValueText(ByVal measure As Measure(Of TUnit)) As String
             If measure Is Nothing Then Return String.Empty
             Return measure.ToString(m_Unit, m_FormatString)
+        End Function
+
+        Private Function DisplayValueText(ByVal measure As MeasureBase) As String Implements Belderio.CAD.Application.IMeasureDisplayTemplate.ValueText
+            Return ValueText(DirectCast(measure, Measure(Of TUnit)))
         End Function
 
         ''' <summary>

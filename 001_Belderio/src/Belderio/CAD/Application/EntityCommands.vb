@@ -18,6 +18,8 @@ Namespace Belderio.CAD.Application
         Sub Initialize(ByVal entities As EntityCollection)
         ''' <summary>Writes the control's values into the entities (within the caller's transaction).</summary>
         Sub DoUpdate()
+        ''' <summary>Shows the entities' current values again (after they changed outside the control).</summary>
+        Sub RefreshDisplay()
     End Interface
 
     ''' <summary>How an entity is placed by a move or copy operation.</summary>
