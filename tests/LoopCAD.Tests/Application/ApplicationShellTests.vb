@@ -264,6 +264,7 @@ Namespace Application
                 .SnapSettings.AngleSnapIncrement = 15
                 .InternetConsent = InternetConsent.Allow
                 .LastRetrievedPricingUS = New Date(2020, 5, 1)
+                .GraphicsSettings.BackColor = Color.FromArgb(255, 10, 20, 30)
                 For i = 1 To ApplicationSettings.MaxRecentFiles + 2
                     .AddRecentFile("f" & i & ".htg")
                 Next
@@ -280,6 +281,7 @@ Namespace Application
             Assert.Equal(15.0, restored.SnapSettings.AngleSnapIncrement)
             Assert.Equal(InternetConsent.Allow, restored.InternetConsent)
             Assert.Equal(New Date(2020, 5, 1), restored.LastRetrievedPricingUS)
+            Assert.Equal(Color.FromArgb(255, 10, 20, 30).ToArgb(), restored.GraphicsSettings.BackColor.ToArgb())
             Assert.Equal(aw.Settings.InstallID, restored.InstallID)
             ' Newest first, each file once, at most MaxRecentFiles.
             Assert.Equal(ApplicationSettings.MaxRecentFiles, restored.RecentFiles.Count)

@@ -164,6 +164,7 @@ Namespace Belderio.CAD.Application
         Private m_Generic As New GenericSettings
         Private m_SnapSettings As New SnapSettings
         Private m_ReportSettings As New ReportSettings
+        Private ReadOnly m_GraphicsSettings As New Belderio.CAD.GraphicsSettings
 
         Protected Overrides ReadOnly Property FileName As String
             Get
@@ -189,6 +190,13 @@ Namespace Belderio.CAD.Application
         Public ReadOnly Property ReportSettings As ReportSettings
             Get
                 Return m_ReportSettings
+            End Get
+        End Property
+
+        ''' <summary>How the drawing views draw (smoothing, background colour).</summary>
+        Public ReadOnly Property GraphicsSettings As Belderio.CAD.GraphicsSettings
+            Get
+                Return m_GraphicsSettings
             End Get
         End Property
 
@@ -268,6 +276,8 @@ Namespace Belderio.CAD.Application
                 Dim folders As String = .ReadString("ProjectTemplateFolders", "")
                 If folders <> "" Then ProjectTemplateFolders.AddRange(folders.Split("|"c))
                 IncludeProjectTemplateSubFolders = .ReadBoolean("IncludeProjectTemplateSubFolders", IncludeProjectTemplateSubFolders)
+                m_GraphicsSettings.AntiAlias = .ReadBoolean("GraphicsAntiAlias", m_GraphicsSettings.AntiAlias)
+                m_GraphicsSettings.BackColor = Color.FromArgb(.ReadInteger("GraphicsBackColor", m_GraphicsSettings.BackColor.ToArgb()))
             End With
         End Sub
 
@@ -297,6 +307,8 @@ Namespace Belderio.CAD.Application
                 .WriteValue("RecentFiles", String.Join("|", RecentFiles))
                 .WriteValue("ProjectTemplateFolders", String.Join("|", ProjectTemplateFolders))
                 .WriteValue("IncludeProjectTemplateSubFolders", IncludeProjectTemplateSubFolders)
+                .WriteValue("GraphicsAntiAlias", m_GraphicsSettings.AntiAlias)
+                .WriteValue("GraphicsBackColor", m_GraphicsSettings.BackColor.ToArgb())
             End With
             Return storage
         End Function
