@@ -53,6 +53,29 @@ Namespace Application
             End Using
         End Sub
 
+        <Fact>
+        Public Sub Moving_a_room_shifts_its_outline_by_the_picked_points_in_one_undo_step()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            aw.LoadMainAddon(New TestAddOn)
+            Dim doc = aw.NewDocument()
+            doc.CurrentFloorplan = doc.Floorplans.CreateFloorplan("Main")
+            Dim room As New Belderio.CAD.Document.DrawingEntities.Room("R", New Polygon({New PointG(0, 0), New PointG(100, 0), New PointG(100, 50)}))
+            doc.CurrentFloorplan.Entities.Add(room)
+            Dim op As New MoveCopyRoomOperation(room)
+            op.Start()
+            ' The base point snaps to the room's corner; the same point twice changes nothing.
+            op.MouseDown(MouseButtons.Left, 0, 0, 99, 1)
+            op.MouseDown(MouseButtons.Left, 0, 0, 100, 0)
+            Assert.False(doc.Undo())
+            op.Start()
+            op.MouseDown(MouseButtons.Left, 0, 0, 100, 0)
+            op.MouseDown(MouseButtons.Left, 0, 0, 130, 40)
+            Assert.True(room.Polygon.Points(2).IsEqualTo(New PointG(130, 90)))
+            Assert.True(doc.Undo())
+            Assert.True(room.Polygon.Points(2).IsEqualTo(New PointG(100, 50)))
+            aw.CloseDocument()
+        End Sub
+
     End Class
 
 End Namespace
