@@ -76,6 +76,14 @@ Namespace Application
             aw.CloseDocument()
         End Sub
 
+        <Fact>
+        Public Sub The_drawing_viewport_reads_its_error_list_images_from_its_resources()
+            ' The designer names three images of the stream kept in DrawingForm.resx.
+            Using form As New DrawingForm
+                Assert.Equal(3, form.ErrorImageList.Images.Count)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
