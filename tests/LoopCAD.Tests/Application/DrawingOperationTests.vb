@@ -53,6 +53,37 @@ Namespace Application
             End Using
         End Sub
 
+        <Fact>
+        Public Sub Moving_a_room_shifts_its_outline_by_the_picked_points_in_one_undo_step()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            aw.LoadMainAddon(New TestAddOn)
+            Dim doc = aw.NewDocument()
+            doc.CurrentFloorplan = doc.Floorplans.CreateFloorplan("Main")
+            Dim room As New Belderio.CAD.Document.DrawingEntities.Room("R", New Polygon({New PointG(0, 0), New PointG(100, 0), New PointG(100, 50)}))
+            doc.CurrentFloorplan.Entities.Add(room)
+            Dim op As New MoveCopyRoomOperation(room)
+            op.Start()
+            ' The base point snaps to the room's corner; the same point twice changes nothing.
+            op.MouseDown(MouseButtons.Left, 0, 0, 99, 1)
+            op.MouseDown(MouseButtons.Left, 0, 0, 100, 0)
+            Assert.False(doc.Undo())
+            op.Start()
+            op.MouseDown(MouseButtons.Left, 0, 0, 100, 0)
+            op.MouseDown(MouseButtons.Left, 0, 0, 130, 40)
+            Assert.True(room.Polygon.Points(2).IsEqualTo(New PointG(130, 90)))
+            Assert.True(doc.Undo())
+            Assert.True(room.Polygon.Points(2).IsEqualTo(New PointG(100, 50)))
+            aw.CloseDocument()
+        End Sub
+
+        <Fact>
+        Public Sub The_drawing_viewport_reads_its_error_list_images_from_its_resources()
+            ' The designer names three images of the stream kept in DrawingForm.resx.
+            Using form As New DrawingForm
+                Assert.Equal(3, form.ErrorImageList.Images.Count)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
