@@ -227,17 +227,33 @@ Partial Public MustInherit Class LoopCADAddOnBase
 
     ''' <summary>
     ''' Called once the main window exists: makes the provider; with a main window, also the
-    ''' settings step with the add-on's settings tabs, shown among the window's views, and the
-    ''' add-on's menu commands.
+    ''' start page, the settings step with the add-on's settings tabs and the design steps, shown
+    ''' in that order among the window's views, and the add-on's menu commands; the add-on's
+    ''' reports join the workspace's report list.
     ''' </summary>
     Public Overridable Sub Start() Implements IApplicationAddOn.Start
         InitProvider()
         If App.AW.MainForm IsNot Nothing Then
+            AddStartPage(App.AW.MainForm)
             m_SettingsStep = New SettingsStep
             AddSettingTabs(m_SettingsStep)
             App.AW.MainForm.AddView(m_SettingsStep)
+            AddDesignSteps(App.AW.MainForm)
             AddMenuCommands(App.AW.MainForm.MenuSites)
         End If
+        AddReports(App.AW.Reports)
+    End Sub
+
+    ''' <summary>Adds the start page, first of the window's views (in the part of the class that knows it).</summary>
+    Partial Private Sub AddStartPage(desktop As Desktop)
+    End Sub
+
+    ''' <summary>Adds the design steps after the settings step (in the part of the class that knows them).</summary>
+    Partial Private Sub AddDesignSteps(desktop As Desktop)
+    End Sub
+
+    ''' <summary>Adds the add-on's reports to the workspace's report list (in the part of the class that knows them).</summary>
+    Partial Private Sub AddReports(reports As ReportCollection)
     End Sub
 
     ''' <summary>Adds the add-on's settings tabs (in the part of the class that knows them).</summary>
