@@ -124,7 +124,7 @@ Namespace Belderio.HeatLoss
         Radiant = 16
         Fenestration = 17
         Insulation = 18
-        Concrete_ = 19
+        Concrete_30 = 19
         CustomComposite = 20
         GenericBuildingConstruction = 21
     End Enum

@@ -217,6 +217,11 @@ Namespace Belderio.HeatLoss
             Return c
         End Function
 
+        ''' <summary>The name with the R value written with <paramref name="template"/>: "name (value)".</summary>
+        Public Function Text(template As MeasureInputTemplate(Of UnitRValue)) As String
+            Return m_Name & " (" & template.ValueText(Rv) & ")"
+        End Function
+
         Public Overrides Function ToString() As String
             Return m_Name
         End Function

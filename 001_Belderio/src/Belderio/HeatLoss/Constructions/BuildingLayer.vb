@@ -65,6 +65,9 @@ Namespace Belderio.HeatLoss
             End Set
         End Property
 
+        ''' <summary>Name to show for the layer in place of its own; empty for none.</summary>
+        Public Property LayerNameOverride As String = ""
+
         ''' <summary>Texture of the layer's top face where it differs from the sides; empty for none.</summary>
         Public Property TopTextureName As String = ""
 
