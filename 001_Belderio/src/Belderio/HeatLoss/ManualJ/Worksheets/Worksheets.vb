@@ -24,6 +24,29 @@ Namespace Belderio.HeatLoss.ManualJ.Worksheets
             End Get
         End Property
 
+        ''' <summary>
+        ''' Worksheet H, engineered ventilation: the outdoor air rate, the ventilator's flow and
+        ''' recovery, and the sensible and latent loads of the ventilation air in winter and in the
+        ''' cooling season (<paramref name="season"/>; fall for the fall season, summer otherwise).
+        ''' </summary>
+        Public Shared Function WorksheetH(building As JBuilding, season As Fenestration.CoolingSeason) As String
+            Dim hv = building.HeatingSystem.Ventilation, cv = building.CoolingSystem.Ventilation
+            Dim cfm = Function(m As Measure(Of UnitVolumetricFlowRate)) If(m Is Nothing, "0", m.ConvertTo(UnitVolumetricFlowRate.CFM).ToString("0"))
+            Dim btuh = Function(m As Measure(Of UnitPower)) If(m Is Nothing, "0", m.ConvertTo(UnitPower.Btu_per_Hour).ToString("0"))
+            Dim coolLoad = If(season = Fenestration.CoolingSeason.Fall, cv.LoadFall, cv.LoadSummer)
+            Dim sb As New Text.StringBuilder("<h2>Worksheet H - Engineered Ventilation</h2><table><tr><th></th><th>Heating</th><th>Cooling</th></tr>")
+            Dim row = Sub(label As String, h As String, c As String)
+                          sb.Append("<tr><td>" & WebUtility.HtmlEncode(label) & "</td><td class='right'>" & h & "</td><td class='right'>" & c & "</td></tr>")
+                      End Sub
+            row("Outdoor air (CFM)", cfm(hv.TotalOutdoorAirRate), cfm(cv.TotalOutdoorAirRate))
+            row("Through the ventilator (CFM)", cfm(hv.VentilatorRate), cfm(cv.VentilatorRate))
+            row("Exhaust only (CFM)", cfm(hv.Exhaust), cfm(cv.Exhaust))
+            row("Sensible load (Btu/h)", btuh(If(hv.Load Is Nothing, Nothing, hv.Load.Sensible)), btuh(If(coolLoad Is Nothing, Nothing, coolLoad.Sensible)))
+            row("Latent load (Btu/h)", btuh(If(hv.Load Is Nothing, Nothing, hv.Load.Latent)), btuh(If(coolLoad Is Nothing, Nothing, coolLoad.Latent)))
+            sb.Append("</table>")
+            Return sb.ToString
+        End Function
+
         ''' <summary>The review page's note on moisture migration through the envelope.</summary>
         Public Shared ReadOnly Property MoistureMigrationNotesText As String
             Get
