@@ -8,7 +8,7 @@ Imports Belderio.Units
 
 
 
-Public Class HeatlossShared
+Public Class ManualJLoadCalculation
     Private Sub New()
 
     End Sub
