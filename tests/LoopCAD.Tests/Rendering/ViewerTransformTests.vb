@@ -94,6 +94,39 @@ Namespace Rendering
         End Sub
 
         <Fact>
+        Public Sub TheBackgroundDrawingIsScaledTurnedThenPlaced()
+            Using v = NewViewer()
+                ' Feet drawing units (12 inches each), turned a quarter, inserted at (100, 50):
+                ' the drawing's (1, 0) lands 12 inches above the insert point.
+                v.SetBackgroundDrawingTransform(New PointF(100, 50), 12, 90)
+                Dim p As PointF() = {New PointF(1, 0)}
+                v.BackgroundMatrix.TransformPoints(p)
+                Assert.Equal(100, p(0).X, 3)
+                Assert.Equal(62, p(0).Y, 3)
+
+                Dim dwg As String = IO.Path.GetTempFileName
+                Try
+                    IO.File.WriteAllBytes(dwg, System.Text.Encoding.ASCII.GetBytes("AC1027" & New String(ChrW(0), 20)))
+                    Dim info = v.SetBackgroundDrawing(dwg)
+                    Assert.Equal("AC1027", info.Version)
+                    Assert.Equal(New String() {"0"}, v.GetLayerNames.ToArray)
+                    v.SetLayerVisible("0", False)
+                    Assert.False(v.GetLayerVisible("0"))
+                    ' Nothing is read from the drawing, so nothing snaps to it.
+                    Assert.Empty(v.DWGSnapPoints)
+                    Assert.Equal(Single.MaxValue, v.SnapToDWG(100, 50).X)
+
+                    IO.File.WriteAllText(dwg, "not a drawing")
+                    Assert.Throws(Of IO.InvalidDataException)(Function() v.SetBackgroundDrawing(dwg))
+                    Assert.Null(v.SetBackgroundDrawing(""))
+                    Assert.Empty(v.GetLayerNames)
+                Finally
+                    IO.File.Delete(dwg)
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub RenderListsScaleThenRotateThenMove()
             Dim l As New EntityList2D
             l.Add(New CADPenStyle(Color.Red, 2))

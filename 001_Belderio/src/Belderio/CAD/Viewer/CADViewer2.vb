@@ -311,9 +311,9 @@ Namespace Belderio.CAD.Application
         ''' an empty drawing with layer 0.
         ''' </summary>
         Public Function SetBackgroundDrawing(ByVal filename As String) As DWGInfo
-            m_dwgEntities = New EntityList2D
-            m_dwgLayers.Clear()
             If String.IsNullOrEmpty(filename) Then
+                m_dwgEntities = New EntityList2D
+                m_dwgLayers.Clear()
                 m_dwgInfo = Nothing
                 Invalidate()
                 Return Nothing
@@ -324,6 +324,9 @@ Namespace Belderio.CAD.Application
             End Using
             Dim version As String = System.Text.Encoding.ASCII.GetString(head)
             If Not version.StartsWith("AC10") And Not version.StartsWith("AC2") Then Throw New IO.InvalidDataException(filename & " is not a DWG file.")
+            ' The file is a drawing: the old one goes.
+            m_dwgEntities = New EntityList2D
+            m_dwgLayers.Clear()
             m_dwgLayers("0") = True
             m_dwgInfo = New DWGInfo(filename, version, m_dwgEntities.BoundingRectangle)
             Invalidate()
