@@ -177,6 +177,8 @@ Namespace Belderio.CAD.Document
         <NonSerialized()> Private m_SelectedObjects As EntityCollection
         <NonSerialized()> Private m_Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
         Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
+        Private m_InfiltrationSettings As New InfiltrationSettings
+        <NonSerialized()> Private m_JBuilding As HeatLoss.ManualJ.JBuilding
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
         Private m_Disclaimer As String = ""
@@ -497,6 +499,34 @@ Namespace Belderio.CAD.Document
                 m_InfiltrationHeatLoss = value
             End Set
         End Property
+
+        ''' <summary>The infiltration and ventilation inputs of each heat loss method.</summary>
+        Public Property InfiltrationSettings As InfiltrationSettings
+            Get
+                If m_InfiltrationSettings Is Nothing Then m_InfiltrationSettings = New InfiltrationSettings
+                Return m_InfiltrationSettings
+            End Get
+            Set(value As InfiltrationSettings)
+                m_InfiltrationSettings = value
+            End Set
+        End Property
+
+        ''' <summary>The Manual J building last worked out from the project (not saved), or Nothing until worked out again.</summary>
+        Public Property JBuilding As HeatLoss.ManualJ.JBuilding
+            Get
+                Return m_JBuilding
+            End Get
+            Set(value As HeatLoss.ManualJ.JBuilding)
+                m_JBuilding = value
+            End Set
+        End Property
+
+        ''' <summary>The heat loss of every room of every floorplan added together, named after the project.</summary>
+        Public Function GetHeatlossSummary() As HeatLoss.HeatlossSummary
+            Dim hs = m_Floorplans.Rooms.GetHeatlossSummary()
+            hs.Name = m_Header.Name
+            Return hs
+        End Function
 
         ''' <summary>The CSA building model last built from the project (not saved), or Nothing.</summary>
         Public Property Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding

@@ -461,6 +461,13 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The heat loss of the floorplan's rooms added together, named after the floorplan.</summary>
+        Public Function GetHeatlossSummary() As HeatLoss.HeatlossSummary
+            Dim hs = Rooms.GetHeatlossSummary()
+            hs.Name = Name
+            Return hs
+        End Function
+
         ''' <summary>The kind of level (basement, slab on grade, above grade ...).</summary>
         Public Property StructureType As HeatLoss.FloorplanStructureType
             Get
@@ -703,6 +710,11 @@ Namespace Belderio.CAD.Document
                 Return FindByName(key)
             End Get
         End Property
+
+        ''' <summary>Whether a floorplan of this list has the given ID.</summary>
+        Public Overloads Function Contains(ByVal id As Guid) As Boolean
+            Return Me.Any(Function(fp) fp.ID = id)
+        End Function
 
         ''' <summary>The floorplan with the given name (ignoring case), or Nothing.</summary>
         Public Function FindByName(ByVal name As String) As FloorplanDrawing

@@ -35,7 +35,7 @@ Namespace Belderio.CAD.Document
 #Region "Fields"
         Protected m_Document As CADDocument
         Private m_DesignLocation As DesignLocation
-        Private m_HeatlossMethodID As String = ManualJ.ManualJ.MethodID
+        Private m_HeatlossMethodID As String = Global.Belderio.HeatLoss.ManualJ.ManualJ.MethodID
         Private m_IsManualHeatloss As Boolean
         Private m_IsCommercialMode As Boolean
         Private m_FoundationLossModel As FoundationLossModel = FoundationLossModel.CSA
@@ -55,6 +55,8 @@ Namespace Belderio.CAD.Document
         Private m_UnitLoadAboveGrade As Double = 20
         Private m_UnitLoadBasement As Double = 15
         Private m_UnitLoadCooling As Double = 15
+        Private m_ManualJ As New ManualJDesignSettings
+        Private m_CSASettings As New CSASettings
 #End Region
 
         ''' <summary>The document these values belong to, or Nothing for program-wide defaults.</summary>
@@ -253,7 +255,31 @@ Namespace Belderio.CAD.Document
         End Property
 #End Region
 
-#Region "Unit loads"
+#Region "Method settings"
+        ''' <summary>The Manual J settings (ventilation, internal loads, systems, duct systems).</summary>
+        Public Property ManualJ As ManualJDesignSettings
+            Get
+                If m_ManualJ Is Nothing Then m_ManualJ = New ManualJDesignSettings
+                Return m_ManualJ
+            End Get
+            Set(value As ManualJDesignSettings)
+                m_ManualJ = value
+            End Set
+        End Property
+
+        ''' <summary>The CSA settings (soil, water table, occupants, summary sheet).</summary>
+        Public Property CSASettings As CSASettings
+            Get
+                If m_CSASettings Is Nothing Then m_CSASettings = New CSASettings
+                Return m_CSASettings
+            End Get
+            Set(value As CSASettings)
+                m_CSASettings = value
+            End Set
+        End Property
+#End Region
+
+        #Region "Unit loads"
         ''' <summary>The heating load per floor area of rooms above grade, for manual loads.</summary>
         Public Property UnitLoadAboveGrade As Measure(Of UnitPowerFlux)
             Get

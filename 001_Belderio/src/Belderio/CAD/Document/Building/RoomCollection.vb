@@ -21,6 +21,15 @@ Namespace Belderio.CAD.Document.Building
             Next
         End Sub
 
+        ''' <summary>The rooms' heat loss summaries added together.</summary>
+        Public Function GetHeatlossSummary() As Global.Belderio.HeatLoss.HeatlossSummary
+            Dim hs As New Global.Belderio.HeatLoss.HeatlossSummary
+            For Each r In Me
+                hs.Add(r.GetHeatlossSummary())
+            Next
+            Return hs
+        End Function
+
         ''' <summary>The sum of the rooms' interior areas.</summary>
         Public ReadOnly Property TotalArea As Measure(Of UnitArea)
             Get

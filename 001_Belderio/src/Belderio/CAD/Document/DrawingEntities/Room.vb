@@ -540,6 +540,50 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
         Private m_FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
+
+        ''' <summary>
+        ''' The room's heat loss by part, as last worked out, and the load each heating system meets:
+        ''' the part of the conductive loss not held by a surface (typed-in loads, the loss added by
+        ''' the user) is the additional loss; a heated room's loss goes to its heating type, less the
+        ''' supplemental heat on a radiant room, which other heat meets.
+        ''' </summary>
+        Public Function GetHeatlossSummary() As Global.Belderio.HeatLoss.HeatlossSummary
+            Dim hs As New Global.Belderio.HeatLoss.HeatlossSummary
+            hs.Name = Name
+            hs.Area = Area
+            hs.InteriorArea = InteriorArea
+            hs.RoomTemperature = HeatingDesignTemperature
+            hs.WallLoss = AboveGradeWallLoss
+            hs.DoorLoss = DoorLoss
+            hs.WindowLoss = WindowLoss
+            hs.SkylightLoss = SkylightLoss
+            hs.FloorLoss = FloorLoss
+            hs.CeilingLoss = CeilingLoss
+            hs.BelowGradeWallLoss = BelowGradeWallLoss
+            If InfiltrationHeatloss IsNot Nothing AndAlso InfiltrationHeatloss.SensibleHeatloss IsNot Nothing Then hs.InfiltrationLoss = InfiltrationHeatloss.SensibleHeatloss
+            Dim rest = ConductiveHeatloss - hs.TotalConductiveHeatloss
+            If rest > UnitPower.Zero Then hs.AdditionalLoss = rest
+            If HeatingType IsNot Nothing Then hs.HeatingTypeList.Add(HeatingType)
+            If IsHeated AndAlso HeatingType IsNot Nothing Then
+                Dim load = HeatLoss
+                Select Case HeatingType.ID
+                    Case Global.Belderio.HeatLoss.HeatingType.Radiant.ID
+                        Dim supplemental = If(SupplementalHeat Is Nothing OrElse SupplementalHeat < UnitPower.Zero, UnitPower.Zero, SupplementalHeat)
+                        If supplemental > load Then supplemental = load
+                        hs.SupplementalHeating = supplemental
+                        hs.OtherLoad = supplemental
+                        hs.RadiantHeatingLoad = load - supplemental
+                    Case Global.Belderio.HeatLoss.HeatingType.ForcedAir.ID
+                        hs.ForcedAirLoad = load
+                    Case Global.Belderio.HeatLoss.HeatingType.Baseboard.ID
+                        hs.BaseBoardLoad = load
+                    Case Global.Belderio.HeatLoss.HeatingType.NotHeated.ID
+                    Case Else
+                        hs.OtherLoad = load
+                End Select
+            End If
+            Return hs
+        End Function
 #End Region
 
 #Region "Interfaces"
