@@ -50,6 +50,8 @@ Namespace Belderio.CAD.Document
         Private m_MaterialsSettings As New Radiant.MaterialsSettings
         Private m_AutoPipeSizingSettings As New Radiant.Calculations.PipeSizingSettings
         Private m_DefaultSnowMeltFluid As Radiant.Fluid
+        Private m_SnowMeltManualHeatloss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+        Private m_OEMProjectSettings As New Library.Storage
 #End Region
 
 #Region "Events"
@@ -127,6 +129,27 @@ Namespace Belderio.CAD.Document
             End Get
             Set(value As Boolean)
                 m_IsSnowmeltManualLoad = value
+            End Set
+        End Property
+
+        ''' <summary>The snow melt load per area typed in, used when the loads are typed in.</summary>
+        Public Property SnowMeltManualHeatloss As Measure(Of UnitPowerFlux)
+            Get
+                Return m_SnowMeltManualHeatloss
+            End Get
+            Set(value As Measure(Of UnitPowerFlux))
+                m_SnowMeltManualHeatloss = value
+            End Set
+        End Property
+
+        ''' <summary>Values the equipment maker's settings keep with the project, by name.</summary>
+        Public Property OEMProjectSettings As Library.Storage
+            Get
+                If m_OEMProjectSettings Is Nothing Then m_OEMProjectSettings = New Library.Storage
+                Return m_OEMProjectSettings
+            End Get
+            Set(value As Library.Storage)
+                m_OEMProjectSettings = value
             End Set
         End Property
 #End Region
