@@ -95,6 +95,9 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>Grid points found unheated in the last coverage check (world coordinates).</summary>
         Public Property CachedUnheatedGridPoints As PointCollection
+
+        ''' <summary>The pieces of circuits that lie in the panel's area, as last worked out.</summary>
+        Public Property CircuitSegments As New CircuitSegmentCollection
 #End Region
 
 #Region "Heating"

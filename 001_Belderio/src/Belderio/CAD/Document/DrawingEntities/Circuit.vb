@@ -39,6 +39,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Sub
 
 #Region "Path"
+        ''' <summary>The pieces of the path by the areas they lie in, as last worked out (not saved).</summary>
+        Public Property Segments As CircuitSegmentCollection
+            Get
+                Return m_Segments
+            End Get
+            Set(value As CircuitSegmentCollection)
+                m_Segments = value
+            End Set
+        End Property
+        <NonSerialized()> Private m_Segments As CircuitSegmentCollection
+
         ''' <summary>The path of the tube, in world coordinates.</summary>
         Public Property Polyline As Polyline
             Get

@@ -541,6 +541,28 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
         Private m_FloorCovering As Global.Belderio.HeatLoss.BuildingConstruction
 
+        ''' <summary>The floor panel's circuit pieces when the heated areas were last worked out (not saved).</summary>
+        Public Property CachedCircuitSegments As CircuitSegmentCollection
+            Get
+                Return m_CachedCircuitSegments
+            End Get
+            Set(value As CircuitSegmentCollection)
+                m_CachedCircuitSegments = value
+            End Set
+        End Property
+        <NonSerialized()> Private m_CachedCircuitSegments As CircuitSegmentCollection
+
+        ''' <summary>The circuit layout area when the heated areas were last worked out (not saved).</summary>
+        Public Property CachedLoopArea As GeneralPolygon
+            Get
+                Return m_CachedLoopArea
+            End Get
+            Set(value As GeneralPolygon)
+                m_CachedLoopArea = value
+            End Set
+        End Property
+        <NonSerialized()> Private m_CachedLoopArea As GeneralPolygon
+
         ''' <summary>
         ''' The room's heat loss by part, as last worked out, and the load each heating system meets:
         ''' the part of the conductive loss not held by a surface (typed-in loads, the loss added by
