@@ -52,7 +52,6 @@ Namespace Belderio.CAD.Document
         Private m_DefaultSnowMeltFluid As Radiant.Fluid
         Private m_SnowMeltManualHeatloss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
         <NonSerialized()> Private m_OEMProjectSettings As New Library.Storage
-        Private m_OEMProjectSettingsSaved As Byte()
 #End Region
 
 #Region "Events"
@@ -143,7 +142,7 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>Values the equipment maker's settings keep with the project, by name.</summary>
+        ''' <summary>Values the equipment maker's settings keep with the project for this session, by name.</summary>
         Public Property OEMProjectSettings As Library.Storage
             Get
                 If m_OEMProjectSettings Is Nothing Then m_OEMProjectSettings = New Library.Storage
@@ -153,26 +152,6 @@ Namespace Belderio.CAD.Document
                 m_OEMProjectSettings = value
             End Set
         End Property
-
-        ' A storage goes into the project file as its compressed bytes.
-        <Runtime.Serialization.OnSerializing()>
-        Private Sub OnSerializingOEMSettings(ByVal context As Runtime.Serialization.StreamingContext)
-            m_OEMProjectSettingsSaved = Nothing
-            If m_OEMProjectSettings Is Nothing Then Return
-            Using ms As New IO.MemoryStream
-                m_OEMProjectSettings.SaveCompressedStream(ms)
-                m_OEMProjectSettingsSaved = ms.ToArray()
-            End Using
-        End Sub
-
-        <Runtime.Serialization.OnDeserialized()>
-        Private Sub OnDeserializedOEMSettings(ByVal context As Runtime.Serialization.StreamingContext)
-            m_OEMProjectSettings = New Library.Storage
-            If m_OEMProjectSettingsSaved Is Nothing Then Return
-            Using ms As New IO.MemoryStream(m_OEMProjectSettingsSaved)
-                m_OEMProjectSettings.LoadCompressedStream(ms)
-            End Using
-        End Sub
 #End Region
 
 #Region "Circuits"

@@ -97,7 +97,16 @@ Namespace Belderio.CAD.Document
         Public Property CachedUnheatedGridPoints As PointCollection
 
         ''' <summary>The pieces of circuits that lie in the panel's area, as last worked out.</summary>
-        Public Property CircuitSegments As New CircuitSegmentCollection
+        Public Property CircuitSegments As CircuitSegmentCollection
+            Get
+                If m_CircuitSegments Is Nothing Then m_CircuitSegments = New CircuitSegmentCollection
+                Return m_CircuitSegments
+            End Get
+            Set(value As CircuitSegmentCollection)
+                m_CircuitSegments = value
+            End Set
+        End Property
+        <NonSerialized()> Private m_CircuitSegments As CircuitSegmentCollection
 #End Region
 
 #Region "Heating"
