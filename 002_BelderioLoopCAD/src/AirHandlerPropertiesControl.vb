@@ -220,7 +220,7 @@ Public Class AirHandlerPropertiesControl
         End Get
     End Property
 
-    Public Sub RefreshDisplay()
+    Public Sub RefreshDisplay() Implements IEntityPropertyControl.RefreshDisplay
 
         ' A fresh view is built on each refresh, and every binding below is pointed at it. The
         ' binding strings must match this view's property names.

@@ -2,7 +2,6 @@ Imports Belderio.CAD.Document.Building
 Imports Belderio.CAD.Document.Extensions
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
-Imports Belderio.Units.Measure
 Imports Belderio.Units
 Imports Belderio.HeatLoss.CSA2012.Basements
 

@@ -114,7 +114,7 @@ Public Class MJDoorPropertyControl
     Private Sub SetControlState()
         ShadingPanel.Enabled = bHasWindow
     End Sub
-    Public Sub RefreshDisplay()
+    Public Sub RefreshDisplay() Implements IEntityPropertyControl.RefreshDisplay
         SetControlState()
         pWidth = New PropertyValue(Of Measure(Of UnitLength))(doorEntities, "Width")
         pHeight = New PropertyValue(Of Measure(Of UnitLength))(doorEntities, "Height")

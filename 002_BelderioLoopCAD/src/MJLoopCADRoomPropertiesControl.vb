@@ -174,7 +174,7 @@ Public Class MJLoopCADRoomPropertiesControl
             Return Me.IsRadiantCooling Or Me.IsRadiantHeating
         End Get
     End Property
-    Public Sub RefreshDisplay()
+    Public Sub RefreshDisplay() Implements CAD.Application.IEntityPropertyControl.RefreshDisplay
         Try
             Me.InitPropertyValueBinders(Me.m_entities)
             ' While m_bound is True, IsSummaryInvalidated returns False, so the summary stays

@@ -138,7 +138,7 @@ Public Class MJWindowPropertyControl
         End If
     End Function
 
-    Public Sub RefreshDisplay()
+    Public Sub RefreshDisplay() Implements IEntityPropertyControl.RefreshDisplay
 
         'setup properties to display
         windowWidthProp = New Library.PropertyValue(Of Measure(Of UnitLength))(entities, "Width")

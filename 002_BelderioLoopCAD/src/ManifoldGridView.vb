@@ -563,7 +563,7 @@ Public Class ManifoldGridView
     ''' When resetMaterials is true, the document and its quotation are marked dirty before the full
     ''' design update. Every caller in this view passes True.
     ''' </summary>
-    Public Sub UpdateCalcs(ByVal resetMaterials As Boolean) Implements IViewInterface.UpdateCalcs
+    Public Sub UpdateCalcs(ByVal resetMaterials As Boolean)
         If App.AW.CurrentDocument Is Nothing Then
             Exit Sub
         End If

@@ -53,7 +53,7 @@ Public Class SRPipeNodePropertyControl : Implements IEntityPropertyControl
 
     End Sub
 
-    Public Sub RefreshDisplay()
+    Public Sub RefreshDisplay() Implements IEntityPropertyControl.RefreshDisplay
 
         MessageLabelX.Visible = False
         ' The message label takes the table's place, because the table is hidden whenever the

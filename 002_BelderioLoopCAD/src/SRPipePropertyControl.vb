@@ -113,7 +113,7 @@ Public Class SRPipePropertyControl
 
     End Sub
 
-    Public Sub RefreshDisplay()
+    Public Sub RefreshDisplay() Implements IEntityPropertyControl.RefreshDisplay
 
         ' A new binder is built on every refresh so the bindings read the current entities.
         ' SetupCombo reads this binder, so it must run after Initialize.

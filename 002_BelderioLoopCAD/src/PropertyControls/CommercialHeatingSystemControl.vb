@@ -15,7 +15,7 @@ Public Class CommercialHeatingSystemControl
         End Get
     End Property
 
-    Public Event SignalFinished() Implements IPropertyPageUserControl.SignalFinished
+    Public Event SignalFinished(sender As Object, e As EventArgs) Implements IPropertyPageUserControl.SignalFinished
     Public Sub ApplyProperties() Implements ISettingsPropertyPage.ApplyProperties
 
         RadiantSystemTypesControl1.ApplyProperties()

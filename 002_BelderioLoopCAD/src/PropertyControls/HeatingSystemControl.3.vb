@@ -354,7 +354,7 @@ Partial Public Class HeatingSystemControl
 
     End Sub
 
-    Public Function HasChanges(ByVal project As CADDocument) As Boolean Implements IPropertyPageUserControl.HasChanges
+    Public Function HasChanges(ByVal project As CADDocument) As Boolean
 
         ' Compares saved-state snapshots of the document's settings and this page's working copy.
         ' Radiant settings are compared only when radiant heating is used.

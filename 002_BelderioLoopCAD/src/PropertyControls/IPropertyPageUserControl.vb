@@ -15,7 +15,7 @@ Namespace PropertyControls
         ''' <summary>The help topic of the page.</summary>
         ReadOnly Property HelpTopicPage As String
         ''' <summary>Raised when the user has finished on the page (for example by double clicking a choice).</summary>
-        Event SignalFinished()
+        Event SignalFinished(sender As Object, e As EventArgs)
         ''' <summary>Shows the settings of project; simpleMode shows only the main ones.</summary>
         Sub Initialize(project As CADDocument, config As ApplicationConfiguration, simpleMode As Boolean)
         ''' <summary>Writes the page's values into the project and returns it.</summary>

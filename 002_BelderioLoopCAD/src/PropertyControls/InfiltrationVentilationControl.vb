@@ -25,7 +25,7 @@ Public Class InfiltrationVentilationControl
     End Sub
 
 
-    Public Event SignalFinished() Implements Belderio.LoopCAD.PropertyControls.IPropertyPageUserControl.SignalFinished
+    Public Event SignalFinished(sender As Object, e As EventArgs) Implements Belderio.LoopCAD.PropertyControls.IPropertyPageUserControl.SignalFinished
 
     Public Function FinalizeProject() As CADDocument Implements Belderio.LoopCAD.PropertyControls.IPropertyPageUserControl.FinalizeProject
         If m_project.DesignSettings.HeatlossMethodID = ManualHeatlossMethod.MethodID Then

@@ -29,7 +29,7 @@ Public Class MJWallPropertiesAndTabControl
     End Sub
 
 
-    Public Sub RefreshDisplay()
+    Public Sub RefreshDisplay() Implements IEntityPropertyControl.RefreshDisplay
 
         Dim lWalls As New List(Of Wall)
 

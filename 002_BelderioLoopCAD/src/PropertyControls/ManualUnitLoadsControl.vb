@@ -55,7 +55,7 @@ Public Class ManualUnitLoadsControl
         End If
     End Sub
 
-    Public Sub UpdateFieldDisplay(isHeatingEnabled As Boolean, isCoolingEnabled As Boolean) Implements IPropertyPageUserControl.UpdateFieldDisplay
+    Public Sub UpdateFieldDisplay(isHeatingEnabled As Boolean, isCoolingEnabled As Boolean)
         UpdateHeatingFields(isHeatingEnabled)
         UpdateCoolingFields(isCoolingEnabled)
         UpdateManualInputFields(isHeatingEnabled, isCoolingEnabled)

@@ -43,7 +43,7 @@ Public Class RadiantCoolingPropertiesControl
     End Sub
 
     'Begin ISettingsPropertyPage Interface
-    Public Sub Initialize(ByVal project As Belderio.CAD.Document.CADDocument, ByVal config As Belderio.LoopCAD.Configuration.ApplicationConfiguration) Implements ISettingsPropertyPage.Initialize
+    Public Sub Initialize(ByVal project As Belderio.CAD.Document.CADDocument, ByVal config As Belderio.LoopCAD.Configuration.ApplicationConfiguration)
         projectDocument = project
         appConfiguration = config
 
@@ -67,7 +67,7 @@ Public Class RadiantCoolingPropertiesControl
         BindDesignSettingsToUI()
     End Sub
 
-    Public Sub BindDesignSettingsToUI() Implements ISettingsPropertyPage.BindDesignSettingsToUI
+    Public Sub BindDesignSettingsToUI()
 
         _propertiesView = New RadiantCoolingPropertiesView(newSettings, newRadiantCoolingSettings)
         ' NameOf keeps these binding names checked against the view's properties.

@@ -28,7 +28,7 @@ Public Class RadiantSystemTypesControl
     ''' Not used, reserved for data filter control
     ''' </summary>
     ''' <remarks></remarks>
-    Public Event SignalFinished(ByVal EscapePressed As Boolean) Implements IPropertyPageUserControl.SignalFinished
+    Public Event SignalFinished(ByVal sender As Object, ByVal e As EventArgs) Implements IPropertyPageUserControl.SignalFinished
 
     Public Sub Initialize(project As Document.CADDocument, config As Configuration.ApplicationConfiguration, simpleMode As Boolean) Implements IPropertyPageUserControl.Initialize
 
@@ -83,7 +83,7 @@ Public Class RadiantSystemTypesControl
     ''' Not used, reserved for data filter control
     ''' </summary>
     ''' <remarks></remarks>
-    Public Property DisplayTitle As Boolean Implements IPropertyPageUserControl.DisplayTitle
+    Public Property DisplayTitle As Boolean
         Get
             Return lblRadiantSystemSettings.Visible
         End Get

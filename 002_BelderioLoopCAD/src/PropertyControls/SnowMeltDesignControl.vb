@@ -292,7 +292,7 @@ Public Class SnowMeltDesignControl
         End Get
     End Property
 
-    Public Event SignalFinished() Implements IPropertyPageUserControl.SignalFinished
+    Public Event SignalFinished(sender As Object, e As EventArgs) Implements IPropertyPageUserControl.SignalFinished
 
     ' settings
     Public Sub ApplyProperties() Implements ISettingsPropertyPage.ApplyProperties
@@ -310,13 +310,13 @@ Public Class SnowMeltDesignControl
         End If
     End Sub
 
-    Public Function HasChanges(project As CADDocument) As Boolean Implements ISettingsPropertyPage.HasChanges
+    Public Function HasChanges(project As CADDocument) As Boolean
         ' Or, not OrElse, so both sides always run. A method must already be selected, because
         ' propertyUserControl stays Nothing until the first check box is checked.
         Return Not project.RadiantDesignDefaults.Save.IsEqualTo(radiantDesignDefaults.Save) Or propertyUserControl.HasChanges
     End Function
 
-    Public Sub ReadProperties(radSettings As RadiantDesignDefaults) Implements ISettingsPropertyPage.ReadProperties
+    Public Sub ReadProperties(radSettings As RadiantDesignDefaults)
         ' The argument is not used. The page rebuilds from the current document, which also runs
         ' the floorplan clearing in Initialize again.
         Initialize(App.AW.CurrentDocument, LoopCADAddOnBase.Instance.ApplicationConfiguration, False)

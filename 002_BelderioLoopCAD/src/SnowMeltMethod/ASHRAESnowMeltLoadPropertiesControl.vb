@@ -75,7 +75,7 @@ Public Class ASHRAESnowMeltLoadPropertiesControl
 
     Public Event SnowMeltChanged As ISnowMeltUnitLoadProperties.SnowMeltChangedEventHandler Implements ISnowMeltUnitLoadProperties.SnowMeltChanged
 
-    Public Sub Initialize(snowMelt As QuickSnowMeltArea)
+    Public Sub Initialize(snowMelt As QuickSnowMeltArea) Implements ISnowMeltUnitLoadProperties.Initialize
         ' The single area is wrapped in a list so each PropertyValue is built over a collection,
         ' as in the other overload.
         Dim snowMelts = New List(Of QuickSnowMeltArea)

@@ -7,6 +7,8 @@ Namespace SnowMeltMethod
     Public Interface ISnowMeltUnitLoadProperties
         ''' <summary>Raised after a field changed and the load was worked out again.</summary>
         Event SnowMeltChanged(sender As Object, e As EventArgs)
+        ''' <summary>Shows the method's settings of snowMelt in the fields.</summary>
+        Sub Initialize(snowMelt As Belderio.CAD.Document.QuickSnowMeltArea)
         ''' <summary>Writes the fields into the snow melt area.</summary>
         Sub UpdateSnowMelt()
         ''' <summary>Whether the fields are shown.</summary>

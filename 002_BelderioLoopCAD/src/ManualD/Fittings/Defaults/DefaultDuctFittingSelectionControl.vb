@@ -72,7 +72,7 @@ Namespace ManualD.Fittings.Defaults
             FlexDuctDefaultsControl1.Initialize(ductDefaults.ManualD.FlexDuctDefaults)
         End Sub
 
-        Public Sub Finish(project As CAD.Document.CADDocument) Implements IPropertyPageUserControl.Finish
+        Public Sub Finish(project As CAD.Document.CADDocument)
             ' When nothing changed, return early so no empty undo step is recorded.
             If ductDefaults.SaveState().IsEqualTo(App.AW.CurrentDocument.DuctDefaults.SaveState()) Then Return
             'Commit changes to the undo manager 

@@ -174,8 +174,10 @@ Namespace Belderio.CAD.Document.DesignValidation
         End Property
 #End Region
 
-        ''' <summary>The solutions offered for this error.</summary>
-        Public MustOverride Function GetSolutions() As DesignSolutionCollection
+        ''' <summary>The solutions offered for this error; none unless the kind of error offers some.</summary>
+        Public Overridable Function GetSolutions() As DesignSolutionCollection
+            Return New DesignSolutionCollection
+        End Function
 
         ''' <summary>The error's title.</summary>
         Public Overrides Function ToString() As String
