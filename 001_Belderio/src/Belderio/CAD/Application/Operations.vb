@@ -27,7 +27,7 @@ Namespace Belderio.CAD.Application
 
 #Region "Fields"
         ''' <summary>The control showing the drawing the operation runs in.</summary>
-        Protected m_Workspace As Control
+        Protected m_Workspace As CADViewer2
         Private m_Running As Boolean
 #End Region
 
@@ -48,11 +48,11 @@ Namespace Belderio.CAD.Application
         End Property
 
         ''' <summary>The control showing the drawing; redrawn when the operation's shapes change.</summary>
-        Public Property Workspace As Control
+        Public Property Workspace As CADViewer2
             Get
                 Return m_Workspace
             End Get
-            Set(ByVal value As Control)
+            Set(ByVal value As CADViewer2)
                 m_Workspace = value
             End Set
         End Property
