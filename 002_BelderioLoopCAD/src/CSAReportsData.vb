@@ -1,5 +1,6 @@
 Imports DataDynamics.ActiveReports.Chart
 Imports DataDynamics.ActiveReports.Chart.Graphics
+Imports System.Collections.ObjectModel
 
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
