@@ -234,7 +234,7 @@ Public Class QuickDesignHeatlossCSA2012
                         .Ceilings.Add(ceiling)
 
                         If quickDesignArea.SkylightArea > UnitArea.Zero Then
-                            Dim skylight As New Skylight
+                            Dim skylight As New CSA2012.Skylight
                             ' The skylight is modelled as a square of the same area. For example,
                             ' 4 m² gives 2 m by 2 m.
                             Dim w As Measure(Of UnitLength) = quickDesignArea.SkylightArea.Sqrt
