@@ -67,7 +67,7 @@ Public Class CoolingCalculations
     Public Sub CalculateCoolingPart1(project As CADDocument)
         project.RadiantDesignDefaults.Cooling_DefaultDesignUnitLoad = project.DesignSettings.UnitLoadCooling
 
-        For Each drawing In project.Floorplans
+        For Each drawing As FloorplanDrawing In project.Floorplans
             For Each room In drawing.Rooms
                 If room.IsRadiantCooling Then
                     '--Step 1: Calculate the UNIT OUTPUT needed to make the RoomLoad----------
@@ -229,7 +229,7 @@ Public Class CoolingCalculations
         Next
 
         'all room supplemental load is initially 0, because assume all load is covered by the radiant panels, unless the calculation says otherwise.
-        For Each drawing In proj.Floorplans
+        For Each drawing As FloorplanDrawing In proj.Floorplans
             For Each room In drawing.Rooms
                 If room.FloorRadiantPanel.CircuitSegments.Count > 0 And room.IsRadiantCooling Then
 

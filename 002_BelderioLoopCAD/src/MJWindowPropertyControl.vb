@@ -231,7 +231,7 @@ Public Class MJWindowPropertyControl
             'Microchart
             Dim seriesData As New List(Of Double)
             ' One chart point per hour from MinHour to MaxHour, in Btu/h.
-            For hour = JAEDCurve.MinHour To JAEDCurve.MaxHour
+            For hour As Integer = JAEDCurve.MinHour To JAEDCurve.MaxHour
                 seriesData.Add(AED.HourlyLoad(hour).ConvertTo(UnitPower.Btu_per_Hour))
             Next
             MicroChart1.DataPoints = seriesData

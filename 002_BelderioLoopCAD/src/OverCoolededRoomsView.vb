@@ -191,7 +191,7 @@ Public Class OverCoolededRoomsView
 
         Dim RetVal As New Building.RoomCollection
         Dim rms As New Building.RoomCollection
-        For Each drawing In AW.CurrentDocument.Floorplans
+        For Each drawing As FloorplanDrawing In AW.CurrentDocument.Floorplans
             For Each r In drawing.Rooms
                 If r.FloorRadiantPanel.RadiantTubingAreas.Count > 0 Then
                     rms.Add(r)

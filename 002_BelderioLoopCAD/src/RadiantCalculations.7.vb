@@ -133,7 +133,7 @@ Partial Public Class RadiantCalculations
             End If
 
             If App.AW.CurrentDocument.RadiantQuickDesign Then
-                For Each drawing In App.AW.CurrentDocument.Floorplans
+                For Each drawing As FloorplanDrawing In App.AW.CurrentDocument.Floorplans
                     For Each area In drawing.RadiantAreas
                         Dim attachmentMethodID = area.RadiantPanel.RadiantPanel.PanelStructure.AttachmentMethod
                         If LoopCADAddOnBase.RadiantProvider.AttachmentMethods.Contains(attachmentMethodID) Then
@@ -220,7 +220,7 @@ Partial Public Class RadiantCalculations
                 Next
                 m_TAC = Nothing
 
-                For Each drawing In App.AW.CurrentDocument.Floorplans
+                For Each drawing As FloorplanDrawing In App.AW.CurrentDocument.Floorplans
                     RecalculateCircuitSegments(drawing)
                 Next
             End If
@@ -272,7 +272,7 @@ Partial Public Class RadiantCalculations
             If Not App.AW.CurrentDocument.DesignSettings.DrawingOnly Then
                 Dim sw As Stopwatch = Stopwatch.StartNew
                 m_TAC = New TubingAreaCalculator
-                For Each drawing In App.AW.CurrentDocument.Floorplans
+                For Each drawing As FloorplanDrawing In App.AW.CurrentDocument.Floorplans
                     ' Only drawings whose segments are flagged invalid are recomputed. The
                     ' flag is set afterwards so the next quick update skips them.
                     If drawing.Settings.IsCircuitSegmentsValid = False Then
