@@ -8,7 +8,7 @@ Public Class MJWorksheetReport
     Inherits MasterReportPortrait
     Private _currentElement As Integer
     Private _JBuilding As Belderio.HeatLoss.ManualJ.JBuilding
-    Private _itemsAffected As Collections.ObjectModel.Collection(Of String)
+    Private _itemsAffected As System.Collections.ObjectModel.Collection(Of String)
 
     Private Const SpaceToLeaveAtBottomOfPage As Double = 8.0R
 
@@ -21,7 +21,7 @@ Public Class MJWorksheetReport
     ''' <summary>
     ''' Each string becomes one data row, and each row gets its own worksheet subreport.
     ''' </summary>
-    Public Sub New(ByVal JBuildingArray As Collections.ObjectModel.Collection(Of String))
+    Public Sub New(ByVal JBuildingArray As System.Collections.ObjectModel.Collection(Of String))
         MyBase.New()
         InitializeComponent()
         ReportTitle = "Manual J Worksheets"

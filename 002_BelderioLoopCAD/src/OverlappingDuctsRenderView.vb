@@ -19,7 +19,7 @@ Public Class OverlappingDuctsRenderView
         End Structure
 
         Private Class DuctVectorCollection
-            Inherits Collections.ObjectModel.Collection(Of DuctVector)
+            Inherits System.Collections.ObjectModel.Collection(Of DuctVector)
 
             Public Sub New()
                 MyBase.New()
