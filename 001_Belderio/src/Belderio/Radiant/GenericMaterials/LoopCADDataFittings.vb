@@ -1,5 +1,6 @@
 Imports System.Globalization
 Imports Belderio.Radiant.Fittings
+Imports Belderio.Radiant.GenericMaterials.Radiant
 Imports Belderio.Radiant.GenericMaterials.SupplyReturn
 Imports Belderio.Radiant.SupplyReturn
 Imports Belderio.Units
@@ -26,7 +27,8 @@ Namespace Belderio.Radiant.GenericMaterials
         ''' <summary>
         ''' The ways to join the tube type to the manifold's inlet, of the fitting family (any
         ''' family when empty): the direct connection when the tube takes the inlet's connection,
-        ''' then single parts, then a part with a reducer. Empty for a manifold of unknown inlet.
+        ''' then single parts, then two parts in a row. Empty for a manifold of unknown inlet. The generic
+        ''' catalogue has no project settings that narrow the choice.
         ''' </summary>
         Public Function GetSRFittingsSelections(ByVal manifoldSettings As ManifoldSettings, ByVal tubeType As TubeType, ByVal fittingFamilyID As String, ByVal projectSettings As Library.Storage) As IFittingSelectionCollection Implements IProviderData.GetSRFittingsSelections
             Dim result As New IFittingSelectionCollection
@@ -36,16 +38,19 @@ Namespace Belderio.Radiant.GenericMaterials
             Dim parts = m_SRParts.Where(Function(p) String.IsNullOrEmpty(fittingFamilyID) OrElse p.FittingFamilyID = String.Empty OrElse p.FittingFamilyID = fittingFamilyID).ToList()
             For Each tubeEnd As FittingConnection In tubeType.Connections
                 If tubeEnd.ID = inlet.ID Then AddSelection(result, New FittingSelection(tubeType, fittingFamilyID, New FittingComponent() {}))
+            Next
+            For Each tubeEnd As FittingConnection In tubeType.Connections
+                For Each p In parts.Where(Function(c) c.OtherEnd(tubeEnd.ID) = inlet.ID)
+                    AddSelection(result, New FittingSelection(tubeType, FamilyOf(p, Nothing), {p}))
+                Next
+            Next
+            For Each tubeEnd As FittingConnection In tubeType.Connections
                 For Each p In parts
                     Dim other As String = p.OtherEnd(tubeEnd.ID)
-                    If other Is Nothing Then Continue For
-                    If other = inlet.ID Then
-                        AddSelection(result, New FittingSelection(tubeType, FamilyOf(p, Nothing), {p}))
-                    Else
-                        For Each q In parts
-                            If q IsNot p AndAlso q.OtherEnd(other) = inlet.ID Then AddSelection(result, New FittingSelection(tubeType, FamilyOf(p, q), {p, q}))
-                        Next
-                    End If
+                    If other Is Nothing OrElse other = inlet.ID Then Continue For
+                    For Each q In parts
+                        If q IsNot p AndAlso q.OtherEnd(other) = inlet.ID Then AddSelection(result, New FittingSelection(tubeType, FamilyOf(p, q), {p, q}))
+                    Next
                 Next
             Next
             Return result
@@ -148,6 +153,36 @@ Namespace Belderio.Radiant.GenericMaterials
                 Next
             Next
             m_ComponentsData.HasSupplyReturnFittings = m_SRParts.Count > 0
+            Dim parts As GenericComponenData = m_ComponentsData
+            For Each e In data.<Parts>.Elements()
+                Select Case e.Name.LocalName
+                    Case "ManifoldPart"
+                        Dim counts As IEnumerable(Of Integer) = If(e.@anyPorts = "true", {1000}, Enumerable.Range(CInt(e.@minPorts), CInt(e.@maxPorts) - CInt(e.@minPorts) + 1))
+                        For Each n As Integer In counts
+                            Dim m As New Radiant.Components.GenericManifoldComponent With {.ManifoldTypeID = e.@manifold, .MaxNumCircuits = n,
+                                .ID = e.@manifold & If(n = 1000, String.Empty, "-" & n.ToString()), .Description = e.@text & If(n = 1000, String.Empty, ", " & n.ToString() & " ports")}
+                            m.PartNumber = m.ID
+                            parts.Manifolds.Add(m)
+                            m_ComponentsData.AddToFolder("Manifolds", m)
+                        Next
+                    Case "Actuator"
+                        Dim a As New Radiant.Components.ActuatorComponent With {.ID = e.@id, .PartNumber = e.@id, .Description = e.@text, .IsDefault = e.@default = "true"}
+                        parts.Actuators.Add(a)
+                        m_ComponentsData.AddToFolder("Actuators", a)
+                    Case "Union"
+                        Dim group As String = m_ComponentsData.FittingFamilies(e.@family).FittingGroupID
+                        For Each size In Sizes(e.@sizes)
+                            Dim u As New FittingComponent With {.FittingFamilyID = e.@family, .KFactor = Double.Parse(e.@k, CultureInfo.InvariantCulture),
+                                .ConnectionA = ConnectionID(group, size), .ConnectionB = ConnectionID(group, size), .Description = e.@text & " " & size.Text}
+                            u.ID = "UNION_" & e.@family & "_" & size.Text.Replace(" ", String.Empty)
+                            u.PartNumber = u.ID
+                            parts.Fittings.Add(u)
+                            m_ComponentsData.AddToFolder("Fittings/Repair couplings", u)
+                        Next
+                    Case Else
+                        m_ComponentsData.AddToFolder("Other", New Quotation.Component With {.ID = e.@id, .PartNumber = e.@id, .Description = e.@text})
+                End Select
+            Next
             For Each e In data.<ManifoldTypes>.<ManifoldType>
                 If e.@inlet IsNot Nothing Then m_ManifoldTypes(e.@id).InletConnection = ParseConnection(e.@inlet)
             Next
