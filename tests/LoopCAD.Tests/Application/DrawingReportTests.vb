@@ -41,6 +41,15 @@ Namespace Application
         End Function
     End Class
 
+    Public Class PlanStep
+        Inherits DrawingViewBase
+        Public Overrides ReadOnly Property ID As String
+            Get
+                Return "PLAN"
+            End Get
+        End Property
+    End Class
+
     <Collection("Workspace")>
     Public Class DrawingReportTests
 
@@ -70,7 +79,7 @@ Namespace Application
 
             ' The hidden room is left out of the render list; the drawing hooks wrap the rooms.
             Dim fill As New RoomFillView
-            Dim list = DrawingReport.RenderList(plan, {fill})
+            Dim list = DrawingRenderList.Build(plan, {fill})
             Assert.Equal({"before drawing", "room Kitchen", "after drawing 3"}, fill.Calls)
             ' Fitted to the page, the kitchen fills the picture's middle; outside it stays white.
             Using bmp = report.RenderView(New DrawingReportView("all", plan, RectangleF.Empty), list, New SizeF(2, 2))
@@ -84,6 +93,25 @@ Namespace Application
                 Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(CInt(bmp.Width * 0.24), bmp.Height \ 2).ToArgb())
             End Using
             aw.CloseDocument()
+        End Sub
+
+        <Fact>
+        Public Sub A_drawing_step_shows_the_current_floorplan_through_its_active_render_views()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            aw.LoadMainAddon(New TestAddOn)
+            Dim doc = aw.NewDocument()
+            doc.CurrentFloorplan = doc.Floorplans.CreateFloorplan("Main")
+            doc.CurrentFloorplan.Entities.Add(New Room("Kitchen", Square(0, 0, 100)))
+            Using stepView As New PlanStep
+                stepView.RefreshView()
+                Assert.Equal(0, stepView.CADTool.Entities.Count)
+                stepView.ActiveRenderingViews.Add(New RoomFillView)
+                stepView.RefreshView()
+                Assert.Equal(3, stepView.CADTool.Entities.Count)
+                aw.CloseDocument()
+                stepView.RefreshView()
+                Assert.Equal(0, stepView.CADTool.Entities.Count)
+            End Using
         End Sub
 
     End Class

@@ -199,34 +199,6 @@ Namespace Belderio.CAD.Application
 #End Region
 
 #Region "Rendering"
-        ''' <summary>
-        ''' The render list of drawing through renderViews: each view adds to the drawing's list
-        ''' before and after its entities, and to each visible entity's own list before and after
-        ''' it (an entity any view hides is left out).
-        ''' </summary>
-        Public Shared Function RenderList(ByVal drawing As CADDrawing, ByVal renderViews As IEnumerable(Of IRenderView)) As EntityList2D
-            Dim views = If(renderViews, Enumerable.Empty(Of IRenderView)()).ToList()
-            Dim result As New EntityList2D
-            For Each v In views
-                v.BeforeRenderDrawing(drawing, result)
-            Next
-            For Each entity As CADEntity In drawing.Entities
-                If views.Any(Function(v) Not CBool(v.IsEntityVisible(entity))) Then Continue For
-                Dim own As New EntityList2D
-                For Each v In views
-                    v.BeforeRenderEntity(entity, own)
-                Next
-                For Each v In views
-                    v.AfterRenderEntity(entity, own)
-                Next
-                result.AddRange(own)
-            Next
-            For Each v In views
-                v.AfterRenderDrawing(drawing, result)
-            Next
-            Return result
-        End Function
-
         ''' <summary>The analysis views active in the main window's drawing view, or none.</summary>
         Private Shared Function ActiveRenderViews() As IEnumerable(Of IRenderView)
             Dim drawingView = TryCast(App.AW.MainForm?.LastDrawingView, DrawingViewBase)
@@ -281,7 +253,7 @@ Namespace Belderio.CAD.Application
             DrawingPicture.Image = Nothing
             TitleBlockReport.Report = Nothing
             If drawing Is Nothing Then Exit Sub
-            DrawingPicture.Image = RenderView(m_Current, RenderList(drawing, ActiveRenderViews()), DrawingPicture.Size)
+            DrawingPicture.Image = RenderView(m_Current, DrawingRenderList.Build(drawing, ActiveRenderViews()), DrawingPicture.Size)
             If m_Options.TitleBlock Then
                 Dim args As New CreateTitleBlockEventAgs(drawing)
                 RaiseEvent CreateTitleBlock(Me, args)

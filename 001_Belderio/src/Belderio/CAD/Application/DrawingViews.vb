@@ -95,15 +95,34 @@ Namespace Belderio.CAD.Application
             LeaveStep()
         End Sub
 
-        ''' <summary>Labels the entities of the current floorplan for the step and redraws.</summary>
+        ''' <summary>
+        ''' Labels the entities of the current floorplan for the step, gives the drawing control
+        ''' the floorplan's render list through the active render views (empty without a
+        ''' floorplan) and redraws.
+        ''' </summary>
         Public Overridable Sub RefreshView() Implements IViewInterface.RefreshView
             Dim floorplan = App.AW.CurrentDocument?.CurrentFloorplan
             If floorplan IsNot Nothing Then
                 For Each entity As CADEntity In floorplan.Entities
                     PreRenderEntity(entity)
                 Next
+                Me.CADTool.Entities = DrawingRenderList.Build(floorplan, m_ActiveRenderingViews)
+            Else
+                Me.CADTool.Entities = Nothing
             End If
             Me.Refresh()
+        End Sub
+
+        Private Sub CADTool_BeforeRender(ByVal sender As Object, ByVal e As ViewRenderEventArgs) Handles CADTool.BeforeRender
+            For Each view As IRenderView In m_ActiveRenderingViews
+                view.BeforePaint(e.Renderer)
+            Next
+        End Sub
+
+        Private Sub CADTool_AfterRender(ByVal sender As Object, ByVal e As ViewRenderEventArgs) Handles CADTool.AfterRender
+            For Each view As IRenderView In m_ActiveRenderingViews
+                view.AfterPaint(e.Renderer)
+            Next
         End Sub
 
         Public Overridable Function ValidateStep() As Boolean Implements IViewInterface.ValidateStep
