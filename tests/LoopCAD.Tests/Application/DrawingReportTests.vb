@@ -8,7 +8,7 @@ Imports Belderio.CAD.Rendering.Entities2D
 
 Namespace Application
 
-    ''' <summary>Fills rooms black and hides the room named "Hidden".</summary>
+    ''' <summary>Fills rooms red and hides the room named "Hidden".</summary>
     Public Class RoomFillView
         Implements IRenderView
         Public Calls As New List(Of String)
@@ -27,7 +27,7 @@ Namespace Application
             Dim room = CType(entity, Room)
             Calls.Add("room " & room.Name)
             renderlist.Add(New CADPenStyle(Color.Black, 1))
-            renderlist.Add(New CADBrushStyle(Color.Black))
+            renderlist.Add(New CADBrushStyle(Color.Red))
             renderlist.Add(New CADFilledPolygon(room.Polygon.Points.Select(Function(p) p.ToPointF()).ToArray()))
         End Sub
         Public Sub AfterRenderEntity(entity As CADEntity, renderlist As EntityList2D) Implements IRenderView.AfterRenderEntity
@@ -83,13 +83,19 @@ Namespace Application
             Assert.Equal({"before drawing", "room Kitchen", "after drawing 3"}, fill.Calls)
             ' Fitted to the page, the kitchen fills the picture's middle; outside it stays white.
             Using bmp = report.RenderView(New DrawingReportView("all", plan, RectangleF.Empty), list, New SizeF(2, 2))
-                Assert.Equal(Color.Black.ToArgb(), bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2).ToArgb())
+                Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2).ToArgb())
                 Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(1, 1).ToArgb())
+            End Using
+            ' Not in colour: the fill prints as the grey of its luminance.
+            Dim grey As New DrawingReport(views, New DrawingReportOptions With {.PrintColor = False})
+            Using bmp = grey.RenderView(views(0), list, New SizeF(2, 2))
+                Dim c = bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2)
+                Assert.Equal({76, 76, 76}, {CInt(c.R), CInt(c.G), CInt(c.B)})
             End Using
             ' At 1:50 on a 2 inch picture, the 100 inch room is 2 inches wide: it reaches the edges.
             Dim scaled As New DrawingReport(views, New DrawingReportOptions With {.DefaultDrawingScale = New DrawingReportScale("1:50", 50)})
             Using bmp = scaled.RenderView(views(0), list, New SizeF(4, 4))
-                Assert.Equal(Color.Black.ToArgb(), bmp.GetPixel(CInt(bmp.Width * 0.26), bmp.Height \ 2).ToArgb())
+                Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(CInt(bmp.Width * 0.26), bmp.Height \ 2).ToArgb())
                 Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(CInt(bmp.Width * 0.24), bmp.Height \ 2).ToArgb())
             End Using
             aw.CloseDocument()

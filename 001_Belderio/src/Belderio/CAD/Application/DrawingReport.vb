@@ -225,7 +225,7 @@ Namespace Belderio.CAD.Application
                         Dim center As New PointF(world.X + world.Width / 2, world.Y + world.Height / 2)
                         matrix = Renderers.GDIPlusRenderer.WorldToDevice(center, ImageDpi / scale.DrawingInchesPerPaperInch, device)
                     End If
-                    Dim printed = If(m_Options.PrintColor, list, list.MuteColors(1))
+                    Dim printed = If(m_Options.PrintColor, list, list.MuteColors(0))
                     Using r As New ViewRenderer(g, matrix, device)
                         printed.Render2D(r.Engine)
                     End Using
