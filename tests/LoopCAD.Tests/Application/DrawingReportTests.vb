@@ -120,6 +120,26 @@ Namespace Application
             End Using
         End Sub
 
+        <Fact>
+        Public Sub A_room_committed_while_a_drawing_step_is_shown_appears_in_its_viewport()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            aw.LoadMainAddon(New TestAddOn)
+            Dim doc = aw.NewDocument()
+            doc.CurrentFloorplan = doc.Floorplans.CreateFloorplan("Main")
+            Using form As New Desktop
+                Dim plan As New PlanStep
+                plan.ActiveRenderingViews.Add(New RoomFillView)
+                form.AddView(plan)
+                form.ShowView(plan)
+                Assert.Equal(0, plan.CADTool.Entities.Count)
+                aw.BeginTransaction("Draw Room")
+                doc.CurrentFloorplan.Entities.Add(New Room("Kitchen", Square(0, 0, 100)))
+                aw.CommitTransaction()
+                Assert.Equal(3, plan.CADTool.Entities.Count)
+            End Using
+            aw.CloseDocument()
+        End Sub
+
     End Class
 
 End Namespace

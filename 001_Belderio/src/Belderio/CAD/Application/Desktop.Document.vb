@@ -213,8 +213,9 @@ Namespace Belderio.CAD.Application
             Me.PropertiesMenuItem.Enabled = App.AW.SelectedEntities.Count > 0
         End Sub
 
+        ''' <summary>A change of the document is shown at once: the current view is refreshed.</summary>
         Private Sub m_Workspace_DocumentTransactionComplete(ByVal sender As Object, ByVal e As TransactionEventArgs) Handles m_Workspace.DocumentTransactionComplete
-            UpdateUI()
+            AfterDocumentChange()
         End Sub
 #End Region
 
