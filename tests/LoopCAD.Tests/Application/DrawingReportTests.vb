@@ -24,7 +24,8 @@ Namespace Application
             Calls.Add("after drawing " & renderlist.Count)
         End Sub
         Public Sub BeforeRenderEntity(entity As CADEntity, renderlist As EntityList2D) Implements IRenderView.BeforeRenderEntity
-            Dim room = CType(entity, Room)
+            Dim room = TryCast(entity, Room)
+            If room Is Nothing Then Exit Sub
             Calls.Add("room " & room.Name)
             renderlist.Add(New CADPenStyle(Color.Black, 1))
             renderlist.Add(New CADBrushStyle(Color.Red))
@@ -37,7 +38,7 @@ Namespace Application
         Public Sub AfterPaint(renderer As ViewRenderer) Implements IRenderView.AfterPaint
         End Sub
         Public Function IsEntityVisible(entity As CADEntity) As Object Implements IRenderView.IsEntityVisible
-            Return CType(entity, Room).Name <> "Hidden"
+            Return Not (TypeOf entity Is Room AndAlso CType(entity, Room).Name = "Hidden")
         End Function
     End Class
 

@@ -148,6 +148,8 @@ Namespace Belderio.CAD.Application
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             Try
+                ' A closed window no longer follows the workspace's document.
+                If disposing Then m_Workspace = Nothing
                 If disposing AndAlso components IsNot Nothing Then components.Dispose()
             Finally
                 MyBase.Dispose(disposing)
