@@ -222,6 +222,13 @@ Partial Public MustInherit Class LoopCADAddOnBase
         End Get
     End Property
 
+    ''' <summary>The window shown while the program starts: the program's name over its edition.</summary>
+    Public Overridable ReadOnly Property SplashForm As Splash
+        Get
+            Return New Splash With {.Title = Info.Title & vbCrLf & Info.SubTitle, .Text = Info.Title}
+        End Get
+    End Property
+
     ''' <summary>Makes the radiant provider and the add-on's calculations.</summary>
     Protected MustOverride Sub InitProvider()
 

@@ -282,6 +282,9 @@ Namespace LoopCAD
             Dim addOn As New TestAddOn(Nothing)
             Assert.False(addOn.IsLicensed)
             Assert.Equal(LoopCADEditions.HeatCAD, addOn.Edition)
+            Using splash = addOn.SplashForm
+                Assert.Equal(addOn.Info.Title & vbCrLf & "HeatCAD", splash.Title)
+            End Using
         End Sub
 
         <Theory>
