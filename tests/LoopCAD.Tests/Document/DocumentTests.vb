@@ -39,6 +39,12 @@ Namespace Document
             room.FloorRadiantPanel.Heating_RequiredUnitPanelOutput = 20 * UnitPowerFlux.Btu_per_Hour_per_ft2
             Assert.Equal(1600.0, room.FloorRadiantPanel.Heating_RequiredPanelOutput.ConvertTo(UnitPower.Btu_per_Hour), 3)
             room.FloorRadiantPanel.ActiveHeatTransferArea = 60 * UnitArea.Feet2
+            ' A room's heat loss is its conduction plus the sensible part of its infiltration; typed-in cooling spreads over its floor.
+            room.ConductiveHeatloss = 3000 * UnitPower.Btu_per_Hour
+            room.InfiltrationHeatloss.SensibleHeatloss = 500 * UnitPower.Btu_per_Hour
+            Assert.Equal(3500.0, room.HeatLoss.ConvertTo(UnitPower.Btu_per_Hour), 3)
+            room.ManualUnitCoolingLoss = 10 * UnitPowerFlux.Btu_per_Hour_per_ft2
+            Assert.Equal(800.0, room.ManualCoolingLossTotal.ConvertTo(UnitPower.Btu_per_Hour), 3)
             Assert.Equal(1200.0, room.FloorRadiantPanel.Heating_RequiredPanelOutput.ConvertTo(UnitPower.Btu_per_Hour), 3)
             ' A wall along the room's bottom edge has the room on its left only: it is exposed.
             Dim outside = fp.AddWall(New PointG(0, 0), New PointG(120, 0))
@@ -91,6 +97,15 @@ Namespace Document
             ' Two levels above grade: 2 x 96 in walls and the upper level's 12 in floor.
             Assert.Equal(204.0, doc.StackHeightAboveGrade.ConvertTo(UnitLength.Inches), 6)
             Assert.Equal(108.0, upper.ElevationWorld - main.ElevationWorld, 6)
+
+            ' A snow melt area's load is its unit load over its outline plus its back loss; the user's unit load wins when chosen.
+            Dim drive As New SnowMeltArea(Rect(0, 200, 120, 120)) With {.CalculatedUnitLoad = 100 * UnitPowerFlux.Btu_per_Hour_per_ft2, .Backloss = 500 * UnitPower.Btu_per_Hour}
+            main.Entities.Add(drive)
+            Assert.Equal(10500.0, drive.TotalLoad.ConvertTo(UnitPower.Btu_per_Hour), 2)
+            drive.UserUnitLoad = 150 * UnitPowerFlux.Btu_per_Hour_per_ft2
+            Assert.Equal(10500.0, drive.TotalLoad.ConvertTo(UnitPower.Btu_per_Hour), 2)
+            drive.IsUserUnitLoad = True
+            Assert.Equal(15500.0, drive.TotalLoad.ConvertTo(UnitPower.Btu_per_Hour), 2)
 
             ' Rooms are heated to the project's temperature for their level unless given their own.
             Dim rec = basement.Rooms(0), living = main.Rooms(0)
@@ -280,6 +295,14 @@ Namespace Document
             win.Construction = triple
             Assert.Same(triple, win.Construction)
             Assert.Equal(12.0, win.Area.ConvertTo(UnitArea.Feet2), 6)
+            ' A quick design room's constructions follow the project's until given its own.
+            Dim qda As New QuickDesignArea With {.Area = 200 * UnitArea.Feet2}
+            qda.SetFloorplan(fp)
+            Assert.Same(doc.ConstructionDefaults.Window, qda.Constructions.Window)
+            qda.Constructions.Window = triple
+            Assert.Same(triple, qda.Constructions.Window)
+            qda.Constructions.Window = Nothing
+            Assert.Same(doc.ConstructionDefaults.Window, qda.Constructions.Window)
             Assert.Single(wall.Windows)
 
             ' A view hides every layer, then shows its groups: a group takes in the layers named after it.

@@ -5,6 +5,8 @@ Namespace Belderio.HeatLoss
     Public Interface IGlazingConstruction
         ''' <summary>Solar heat gain coefficient (0 to 1).</summary>
         ReadOnly Property SHGC As Double
+        ''' <summary>True where it carries what a cooling load needs.</summary>
+        ReadOnly Property HasCoolingData As Boolean
     End Interface
 
     ''' <summary>
@@ -21,6 +23,12 @@ Namespace Belderio.HeatLoss
             End Get
         End Property
 
+        Private ReadOnly Property GlazingHasCoolingData As Boolean Implements IGlazingConstruction.HasCoolingData
+            Get
+                Return HasCoolingData
+            End Get
+        End Property
+
         Public Sub New()
         End Sub
 
@@ -28,6 +36,19 @@ Namespace Belderio.HeatLoss
         Public Sub New(name As String, rv As Measure(Of UnitRValue), shgc As Double)
             MyBase.New(name, rv)
             Me.SHGC = shgc
+        End Sub
+    End Class
+
+    ''' <summary>The glazing of a window (as distinct from a skylight's).</summary>
+    Public Class WindowConstruction
+        Inherits BuildingGlazingConstruction
+
+        Public Sub New()
+        End Sub
+
+        ''' <summary>Window glazing with this name, R value and SHGC.</summary>
+        Public Sub New(name As String, rv As Measure(Of UnitRValue), shgc As Double)
+            MyBase.New(name, rv, shgc)
         End Sub
     End Class
 
