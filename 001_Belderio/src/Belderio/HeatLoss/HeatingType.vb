@@ -1,4 +1,4 @@
-Namespace Belderio.HeatLoss
+﻿Namespace Belderio.HeatLoss
     ''' <summary>
     ''' How a room is heated. The shared instances are the only values, so callers may compare them
     ''' with Is or by <see cref="ID"/>.
@@ -82,6 +82,17 @@ Namespace Belderio.HeatLoss
         Public Overrides Function ToString() As String
             Return m_Name
         End Function
+
+        ''' <summary>Two heating types are the same when their IDs match; Nothing equals only Nothing.</summary>
+        Public Shared Operator =(a As HeatingType, b As HeatingType) As Boolean
+            If a Is Nothing OrElse b Is Nothing Then Return a Is b
+            Return String.Equals(a.ID, b.ID, StringComparison.OrdinalIgnoreCase)
+        End Operator
+
+        ''' <summary>Not the same heating type (see =).</summary>
+        Public Shared Operator <>(a As HeatingType, b As HeatingType) As Boolean
+            Return Not a = b
+        End Operator
     End Class
 
     ''' <summary>

@@ -15,7 +15,8 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
     Public Enum CoolingSeason
         <Description("Summer")> Summer = 0
         <Description("Fall")> Fall = 1
-        FallSeason = Fall
+        <Description("Fall")> FallSeason = Fall
+        <Description("Fall")> SelectedDate = Fall
         <Description("Winter")> Winter = 2
     End Enum
 End Namespace

@@ -6,7 +6,7 @@ Namespace Belderio.HeatLoss.ManualJ.Worksheets
     ''' HTML for the Manual J pages: the page frame and style, tab separated tables turned into
     ''' HTML tables, and the load summary table of a zone.
     ''' </summary>
-    Public NotInheritable Class Worksheets
+    Partial Public NotInheritable Class Worksheets
         Private Sub New()
         End Sub
 
