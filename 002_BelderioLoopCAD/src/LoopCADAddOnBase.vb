@@ -183,10 +183,13 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' <summary>The add-on's key.</summary>
     Public MustOverride ReadOnly Property ID As String Implements IApplicationAddOn.ID
 
-    ''' <summary>The key of the program the add-on makes: the add-on's key.</summary>
+    ''' <summary>
+    ''' The key of the program the add-on makes, as the web services and price lists know it
+    ''' (GetServiceApplicationString): HC2 for the heat loss edition, LC2 otherwise.
+    ''' </summary>
     Public Overridable ReadOnly Property AppID As String Implements IApplicationAddOn.AppID
         Get
-            Return ID
+            Return If(Edition = LoopCADEditions.HeatCAD, "HC2", "LC2")
         End Get
     End Property
 

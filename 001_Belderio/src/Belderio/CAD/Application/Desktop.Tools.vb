@@ -11,6 +11,11 @@ Namespace Belderio.CAD.Application
             Return New AboutDialog
         End Function
 
+        ''' <summary>Help > Check For Updates: the main menu page runs the check and shows its answer.</summary>
+        Private Sub CheckForUpdates_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CheckForUpdatesButton.Click
+            If ShowViewByName("MAINMENU") Then CType(CurrentView, MainMenuView).CheckForUpdates()
+        End Sub
+
         Private Sub About_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AboutButton.Click
             Using dialog = CreateAboutDialog()
                 dialog.ShowDialog(Me)

@@ -182,6 +182,10 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
+        ''' <summary>Asks for a newer version of the program; the program's main menu page does the asking.</summary>
+        Public Overridable Sub CheckForUpdates()
+        End Sub
+
         Public ReadOnly Property Control As Control Implements IViewInterface.Control
             Get
                 Return Me

@@ -22,7 +22,7 @@ Partial Public Class LoopCADMainMenu
     ''' Starts asking for a newer version in the background, unless a request is under way; the
     ''' answer shows on this page (CHECK NOW, and Help, Check For Updates).
     ''' </summary>
-    Public Sub CheckForUpdates()
+    Public Overrides Sub CheckForUpdates()
         If CheckUpdatesBackgroundWorker.IsBusy Then Return
         btnCheckUpdates.Enabled = False
         CheckUpdatesBackgroundWorker.RunWorkerAsync()
