@@ -87,6 +87,10 @@ Partial Public Class LoopCADMainMenu
 #Region "Construction"
     ''' <summary>Makes the start page with its columns in place.</summary>
     Public Sub New()
+        ' The designer orders the first column within the centring panel and the centring panel
+        ' within the page, so both must be in place before it runs.
+        CenteringPanel.Controls.Add(PanelColumn1)
+        Me.Controls.Add(CenteringPanel)
         InitializeComponent()
         LayOutFirstColumn()
         FillActions()
