@@ -183,10 +183,13 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' <summary>The add-on's key.</summary>
     Public MustOverride ReadOnly Property ID As String Implements IApplicationAddOn.ID
 
-    ''' <summary>The key of the program the add-on makes: the add-on's key.</summary>
+    ''' <summary>
+    ''' The key of the program the add-on makes, as the web services and price lists know it
+    ''' (GetServiceApplicationString): HC2 for the heat loss edition, LC2 otherwise.
+    ''' </summary>
     Public Overridable ReadOnly Property AppID As String Implements IApplicationAddOn.AppID
         Get
-            Return ID
+            Return If(Edition = LoopCADEditions.HeatCAD, "HC2", "LC2")
         End Get
     End Property
 
@@ -219,6 +222,13 @@ Partial Public MustInherit Class LoopCADAddOnBase
     Public Overridable ReadOnly Property SettingsPath As String Implements IApplicationAddOn.SettingsPath
         Get
             Return Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ApplicationName, Info.Year)
+        End Get
+    End Property
+
+    ''' <summary>The window shown while the program starts: the program's name over its edition.</summary>
+    Public Overridable ReadOnly Property SplashForm As Splash
+        Get
+            Return New Splash With {.Title = Info.Title & vbCrLf & Info.SubTitle, .Text = Info.Title}
         End Get
     End Property
 
