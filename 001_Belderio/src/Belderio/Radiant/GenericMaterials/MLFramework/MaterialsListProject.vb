@@ -40,17 +40,15 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
         Public Property DefaultCoilMappingOptimization As CoilMappingSettings.OptimizationLevel
 
         ''' <summary>The manifolds of every water temperature.</summary>
-        Public ReadOnly Property ManifoldsAll As MLManifoldCollection
-            Get
-                Dim result As New MLManifoldCollection
-                For Each wt As MLWaterTemperature In WaterTemperatures
-                    For Each m As MLManifold In wt.Manifolds
-                        result.Add(m)
-                    Next
+        Public Function ManifoldsAll() As MLManifoldCollection
+            Dim result As New MLManifoldCollection
+            For Each wt As MLWaterTemperature In WaterTemperatures
+                For Each m As MLManifold In wt.Manifolds
+                    result.Add(m)
                 Next
-                Return result
-            End Get
-        End Property
+            Next
+            Return result
+        End Function
 
         ''' <summary>The circuits of every manifold.</summary>
         Public ReadOnly Property CircuitsAll As MLCircuitCollection
