@@ -22,7 +22,7 @@ Namespace Belderio.CAD.Application
         Protected Friend ProjectLabel As Label
         Protected Friend LegendLabel As Label
         Protected Friend DisclaimerLabel As Label
-        Protected Friend PageFooterLabel As Label
+        Public PageFooterLabel As Label
 #End Region
 
         ''' <summary>A report of the current document, paperWidth inches wide.</summary>
