@@ -124,12 +124,12 @@ Public Class QuotationReportItem
             ' A new options control is made and bound to this item every time this property is
             ' read. The field keeps only the latest one.
             quoteReportOptions = New QuoteReportOptionControl()
-            quoteReportOptions.SetReportItem(Me)
+            quoteReportOptions.setItem(Me)
             Return quoteReportOptions
         End Get
     End Property
 
-    Private ReadOnly Property ID As String Implements IReport.ID
+    Public ReadOnly Property ID As String Implements IReport.ID
         Get
             Return "ID_Quotation"
         End Get
