@@ -96,7 +96,7 @@ Public Class CSALoadSummaryReportItem
         End Get
     End Property
 
-    Private ReadOnly Property IReport_ID() As String Implements IReport.ID
+    Public ReadOnly Property ID() As String Implements IReport.ID
         Get
             Return "ID_CSALoadReport"
         End Get
@@ -115,7 +115,7 @@ Public Class CSALoadSummaryReportItem
             ' same control.
             If _OptionsControl Is Nothing Then
                 _OptionsControl = New CSALoadSummaryReportOptionControl
-                _OptionsControl.SetReport(Me)
+                _OptionsControl.Setup(Me)
             End If
             Return _OptionsControl
         End Get

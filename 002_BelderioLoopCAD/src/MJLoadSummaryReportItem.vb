@@ -26,7 +26,7 @@ Public Class MJLoadSummaryReportItem
 
 #Region "   Properties"
 
-    Public Property ShowUValue() As Boolean = True
+    Public Property UValue() As Boolean = True
 
     ''' <summary>
     ''' The report is offered only when a document is open and the add-on is in Manual J mode.
@@ -83,7 +83,7 @@ Public Class MJLoadSummaryReportItem
 
             report.Building = building
             report.Project = App.AW.CurrentDocument
-            report.ShowUValue = ShowUValue
+            report.ShowUValue = UValue
 
             ' This assignment must stay first because the later disclaimer parts append with
             ' +=. The parts go in this order: document, add-on, commercial notice, built-in
@@ -151,7 +151,7 @@ Public Class MJLoadSummaryReportItem
             If styleSheetsOptionControl Is Nothing Then
 
                 styleSheetsOptionControl = New MJLoadSummaryReportOptionControl
-                styleSheetsOptionControl.InitalizeReport(Me)
+                styleSheetsOptionControl.AddReportItem(Me)
 
             End If
 
@@ -163,7 +163,7 @@ Public Class MJLoadSummaryReportItem
 
     Private styleSheetsOptionControl As MJLoadSummaryReportOptionControl
 
-    Private ReadOnly Property Belderio_CAD_Application_IReport_ID As String Implements Belderio.CAD.Application.IReport.ID
+    Public ReadOnly Property ID As String Implements Belderio.CAD.Application.IReport.ID
         Get
             Return "ID_MJ8LoadReport"
         End Get

@@ -127,12 +127,12 @@ Public Class MJWorksheetReportItem
             ' Created once and bound to this entry, so later reads return the same control.
             If fh Is Nothing Then
                 fh = New MJWorksheetsReportOptionControl()
-                fh.SetReport(Me)
+                fh.Set_MJWorksheetReportItem(Me)
             End If
             Return fh
         End Get
     End Property
-    Private ReadOnly Property CBID As String Implements CAD.Application.IReport.ID
+    Public ReadOnly Property ID As String Implements CAD.Application.IReport.ID
         Get
             Return "ID_MJ8Worksheets"
         End Get
