@@ -94,7 +94,7 @@ Public Class BudgetQuotationReportItem
         Get
             ' A new control is built on every read. The field keeps only the latest one.
             _reportOptionsControl = New BudgetQuoteReportOptionControl
-            _reportOptionsControl.SetReport(Me)
+            _reportOptionsControl.SetBudgetQuotationReportItem(Me)
             Return _reportOptionsControl
         End Get
     End Property
