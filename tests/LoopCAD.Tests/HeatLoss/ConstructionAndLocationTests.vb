@@ -215,5 +215,24 @@ Namespace HeatLoss
             Assert.Equal(0.0, zone.TotalHeatloss.ConvertTo(UnitPower.Watts), 9)
             Assert.Empty(zone.HeatingTypeList)
         End Sub
+
+        <Fact>
+        Public Sub HeatingTypesMatchByIDAndBasementWallsAreNumberedByInsulation()
+            ' Same ID in any case is the same type; Nothing matches only Nothing.
+            Assert.True(HeatingType.FromID("radiant") = HeatingType.Radiant)
+            Assert.True(HeatingType.Radiant <> HeatingType.ForcedAir)
+            Assert.True(HeatingType.Radiant <> Nothing)
+            Assert.True(CType(Nothing, HeatingType) = Nothing)
+
+            ' R-11.4 falls in the R-8 to R-13 band: 15C; a numbered wall keeps its number; bare concrete is 15A.
+            Dim wall As New ManualJ.JWallBelowGradeConstruction With {.Name = "8 in concrete + R-10 board", .Rv = 11.4 * UnitRValue.R}
+            ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.Validate(wall)
+            Assert.Equal("15C", wall.MJCode)
+            wall.Rv = 1.0 * UnitRValue.R
+            ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.Validate(wall)
+            Assert.Equal("15C", wall.MJCode)
+            Assert.Equal("15A", ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.MJCodeFor(1.0))
+            Assert.Equal("15D", ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.MJCodeFor(15.0))
+        End Sub
     End Class
 End Namespace

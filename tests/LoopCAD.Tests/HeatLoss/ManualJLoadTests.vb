@@ -1,4 +1,4 @@
-Imports Belderio.Units
+﻿Imports Belderio.Units
 Imports Belderio.HeatLoss
 Imports Belderio.HeatLoss.ManualJ
 
@@ -308,6 +308,34 @@ Namespace HeatLoss
             b.CoolingSystem.IncludeBlowerPower = True
             JLoadCalculation.Calculate(b)
             Assert.Equal(1000.0, Btuh(r.ZoneLoad.Summer.Blower), 6)
+        End Sub
+
+        <Fact>
+        Public Sub WorksheetsTabulateTheComputedLoads()
+            Dim b = House()
+            Dim r = Room()
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            JLoadCalculation.Calculate(b)
+            Dim season = Fenestration.CoolingSeason.Summer
+
+            ' Worksheet B: the R-13 wall, 124 ft² at HTM 70 / 13 = 5.38, loses 668 Btu/h.
+            Assert.Contains("<td class='right'>124.0</td><td class='right'>5.38</td><td class='right'>668</td>", Worksheets.Worksheets.WorksheetB(b, season))
+            ' Worksheet C: the south window's 525 Btu/h loss and 804 Btu/h gain; no north window row.
+            Dim c = Worksheets.Worksheets.WorksheetC(b, season)
+            Assert.Contains("<td class='right'>525</td><td class='right'>53.60</td><td class='right'>804</td>", c)
+            Assert.DoesNotContain("Window N:", c)
+            ' Worksheet F: 204 Btu/h of infiltration and 400 of people make 604 latent.
+            Dim f = Worksheets.Worksheets.WorksheetF(b, season)
+            Assert.Contains("<td>Total latent</td><td class='right'>604</td>", f)
+            ' Worksheet E: 0.49 ACH winter (19.6 CFM, 1,509 Btu/h) and 10 CFM summer.
+            Assert.Contains("<td>Heating</td><td class='right'>0.49</td><td class='right'>20</td><td class='right'>1,509</td>", Worksheets.Worksheets.WorksheetERev2(b, season))
+            ' Room loads and equipment: 3,549 Btu/h heating; 1,917 sensible + 604 latent = 0.21 ton.
+            Assert.Contains("<td class='right'>3,549</td><td class='right'>1,917</td><td class='right'>604</td>", Worksheets.Worksheets.RoomLoad(b, season))
+            Dim e = Worksheets.Worksheets.EquipmentSelectionData(b, season)
+            Assert.Contains("<td>Total cooling load</td><td class='right'>2,521</td>", e)
+            Assert.Contains("<td>Cooling (tons)</td><td class='right'>0.21</td>", e)
+            ' The glazing curve has a row an hour from 8 to 20.
+            Assert.Equal(13, System.Text.RegularExpressions.Regex.Matches(Worksheets.Worksheets.AEDChart(b, season), "<td>\d\d:00</td>").Count)
         End Sub
     End Class
 End Namespace

@@ -225,30 +225,19 @@ Namespace Belderio.HeatLoss.ManualJ.Worksheets
             Return Table("Room Loads", {"Room", "Conduction (Btu/h)", "Air (Btu/h)", "Ducts (Btu/h)", "Heating (Btu/h)", "Sensible Gain (Btu/h)", "Latent Gain (Btu/h)"}, rows)
         End Function
 
-        ''' <summary>
-        ''' Air flow (CFM) that carries <paramref name="sensible"/> at a supply to room difference of
-        ''' <paramref name="deltaT"/>: Q / (1.1 × ACF × ΔT°F); zero without a difference.
-        ''' </summary>
-        Public Shared Function DesignAirflow(sensible As Measure(Of UnitPower), deltaT As Measure(Of UnitTemperatureDiff), acf As Double) As Measure(Of UnitVolumetricFlowRate)
-            Dim dt = If(deltaT Is Nothing, 0, Math.Abs(deltaT.ConvertTo(UnitTemperatureDiff.Fahernheit)))
-            If dt <= 0 OrElse acf <= 0 OrElse sensible Is Nothing Then Return UnitVolumetricFlowRate.Zero
-            Return sensible.ConvertTo(UnitPower.Btu_per_Hour) / (1.1 * acf * dt) * UnitVolumetricFlowRate.CFM
-        End Function
-
-        ''' <summary>Equipment selection: the design heating load, the season's sensible, latent and total cooling load in tons, the sensible heat ratio and the design air flows.</summary>
+        ''' <summary>Equipment selection: the design heating load, the season's sensible, latent and total cooling load in tons, the sensible heat ratio and the supply air of the forced air rooms.</summary>
         Public Shared Function EquipmentSelectionData(building As JBuilding, season As Fenestration.CoolingSeason) As String
             Dim z = building.ZoneLoad(), w = z.Winter, c = Cooling(z, season)
-            Dim acf = JLoadCalculation.AltitudeCorrection(building.LocationData.Elevation)
             Dim cfm = Function(m As Measure(Of UnitVolumetricFlowRate)) m.ConvertTo(UnitVolumetricFlowRate.CFM).ToString("0")
             Dim rows As New List(Of String()) From {
                 {New String() {"Heating load", Btuh(w.TotalSensibleLoad)}},
-                {New String() {"Heating air flow (CFM)", cfm(DesignAirflow(w.TotalSensibleLoad, building.HeatingSystem.DesignDeltaT, acf))}},
+                {New String() {"Heating air flow (CFM)", cfm(building.AllRooms.EstimatedHeatingCFM)}},
                 {New String() {"Sensible cooling load", Btuh(c.TotalSensibleLoad)}},
                 {New String() {"Latent cooling load", Btuh(c.TotalLatentLoad)}},
                 {New String() {"Total cooling load", Btuh(c.TotalSensibleLoad + c.TotalLatentLoad)}},
                 {New String() {"Cooling (tons)", c.TotalTons.ToString("0.00")}},
                 {New String() {"Sensible heat ratio", c.SHR.ToString("0.00")}},
-                {New String() {"Cooling air flow (CFM)", cfm(DesignAirflow(c.TotalSensibleLoad, building.CoolingSystem.DesignDeltaT, acf))}}}
+                {New String() {"Cooling air flow (CFM)", cfm(building.AllRooms.EstimatedCoolingCFM)}}}
             Return Table("Equipment Selection Data", {"Item", "Value"}, rows)
         End Function
 
