@@ -234,5 +234,13 @@ Namespace HeatLoss
             Assert.Equal("15A", ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.MJCodeFor(1.0))
             Assert.Equal("15D", ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.MJCodeFor(15.0))
         End Sub
+
+        <Fact>
+        Public Sub DewPointOfMoistAir()
+            ' 24 °C at 50 %: γ = ln 0.5 + 17.62 × 24 / 267.12 = 0.88996; Td = 243.12 γ / (17.62 − γ) = 12.93 °C. Saturated air is at its dew point.
+            Assert.Equal(12.93, ASHRAE.MoistAirProperties.DewPoint(24.0 * UnitTemperature.Celcius, 50).ConvertTo(UnitTemperature.Celcius), 2)
+            Assert.Equal(75.0, ASHRAE.MoistAirProperties.DewPoint(75.0 * UnitTemperature.Fahernheit, 100).ConvertTo(UnitTemperature.Fahernheit), 6)
+            Assert.Null(ASHRAE.MoistAirProperties.DewPoint(24.0 * UnitTemperature.Celcius, 0))
+        End Sub
     End Class
 End Namespace

@@ -334,6 +334,11 @@ Namespace HeatLoss
             Dim e = Worksheets.Worksheets.EquipmentSelectionData(b, season)
             Assert.Contains("<td>Total cooling load</td><td class='right'>2,521</td>", e)
             Assert.Contains("<td>Cooling (tons)</td><td class='right'>0.21</td>", e)
+            ' One room holds all of the loads: 3,549 / 300 = 11.8 Btu/h·ft² and 100 %; its four constructions make the legend.
+            Assert.Contains("<td class='right'>3,549</td><td class='right'>11.8</td><td class='right'>100.0</td>", Worksheets.MJComparativeAnalysis.BuildText(b, b.AllRooms, season))
+            Dim legend = Worksheets.ConstructionLegend.ConstructionLegendFunctions.ConstructionLegend(b, New MeasureTemplate(Of UnitUValue)(UnitUValue.U, "0.000"))
+            Assert.Equal(5, System.Text.RegularExpressions.Regex.Matches(legend, "<tr>").Count)
+            Assert.Contains("<td class='right'>13.00</td><td class='right'>0.077</td>", legend)
             ' The glazing curve has a row an hour from 8 to 20.
             Assert.Equal(13, System.Text.RegularExpressions.Regex.Matches(Worksheets.Worksheets.AEDChart(b, season), "<td>\d\d:00</td>").Count)
         End Sub

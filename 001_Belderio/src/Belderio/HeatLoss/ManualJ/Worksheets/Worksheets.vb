@@ -86,7 +86,12 @@ Namespace Belderio.HeatLoss.ManualJ.Worksheets
         ''' </summary>
         Public Shared Function MJSummaryTable(load As JZoneLoad, power As MeasureTemplate(Of UnitPower), area As MeasureTemplate(Of UnitArea)) As String
             If load Is Nothing Then Return ""
-            Dim w = load.Winter, c = load.PeakCoolingSeasonLoad
+            Return SummaryTable(load, load.PeakCoolingSeasonLoad, power, area)
+        End Function
+
+        ''' <summary>The summary table of <paramref name="load"/> with <paramref name="c"/> as its cooling load.</summary>
+        Friend Shared Function SummaryTable(load As JZoneLoad, c As JZoneLoadItem, power As MeasureTemplate(Of UnitPower), area As MeasureTemplate(Of UnitArea)) As String
+            Dim w = load.Winter
             Dim sb As New Text.StringBuilder("<table><tr><th>Component</th><th>Heating</th><th>Cooling Sensible</th><th>Cooling Latent</th></tr>")
             Dim row = Sub(label As String, h As Measure(Of UnitPower), s As Measure(Of UnitPower), l As Measure(Of UnitPower))
                           sb.Append("<tr><td>" & WebUtility.HtmlEncode(label) & "</td><td class='right'>" & If(h Is Nothing, "", power.ValueText(h)) &
