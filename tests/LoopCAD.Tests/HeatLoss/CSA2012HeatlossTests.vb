@@ -289,5 +289,22 @@ Namespace HeatLoss
             Assert.Contains("Cooled, but the location has no cooling design temperature", problems)
             Assert.Equal(3, problems.Count)
         End Sub
+
+        <Fact>
+        Public Sub FoundationLossOfABasementFromItsMeasures()
+            ' 100 m² basement, 40 m around, 10 m of it exposed; 2 m deep, 2.5 m high with 1 m² of window; bare concrete;
+            ' 20 °C inside, -20 °C outside, soil at 10 °C of k 1.4. Walls: U 1.00497 × 2 m × 10 m × 10 K = 201.0 W below
+            ' grade, 4 m² × 40 K / 0.29286 = 546.3 W above. Floor of width 10 m: U 0.152465 × 100 m² × 10 K = 152.5 W.
+            Dim loc As New DesignLocation With {.OutdoorHeatingDesignTemp = -20.0 * UnitTemperature.Celcius}
+            Dim run = Function(waterTable As Measure(Of UnitLength)) CSABasementCalculation.CalculateFoundationHeating(loc, Nothing, 10.0 * UnitTemperature.Celcius, 1.4 * UnitThermalConductivity.k_SI,
+                waterTable, 100.0 * UnitArea.Meters2, 10.0 * UnitLength.Meters, 40.0 * UnitLength.Meters, 2.0 * UnitLength.Meters, 2.5 * UnitLength.Meters,
+                1.0 * UnitArea.Meters2, UnitArea.Zero, Nothing, 20.0 * UnitTemperature.Celcius)
+            Dim r = run(10.0 * UnitLength.Meters)
+            Assert.Equal(201.0 + 546.34, r.WallLoss.ConvertTo(UnitPower.Watts), 1)
+            Assert.Equal(152.46, r.FloorLoss.ConvertTo(UnitPower.Watts), 1)
+            Assert.Equal(899.8, r.HeatLoad.ConvertTo(UnitPower.Watts), 1)
+            ' A shallow water table wets the soil under the floor (k 2.2): 233.6 W.
+            Assert.Equal(233.64, run(2.0 * UnitLength.Meters).FloorLoss.ConvertTo(UnitPower.Watts), 1)
+        End Sub
     End Class
 End Namespace
