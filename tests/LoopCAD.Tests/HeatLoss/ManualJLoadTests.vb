@@ -342,5 +342,27 @@ Namespace HeatLoss
             ' The glazing curve has a row an hour from 8 to 20.
             Assert.Equal(13, System.Text.RegularExpressions.Regex.Matches(Worksheets.Worksheets.AEDChart(b, season), "<td>\d\d:00</td>").Count)
         End Sub
+
+        <Fact>
+        Public Sub OverhangShadesTheGlassAboveItsShadowLine()
+            Dim b = House()
+            Dim r = Room()
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            ' A 2 ft overhang 1 ft above the 5 ft south window, at 40° N.
+            r.Windows(0).Adjustments = New Fenestration.JGlazingAdjustments With {.Overhang = 2.0 * UnitLength.Feet, .OverhangHeightAbove = 1.0 * UnitLength.Feet}
+            JLoadCalculation.Calculate(b)
+
+            ' July noon sun at 70.6°: shadow 2 × tan 70.6° = 5.68 ft, (5.68 - 1) / 5 = 0.936 of the glass shaded at the north
+            ' factor 34, the rest at 109: 38.81; gain 150 + 15 × 0.4 × 38.81. September, 50°: 0.277 shaded, 200 - 175 × 0.277.
+            Assert.Equal(0.93586, SolarGeometry.OverhangShadedFraction(40, 12, Fenestration.Exposure.S, False, 2, 1, 5), 4)
+            Assert.Equal(382.86, Btuh(r.Windows(0).Load.Summer.HeatGain), 1)
+            Assert.Equal(1059.46, Btuh(r.Windows(0).Load.Fall.HeatGain), 1)
+            ' The sun behind the wall (a north window at noon) leaves it all in shade; no overhang shades nothing.
+            Assert.Equal(1.0, SolarGeometry.OverhangShadedFraction(40, 12, Fenestration.Exposure.N, False, 2, 1, 5), 9)
+            Assert.Equal(0.0, SolarGeometry.OverhangShadedFraction(40, 12, Fenestration.Exposure.S, False, 0, 1, 5), 9)
+            ' The noon hour of the curve takes the shaded share too: 150 + 6 × ((1 - 0.936) × I(S) + 0.936 × I(N)).
+            Dim expected = 150 + 6 * ((1 - 0.9358616) * SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.S, False, False) + 0.9358616 * SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.N, False, False))
+            Assert.Equal(expected, Btuh(r.Windows(0).Load.Summer.AEDCurve.HourlyLoad(12)), 1)
+        End Sub
     End Class
 End Namespace

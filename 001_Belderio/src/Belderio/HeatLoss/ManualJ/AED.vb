@@ -119,5 +119,28 @@ Namespace Belderio.HeatLoss.ManualJ
             Dim cosTheta = Math.Cos(beta) * Math.Cos(gamma)
             Return dn * Math.Max(0, cosTheta) + c * dn * 0.5 + 0.2 * dn * (c + sinBeta) * 0.5
         End Function
+
+        ''' <summary>
+        ''' Share of a vertical window's height an overhang shades at a solar hour: its shadow
+        ''' reaches projection × tan(profile angle) = projection × tan β / cos γ below the overhang;
+        ''' less the gap from the overhang to the window's top, over the window's height. Where the sun
+        ''' is down or behind the wall the whole window is in shade.
+        ''' </summary>
+        Public Shared Function OverhangShadedFraction(latitude As Double, hour As Double, exposure As Fenestration.Exposure, fall As Boolean,
+                                                      projection As Double, gap As Double, windowHeight As Double) As Double
+            If projection <= 0 OrElse windowHeight <= 0 OrElse exposure = Fenestration.Exposure.Skylight Then Return 0
+            Dim decl = If(fall, 0.0, 20.6) * Math.PI / 180
+            Dim lat = latitude * Math.PI / 180
+            Dim h = 15 * (hour - 12) * Math.PI / 180
+            Dim sinBeta = Math.Cos(lat) * Math.Cos(decl) * Math.Cos(h) + Math.Sin(lat) * Math.Sin(decl)
+            If sinBeta <= 0 Then Return 1
+            Dim beta = Math.Asin(sinBeta)
+            Dim cosPhi = (sinBeta * Math.Sin(lat) - Math.Sin(decl)) / (Math.Cos(beta) * Math.Cos(lat))
+            Dim phi = Math.Acos(Math.Max(-1, Math.Min(1, cosPhi))) * Math.Sign(h)
+            Dim cosGamma = Math.Cos(phi - SurfaceAzimuth(exposure) * Math.PI / 180)
+            If cosGamma <= 0 Then Return 1
+            Dim shadow = projection * Math.Tan(beta) / cosGamma
+            Return Math.Max(0, Math.Min(1, (shadow - gap) / windowHeight))
+        End Function
     End Class
 End Namespace

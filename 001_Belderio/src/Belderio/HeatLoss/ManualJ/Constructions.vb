@@ -11,6 +11,11 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
         <Description("Screen over part of the glazing")> PartialCoverage = 4
     End Enum
 
+    ''' <summary>Fabric over glazing (interior shade or insect screen), as the glazing views test it: none.</summary>
+    Public Enum FabricScreenType
+        <Description("None")> None = 0
+    End Enum
+
     ''' <summary>Cooling condition a gain is worked out for.</summary>
     Public Enum CoolingSeason
         <Description("Summer")> Summer = 0

@@ -424,8 +424,9 @@ Namespace Belderio.HeatLoss.ManualJ
                     Dim a = Ft2(x.NetArea)
                     Dim solar = If(cool AndAlso w.IncludeCooling AndAlso Not w.IsPartition, a * Shgc(x.Construction) * If(x.Adjustments Is Nothing, ShadingFactor(x.InternalShading), x.Adjustments.SolarFactor()), 0)
                     SetWinter(x, ux * a * htd)
-                    SetSummer(x, ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, False), ux * a * ctd + solar * SolarHeatGainFactor(x.Exposure, False, True))
-                    HourlyGlazing(x, ux * a * ctd, solar, x.Exposure, False, latitude, z)
+                    Dim shade = OverhangShade(x, latitude)
+                    SetSummer(x, ux * a * ctd + solar * ShadedGainFactor(x.Exposure, shade, latitude, False), ux * a * ctd + solar * ShadedGainFactor(x.Exposure, shade, latitude, True))
+                    HourlyGlazing(x, ux * a * ctd, solar, x.Exposure, False, latitude, z, shade)
                     windows += ux * a * htd
                     z.Summer.AddPart("Windows", x.Load.Summer.HeatGain.ConvertTo(UnitPower.Btu_per_Hour))
                 Next
@@ -547,10 +548,42 @@ Namespace Belderio.HeatLoss.ManualJ
         ''' <paramref name="solarArea"/>) times the clear sky irradiance on it each hour; added to
         ''' the room's curves.
         ''' </summary>
-        Private Shared Sub HourlyGlazing(s As JSurface, conduction As Double, solarArea As Double, exposure As Fenestration.Exposure, horizontal As Boolean, latitude As Double, z As JZoneLoad)
+        ''' <summary>
+        ''' The share of a window an overhang shades at a solar hour in summer (False) or fall (True);
+        ''' Nothing where the window has no overhang.
+        ''' </summary>
+        Private Shared Function OverhangShade(x As JWindow, latitude As Double) As Func(Of Double, Boolean, Double)
+            Dim adj = x.Adjustments
+            If adj Is Nothing OrElse adj.Overhang Is Nothing OrElse adj.Overhang.ConvertTo(UnitLength.Feet) <= 0 OrElse x.Height Is Nothing Then Return Nothing
+            Dim projection = adj.Overhang.ConvertTo(UnitLength.Feet), height = x.Height.ConvertTo(UnitLength.Feet)
+            Dim gap = If(adj.OverhangHeightAbove Is Nothing, 0, adj.OverhangHeightAbove.ConvertTo(UnitLength.Feet))
+            Return Function(hour, fall) SolarGeometry.OverhangShadedFraction(latitude, hour, x.Exposure, fall, projection, gap, height)
+        End Function
+
+        ''' <summary>
+        ''' Peak solar gain factor of glass an overhang partly shades: the shaded share, worked out at
+        ''' the hour the exposure's sun is strongest, takes the north (shaded glass) factor.
+        ''' </summary>
+        Private Shared Function ShadedGainFactor(exposure As Fenestration.Exposure, shade As Func(Of Double, Boolean, Double), latitude As Double, fall As Boolean) As Double
+            Dim sunlit = SolarHeatGainFactor(exposure, False, fall)
+            If shade Is Nothing Then Return sunlit
+            Dim peakHour = Enumerable.Range(JAEDCurve.MinHour, JAEDCurve.MaxHour - JAEDCurve.MinHour + 1).
+                OrderByDescending(Function(h) SolarGeometry.Irradiance(latitude, h, exposure, False, fall)).First
+            Dim fs = shade(peakHour, fall)
+            Return (1 - fs) * sunlit + fs * SolarHeatGainFactor(Fenestration.Exposure.N, False, fall)
+        End Function
+
+        Private Shared Sub HourlyGlazing(s As JSurface, conduction As Double, solarArea As Double, exposure As Fenestration.Exposure, horizontal As Boolean, latitude As Double, z As JZoneLoad,
+                                         Optional shade As Func(Of Double, Boolean, Double) = Nothing)
+            Dim sun = Function(hour As Integer, fall As Boolean) As Double
+                          Dim full = SolarGeometry.Irradiance(latitude, hour, exposure, horizontal, fall)
+                          If shade Is Nothing Then Return full
+                          Dim fs = shade(hour, fall)
+                          Return (1 - fs) * full + fs * SolarGeometry.Irradiance(latitude, hour, Fenestration.Exposure.N, False, fall)
+                      End Function
             For solarHour As Integer = JAEDCurve.MinHour To JAEDCurve.MaxHour
-                Dim summer = conduction + solarArea * SolarGeometry.Irradiance(latitude, solarHour, exposure, horizontal, False)
-                Dim fall = conduction + solarArea * SolarGeometry.Irradiance(latitude, solarHour, exposure, horizontal, True)
+                Dim summer = conduction + solarArea * sun(solarHour, False)
+                Dim fall = conduction + solarArea * sun(solarHour, True)
                 s.Load.Summer.AEDCurve.AddAt(solarHour, summer)
                 s.Load.Fall.AEDCurve.AddAt(solarHour, fall)
                 z.Summer.AED.AddAt(solarHour, summer)
