@@ -306,5 +306,15 @@ Namespace HeatLoss
             ' A shallow water table wets the soil under the floor (k 2.2): 233.6 W.
             Assert.Equal(233.64, run(2.0 * UnitLength.Meters).FloorLoss.ConvertTo(UnitPower.Watts), 1)
         End Sub
+
+        <Fact>
+        Public Sub SummaryPageTotalsTheLossAndGivesItPerFloorArea()
+            ' 1000 W of walls and 500 W of windows, less 300 W of internal gains: 1200 W over 40 m² = 30.0 W/m².
+            Dim loss As New CSALoad With {.AboveGradeWalls = 1000.0 * UnitPower.Watts, .Windows = 500.0 * UnitPower.Watts, .InternalLoad = 300.0 * UnitPower.Watts, .FloorArea = 40.0 * UnitArea.Meters2}
+            Dim html = CSASummaryHtmlBuilder.BuildText(New CSALoadResult(loss, New CSALoad With {.IsGain = True}),
+                New MeasureTemplate(Of UnitPower)(UnitPower.Watts, "0"), New MeasureTemplate(Of UnitArea)(UnitArea.Meters2, "0"))
+            Assert.Contains("<td>Total</td><td class='right'>1200</td>", html)
+            Assert.Contains("heat loss 30.0 ", html)
+        End Sub
     End Class
 End Namespace
