@@ -316,5 +316,12 @@ Namespace HeatLoss
             Assert.Contains("<td>Total</td><td class='right'>1200</td>", html)
             Assert.Contains("heat loss 30.0 ", html)
         End Sub
+
+        <Fact>
+        Public Sub ValidationReportPassesItsBaselineCases()
+            Dim report = CSAValidationTests.BaselineTestReport()
+            Assert.Equal("CSA validation: all cases pass", report.Title)
+            Assert.Equal(3, report.Items.Count)
+        End Sub
     End Class
 End Namespace
