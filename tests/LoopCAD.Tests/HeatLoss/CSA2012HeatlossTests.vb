@@ -315,6 +315,10 @@ Namespace HeatLoss
                 New MeasureTemplate(Of UnitPower)(UnitPower.Watts, "0"), New MeasureTemplate(Of UnitArea)(UnitArea.Meters2, "0"))
             Assert.Contains("<td>Total</td><td class='right'>1200</td>", html)
             Assert.Contains("heat loss 30.0 ", html)
+            ' Rooms add up part by part: 200 + 100 W of windows less 50 W of internal gains.
+            Dim rooms As New RoomCollection From {New Room With {.HeatLoss = New CSALoad With {.Windows = 200.0 * UnitPower.Watts}},
+                                                  New Room With {.HeatLoss = New CSALoad With {.Windows = 100.0 * UnitPower.Watts, .InternalLoad = 50.0 * UnitPower.Watts}}}
+            Assert.Equal(250.0, rooms.LoadResult.Heatloss.TotalLoad.ConvertTo(UnitPower.Watts), 6)
         End Sub
 
         <Fact>

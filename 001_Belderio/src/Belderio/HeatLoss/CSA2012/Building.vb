@@ -298,6 +298,11 @@ Namespace Belderio.HeatLoss.CSA2012
             End Set
         End Property
 
+        ''' <summary>The room's heating and cooling results.</summary>
+        Public Function LoadResult() As CSALoadResult
+            Return New CSALoadResult(m_HeatLoss, m_HeatGain)
+        End Function
+
 #End Region
 
         ''' <summary>Floor area times average height.</summary>
@@ -320,6 +325,16 @@ Namespace Belderio.HeatLoss.CSA2012
     ''' </summary>
     Public Class RoomCollection
         Inherits System.Collections.ObjectModel.Collection(Of Room)
+
+        ''' <summary>The rooms' heating and cooling results added up part by part.</summary>
+        Public Function LoadResult() As CSALoadResult
+            Dim loss As New CSALoad, gain As New CSALoad With {.IsGain = True}
+            For Each r In Me
+                If r.HeatLoss IsNot Nothing Then loss.Add(r.HeatLoss)
+                If r.HeatGain IsNot Nothing Then gain.Add(r.HeatGain)
+            Next
+            Return New CSALoadResult(loss, gain)
+        End Function
 
         ''' <summary>The rooms heated by forced air.</summary>
         Public ReadOnly Property AirHeatedRooms As RoomCollection

@@ -491,15 +491,17 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
-        ''' <summary>Adds a room's or zone's load (and its rooms) to this one.</summary>
-        Public Sub Add(other As JZoneLoad)
+        ''' <summary>Adds a room's or zone's load (and its rooms) to this one, and returns this one.</summary>
+        Public Function Add(other As JZoneLoad) As JZoneLoad
+            If other Is Nothing Then Return Me
             For Each r In other.m_Rooms
                 m_Rooms.Add(r)
             Next
             m_Winter.Add(other.m_Winter)
             m_Summer.Add(other.m_Summer)
             m_Fall.Add(other.m_Fall)
-        End Sub
+            Return Me
+        End Function
     End Class
 
     ''' <summary>
