@@ -12,7 +12,6 @@ Partial Public MustInherit Class LoopCADAddOnBase
     Protected Overridable Sub AddMenuCommands(sites As MenuSites)
         sites.ToolsMenu.AddCommand(New OpenFromTemplateCommand)
         sites.ToolsMenu.AddCommand(New ShowCalculationMethodsDialogCommand)
-        sites.ToolsMenu.AddCommand(New ConvertHeatLossMethodCommand)
         sites.ToolsMenu.AddCommand(New ReEnableAutoCalculationsCommand)
         sites.ToolsMenu.AddCommand(New BackupRecoverCommand)
 
