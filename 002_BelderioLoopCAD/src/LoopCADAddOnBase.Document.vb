@@ -28,6 +28,28 @@ Partial Public MustInherit Class LoopCADAddOnBase
     Partial Private Sub ApplyDocumentDefaults(doc As CADDocument)
     End Sub
 
+    ''' <summary>
+    ''' File > New (the workspace's NewDocument) of the main add-on: with the main window shown the
+    ''' new-project wizard sets the project up and its project becomes the current one; without it
+    ''' (or before the wizard's code builds) the project is readied as the wizard leaves a drawn
+    ''' project, with a first floor plan made current.
+    ''' </summary>
+    Private Sub OnNewDocumentCreated(sender As Object, e As DocumentEventArgs)
+        If App.AW.MainAddOn IsNot Me OrElse e.Document Is Nothing Then Return
+        Dim wizardProject As CADDocument = Nothing
+        ShowNewProjectWizard(e.Document, wizardProject)
+        If wizardProject Is Nothing Then
+            Dim initializer As New NewProject.ManualProjectInitializer
+            initializer.InitializeProject(e.Document)
+        ElseIf wizardProject IsNot e.Document Then
+            App.AW.CurrentDocument = wizardProject
+        End If
+    End Sub
+
+    ''' <summary>Runs the new-project wizard on project when the main window shows, giving back its project (in the part of the class that knows the wizard).</summary>
+    Partial Private Sub ShowNewProjectWizard(project As CADDocument, ByRef wizardProject As CADDocument)
+    End Sub
+
     ''' <summary>A new commercial project with the add-on's defaults.</summary>
     Public Overridable Function CreateDefaultCommercialDocument() As CADDocument
         Dim doc = CreateDefaultDocument()

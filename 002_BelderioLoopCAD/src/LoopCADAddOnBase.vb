@@ -240,6 +240,8 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' </summary>
     Public Overridable Sub Start() Implements IApplicationAddOn.Start
         InitProvider()
+        RemoveHandler App.AW.NewDocumentCreated, AddressOf OnNewDocumentCreated
+        AddHandler App.AW.NewDocumentCreated, AddressOf OnNewDocumentCreated
         If App.AW.MainForm IsNot Nothing Then
             AddStartPage(App.AW.MainForm)
             m_SettingsStep = New SettingsStep

@@ -231,6 +231,23 @@ Namespace LoopCAD
         End Sub
 
         <Fact>
+        Public Sub NewDocument_ThroughTheWorkspaceAsTheMenu_HasAFirstFloorplanMadeCurrent()
+            Dim addOn As New TestAddOn(Nothing)
+            Dim previous = Belderio.CAD.Application.App.AW.MainAddOn
+            Try
+                Belderio.CAD.Application.ApplicationWorkspaceClass.Instance().LoadMainAddon(addOn)
+                addOn.Start()
+                Dim doc = Belderio.CAD.Application.App.AW.NewDocument()
+                Assert.Same(doc, Belderio.CAD.Application.App.AW.CurrentDocument)
+                Assert.Equal(1, doc.Floorplans.Count)
+                Assert.Same(doc.Floorplans(0), doc.CurrentFloorplan)
+            Finally
+                Belderio.CAD.Application.App.AW.CurrentDocument = Nothing
+                Belderio.CAD.Application.App.AW.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
+            End Try
+        End Sub
+
+        <Fact>
         Public Sub GetMaxCircuitsPerManifold_TakesTheModelsLoopsElseTheDefaultModels()
             Dim addOn As New TestAddOn(Nothing)
             addOn.Start()
