@@ -289,5 +289,43 @@ Namespace HeatLoss
             Assert.Contains("Cooled, but the location has no cooling design temperature", problems)
             Assert.Equal(3, problems.Count)
         End Sub
+
+        <Fact>
+        Public Sub FoundationLossOfABasementFromItsMeasures()
+            ' 100 m² basement, 40 m around, 10 m of it exposed; 2 m deep, 2.5 m high with 1 m² of window; bare concrete;
+            ' 20 °C inside, -20 °C outside, soil at 10 °C of k 1.4. Walls: U 1.00497 × 2 m × 10 m × 10 K = 201.0 W below
+            ' grade, 4 m² × 40 K / 0.29286 = 546.3 W above. Floor of width 10 m: U 0.152465 × 100 m² × 10 K = 152.5 W.
+            Dim loc As New DesignLocation With {.OutdoorHeatingDesignTemp = -20.0 * UnitTemperature.Celcius}
+            Dim run = Function(waterTable As Measure(Of UnitLength)) CSABasementCalculation.CalculateFoundationHeating(loc, Nothing, 10.0 * UnitTemperature.Celcius, 1.4 * UnitThermalConductivity.k_SI,
+                waterTable, 100.0 * UnitArea.Meters2, 10.0 * UnitLength.Meters, 40.0 * UnitLength.Meters, 2.0 * UnitLength.Meters, 2.5 * UnitLength.Meters,
+                1.0 * UnitArea.Meters2, UnitArea.Zero, Nothing, 20.0 * UnitTemperature.Celcius)
+            Dim r = run(10.0 * UnitLength.Meters)
+            Assert.Equal(201.0 + 546.34, r.WallLoss.ConvertTo(UnitPower.Watts), 1)
+            Assert.Equal(152.46, r.FloorLoss.ConvertTo(UnitPower.Watts), 1)
+            Assert.Equal(899.8, r.HeatLoad.ConvertTo(UnitPower.Watts), 1)
+            ' A shallow water table wets the soil under the floor (k 2.2): 233.6 W.
+            Assert.Equal(233.64, run(2.0 * UnitLength.Meters).FloorLoss.ConvertTo(UnitPower.Watts), 1)
+        End Sub
+
+        <Fact>
+        Public Sub SummaryPageTotalsTheLossAndGivesItPerFloorArea()
+            ' 1000 W of walls and 500 W of windows, less 300 W of internal gains: 1200 W over 40 m² = 30.0 W/m².
+            Dim loss As New CSALoad With {.AboveGradeWalls = 1000.0 * UnitPower.Watts, .Windows = 500.0 * UnitPower.Watts, .InternalLoad = 300.0 * UnitPower.Watts, .FloorArea = 40.0 * UnitArea.Meters2}
+            Dim html = CSASummaryHtmlBuilder.BuildText(New CSALoadResult(loss, New CSALoad With {.IsGain = True}),
+                New MeasureTemplate(Of UnitPower)(UnitPower.Watts, "0"), New MeasureTemplate(Of UnitArea)(UnitArea.Meters2, "0"))
+            Assert.Contains("<td>Total</td><td class='right'>1200</td>", html)
+            Assert.Contains("heat loss 30.0 ", html)
+            ' Rooms add up part by part: 200 + 100 W of windows less 50 W of internal gains.
+            Dim rooms As New RoomCollection From {New Room With {.HeatLoss = New CSALoad With {.Windows = 200.0 * UnitPower.Watts}},
+                                                  New Room With {.HeatLoss = New CSALoad With {.Windows = 100.0 * UnitPower.Watts, .InternalLoad = 50.0 * UnitPower.Watts}}}
+            Assert.Equal(250.0, rooms.LoadResult.Heatloss.TotalLoad.ConvertTo(UnitPower.Watts), 6)
+        End Sub
+
+        <Fact>
+        Public Sub ValidationReportPassesItsBaselineCases()
+            Dim report = CSAValidationTests.BaselineTestReport()
+            Assert.Equal("CSA validation: all cases pass", report.Title)
+            Assert.Equal(3, report.Items.Count)
+        End Sub
     End Class
 End Namespace
