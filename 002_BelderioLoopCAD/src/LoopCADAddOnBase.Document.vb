@@ -253,6 +253,23 @@ Partial Public MustInherit Class LoopCADAddOnBase
     Public Overridable Sub PreprocessCircuitLayout(room As Belderio.CAD.Document.DrawingEntities.Room, entry As CircuitEntry, loopPolygon As Belderio.CAD.Geometry.GeneralPolygon)
     End Sub
 
+    ''' <summary>
+    ''' The panel structure can be designed for radiant cooling: the ISO 11855 floor calculations
+    ''' the cooling design uses cover it (it has a tubing layer of a known material) and it is no
+    ''' snow melt structure.
+    ''' </summary>
+    Public Overridable Function CanPanelBeUsedForRadiantCooling(panelStructure As Belderio.Radiant.RadiantPanelStructure) As Boolean
+        If panelStructure Is Nothing Then Return False
+        If panelStructure.Category IsNot Nothing AndAlso panelStructure.Category.IndexOf("snow", StringComparison.OrdinalIgnoreCase) >= 0 Then Return False
+        Dim layer = panelStructure.TubingLayer
+        Return layer IsNot Nothing AndAlso layer.Material IsNot Nothing
+    End Function
+
+    ''' <summary>The add-on's reports can be made of document: there is one (reports add their own conditions).</summary>
+    Public Overridable Function Enabled(document As CADDocument) As Boolean
+        Return document IsNot Nothing
+    End Function
+
     ''' <summary>After heating, cooling or snow melt was switched: the project's settings are checked again.</summary>
     Public Overridable Sub OnRadiantSystemTypeChanged(document As CADDocument)
         ValidateProjectSettings(document)

@@ -248,6 +248,18 @@ Namespace LoopCAD
         End Sub
 
         <Fact>
+        Public Sub CanPanelBeUsedForRadiantCooling_WantsATubingLayerTheCalculationsCoverAndNoSnowMelt()
+            Dim addOn As New TestAddOn(Nothing)
+            addOn.Start()
+            Dim provider = Belderio.Radiant.GenericMaterials.LoopCADData.Instance
+            Assert.True(addOn.CanPanelBeUsedForRadiantCooling(provider.SafeGetPanelStructure("SLAB_ON_GRADE")))
+            Dim snowMelt = provider.SafeGetPanelStructure("SLAB_ON_GRADE").Clone()
+            snowMelt.Category = "Snow Melt"
+            Assert.False(addOn.CanPanelBeUsedForRadiantCooling(snowMelt))
+            Assert.False(addOn.CanPanelBeUsedForRadiantCooling(New Belderio.Radiant.RadiantPanelStructure))
+        End Sub
+
+        <Fact>
         Public Sub GetMaxCircuitsPerManifold_TakesTheModelsLoopsElseTheDefaultModels()
             Dim addOn As New TestAddOn(Nothing)
             addOn.Start()
