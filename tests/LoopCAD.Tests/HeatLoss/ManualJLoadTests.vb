@@ -1,4 +1,4 @@
-Imports Belderio.Units
+﻿Imports Belderio.Units
 Imports Belderio.HeatLoss
 Imports Belderio.HeatLoss.ManualJ
 
@@ -308,6 +308,61 @@ Namespace HeatLoss
             b.CoolingSystem.IncludeBlowerPower = True
             JLoadCalculation.Calculate(b)
             Assert.Equal(1000.0, Btuh(r.ZoneLoad.Summer.Blower), 6)
+        End Sub
+
+        <Fact>
+        Public Sub WorksheetsTabulateTheComputedLoads()
+            Dim b = House()
+            Dim r = Room()
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            JLoadCalculation.Calculate(b)
+            Dim season = Fenestration.CoolingSeason.Summer
+
+            ' Worksheet B: the R-13 wall, 124 ft² at HTM 70 / 13 = 5.38, loses 668 Btu/h.
+            Assert.Contains("<td class='right'>124.0</td><td class='right'>5.38</td><td class='right'>668</td>", Worksheets.Worksheets.WorksheetB(b, season))
+            ' Worksheet C: the south window's 525 Btu/h loss and 804 Btu/h gain; no north window row.
+            Dim c = Worksheets.Worksheets.WorksheetC(b, season)
+            Assert.Contains("<td class='right'>525</td><td class='right'>53.60</td><td class='right'>804</td>", c)
+            Assert.DoesNotContain("Window N:", c)
+            ' Worksheet F: 204 Btu/h of infiltration and 400 of people make 604 latent.
+            Dim f = Worksheets.Worksheets.WorksheetF(b, season)
+            Assert.Contains("<td>Total latent</td><td class='right'>604</td>", f)
+            ' Worksheet E: 0.49 ACH winter (19.6 CFM, 1,509 Btu/h) and 10 CFM summer.
+            Assert.Contains("<td>Heating</td><td class='right'>0.49</td><td class='right'>20</td><td class='right'>1,509</td>", Worksheets.Worksheets.WorksheetERev2(b, season))
+            ' Room loads and equipment: 3,549 Btu/h heating; 1,917 sensible + 604 latent = 0.21 ton.
+            Assert.Contains("<td class='right'>3,549</td><td class='right'>1,917</td><td class='right'>604</td>", Worksheets.Worksheets.RoomLoad(b, season))
+            Dim e = Worksheets.Worksheets.EquipmentSelectionData(b, season)
+            Assert.Contains("<td>Total cooling load</td><td class='right'>2,521</td>", e)
+            Assert.Contains("<td>Cooling (tons)</td><td class='right'>0.21</td>", e)
+            ' One room holds all of the loads: 3,549 / 300 = 11.8 Btu/h·ft² and 100 %; its four constructions make the legend.
+            Assert.Contains("<td class='right'>3,549</td><td class='right'>11.8</td><td class='right'>100.0</td>", Worksheets.MJComparativeAnalysis.BuildText(b, b.AllRooms, season))
+            Dim legend = Worksheets.ConstructionLegend.ConstructionLegendFunctions.ConstructionLegend(b, New MeasureTemplate(Of UnitUValue)(UnitUValue.U, "0.000"))
+            Assert.Equal(5, System.Text.RegularExpressions.Regex.Matches(legend, "<tr>").Count)
+            Assert.Contains("<td class='right'>13.00</td><td class='right'>0.077</td>", legend)
+            ' The glazing curve has a row an hour from 8 to 20.
+            Assert.Equal(13, System.Text.RegularExpressions.Regex.Matches(Worksheets.Worksheets.AEDChart(b, season), "<td>\d\d:00</td>").Count)
+        End Sub
+
+        <Fact>
+        Public Sub OverhangShadesTheGlassAboveItsShadowLine()
+            Dim b = House()
+            Dim r = Room()
+            b.Floorplans.AddNew("Main", "1").Rooms.Add(r)
+            ' A 2 ft overhang 1 ft above the 5 ft south window, at 40° N.
+            r.Windows(0).Adjustments = New Fenestration.JGlazingAdjustments With {.Overhang = 2.0 * UnitLength.Feet, .OverhangHeightAbove = 1.0 * UnitLength.Feet}
+            JLoadCalculation.Calculate(b)
+
+            ' July noon sun at 70.6°: shadow 2 × tan 70.6° = 5.68 ft, (5.68 - 1) / 5 = 0.936 of the glass shaded at the north
+            ' factor 34, the rest at 109: 38.81; gain 150 + 15 × 0.4 × 38.81. September, 50°: 0.277 shaded, 200 - 175 × 0.277.
+            Assert.Equal(0.93586, SolarGeometry.OverhangShadedFraction(40, 12, Fenestration.Exposure.S, False, 2, 1, 5), 4)
+            Assert.Equal(382.86, Btuh(r.Windows(0).Load.Summer.HeatGain), 1)
+            Assert.Equal(1059.46, Btuh(r.Windows(0).Load.Fall.HeatGain), 1)
+            ' The sun behind the wall (a north window at noon) leaves it all in shade; no overhang shades nothing.
+            Assert.Equal(1.0, SolarGeometry.OverhangShadedFraction(40, 12, Fenestration.Exposure.N, False, 2, 1, 5), 9)
+            Assert.Equal(0.0, SolarGeometry.OverhangShadedFraction(40, 12, Fenestration.Exposure.S, False, 0, 1, 5), 9)
+            ' The noon hour of the curve takes the shaded share too: 150 + 6 × ((1 - 0.936) × I(S) + 0.936 × I(N)).
+            Dim expected = 150 + 6 * ((1 - 0.9358616) * SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.S, False, False) + 0.9358616 * SolarGeometry.Irradiance(40, 12, Fenestration.Exposure.N, False, False))
+            Assert.Equal(expected, Btuh(r.Windows(0).Load.Summer.AEDCurve.HourlyLoad(12)), 1)
         End Sub
     End Class
 End Namespace
