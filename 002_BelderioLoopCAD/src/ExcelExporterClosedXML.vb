@@ -1023,7 +1023,7 @@ Public Class ExcelExporterClosedXML
                 If App.AW.CurrentDocument.DesignSettings.HeatlossMethodID = ManualJHeatloss.MethodID Then
                     ' This building comes from ManualJLoadCalculator.CalculateLoad, not from the
                     ' document's JBuilding used for the load rows above.
-                    Dim building As JBuilding = ManualJLoadCalculator.CalculateLoad(App.AW.CurrentDocument)
+                    Dim building As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
                     csvitemcount += 1
                     xlsheet.Cell(csvitemcount, valueitemCount).Value = "Outdoor Conditions".ToUpper
                     xlsheet.Cell(csvitemcount, valueitemCount).Style.Font.Bold = True

@@ -48,7 +48,7 @@ Public Class MJAEDReportItem
             If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
                 ' The load is recalculated from the current document each time the report is
                 ' created.
-                Dim building As HeatLoss.ManualJ.JBuilding = CalculateLoad(App.AW.CurrentDocument)
+                Dim building As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
                 report.JBuilding = building
                 report.Project = App.AW.CurrentDocument
 

@@ -21,7 +21,7 @@ Public Class MJComparativeAnalysisReportItem
 
                     ' The load is recalculated each time the report is created, so the report
                     ' follows the document's current state.
-                    Dim JBuilding As JBuilding = CalculateLoad(App.AW.CurrentDocument)
+                    Dim JBuilding As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
                     report.JBuilding = JBuilding
                     report.Project = App.AW.CurrentDocument
 

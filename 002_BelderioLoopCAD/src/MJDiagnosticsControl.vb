@@ -87,7 +87,7 @@ Public Class MJDiagnosticsControl
 			' Any other heat-loss method blanks the page. With no document open, the page is left
 			' as it was.
 			If (App.AW.CurrentDocument.DesignSettings.HeatlossMethodID = ManualJHeatloss.MethodID) Then
-				JBldg = CalculateLoad(App.AW.CurrentDocument)
+				JBldg = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 				' Reads the season chosen in the list filled by UpdateSeasonData. Every worksheet
 				' below is built for that season.
 				Dim season = DirectCast(cbSeason.SelectedItem, KeyValuePair(Of CoolingSeason, String))
@@ -144,7 +144,7 @@ Public Class MJDiagnosticsControl
 		Show()
 		' Order matters: the season list reads the peak season from this calculation, and
 		' RefreshView reads the season selected in that list.
-		JBldg = CalculateLoad(App.AW.CurrentDocument)
+		JBldg = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 		UpdateSeasonData()
 		RefreshView()
 	End Sub

@@ -636,7 +636,7 @@ Public Class MJFenestrationStep
 
         ' The totals come from the CalculateLoad result for the whole document rather than from
         ' summing the rows.
-        Dim ct = GClass18.CalculateLoad(App.AW.CurrentDocument)
+        Dim ct = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
         Dim jload = ct.AllRooms.FenestrationLoad()
         Dim peaks As JAEDCurve = jload.Summer.AEDCurve
 

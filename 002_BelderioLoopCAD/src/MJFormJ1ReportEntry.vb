@@ -33,7 +33,7 @@ Public Class MJFormJ1ReportEntry
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
                         ' The load is recalculated from the current document each time this
                         ' property is read.
-                        Dim jbuilding2 As HeatLoss.ManualJ.JBuilding = GClass18.CalculateLoad(App.AW.CurrentDocument)
+                        Dim jbuilding2 As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 						result = New GClass28(jbuilding2.AllRooms)
 						result.JBuilding_0 = jbuilding2
 						result.Project = App.AW.CurrentDocument
@@ -60,7 +60,7 @@ Public Class MJFormJ1ReportEntry
 					Dim buildingReport As New MJFormJ1Report()
 
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
-						Dim jbuilding3 As HeatLoss.ManualJ.JBuilding = GClass18.CalculateLoad(App.AW.CurrentDocument)
+						Dim jbuilding3 As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 						buildingReport.JBuilding_0 = jbuilding3
 						buildingReport.Project = App.AW.CurrentDocument
 						If LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
@@ -90,7 +90,7 @@ Public Class MJFormJ1ReportEntry
 					Dim formJ1Report As New MJFormJ1Report()
 
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
-						Dim jbuilding As HeatLoss.ManualJ.JBuilding = GClass18.CalculateLoad(App.AW.CurrentDocument)
+						Dim jbuilding As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 						formJ1Report.JBuilding_0 = jbuilding
 						formJ1Report.Project = App.AW.CurrentDocument
 						If LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer <> String.Empty Then

@@ -20,7 +20,7 @@ Public Class MJFormJ1RoomReportItem
             Dim mjr As MJRoomsReport = Nothing
             If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance().IsManualJ Then
                 ' Loads are recalculated from the current document each time the report is built.
-                Dim jb As JBuilding = LoadCalculator.CalculateLoad(App.AW.CurrentDocument)
+                Dim jb As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
                 mjr = New MJRoomsReport(jb.AllRooms)
                 mjr.JBuilding = jb ' our new building objecxt

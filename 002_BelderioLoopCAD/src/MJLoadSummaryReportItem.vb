@@ -79,7 +79,7 @@ Public Class MJLoadSummaryReportItem
 
             ' The load is calculated from the current document each time, so the report
             ' reflects unsaved changes.
-            Dim building As Belderio.HeatLoss.ManualJ.JBuilding = ManualJLoadCalculator.CalculateLoad(App.AW.CurrentDocument)
+            Dim building As Belderio.HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
             report.Building = building
             report.Project = App.AW.CurrentDocument

@@ -18,7 +18,7 @@ Public Class MJSinglePageLoadSummaryReportItem
             If App.ApplicationWorkspace.CurrentDocument IsNot Nothing Then
                 If LoopCADAddOnBase.Instance.IsManualJ Then
                     ' Loads are recalculated each time the report is built.
-                    Dim JBuilding As JBuilding = ManualJBlocks.CalculateLoad(App.AW.CurrentDocument)
+                    Dim JBuilding As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
                     rpt.Building = JBuilding
                     rpt.Project = App.AW.CurrentDocument
                     If LoopCADAddOnBase.GetDocumentSettings(App.AW.CurrentDocument).Disclaimer <> String.Empty Then

@@ -43,7 +43,7 @@ Public Class MJWorksheetReportItem
                 Dim Season As HeatLoss.ManualJ.Fenestration.CoolingSeason = Me.Season
                 Dim stringCollection As Collection(Of String) = New Collection(Of String)
 
-                Dim bldg = HVAC.CalculateLoad(App.AW.CurrentDocument)
+                Dim bldg = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
                 ' Kept in a field so the Building property and the report share this recalculated
                 ' building.

@@ -73,7 +73,7 @@ Public Class ReviewStep
         Me.Show()
         ' The load is recalculated every time the step is shown, and before SetSeasonUI, which
         ' reads its peak cooling season.
-        _heatLoss = CalculateLoad(App.AW.CurrentDocument)
+        _heatLoss = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
         SetSeasonUI()
         Me.RefreshView()
     End Sub

@@ -496,7 +496,7 @@ Namespace PropertyControls.BindingWrapperClasses
 
                     If bHasExposedWalls Then
 
-                        Dim jbuilding As JBuilding = ManualJLoadCalculator.CalculateLoad(App.AW.CurrentDocument)
+                        Dim jbuilding As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
 
                         For Each item As JWall In jbuilding.AllRooms.AllWalls
