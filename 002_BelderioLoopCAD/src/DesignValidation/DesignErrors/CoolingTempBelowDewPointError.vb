@@ -16,7 +16,7 @@ Namespace DesignValidation.DesignErrors
             ' matching units.
             m_Description = $"The supplied water temperature of {LoopCADAddOnBase.MeasureInputTemplates.WaterTemperatureTemplate.ValueUnitsText(waterSupply.Cooling_Temperature)}  for '{waterSupply.Name}' is below the room's water dew point temperature ({LoopCADAddOnBase.MeasureInputTemplates.WaterTemperatureTemplate.ValueUnitsText(waterSupply.Document.DesignSettings.Cooling_DewPoint)})."
             ' Links to the help topic on cooling supply water temperature.
-            m_LinkHelpContextID = Library.HelpLibrary.HelpContexts.Index.Cooling_SupplyWaterTemp
+            m_ErrorHelpContextID = Library.HelpLibrary.HelpContexts.Index.Cooling_SupplyWaterTemp
         End Sub
 
         Public Overrides Function GetSolutions() As CAD.Document.DesignValidation.DesignSolutionCollection

@@ -90,6 +90,10 @@ Namespace Belderio.CAD.Application
         Public Property Disclaimer As String = ""
         ''' <summary>The disclaimer that applies to all the program's reports, printed after Disclaimer.</summary>
         Public Property GeneralDisclaimer As String = ""
+        ''' <summary>A note printed at the start of each page's footer line, before the product that made the report.</summary>
+        Public Property AdditionalFooter As String = ""
+        ''' <summary>False when the report's body is left blank while the program runs on an evaluation licence.</summary>
+        Public Property ShowWhenInTrialMode As Boolean = True
 
         ''' <summary>The page being laid out, from 1.</summary>
         Public ReadOnly Property PageNumber As Integer
@@ -102,6 +106,11 @@ Namespace Belderio.CAD.Application
 #Region "Page header and footer"
         Private Sub MasterReportBase_ReportStart(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ReportStart
             m_PageNumber = 0
+            If Not ShowWhenInTrialMode AndAlso App.AW.Info.IsTrial Then
+                For Each s As Section In Sections
+                    If s IsNot PageHeader AndAlso s IsNot PageFooter Then s.Visible = False
+                Next
+            End If
         End Sub
 
         Private Sub PageHeader_Format(ByVal sender As Object, ByVal e As EventArgs) Handles PageHeader.Format
@@ -122,7 +131,7 @@ Namespace Belderio.CAD.Application
             DisclaimerLabel.Text = String.Join(" ", {Disclaimer, GeneralDisclaimer}.Where(Function(d) Not String.IsNullOrEmpty(d)))
             Dim madeWith As String = ""
             If App.AW.MainAddOn IsNot Nothing Then madeWith = App.AW.MainAddOn.Info.CreatedUsingText
-            PageFooterLabel.Text = (madeWith & "    " & Date.Today.ToShortDateString() & "    Page " & m_PageNumber).Trim()
+            PageFooterLabel.Text = (AdditionalFooter & "    " & madeWith & "    " & Date.Today.ToShortDateString() & "    Page " & m_PageNumber).Trim()
         End Sub
 #End Region
 
