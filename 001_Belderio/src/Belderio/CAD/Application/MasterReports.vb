@@ -94,6 +94,8 @@ Namespace Belderio.CAD.Application
         Public Property AdditionalFooter As String = ""
         ''' <summary>False when the report's body is left blank while the program runs on an evaluation licence.</summary>
         Public Property ShowWhenInTrialMode As Boolean = True
+        ''' <summary>The version of the price list the report's prices come from, printed on the footer line when set.</summary>
+        Public Property PricingVersion As String = ""
 
         ''' <summary>The page being laid out, from 1.</summary>
         Public ReadOnly Property PageNumber As Integer
@@ -131,6 +133,7 @@ Namespace Belderio.CAD.Application
             DisclaimerLabel.Text = String.Join(" ", {Disclaimer, GeneralDisclaimer}.Where(Function(d) Not String.IsNullOrEmpty(d)))
             Dim madeWith As String = ""
             If App.AW.MainAddOn IsNot Nothing Then madeWith = App.AW.MainAddOn.Info.CreatedUsingText
+            If Not String.IsNullOrEmpty(PricingVersion) Then madeWith &= "    Pricing version " & PricingVersion
             PageFooterLabel.Text = (AdditionalFooter & "    " & madeWith & "    " & Date.Today.ToShortDateString() & "    Page " & m_PageNumber).Trim()
         End Sub
 #End Region
