@@ -112,6 +112,13 @@ Namespace Belderio.Units
         End Function
 
         ''' <summary>
+        ''' The value in unit formatted with format, followed by the unit's symbol, e.g. "1.800 W/m·K".
+        ''' </summary>
+        Public Function toStringWithUnits(ByVal unit As TUnit, ByVal format As String) As String
+            Return ToString(unit, format) & " " & unit.Symbol
+        End Function
+
+        ''' <summary>
         ''' True when the measure lies between low and high, both included.
         ''' </summary>
         Public Function IsBetween(ByVal low As Measure(Of TUnit), ByVal high As Measure(Of TUnit)) As Boolean

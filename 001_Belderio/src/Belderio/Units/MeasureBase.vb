@@ -98,13 +98,6 @@ Namespace Belderio.Units
         End Function
 
         ''' <summary>
-        ''' The value in unit formatted with format, followed by the unit's symbol, e.g. "1.800 W/m·K".
-        ''' </summary>
-        Public Function toStringWithUnits(ByVal unit As Unit, ByVal format As String) As String
-            Return ToString(unit, format) & " " & unit.Symbol
-        End Function
-
-        ''' <summary>
         ''' The SI base value and dimension.
         ''' </summary>
         Public Overrides Function ToString() As String
