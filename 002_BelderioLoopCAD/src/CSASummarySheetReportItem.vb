@@ -68,8 +68,8 @@ Public Class CSASummarySheetReportItem
                 ' disclaimer, then the commercial message, then the resource disclaimer. Each
                 ' part except the last is followed by a blank line. Each part is added only
                 ' when it is not empty.
-                If LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
-                    N.Disclaimer = LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer & vbCrLf & vbCrLf
+                If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
+                    N.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer & vbCrLf & vbCrLf
                 End If
                 If LoopCADAddOnBase.Instance().ReportDisclaimer <> String.Empty Then
                     N.Disclaimer &= LoopCADAddOnBase.Instance().ReportDisclaimer & vbCrLf & vbCrLf

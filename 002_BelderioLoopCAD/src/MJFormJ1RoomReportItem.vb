@@ -30,7 +30,7 @@ Public Class MJFormJ1RoomReportItem
                 ' Disclaimer order is document text, report text, commercial notice, then the
                 ' built-in resource. Each part except the last is followed by a blank line. This
                 ' line assigns rather than appends, so it starts the text.
-                If LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer <> String.Empty Then mjr.Disclaimer = LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer & ControlChars.NewLine & ControlChars.NewLine
+                If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then mjr.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer & ControlChars.NewLine & ControlChars.NewLine
 
                 If LoopCADAddOnBase.Instance().ReportDisclaimer <> String.Empty Then mjr.Disclaimer &= LoopCADAddOnBase.Instance().ReportDisclaimer & ControlChars.NewLine & ControlChars.NewLine
 

@@ -81,8 +81,8 @@ Public Class MJWorksheetReportItem
                 ' commercial message, built-in resource. Empty parts are skipped, and each of the
                 ' first three is followed by a blank line. The first part assigns, so it replaces
                 ' any existing text; later parts append.
-                If LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
-                    MJReport.Disclaimer = LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer & vbNewLine & vbNewLine
+                If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
+                    MJReport.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer & vbNewLine & vbNewLine
                 End If
                 If LoopCADAddOnBase.Instance.ReportDisclaimer <> String.Empty Then
                     MJReport.Disclaimer &= LoopCADAddOnBase.Instance.ReportDisclaimer & vbNewLine & vbNewLine
