@@ -50,7 +50,7 @@ Public Class AirHandlerPropertyViewMD
         ' The label view is initialised only when the handler has a label. Otherwise it keeps its
         ' freshly created state.
         If airHandler.Label IsNot Nothing Then
-            labelPropertyView.Init(airHandler.Label)
+            labelPropertyView.OnInit(airHandler.Label)
         End If
     End Sub
 

@@ -80,7 +80,7 @@ Namespace PropertyViews
       End If
 
       ' The label view is initialised after circuit is resolved, because it needs circuit.Label.
-      Me.labelPropertyView.Init(circuit.Label)
+      Me.labelPropertyView.OnInit(circuit.Label)
     End Sub
 
     Private Function IsCircuitSystemValid() As Boolean

@@ -38,7 +38,7 @@ Public Class SupplyAirGrillPropertyViewMD
         supplyAirGrill = entity
         ' The label view is initialised only when the grille has a label.
         If supplyAirGrill.Label IsNot Nothing Then
-            labelPropertyView.Init(supplyAirGrill.Label)
+            labelPropertyView.OnInit(supplyAirGrill.Label)
         End If
     End Sub
 
