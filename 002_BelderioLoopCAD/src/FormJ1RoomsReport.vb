@@ -40,7 +40,7 @@ Partial Public Class FormJ1RoomsReport
         If MjRoomList.Count > 0 Then
             Dim newRooms As HeatLoss.ManualJ.JRoomCollection = New HeatLoss.ManualJ.JRoomCollection()
             newRooms.Add(MjRoomList(index))
-            Me.FormJ1SubReport.Report = New FormJ1Report(build, newRooms, build.ZoneLoad().PeakCoolingSeason, True)
+            Me.FormJ1SubReport.Report = New MJFormJRoomReport1(build, newRooms, build.ZoneLoad().PeakCoolingSeason, True)
             index += 1
         End If
     End Sub

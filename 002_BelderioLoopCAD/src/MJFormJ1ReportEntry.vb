@@ -29,13 +29,13 @@ Public Class MJFormJ1ReportEntry
 			' that case the building, project, disclaimer and legend are left unset.
 			Select Case Me.m_scope
 				Case MJFormJ1ReportEntry.ReportScope.ShowRooms
-					Dim result As GClass28 = Nothing
+					Dim result As FormJ1RoomsReport = Nothing
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
                         ' The load is recalculated from the current document each time this
                         ' property is read.
                         Dim jbuilding2 As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
-						result = New GClass28(jbuilding2.AllRooms)
-						result.JBuilding_0 = jbuilding2
+						result = New FormJ1RoomsReport(jbuilding2.AllRooms)
+						result.Building = jbuilding2
 						result.Project = App.AW.CurrentDocument
 						' The disclaimer is built in a fixed order: the document's text, then the
 						' add-on's report text, then the bundled resource text. Every part but the
