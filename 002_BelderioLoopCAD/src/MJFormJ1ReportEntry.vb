@@ -141,14 +141,14 @@ Public Class MJFormJ1ReportEntry
 			' later reads.
 			If Me.m_optionsControl Is Nothing Then
 				Me.m_optionsControl = New MJFormJ1ReportOptionControl()
-				Me.m_optionsControl.method_0(Me)
+				Me.m_optionsControl.AddReportItem(Me)
 			End If
 			Return Me.m_optionsControl
         End Get
     End Property
 
 #Region " ID "
-    Private ReadOnly Property ID() As String Implements IReport.ID
+    Public ReadOnly Property ID() As String Implements IReport.ID
         Get
             Return "ID_MJ8Form1"
         End Get

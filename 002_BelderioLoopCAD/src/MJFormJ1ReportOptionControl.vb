@@ -6,13 +6,13 @@ Imports DevComponents.DotNetBar.Controls
 ''' </summary>
 Public Class MJFormJ1ReportOptionControl
     Implements CAD.Application.IReportOptionControl
-    Dim _formJ1ReportItem As FormJ1ReportItem
+    Dim _formJ1ReportItem As MJFormJ1ReportEntry
 
 
     ''' <summary>
     ''' Call before Load, SaveSettings or LoadSettings; they all read this item.
     ''' </summary>
-    Friend Sub AddReportItem(FormJ1ReportItem As FormJ1ReportItem)
+    Friend Sub AddReportItem(FormJ1ReportItem As MJFormJ1ReportEntry)
         _formJ1ReportItem = FormJ1ReportItem
     End Sub
 
@@ -26,9 +26,9 @@ Public Class MJFormJ1ReportOptionControl
         ' Both locals are True, so this tests rbEntire.Checked; if neither button is checked
         ' FormJ1Type keeps its value.
         If rbEntireChecked = rbEntire.Checked Then
-            _formJ1ReportItem.FormJ1Type = FormJ1ReportItem.FormTypes.ShowEntireBuilding
+            _formJ1ReportItem.Scope = MJFormJ1ReportEntry.ReportScope.ShowEntireBuilding
         ElseIf rbRoomsChecked = rbRooms.Checked Then
-            _formJ1ReportItem.FormJ1Type = FormJ1ReportItem.FormTypes.ShowRooms
+            _formJ1ReportItem.Scope = MJFormJ1ReportEntry.ReportScope.ShowRooms
         End If
 
         RaiseEvent ReportOptionsChanged()
@@ -41,12 +41,12 @@ Public Class MJFormJ1ReportOptionControl
     ''' Any other FormJ1Type leaves both buttons untouched.
     ''' </summary>
     Private Sub SetCurrentCheck()
-        Select Case _formJ1ReportItem.FormJ1Type
-            Case FormJ1ReportItem.FormTypes.ShowRooms
+        Select Case _formJ1ReportItem.Scope
+            Case MJFormJ1ReportEntry.ReportScope.ShowRooms
                 rbRooms.Checked = True
                 Exit Select
 
-            Case FormJ1ReportItem.FormTypes.ShowEntireBuilding
+            Case MJFormJ1ReportEntry.ReportScope.ShowEntireBuilding
 
                 rbEntire.Checked = True
                 Exit Select
@@ -72,9 +72,9 @@ Public Class MJFormJ1ReportOptionControl
     Public Sub SaveSettings(Optional saveProgramDefault As Boolean = False) Implements CAD.Application.IReportOptionControl.SaveSettings
         Try
             If saveProgramDefault Then
-                App.AW.Settings.Generic("ReportSettings." & _formJ1ReportItem.ID, "ShowEntireBuilding") = _formJ1ReportItem.FormJ1Type
+                App.AW.Settings.Generic("ReportSettings." & _formJ1ReportItem.ID, "ShowEntireBuilding") = _formJ1ReportItem.Scope
             Else
-                App.AW.CurrentDocument.GenericStorage("ReportSettings." & _formJ1ReportItem.ID, "ShowEntireBuilding") = _formJ1ReportItem.FormJ1Type
+                App.AW.CurrentDocument.GenericStorage("ReportSettings." & _formJ1ReportItem.ID, "ShowEntireBuilding") = _formJ1ReportItem.Scope
             End If
         Catch
         End Try
@@ -89,10 +89,10 @@ Public Class MJFormJ1ReportOptionControl
         Try
             If loadProgramDefault Then
                 If App.AW.Settings.Generic.ContainsKey("ReportSettings." & _formJ1ReportItem.ID & ".ShowEntireBuilding") Then
-                    _formJ1ReportItem.FormJ1Type = App.AW.Settings.Generic("ReportSettings." & _formJ1ReportItem.ID, "ShowEntireBuilding", _formJ1ReportItem.FormJ1Type)
+                    _formJ1ReportItem.Scope = App.AW.Settings.Generic("ReportSettings." & _formJ1ReportItem.ID, "ShowEntireBuilding", _formJ1ReportItem.Scope)
                 End If
             Else
-                _formJ1ReportItem.FormJ1Type = App.AW.CurrentDocument.GenericStorage("ReportSettings." & _formJ1ReportItem.ID, "ShowEntireBuilding", _formJ1ReportItem.FormJ1Type)
+                _formJ1ReportItem.Scope = App.AW.CurrentDocument.GenericStorage("ReportSettings." & _formJ1ReportItem.ID, "ShowEntireBuilding", _formJ1ReportItem.Scope)
             End If
         Catch
         End Try
