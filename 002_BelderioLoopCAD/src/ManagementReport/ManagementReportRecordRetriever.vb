@@ -298,7 +298,7 @@ Public Class ManagementReportRecordRetriever
             Return True
         End If
 
-        Dim header As Collections.Specialized.NameValueCollection
+        Dim header As System.Collections.Specialized.NameValueCollection
         Dim result As Boolean
         Try
             header = CADDocument.ReadFileHeader(projectFilePath)

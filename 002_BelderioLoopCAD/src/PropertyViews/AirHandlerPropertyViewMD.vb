@@ -36,7 +36,7 @@ Public Class AirHandlerPropertyViewMD
     ''' the grid asks.
     ''' </summary>
     Public Overrides Function IgnoreCategories() As System.Collections.Specialized.StringCollection
-        Dim ignore = New Collections.Specialized.StringCollection
+        Dim ignore = New System.Collections.Specialized.StringCollection
         If airHandler.Document.DesignSettings.DrawingOnly Then
             ignore.Add(DESIGN)
         End If

@@ -24,7 +24,7 @@ Public Class SupplyAirGrillPropertyViewMD
     End Sub
 
     Public Overrides Function IgnoreCategories() As System.Collections.Specialized.StringCollection
-        Dim ignore = New Collections.Specialized.StringCollection
+        Dim ignore = New System.Collections.Specialized.StringCollection
         ' Rebuilt on every call, so the DrawingOnly setting is read fresh each time.
         If supplyAirGrill.Document.DesignSettings.DrawingOnly Then
             ignore.Add(DESIGN)
