@@ -24,6 +24,20 @@ Namespace Mends
             Assert.Equal("12.00 in", (1 * UnitLength.Feet).toStringWithUnits(UnitLength.Inches, "0.00"))
         End Sub
 
+        <Fact>
+        Public Sub A_measure_list_shows_the_range_of_its_set_values()
+            Dim template As New MeasureTemplate(Of UnitLength)(UnitLength.Inches, "0.0")
+            Dim spacings As New MeasureCollection(Of UnitLength)
+            Assert.Equal("", spacings.RangeText(template))
+            spacings.Add(12 * UnitLength.Inches)
+            spacings.Add(Nothing)
+            spacings.Add(12 * UnitLength.Inches)
+            Assert.Equal("12.0", spacings.RangeText(template))
+            spacings.Add(6 * UnitLength.Inches)
+            spacings.Add(1 * UnitLength.Feet)
+            Assert.Equal("6.0 - 12.0", spacings.RangeText(template))
+        End Sub
+
     End Class
 
 End Namespace
