@@ -50,6 +50,9 @@ Namespace Belderio.CAD.Document
         Private m_MaterialsSettings As New Radiant.MaterialsSettings
         Private m_AutoPipeSizingSettings As New Radiant.Calculations.PipeSizingSettings
         Private m_DefaultSnowMeltFluid As Radiant.Fluid
+        Private m_SnowMeltManualHeatloss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+        <NonSerialized()> Private m_OEMProjectSettings As New Library.Storage
+        Private m_OEMProjectSettingsSaved As Byte()
 #End Region
 
 #Region "Events"
@@ -129,6 +132,47 @@ Namespace Belderio.CAD.Document
                 m_IsSnowmeltManualLoad = value
             End Set
         End Property
+
+        ''' <summary>The snow melt load per area typed in, used when the loads are typed in.</summary>
+        Public Property SnowMeltManualHeatloss As Measure(Of UnitPowerFlux)
+            Get
+                Return m_SnowMeltManualHeatloss
+            End Get
+            Set(value As Measure(Of UnitPowerFlux))
+                m_SnowMeltManualHeatloss = value
+            End Set
+        End Property
+
+        ''' <summary>Values the equipment maker's settings keep with the project, by name.</summary>
+        Public Property OEMProjectSettings As Library.Storage
+            Get
+                If m_OEMProjectSettings Is Nothing Then m_OEMProjectSettings = New Library.Storage
+                Return m_OEMProjectSettings
+            End Get
+            Set(value As Library.Storage)
+                m_OEMProjectSettings = value
+            End Set
+        End Property
+
+        ' A storage goes into the project file as its compressed bytes.
+        <Runtime.Serialization.OnSerializing()>
+        Private Sub OnSerializingOEMSettings(ByVal context As Runtime.Serialization.StreamingContext)
+            m_OEMProjectSettingsSaved = Nothing
+            If m_OEMProjectSettings Is Nothing Then Return
+            Using ms As New IO.MemoryStream
+                m_OEMProjectSettings.SaveCompressedStream(ms)
+                m_OEMProjectSettingsSaved = ms.ToArray()
+            End Using
+        End Sub
+
+        <Runtime.Serialization.OnDeserialized()>
+        Private Sub OnDeserializedOEMSettings(ByVal context As Runtime.Serialization.StreamingContext)
+            m_OEMProjectSettings = New Library.Storage
+            If m_OEMProjectSettingsSaved Is Nothing Then Return
+            Using ms As New IO.MemoryStream(m_OEMProjectSettingsSaved)
+                m_OEMProjectSettings.LoadCompressedStream(ms)
+            End Using
+        End Sub
 #End Region
 
 #Region "Circuits"
