@@ -68,8 +68,8 @@ Public Class CSASummarySheetReportItem
                 ' disclaimer, then the commercial message, then the resource disclaimer. Each
                 ' part except the last is followed by a blank line. Each part is added only
                 ' when it is not empty.
-                If LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
-                    N.Disclaimer = LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer & vbCrLf & vbCrLf
+                If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
+                    N.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer & vbCrLf & vbCrLf
                 End If
                 If LoopCADAddOnBase.Instance().ReportDisclaimer <> String.Empty Then
                     N.Disclaimer &= LoopCADAddOnBase.Instance().ReportDisclaimer & vbCrLf & vbCrLf
@@ -84,7 +84,7 @@ Public Class CSASummarySheetReportItem
                 End If
                 ' The symbol comes from the Btu per hour unit definition, so the legend
                 ' follows whatever symbol that unit defines.
-                N.Legend = "All load values shown in " & CType(Units.UnitPower.Btu_per_Hour, Units.BaseUnit).Symbol
+                N.Legend = "All load values shown in " & CType(Units.UnitPower.Btu_per_Hour, Units.Unit).Symbol
                 N.AdditionalFooter = String.Empty
             End If
             Return N

@@ -29,13 +29,13 @@ Public Class MJFormJ1ReportEntry
 			' that case the building, project, disclaimer and legend are left unset.
 			Select Case Me.m_scope
 				Case MJFormJ1ReportEntry.ReportScope.ShowRooms
-					Dim result As GClass28 = Nothing
+					Dim result As FormJ1RoomsReport = Nothing
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
                         ' The load is recalculated from the current document each time this
                         ' property is read.
-                        Dim jbuilding2 As HeatLoss.ManualJ.JBuilding = GClass18.CalculateLoad(App.AW.CurrentDocument)
-						result = New GClass28(jbuilding2.AllRooms)
-						result.JBuilding_0 = jbuilding2
+                        Dim jbuilding2 As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
+						result = New FormJ1RoomsReport(jbuilding2.AllRooms)
+						result.Building = jbuilding2
 						result.Project = App.AW.CurrentDocument
 						' The disclaimer is built in a fixed order: the document's text, then the
 						' add-on's report text, then the bundled resource text. Every part but the
@@ -60,7 +60,7 @@ Public Class MJFormJ1ReportEntry
 					Dim buildingReport As New MJFormJ1Report()
 
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
-						Dim jbuilding3 As HeatLoss.ManualJ.JBuilding = GClass18.CalculateLoad(App.AW.CurrentDocument)
+						Dim jbuilding3 As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 						buildingReport.JBuilding_0 = jbuilding3
 						buildingReport.Project = App.AW.CurrentDocument
 						If LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
@@ -90,7 +90,7 @@ Public Class MJFormJ1ReportEntry
 					Dim formJ1Report As New MJFormJ1Report()
 
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
-						Dim jbuilding As HeatLoss.ManualJ.JBuilding = GClass18.CalculateLoad(App.AW.CurrentDocument)
+						Dim jbuilding As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 						formJ1Report.JBuilding_0 = jbuilding
 						formJ1Report.Project = App.AW.CurrentDocument
 						If LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
@@ -141,14 +141,14 @@ Public Class MJFormJ1ReportEntry
 			' later reads.
 			If Me.m_optionsControl Is Nothing Then
 				Me.m_optionsControl = New MJFormJ1ReportOptionControl()
-				Me.m_optionsControl.method_0(Me)
+				Me.m_optionsControl.AddReportItem(Me)
 			End If
 			Return Me.m_optionsControl
         End Get
     End Property
 
 #Region " ID "
-    Private ReadOnly Property ID() As String Implements IReport.ID
+    Public ReadOnly Property ID() As String Implements IReport.ID
         Get
             Return "ID_MJ8Form1"
         End Get

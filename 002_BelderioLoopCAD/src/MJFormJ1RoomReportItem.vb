@@ -20,7 +20,7 @@ Public Class MJFormJ1RoomReportItem
             Dim mjr As MJRoomsReport = Nothing
             If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance().IsManualJ Then
                 ' Loads are recalculated from the current document each time the report is built.
-                Dim jb As JBuilding = LoadCalculator.CalculateLoad(App.AW.CurrentDocument)
+                Dim jb As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
                 mjr = New MJRoomsReport(jb.AllRooms)
                 mjr.JBuilding = jb ' our new building objecxt
@@ -30,7 +30,7 @@ Public Class MJFormJ1RoomReportItem
                 ' Disclaimer order is document text, report text, commercial notice, then the
                 ' built-in resource. Each part except the last is followed by a blank line. This
                 ' line assigns rather than appends, so it starts the text.
-                If LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer <> String.Empty Then mjr.Disclaimer = LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer & ControlChars.NewLine & ControlChars.NewLine
+                If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then mjr.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer & ControlChars.NewLine & ControlChars.NewLine
 
                 If LoopCADAddOnBase.Instance().ReportDisclaimer <> String.Empty Then mjr.Disclaimer &= LoopCADAddOnBase.Instance().ReportDisclaimer & ControlChars.NewLine & ControlChars.NewLine
 

@@ -138,7 +138,7 @@ Public Class MJWindowPropertyControl
         End If
     End Function
 
-    Public Sub RefreshDisplay()
+    Public Sub RefreshDisplay() Implements IEntityPropertyControl.RefreshDisplay
 
         'setup properties to display
         windowWidthProp = New Library.PropertyValue(Of Measure(Of UnitLength))(entities, "Width")
@@ -231,7 +231,7 @@ Public Class MJWindowPropertyControl
             'Microchart
             Dim seriesData As New List(Of Double)
             ' One chart point per hour from MinHour to MaxHour, in Btu/h.
-            For hour = JAEDCurve.MinHour To JAEDCurve.MaxHour
+            For hour As Integer = JAEDCurve.MinHour To JAEDCurve.MaxHour
                 seriesData.Add(AED.HourlyLoad(hour).ConvertTo(UnitPower.Btu_per_Hour))
             Next
             MicroChart1.DataPoints = seriesData

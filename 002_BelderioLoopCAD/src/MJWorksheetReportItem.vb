@@ -43,7 +43,7 @@ Public Class MJWorksheetReportItem
                 Dim Season As HeatLoss.ManualJ.Fenestration.CoolingSeason = Me.Season
                 Dim stringCollection As Collection(Of String) = New Collection(Of String)
 
-                Dim bldg = HVAC.CalculateLoad(App.AW.CurrentDocument)
+                Dim bldg = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
                 ' Kept in a field so the Building property and the report share this recalculated
                 ' building.
@@ -75,14 +75,14 @@ Public Class MJWorksheetReportItem
                 stringCollection.Add(Worksheets.GenerateHTML("<p>" & Worksheets.MJSummaryTable(MJWorksheetsbuilding.ZoneLoad(), MJBtu, MJArea) & "</p>"))
                 stringCollection.Add(Worksheets.GenerateHTML("<p>" & ConstructionLegendFunctions.ConstructionLegend(MJWorksheetsbuilding, MJUVALUE) & "</p>"))
                 MJReport = New MJWorksheetReport(stringCollection)
-                MJReport.Building = Me.Building
+                MJReport.JBuilding_0 = Me.Building
                 MJReport.Project = App.AW.CurrentDocument
                 ' The disclaimer is built in this order: document text, add-in report text,
                 ' commercial message, built-in resource. Empty parts are skipped, and each of the
                 ' first three is followed by a blank line. The first part assigns, so it replaces
                 ' any existing text; later parts append.
-                If LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
-                    MJReport.Disclaimer = LoopCADAddOnBase.Instance(App.AW.CurrentDocument).Disclaimer & vbNewLine & vbNewLine
+                If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
+                    MJReport.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer & vbNewLine & vbNewLine
                 End If
                 If LoopCADAddOnBase.Instance.ReportDisclaimer <> String.Empty Then
                     MJReport.Disclaimer &= LoopCADAddOnBase.Instance.ReportDisclaimer & vbNewLine & vbNewLine
@@ -127,12 +127,12 @@ Public Class MJWorksheetReportItem
             ' Created once and bound to this entry, so later reads return the same control.
             If fh Is Nothing Then
                 fh = New MJWorksheetsReportOptionControl()
-                fh.SetReport(Me)
+                fh.Set_MJWorksheetReportItem(Me)
             End If
             Return fh
         End Get
     End Property
-    Private ReadOnly Property CBID As String Implements CAD.Application.IReport.ID
+    Public ReadOnly Property ID As String Implements CAD.Application.IReport.ID
         Get
             Return "ID_MJ8Worksheets"
         End Get

@@ -36,7 +36,7 @@ Public Class AirHandlerPropertyViewMD
     ''' the grid asks.
     ''' </summary>
     Public Overrides Function IgnoreCategories() As System.Collections.Specialized.StringCollection
-        Dim ignore = New Collections.Specialized.StringCollection
+        Dim ignore = New System.Collections.Specialized.StringCollection
         If airHandler.Document.DesignSettings.DrawingOnly Then
             ignore.Add(DESIGN)
         End If
@@ -50,7 +50,7 @@ Public Class AirHandlerPropertyViewMD
         ' The label view is initialised only when the handler has a label. Otherwise it keeps its
         ' freshly created state.
         If airHandler.Label IsNot Nothing Then
-            labelPropertyView.Init(airHandler.Label)
+            labelPropertyView.OnInit(airHandler.Label)
         End If
     End Sub
 

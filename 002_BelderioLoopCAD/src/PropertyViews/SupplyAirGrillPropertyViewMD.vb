@@ -24,7 +24,7 @@ Public Class SupplyAirGrillPropertyViewMD
     End Sub
 
     Public Overrides Function IgnoreCategories() As System.Collections.Specialized.StringCollection
-        Dim ignore = New Collections.Specialized.StringCollection
+        Dim ignore = New System.Collections.Specialized.StringCollection
         ' Rebuilt on every call, so the DrawingOnly setting is read fresh each time.
         If supplyAirGrill.Document.DesignSettings.DrawingOnly Then
             ignore.Add(DESIGN)
@@ -38,7 +38,7 @@ Public Class SupplyAirGrillPropertyViewMD
         supplyAirGrill = entity
         ' The label view is initialised only when the grille has a label.
         If supplyAirGrill.Label IsNot Nothing Then
-            labelPropertyView.Init(supplyAirGrill.Label)
+            labelPropertyView.OnInit(supplyAirGrill.Label)
         End If
     End Sub
 

@@ -215,5 +215,32 @@ Namespace HeatLoss
             Assert.Equal(0.0, zone.TotalHeatloss.ConvertTo(UnitPower.Watts), 9)
             Assert.Empty(zone.HeatingTypeList)
         End Sub
+
+        <Fact>
+        Public Sub HeatingTypesMatchByIDAndBasementWallsAreNumberedByInsulation()
+            ' Same ID in any case is the same type; Nothing matches only Nothing.
+            Assert.True(HeatingType.FromID("radiant") = HeatingType.Radiant)
+            Assert.True(HeatingType.Radiant <> HeatingType.ForcedAir)
+            Assert.True(HeatingType.Radiant <> Nothing)
+            Assert.True(CType(Nothing, HeatingType) = Nothing)
+
+            ' R-11.4 falls in the R-8 to R-13 band: 15C; a numbered wall keeps its number; bare concrete is 15A.
+            Dim wall As New ManualJ.JWallBelowGradeConstruction With {.Name = "8 in concrete + R-10 board", .Rv = 11.4 * UnitRValue.R}
+            ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.Validate(wall)
+            Assert.Equal("15C", wall.MJCode)
+            wall.Rv = 1.0 * UnitRValue.R
+            ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.Validate(wall)
+            Assert.Equal("15C", wall.MJCode)
+            Assert.Equal("15A", ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.MJCodeFor(1.0))
+            Assert.Equal("15D", ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.MJCodeFor(15.0))
+        End Sub
+
+        <Fact>
+        Public Sub DewPointOfMoistAir()
+            ' 24 °C at 50 %: γ = ln 0.5 + 17.62 × 24 / 267.12 = 0.88996; Td = 243.12 γ / (17.62 − γ) = 12.93 °C. Saturated air is at its dew point.
+            Assert.Equal(12.93, ASHRAE.MoistAirProperties.DewPoint(24.0 * UnitTemperature.Celcius, 50).ConvertTo(UnitTemperature.Celcius), 2)
+            Assert.Equal(75.0, ASHRAE.MoistAirProperties.DewPoint(75.0 * UnitTemperature.Fahernheit, 100).ConvertTo(UnitTemperature.Fahernheit), 6)
+            Assert.Null(ASHRAE.MoistAirProperties.DewPoint(24.0 * UnitTemperature.Celcius, 0))
+        End Sub
     End Class
 End Namespace

@@ -231,6 +231,35 @@ Namespace LoopCAD
         End Sub
 
         <Fact>
+        Public Sub NewDocument_ThroughTheWorkspaceAsTheMenu_HasAFirstFloorplanMadeCurrent()
+            Dim addOn As New TestAddOn(Nothing)
+            Dim previous = Belderio.CAD.Application.App.AW.MainAddOn
+            Try
+                Belderio.CAD.Application.ApplicationWorkspaceClass.Instance().LoadMainAddon(addOn)
+                addOn.Start()
+                Dim doc = Belderio.CAD.Application.App.AW.NewDocument()
+                Assert.Same(doc, Belderio.CAD.Application.App.AW.CurrentDocument)
+                Assert.Equal(1, doc.Floorplans.Count)
+                Assert.Same(doc.Floorplans(0), doc.CurrentFloorplan)
+            Finally
+                Belderio.CAD.Application.App.AW.CurrentDocument = Nothing
+                Belderio.CAD.Application.App.AW.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub CanPanelBeUsedForRadiantCooling_WantsATubingLayerTheCalculationsCoverAndNoSnowMelt()
+            Dim addOn As New TestAddOn(Nothing)
+            addOn.Start()
+            Dim provider = Belderio.Radiant.GenericMaterials.LoopCADData.Instance
+            Assert.True(addOn.CanPanelBeUsedForRadiantCooling(provider.SafeGetPanelStructure("SLAB_ON_GRADE")))
+            Dim snowMelt = provider.SafeGetPanelStructure("SLAB_ON_GRADE").Clone()
+            snowMelt.Category = "Snow Melt"
+            Assert.False(addOn.CanPanelBeUsedForRadiantCooling(snowMelt))
+            Assert.False(addOn.CanPanelBeUsedForRadiantCooling(New Belderio.Radiant.RadiantPanelStructure))
+        End Sub
+
+        <Fact>
         Public Sub GetMaxCircuitsPerManifold_TakesTheModelsLoopsElseTheDefaultModels()
             Dim addOn As New TestAddOn(Nothing)
             addOn.Start()
@@ -282,6 +311,9 @@ Namespace LoopCAD
             Dim addOn As New TestAddOn(Nothing)
             Assert.False(addOn.IsLicensed)
             Assert.Equal(LoopCADEditions.HeatCAD, addOn.Edition)
+            Using splash = addOn.SplashForm
+                Assert.Equal(addOn.Info.Title & vbCrLf & "HeatCAD", splash.Title)
+            End Using
         End Sub
 
         <Theory>

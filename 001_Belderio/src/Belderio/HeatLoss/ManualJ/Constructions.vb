@@ -11,11 +11,17 @@ Namespace Belderio.HeatLoss.ManualJ.Fenestration
         <Description("Screen over part of the glazing")> PartialCoverage = 4
     End Enum
 
+    ''' <summary>Fabric over glazing (interior shade or insect screen), as the glazing views test it: none.</summary>
+    Public Enum FabricScreenType
+        <Description("None")> None = 0
+    End Enum
+
     ''' <summary>Cooling condition a gain is worked out for.</summary>
     Public Enum CoolingSeason
         <Description("Summer")> Summer = 0
         <Description("Fall")> Fall = 1
-        FallSeason = Fall
+        <Description("Fall")> FallSeason = Fall
+        <Description("Fall")> SelectedDate = Fall
         <Description("Winter")> Winter = 2
     End Enum
 End Namespace

@@ -6,7 +6,7 @@ Namespace Belderio.HeatLoss.ManualJ.Worksheets
     ''' HTML for the Manual J pages: the page frame and style, tab separated tables turned into
     ''' HTML tables, and the load summary table of a zone.
     ''' </summary>
-    Public NotInheritable Class Worksheets
+    Partial Public NotInheritable Class Worksheets
         Private Sub New()
         End Sub
 
@@ -86,7 +86,12 @@ Namespace Belderio.HeatLoss.ManualJ.Worksheets
         ''' </summary>
         Public Shared Function MJSummaryTable(load As JZoneLoad, power As MeasureTemplate(Of UnitPower), area As MeasureTemplate(Of UnitArea)) As String
             If load Is Nothing Then Return ""
-            Dim w = load.Winter, c = load.PeakCoolingSeasonLoad
+            Return SummaryTable(load, load.PeakCoolingSeasonLoad, power, area)
+        End Function
+
+        ''' <summary>The summary table of <paramref name="load"/> with <paramref name="c"/> as its cooling load.</summary>
+        Friend Shared Function SummaryTable(load As JZoneLoad, c As JZoneLoadItem, power As MeasureTemplate(Of UnitPower), area As MeasureTemplate(Of UnitArea)) As String
+            Dim w = load.Winter
             Dim sb As New Text.StringBuilder("<table><tr><th>Component</th><th>Heating</th><th>Cooling Sensible</th><th>Cooling Latent</th></tr>")
             Dim row = Sub(label As String, h As Measure(Of UnitPower), s As Measure(Of UnitPower), l As Measure(Of UnitPower))
                           sb.Append("<tr><td>" & WebUtility.HtmlEncode(label) & "</td><td class='right'>" & If(h Is Nothing, "", power.ValueText(h)) &
