@@ -5,95 +5,22 @@ Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
-    ''' <summary>What is shown under a drawing.</summary>
-    Public Enum BackgroundType
-        ''' <summary>No background.</summary>
-        None = 0
-        ''' <summary>A drawing file (DWG/DXF).</summary>
-        Drawing_File = 1
-        ''' <summary>A drawing file (same as Drawing_File).</summary>
-        DWG = 1
-        ''' <summary>A picture.</summary>
-        _Image = 2
-    End Enum
-
-    ''' <summary>
-    ''' The settings of the background shown under a drawing: a drawing file placed at an insert
-    ''' point with a unit, scale and rotation, or a picture; its colours and what of it is shown.
-    ''' </summary>
+    ''' <summary>The settings of the background file shown under a drawing.</summary>
     <Serializable()>
     Public Class BackgroundSettings
 
-#Region "Fields"
         Private m_FileName As String = ""
         Private m_HiddenLayers As New List(Of String)
-        Private m_InsertPoint As PointG = PointG.Origin
-        Private m_Rotation As Double
-        Private m_LengthUnit As UnitLengthEnum = UnitLengthEnum.Inches
-        Private m_Scale As Double = 1.0
-        Private m_Vectors As New VectorCollection
-        Private m_MaxExtents As RectangleG
-        Private m_Image As Image
-        Private m_Visible As Boolean = True
-        Private m_Monochrome As Boolean
-        Private m_MonochromeColor As Color = Color.Gray
-        Private m_ColorFactor As Double = 1.0
-        <NonSerialized()> Private m_ForceRefresh As Boolean
-#End Region
 
-#Region "File"
         ''' <summary>The background file, or an empty string for none.</summary>
         Public Property FileName As String
             Get
                 Return m_FileName
             End Get
             Set(value As String)
-                m_FileName = If(value, "")
+                m_FileName = value
             End Set
         End Property
-
-        ''' <summary>Sets the drawing file shown (a copy in the document's drawing folder).</summary>
-        Public Sub SetDrawingFile(ByVal fileName As String)
-            m_FileName = If(fileName, "")
-            m_ForceRefresh = True
-        End Sub
-
-        ''' <summary>The picture shown, or Nothing.</summary>
-        Public Property Image As Image
-            Get
-                Return m_Image
-            End Get
-            Set(value As Image)
-                m_Image = value
-                m_ForceRefresh = True
-            End Set
-        End Property
-
-        ''' <summary>A drawing file when one is set, else a picture when one is set, else none.</summary>
-        Public ReadOnly Property BackgroundType As BackgroundType
-            Get
-                If m_FileName <> "" Then Return BackgroundType.Drawing_File
-                If m_Image IsNot Nothing Then Return BackgroundType._Image
-                Return BackgroundType.None
-            End Get
-        End Property
-
-        ''' <summary>Whether a drawing file or picture is set.</summary>
-        Public ReadOnly Property IsBackgroundSet As Boolean
-            Get
-                Return BackgroundType <> BackgroundType.None
-            End Get
-        End Property
-
-        ''' <summary>Forgets the drawing file, its placement and its hidden layers.</summary>
-        Public Sub Clear()
-            m_FileName = ""
-            m_HiddenLayers.Clear()
-            m_InsertPoint = PointG.Origin
-            m_Rotation = 0
-            m_Scale = 1.0
-            m_ForceRefresh = True
-        End Sub
 
         ''' <summary>The names of the background's layers that are not shown.</summary>
         Public ReadOnly Property HiddenLayers As List(Of String)
@@ -101,121 +28,6 @@ Namespace Belderio.CAD.Document
                 Return m_HiddenLayers
             End Get
         End Property
-#End Region
-
-#Region "Placement"
-        ''' <summary>Where the drawing file's origin lies in the drawing (world units).</summary>
-        Public Property InsertPoint As PointG
-            Get
-                Return m_InsertPoint
-            End Get
-            Set(value As PointG)
-                m_InsertPoint = value
-            End Set
-        End Property
-
-        ''' <summary>The drawing file's rotation about its insert point.</summary>
-        Public Property Rotation As Double
-            Get
-                Return m_Rotation
-            End Get
-            Set(value As Double)
-                m_Rotation = value
-            End Set
-        End Property
-
-        ''' <summary>The length unit of the drawing file's units.</summary>
-        Public Property LengthUnit As UnitLengthEnum
-            Get
-                Return m_LengthUnit
-            End Get
-            Set(value As UnitLengthEnum)
-                m_LengthUnit = value
-            End Set
-        End Property
-
-        ''' <summary>The length of one drawing file unit in world units (inches).</summary>
-        Public Property Scale As Double
-            Get
-                Return m_Scale
-            End Get
-            Set(value As Double)
-                m_Scale = value
-            End Set
-        End Property
-
-        ''' <summary>The drawing file's lines in world units, for snapping.</summary>
-        Public Property Vectors As VectorCollection
-            Get
-                Return m_Vectors
-            End Get
-            Set(value As VectorCollection)
-                m_Vectors = If(value, New VectorCollection)
-            End Set
-        End Property
-
-        ''' <summary>The largest extents the drawing may take, or Nothing for no limit.</summary>
-        Public Property MaxExtents As RectangleG
-            Get
-                Return m_MaxExtents
-            End Get
-            Set(value As RectangleG)
-                m_MaxExtents = value
-            End Set
-        End Property
-#End Region
-
-#Region "Display"
-        ''' <summary>Whether the background is shown.</summary>
-        Public Property Visible As Boolean
-            Get
-                Return m_Visible
-            End Get
-            Set(value As Boolean)
-                m_Visible = value
-            End Set
-        End Property
-
-        ''' <summary>Whether the background is drawn in one colour.</summary>
-        Public Property Monochrome As Boolean
-            Get
-                Return m_Monochrome
-            End Get
-            Set(value As Boolean)
-                m_Monochrome = value
-            End Set
-        End Property
-
-        ''' <summary>The colour of a monochrome background.</summary>
-        Public Property MonochromeColor As Color
-            Get
-                Return m_MonochromeColor
-            End Get
-            Set(value As Color)
-                m_MonochromeColor = value
-            End Set
-        End Property
-
-        ''' <summary>How much of its own colours a coloured background keeps (1 = all, 0 = none).</summary>
-        Public Property ColorFactor As Double
-            Get
-                Return m_ColorFactor
-            End Get
-            Set(value As Double)
-                m_ColorFactor = value
-            End Set
-        End Property
-
-        ''' <summary>Set when the background must be loaded again before the next paint.</summary>
-        Public Property ForceRefresh As Boolean
-            Get
-                Return m_ForceRefresh
-            End Get
-            Set(value As Boolean)
-                m_ForceRefresh = value
-            End Set
-        End Property
-#End Region
 
     End Class
 
