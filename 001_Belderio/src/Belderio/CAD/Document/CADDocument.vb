@@ -178,6 +178,7 @@ Namespace Belderio.CAD.Document
         <NonSerialized()> Private m_Cached_CSABuilding As HeatLoss.CSA2012.CSABuilding
         Private m_InfiltrationHeatLoss As New HeatLoss.InfiltrationHeatLoss
         Private m_InfiltrationSettings As New InfiltrationSettings
+        Private m_DefaultTableStyle As New DrawingEntities.TableStyle
         <NonSerialized()> Private m_JBuilding As HeatLoss.ManualJ.JBuilding
         Private m_RadiantQuickDesign As Boolean
         Private m_CurrentViewName As String = ""
@@ -508,6 +509,17 @@ Namespace Belderio.CAD.Document
             End Get
             Set(value As InfiltrationSettings)
                 m_InfiltrationSettings = value
+            End Set
+        End Property
+
+        ''' <summary>The look new tables of the project's drawings start from.</summary>
+        Public Property DefaultTableStyle As DrawingEntities.TableStyle
+            Get
+                If m_DefaultTableStyle Is Nothing Then m_DefaultTableStyle = New DrawingEntities.TableStyle
+                Return m_DefaultTableStyle
+            End Get
+            Set(value As DrawingEntities.TableStyle)
+                m_DefaultTableStyle = value
             End Set
         End Property
 

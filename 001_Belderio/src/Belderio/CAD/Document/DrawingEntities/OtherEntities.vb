@@ -760,6 +760,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_Width As Double = 48
         Private m_Height As Double = 12
         Private m_ShowLeaderLines As Boolean
+        Private m_Table As Table
+
+        ''' <summary>A table drawn with the note instead of its text, or Nothing.</summary>
+        Public Property Table As Table
+            Get
+                Return m_Table
+            End Get
+            Set(value As Table)
+                m_Table = value
+            End Set
+        End Property
 
         ''' <summary>Where the note is drawn, in world coordinates.</summary>
         Public Property Location As PointG
