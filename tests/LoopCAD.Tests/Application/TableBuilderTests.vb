@@ -34,6 +34,9 @@ Namespace Application
                     Return fields
                 End Get
             End Property
+            Public Overrides Function GenerateTable(drawing As Belderio.CAD.Document.CADDrawing, configData As Belderio.CAD.Document.DrawingEntities.TableConfigData) As Belderio.CAD.Document.DrawingEntities.Table
+                Return New Belderio.CAD.Document.DrawingEntities.Table
+            End Function
             Public Function Value(field As TableField) As Object
                 Return GetPropertyValue(New ProbeView, field)
             End Function
