@@ -13,7 +13,7 @@ Namespace Belderio.CAD.Application
         ''' <summary>
         ''' The render list of drawing through renderViews: each view adds to the drawing's list
         ''' before and after its entities, and to each visible entity's own list before and after
-        ''' it (an entity any view hides is left out).
+        ''' the entity's own drawing (an entity any view hides is left out).
         ''' </summary>
         Public Shared Function Build(ByVal drawing As CADDrawing, ByVal renderViews As IEnumerable(Of IRenderView)) As EntityList2D
             Dim views = If(renderViews, Enumerable.Empty(Of IRenderView)()).ToList()
@@ -27,6 +27,7 @@ Namespace Belderio.CAD.Application
                 For Each v In views
                     v.BeforeRenderEntity(entity, own)
                 Next
+                entity.DoRender2D(own, EntityRenderingContext.Normal)
                 For Each v In views
                     v.AfterRenderEntity(entity, own)
                 Next

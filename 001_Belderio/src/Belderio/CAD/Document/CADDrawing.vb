@@ -117,7 +117,49 @@ Namespace Belderio.CAD.Document
         End Function
 #End Region
 
-#Region "Entities by kind"
+#Region "Rendering"
+        ''' <summary>
+        ''' The drawing's render list with no views (every entity, normal context), built again on
+        ''' each read so that it follows the entities.
+        ''' </summary>
+        Public ReadOnly Property CachedList2D As Rendering.EntityList2D
+            Get
+                Dim list As New Rendering.EntityList2D
+                Render2D(list, Nothing, EntityRenderingContext.Normal)
+                Return list
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Adds the drawing to the render list through the views: each view's BeforeRenderDrawing,
+        ''' then for each entity every view shows: the views' label text, BeforeRenderEntity, the
+        ''' entity's own drawing and AfterRenderEntity; then each view's AfterRenderDrawing.
+        ''' </summary>
+        Public Sub Render2D(ByVal renderList As Rendering.EntityList2D, ByVal views As IEnumerable(Of EntityViewBase), ByVal context As EntityRenderingContext)
+            Dim vs = If(views, Enumerable.Empty(Of EntityViewBase)()).Where(Function(v) v IsNot Nothing).ToList()
+            For Each v In vs
+                v.BeforeRenderDrawing(Me, renderList, context)
+            Next
+            For Each entity As CADEntity In m_Entities
+                If vs.Any(Function(v) Not v.IsEntityVisible(entity, context)) Then Continue For
+                For Each v In vs
+                    v.SetEntityLabelText(entity, context)
+                Next
+                For Each v In vs
+                    v.BeforeRenderEntity(entity, renderList, context)
+                Next
+                entity.DoRender2D(renderList, context)
+                For Each v In vs
+                    v.AfterRenderEntity(entity, renderList, context)
+                Next
+            Next
+            For Each v In vs
+                v.AfterRenderDrawing(Me, renderList, context)
+            Next
+        End Sub
+#End Region
+
+        #Region "Entities by kind"
         ''' <summary>The rooms on the drawing.</summary>
         Public ReadOnly Property Rooms As Building.RoomCollection
             Get

@@ -1,3 +1,4 @@
+Imports Belderio.CAD.Rendering
 Imports Belderio.CAD.Geometry
 
 Namespace Belderio.CAD.Document.DrawingEntities
@@ -122,6 +123,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Function
 #End Region
 
+
+#Region "Rendering"
+        ''' <summary>Adds the entity's own 2D drawing to the render list, in world coordinates; the base draws nothing.</summary>
+        Public Overridable Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+        End Sub
+
+        ''' <summary>The points as the render list's 2D points.</summary>
+        Protected Shared Function ToPointsF(ByVal points As IEnumerable(Of PointG)) As PointF()
+            Return points.Where(Function(p) p IsNot Nothing).Select(Function(p) New PointF(CSng(p.X), CSng(p.Y))).ToArray()
+        End Function
+#End Region
     End Class
 
     ''' <summary>

@@ -1,3 +1,5 @@
+Imports Belderio.CAD.Rendering
+Imports Belderio.CAD.Rendering.Entities2D
 Imports Belderio.CAD.Geometry
 Imports Belderio.Units
 Imports Belderio.CAD.Document.Building
@@ -210,6 +212,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Return worldLength * UnitLength.Inches
         End Function
 
+
+#Region "Rendering"
+        ''' <summary>Draws the circuit's path polyline.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Polyline Is Nothing OrElse m_Polyline.Points.Count < 2 Then Return
+            renderList.Add(New CADPolyline(ToPointsF(m_Polyline.Points)))
+        End Sub
+#End Region
     End Class
 
     ''' <summary>A manifold: the point on the floorplan where circuits start and end.</summary>
@@ -317,6 +327,22 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Return {m_Point}
         End Function
 
+
+#Region "Rendering"
+        ''' <summary>The side of the manifold's square symbol, in world units.</summary>
+        Public Const SymbolSize As Double = 12
+
+        ''' <summary>Draws the manifold's symbol: a square around its point, turned by its rotation, with a bar across its supply side.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Point Is Nothing Then Return
+            Dim h = SymbolSize / 2
+            Dim c = Math.Cos(m_Rotation), s = Math.Sin(m_Rotation)
+            Dim corner = Function(x As Double, y As Double) New PointF(CSng(m_Point.X + x * c - y * s), CSng(m_Point.Y + x * s + y * c))
+            renderList.Add(New CADPolygon({corner(-h, -h), corner(h, -h), corner(h, h), corner(-h, h)}))
+            Dim a = corner(-h, h / 2), b = corner(h, h / 2)
+            renderList.Add(New CADLine(a.X, a.Y, b.X, b.Y))
+        End Sub
+#End Region
     End Class
 
 End Namespace

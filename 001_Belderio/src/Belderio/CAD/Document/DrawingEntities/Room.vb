@@ -1,3 +1,5 @@
+Imports Belderio.CAD.Rendering
+Imports Belderio.CAD.Rendering.Entities2D
 Imports Belderio.CAD.Geometry
 Imports Belderio.Units
 
@@ -665,6 +667,20 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Function
 #End Region
 
+
+#Region "Rendering"
+        ''' <summary>Draws the room's outline polygon and its name at the polygon's label point.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            Dim polygon = Me.Polygon
+            If polygon Is Nothing OrElse polygon.Points.Count < 2 Then Return
+            renderList.Add(New CADPolygon(ToPointsF(polygon.Points)))
+            If String.IsNullOrEmpty(m_Name) Then Return
+            Dim p = polygon.LabelPoint
+            Dim r = polygon.BoundingRectangle
+            Dim h = CSng(Math.Max(Math.Min(Math.Abs(r.Width), Math.Abs(r.Height)) / 10, 0.01))
+            renderList.Add(New CADText(New PointF(CSng(p.X), CSng(p.Y)), m_Name, h))
+        End Sub
+#End Region
     End Class
 
 End Namespace

@@ -1,3 +1,5 @@
+Imports Belderio.CAD.Rendering
+Imports Belderio.CAD.Rendering.Entities2D
 Imports Belderio.CAD.Geometry
 Imports Belderio.Units
 
@@ -237,6 +239,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Return ParentDrawing.Rooms.FindRoomAtPoint(p)
         End Function
 
+
+#Region "Rendering"
+        ''' <summary>Draws the wall's line.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Vector Is Nothing Then Return
+            renderList.Add(New CADLine(m_Vector))
+        End Sub
+#End Region
     End Class
 
     ''' <summary>An opening in a wall (window or door): its width and height.</summary>
