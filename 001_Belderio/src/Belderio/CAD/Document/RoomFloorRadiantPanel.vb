@@ -63,9 +63,6 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The quick design manifold the panel's circuits run from (its manifold ID), or empty.</summary>
-        Public Property ManifoldID As String = ""
-
         ''' <summary>The tube actually used (its ID), as worked out.</summary>
         Public Property ActualTubeTypeID As String = ""
 

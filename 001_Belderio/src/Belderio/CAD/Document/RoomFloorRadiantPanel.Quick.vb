@@ -1,0 +1,17 @@
+Namespace Belderio.CAD.Document
+
+    ' The quick design half of a floor radiant panel: the panel is a quick heated panel, with its
+    ' circuits, manifold ID and zone (QuickHeatedPanel).
+    Partial Public Class RoomFloorRadiantPanel
+        Inherits QuickHeatedPanel
+
+        ''' <summary>The drawn area the panel is the floor of.</summary>
+        Protected Overrides ReadOnly Property PanelOwner As IRadiantArea
+            Get
+                Return Area
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
