@@ -18,6 +18,12 @@ Namespace Belderio.CAD.Document
         Private m_CustomManifoldID As String = ""
         Private m_AutoSubManifoldID As String = ""
         Private m_RadiantArea As QuickHeatedPanel
+        Private m_Area1 As Measure(Of UnitArea) = UnitArea.Zero
+        Private m_Area2 As Measure(Of UnitArea) = UnitArea.Zero
+        Private m_Spacing1 As Measure(Of UnitLength)
+        Private m_Spacing2 As Measure(Of UnitLength)
+        Private m_Flow As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+        Private m_TotalLoad As Measure(Of UnitPower) = UnitPower.Zero
 #End Region
 
 #Region "Properties"
@@ -70,6 +76,90 @@ Namespace Belderio.CAD.Document
                 m_RadiantArea = value
             End Set
         End Property
+
+        ''' <summary>The area covered at the first spacing.</summary>
+        Public Property Area1 As Measure(Of UnitArea)
+            Get
+                Return m_Area1
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_Area1 = If(value, UnitArea.Zero)
+            End Set
+        End Property
+
+        ''' <summary>The area covered at the second spacing (zero for a single spacing).</summary>
+        Public Property Area2 As Measure(Of UnitArea)
+            Get
+                Return m_Area2
+            End Get
+            Set(value As Measure(Of UnitArea))
+                m_Area2 = If(value, UnitArea.Zero)
+            End Set
+        End Property
+
+        ''' <summary>The tube spacing over Area1.</summary>
+        Public Property Spacing1 As Measure(Of UnitLength)
+            Get
+                Return m_Spacing1
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Spacing1 = value
+            End Set
+        End Property
+
+        ''' <summary>The tube spacing over Area2.</summary>
+        Public Property Spacing2 As Measure(Of UnitLength)
+            Get
+                Return m_Spacing2
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Spacing2 = value
+            End Set
+        End Property
+
+        ''' <summary>The area the circuit covers: Area1 + Area2.</summary>
+        Public ReadOnly Property TotalArea As Measure(Of UnitArea)
+            Get
+                Return m_Area1 + m_Area2
+            End Get
+        End Property
+
+        ''' <summary>The tube laid in the panel: each area over its spacing (L = A / s).</summary>
+        Public ReadOnly Property TotalLengthInPanel As Measure(Of UnitLength)
+            Get
+                Dim total As Measure(Of UnitLength) = UnitLength.Zero
+                If m_Spacing1 IsNot Nothing AndAlso m_Spacing1.RawValue > 0 Then total = total + m_Area1 / m_Spacing1
+                If m_Spacing2 IsNot Nothing AndAlso m_Spacing2.RawValue > 0 Then total = total + m_Area2 / m_Spacing2
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The whole tube: the length in the panel plus the leader to and from the manifold.</summary>
+        Public ReadOnly Property TotalLength As Measure(Of UnitLength)
+            Get
+                Return TotalLengthInPanel + 2 * LeaderLength * UnitLength.Feet
+            End Get
+        End Property
+
+        ''' <summary>The circuit's share of its panel's flow.</summary>
+        Public Property Flow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Return m_Flow
+            End Get
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_Flow = If(value, UnitVolumetricFlowRate.Zero)
+            End Set
+        End Property
+
+        ''' <summary>The circuit's share of its panel's load.</summary>
+        Public Property TotalLoad As Measure(Of UnitPower)
+            Get
+                Return m_TotalLoad
+            End Get
+            Set(value As Measure(Of UnitPower))
+                m_TotalLoad = If(value, UnitPower.Zero)
+            End Set
+        End Property
 #End Region
 
     End Class
@@ -116,6 +206,74 @@ Namespace Belderio.CAD.Document
                 Return Me.Any(Function(c) c.CustomManifoldID <> String.Empty)
             End Get
         End Property
+
+        ''' <summary>The sum of the circuits' areas.</summary>
+        Public ReadOnly Property TotalCircuitArea As Measure(Of UnitArea)
+            Get
+                Dim total As Measure(Of UnitArea) = UnitArea.Zero
+                For Each c In Me
+                    total = total + c.TotalArea
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The sum of the circuits' tube lengths in the panel.</summary>
+        Public ReadOnly Property TotalLengthInPanel As Measure(Of UnitLength)
+            Get
+                Dim total As Measure(Of UnitLength) = UnitLength.Zero
+                For Each c In Me
+                    total = total + c.TotalLengthInPanel
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The sum of the circuits' whole tube lengths.</summary>
+        Public ReadOnly Property TotalLength As Measure(Of UnitLength)
+            Get
+                Dim total As Measure(Of UnitLength) = UnitLength.Zero
+                For Each c In Me
+                    total = total + c.TotalLength
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>True when the circuits are laid at more than one spacing.</summary>
+        Public ReadOnly Property IsMultiSpacing As Boolean
+            Get
+                Dim spacings As New List(Of Double)
+                For Each c In Me
+                    If c.Spacing1 IsNot Nothing AndAlso c.Area1.RawValue > 0 Then spacings.Add(c.Spacing1.RawValue)
+                    If c.Spacing2 IsNot Nothing AndAlso c.Area2.RawValue > 0 Then spacings.Add(c.Spacing2.RawValue)
+                Next
+                Return spacings.Distinct().Count() > 1
+            End Get
+        End Property
+
+        ''' <summary>Splits the flow over the circuits in proportion to their areas.</summary>
+        Public Sub AllocateFlowByArea(ByVal totalFlow As Measure(Of UnitVolumetricFlowRate))
+            Dim total = TotalCircuitArea.RawValue
+            For Each c In Me
+                c.Flow = If(total > 0, totalFlow * (c.TotalArea.RawValue / total), UnitVolumetricFlowRate.Zero)
+            Next
+        End Sub
+
+        ''' <summary>Splits the flow over the circuits in proportion to their tube lengths.</summary>
+        Public Sub AllocateFlowByLength(ByVal totalFlow As Measure(Of UnitVolumetricFlowRate))
+            Dim total = TotalLength.RawValue
+            For Each c In Me
+                c.Flow = If(total > 0, totalFlow * (c.TotalLength.RawValue / total), UnitVolumetricFlowRate.Zero)
+            Next
+        End Sub
+
+        ''' <summary>Gives every circuit an actuator, or takes them all away.</summary>
+        Public Sub SetAllActuators(ByVal hasActuator As Boolean)
+            For Each c In Me
+                c.HasActuator = hasActuator
+            Next
+        End Sub
 
         ''' <summary>Adds each circuit of the list.</summary>
         Public Overloads Sub Add(ByVal circuits As QuickCircuitsCollection)
@@ -176,16 +334,26 @@ Namespace Belderio.CAD.Document
         ''' <summary>The spacings of a panel laid with more than one spacing, or Nothing.</summary>
         Public Property MultiSpacing As Object
 
-        ''' <summary>The sum of the circuits' flow rates.</summary>
-        Public ReadOnly Property TotalFlowRate As Measure(Of UnitVolumetricFlowRate)
-            Get
-                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
-                For Each c In m_Circuits
-                    If c.FlowRate IsNot Nothing Then total = total + c.FlowRate
-                Next
-                Return total
-            End Get
-        End Property
+        ''' <summary>The flow through the panel, as worked out (split over the circuits).</summary>
+        Public Property TotalFlowRate As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+
+        ''' <summary>The water temperature supplied to the panel, as worked out.</summary>
+        Public Property ActualSuppliedWaterTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The temperature drop across the panel, as worked out.</summary>
+        Public Property ActualDeltaT As Measure(Of UnitTemperatureDiff)
+
+        ''' <summary>The tube the panel is laid with (its ID), or empty for the default.</summary>
+        Public Property TubeTypeID As String = ""
+
+        ''' <summary>The area the tubing covers.</summary>
+        Public Property TubingArea As Measure(Of UnitArea)
+
+        ''' <summary>The tube spacing of the panel.</summary>
+        Public Property Spacing As Measure(Of UnitLength)
+
+        ''' <summary>The heat the water delivers to the panel.</summary>
+        Public MustOverride ReadOnly Property TotalRadiantLoad As Measure(Of UnitPower)
 
     End Class
 
@@ -214,6 +382,42 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property ManifoldIDs As List(Of String)
             Get
                 Return Circuits.Select(Function(c) c.ManifoldID).Distinct().ToList()
+            End Get
+        End Property
+
+        ''' <summary>The number of circuits of all the panels.</summary>
+        Public ReadOnly Property CircuitCount As Integer
+            Get
+                Return Me.Sum(Function(p) p.NumCircuits)
+            End Get
+        End Property
+
+        ''' <summary>The sum of the panels' flows.</summary>
+        Public ReadOnly Property TotalFlow As Measure(Of UnitVolumetricFlowRate)
+            Get
+                Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
+                For Each p In Me
+                    If p.TotalFlowRate IsNot Nothing Then total = total + p.TotalFlowRate
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The sum of the panels' radiant loads.</summary>
+        Public ReadOnly Property TotalRadiantLoad As Measure(Of UnitPower)
+            Get
+                Dim total As Measure(Of UnitPower) = UnitPower.Zero
+                For Each p In Me
+                    If p.TotalRadiantLoad IsNot Nothing Then total = total + p.TotalRadiantLoad
+                Next
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>The sum of the panels' whole tube lengths.</summary>
+        Public ReadOnly Property TotalTubingLength As Measure(Of UnitLength)
+            Get
+                Return Circuits.TotalLength
             End Get
         End Property
 

@@ -1,3 +1,5 @@
+Imports Belderio.Units
+
 Namespace Belderio.CAD.Document
 
     ' The quick design half of a floor radiant panel: the panel is a quick heated panel, with its
@@ -9,6 +11,13 @@ Namespace Belderio.CAD.Document
         Protected Overrides ReadOnly Property PanelOwner As IRadiantArea
             Get
                 Return Area
+            End Get
+        End Property
+
+        ''' <summary>The heat the water delivers: the output upward plus the back losses.</summary>
+        Public Overrides ReadOnly Property TotalRadiantLoad As Measure(Of UnitPower)
+            Get
+                Return Heating_ActualOutput + Heating_TotalBackloss
             End Get
         End Property
 
