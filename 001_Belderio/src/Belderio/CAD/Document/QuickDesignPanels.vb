@@ -295,10 +295,10 @@ Namespace Belderio.CAD.Document
         Private m_ManifoldID As String = ""
 
         ''' <summary>The area the panel is the floor of.</summary>
-        Protected MustOverride ReadOnly Property PanelOwner As IRadiantArea
+        Protected MustOverride ReadOnly Property PanelOwner As QuickDesignAreaBase
 
-        ''' <summary>The room (or snow melt area) the panel is the floor of.</summary>
-        Public ReadOnly Property Room As IRadiantArea
+        ''' <summary>The quick design room (or snow melt area) the panel is the floor of, or Nothing for a drawn area's panel.</summary>
+        Public ReadOnly Property Room As QuickDesignAreaBase
             Get
                 Return PanelOwner
             End Get

@@ -7,10 +7,10 @@ Namespace Belderio.CAD.Document
     Partial Public Class RoomFloorRadiantPanel
         Inherits QuickHeatedPanel
 
-        ''' <summary>The drawn area the panel is the floor of.</summary>
-        Protected Overrides ReadOnly Property PanelOwner As IRadiantArea
+        ''' <summary>The quick design area the panel is the floor of.</summary>
+        Protected Overrides ReadOnly Property PanelOwner As QuickDesignAreaBase
             Get
-                Return Area
+                Return TryCast(m_Owner, QuickDesignAreaBase)
             End Get
         End Property
 
