@@ -134,10 +134,10 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>The whole tube: the length in the panel plus the leader to and from the manifold.</summary>
+        ''' <summary>The whole tube: the length in the panel plus the leader (world units, inches) to and from the manifold.</summary>
         Public ReadOnly Property TotalLength As Measure(Of UnitLength)
             Get
-                Return TotalLengthInPanel + 2 * LeaderLength * UnitLength.Feet
+                Return TotalLengthInPanel + 2 * LeaderLength * UnitLength.Inches
             End Get
         End Property
 

@@ -1,0 +1,53 @@
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document
+
+    ''' <summary>
+    ''' The quick design of a drawn area (a room, a snow melt area): its circuits worked out from
+    ''' its area, spacing and leader length instead of being drawn, and the results the quick design
+    ''' calculations store on it.
+    ''' </summary>
+    Public Interface IQuickDrawingDesignPanelInfo
+
+        ''' <summary>The floor area the circuits may cover.</summary>
+        ReadOnly Property AvailableCircuitArea As Measure(Of UnitArea)
+
+        ''' <summary>The tube spacing.</summary>
+        Property Spacing As Measure(Of UnitLength)
+
+        ''' <summary>Sets a single spacing, dropping any multi-spacing.</summary>
+        Sub ResetSpacing(ByVal spacing As Measure(Of UnitLength))
+
+        ''' <summary>The spacings of an area laid at more than one spacing, or Nothing.</summary>
+        Property MultiSpacing As Object
+
+        ''' <summary>The run from the manifold to the area, counted twice on each circuit.</summary>
+        ReadOnly Property LeaderLength As Measure(Of UnitLength)
+
+        ''' <summary>The number of circuits the tube is split into.</summary>
+        ReadOnly Property NumCircuits As Integer
+
+        ''' <summary>The tube length of each circuit, leaders included.</summary>
+        ReadOnly Property CircuitLength As Measure(Of UnitLength)
+
+        ''' <summary>The tube (its ID).</summary>
+        Property TubeTypeID As String
+
+        ''' <summary>The flow through all the area's circuits, as worked out.</summary>
+        Property TotalFlowRate As Measure(Of UnitVolumetricFlowRate)
+
+        ''' <summary>The heating temperature drop, as worked out.</summary>
+        Property Heating_ActualDeltaT As Measure(Of UnitTemperatureDiff)
+
+        ''' <summary>The cooling temperature rise, as worked out.</summary>
+        Property Cooling_ActualDeltaT As Measure(Of UnitTemperatureDiff)
+
+        ''' <summary>The largest head loss of the area's circuits, as worked out.</summary>
+        Property MaxCircuitHeadloss As Measure(Of UnitPressure)
+
+        ''' <summary>The heat the water delivers to the area's panel.</summary>
+        ReadOnly Property Heating_TotalRadiantLoad As Measure(Of UnitPower)
+
+    End Interface
+
+End Namespace
