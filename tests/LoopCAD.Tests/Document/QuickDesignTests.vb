@@ -42,6 +42,19 @@ Namespace Document
             Assert.True(circuits.IsMultiSpacing)
         End Sub
 
+        <Fact>
+        Public Sub EditedCopiesFindTheirCircuitsByID()
+            ' The manifold assignment dialog edits copies, then writes back through the ID's text.
+            Dim circuits As New QuickCircuitsCollection
+            circuits.Add(New QuickCircuit With {.ManifoldID = "M1"})
+            Dim copies = circuits.Clone()
+            copies(0).CustomManifoldID = "M2"
+
+            Assert.True(circuits.Contains(copies(0).ID.ToString))
+            circuits(copies(0).ID.ToString).CustomManifoldID = copies(0).CustomManifoldID
+            Assert.Equal("M2", circuits(0).CustomManifoldID)
+        End Sub
+
     End Class
 
 End Namespace

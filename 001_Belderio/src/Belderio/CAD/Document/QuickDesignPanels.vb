@@ -160,6 +160,13 @@ Namespace Belderio.CAD.Document
                 m_TotalLoad = If(value, UnitPower.Zero)
             End Set
         End Property
+
+        ''' <summary>A copy that stands for the same quick circuit: it keeps the circuit's ID.</summary>
+        Public Overrides Function Clone() As CADEntity
+            Dim c = DirectCast(MyBase.Clone(), QuickCircuit)
+            c.ID = ID
+            Return c
+        End Function
 #End Region
 
     End Class
@@ -272,6 +279,32 @@ Namespace Belderio.CAD.Document
         Public Sub SetAllActuators(ByVal hasActuator As Boolean)
             For Each c In Me
                 c.HasActuator = hasActuator
+            Next
+        End Sub
+
+        ''' <summary>A list of copies of the circuits (same IDs), customized as this one is.</summary>
+        Public Function Clone() As QuickCircuitsCollection
+            Dim result As New QuickCircuitsCollection With {.IsCircuitsCustomized = IsCircuitsCustomized}
+            For Each c In Me
+                result.Add(DirectCast(c.Clone(), QuickCircuit))
+            Next
+            Return result
+        End Function
+
+        ''' <summary>Sorts the circuits by manifold ID, then by name.</summary>
+        Public Sub SortByManifold()
+            Dim list = DirectCast(Me.Items, List(Of QuickCircuit))
+            list.Sort(Function(a, b)
+                          Dim c = String.Compare(a.ManifoldID, b.ManifoldID, StringComparison.CurrentCultureIgnoreCase)
+                          If c <> 0 Then Return c
+                          Return String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase)
+                      End Function)
+        End Sub
+
+        ''' <summary>Drops the manifolds the user chose, so the automatic assignment decides again.</summary>
+        Public Sub ClearCustomManifoldIDs()
+            For Each c In Me
+                c.CustomManifoldID = String.Empty
             Next
         End Sub
 
@@ -418,6 +451,30 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property TotalTubingLength As Measure(Of UnitLength)
             Get
                 Return Circuits.TotalLength
+            End Get
+        End Property
+
+        ''' <summary>The number of distinct zones the panels belong to.</summary>
+        Public ReadOnly Property NumZones As Integer
+            Get
+                Return Me.Where(Function(p) p.Zone IsNot Nothing).Select(Function(p) p.Zone).Distinct().Count()
+            End Get
+        End Property
+
+        ''' <summary>True when the panels of the manifold belong to more than one zone.</summary>
+        Public Function IsManfoldMultiZone(ByVal manifoldID As String) As Boolean
+            Return FilterByManifoldID(manifoldID).NumZones > 1
+        End Function
+
+        ''' <summary>The largest temperature drop of the panels, or Nothing when none is worked out.</summary>
+        Public ReadOnly Property MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Get
+                Dim result As Measure(Of UnitTemperatureDiff) = Nothing
+                For Each p In Me
+                    If p.ActualDeltaT Is Nothing Then Continue For
+                    If result Is Nothing OrElse p.ActualDeltaT.RawValue > result.RawValue Then result = p.ActualDeltaT
+                Next
+                Return result
             End Get
         End Property
 
