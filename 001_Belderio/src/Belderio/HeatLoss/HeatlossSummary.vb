@@ -434,6 +434,7 @@ Namespace Belderio.HeatLoss
             Next
             m_Area = UnitArea.Zero
             m_InteriorArea = UnitArea.Zero
+            m_Volume = UnitVolume.Zero
             m_RoomTemperature = Nothing
             m_IsMultipleRoomTemp = False
             m_HeatingTypeList.Clear()
@@ -467,6 +468,7 @@ Namespace Belderio.HeatLoss
             m_FloorPanelLoss = Sum(m_FloorPanelLoss, other.m_FloorPanelLoss)
             m_Area = (SI.M2(m_Area) + SI.M2(other.m_Area)) * UnitArea.Meters2
             m_InteriorArea = (SI.M2(m_InteriorArea) + SI.M2(other.m_InteriorArea)) * UnitArea.Meters2
+            m_Volume = m_Volume + other.m_Volume
             For Each t In other.m_HeatingTypeList
                 If Not m_HeatingTypeList.Contains(t) Then m_HeatingTypeList.Add(t)
             Next

@@ -21,6 +21,15 @@ Namespace Belderio.CAD.Document
         CSA_Option_2
         ''' <summary>Foundation losses typed in.</summary>
         ManualInput
+        ''' <summary>Ground heat transfer of the ISO 13370 method.</summary>
+        ISO13070
+        ''' <summary>The CSA F280-12 foundations (the names the callers give <see cref="CSA"/>).</summary>
+        CSA2012 = CSA
+        ''' <summary>Basement and slab tables mapped onto CSA F280-12 foundations, worked out by <see cref="CSA"/>.</summary>
+        MappedBasement = CSA
+        ''' <summary>The standard method of the basement and slab tables with a soil factor (the names the callers give <see cref="Early1980s"/>).</summary>
+        Standard = Early1980s
+        StandardMethod = Early1980s
     End Enum
 
     ''' <summary>
@@ -315,6 +324,7 @@ Namespace Belderio.CAD.Document
         Public Function Clone() As DesignDefaults
             Dim c = DirectCast(MemberwiseClone(), DesignDefaults)
             c.m_Document = Nothing
+            CloneSystems(c)
             Return c
         End Function
 

@@ -71,13 +71,6 @@ Namespace Belderio.HeatLoss.CSA2012
     ''' <summary>A list of surfaces with their totals.</summary>
     Public Class EnvelopeElementCollection(Of T As EnvelopeElement)
         Inherits System.Collections.ObjectModel.Collection(Of T)
-        Implements IBuildingConstructionCollection
-
-        Private ReadOnly Property SurfaceCount As Integer Implements IBuildingConstructionCollection.Count
-            Get
-                Return Count
-            End Get
-        End Property
 
         ''' <summary>Sum of the surfaces' heat losses.</summary>
         Public ReadOnly Property TotalHeatLoss As Measure(Of UnitPower)
@@ -143,8 +136,8 @@ Namespace Belderio.HeatLoss.CSA2012
         End Property
 
         ''' <summary>Each construction once, in first-seen order.</summary>
-        Public Function GetUniqueConstructions() As List(Of IBuildingConstruction) Implements IBuildingConstructionCollection.GetUniqueConstructions
-            Dim result As New List(Of IBuildingConstruction)
+        Public Function GetUniqueConstructions() As IBuildingConstructionCollection
+            Dim result As New IBuildingConstructionCollection
             For Each e In Me
                 If e.Construction IsNot Nothing AndAlso Not result.Contains(e.Construction) Then result.Add(e.Construction)
             Next
@@ -152,7 +145,7 @@ Namespace Belderio.HeatLoss.CSA2012
         End Function
 
         ''' <summary>Same as <see cref="GetUniqueConstructions"/>.</summary>
-        Public Function UniqueConstructions() As List(Of IBuildingConstruction)
+        Public Function UniqueConstructions() As IBuildingConstructionCollection
             Return GetUniqueConstructions()
         End Function
     End Class

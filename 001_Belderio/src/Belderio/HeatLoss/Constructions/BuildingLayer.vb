@@ -144,7 +144,7 @@ Namespace Belderio.HeatLoss
         End Sub
 
         ''' <summary>Sets the resistance.</summary>
-        Public Sub SetRv(value As Measure(Of UnitRValue))
+        Public Overridable Sub SetRv(value As Measure(Of UnitRValue))
             m_Rv = value
         End Sub
     End Class
@@ -153,7 +153,7 @@ Namespace Belderio.HeatLoss
     ''' A layer of a material: R = thickness / k.
     ''' </summary>
     Public Class BuildingLayerMaterial
-        Inherits BuildingLayer
+        Inherits BuildingLayerSimple
 
         Private m_Material As BuildingMaterial
 

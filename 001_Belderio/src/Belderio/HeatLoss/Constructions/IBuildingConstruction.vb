@@ -25,17 +25,6 @@ Namespace Belderio.HeatLoss
         Function IsEqualTo(other As IBuildingConstruction) As Boolean
     End Interface
 
-    ''' <summary>
-    ''' A list of constructions with the totals the reports read.
-    ''' </summary>
-    Public Interface IBuildingConstructionCollection
-        Inherits IEnumerable
-        ''' <summary>Each construction once, by reference, in first-seen order.</summary>
-        Function GetUniqueConstructions() As List(Of IBuildingConstruction)
-        ''' <summary>How many surfaces the list holds.</summary>
-        ReadOnly Property Count As Integer
-    End Interface
-
     ''' <summary>What the constructions' interface members share.</summary>
     Friend Module ConstructionCompare
         ''' <summary>Same name, element and R value (to 1e-6 RSI).</summary>

@@ -166,6 +166,7 @@ Namespace Belderio.CAD.Document.Building
             c.m_Skylight = m_Skylight.Clone()
             c.m_UnheatedFloor = m_UnheatedFloor.Clone()
             c.m_BasementWall = m_BasementWall.Clone()
+            CloneFoundations(c)
             Return c
         End Function
 

@@ -576,6 +576,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             hs.Name = Name
             hs.Area = Area
             hs.InteriorArea = InteriorArea
+            hs.Volume = Volume
             hs.RoomTemperature = HeatingDesignTemperature
             hs.WallLoss = AboveGradeWallLoss
             hs.DoorLoss = DoorLoss
