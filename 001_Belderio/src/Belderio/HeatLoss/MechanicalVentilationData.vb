@@ -5,6 +5,7 @@ Namespace Belderio.HeatLoss
     ''' Mechanical ventilation of a house: a heat recovery ventilator's balanced flow and
     ''' efficiency, and air supplied or exhausted with no recovery.
     ''' </summary>
+    <Serializable()>
     Public Class MechanicalVentilationData
         ''' <summary>Balanced flow through the heat recovery ventilator.</summary>
         Public Property HRVCapacity As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero

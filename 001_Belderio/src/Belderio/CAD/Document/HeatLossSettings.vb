@@ -544,8 +544,10 @@ Namespace Belderio.CAD.Document
             End If
             If storage.ContainsKey("CSA") Then m_CSA = TryCast(storage.ReadValue("CSA"), HeatLoss.CSA.CSAInfiltrationSettings)
             If storage.ContainsKey("AIM2") Then
-                Dim v = TryCast(storage.ReadValue("AIM2"), HeatLoss.CSA2012.AIM2.AIM2Settings)
-                m_AIM2 = If(v Is Nothing, Nothing, v.Clone())
+                ' An IObjectState is stored as its own state.
+                Dim v = TryCast(storage.ReadValue("AIM2"), Storage)
+                m_AIM2 = If(v Is Nothing, Nothing, New HeatLoss.CSA2012.AIM2.AIM2Settings)
+                If v IsNot Nothing Then m_AIM2.RestoreState(v)
             End If
             If storage.ContainsKey("ASHRAE") Then
                 Dim v = TryCast(storage.ReadValue("ASHRAE"), ASHRAEInfiltrationSettings)

@@ -5,6 +5,7 @@ Namespace Belderio.HeatLoss.ASHRAE.UnitLeakage
     ''' Envelope tightness as effective leakage area per area of exposed envelope (ASHRAE
     ''' residential values: tight 0.7, average 1.4, loose 2.8 cm²/m²).
     ''' </summary>
+    <Serializable()>
     Public Class UnitLeakageAreaItem
         Private ReadOnly m_Name As String
         Private ReadOnly m_UnitLeakageArea As Double

@@ -138,6 +138,7 @@ End Namespace
 
 Namespace Belderio.HeatLoss.CSA
     ''' <summary>The CSA F280-M90 air leakage inputs of a house.</summary>
+    <Serializable()>
     Public Class CSAInfiltrationSettings
         ''' <summary>Envelope tightness.</summary>
         Public Property BuildingCategory As CSABuildingCategory = CSABuildingCategory.Average

@@ -1184,6 +1184,7 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>
     ''' Air leakage of the house by the Manual J air change method.
     ''' </summary>
+    <Serializable()>
     Public Class JInfiltration
 
 #Region "Fields"

@@ -3,6 +3,7 @@ Imports Belderio.Units
 
 Namespace Belderio.HeatLoss.ManualJ
     ''' <summary>A blower door test: the leakage curve Q = C·ΔPⁿ (CFM, Pa).</summary>
+    <Serializable()>
     Public Class JBlowerDoorData
         ''' <summary>Flow coefficient C, CFM/Paⁿ.</summary>
         Public Property Test_C_Value As Double

@@ -1,0 +1,38 @@
+Imports Belderio.CAD.Application
+Imports Belderio.LoopCAD
+
+Namespace LoopCAD
+
+    <Collection("Workspace")>
+    Public Class InfiltrationSettingsTabTests
+
+        <Fact>
+        Public Sub The_settings_tab_edits_a_copy_and_applies_it_as_one_undoable_change()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            aw.LoadMainAddon(New Application.TestAddOn)
+            Dim doc = aw.NewDocument()
+            Dim before = doc.InfiltrationSettings.AIM2.ACH_50Pa
+            Using tab As New InfiltrationSettingsCSA2012
+                CType(tab, ISettingsTab).ReadProperties()
+                Dim achField = AllControls(tab).OfType(Of NumericUpDown).First()
+                achField.Value = 7.5D
+                Assert.Equal(before, doc.InfiltrationSettings.AIM2.ACH_50Pa)
+                CType(tab, ISettingsTab).ApplyProperties()
+            End Using
+            Assert.Equal(7.5, doc.InfiltrationSettings.AIM2.ACH_50Pa)
+            doc.Undo()
+            Assert.Equal(before, doc.InfiltrationSettings.AIM2.ACH_50Pa)
+        End Sub
+
+        Private Shared Iterator Function AllControls(parent As Control) As IEnumerable(Of Control)
+            For Each c As Control In parent.Controls
+                Yield c
+                For Each child In AllControls(c)
+                    Yield child
+                Next
+            Next
+        End Function
+
+    End Class
+
+End Namespace
