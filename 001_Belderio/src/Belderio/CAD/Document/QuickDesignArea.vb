@@ -125,7 +125,7 @@ Namespace Belderio.CAD.Document
         Public Property ConductiveHeatloss As Measure(Of UnitPower) = UnitPower.Zero
 
         ''' <summary>The total sensible heat loss: conduction plus the sensible part of infiltration.</summary>
-        Public ReadOnly Property HeatLoss As Measure(Of UnitPower)
+        Public Overridable ReadOnly Property HeatLoss As Measure(Of UnitPower)
             Get
                 If InfiltrationHeatloss Is Nothing OrElse InfiltrationHeatloss.SensibleHeatloss Is Nothing Then Return ConductiveHeatloss
                 Return ConductiveHeatloss + InfiltrationHeatloss.SensibleHeatloss

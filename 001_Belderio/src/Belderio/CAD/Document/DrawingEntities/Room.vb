@@ -368,10 +368,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The room's second heating type, or Nothing.</summary>
+        ''' <summary>The heating that meets the room's supplemental load (Other unless set).</summary>
         Public Property SecondaryHeatingType As Global.Belderio.HeatLoss.HeatingType
             Get
-                If m_SecondaryHeatingTypeID Is Nothing Then Return Nothing
+                If m_SecondaryHeatingTypeID Is Nothing Then Return Global.Belderio.HeatLoss.HeatingType.Other
                 Return Global.Belderio.HeatLoss.HeatingType.FromID(m_SecondaryHeatingTypeID)
             End Get
             Set(value As Global.Belderio.HeatLoss.HeatingType)
@@ -395,12 +395,15 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The number of the room's zone (0 with no zone).</summary>
-        Public ReadOnly Property ZoneNumber As Integer
+        ''' <summary>The number of the room's zone (0 with no zone). Setting it puts the room in the document's zone of that number, made when there is none; 0 takes it out of its zone.</summary>
+        Public Property ZoneNumber As Integer
             Get
                 If m_Zone Is Nothing Then Return 0
                 Return m_Zone.Number
             End Get
+            Set(value As Integer)
+                m_Zone = ZoneOfNumber(value)
+            End Set
         End Property
 
         ''' <summary>The name of the room's zone (empty with no zone).</summary>
