@@ -14,7 +14,7 @@ Namespace Belderio.CAD.Document
 
         Private ReadOnly m_Owner As Object
         Private m_RadiantPanel As New Radiant.RadiantPanel
-        Private m_RadiantTubingAreas As New Radiant.RadiantModel.RadiantTubingAreaCollection
+        <NonSerialized()> Private m_RadiantTubingAreas As RadiantTubingAreaCollection
 
         ''' <summary>Makes the floor panel of the given area.</summary>
         Public Sub New(ByVal area As IRadiantArea)
@@ -54,11 +54,12 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The tubing areas found in the panel.</summary>
-        Public Property RadiantTubingAreas As Radiant.RadiantModel.RadiantTubingAreaCollection
+        Public Property RadiantTubingAreas As RadiantTubingAreaCollection
             Get
+                If m_RadiantTubingAreas Is Nothing Then m_RadiantTubingAreas = New RadiantTubingAreaCollection
                 Return m_RadiantTubingAreas
             End Get
-            Set(value As Radiant.RadiantModel.RadiantTubingAreaCollection)
+            Set(value As RadiantTubingAreaCollection)
                 m_RadiantTubingAreas = value
             End Set
         End Property
