@@ -48,6 +48,10 @@ Namespace Belderio.CAD.Document
         AutoCalculateFlow
         ''' <summary>The mains flow is fixed; circuits share it.</summary>
         FixedMainsFlow
+        ''' <summary>Water temperatures are set as absolute values, not worked out from the loads.</summary>
+        AbsoluteTemperatures
+        ''' <summary>Heating and cooling, with the loads typed in.</summary>
+        Heating_Cooling_ManualLoadInput
     End Enum
 
     ''' <summary>The kind of building a radiant project is for.</summary>
@@ -95,6 +99,8 @@ Namespace Belderio.CAD.Document
         AutomaticFromCSA2012Floor
         ''' <summary>Worked out from the panel's parameters.</summary>
         CalculateFromParameters
+        ''' <summary>A percentage of the panel's output, taken as an absolute load.</summary>
+        UseAbsolute
     End Enum
 
 End Namespace

@@ -381,10 +381,13 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The defaults of the supply and return piping.</summary>
-        Public ReadOnly Property SupplyReturnDefaults As SupplyReturn.SupplyReturnDefaults
+        Public Property SupplyReturnDefaults As SupplyReturn.SupplyReturnDefaults
             Get
                 Return m_SupplyReturnDefaults
             End Get
+            Set(value As SupplyReturn.SupplyReturnDefaults)
+                m_SupplyReturnDefaults = value
+            End Set
         End Property
 
         ''' <summary>A copy of these values, in no document, with its own supply and return defaults.</summary>
@@ -394,6 +397,7 @@ Namespace Belderio.CAD.Document
             c.CircuitDrawSpacingChangedEvent = Nothing
             c.m_SupplyReturnDefaults = New SupplyReturn.SupplyReturnDefaults
             c.m_SupplyReturnDefaults.RestoreState(m_SupplyReturnDefaults.SaveState())
+            c.CloneDefaultPanels(Me)
             Return c
         End Function
 

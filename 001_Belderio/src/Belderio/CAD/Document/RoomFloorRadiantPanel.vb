@@ -70,11 +70,12 @@ Namespace Belderio.CAD.Document
         ''' <summary>The area that exchanges heat, as worked out (Nothing until then).</summary>
         Public Property ActiveHeatTransferArea As Measure(Of UnitArea)
 
-        ''' <summary>The heated floor area: the worked-out heat transfer area, else the whole area.</summary>
+        ''' <summary>The heated floor area: the worked-out heat transfer area, else the tubing areas', else the estimate.</summary>
         Public ReadOnly Property HeatedArea As Measure(Of UnitArea)
             Get
                 If ActiveHeatTransferArea IsNot Nothing Then Return ActiveHeatTransferArea
-                Return OwnerArea
+                If RadiantTubingAreas.Count > 0 Then Return ActualHeatedArea
+                Return EstimatedHeatedArea()
             End Get
         End Property
 
@@ -89,10 +90,10 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>Grid points found heated in the last coverage check (world coordinates).</summary>
-        Public Property CachedHeatedGridPoints As PointCollection
+        Public Property CachedHeatedGridPoints As New PointCollection
 
         ''' <summary>Grid points found unheated in the last coverage check (world coordinates).</summary>
-        Public Property CachedUnheatedGridPoints As PointCollection
+        Public Property CachedUnheatedGridPoints As New PointCollection
 
         ''' <summary>The pieces of circuits that lie in the panel's area, as last worked out.</summary>
         Public Property CircuitSegments As CircuitSegmentCollection
