@@ -297,7 +297,6 @@ Namespace Belderio.CAD.Document
         Private m_Settings As New FloorplanSettings
         Private m_LevelNumber As Integer
         Private m_StructureType As HeatLoss.FloorplanStructureType = HeatLoss.FloorplanStructureType.AboveGrade
-        Private m_BacklossMode As BackLossMode = BackLossMode.Auto
 
         ''' <summary>Makes an empty floorplan.</summary>
         Public Sub New()
@@ -342,10 +341,10 @@ Namespace Belderio.CAD.Document
         ''' <summary>How the back losses of the level's radiant panels are set.</summary>
         Public Property BacklossMode As BackLossMode
             Get
-                Return m_BacklossMode
+                Return m_Settings.BacklossMode
             End Get
             Set(value As BackLossMode)
-                m_BacklossMode = value
+                m_Settings.BacklossMode = value
             End Set
         End Property
 

@@ -247,7 +247,7 @@ Namespace Belderio.Radiant.GenericMaterials
                     a.Fasteners.Add(New Radiant.Components.FastenerFamily(fe.@id, fe.@text))
                 Next
                 For Each pe In e.<Plate>
-                    a.HeatTransferPlateOptions.Add(New HeatTransferPlate With {.ID = pe.@id, .Name = pe.@name, .Thickness = Num(pe.@thickness) * UnitLength.Inches, .Length = Num(pe.@length) * UnitLength.Inches})
+                    a.HeatTransferPlateOptions.Add(New HeatTransferPlate With {.ID = pe.@id, .Name = pe.@name, .Thickness = Num(pe.@thickness) * UnitLength.Inches, .Length = Num(pe.@length) * UnitLength.Inches, .Width = Num(pe.@width) * UnitLength.Inches})
                 Next
                 For Each tubeID In e.@tubes.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
                     a.CompatibleTubeTypes.Add(m_AllTubeTypes(tubeID))

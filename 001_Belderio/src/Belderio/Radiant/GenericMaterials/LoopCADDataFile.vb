@@ -73,7 +73,7 @@ Namespace Belderio.Radiant.GenericMaterials
                         <Fastener id="FAST_CLIPS" text="Suspension clips"/>
                     </AttachmentMethod>
                     <AttachmentMethod id="ID_PLATES" name="Heat transfer plates" maxWaterF="160" minSpacing="8" maxSpacing="8" tubes="PEX_1_2 PEX_3_8" resetSpacing="true">
-                        <Plate id="PLATE_AL_6" name="Aluminium plate 6&quot;" thickness="0.04" length="24"/>
+                        <Plate id="PLATE_AL_6" name="Aluminium plate 6&quot;" thickness="0.04" length="24" width="6"/>
                     </AttachmentMethod>
                     <AttachmentMethod id="ID_SNOWMELT" name="Snow melt slab" maxWaterF="140" minSpacing="6" maxSpacing="12" tubes="PEX_5_8 PEX_1_2 PEX_3_4">
                         <Fastener id="FAST_TIES" text="Wire ties to reinforcement"/>

@@ -519,14 +519,21 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The heat supplied by other means than the floor, as worked out or typed in.</summary>
-        Public Property SupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
+        ''' <summary>The heat supplied by other means than the floor: the worked-out value when IsAutoSupplemental, else the typed-in one.</summary>
+        Public Property SupplementalHeat As Measure(Of UnitPower)
+            Get
+                Return If(m_IsAutoSupplemental, AutoSupplementalHeat, m_UserSupplementalHeat)
+            End Get
+            Set(value As Measure(Of UnitPower))
+                If m_IsAutoSupplemental Then AutoSupplementalHeat = value Else UserSupplementalHeat = value
+            End Set
+        End Property
 
         ''' <summary>The cooling supplied by other means than the floor.</summary>
         Public Property Cooling_Supplemental As Measure(Of UnitPower) = UnitPower.Zero
 
-        ''' <summary>Whether the supplemental heat is worked out (True) or typed in.</summary>
-        Public Property AutoSupplementalHeat As Boolean = True
+        ''' <summary>The supplemental heat as worked out: the heat loss the radiant output leaves uncovered.</summary>
+        Public Property AutoSupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
 
         ''' <summary>The back loss as a percentage of the panel's output, when set by hand.</summary>
         Public Property BacklossPercent As Double
