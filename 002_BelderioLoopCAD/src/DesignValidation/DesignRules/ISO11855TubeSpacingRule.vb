@@ -1,5 +1,6 @@
 Imports Belderio.CAD.Document.DesignValidation
 Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Document
 
 Namespace DesignValidation.DesignRules
     Public Class ISO11855TubeSpacingRule

@@ -69,9 +69,10 @@ Namespace Belderio.CAD.Document
         End Sub
 #End Region
 
-        ''' <summary>A copy of these settings, with the worked-out values marked out of date.</summary>
+        ''' <summary>A copy of these settings (with its own plumbing settings), with the worked-out values marked out of date.</summary>
         Public Function Clone() As FloorplanSettings
             Dim c = DirectCast(MemberwiseClone(), FloorplanSettings)
+            c.m_PlumbingSettings = PlumbingSettings.Clone()
             c.InvalidateCircuitSegments()
             Return c
         End Function

@@ -29,6 +29,7 @@ Namespace Belderio.CAD.Document
 
         Private m_LabelDetail As LabelDetail = LabelDetail.All
         Private m_CircuitNumberScheme As CircuitNumberScheme = CircuitNumberScheme.ManifoldBased
+        Private m_CustomCircuitLabel As String = String.Empty
 
         ''' <summary>How much a label shows.</summary>
         Public Property LabelDetail As LabelDetail
@@ -47,6 +48,19 @@ Namespace Belderio.CAD.Document
             End Get
             Set(value As CircuitNumberScheme)
                 m_CircuitNumberScheme = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The text of a circuit's label in Custom detail, with fields in brackets ([NAME],
+        ''' [LENGTH] ...) the label fills in; empty for none.
+        ''' </summary>
+        Public Property CustomCircuitLabel As String
+            Get
+                Return m_CustomCircuitLabel
+            End Get
+            Set(value As String)
+                m_CustomCircuitLabel = If(value, String.Empty)
             End Set
         End Property
 
@@ -131,7 +145,7 @@ Namespace Belderio.CAD.Document
             If source.m_DefaultPanelBelowGrade IsNot Nothing Then m_DefaultPanelBelowGrade = source.m_DefaultPanelBelowGrade.Clone()
             If source.m_DefaultPanelAboveGrade IsNot Nothing Then m_DefaultPanelAboveGrade = source.m_DefaultPanelAboveGrade.Clone()
             If source.m_DefaultSnowMeltPanel IsNot Nothing Then m_DefaultSnowMeltPanel = source.m_DefaultSnowMeltPanel.Clone()
-            m_LabelSettings = New LabelSettings With {.LabelDetail = source.LabelSettings.LabelDetail, .CircuitNumberScheme = source.LabelSettings.CircuitNumberScheme}
+            m_LabelSettings = New LabelSettings With {.LabelDetail = source.LabelSettings.LabelDetail, .CircuitNumberScheme = source.LabelSettings.CircuitNumberScheme, .CustomCircuitLabel = source.LabelSettings.CustomCircuitLabel}
         End Sub
 #End Region
 

@@ -97,11 +97,18 @@ Namespace Belderio.CAD.Document
         ''' <summary>The mean water temperature the area needs, as worked out.</summary>
         Public Property Heating_TemperatureAverageRequired As Measure(Of UnitTemperature)
 
+        ''' <summary>The heat output per floor area the area needs: the panel's.</summary>
+        Public ReadOnly Property Heating_RequiredUnitOutput As Measure(Of UnitPowerFlux)
+            Get
+                If Panel Is Nothing OrElse Panel.Heating_RequiredUnitPanelOutput Is Nothing Then Return UnitPowerFlux.Zero
+                Return Panel.Heating_RequiredUnitPanelOutput
+            End Get
+        End Property
+
         ''' <summary>The heat output the area needs: the panel's required unit output x the area.</summary>
         Public ReadOnly Property Heating_RequiredOutput As Measure(Of UnitPower)
             Get
-                If Panel Is Nothing OrElse Panel.Heating_RequiredUnitPanelOutput Is Nothing Then Return UnitPower.Zero
-                Return Panel.Heating_RequiredUnitPanelOutput * m_Area
+                Return Heating_RequiredUnitOutput * m_Area
             End Get
         End Property
 

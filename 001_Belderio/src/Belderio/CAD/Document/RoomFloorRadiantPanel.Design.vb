@@ -254,6 +254,15 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
+        ''' <summary>The heat output the tubing areas give per heated floor area (zero without heated area).</summary>
+        Public ReadOnly Property Heating_ActualUnitOutputHeatedArea As Measure(Of UnitPowerFlux)
+            Get
+                Dim area = HeatedArea
+                If area Is Nothing OrElse area.ConvertTo(UnitArea.Meters2) <= 0 Then Return UnitPowerFlux.Zero
+                Return (RadiantTubingAreas.Heating_TotalActualOutput.ConvertTo(UnitPower.Watts) / area.ConvertTo(UnitArea.Meters2)) * UnitPowerFlux.Watts_Per_m2
+            End Get
+        End Property
+
         ''' <summary>
         ''' The heat output per floor area given beyond the need: the tubing areas' unit output less
         ''' the unit output needed (negative when the panel falls short).

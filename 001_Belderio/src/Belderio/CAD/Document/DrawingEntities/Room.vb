@@ -532,7 +532,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The cooling supplied by other means than the floor.</summary>
         Public Property Cooling_Supplemental As Measure(Of UnitPower) = UnitPower.Zero
 
-        ''' <summary>The supplemental heat as worked out: the heat loss the radiant output leaves uncovered.</summary>
+        ''' <summary>The supplemental heat the radiant design works out: the heat loss its floor does not cover.</summary>
         Public Property AutoSupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
 
         ''' <summary>The back loss as a percentage of the panel's output, when set by hand.</summary>
