@@ -364,10 +364,13 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>How pipes are sized automatically.</summary>
-        Public ReadOnly Property AutoPipeSizingSettings As Radiant.Calculations.PipeSizingSettings
+        Public Property AutoPipeSizingSettings As Radiant.Calculations.PipeSizingSettings
             Get
                 Return m_AutoPipeSizingSettings
             End Get
+            Set(value As Radiant.Calculations.PipeSizingSettings)
+                m_AutoPipeSizingSettings = value
+            End Set
         End Property
 
         ''' <summary>The snow melt design settings.</summary>
