@@ -144,18 +144,13 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>Whether the supply's design is for heating or for cooling: its own once set, else the project's.</summary>
-        Public Property PrimaryDesignMode As RadiantDesignMode
+        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
+        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
             Get
-                If m_PrimaryDesignMode.HasValue Then Return m_PrimaryDesignMode.Value
                 If m_Document Is Nothing Then Return RadiantDesignMode.Heating
                 Return m_Document.RadiantDesignDefaults.PrimaryDesignMode
             End Get
-            Set(value As RadiantDesignMode)
-                m_PrimaryDesignMode = value
-            End Set
         End Property
-        Private m_PrimaryDesignMode As RadiantDesignMode?
 
         ''' <summary>True for a supply of snow melt manifolds.</summary>
         Public Property IsSnowMelt As Boolean
