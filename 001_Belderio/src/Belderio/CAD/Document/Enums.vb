@@ -63,6 +63,14 @@ Namespace Belderio.CAD.Document
         SupplyReturn
         Plumbing
         Ducting
+        ''' <summary>The supply side of the supply and return system (a connector's side).</summary>
+        SupplyReturnSystem_Supply
+        ''' <summary>The return side of the supply and return system (a connector's side).</summary>
+        SupplyReturnSystem_Return
+        ''' <summary>The whole system a hydronic source feeds: the supply and return piping, both sides.</summary>
+        Source_AllSystem
+        ''' <summary>The heating supply and return piping (the supply and return system).</summary>
+        Heating = SupplyReturn
     End Enum
 
     ''' <summary>Which side of a duct system a connector is on.</summary>

@@ -53,33 +53,54 @@ Namespace Belderio.CAD.Document
 
     End Class
 
-    ''' <summary>A list of pipes and ducts.</summary>
-    Public Class PathEntityCollection
-        Inherits Collection(Of PathEntityBase)
+    ''' <summary>A list of paths of one kind (pipes, ducts, or both).</summary>
+    Public Class PathEntityCollection(Of T As PathEntityBase)
+        Inherits Collection(Of T)
 
         ''' <summary>The paths that pass within the tolerance (world units) of the point.</summary>
-        Public Function FindEntitiesAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PathEntityCollection
-            Dim result As New PathEntityCollection
+        Public Function FindEntitiesAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PathEntityCollection(Of T)
+            Dim result As New PathEntityCollection(Of T)
             For Each e In Me
                 If DistanceToPath(p, e.Path) <= tolerance Then result.Add(e)
             Next
             Return result
         End Function
 
-        ''' <summary>The pipes that pass within the tolerance (world units) of the point.</summary>
-        Public Function FindPipesAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PathEntityCollection
-            Dim result As New PathEntityCollection
-            For Each e In FindEntitiesAtPoint(p, tolerance)
-                If TypeOf e Is Pipe Then result.Add(e)
+        ''' <summary>The paths that pass within 1 world unit of the point, leaving out those in the exclude list.</summary>
+        Public Function FindEntitiesAtPoint(ByVal p As PointG, ByVal exclude As PathEntityCollection(Of T)) As PathEntityCollection(Of T)
+            Dim result As New PathEntityCollection(Of T)
+            For Each e In FindEntitiesAtPoint(p)
+                If exclude Is Nothing OrElse Not exclude.Contains(e) Then result.Add(e)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>The paths that start or end within the tolerance (world units) of the point: those connected there.</summary>
+        Public Function FindPipesAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PathEntityCollection(Of T)
+            Dim result As New PathEntityCollection(Of T)
+            For Each e In Me
+                If e.Path.Points.Count = 0 Then Continue For
+                If e.Path.StartPoint.DistancePointToPoint(p) <= tolerance OrElse e.Path.EndPoint.DistancePointToPoint(p) <= tolerance Then result.Add(e)
             Next
             Return result
         End Function
 
         ''' <summary>A new list holding the same paths.</summary>
-        Public Function ShallowCopy() As PathEntityCollection
-            Dim result As New PathEntityCollection
+        Public Function ShallowCopy() As PathEntityCollection(Of T)
+            Dim result As New PathEntityCollection(Of T)
             For Each e In Me
                 result.Add(e)
+            Next
+            Return result
+        End Function
+
+        ''' <summary>The network nodes at the ends of the paths, each once, in the order met.</summary>
+        Public Function GetNodes() As PathNetworkNodeCollection
+            Dim result As New PathNetworkNodeCollection
+            For Each e In Me
+                For Each n In {e.StartNode, e.EndNode}
+                    If n IsNot Nothing AndAlso Not result.Contains(n) Then result.Add(n)
+                Next
             Next
             Return result
         End Function
@@ -100,15 +121,20 @@ Namespace Belderio.CAD.Document
 
     End Class
 
+    ''' <summary>A list of pipes and ducts together.</summary>
+    Public Class PathEntityCollection
+        Inherits PathEntityCollection(Of PathEntityBase)
+    End Class
+
     ''' <summary>A list of pipes.</summary>
     Public Class PipeCollection
-        Inherits Collection(Of Pipe)
+        Inherits PathEntityCollection(Of Pipe)
 
         ''' <summary>The pipes that pass within the tolerance (world units) of the point.</summary>
         Public Function FindEntitiesAtPoint2D(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PipeCollection
             Dim result As New PipeCollection
             For Each e In Me
-                If PathEntityCollection.DistanceToPath(p, e.Path) <= tolerance Then result.Add(e)
+                If DistanceToPath(p, e.Path) <= tolerance Then result.Add(e)
             Next
             Return result
         End Function

@@ -8,6 +8,26 @@ Namespace Belderio.CAD.Document
         MinCircuitFlow
         ''' <summary>A smallest water velocity in the tube.</summary>
         MinCircuitVelocity
+        ''' <summary>The smallest flow that keeps the tube's flow turbulent (the laminar Reynolds number).</summary>
+        LaminarCircuitFlow
+        ''' <summary>No smallest flow.</summary>
+        None
+        ''' <summary>Same as MinCircuitFlow.</summary>
+        MinFlow = MinCircuitFlow
+        ''' <summary>Same as MinCircuitFlow.</summary>
+        VolumetricFlowRate = MinCircuitFlow
+        ''' <summary>Same as MinCircuitVelocity.</summary>
+        MinVelocity = MinCircuitVelocity
+        ''' <summary>Same as MinCircuitVelocity.</summary>
+        Velocity = MinCircuitVelocity
+        ''' <summary>Same as MinCircuitVelocity.</summary>
+        VelocityCircuitFlow = MinCircuitVelocity
+        ''' <summary>Same as MinCircuitVelocity.</summary>
+        ByVelocity = MinCircuitVelocity
+        ''' <summary>Same as LaminarCircuitFlow.</summary>
+        LaminarMinFlow = LaminarCircuitFlow
+        ''' <summary>Same as LaminarCircuitFlow.</summary>
+        ReynoldsNumber = LaminarCircuitFlow
     End Enum
 
     ''' <summary>
