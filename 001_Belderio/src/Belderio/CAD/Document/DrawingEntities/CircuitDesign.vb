@@ -136,13 +136,15 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The supply-to-return temperature drop worked out in heating.</summary>
+        ''' <summary>The supply-to-return temperature drop in heating: supply minus Heating_Tout (the value set last when there is no supply).</summary>
         Public Property Heating_ActualDeltaT As Measure(Of UnitTemperatureDiff)
             Get
+                If Heating_SupplyTemperature IsNot Nothing Then Return Heating_SupplyTemperature - Heating_Tout
                 Return m_Heating_ActualDeltaT * UnitTemperatureDiff.Fahernheit
             End Get
             Set(value As Measure(Of UnitTemperatureDiff))
                 m_Heating_ActualDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+                If Heating_SupplyTemperature IsNot Nothing Then Heating_Tout = Heating_SupplyTemperature - value
             End Set
         End Property
 
@@ -156,13 +158,15 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The return-to-supply temperature rise worked out in cooling.</summary>
+        ''' <summary>The supply-to-return temperature rise in cooling: Cooling_Tout minus supply (the value set last when there is no supply).</summary>
         Public Property Cooling_ActualDeltaT As Measure(Of UnitTemperatureDiff)
             Get
+                If Cooling_SupplyTemperature IsNot Nothing Then Return Cooling_Tout - Cooling_SupplyTemperature
                 Return m_Cooling_ActualDeltaT * UnitTemperatureDiff.Fahernheit
             End Get
             Set(value As Measure(Of UnitTemperatureDiff))
                 m_Cooling_ActualDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+                If Cooling_SupplyTemperature IsNot Nothing Then Cooling_Tout = Cooling_SupplyTemperature + value
             End Set
         End Property
 
