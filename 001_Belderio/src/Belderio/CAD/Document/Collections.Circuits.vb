@@ -31,6 +31,22 @@ Namespace Belderio.CAD.Document
                 Return result
             End Get
         End Property
+        ''' <summary>
+        ''' Numbers the circuits from the start number per manifold in their present order, and names
+        ''' each prefix, separator and number (e.g. "Circuit 1").
+        ''' </summary>
+        Public Sub RenumberCircuits(ByVal prefix As String, ByVal separator As String, ByVal startNumber As Integer)
+            Dim nextNumber As New Dictionary(Of Guid, Integer)
+            For Each c In Me
+                Dim key = If(c.ManifoldID, Guid.Empty)
+                Dim n As Integer
+                If Not nextNumber.TryGetValue(key, n) Then n = startNumber
+                nextNumber(key) = n + 1
+                c.OpenForWrite()
+                c.Number = n
+                c.Name = prefix & separator & n.ToString()
+            Next
+        End Sub
 #End Region
 
 #Region "Zones and temperature drops"
