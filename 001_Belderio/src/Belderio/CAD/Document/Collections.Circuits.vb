@@ -109,16 +109,15 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>
-        ''' The largest head loss from the supply through a circuit and back: the circuit's own plus
-        ''' its manifold's supply and return piping (zero for no circuits).
+        ''' The largest head loss from the supply through a circuit and back (see
+        ''' Circuit.HeadlossToSupply); zero for no circuits.
         ''' </summary>
         Public ReadOnly Property MaxHeadlossToSupply As Measure(Of UnitPressure)
             Get
                 Dim result As Measure(Of UnitPressure) = UnitPressure.Zero
                 For Each c In Me
-                    Dim h As Measure(Of UnitPressure) = If(c.Headloss, UnitPressure.Zero)
-                    If c.Manifold IsNot Nothing AndAlso c.Manifold.SupplyReturnInfo IsNot Nothing Then h = h + c.Manifold.SupplyReturnInfo.TotalHeadloss
-                    result = Measure(Of UnitPressure).Max(result, h)
+                    Dim h = c.HeadlossToSupply
+                    If h IsNot Nothing Then result = Measure(Of UnitPressure).Max(result, h)
                 Next
                 Return result
             End Get

@@ -52,6 +52,19 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>
+        ''' The head loss from the supply through the circuit and back: the circuit's own plus its
+        ''' manifold's supply and return piping; Nothing while the circuit's head loss is unknown.
+        ''' </summary>
+        Public ReadOnly Property HeadlossToSupply As Measure(Of UnitPressure)
+            Get
+                If Headloss Is Nothing Then Return Nothing
+                Dim total As Measure(Of UnitPressure) = Headloss
+                If m_Manifold IsNot Nothing AndAlso m_Manifold.SupplyReturnInfo IsNot Nothing Then total = total + m_Manifold.SupplyReturnInfo.TotalHeadloss
+                Return total
+            End Get
+        End Property
+
+        ''' <summary>
         ''' Marks the project's radiant design as not valid: the circuit's results can not be used
         ''' (for example its water would leave below freezing).
         ''' </summary>
