@@ -69,7 +69,7 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property AllPipes(ByVal domain As ConnectorSystemDomain) As PipeCollection
             Get
                 Dim result As New PipeCollection
-                For Each p In AllPipes
+                For Each p In Me.AllPipes
                     If p.Domain.IsSameSystem(domain) Then result.Add(p)
                 Next
                 Return result

@@ -1,0 +1,99 @@
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Geometry
+Imports Belderio.Radiant
+Imports Belderio.Units
+
+Namespace Circuits
+
+    ''' <summary>Supply and return piping from a source to manifolds; circuit water temperatures and list totals.</summary>
+    Public Class CircuitNetworkTests
+
+        Private Shared Function Pipe(x1 As Double, y1 As Double, x2 As Double, y2 As Double, Optional domain As ConnectorSystemDomain = ConnectorSystemDomain.SupplyReturn) As Pipe
+            Return New Pipe(New Polyline({New PointG(x1, y1), New PointG(x2, y2)})) With {.Domain = domain}
+        End Function
+
+        <Fact>
+        Public Sub SourcePipingReachesItsManifoldsAndRoutesBack()
+            Dim doc As New CADDocument
+            Dim fp = doc.Floorplans.CreateFloorplan("Main")
+            Dim source As New HydronicSource
+            fp.Entities.Add(source)
+            ' Source at the origin; a main to (100,0), a branch up to (100,100) and one on to (200,0);
+            ' a plumbing pipe joins the far end but belongs to another system.
+            Dim main = Pipe(0, 0, 100, 0), up = Pipe(100, 100, 100, 0), across = Pipe(100, 0, 200, 0)
+            Dim plumbing = Pipe(200, 0, 300, 0, ConnectorSystemDomain.Plumbing)
+            Dim loose = Pipe(500, 500, 600, 500)
+            For Each p In {main, up, across, plumbing, loose}
+                fp.Entities.Add(p)
+            Next
+            Dim tee As New PipeNetworkNodeEntity(New PointG(100, 0))
+            Dim top As New PipeNetworkNodeEntity(New PointG(100, 100))
+            fp.Entities.Add(tee)
+            fp.Entities.Add(top)
+
+            Assert.Equal({main, up, across}, source.AllPipes.ToArray())
+            Assert.Equal(4, doc.AllPipes(ConnectorSystemDomain.Source_AllSystem).Count)
+            Assert.Equal({plumbing}, doc.AllPipes(ConnectorSystemDomain.Plumbing).ToArray())
+            Assert.Equal(Of PathEntityBase)({up, main}, top.AllParentPaths())
+            Assert.Empty(New PipeNetworkNodeEntity(New PointG(600, 500)).AllParentPaths())
+            Assert.Equal(Of PathNetworkNode)({tee, top}, doc.AllPipes(ConnectorSystemDomain.SupplyReturn).GetNodes())
+
+            ' Manifolds whose supply connector (12 left of their point) meets a pipe end.
+            Dim warm As New WaterTemperatureSupply("Warm"), hot As New WaterTemperatureSupply("Hot")
+            Dim m1 As New Manifold("M1", New PointG(112, 100)) With {.WaterTemperatureSupply = warm}
+            Dim m2 As New Manifold("M2", New PointG(212, 0)) With {.WaterTemperatureSupply = warm}
+            fp.Entities.Add(m1)
+            fp.Entities.Add(m2)
+            Assert.Same(warm, source.WaterTempSupply)
+            Assert.False(source.ContainsMultipleWaterSupplies)
+            m2.WaterTemperatureSupply = hot
+            Assert.True(source.ContainsMultipleWaterSupplies)
+
+            Dim supplySide = m1.Connectors.First(Function(c) c.SystemSubType = ConnectorSystemDomain.SupplyReturnSystem_Supply)
+            Dim returnSide = m1.Connectors.First(Function(c) c.SystemSubType = ConnectorSystemDomain.SupplyReturnSystem_Return)
+            Assert.Equal(Of PathEntityBase)({up}, supplySide.AttachedPaths)
+            Assert.Empty(returnSide.AttachedPaths)
+        End Sub
+
+        <Fact>
+        Public Sub CircuitTemperaturesFollowTheLeavingWater()
+            Dim supply As New WaterTemperatureSupply("S") With {.Heating_Temperature = 120 * UnitTemperature.Fahernheit, .Cooling_Temperature = 55 * UnitTemperature.Fahernheit}
+            Dim c As New Circuit With {.Manifold = New Manifold With {.WaterTemperatureSupply = supply}}
+            c.Heating_Tout = 100 * UnitTemperature.Fahernheit
+            Assert.Equal(20.0, c.Heating_ActualDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit), 6)
+            Assert.Equal(110.0, c.Heating_ActualAverageTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+            c.Heating_ActualDeltaT = 10 * UnitTemperatureDiff.Fahernheit
+            Assert.Equal(110.0, c.Heating_Tout.ConvertTo(UnitTemperature.Fahernheit), 6)
+            c.Cooling_Tout = 61 * UnitTemperature.Fahernheit
+            Assert.Equal(6.0, c.Cooling_ActualDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit), 6)
+            Assert.Equal(58.0, c.Cooling_ActualAverageTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+            ' Without a supply there is no mean temperature.
+            Assert.Null(New Circuit().Heating_ActualAverageTemperature)
+        End Sub
+
+        <Fact>
+        Public Sub CircuitListsNumberPerManifoldAndTellVariableDrops()
+            Dim m1 As New Manifold("M1", New PointG(0, 0)), m2 As New Manifold("M2", New PointG(0, 0))
+            Dim a As New Circuit With {.Manifold = m1, .Headloss = 3 * UnitPressure.Psi}
+            Dim b As New Circuit With {.Manifold = m2, .Headloss = 2 * UnitPressure.Psi}
+            Dim c As New Circuit With {.Manifold = m1, .Headloss = 1 * UnitPressure.Psi}
+            m2.SupplyReturnInfo.TubeHeadloss = 1.5 * UnitPressure.Psi
+            Dim list As New CircuitsCollection({a, b, c})
+
+            list.RenumberCircuits("Circuit", " ", 5)
+            Assert.Equal({5, 5, 6}, list.Select(Function(x) x.Number).ToArray())
+            Assert.Equal("Circuit 6", c.Name)
+
+            ' Head loss to the supply adds the manifold's supply and return piping.
+            Assert.Equal(3.5, b.HeadlossToSupply.ConvertTo(UnitPressure.Psi), 6)
+            Assert.Equal(3.5, list.MaxHeadlossToSupply.ConvertTo(UnitPressure.Psi), 6)
+
+            Assert.False(list.AnyVariableDeltaT)
+            c.DeltaTMode = CircuitDeltaTMode.ManualFlow
+            Assert.True(list.AnyVariableDeltaT)
+        End Sub
+
+    End Class
+
+End Namespace
