@@ -36,6 +36,12 @@ Namespace Belderio.CAD.Document
         Thermostat
         Commercial
         ML_HEATLOSS
+        ''' <summary>A duct design.</summary>
+        Duct
+        ''' <summary>A heat loss project of the heat loss program.</summary>
+        HeatCAD
+        ''' <summary>A quick heat loss and radiant estimate.</summary>
+        QuickHeat
     End Enum
 
     ''' <summary>Whether a radiant design is worked out for heating or for cooling.</summary>

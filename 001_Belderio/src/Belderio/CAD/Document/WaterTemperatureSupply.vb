@@ -104,9 +104,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The supply water temperature in heating.</summary>
+        ''' <summary>The supply water temperature in heating: the user's when set, else the design's (the highest its manifolds need), else the last one set.</summary>
         Public Property Heating_Temperature As Measure(Of UnitTemperature)
             Get
+                If Not m_IsUserHeatingTemp AndAlso CalculatedHeatingTemperature() IsNot Nothing Then Return CalculatedHeatingTemperature()
                 Return New Measure(Of UnitTemperature)(m_Heating_Temperature, UnitTemperature.Fahernheit)
             End Get
             Set(value As Measure(Of UnitTemperature))
@@ -114,9 +115,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The supply water temperature in cooling.</summary>
+        ''' <summary>The supply water temperature in cooling: the user's when set, else the design's (the lowest its manifolds need), else the last one set.</summary>
         Public Property Cooling_Temperature As Measure(Of UnitTemperature)
             Get
+                If Not m_IsUserCoolingTemp AndAlso CalculatedCoolingTemperature() IsNot Nothing Then Return CalculatedCoolingTemperature()
                 Return New Measure(Of UnitTemperature)(m_Cooling_Temperature, UnitTemperature.Fahernheit)
             End Get
             Set(value As Measure(Of UnitTemperature))
@@ -144,9 +146,13 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
-        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
+        ''' <summary>The supply's design mode when set, else the project's (heating with no project).</summary>
+        Public Property PrimaryDesignMode As RadiantDesignMode
+            Set(value As RadiantDesignMode)
+                m_OwnPrimaryDesignMode = value
+            End Set
             Get
+                If m_OwnPrimaryDesignMode.HasValue Then Return m_OwnPrimaryDesignMode.Value
                 If m_Document Is Nothing Then Return RadiantDesignMode.Heating
                 Return m_Document.RadiantDesignDefaults.PrimaryDesignMode
             End Get

@@ -253,7 +253,7 @@ Namespace Belderio.CAD.Document.DesignValidation
 
     ''' <summary>An error whose solutions are added to it one by one.</summary>
     Public Class DesignErrorSimple
-        Inherits DesignError
+        Inherits DesignErrorSimpleNoSolution
 
         Private ReadOnly m_Solutions As New DesignSolutionCollection
 
@@ -311,10 +311,10 @@ Namespace Belderio.CAD.Document.DesignValidation
             Next
         End Sub
 
-        ''' <summary>True when any error is severe enough to stop the design (Halt).</summary>
+        ''' <summary>True when any error stops the design (its HaltDesign).</summary>
         Public ReadOnly Property HasAnyHaltErrors As Boolean
             Get
-                Return Me.Any(Function(e) e.Severity >= ErrorSeverity.Halt)
+                Return Me.Any(Function(e) e.HaltDesign)
             End Get
         End Property
 

@@ -255,7 +255,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The rotation of the manifold's symbol, in degrees.</summary>
+        ''' <summary>The rotation of the manifold's symbol, in radians.</summary>
         Public Property Rotation As Double
             Get
                 Return m_Rotation
@@ -294,7 +294,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The circuits of the document connected to this manifold, by number.</summary>
-        Public ReadOnly Property Circuits As CircuitsCollection
+        Public Overridable ReadOnly Property Circuits As CircuitsCollection
             Get
                 Dim result As New CircuitsCollection
                 Dim doc = Document

@@ -360,7 +360,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
         Private m_SupplyReturnInfo As New Radiant.SupplyReturn.SupplyReturnInformation
-        Private m_ManifoldSettings As New ManifoldSettings
+        Private m_ManifoldSettings As ManifoldSettings
 
         ''' <summary>The supply and return piping from the source to this manifold.</summary>
         Public Property SupplyReturnInfo As Radiant.SupplyReturn.SupplyReturnInformation
@@ -372,10 +372,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The manifold's model and fittings.</summary>
+        ''' <summary>The manifold's model and fittings: its own (Settings) when set, else the project's default for its kind.</summary>
         Public Property ManifoldSettings As ManifoldSettings
             Get
-                Return m_ManifoldSettings
+                If m_ManifoldSettings IsNot Nothing Then Return m_ManifoldSettings
+                Return If(DefaultManifoldSettings, New ManifoldSettings)
             End Get
             Set(value As ManifoldSettings)
                 m_ManifoldSettings = value
@@ -409,16 +410,24 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>True when the manifold's circuits serve more than one zone.</summary>
-        Public ReadOnly Property IsMultiZone As Boolean
+        ''' <summary>True when the manifold's circuits serve more than one zone (as worked out by the design, else from its circuits).</summary>
+        Public Property IsMultiZone As Boolean
+            Set(value As Boolean)
+                m_IsMultiZoneCalc = value
+            End Set
             Get
+                If m_IsMultiZoneCalc.HasValue Then Return m_IsMultiZoneCalc.Value
                 Return Circuits.Select(Function(c) c.Zone).Where(Function(z) z IsNot Nothing).Distinct().Count() > 1
             End Get
         End Property
 
-        ''' <summary>How many of the manifold's circuits have an actuator.</summary>
-        Public ReadOnly Property TotalNumberOfActuators As Integer
+        ''' <summary>How many actuators the manifold has (as worked out by the design, else those of its circuits).</summary>
+        Public Property TotalNumberOfActuators As Integer
+            Set(value As Integer)
+                m_TotalNumberOfActuatorsCalc = value
+            End Set
             Get
+                If m_TotalNumberOfActuatorsCalc.HasValue Then Return m_TotalNumberOfActuatorsCalc.Value
                 Return Circuits.TotalNumberOfActuators
             End Get
         End Property
@@ -443,9 +452,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The flow through the manifold: the sum of its circuits' flows.</summary>
-        Public ReadOnly Property FlowRate As Measure(Of UnitVolumetricFlowRate)
+        ''' <summary>The flow through the manifold: as worked out by the design, else the sum of its circuits' flows.</summary>
+        Public Property FlowRate As Measure(Of UnitVolumetricFlowRate)
+            Set(value As Measure(Of UnitVolumetricFlowRate))
+                m_FlowRateCalc = value
+            End Set
             Get
+                If m_FlowRateCalc IsNot Nothing Then Return m_FlowRateCalc
                 Dim total As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
                 For Each c In Circuits
                     total = total + c.FlowRate
@@ -457,7 +470,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The line of the manifold's ports: 24 in long, centred on its point, turned by its rotation.</summary>
         Public ReadOnly Property Vector As CAD.Geometry.Vector
             Get
-                Dim a = m_Rotation * Math.PI / 180, h = 12.0
+                Dim a = m_Rotation, h = 12.0
                 Return New CAD.Geometry.Vector(m_Point.X - h * Math.Cos(a), m_Point.Y - h * Math.Sin(a), m_Point.X + h * Math.Cos(a), m_Point.Y + h * Math.Sin(a))
             End Get
         End Property
@@ -486,23 +499,35 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The largest head loss of the manifold's circuits.</summary>
-        Public ReadOnly Property MaxCircuitHeadloss As Measure(Of UnitPressure)
+        ''' <summary>The largest head loss of the manifold's circuits (as worked out by the design, else from its circuits).</summary>
+        Public Property MaxCircuitHeadloss As Measure(Of UnitPressure)
+            Set(value As Measure(Of UnitPressure))
+                m_MaxCircuitHeadlossCalc = value
+            End Set
             Get
+                If m_MaxCircuitHeadlossCalc IsNot Nothing Then Return m_MaxCircuitHeadlossCalc
                 Return Circuits.MaxHeadloss
             End Get
         End Property
 
-        ''' <summary>The largest heating temperature drop of the manifold's circuits.</summary>
-        Public ReadOnly Property Heating_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+        ''' <summary>The largest heating temperature drop of the manifold's circuits (as worked out by the design, else from its circuits).</summary>
+        Public Property Heating_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Heating_MaxDeltaTCalc = value
+            End Set
             Get
+                If m_Heating_MaxDeltaTCalc IsNot Nothing Then Return m_Heating_MaxDeltaTCalc
                 Return Circuits.MaxDeltaT
             End Get
         End Property
 
-        ''' <summary>The largest cooling temperature rise of the manifold's circuits.</summary>
-        Public ReadOnly Property Cooling_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+        ''' <summary>The largest cooling temperature rise of the manifold's circuits (as worked out by the design, else from its circuits).</summary>
+        Public Property Cooling_MaxDeltaT As Measure(Of UnitTemperatureDiff)
+            Set(value As Measure(Of UnitTemperatureDiff))
+                m_Cooling_MaxDeltaTCalc = value
+            End Set
             Get
+                If m_Cooling_MaxDeltaTCalc IsNot Nothing Then Return m_Cooling_MaxDeltaTCalc
                 Return Circuits.Cooling_MaxDeltaT
             End Get
         End Property
@@ -523,9 +548,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The fluid of the supply feeding the manifold, or Nothing.</summary>
-        Public ReadOnly Property Fluid As Fluid
+        ''' <summary>The fluid set for the manifold, else that of the supply feeding it, or Nothing.</summary>
+        Public Property Fluid As Fluid
+            Set(value As Fluid)
+                m_OwnFluid = value
+            End Set
             Get
+                If m_OwnFluid IsNot Nothing Then Return m_OwnFluid
                 If m_WaterTemperatureSupply Is Nothing Then Return Nothing
                 Return m_WaterTemperatureSupply.Fluid
             End Get

@@ -1,0 +1,108 @@
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document
+
+    ' The design totals of a list of manifolds, and connecting drawn circuits to them.
+    Partial Public Class ManifoldCollection
+
+        ''' <summary>Removes the quick design manifold with the given manifold ID (ignoring case); False when there is none.</summary>
+        Public Overloads Function Remove(ByVal manifoldID As String) As Boolean
+            Dim m = Item(manifoldID)
+            If m Is Nothing Then Return False
+            Return Remove(m)
+        End Function
+
+        ''' <summary>
+        ''' Connects to each manifold the circuits of its drawing that have no manifold and both
+        ''' ends on the manifold's point, numbering them after the manifold's circuits.
+        ''' </summary>
+        Public Sub CreateCircuits()
+            For Each m In Me
+                If m.ParentDrawing Is Nothing OrElse m.Point Is Nothing Then Continue For
+                Dim number = m.Circuits.Select(Function(c) c.Number).DefaultIfEmpty(0).Max()
+                For Each c In m.ParentDrawing.Entities.OfType(Of Circuit)().ToList()
+                    If c.Manifold IsNot Nothing OrElse c.Polyline Is Nothing OrElse c.Polyline.Points.Count < 2 Then Continue For
+                    If Not c.Polyline.StartPoint.IsEqualTo(m.Point) OrElse Not c.Polyline.EndPoint.IsEqualTo(m.Point) Then Continue For
+                    c.OpenForWrite()
+                    c.Manifold = m
+                    number += 1
+                    c.Number = number
+                Next
+            Next
+        End Sub
+
+        ''' <summary>The required heating supply temperatures of the manifolds that serve circuits or carry a load (those without have none that means anything).</summary>
+        Private Function HeatingRequiredTemps() As List(Of Measure(Of UnitTemperature))
+            Return Me.Where(Function(m) m.Heating_SupplyTempRequired IsNot Nothing AndAlso
+                                (m.NumberOfCircuits > 0 OrElse (m.Heating_TotalLoad IsNot Nothing AndAlso m.Heating_TotalLoad.RawValue > 0))).
+                      Select(Function(m) m.Heating_SupplyTempRequired).ToList()
+        End Function
+
+        ''' <summary>The lowest required heating supply temperature of the manifolds, or Nothing when none is worked out.</summary>
+        Public ReadOnly Property Heating_LowestRequiredTemp As Measure(Of UnitTemperature)
+            Get
+                Dim temps = HeatingRequiredTemps()
+                If temps.Count = 0 Then Return Nothing
+                Return temps.Aggregate(Function(a, b) Measure(Of UnitTemperature).Min(a, b))
+            End Get
+        End Property
+
+        ''' <summary>The highest required heating supply temperature of the manifolds, or Nothing when none is worked out.</summary>
+        Public ReadOnly Property Heating_HighestRequiredTemp As Measure(Of UnitTemperature)
+            Get
+                Dim temps = HeatingRequiredTemps()
+                If temps.Count = 0 Then Return Nothing
+                Return temps.Aggregate(Function(a, b) Measure(Of UnitTemperature).Max(a, b))
+            End Get
+        End Property
+
+        ''' <summary>The spread of the required heating supply temperatures: highest less lowest (zero when none is worked out).</summary>
+        Public ReadOnly Property Heating_TemperatureRange As Measure(Of UnitTemperatureDiff)
+            Get
+                Dim high = Heating_HighestRequiredTemp
+                If high Is Nothing Then Return UnitTemperatureDiff.Zero
+                Return New Measure(Of UnitTemperatureDiff)(high.ConvertTo(UnitTemperature.Fahernheit) - Heating_LowestRequiredTemp.ConvertTo(UnitTemperature.Fahernheit), UnitTemperatureDiff.Fahernheit)
+            End Get
+        End Property
+
+        ''' <summary>The largest heating temperature drop of the manifolds, or Nothing when none is known.</summary>
+        Public ReadOnly Property Heating_MaxTempDrop As Measure(Of UnitTemperatureDiff)
+            Get
+                Dim result As Measure(Of UnitTemperatureDiff) = Nothing
+                For Each m In Me
+                    Dim d = m.Heating_MaxDeltaT
+                    If d IsNot Nothing AndAlso (result Is Nothing OrElse d > result) Then result = d
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>The largest head loss a manifold's pump must overcome (circuit, body and supply and return); zero for no manifolds.</summary>
+        Public ReadOnly Property MaxHeadloss As Measure(Of UnitPressure)
+            Get
+                Dim result As Measure(Of UnitPressure) = UnitPressure.Zero
+                For Each m In Me
+                    result = Measure(Of UnitPressure).Max(result, m.MaxHeadloss)
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>How many actuators the manifolds have together.</summary>
+        Public ReadOnly Property TotalNumberOfActuators As Integer
+            Get
+                Return Me.Sum(Function(m) m.TotalNumberOfActuators)
+            End Get
+        End Property
+
+        ''' <summary>The manifolds' names, each once, joined by commas.</summary>
+        Public ReadOnly Property ListText As String
+            Get
+                Return String.Join(", ", Me.Select(Function(m) m.Name).Distinct())
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
