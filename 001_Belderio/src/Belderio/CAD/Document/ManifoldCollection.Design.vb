@@ -6,13 +6,6 @@ Namespace Belderio.CAD.Document
     ' The design totals of a list of manifolds, and connecting drawn circuits to them.
     Partial Public Class ManifoldCollection
 
-        ''' <summary>Removes the quick design manifold with the given manifold ID (ignoring case); False when there is none.</summary>
-        Public Overloads Function Remove(ByVal manifoldID As String) As Boolean
-            Dim m = Item(manifoldID)
-            If m Is Nothing Then Return False
-            Return Remove(m)
-        End Function
-
         ''' <summary>
         ''' Connects to each manifold the circuits of its drawing that have no manifold and both
         ''' ends on the manifold's point, numbering them after the manifold's circuits.

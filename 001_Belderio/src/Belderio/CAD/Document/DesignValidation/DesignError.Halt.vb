@@ -23,18 +23,4 @@ Namespace Belderio.CAD.Document.DesignValidation
 
     End Class
 
-    ' The base of DesignErrorSimple, which adds solutions to an error of this kind.
-    Partial Public Class DesignErrorSimpleNoSolution
-
-        ''' <summary>Makes an error to be filled in by a derived class.</summary>
-        Protected Sub New()
-        End Sub
-
-        ''' <summary>Makes an error about the given object, to be filled in by a derived class.</summary>
-        Protected Sub New(ByVal entity As Object)
-            MyBase.New(entity)
-        End Sub
-
-    End Class
-
 End Namespace

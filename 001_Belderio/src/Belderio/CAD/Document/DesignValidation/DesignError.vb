@@ -259,7 +259,7 @@ Namespace Belderio.CAD.Document.DesignValidation
 
         ''' <summary>Makes an error about an object.</summary>
         Public Sub New(ByVal name As String, ByVal entity As Object, ByVal severity As ErrorSeverity)
-            MyBase.New(entity)
+            MyBase.New(name, entity, severity)
             m_Name = name
             m_Description = name
             m_Severity = severity
@@ -267,6 +267,7 @@ Namespace Belderio.CAD.Document.DesignValidation
 
         ''' <summary>Makes an error about no particular object, with its key, name, description and severity.</summary>
         Public Sub New(ByVal key As String, ByVal name As String, ByVal description As String, ByVal severity As ErrorSeverity)
+            MyBase.New(key, name, description, severity)
             m_Key = key
             m_Name = name
             m_Description = description
