@@ -255,7 +255,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The rotation of the manifold's symbol, in degrees.</summary>
+        ''' <summary>The rotation of the manifold's symbol, in radians.</summary>
         Public Property Rotation As Double
             Get
                 Return m_Rotation
@@ -281,7 +281,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Return m_WaterTemperatureSupply
             End Get
             Set(value As WaterTemperatureSupply)
+                If m_WaterTemperatureSupply IsNot Nothing Then m_WaterTemperatureSupply.ClearCachedTemp()
                 m_WaterTemperatureSupply = value
+                If value IsNot Nothing Then value.ClearCachedTemp()
             End Set
         End Property
 
@@ -294,7 +296,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The circuits of the document connected to this manifold, by number.</summary>
-        Public ReadOnly Property Circuits As CircuitsCollection
+        Public Overridable ReadOnly Property Circuits As CircuitsCollection
             Get
                 Dim result As New CircuitsCollection
                 Dim doc = Document
