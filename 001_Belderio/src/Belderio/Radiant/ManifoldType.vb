@@ -147,8 +147,8 @@ Namespace Belderio.Radiant
         End Function
 
         ''' <summary>True when the tube type can be fixed this way.</summary>
-        Public Function IsCompatibleTubeType(ByVal tubeTypeID As String) As Boolean
-            Return CompatibleTubeTypes.Contains(tubeTypeID)
+        Public Function IsCompatibleTubeType(ByVal tubeType As TubeType) As Boolean
+            Return tubeType IsNot Nothing AndAlso CompatibleTubeTypes.Contains(tubeType.ID)
         End Function
 
         ''' <summary>The name.</summary>

@@ -307,7 +307,7 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The quick design manifold with the given manifold ID (ignoring case), or Nothing.</summary>
-        Default Public Overloads ReadOnly Property Item(ByVal manifoldID As String) As Manifold
+        Default Public Overloads ReadOnly Property Item(ByVal manifoldID As String) As QuickDesignManifold
             Get
                 Return Me.OfType(Of QuickDesignManifold)().FirstOrDefault(Function(m) String.Equals(m.ManifoldID, manifoldID, StringComparison.OrdinalIgnoreCase))
             End Get

@@ -73,6 +73,11 @@ Namespace Belderio.Radiant.RadiantModel
             End Property
         End Class
 
+        ''' <summary>An unnamed circuit made from nothing (name and source set later).</summary>
+        Public Sub New()
+            Me.New(String.Empty, Nothing)
+        End Sub
+
         ''' <summary>A circuit made from source.</summary>
         Public Sub New(ByVal name As String, ByVal source As Object)
             Me.Name = name
@@ -304,6 +309,13 @@ Namespace Belderio.Radiant.RadiantModel
 
         ''' <summary>Heating totals.</summary>
         Public ReadOnly Property Heating As ManifoldsHeating
+
+        ''' <summary>Adds and returns a new manifold made from source.</summary>
+        Public Overloads Function Add(ByVal name As String, ByVal source As Object) As RadiantManifold
+            Dim m As New RadiantManifold(source, name)
+            Add(m)
+            Return m
+        End Function
 
     End Class
 #End Region

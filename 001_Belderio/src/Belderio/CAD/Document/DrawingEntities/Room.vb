@@ -525,8 +525,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The cooling supplied by other means than the floor.</summary>
         Public Property Cooling_Supplemental As Measure(Of UnitPower) = UnitPower.Zero
 
-        ''' <summary>Whether the supplemental heat is worked out (True) or typed in.</summary>
-        Public Property AutoSupplementalHeat As Boolean = True
+        ''' <summary>The supplemental heat the radiant design works out: the heat loss its floor does not cover.</summary>
+        Public Property AutoSupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
 
         ''' <summary>The back loss as a percentage of the panel's output, when set by hand.</summary>
         Public Property BacklossPercent As Double
