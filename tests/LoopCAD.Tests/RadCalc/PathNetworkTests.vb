@@ -44,6 +44,21 @@ Namespace RadCalc
             Assert.Equal(4, net.PathTree.AllPaths.Count)
         End Sub
 
+        <Fact>
+        Public Sub RefreshConnectorsMovesADuctEndOntoANearGrillButNotAPipeEnd()
+            Dim doc As New CADDocument
+            Dim fp = doc.Floorplans.CreateFloorplan("Main")
+            Grill(fp, 100, 50, 100)
+            Dim d = Duct(fp, 0, 50, 99, 51) ' 1.4 from the grill: within the connector tolerance
+            Dim p As New Pipe(New Polyline({New PointG(0, 40), New PointG(99, 49)}))
+            fp.Entities.Add(p)
+
+            fp.RefreshConnectors()
+
+            Assert.True(d.Path.EndPoint.DistancePointToPoint(New PointG(100, 50)) < 0.000001)
+            Assert.Equal(99, p.Path.EndPoint.X)
+        End Sub
+
     End Class
 
 End Namespace
