@@ -11,7 +11,7 @@ Imports Belderio.Units
 ''' manual snow melt load), used for every snow melt area.
 ''' </summary>
 Public Class ManualSnowMeltMethod
-    Implements ISnowMeltMethod, IProjectPropertyOperations, IProjectPropertyControlGroup, IRadiantSnowMeltMethod, ISnowMeltMethodController
+    Implements ISnowMeltMethod, IProjectPropertyOperations, IProjectPropertyControlGroup, IRadiantSnowMeltMethod, ISnowMeltMethodController, SnowMeltLoadcalculations
 
 #Region "Fields"
     Private m_DesignSettingsUI As IProjectPropertyUserControl
@@ -70,7 +70,7 @@ Public Class ManualSnowMeltMethod
     End Function
 
     ''' <summary>The manual unit load of the area's project.</summary>
-    Public Overridable Function Load(snowmeltArea As QuickSnowMeltArea) As Measure(Of UnitPowerFlux) Implements ISnowMeltMethod.Load
+    Public Overridable Function Load(snowmeltArea As QuickSnowMeltArea) As Measure(Of UnitPowerFlux) Implements ISnowMeltMethod.Load, SnowMeltLoadcalculations.Load
         Return Load(snowmeltArea.Document.RadiantDesignDefaults)
     End Function
 
@@ -186,7 +186,7 @@ End Class
 ''' frequency, wind multiplier and characteristic length; an area given a load of its own keeps it.
 ''' </summary>
 Public Class ASHRAESnowMeltMethod
-    Implements ISnowMeltMethod, IProjectPropertyOperations, IProjectPropertyControlGroup, IRadiantSnowMeltMethod, ISnowMeltMethodController
+    Implements ISnowMeltMethod, IProjectPropertyOperations, IProjectPropertyControlGroup, IRadiantSnowMeltMethod, ISnowMeltMethodController, SnowMeltLoadcalculations
 
 #Region "Fields"
     Private m_DesignSettingsUI As IProjectPropertyUserControl
@@ -259,7 +259,7 @@ Public Class ASHRAESnowMeltMethod
     End Function
 
     ''' <summary>The area's own load when it was given one, else the load for its conditions at the project's location.</summary>
-    Public Function Load(snowmeltArea As QuickSnowMeltArea) As Measure(Of UnitPowerFlux) Implements ISnowMeltMethod.Load
+    Public Function Load(snowmeltArea As QuickSnowMeltArea) As Measure(Of UnitPowerFlux) Implements ISnowMeltMethod.Load, SnowMeltLoadcalculations.Load
         If snowmeltArea.IsUserUnitLoad Then Return snowmeltArea.UnitLoad
         Return LocationLoad(snowmeltArea.Document.RadiantDesignDefaults.SnowMeltSettings.SnowMeltLocation, snowmeltArea.SnowFreeRatio,
                             snowmeltArea.Confidence, snowmeltArea.WindSpeedMultiplier, snowmeltArea.CharacteristicLength)

@@ -19,7 +19,7 @@ Namespace Belderio.CAD.Document
         Sub ResetSpacing(ByVal spacing As Measure(Of UnitLength))
 
         ''' <summary>The spacings of an area laid at more than one spacing, or Nothing.</summary>
-        Property MultiSpacing As Object
+        Property MultiSpacing As Radiant.MultipleSpacingSettings
 
         ''' <summary>The run from the manifold to the area, counted twice on each circuit.</summary>
         ReadOnly Property LeaderLength As Measure(Of UnitLength)
@@ -47,6 +47,24 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>The heat the water delivers to the area's panel.</summary>
         ReadOnly Property Heating_TotalRadiantLoad As Measure(Of UnitPower)
+
+        ''' <summary>The manifold the quick design gives the area's circuits, or Nothing.</summary>
+        ReadOnly Property Manifold As DrawingEntities.Manifold
+
+        ''' <summary>The area of the panel the circuits share.</summary>
+        ReadOnly Property PanelArea As Measure(Of UnitArea)
+
+        ''' <summary>The zone the area's circuits belong to, or Nothing.</summary>
+        ReadOnly Property Zone As Zone
+
+        ''' <summary>The supply water temperature the area needs for heating, or Nothing.</summary>
+        ReadOnly Property Heating_RequiredSupplyTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The supply water temperature the area needs for cooling, or Nothing.</summary>
+        ReadOnly Property Cooling_RequiredSupplyTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The heat the water takes from the area's panel in cooling.</summary>
+        ReadOnly Property Cooling_TotalRadiantLoad As Measure(Of UnitPower)
 
     End Interface
 

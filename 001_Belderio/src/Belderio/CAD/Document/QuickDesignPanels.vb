@@ -365,7 +365,7 @@ Namespace Belderio.CAD.Document
         Public Property Zone As Zone
 
         ''' <summary>The spacings of a panel laid with more than one spacing, or Nothing.</summary>
-        Public Property MultiSpacing As Object
+        Public Property MultiSpacing As Radiant.MultipleSpacingSettings
 
         ''' <summary>The flow through the panel, as worked out (split over the circuits).</summary>
         Public Property TotalFlowRate As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero

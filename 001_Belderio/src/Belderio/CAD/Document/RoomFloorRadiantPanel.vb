@@ -44,7 +44,7 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The panel chosen: its structure, tube and spacing settings.</summary>
-        Public Property RadiantPanel As Radiant.RadiantPanel
+        Public Overrides Property RadiantPanel As Radiant.RadiantPanel
             Get
                 Return m_RadiantPanel
             End Get

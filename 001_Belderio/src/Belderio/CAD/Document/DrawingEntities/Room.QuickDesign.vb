@@ -9,7 +9,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
 #Region "Fields"
         Private m_QuickDesignSpacing As Measure(Of UnitLength)
-        Private m_QuickDesignMultiSpacing As Object
+        Private m_QuickDesignMultiSpacing As Radiant.MultipleSpacingSettings
         Private m_QuickDesignLeaderLength As Measure(Of UnitLength)
         Private m_QuickDesignCoolingDeltaT As Measure(Of UnitTemperatureDiff)
         Private m_QuickDesignMaxCircuitHeadloss As Measure(Of UnitPressure)
@@ -27,11 +27,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The spacings of a room laid at more than one spacing, or Nothing.</summary>
-        Public Property QuickDesignMultiSpacing As Object Implements IQuickDrawingDesignPanelInfo.MultiSpacing
+        Public Property QuickDesignMultiSpacing As Radiant.MultipleSpacingSettings Implements IQuickDrawingDesignPanelInfo.MultiSpacing
             Get
                 Return m_QuickDesignMultiSpacing
             End Get
-            Set(value As Object)
+            Set(value As Radiant.MultipleSpacingSettings)
                 m_QuickDesignMultiSpacing = value
             End Set
         End Property
