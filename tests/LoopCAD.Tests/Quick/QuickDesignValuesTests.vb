@@ -31,23 +31,6 @@ Namespace Quick
         End Sub
 
         <Fact>
-        Public Sub PanelsNeedMeanWaterTempPlusHalfDeltaT()
-            Dim warm As New QuickDesignArea, cool As New QuickDesignArea
-            warm.FloorHeatingPanel.RadiantPanel.Heating_DeltaT = 20 * UnitTemperatureDiff.Fahernheit
-            warm.FloorHeatingPanel.AvgRequiredWaterTemp = 100 * UnitTemperature.Fahernheit
-            cool.FloorHeatingPanel.RadiantPanel.Heating_DeltaT = 10 * UnitTemperatureDiff.Fahernheit
-            cool.FloorHeatingPanel.AvgRequiredWaterTemp = 90 * UnitTemperature.Fahernheit
-            Dim panels As New QuickHeatedPanelCollection
-            panels.Add(warm.FloorHeatingPanel)
-            panels.Add(cool.FloorHeatingPanel)
-            panels.Add(New QuickDesignArea().FloorHeatingPanel) ' not worked out yet: skipped
-
-            Assert.Equal(110.0, panels.HighestRequiredWaterTemp.ConvertTo(UnitTemperature.Fahernheit), 6)
-            Assert.Equal(95.0, panels.LowestRequiredWaterTemp.ConvertTo(UnitTemperature.Fahernheit), 6)
-            Assert.Equal(10.0, panels.MinDesignDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit), 6)
-        End Sub
-
-        <Fact>
         Public Sub QuickCircuitSpacingsAndNumbers()
             ' 100 ft2 at 12 in and 100 ft2 at 6 in: 300 ft of tube over 200 ft2 is 8 in.
             Dim a As New QuickCircuit With {.Area1 = 100 * UnitArea.Feet2, .Spacing1 = 12 * UnitLength.Inches,

@@ -3,67 +3,16 @@ Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
-    ' The design values of quick design panels and circuits: the water temperatures a panel needs,
-    ' its head losses with its manifold's, its circuits' spacings, and the same over lists.
+    ' The design values of quick design panels and circuits: the panel chosen, its smallest
+    ' design delta T over lists, its circuits' spacings.
     Partial Public Class QuickHeatedPanel
 
         ''' <summary>The panel chosen: its structure, tube, spacing and design delta T.</summary>
         Public MustOverride Property RadiantPanel As Radiant.RadiantPanel
 
-        ''' <summary>The mean water temperature the panel needs, as worked out (Nothing until then).</summary>
-        Public Property AvgRequiredWaterTemp As Measure(Of UnitTemperature)
-
-        ''' <summary>
-        ''' The supply water temperature the panel needs: the mean it needs plus half the panel's
-        ''' design delta T (Nothing until the mean is worked out).
-        ''' </summary>
-        Public ReadOnly Property RequiredSupplyWaterTemp As Measure(Of UnitTemperature)
-            Get
-                If AvgRequiredWaterTemp Is Nothing Then Return Nothing
-                Dim deltaT = If(RadiantPanel Is Nothing, Nothing, RadiantPanel.Heating_DeltaT)
-                If deltaT Is Nothing Then Return AvgRequiredWaterTemp
-                Return AvgRequiredWaterTemp + deltaT / 2
-            End Get
-        End Property
-
-        ''' <summary>The largest head loss of the panel's circuits (zero for none).</summary>
-        Public ReadOnly Property MaxCircuitHeadloss As Measure(Of UnitPressure)
-            Get
-                Dim result As Measure(Of UnitPressure) = UnitPressure.Zero
-                For Each c In Circuits
-                    If c.Headloss IsNot Nothing Then result = Measure(Of UnitPressure).Max(result, c.Headloss)
-                Next
-                Return result
-            End Get
-        End Property
-
     End Class
 
     Partial Public Class QuickHeatedPanelCollection
-
-        ''' <summary>The highest supply water temperature the panels need, or Nothing when none is worked out.</summary>
-        Public ReadOnly Property HighestRequiredWaterTemp As Measure(Of UnitTemperature)
-            Get
-                Dim result As Measure(Of UnitTemperature) = Nothing
-                For Each p In Me
-                    Dim t = p.RequiredSupplyWaterTemp
-                    If t IsNot Nothing AndAlso (result Is Nothing OrElse t > result) Then result = t
-                Next
-                Return result
-            End Get
-        End Property
-
-        ''' <summary>The lowest supply water temperature the panels need, or Nothing when none is worked out.</summary>
-        Public ReadOnly Property LowestRequiredWaterTemp As Measure(Of UnitTemperature)
-            Get
-                Dim result As Measure(Of UnitTemperature) = Nothing
-                For Each p In Me
-                    Dim t = p.RequiredSupplyWaterTemp
-                    If t IsNot Nothing AndAlso (result Is Nothing OrElse t < result) Then result = t
-                Next
-                Return result
-            End Get
-        End Property
 
         ''' <summary>The smallest design delta T of the panels, or Nothing when none has one.</summary>
         Public ReadOnly Property MinDesignDeltaT As Measure(Of UnitTemperatureDiff)
