@@ -148,7 +148,7 @@ Public Class ConvertHeatLossMethod
         Return intro
     End Function
 
-    Public Function ConvertDocument(doc As CAD.Document.CADDocument) As String
+    Public Function Convert(doc As CAD.Document.CADDocument) As String
         ' All private converters work through this field, so it must be set before the Select
         ' below. Each call to ConvertDocument replaces it.
         caddocument = doc

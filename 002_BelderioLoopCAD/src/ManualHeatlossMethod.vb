@@ -174,7 +174,7 @@ Public Class ManualHeatlossMethod
     Public Sub ValidateSettings(project As Belderio.CAD.Document.CADDocument) Implements IHeatlossMethod.ValidateSettings
         If ConvertHeatLossMethod.ConverterAvailable(project) Then
             Dim oMethod As New ConvertHeatLossMethod
-            oMethod.ConvertHeatlossMethod(project)
+            oMethod.Convert(project)
         End If
     End Sub
 

@@ -497,7 +497,7 @@ Partial Public Class HeatingSystemControl
                     ' Without a prompt, the converter runs directly on the document.
                     ApplySettingsToDocument(targetDocument, False)
                     Dim heatlosconvert As New ConvertHeatLossMethod()
-                    heatlosconvert.eq(targetDocument)
+                    heatlosconvert.Convert(targetDocument)
                 End If
             Else
 
