@@ -20,7 +20,7 @@ Public Class CSALoadSummaryReportItem
     Private ReadOnly Property IReport_CreateReport() As DataDynamics.ActiveReports.ActiveReport Implements IReport.CreateReport
         Get
             ' Set the properties of the report here.
-            Dim Report As New CSALoadReport
+            Dim Report As New CSALoadDetailsReport
             ' With no open document an empty CSALoadReport is returned, with no building, project,
             ' disclaimer or legend set.
             If App.ApplicationWorkspace.CurrentDocument IsNot Nothing Then
@@ -30,7 +30,7 @@ Public Class CSALoadSummaryReportItem
                 Dim CSABuilding As Belderio.HeatLoss.CSA2012.CSABuilding = CSA2012Heatloss.GetCSAResults
 
 
-                Report.CSABuilding = CSABuilding
+                Report.Building = CSABuilding
 
                 Report.Project = App.AW.CurrentDocument
                 ' Disclaimer parts are appended in a fixed order: document, instance, commercial

@@ -1,0 +1,41 @@
+Imports Belderio.CAD.Document
+Imports Belderio.HeatLoss
+
+''' <summary>
+''' Makes the doors of a wall fit for one heat loss method, converting those that are not.
+''' </summary>
+Public Interface DoorValidatorAndConverter
+    ''' <summary>Checks every door of wall and converts each one the method can't use.</summary>
+    Sub ValidateAndConvertAllDoorsInWall(wall As DrawingEntities.Wall, hasCooling As Boolean)
+End Interface
+
+''' <summary>
+''' The CSA F280 rules for doors: a door with no construction gets the project's default door, and
+''' when the project has cooling a door construction taken from the ASHRAE library (whose cooling
+''' data CSA does not use) becomes a CSA door with the same name and R value.
+''' </summary>
+Public Class CsaDoorValidatorAndConverterImp
+    Implements DoorValidatorAndConverter
+
+    ''' <summary>Gives each door of wall a construction CSA can use.</summary>
+    Public Sub ValidateAndConvertAllDoorsInWall(wall As DrawingEntities.Wall, hasCooling As Boolean) Implements DoorValidatorAndConverter.ValidateAndConvertAllDoorsInWall
+        For Each door As DrawingEntities.Door In wall.Doors
+            If door.Construction Is Nothing Then
+                If wall.Document IsNot Nothing Then door.Construction = wall.Document.ConstructionDefaults.Door
+            ElseIf hasCooling Then
+                door.Construction = AsCsaDoor(door.Construction)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' construction itself unless it comes from the ASHRAE library; then a copy with the CSA
+    ''' source.
+    ''' </summary>
+    Friend Shared Function AsCsaDoor(construction As BuildingConstruction) As BuildingConstruction
+        If construction Is Nothing OrElse construction.Source Is Nothing OrElse Not construction.Source.Contains("ASHRAE") Then Return construction
+        Dim door As BuildingConstruction = construction.Clone
+        door.Source = CSA2012.CSA2012Data.Source
+        Return door
+    End Function
+End Class
