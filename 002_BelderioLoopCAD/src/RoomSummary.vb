@@ -586,7 +586,7 @@ Public Class RoomSummary
     ''' <summary>
     ''' Holds RadiantHeatingLoadUnit from the heat-loss summary, a power-per-area figure.
     ''' </summary>
-    Public ReadOnly Property Measure_0 As Measure(Of UnitPowerFlux)
+    Public ReadOnly Property UnitLoad As Measure(Of UnitPowerFlux)
         Get
             Return _unitHeatloss
         End Get

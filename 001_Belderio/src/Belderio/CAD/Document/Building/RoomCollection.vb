@@ -77,10 +77,10 @@ Namespace Belderio.CAD.Document.Building
             End Get
         End Property
 
-        ''' <summary>The names of the rooms.</summary>
-        Public ReadOnly Property Names As List(Of String)
+        ''' <summary>The names of the rooms, as one text separated by commas.</summary>
+        Public ReadOnly Property Names As String
             Get
-                Return Me.Select(Function(r) r.Name).ToList()
+                Return String.Join(", ", Me.Select(Function(r) r.Name))
             End Get
         End Property
 
