@@ -13,8 +13,8 @@ End Interface
 ''' <summary>
 ''' The CSA F280 rules for default constructions: the default window and skylight must be glazing
 ''' (a glazing construction with the same name, source and R value replaces any other kind, so
-''' the openings that fall back on them are glazing too), and a default door taken from the
-''' ASHRAE library becomes a CSA door with the same R value.
+''' the openings that fall back on them are glazing too), and in a project with cooling a default
+''' door taken from the ASHRAE library becomes a CSA door with the same R value.
 ''' </summary>
 Public Class CsaConstructionDefaultsValidatorAndConverterImp
     Implements ConstructionDefaultsValidatorAndConverter
@@ -24,7 +24,7 @@ Public Class CsaConstructionDefaultsValidatorAndConverterImp
         With project.ConstructionDefaults
             .Window = AsGlazing(.Window)
             .Skylight = AsGlazing(.Skylight)
-            .Door = CsaDoorValidatorAndConverterImp.AsCsaDoor(.Door)
+            If project.HasCooling Then .Door = CsaDoorValidatorAndConverterImp.AsCsaDoor(.Door)
         End With
     End Sub
 

@@ -10,21 +10,20 @@ Public Interface DoorValidatorAndConverter
 End Interface
 
 ''' <summary>
-''' The CSA F280 rules for doors: a door with no construction gets the project's default door, and
-''' when the project has cooling a door construction taken from the ASHRAE library (whose cooling
-''' data CSA does not use) becomes a CSA door with the same name and R value.
+''' The CSA F280 rules for doors: when the project has cooling, a door construction taken from the
+''' ASHRAE library (whose cooling data CSA does not use) becomes a CSA door with the same name and
+''' R value. A door that follows the default door is left following it.
 ''' </summary>
 Public Class CsaDoorValidatorAndConverterImp
     Implements DoorValidatorAndConverter
 
     ''' <summary>Gives each door of wall a construction CSA can use.</summary>
     Public Sub ValidateAndConvertAllDoorsInWall(wall As DrawingEntities.Wall, hasCooling As Boolean) Implements DoorValidatorAndConverter.ValidateAndConvertAllDoorsInWall
+        If Not hasCooling Then Return
         For Each door As DrawingEntities.Door In wall.Doors
-            If door.Construction Is Nothing Then
-                If wall.Document IsNot Nothing Then door.Construction = wall.Document.ConstructionDefaults.Door
-            ElseIf hasCooling Then
-                door.Construction = AsCsaDoor(door.Construction)
-            End If
+            Dim construction = door.Construction
+            Dim converted = AsCsaDoor(construction)
+            If converted IsNot construction Then door.Construction = converted
         Next
     End Sub
 

@@ -181,7 +181,7 @@ Public Class SnowMeltSettingsControl
 
             ' Assumes a current document exists. The tab is enabled only for snow-melt projects
             ' that are not radiant stand-alone documents.
-            Return App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject And Not (App.AW.CurrentDocument.DocumentType = Document.DocumentType.RadiantStandAlone)
+            Return App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject And Not (App.AW.CurrentDocument.DocumentType = CAD.Document.DocumentType.RadiantStandAlone)
 
         End Get
     End Property

@@ -149,6 +149,7 @@ Namespace DevComponents.DotNetBar
         ''' <summary>The text without markup, as shown.</summary>
         Public ReadOnly Property PlainText As String
             Get
+                If Not EnableMarkup Then Return Text
                 Return Markup.PlainText(Text)
             End Get
         End Property
@@ -171,7 +172,7 @@ Namespace DevComponents.DotNetBar
         End Function
 
         Private Function TextFont() As Font
-            If Text IsNot Nothing AndAlso Text.TrimStart().StartsWith("<b>", StringComparison.OrdinalIgnoreCase) AndAlso Text.TrimEnd().EndsWith("</b>", StringComparison.OrdinalIgnoreCase) Then
+            If EnableMarkup AndAlso Text IsNot Nothing AndAlso Text.TrimStart().StartsWith("<b>", StringComparison.OrdinalIgnoreCase) AndAlso Text.TrimEnd().EndsWith("</b>", StringComparison.OrdinalIgnoreCase) Then
                 Return New Font(Font, FontStyle.Bold)
             End If
             Return Font
@@ -183,7 +184,7 @@ Namespace DevComponents.DotNetBar
             Dim tc = BackgroundStyle.GetTextColor()
             If Not tc.IsEmpty AndAlso ForeColor = DefaultForeColor Then fc = tc
             If Image IsNot Nothing Then e.Graphics.DrawImage(Image, 0, (Height - Image.Height) \ 2)
-            Dim hasLinks = Markup.Links(Text).Count > 0
+            Dim hasLinks = EnableMarkup AndAlso Markup.Links(Text).Count > 0
             Using b As New SolidBrush(If(hasLinks AndAlso Enabled, Color.Blue, fc)), sf = Format()
                 If hasLinks Then
                     Using b2 As New SolidBrush(fc)
