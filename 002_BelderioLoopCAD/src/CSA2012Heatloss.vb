@@ -186,7 +186,7 @@ Public Class CSA2012Heatloss
             ' Each read builds a new collection, and reports are added in this order.
             Dim collection As New CAD.Application.ReportCollection
 
-            collection.Add(New HeatlossDetailedReportCSA2012)
+            collection.Add(New CSARoomDetailsReportItem)
             collection.Add(New CSASinglePageLoadSummaryReportItem)
             collection.Add(New CSALoadSummaryReportItem)
             Return collection

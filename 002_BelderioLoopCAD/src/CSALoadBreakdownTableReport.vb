@@ -29,7 +29,7 @@ Public Class CSALoadBreakdownTableReport
     Private Function FormatTable(ByVal csabuilding As CSABuilding) As TableReport
         Dim table = ReportFunctions.FormatTableReport(New Belderio.Reports.TableReport)
         With table
-            .DataSource = CSALoadTableReport.GetCSALoadSummaryList(csabuilding)
+            .DataSource = CSAReportsData.GetCSALoadSummaryList(csabuilding)
             .AddColumn("Name", Columnsize(0), "Name", DataDynamics.ActiveReports.TextAlignment.Left)
             .AddColumn("Heat Loss", Columnsize(1), "HeatLoss", DataDynamics.ActiveReports.TextAlignment.Right)
             ' Heat Gain is added only for positive sensible gain, the same test the settings

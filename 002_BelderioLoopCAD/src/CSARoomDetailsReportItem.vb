@@ -12,12 +12,12 @@ Public Class CSARoomDetailsReportItem
 
   Public ReadOnly Property CreateReport As DataDynamics.ActiveReports.ActiveReport Implements IReport.CreateReport
     Get
-      Dim csaHL As New CSADesignRoomDetailsWithSupplies
+      Dim csaHL As New CSARoomLoadMasterReport
 
       ' With no open document the report is returned with no building, project or disclaimer set.
       If ApplicationWorkspace.CurrentDocument IsNot Nothing Then
         Dim b = CSA2012Heatloss.GetCSAResults
-        csaHL.CSABuilding = b
+        csaHL.Building = b
         csaHL.Project = AW.CurrentDocument
         ' The project disclaimer replaces any existing text. The add-on, commercial-mode and
         ' resource parts below append in that order, and each of the first three is followed by a
