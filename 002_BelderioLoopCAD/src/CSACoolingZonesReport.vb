@@ -43,7 +43,7 @@ Partial Public Class CSACoolingZonesReport
         Try
             Dim tb As Reports.TableReport = Belderio.LoopCAD.ReportFunctions.FormatTableReport(New Reports.TableReport)
             With tb
-                .DataSource = CSAZoneSummaryLists.GetCSACoolingZonesSummaryList(Me.csabuilding.CoolingZones)
+                .DataSource = CSAReportsData.GetCSACoolingZonesSummaryList(Me.csabuilding.CoolingZones)
                 .AddColumn("Zone", 3.0F, "Zone", TextAlignment.Left)
                 ' This is the same test as the heating table, so air-heated rooms alone still add
                 ' the cooling air-flow column. And/Or do not short-circuit, so Rooms is read even

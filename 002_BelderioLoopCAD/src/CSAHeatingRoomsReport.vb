@@ -103,7 +103,7 @@ Public Class CSAHeatingRoomsReport
 
             With table
 
-                .DataSource = CSARoomReportExtension.GetCSAHeatingRoomsSummaryList(building.Rooms.HeatedRooms)
+                .DataSource = CSAReportsData.GetCSAHeatingRoomsSummaryList(building.Rooms.HeatedRooms)
                 .AddColumn("Room", 3, "Room", DataDynamics.ActiveReports.TextAlignment.Left)
 
                 ' The air flow column is shown only when air flow calculation is enabled and at

@@ -42,7 +42,7 @@ Partial Public Class CSAHeatingZonesReport
 
           Dim tb As Reports.TableReport = Belderio.LoopCAD.ReportFunctions.FormatTableReport(New Reports.TableReport)
           With tb
-              .DataSource = CSAZoneSummaryLists.GetCSAHeatingZonesSummaryList(csabuilding.HeatingZones)
+              .DataSource = CSAReportsData.GetCSAHeatingZonesSummaryList(csabuilding.HeatingZones)
               .AddColumn("Zone", 3.0F, "Zone", TextAlignment.Left)
               ' The air-flow column appears only when air-flow calculation is on and at least
               ' one room is air-cooled or air-heated. And/Or do not short-circuit, so Rooms is

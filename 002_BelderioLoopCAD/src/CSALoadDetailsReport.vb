@@ -321,7 +321,7 @@ Public Class CSALoadDetailsReport
 
         Dim FoundationSummary As CSAFoundationSummaryCollection = GetFoundationSummaryList(Building.Rooms)
         If FoundationSummary.Count > 0 Then
-            FoundationSubReport.Report = (New CSAFoundationReport(Me.Building, FoundationSummary))
+            FoundationSubReport.Report = (New CSAFoundationsSubReport(Me.Building, FoundationSummary))
         Else
             FoundationSubReport.Height = 0
             FoundationSubReport.Visible = False
@@ -331,7 +331,7 @@ Public Class CSALoadDetailsReport
             DuctLoadsSubReport.Location = FoundationSubReport.Location
         End If
 
-        DuctLoadsSubReport.Report = (New CSADuctLoadsReport(Me.Building))
+        DuctLoadsSubReport.Report = (New DuctLoadsReport(Me.Building))
 
         ' Internal loads appear only when the application's current document has cooling. This
         ' flag is not read from Project.

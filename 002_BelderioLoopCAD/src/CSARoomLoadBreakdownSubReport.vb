@@ -41,7 +41,7 @@ Partial Public Class CSARoomLoadBreakdownSubReport
         rep = ReportFunctions.FormatTableReport(rep)
 
         With rep
-            .DataSource = ReportLists.GetCSARoomLoadSummaryList(csabuilding, room)
+            .DataSource = CSAReportsData.GetCSARoomLoadSummaryList(csabuilding, room)
             .AddColumn("Name", PageColumnSize(0), "Name", DataDynamics.ActiveReports.TextAlignment.Left)
             .AddColumn("Heat Loss", PageColumnSize(1), "HeatLoss", DataDynamics.ActiveReports.TextAlignment.Right)
             ' The heat gain column appears only when the whole building's sensible gain is above

@@ -72,7 +72,7 @@ Public Class DuctLoadsReport
         Dim DucLoads As TableReport = ReportFunctions.FormatTableReport(New TableReport)
 
         With DucLoads
-            .DataSource = CSADucloadsSummaryClass.GetCSADucloadsSummaryList(m_FloorsWithDucts.Item(m_RowCounter).Rooms)
+            .DataSource = CSAReportsData.GetCSADucloadsSummaryList(m_FloorsWithDucts.Item(m_RowCounter).Rooms)
             .AddColumn("Name", 1.5, "Name", TextAlignment.Left)
             .AddColumn("Location", 2, "Location", TextAlignment.Left)
             .AddColumn("Insulation", 1, "Insulation", TextAlignment.Center)
