@@ -10,7 +10,7 @@ Imports Belderio.Units
 ''' template objects it got at construction.
 ''' </summary>
 Public Class CircuitSummaryReportItem ' public members are props used to create fields for data in report
-    Inherits MLCircuitSummary
+    Inherits MaterialsListCircuitSummaryView
 
     Private m_lengthTemplate As MeasureInputTemplate(Of UnitLength)
     Private m_spacingTemplate As MeasureInputTemplate(Of UnitLength)

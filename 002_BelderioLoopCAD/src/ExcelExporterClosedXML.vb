@@ -441,7 +441,7 @@ Public Class ExcelExporterClosedXML
                 End If
 
                 For Each projectManifold As Radiant.GenericMaterials.MLFramework.MLManifold In mlProject.ManifoldsAll
-                    For Each circuitView As MLCircuitSummaryView In MLReportFunctions.GetMLCircuitSummaryList(projectManifold)
+                    For Each circuitView As MaterialsListCircuitSummaryView In MLReportFunctions.GetMLCircuitSummaryList(projectManifold)
                         ' The summary list carries a "Total" row that is not exported. A circuit
                         ' whose number text is literally "Total" is dropped as well.
                         If circuitView.CircuitNumberText <> "Total" Then
@@ -514,7 +514,7 @@ Public Class ExcelExporterClosedXML
                 End If
 
                 For Each projectManifold As Radiant.GenericMaterials.MLFramework.MLManifold In mlProject.ManifoldsAll
-                    For Each circuitView As MLCircuitSummaryView In MLReportFunctions.GetMLCircuitSummaryList(projectManifold)
+                    For Each circuitView As MaterialsListCircuitSummaryView In MLReportFunctions.GetMLCircuitSummaryList(projectManifold)
                         If circuitView.CircuitNumberText <> "Total" Then
                             If mlProject.Settings.DrawingOnly = False Then
                                 dt.Rows.Add(circuitView.CircuitNumberText, projectManifold.Name, circuitView.ServedRoomsText,

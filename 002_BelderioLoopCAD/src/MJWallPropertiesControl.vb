@@ -151,9 +151,9 @@ Class MJWallPropertiesControl
     ''' WithEvents lets the PropertyChanged handler below follow whichever binder is assigned, so
     ''' reassigning it in LinkToObjects moves the subscription to the new binder.
     ''' </summary>
-    Private WithEvents m_WallBinder As PropertyControls.BindingWrapperClasses.Class1
+    Private WithEvents m_WallBinder As PropertyControls.BindingWrapperClasses.WallSummaryTabControl
 
-    Public Sub LinkToObjects(wall As PropertyControls.BindingWrapperClasses.Class1)
+    Public Sub LinkToObjects(wall As PropertyControls.BindingWrapperClasses.WallSummaryTabControl)
         Me.m_WallBinder = wall
         LoadControls()
     End Sub

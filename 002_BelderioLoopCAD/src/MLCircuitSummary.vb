@@ -8,7 +8,7 @@ Imports Belderio.Units
 ''' the per-circuit fields. The group constructor leaves the design, max and actual drops, peak
 ''' capacities and per-area loads as Nothing.
 ''' </summary>
-Public Class MLCircuitSummary
+Public Class MaterialsListCircuitSummaryView
 
     Private strCircuitNumber As String
     Private m_length As Measure(Of UnitLength) = 0.0 * UnitLength.Meters

@@ -2,7 +2,7 @@
 ''' Report-field wrapper around one framework radiant area. Each property turns one area result into
 ''' display text, and prints "-" or "n/a" when the mode or data does not apply.
 ''' </summary>
-Public Class MLRadiantArea
+Public Class ML_RoomSummaryView
 
     Private mlradiantArea As Belderio.Radiant.GenericMaterials.MLFramework.MLRadiantArea
 
@@ -25,7 +25,7 @@ Public Class MLRadiantArea
     ''' size. For example, zones differing gives -100, and a room result of +1 still leaves -99, so
     ''' the zone order holds.
     ''' </summary>
-    Friend Shared Function CompareRoomNames(x As MLRadiantArea, y As MLRadiantArea) As Integer
+    Friend Shared Function SortSummaryViewsAlphanumerically(x As ML_RoomSummaryView, y As ML_RoomSummaryView) As Integer
         Try
             Dim ret As Integer = Belderio.Library.AlphanumComparator.CompareStrings(x.ZoneNumberText, y.ZoneNumberText) * 100
             ret += Belderio.Library.AlphanumComparator.CompareStrings(x.RoomNameText, y.RoomNameText)

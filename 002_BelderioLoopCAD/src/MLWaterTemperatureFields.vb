@@ -2,7 +2,7 @@
 ''' Report fields for one water-temperature group. Heating and cooling values share a column,
 ''' separated by " / ".
 ''' </summary>
-Public Class MLWaterTemperatureFields
+Public Class MLWaterTempSupplySummaryView
 
     Private WaterTemp As Belderio.Radiant.GenericMaterials.MLFramework.MLWaterTemperature
     Private mlProject As Belderio.Radiant.GenericMaterials.MLFramework.MaterialsListProject

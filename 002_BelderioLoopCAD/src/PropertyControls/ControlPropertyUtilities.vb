@@ -1,3 +1,4 @@
+Imports Belderio.CAD.Document
 Imports Belderio.LoopCAD.ProjectTemplates
 Imports Belderio.LoopCAD.ProjectTemplates.ProjectTypes
 

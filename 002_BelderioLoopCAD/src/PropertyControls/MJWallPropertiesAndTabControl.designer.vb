@@ -25,7 +25,7 @@ Partial Class MJWallPropertiesAndTabControl
     Private Sub InitializeComponent()
         Me.WallPropertiesTabControl = New System.Windows.Forms.TabControl()
         Me.WallTab = New System.Windows.Forms.TabPage()
-        Me.WallSettingsControl1 = New Belderio.LoopCAD.PropertyControls.MJWallPropertiesControl()
+        Me.WallSettingsControl1 = New Belderio.LoopCAD.MJWallPropertiesControl()
         Me.WallPropertiesTabControl.SuspendLayout()
         Me.WallTab.SuspendLayout()
         Me.SuspendLayout()
@@ -79,7 +79,7 @@ Partial Class MJWallPropertiesAndTabControl
     End Sub
     Friend WithEvents WallPropertiesTabControl As System.Windows.Forms.TabControl
     Friend WithEvents WallTab As System.Windows.Forms.TabPage
-    Friend WithEvents WallSettingsControl1 As Belderio.LoopCAD.PropertyControls.MJWallPropertiesControl
+    Friend WithEvents WallSettingsControl1 As Belderio.LoopCAD.MJWallPropertiesControl
 
 End Class
 End Namespace

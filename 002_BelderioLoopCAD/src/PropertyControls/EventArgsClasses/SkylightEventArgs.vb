@@ -3,7 +3,7 @@ Imports Belderio.LoopCAD.PropertyControls.BindingWrapperClasses
 Namespace PropertyControls.EventArgsClasses
 
     ''' <summary>A skylight was added to the rooms dialog: the binder of its values.</summary>
-    Public Class MJSkylightAddedEventArgs
+    Friend Class MJSkylightAddedEventArgs
         Inherits EventArgs
 
         Private ReadOnly m_NewSkylightBinder As MJSkylightPropertiesView
@@ -22,7 +22,7 @@ Namespace PropertyControls.EventArgsClasses
     End Class
 
     ''' <summary>A skylight of the rooms dialog is to be deleted: the binder of its values.</summary>
-    Public Class MJDeleteSkylightEventArgs
+    Friend Class MJDeleteSkylightEventArgs
         Inherits EventArgs
 
         Private ReadOnly m_SkylightBinder As MJSkylightPropertiesView
@@ -41,7 +41,7 @@ Namespace PropertyControls.EventArgsClasses
     End Class
 
     ''' <summary>A CSA 2012 skylight is to be deleted: the binder of its values.</summary>
-    Public Class CSA2012DeleteSkylightEventArgs
+    Friend Class CSA2012DeleteSkylightEventArgs
         Inherits EventArgs
 
         Private ReadOnly m_SkylightBinder As CSA2012SkylightPropertiesView
