@@ -239,7 +239,7 @@ Public Class MJLoopCADRoomPropertiesControl
 
 
             If Me.m_entities.Count = 1 And CAD.Application.App.AW.CurrentDocument.RadiantQuickDesign = True Then
-                Me.MjRadiantRoomsDlgControl1.QuickDesignRoomSettings1.Init(New QuickDesignRoomSettings.QuickDesignRoomSettingsBinder(DirectCast(Me.m_entities(0), Room)), Me.IsRadiantConditioned)
+                Me.MjRadiantRoomsDlgControl1.QuickDesignRoomSettings1.Init(New PropertyControls.QuickDesignRoomSettings.QuickDesignRoomSettingsBinder(DirectCast(Me.m_entities(0), Room)), Me.IsRadiantConditioned)
             End If
 
             Me.MjRadiantRoomsDlgControl1.Initialize(Me.m_RadiantProperties, Me.mjGeneralPropertiesView_, Me.mjFloorPropertiesView_, Me._GetHeatlossMethodId)

@@ -176,7 +176,7 @@ Partial Class MJFloorRoomsDlgContro
     End Sub
 
     Private Sub Editor_frm_ButtonEditLoadConstruction_ButtonClick(sender As Object, e As EventArgs) Handles InsulationPlacementTextBoxX.ButtonCustomClick
-        Me.m_FloorBinder.Editor_frm_ButtonEditLoadConstruction(Me)
+        Me.m_FloorBinder.ShowInsulationSlabDlg(Me)
     End Sub
 
     Public Sub DisableDataBindings()
@@ -197,7 +197,7 @@ Partial Class MJFloorRoomsDlgContro
     End Property
 
     Private Sub ButtonEditLoadConstruction_ButtonClick(sender As Object, e As EventArgs) Handles PanelTypeTextBoxX.ButtonCustomClick
-        Me.m_RadiantBinder.Editor_frm_ButtonEditLoadConstruction(Me)
+        Me.m_RadiantBinder.EditPanelConstruction(Me)
     End Sub
 
     Private Sub Editor_frm_ComboBoxExFloorConstructionList_ButtonClick(sender As Object, e As EventArgs) Handles FloorConstructionBuildingConstructionInputTextBox.ButtonClick, CoveringRVBuildingConstructionInputTextBox.ButtonClick

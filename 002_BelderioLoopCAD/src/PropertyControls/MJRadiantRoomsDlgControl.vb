@@ -222,11 +222,11 @@ Friend Class MJRadiantRoomsDlgControl
 	End Sub
 
 	Private Sub PanelTypeTextBox_ButtonCustomClick(sender As Object, e As EventArgs) Handles PanelTypeTextBox.ButtonCustomClick
-		m_RadiantBinder.SelectPanelType(Me)
+		m_RadiantBinder.EditPanelConstruction(Me)
 	End Sub
 
 	Private Sub LayoutSettingsButton2_Click(sender As Object, e As EventArgs) Handles LayoutSettingsButton2.Click
-		m_RadiantBinder.ShowCircuitLayoutEditDialog(Me)
+		m_RadiantBinder.EditCircuitLayout(Me)
 	End Sub
 
 	Private Sub CoveringBuildingConstructionInputTextBox_ButtonClick(sender As Object, e As EventArgs) Handles CoveringBuildingConstructionInputTextBox.ButtonClick

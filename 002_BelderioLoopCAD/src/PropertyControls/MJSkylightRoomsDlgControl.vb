@@ -22,7 +22,7 @@ Friend Class MJSkylightRoomsDlgControl
             Dim control As New MJSkylightPropertiesControl
             AddHandler control.DeleteSkylight, AddressOf TabControl_DeleteSkylight
             control.TabIndex = i + 1
-            control.FillControls(dlv, roomId)
+            control.BindViews(dlv, roomId)
             FlowLayoutPanel1.Controls.Add(control)
             If i <> rpvalues.SkylightTabs.Count - 1 Then
                 control.SeparatorLine.Visible = True
@@ -38,7 +38,7 @@ Friend Class MJSkylightRoomsDlgControl
         For Each control As Control In Me.FlowLayoutPanel1.Controls
             If TypeOf control Is MJSkylightPropertiesControl Then
                 With CType(control, MJSkylightPropertiesControl)
-                    .UpDateControlEntries()
+                    .UpdateView()
                 End With
             End If
 
@@ -73,7 +73,7 @@ Friend Class MJSkylightRoomsDlgControl
 
 
         Dim control As New MJSkylightPropertiesControl
-        control.FillControls(dkv, _roomId)
+        control.BindViews(dkv, _roomId)
 
         AddHandler control.DeleteSkylight, AddressOf TabControl_DeleteSkylight
 

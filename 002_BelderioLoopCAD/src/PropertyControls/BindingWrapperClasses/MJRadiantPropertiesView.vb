@@ -116,7 +116,7 @@ Namespace PropertyControls.BindingWrapperClasses
                     ' unchanged in this dialog and the heating type is Radiant. The Value is cast
                     ' to PanelStructure, so it must hold one.
                     If Not Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.HasMultipleValues And Not Me._mjroomDlgPropertyValues.FloorTab.FloorplanStructureType.IsValueChanged And Me._mjroomDlgPropertyValues.GeneralTab.HeatingTypeProperty.Value Is HeatingType.[Radiant] Then
-                        Return CType(Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.Value, PanelStructure).Name
+                        Return CType(Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.Value, RadiantPanelStructure).Name
                     Else
                         Return String.Empty
                     End If

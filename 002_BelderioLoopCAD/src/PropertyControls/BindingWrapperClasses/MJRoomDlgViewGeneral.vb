@@ -333,12 +333,12 @@ Friend Class MJRoomDlgViewGeneral
     End Property
 
     Private Function HasAnyTabChanged() As Boolean
-        If m_PropertyValues.GeneralTab.method_5 = False Then
-            Return m_PropertyValues.FloorTab.method_1 Or
-     m_PropertyValues.CeilingTab.method_1 Or
-     m_PropertyValues.WallsTab.method_1 Or
-     m_PropertyValues.SkylightTabs.method_1 Or
-     m_PropertyValues.RadiantTab.method_1
+        If m_PropertyValues.GeneralTab.IsHeatingZoneDirty = False Then
+            Return m_PropertyValues.FloorTab.IsHeatlossInvalidated Or
+     m_PropertyValues.CeilingTab.IsHeatlossInvalidated Or
+     m_PropertyValues.WallsTab.IsHeatlossInvalidated Or
+     m_PropertyValues.SkylightTabs.IsSkylightUnHeatedTempVisible Or
+     m_PropertyValues.RadiantTab.IsHeatlossInvalidated
         End If
 
         Return True
@@ -356,7 +356,7 @@ Friend Class MJRoomDlgViewGeneral
                 If m_PropertyValues.GeneralTab.IsManualHeatingLoad.Value Then
 
                     Return m_PropertyValues.GeneralTab.ManualUnitHeatLossProperty.Value
-                ElseIf m_PropertyValues.method_3() = False Then
+                ElseIf m_PropertyValues.IsBacklossesVisible() = False Then
 
                     ' A new RoomCollection and heat loss summary are built on each read.
                     Dim rc As New RoomCollection(m_PropertyValues.Entities)
@@ -605,17 +605,17 @@ Friend Class MJRoomDlgViewGeneral
 
     Public Overrides Function HasChanged() As Boolean
         ' method_0 feeds HasAnyChanged in the collection.
-        Return m_PropertyValues.GeneralTab.method_0
+        Return m_PropertyValues.GeneralTab.HasChanged
     End Function
 
     Public Overrides Function IsHeatlossInvalidated() As Object
         ' method_1 feeds the collection's heat loss check; IsGeneralTabInvalidated returns
         ' method_5 instead.
-        Return m_PropertyValues.GeneralTab.method_1()
+        Return m_PropertyValues.GeneralTab.IsHeatlossInvalidated()
     End Function
 
     Public Function IsGeneralTabInvalidated() As Object
-        Return m_PropertyValues.GeneralTab.method_5()
+        Return m_PropertyValues.GeneralTab.IsHeatingZoneDirty()
     End Function
 
 

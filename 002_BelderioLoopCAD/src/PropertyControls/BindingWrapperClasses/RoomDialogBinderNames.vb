@@ -3,9 +3,12 @@
 
 Namespace PropertyControls.BindingWrapperClasses
 
-    ''' <summary>The room dialog's general tab binder, as the room properties control names it.</summary>
+    ''' <summary>
+    ''' The room dialog's general tab binder, as the room properties control names it; the general
+    ''' rooms control binds it as its GeneralRoomBindingWrapper.
+    ''' </summary>
     Friend Class MJGeneralPropertiesView
-        Inherits MJRoomDlgViewGeneral
+        Inherits GeneralRoomBindingWrapper
 
         ''' <summary>Binds the general tab of values.</summary>
         Public Sub New(values As MJRoomDlgPropertyValues)
