@@ -1,3 +1,5 @@
+Imports Belderio.LoopCAD.ReportFunctions
+Imports Belderio.LoopCAD.MLReportFunctions
 Imports Belderio.Radiant.GenericMaterials.MLFramework
 Imports Belderio.Reports
 

@@ -41,7 +41,7 @@ Public Class MLRadiantCoolingSummaryReportItem : Implements Belderio.CAD.Applica
             ' The residential heat-loss message is added only in commercial mode when heat
             ' loss is computed, not entered manually.
             If CAD.Application.App.AW.CurrentDocument.DesignSettings.IsCommercialMode = True AndAlso Not CAD.Application.App.AW.CurrentDocument.DesignSettings.IsManualHeatloss Then
-                Report.Disclaimer &= Commercial.ResidentialCommercialConverter.ResidentialHeatLossReportMessage() & vbNewLine & vbNewLine
+                Report.Disclaimer &= Commercial.ResidentialCommercialConverter.ResidentialHeatLossReportMessage & vbNewLine & vbNewLine
             End If
 
             Report.GeneralDisclaimer = My.Resources.BelderioDisclaimer
