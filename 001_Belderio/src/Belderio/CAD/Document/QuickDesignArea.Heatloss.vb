@@ -215,6 +215,7 @@ Namespace Belderio.CAD.Document
             hs.Area = Area
             hs.InteriorArea = Area
             hs.RoomTemperature = HeatingDesignTemperature
+            hs.Volume = Volume
             If InfiltrationHeatloss IsNot Nothing AndAlso InfiltrationHeatloss.SensibleHeatloss IsNot Nothing Then hs.InfiltrationLoss = InfiltrationHeatloss.SensibleHeatloss
             If IsManualHeatloss Then
                 hs.AdditionalLoss = ManualUnitHeatLoss * Area + m_AdditionalLoss
