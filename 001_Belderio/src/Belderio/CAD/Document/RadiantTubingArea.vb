@@ -77,6 +77,14 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The radiant panel chosen for the area (its structure, tube and spacing settings), or Nothing.</summary>
+        Public ReadOnly Property RadiantPanel As Radiant.RadiantPanel
+            Get
+                If Panel Is Nothing Then Return Nothing
+                Return Panel.RadiantPanel
+            End Get
+        End Property
+
         ' The floor panel of the area, or Nothing.
         Private ReadOnly Property Panel As RoomFloorRadiantPanel
             Get
