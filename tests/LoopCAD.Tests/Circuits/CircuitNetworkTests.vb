@@ -94,6 +94,42 @@ Namespace Circuits
             Assert.True(list.AnyVariableDeltaT)
         End Sub
 
+        <Fact>
+        Public Sub RequiredSupplyTemperatureCoversTheAreasAndTheWarmestRoom()
+            Dim F = UnitTemperature.Fahernheit
+            Dim bath As New Room("Bath", New RectangleG(0, 0, 120, 96).Polygon) With {.HeatingDesignTemperature = 70 * F}
+            bath.FloorRadiantPanel.Heating_RequiredUnitPanelOutput = 50 * UnitPowerFlux.Watts_Per_m2
+            Dim c As New Circuit With {.Heating_DesignDeltaT = 20 * UnitTemperatureDiff.Fahernheit}
+            Dim inBath As New RadiantTubingArea With {.Circuit = c, .Room = bath, .Area = 10 * UnitArea.Meters2,
+                .Heating_TemperatureAverageRequired = 95 * F, .Cooling_SupplyTempRequired = 60 * F,
+                .Heating_ActualUnitOutput = 60 * UnitPowerFlux.Watts_Per_m2, .Heating_Backloss = 100 * UnitPower.Watts}
+            Dim passing As New RadiantTubingArea With {.Circuit = c, .Heating_TemperatureAverageRequired = 85 * F, .Cooling_SupplyTempRequired = 58 * F}
+            Assert.Null(c.Heating_SupplyTempRequired)
+            c.TubingAreas.Add(inBath)
+            c.TubingAreas.Add(passing)
+
+            ' The highest mean temperature needed plus half the design drop.
+            Assert.Equal(105.0, c.Heating_SupplyTempRequired.ConvertTo(F), 6)
+            Assert.Equal(58.0, c.Cooling_SupplyTempRequired.ConvertTo(F), 6)
+            ' Never below the warmest room plus the design drop, nor below 75 F.
+            inBath.Heating_TemperatureAverageRequired = 60 * F
+            passing.Heating_TemperatureAverageRequired = 50 * F
+            Assert.Equal(90.0, c.Heating_SupplyTempRequired.ConvertTo(F), 6)
+            inBath.Room = Nothing
+            Assert.Equal(75.0, c.Heating_SupplyTempRequired.ConvertTo(F), 6)
+            inBath.Room = bath
+
+            ' 600 W given where 500 W is needed, with 100 W back loss: the design load counts only what is needed.
+            Assert.Equal(600.0, c.Heating_TotalActualDesignPower.ConvertTo(UnitPower.Watts), 6)
+            Assert.Equal(700.0, c.Heating_capacity.ConvertTo(UnitPower.Watts), 6)
+            Dim other As New Circuit
+            other.TubingAreas.Add(New RadiantTubingArea With {.Circuit = other, .Heating_TemperatureAverageRequired = 120 * F, .Cooling_SupplyTempRequired = 62 * F})
+            Dim list As New CircuitsCollection({c, other})
+            Assert.Equal(130.0, list.MaxRequiredSupplyTemp.ConvertTo(F), 6)
+            Assert.Equal(58.0, list.Cooling_MinRequiredSupplyTemp.ConvertTo(F), 6)
+            Assert.Equal(700.0, list.TotalRadiantOuputAtPeak.ConvertTo(UnitPower.Watts), 6)
+        End Sub
+
     End Class
 
 End Namespace

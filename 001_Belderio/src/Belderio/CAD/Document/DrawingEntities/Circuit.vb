@@ -111,6 +111,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public Overrides Function Clone() As CADEntity
             Dim c = DirectCast(MyBase.Clone(), Circuit)
             c.m_Polyline = m_Polyline.Clone()
+            c.m_TubingAreas = Nothing
             Return c
         End Function
 #End Region
