@@ -60,6 +60,8 @@ Namespace Circuits
         Public Sub CircuitTemperaturesFollowTheLeavingWater()
             Dim supply As New WaterTemperatureSupply("S") With {.Heating_Temperature = 120 * UnitTemperature.Fahernheit, .Cooling_Temperature = 55 * UnitTemperature.Fahernheit}
             Dim c As New Circuit With {.Manifold = New Manifold With {.WaterTemperatureSupply = supply}}
+            ' No drop until the leaving temperature is worked out.
+            Assert.Equal(0.0, c.Heating_ActualDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit), 6)
             c.Heating_Tout = 100 * UnitTemperature.Fahernheit
             Assert.Equal(20.0, c.Heating_ActualDeltaT.ConvertTo(UnitTemperatureDiff.Fahernheit), 6)
             Assert.Equal(110.0, c.Heating_ActualAverageTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)

@@ -12,6 +12,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_ShowSpacing As Boolean
         Private m_DisplayDesignSpacing1 As Measure(Of UnitLength)
         Private m_DisplayDesignSpacing2 As Measure(Of UnitLength)
+        Private m_Heating_ToutSet As Boolean
+        Private m_Cooling_ToutSet As Boolean
 #End Region
 
 #Region "Results"

@@ -123,6 +123,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_Heating_Tout = value.ConvertTo(UnitTemperature.Fahernheit)
+                m_Heating_ToutSet = True
             End Set
         End Property
 
@@ -133,13 +134,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_Cooling_Tout = value.ConvertTo(UnitTemperature.Fahernheit)
+                m_Cooling_ToutSet = True
             End Set
         End Property
 
-        ''' <summary>The supply-to-return temperature drop in heating: supply minus Heating_Tout (the value set last when there is no supply).</summary>
+        ''' <summary>The supply-to-return temperature drop in heating: supply minus Heating_Tout once that is set (else the value set last).</summary>
         Public Property Heating_ActualDeltaT As Measure(Of UnitTemperatureDiff)
             Get
-                If Heating_SupplyTemperature IsNot Nothing Then Return Heating_SupplyTemperature - Heating_Tout
+                If m_Heating_ToutSet AndAlso Heating_SupplyTemperature IsNot Nothing Then Return Heating_SupplyTemperature - Heating_Tout
                 Return m_Heating_ActualDeltaT * UnitTemperatureDiff.Fahernheit
             End Get
             Set(value As Measure(Of UnitTemperatureDiff))
@@ -158,10 +160,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The supply-to-return temperature rise in cooling: Cooling_Tout minus supply (the value set last when there is no supply).</summary>
+        ''' <summary>The supply-to-return temperature rise in cooling: Cooling_Tout minus supply once that is set (else the value set last).</summary>
         Public Property Cooling_ActualDeltaT As Measure(Of UnitTemperatureDiff)
             Get
-                If Cooling_SupplyTemperature IsNot Nothing Then Return Cooling_Tout - Cooling_SupplyTemperature
+                If m_Cooling_ToutSet AndAlso Cooling_SupplyTemperature IsNot Nothing Then Return Cooling_Tout - Cooling_SupplyTemperature
                 Return m_Cooling_ActualDeltaT * UnitTemperatureDiff.Fahernheit
             End Get
             Set(value As Measure(Of UnitTemperatureDiff))
