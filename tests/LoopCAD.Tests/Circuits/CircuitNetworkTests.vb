@@ -81,15 +81,16 @@ Namespace Circuits
             Dim b As New Circuit With {.Manifold = m2, .Headloss = 2 * UnitPressure.Psi}
             Dim c As New Circuit With {.Manifold = m1, .Headloss = 1 * UnitPressure.Psi}
             m2.SupplyReturnInfo.TubeHeadloss = 1.5 * UnitPressure.Psi
+            m2.BodyHeadloss = 0.5 * UnitPressure.Psi
             Dim list As New CircuitsCollection({a, b, c})
 
             list.RenumberCircuits("Circuit", " ", 5)
             Assert.Equal({5, 5, 6}, list.Select(Function(x) x.Number).ToArray())
             Assert.Equal("Circuit 6", c.Name)
 
-            ' Head loss to the supply adds the manifold's supply and return piping.
-            Assert.Equal(3.5, b.HeadlossToSupply.ConvertTo(UnitPressure.Psi), 6)
-            Assert.Equal(3.5, list.MaxHeadlossToSupply.ConvertTo(UnitPressure.Psi), 6)
+            ' Head loss to the supply adds the manifold's body and supply and return piping.
+            Assert.Equal(4.0, b.HeadlossToSupply.ConvertTo(UnitPressure.Psi), 6)
+            Assert.Equal(4.0, list.MaxHeadlossToSupply.ConvertTo(UnitPressure.Psi), 6)
 
             Assert.False(list.AnyVariableDeltaT)
             c.DeltaTMode = CircuitDeltaTMode.ManualFlow

@@ -55,13 +55,15 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         ''' <summary>
         ''' The head loss from the supply through the circuit and back: the circuit's own plus its
-        ''' manifold's supply and return piping; Nothing while the circuit's head loss is unknown.
+        ''' manifold's body and supply and return piping; Nothing while the circuit's head loss is unknown.
         ''' </summary>
         Public ReadOnly Property HeadlossToSupply As Measure(Of UnitPressure)
             Get
                 If Headloss Is Nothing Then Return Nothing
                 Dim total As Measure(Of UnitPressure) = Headloss
-                If m_Manifold IsNot Nothing AndAlso m_Manifold.SupplyReturnInfo IsNot Nothing Then total = total + m_Manifold.SupplyReturnInfo.TotalHeadloss
+                If m_Manifold Is Nothing Then Return total
+                If m_Manifold.BodyHeadloss IsNot Nothing Then total = total + m_Manifold.BodyHeadloss
+                If m_Manifold.SupplyReturnInfo IsNot Nothing Then total = total + m_Manifold.SupplyReturnInfo.TotalHeadloss
                 Return total
             End Get
         End Property
