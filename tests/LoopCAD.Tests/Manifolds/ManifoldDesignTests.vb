@@ -24,11 +24,12 @@ Namespace Manifolds
         End Function
 
         <Fact>
-        Public Sub SupplyTemperatureIsTheHighestItsServingManifoldsNeedUntilTheUserSetsOne()
+        Public Sub SupplyReadsWhatItsManifoldsNeedUntilATemperatureIsSetAndAgainOnceTheDesignsIsCleared()
             Dim doc As New CADDocument
             Dim fp = doc.Floorplans.CreateFloorplan("Main")
+            Dim supplies = doc.RadiantHeatingSystem.WaterTempSupplies
             Dim supply As New WaterTemperatureSupply("S")
-            doc.RadiantHeatingSystem.WaterTempSupplies.Add(supply)
+            supplies.Add(supply)
             Dim m1 = AddManifold(fp, "M1", 0), m2 = AddManifold(fp, "M2", 200)
             Dim empty As New Manifold("M3", New PointG(400, 0))
             fp.Entities.Add(empty)
@@ -43,13 +44,18 @@ Namespace Manifolds
             Assert.Equal(110.0, all.Heating_LowestRequiredTemp.ConvertTo(UnitTemperature.Fahernheit), 6)
             Assert.Equal(15.0, all.Heating_TemperatureRange.ConvertTo(UnitTemperatureDiff.Fahernheit), 6)
             Assert.Equal(125.0, supply.Heating_Temperature.ConvertTo(UnitTemperature.Fahernheit), 6)
-            ' Moving the hotter manifold to another supply makes this one work its temperature out again.
+            ' The design holds the supply at 120 °F (its maximum): that stands until it is cleared.
+            supply.Heating_Temperature = F(120)
+            Assert.Equal(120.0, supply.Heating_Temperature.ConvertTo(UnitTemperature.Fahernheit), 6)
             Dim other As New WaterTemperatureSupply("T")
-            doc.RadiantHeatingSystem.WaterTempSupplies.Add(other)
+            supplies.Add(other)
             m2.WaterTemperatureSupply = other
+            supplies.ClearCachedTemps()
             Assert.Equal(110.0, supply.Heating_Temperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+            ' The user's temperature survives clearing.
             supply.IsUserHeatingTemp = True
             supply.Heating_Temperature = F(130)
+            supplies.ClearCachedTemps()
             Assert.Equal(130.0, supply.Heating_Temperature.ConvertTo(UnitTemperature.Fahernheit), 6)
         End Sub
 

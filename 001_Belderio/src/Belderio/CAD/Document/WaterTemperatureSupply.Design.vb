@@ -3,8 +3,8 @@ Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
-    ' What the design works out for a water temperature supply: the temperatures its manifolds
-    ' need (kept until ClearCachedTemp), its load and head loss.
+    ' What the design works out for a water temperature supply: its temperatures (kept until
+    ' ClearCachedTemp, then those its manifolds need), its load and head loss.
     Partial Public Class WaterTemperatureSupply
 
         Private m_WaterTempID As String = String.Empty
@@ -12,6 +12,8 @@ Namespace Belderio.CAD.Document
         Private m_MaxHeadloss As Measure(Of UnitPressure)
         Private m_CachedHeatingTemp As Measure(Of UnitTemperature)
         Private m_CachedCoolingTemp As Measure(Of UnitTemperature)
+        Private m_HeatingTempWorkedOut As Boolean
+        Private m_CoolingTempWorkedOut As Boolean
 
         ''' <summary>The key the supply is listed under (in a quick design, "1", "2" ...); the text of its ID unless set.</summary>
         Public Property WaterTempID As String
@@ -56,9 +58,9 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>
-        ''' The heating temperature the design gives the supply: the highest required supply
-        ''' temperature of its manifolds (worked out once, until ClearCachedTemp), or Nothing when
-        ''' none is worked out.
+        ''' The heating temperature the supply's manifolds need: the highest required supply
+        ''' temperature of those serving circuits (worked out once, until ClearCachedTemp), or
+        ''' Nothing when none is worked out.
         ''' </summary>
         Protected Function CalculatedHeatingTemperature() As Measure(Of UnitTemperature)
             If m_CachedHeatingTemp Is Nothing Then m_CachedHeatingTemp = Manifolds.Heating_HighestRequiredTemp
@@ -66,9 +68,9 @@ Namespace Belderio.CAD.Document
         End Function
 
         ''' <summary>
-        ''' The cooling temperature the design gives the supply: the lowest required cooling supply
-        ''' temperature of its manifolds that serve circuits (worked out once, until
-        ''' ClearCachedTemp), or Nothing when none is worked out.
+        ''' The cooling temperature the supply's manifolds need: the lowest required cooling supply
+        ''' temperature of those serving circuits (worked out once, until ClearCachedTemp), or
+        ''' Nothing when none is worked out.
         ''' </summary>
         Protected Function CalculatedCoolingTemperature() As Measure(Of UnitTemperature)
             If m_CachedCoolingTemp Is Nothing Then
@@ -81,10 +83,15 @@ Namespace Belderio.CAD.Document
             Return m_CachedCoolingTemp
         End Function
 
-        ''' <summary>Forgets the temperatures worked out from the manifolds, so they are worked out again when next read.</summary>
+        ''' <summary>
+        ''' Forgets the temperatures the design gave the supply (not the user's): until it gives new
+        ''' ones, the supply reads what its manifolds need, worked out again when next read.
+        ''' </summary>
         Public Sub ClearCachedTemp()
             m_CachedHeatingTemp = Nothing
             m_CachedCoolingTemp = Nothing
+            m_HeatingTempWorkedOut = False
+            m_CoolingTempWorkedOut = False
         End Sub
 
         ''' <summary>

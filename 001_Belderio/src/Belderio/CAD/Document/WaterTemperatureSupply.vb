@@ -104,25 +104,27 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The supply water temperature in heating: the user's when set, else the design's (the highest its manifolds need), else the last one set.</summary>
+        ''' <summary>The supply water temperature in heating: the one set (by the user or the design); once the design's is cleared, the highest its manifolds need.</summary>
         Public Property Heating_Temperature As Measure(Of UnitTemperature)
             Get
-                If Not m_IsUserHeatingTemp AndAlso CalculatedHeatingTemperature() IsNot Nothing Then Return CalculatedHeatingTemperature()
+                If Not m_IsUserHeatingTemp AndAlso Not m_HeatingTempWorkedOut AndAlso CalculatedHeatingTemperature() IsNot Nothing Then Return CalculatedHeatingTemperature()
                 Return New Measure(Of UnitTemperature)(m_Heating_Temperature, UnitTemperature.Fahernheit)
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_Heating_Temperature = value.ConvertTo(UnitTemperature.Fahernheit)
+                m_HeatingTempWorkedOut = True
             End Set
         End Property
 
-        ''' <summary>The supply water temperature in cooling: the user's when set, else the design's (the lowest its manifolds need), else the last one set.</summary>
+        ''' <summary>The supply water temperature in cooling: the one set (by the user or the design); once the design's is cleared, the lowest its manifolds need.</summary>
         Public Property Cooling_Temperature As Measure(Of UnitTemperature)
             Get
-                If Not m_IsUserCoolingTemp AndAlso CalculatedCoolingTemperature() IsNot Nothing Then Return CalculatedCoolingTemperature()
+                If Not m_IsUserCoolingTemp AndAlso Not m_CoolingTempWorkedOut AndAlso CalculatedCoolingTemperature() IsNot Nothing Then Return CalculatedCoolingTemperature()
                 Return New Measure(Of UnitTemperature)(m_Cooling_Temperature, UnitTemperature.Fahernheit)
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_Cooling_Temperature = value.ConvertTo(UnitTemperature.Fahernheit)
+                m_CoolingTempWorkedOut = True
             End Set
         End Property
 

@@ -281,9 +281,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Return m_WaterTemperatureSupply
             End Get
             Set(value As WaterTemperatureSupply)
-                If m_WaterTemperatureSupply IsNot Nothing Then m_WaterTemperatureSupply.ClearCachedTemp()
                 m_WaterTemperatureSupply = value
-                If value IsNot Nothing Then value.ClearCachedTemp()
             End Set
         End Property
 

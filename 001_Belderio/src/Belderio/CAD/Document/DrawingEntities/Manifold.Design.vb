@@ -111,25 +111,23 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The heating supply temperature the manifold's circuits need, as worked out. Changing it makes the supply work its temperature out again.</summary>
+        ''' <summary>The heating supply temperature the manifold's circuits need, as worked out.</summary>
         Public Property Heating_SupplyTempRequired As Measure(Of UnitTemperature)
             Get
                 Return m_Heating_SupplyTempRequired
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_Heating_SupplyTempRequired = value
-                If m_WaterTemperatureSupply IsNot Nothing Then m_WaterTemperatureSupply.ClearCachedTemp()
             End Set
         End Property
 
-        ''' <summary>The cooling supply temperature the manifold's circuits need, as worked out. Changing it makes the supply work its temperature out again.</summary>
+        ''' <summary>The cooling supply temperature the manifold's circuits need, as worked out.</summary>
         Public Property Cooling_SupplyTempRequired As Measure(Of UnitTemperature)
             Get
                 Return m_Cooling_SupplyTempRequired
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_Cooling_SupplyTempRequired = value
-                If m_WaterTemperatureSupply IsNot Nothing Then m_WaterTemperatureSupply.ClearCachedTemp()
             End Set
         End Property
 
@@ -194,8 +192,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' The water temperature head losses are worked out at: the quick design's mean temperature
         ''' when there is one, else the mean of the supply (or, without one, the required supply)
         ''' temperature and the leaving temperature, the supply less half the temperature drop in
-        ''' heating and plus half the rise in cooling. The drop is the largest of the circuits,
-        ''' or the design drop before the circuits are worked out.
+        ''' heating and plus half the rise in cooling. The drop is the largest the design worked
+        ''' out for the circuits, or the design drop before the design runs.
         ''' </summary>
         Public ReadOnly Property HeadLossCalculationTemp As Measure(Of UnitTemperature)
             Get
@@ -203,13 +201,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 If PrimaryDesignMode = RadiantDesignMode.Cooling AndAlso IsRadiantCooling Then
                     Dim supply = If(Cooling_SupplyTemperature, m_Cooling_SupplyTempRequired)
                     If supply Is Nothing Then Return Nothing
-                    Dim rise = Cooling_MaxDeltaT
+                    Dim rise = m_Cooling_MaxDeltaTCalc
                     If rise Is Nothing OrElse rise.RawValue <= 0 Then rise = Cooling_DesignDeltaT
                     Return supply + rise / 2
                 End If
                 Dim hot = If(Heating_SupplyTemperature, m_Heating_SupplyTempRequired)
                 If hot Is Nothing Then Return Nothing
-                Dim drop = Heating_MaxDeltaT
+                Dim drop = m_Heating_MaxDeltaTCalc
                 If drop Is Nothing OrElse drop.RawValue <= 0 Then drop = Heating_DesignDeltaT
                 Return hot - drop / 2
             End Get
@@ -231,7 +229,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>
         ''' Forgets what the last design worked out (flows, loads, required temperatures, head
         ''' losses, zones and actuators), so the manifold's values follow its circuits until the
-        ''' design runs again; its supply works its temperatures out again too.
+        ''' design runs again; its supply forgets the temperatures worked out for it too.
         ''' </summary>
         Public Sub ResetCachedData()
             m_FlowRateCalc = Nothing
