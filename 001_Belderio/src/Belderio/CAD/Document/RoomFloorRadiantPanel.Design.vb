@@ -211,7 +211,7 @@ Namespace Belderio.CAD.Document
         ''' The supply water temperature the area needs: the one worked out when set, else the mean
         ''' water temperature needed plus half the panel's design drop. Nothing until a mean is known.
         ''' </summary>
-        Public ReadOnly Property RequiredSupplyWaterTemp As Measure(Of UnitTemperature)
+        Public Overrides ReadOnly Property RequiredSupplyWaterTemp As Measure(Of UnitTemperature)
             Get
                 If Heating_RequiredSupplyWaterTemp IsNot Nothing Then Return Heating_RequiredSupplyWaterTemp
                 If Heating_DesignRequiredWaterTemp Is Nothing Then Return Nothing

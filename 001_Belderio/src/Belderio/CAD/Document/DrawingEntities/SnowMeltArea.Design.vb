@@ -288,7 +288,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The supply water temperature the slab needs.</summary>
         Private ReadOnly Property QuickDesignHeatingRequiredSupplyTemp As Measure(Of UnitTemperature) Implements IQuickDrawingDesignPanelInfo.Heating_RequiredSupplyTemp
             Get
-                Return RadiantPanel.Heating_RequiredSupplyWaterTemp
+                Return RadiantPanel.RequiredSupplyWaterTemp
             End Get
         End Property
 
