@@ -4,29 +4,18 @@ Namespace Belderio.CAD.Document
 
     ''' <summary>
     ''' A water temperature of a quick design (an entry of its QuickDesignSettings.WaterTemps): the
-    ''' temperature the quick design manifolds keyed to its WaterTempID are supplied at.
+    ''' temperature the quick design manifolds keyed to its WaterTempID (the supply's) are supplied at.
     ''' </summary>
     <Serializable()>
     Public Class QuickDesignWaterTemp
         Inherits WaterTemperatureSupply
 
-        Private m_WaterTempID As String = ""
         Private m_Temperature As Measure(Of UnitTemperature)
 
         ''' <summary>Makes a water temperature of the document's quick design, with no temperature yet.</summary>
         Public Sub New(ByVal document As CADDocument)
             Me.Document = document
         End Sub
-
-        ''' <summary>The key the quick design manifolds name the water temperature by ("1", "2" ...).</summary>
-        Public Property WaterTempID As String
-            Get
-                Return m_WaterTempID
-            End Get
-            Set(value As String)
-                m_WaterTempID = If(value, "")
-            End Set
-        End Property
 
         ''' <summary>
         ''' The supply temperature, or Nothing until one is given; setting one also sets the
