@@ -35,8 +35,8 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>True when a connector of the system joins the path: a pipe of that system, or a duct.</summary>
         Private Shared Function IsOfSystem(ByVal path As PathEntityBase, ByVal domain As ConnectorSystemDomain) As Boolean
-            If TypeOf path Is Pipe Then Return DirectCast(path, Pipe).Domain = domain
-            If TypeOf path Is AirDuct Then Return domain = ConnectorSystemDomain.Ducting
+            If TypeOf path Is Pipe Then Return DirectCast(path, Pipe).Domain.IsSameSystem(domain)
+            If TypeOf path Is AirDuct Then Return domain.IsSameSystem(ConnectorSystemDomain.Ducting)
             Return False
         End Function
 

@@ -71,10 +71,10 @@ Namespace Belderio.CAD.Document
         End Property
 #End Region
 
-        ''' <summary>True for the pipes of the network's system, or for ducts when it is the duct system.</summary>
+        ''' <summary>True for the pipes of the network's system (any side of it), or for ducts when it is the duct system.</summary>
         Private Function IsInSystem(ByVal path As PathEntityBase) As Boolean
-            If TypeOf path Is Pipe Then Return DirectCast(path, Pipe).Domain = m_Domain
-            If TypeOf path Is AirDuct Then Return m_Domain = ConnectorSystemDomain.Ducting
+            If TypeOf path Is Pipe Then Return DirectCast(path, Pipe).Domain.IsSameSystem(m_Domain)
+            If TypeOf path Is AirDuct Then Return m_Domain.IsSameSystem(ConnectorSystemDomain.Ducting)
             Return False
         End Function
 
@@ -143,7 +143,7 @@ Namespace Belderio.CAD.Document
                 If TypeOf e Is PathEntityBase Then Continue For
                 Dim connectors = e.Connectors
                 If connectors Is Nothing Then Continue For
-                For Each c In connectors.FilterByDomain(m_Domain)
+                For Each c In connectors.Where(Function(x) x.Domain.IsSameSystem(m_Domain))
                     Dim v = vertexOf(c.Point, Connector.Tolerance, False)
                     If v < 0 Then Continue For
                     Dim d = Demand(e)
