@@ -141,6 +141,7 @@ Namespace Belderio.HeatLoss.CSA2012
             Dim houseL = totalVolume * 1000.0
             building.VentilationHeating.AirChanges = If(houseL > 0, building.VentilationHeating.TotalFlowRate().ConvertTo(UnitVolumetricFlowRate.Liters_Per_s) * 3600.0 / houseL, 0)
             building.VentilationCooling.AirChanges = If(houseL > 0, building.VentilationCooling.TotalFlowRate().ConvertTo(UnitVolumetricFlowRate.Liters_Per_s) * 3600.0 / houseL, 0)
+            CalculateAirFlows(building)
         End Sub
 
         Private Shared Sub CalculateRoom(rm As Room, building As CSABuilding, volumeShare As Double, houseFlowLs As Double)

@@ -35,6 +35,7 @@ Namespace Belderio.HeatLoss.CSA2012
         <Description("Conditioned space")> ConditionedSpace = 1
         <Description("Unconditioned space")> UnconditionedSpace = 2
         <Description("Attic")> Attic = 3
+        <Description("Not defined")> NotDefined = 4
     End Enum
 
     ''' <summary>Soil around the foundation, by thermal conductivity.</summary>

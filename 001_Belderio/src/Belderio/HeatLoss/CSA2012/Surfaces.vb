@@ -137,6 +137,7 @@ Namespace Belderio.HeatLoss.CSA2012
                         result.Add(found)
                     End If
                     found.Add(e.NetArea, e.HeatLoss, e.HeatGain)
+                    If TypeOf e Is Floor Then found.InsulationRV = CType(CObj(e), Floor).RvBelowTubing
                 Next
                 Return result
             End Get
