@@ -456,7 +456,7 @@ Public Class CSAReportsData
 				Next
 			Else
 				'list each skylight separately.
-				For Each skylightItem As Skylight In room.Ceilings.Skylights
+				For Each skylightItem As CSA2012.Skylight In room.Ceilings.Skylights
 					Dim construction As BuildingGlazingConstruction = skylightItem.Construction
 					If skylightItem.Area > UnitArea.Zero And Not skylightItem.Area.ApproxEqualTo(UnitArea.Zero, Tolerance) Then Summaries.Add(New CSAGlazingSummary(construction.Description, construction.Rv, skylightItem.Area, skylightItem.Heatloss, skylightItem.HeatGain, Belderio.EnumHelper.EnumHelper.GetDescription(skylightItem.Exposure), construction.SHGC, "Skylights"))
 				Next

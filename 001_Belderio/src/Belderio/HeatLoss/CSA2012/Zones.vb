@@ -78,26 +78,25 @@ Namespace Belderio.HeatLoss.CSA2012
             End Set
         End Property
 
-        ''' <summary>Lowest to highest heating design temperature of the rooms, °C ("21 °C" where all agree).</summary>
-        Public ReadOnly Property IndoorHeatingTempRange As String
+        ''' <summary>Lowest to highest heating design temperature of the rooms.</summary>
+        Public ReadOnly Property IndoorHeatingTempRange As ManualJ.JTemperatureRange
             Get
-                Return Range(m_Rooms.Where(Function(r) r.HeatingDesignTemperature IsNot Nothing).Select(Function(r) SI.C(r.HeatingDesignTemperature)))
+                Return Range(m_Rooms.Select(Function(r) r.HeatingDesignTemperature))
             End Get
         End Property
 
-        ''' <summary>Lowest to highest cooling design temperature of the rooms, °C.</summary>
-        Public ReadOnly Property IndoorCoolingTempRange As String
+        ''' <summary>Lowest to highest cooling design temperature of the rooms.</summary>
+        Public ReadOnly Property IndoorCoolingTempRange As ManualJ.JTemperatureRange
             Get
-                Return Range(m_Rooms.Where(Function(r) r.CoolingDesignTemperature IsNot Nothing).Select(Function(r) SI.C(r.CoolingDesignTemperature)))
+                Return Range(m_Rooms.Select(Function(r) r.CoolingDesignTemperature))
             End Get
         End Property
 
-        Private Shared Function Range(values As IEnumerable(Of Double)) As String
-            Dim list = values.ToList
-            If list.Count = 0 Then Return ""
-            Dim lo = list.Min, hi = list.Max
-            If Math.Abs(hi - lo) < 0.05 Then Return lo.ToString("0.#", CultureInfo.CurrentCulture) & " °C"
-            Return lo.ToString("0.#", CultureInfo.CurrentCulture) & " - " & hi.ToString("0.#", CultureInfo.CurrentCulture) & " °C"
+        ' The lowest and highest of the temperatures given (both Nothing when none is given).
+        Private Shared Function Range(values As IEnumerable(Of Measure(Of UnitTemperature))) As ManualJ.JTemperatureRange
+            Dim list = values.Where(Function(t) t IsNot Nothing).OrderBy(Function(t) SI.C(t)).ToList
+            If list.Count = 0 Then Return New ManualJ.JTemperatureRange(Nothing, Nothing)
+            Return New ManualJ.JTemperatureRange(list.First, list.Last)
         End Function
     End Class
 
