@@ -111,6 +111,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public Overrides Function Clone() As CADEntity
             Dim c = DirectCast(MyBase.Clone(), Circuit)
             c.m_Polyline = m_Polyline.Clone()
+            c.m_TubingAreas = Nothing
             Return c
         End Function
 #End Region
@@ -281,9 +282,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Return m_WaterTemperatureSupply
             End Get
             Set(value As WaterTemperatureSupply)
-                If m_WaterTemperatureSupply IsNot Nothing Then m_WaterTemperatureSupply.ClearCachedTemp()
                 m_WaterTemperatureSupply = value
-                If value IsNot Nothing Then value.ClearCachedTemp()
             End Set
         End Property
 
