@@ -180,7 +180,7 @@ Namespace PropertyControls
 
 
                 'Calculation method
-                Dim calcMethod As String = ControlPropertyUtilities.GetCalculationMethodText(projectTemplate.DesignSettings, projectTemplate.RadiantDefaults, iprojectTemplateProjectType, True)
+                Dim calcMethod As String = ControlPropertyUtilities.GetMethodDisplayName(projectTemplate.DesignSettings, projectTemplate.RadiantDefaults, iprojectTemplateProjectType, True)
                 rcntText += "Calculation Method: " + calcMethod & "<br />"
 
 

@@ -447,7 +447,7 @@ Namespace PropertyViews
             Get
                 If MyZone.Document.RadiantHeatingSystem.IsRadiantDesignValid Then
 
-                    Return MyZoneSummaryView.LoadText
+                    Return MyZoneSummaryView.RHLoadText
                 Else
                     Return String.Empty
                 End If

@@ -53,7 +53,7 @@ Public Class ProjectSummaryControl
         lblUnitVal.Text = caddocument.DesignUnits.Name
         ' Drawing-only projects have no load calculation, so the method shows as "None".
         If Not caddocument.DesignSettings.DrawingOnly Then
-            lblHeatlossVal.Text = ControlPropertyUtilities.GetLoadMethodText(
+            lblHeatlossVal.Text = ControlPropertyUtilities.GetMethodDisplayName(
                 caddocument.DesignSettings, caddocument.RadiantDesignDefaults, Belderio.LoopCAD.ProjectTemplates.ProjectTypes.ProjectTypes.GetProjectType(caddocument.DesignSettings, caddocument.RadiantDesignDefaults), False)
         Else
             lblHeatlossVal.Text = "None"
