@@ -158,7 +158,7 @@ Public Class ManifoldPropertyView : Inherits PropertyViewEntityBase
     <Category(MANIFOLDCATEGORY)>
     Public ReadOnly Property Rooms As String
         Get
-            Return Manifold.RoomsServed.NamesList
+            Return Manifold.RoomsServed.Names
         End Get
     End Property
 
