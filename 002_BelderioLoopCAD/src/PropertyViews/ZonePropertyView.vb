@@ -228,7 +228,7 @@ Namespace PropertyViews
                 ' come from the zone's panels, not its circuits.
                 If CAD.Application.App.AW.CurrentDocument.RadiantQuickDesign Then
                     Dim myCollection As New Units.MeasureCollection(Of Units.UnitTemperature)
-                    For Each info In MyZone.QDPanels
+                    For Each info As CAD.Document.IQuickDrawingDesignPanelInfo In MyZone.QDPanels
                         ' Panels without a heating water temperature are skipped, so they do not
                         ' widen the range.
                         If info.Heating_ActualWaterTemp IsNot Nothing Then
@@ -258,7 +258,7 @@ Namespace PropertyViews
             Get
                 If CAD.Application.App.AW.CurrentDocument.RadiantQuickDesign Then
                     Dim myCollection As New Units.MeasureCollection(Of Units.UnitTemperature)
-                    For Each info In MyZone.QDPanels
+                    For Each info As CAD.Document.IQuickDrawingDesignPanelInfo In MyZone.QDPanels
                     Next
                     Return myCollection.RangeText(LoopCADAddOnBase.MeasureInputTemplates.WaterTemperatureTemplate)
                 ElseIf ValidForRadiantHeating() Then
