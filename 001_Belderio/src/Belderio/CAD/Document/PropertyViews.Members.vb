@@ -139,15 +139,8 @@ Namespace Belderio.CAD.Document
 
     End Class
 
-    ''' <summary>Values of quick design areas and circuit lists the property views show.</summary>
+    ''' <summary>Values of circuit lists the property views show.</summary>
     Public Module PropertyViewExtensions
-
-        ''' <summary>The supply water temperature the area's manifold gives it, or Nothing without a manifold or supply.</summary>
-        <Extension()>
-        Public Function Heating_ActualWaterTemp(ByVal info As IQuickDrawingDesignPanelInfo) As Measure(Of UnitTemperature)
-            If info.Manifold Is Nothing OrElse info.Manifold.WaterTemperatureSupply Is Nothing Then Return Nothing
-            Return info.Manifold.WaterTemperatureSupply.Temperature
-        End Function
 
         ''' <summary>The distinct manifolds of the circuits.</summary>
         <Extension()>
