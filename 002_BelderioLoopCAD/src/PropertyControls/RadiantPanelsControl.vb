@@ -26,7 +26,7 @@ Public Class RadiantPanelsControl
 
         ' Or does not short-circuit, so both flags are read. Either a cooling primary mode or
         ' enabled cooling switches both panel controls to heat/cool mode.
-        If _radiantDesigns.PrimaryDesignMode = RadiantDesignMode.CoolingDesign Or _radiantDesigns.IsCoolingEnabled Then
+        If _radiantDesigns.PrimaryDesignMode = RadiantDesignMode.Cooling Or _radiantDesigns.IsCoolingEnabled Then
             eCoolingMode = PanelConstructionDialog.PanelDialogCoolingMode.HeatCool
         End If
 
