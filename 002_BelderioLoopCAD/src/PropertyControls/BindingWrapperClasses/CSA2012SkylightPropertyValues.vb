@@ -95,7 +95,7 @@ Class CSA2012SkylightPropertyValues
     Public Function IsAttic() As Boolean
         If m_entityColl.Count > 0 Then
             Try
-                Dim fpDrawing As FloorplanDrawing = CType(CType(m_entityColl(0), CADObjectBase).ParentDrawing, FloorplanDrawing)
+                Dim fpDrawing As FloorplanDrawing = CType(CType(m_entityColl(0), DrawingEntities.CADEntity).ParentDrawing, FloorplanDrawing)
                 If Not fpDrawing.FloorplanBelow Is Nothing Then ' if this has a floorplan below (must not have ceilingheight) 
                     Return True
                 End If

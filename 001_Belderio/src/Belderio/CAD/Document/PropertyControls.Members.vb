@@ -3,7 +3,8 @@ Imports Belderio.HeatLoss
 Imports Belderio.Library
 
 ' What the project and rooms dialogs' controls read from the document: the kinds of construction a
-' level can have, a level's heating type, and the cooling zones its rooms are put in.
+' level can have, a level's heating type, the cooling zones its rooms are put in and whether the
+' project is cooled in several zones, panel construction equality, and walls on a room's outline.
 Namespace Belderio.CAD.Document
 
     Partial Public Class FloorplanDrawing
@@ -61,6 +62,41 @@ Namespace Belderio.Radiant
             If a Is Nothing OrElse b Is Nothing Then Return a Is b
             Return a Is b OrElse a.IsEqualTo(b)
         End Function
+
+    End Class
+
+End Namespace
+
+Namespace Belderio.CAD.Document
+
+    Partial Public Class DesignSettings
+
+        Private m_IsCoolingMultiZone As Boolean = True
+
+        ''' <summary>True when the project is cooled in several zones, so each room is put in a cooling zone.</summary>
+        Public Property IsCoolingMultiZone As Boolean
+            Get
+                Return m_IsCoolingMultiZone
+            End Get
+            Set(value As Boolean)
+                m_IsCoolingMultiZone = value
+            End Set
+        End Property
+
+    End Class
+
+End Namespace
+
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    Partial Public Class Wall
+
+        ''' <summary>True when the wall lies on the outline of a room (a room on either side).</summary>
+        Public ReadOnly Property IsRoomBoundary As Boolean
+            Get
+                Return LeftRoom IsNot Nothing OrElse RightRoom IsNot Nothing
+            End Get
+        End Property
 
     End Class
 
