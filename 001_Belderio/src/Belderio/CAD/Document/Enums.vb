@@ -36,6 +36,12 @@ Namespace Belderio.CAD.Document
         Thermostat
         Commercial
         ML_HEATLOSS
+        ''' <summary>A duct design.</summary>
+        Duct
+        ''' <summary>A heat loss project of the heat loss program.</summary>
+        HeatCAD
+        ''' <summary>A quick heat loss and radiant estimate.</summary>
+        QuickHeat
     End Enum
 
     ''' <summary>Whether a radiant design is worked out for heating or for cooling.</summary>
@@ -48,6 +54,10 @@ Namespace Belderio.CAD.Document
         AutoCalculateFlow
         ''' <summary>The mains flow is fixed; circuits share it.</summary>
         FixedMainsFlow
+        ''' <summary>Water temperatures are set as absolute values, not worked out from the loads.</summary>
+        AbsoluteTemperatures
+        ''' <summary>Heating and cooling, with the loads typed in.</summary>
+        Heating_Cooling_ManualLoadInput
     End Enum
 
     ''' <summary>The kind of building a radiant project is for.</summary>
@@ -63,6 +73,14 @@ Namespace Belderio.CAD.Document
         SupplyReturn
         Plumbing
         Ducting
+        ''' <summary>The supply side of the supply and return system (a connector's side).</summary>
+        SupplyReturnSystem_Supply
+        ''' <summary>The return side of the supply and return system (a connector's side).</summary>
+        SupplyReturnSystem_Return
+        ''' <summary>The whole system a hydronic source feeds: the supply and return piping, both sides.</summary>
+        Source_AllSystem
+        ''' <summary>The heating supply and return piping (the supply and return system).</summary>
+        Heating = SupplyReturn
     End Enum
 
     ''' <summary>Which side of a duct system a connector is on.</summary>
@@ -95,6 +113,8 @@ Namespace Belderio.CAD.Document
         AutomaticFromCSA2012Floor
         ''' <summary>Worked out from the panel's parameters.</summary>
         CalculateFromParameters
+        ''' <summary>A percentage of the panel's output, taken as an absolute load.</summary>
+        UseAbsolute
     End Enum
 
 End Namespace

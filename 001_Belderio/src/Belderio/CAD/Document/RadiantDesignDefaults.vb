@@ -8,6 +8,26 @@ Namespace Belderio.CAD.Document
         MinCircuitFlow
         ''' <summary>A smallest water velocity in the tube.</summary>
         MinCircuitVelocity
+        ''' <summary>The smallest flow that keeps the tube's flow turbulent (the laminar Reynolds number).</summary>
+        LaminarCircuitFlow
+        ''' <summary>No smallest flow.</summary>
+        None
+        ''' <summary>Same as MinCircuitFlow.</summary>
+        MinFlow = MinCircuitFlow
+        ''' <summary>Same as MinCircuitFlow.</summary>
+        VolumetricFlowRate = MinCircuitFlow
+        ''' <summary>Same as MinCircuitVelocity.</summary>
+        MinVelocity = MinCircuitVelocity
+        ''' <summary>Same as MinCircuitVelocity.</summary>
+        Velocity = MinCircuitVelocity
+        ''' <summary>Same as MinCircuitVelocity.</summary>
+        VelocityCircuitFlow = MinCircuitVelocity
+        ''' <summary>Same as MinCircuitVelocity.</summary>
+        ByVelocity = MinCircuitVelocity
+        ''' <summary>Same as LaminarCircuitFlow.</summary>
+        LaminarMinFlow = LaminarCircuitFlow
+        ''' <summary>Same as LaminarCircuitFlow.</summary>
+        ReynoldsNumber = LaminarCircuitFlow
     End Enum
 
     ''' <summary>
@@ -364,10 +384,13 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>How pipes are sized automatically.</summary>
-        Public ReadOnly Property AutoPipeSizingSettings As Radiant.Calculations.PipeSizingSettings
+        Public Property AutoPipeSizingSettings As Radiant.Calculations.PipeSizingSettings
             Get
                 Return m_AutoPipeSizingSettings
             End Get
+            Set(value As Radiant.Calculations.PipeSizingSettings)
+                m_AutoPipeSizingSettings = value
+            End Set
         End Property
 
         ''' <summary>The snow melt design settings.</summary>
@@ -381,10 +404,13 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The defaults of the supply and return piping.</summary>
-        Public ReadOnly Property SupplyReturnDefaults As SupplyReturn.SupplyReturnDefaults
+        Public Property SupplyReturnDefaults As SupplyReturn.SupplyReturnDefaults
             Get
                 Return m_SupplyReturnDefaults
             End Get
+            Set(value As SupplyReturn.SupplyReturnDefaults)
+                m_SupplyReturnDefaults = value
+            End Set
         End Property
 
         ''' <summary>A copy of these values, in no document, with its own supply and return defaults.</summary>
@@ -394,6 +420,7 @@ Namespace Belderio.CAD.Document
             c.CircuitDrawSpacingChangedEvent = Nothing
             c.m_SupplyReturnDefaults = New SupplyReturn.SupplyReturnDefaults
             c.m_SupplyReturnDefaults.RestoreState(m_SupplyReturnDefaults.SaveState())
+            c.CloneDefaultPanels(Me)
             Return c
         End Function
 

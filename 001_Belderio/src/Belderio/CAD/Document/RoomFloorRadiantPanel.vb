@@ -14,7 +14,7 @@ Namespace Belderio.CAD.Document
 
         Private ReadOnly m_Owner As Object
         Private m_RadiantPanel As New Radiant.RadiantPanel
-        Private m_RadiantTubingAreas As New Radiant.RadiantModel.RadiantTubingAreaCollection
+        <NonSerialized()> Private m_RadiantTubingAreas As RadiantTubingAreaCollection
 
         ''' <summary>Makes the floor panel of the given area.</summary>
         Public Sub New(ByVal area As IRadiantArea)
@@ -44,7 +44,7 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The panel chosen: its structure, tube and spacing settings.</summary>
-        Public Property RadiantPanel As Radiant.RadiantPanel
+        Public Overrides Property RadiantPanel As Radiant.RadiantPanel
             Get
                 Return m_RadiantPanel
             End Get
@@ -54,11 +54,12 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The tubing areas found in the panel.</summary>
-        Public Property RadiantTubingAreas As Radiant.RadiantModel.RadiantTubingAreaCollection
+        Public Property RadiantTubingAreas As RadiantTubingAreaCollection
             Get
+                If m_RadiantTubingAreas Is Nothing Then m_RadiantTubingAreas = New RadiantTubingAreaCollection
                 Return m_RadiantTubingAreas
             End Get
-            Set(value As Radiant.RadiantModel.RadiantTubingAreaCollection)
+            Set(value As RadiantTubingAreaCollection)
                 m_RadiantTubingAreas = value
             End Set
         End Property
@@ -69,11 +70,12 @@ Namespace Belderio.CAD.Document
         ''' <summary>The area that exchanges heat, as worked out (Nothing until then).</summary>
         Public Property ActiveHeatTransferArea As Measure(Of UnitArea)
 
-        ''' <summary>The heated floor area: the worked-out heat transfer area, else the whole area.</summary>
+        ''' <summary>The heated floor area: the worked-out heat transfer area, else the tubing areas', else the estimate.</summary>
         Public ReadOnly Property HeatedArea As Measure(Of UnitArea)
             Get
                 If ActiveHeatTransferArea IsNot Nothing Then Return ActiveHeatTransferArea
-                Return OwnerArea
+                If RadiantTubingAreas.Count > 0 Then Return ActualHeatedArea
+                Return EstimatedHeatedArea()
             End Get
         End Property
 
@@ -88,10 +90,10 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>Grid points found heated in the last coverage check (world coordinates).</summary>
-        Public Property CachedHeatedGridPoints As PointCollection
+        Public Property CachedHeatedGridPoints As New PointCollection
 
         ''' <summary>Grid points found unheated in the last coverage check (world coordinates).</summary>
-        Public Property CachedUnheatedGridPoints As PointCollection
+        Public Property CachedUnheatedGridPoints As New PointCollection
 
         ''' <summary>The pieces of circuits that lie in the panel's area, as last worked out.</summary>
         Public Property CircuitSegments As CircuitSegmentCollection

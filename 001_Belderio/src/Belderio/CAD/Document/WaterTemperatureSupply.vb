@@ -104,23 +104,27 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The supply water temperature in heating.</summary>
+        ''' <summary>The supply water temperature in heating: the one set (by the user or the design); once the design's is cleared, the highest its manifolds need.</summary>
         Public Property Heating_Temperature As Measure(Of UnitTemperature)
             Get
+                If Not m_IsUserHeatingTemp AndAlso Not m_HeatingTempWorkedOut AndAlso CalculatedHeatingTemperature() IsNot Nothing Then Return CalculatedHeatingTemperature()
                 Return New Measure(Of UnitTemperature)(m_Heating_Temperature, UnitTemperature.Fahernheit)
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_Heating_Temperature = value.ConvertTo(UnitTemperature.Fahernheit)
+                m_HeatingTempWorkedOut = True
             End Set
         End Property
 
-        ''' <summary>The supply water temperature in cooling.</summary>
+        ''' <summary>The supply water temperature in cooling: the one set (by the user or the design); once the design's is cleared, the lowest its manifolds need.</summary>
         Public Property Cooling_Temperature As Measure(Of UnitTemperature)
             Get
+                If Not m_IsUserCoolingTemp AndAlso Not m_CoolingTempWorkedOut AndAlso CalculatedCoolingTemperature() IsNot Nothing Then Return CalculatedCoolingTemperature()
                 Return New Measure(Of UnitTemperature)(m_Cooling_Temperature, UnitTemperature.Fahernheit)
             End Get
             Set(value As Measure(Of UnitTemperature))
                 m_Cooling_Temperature = value.ConvertTo(UnitTemperature.Fahernheit)
+                m_CoolingTempWorkedOut = True
             End Set
         End Property
 
@@ -144,9 +148,13 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>Whether the project's radiant design is for heating or for cooling.</summary>
-        Public ReadOnly Property PrimaryDesignMode As RadiantDesignMode
+        ''' <summary>The supply's design mode when set, else the project's (heating with no project).</summary>
+        Public Property PrimaryDesignMode As RadiantDesignMode
+            Set(value As RadiantDesignMode)
+                m_OwnPrimaryDesignMode = value
+            End Set
             Get
+                If m_OwnPrimaryDesignMode.HasValue Then Return m_OwnPrimaryDesignMode.Value
                 If m_Document Is Nothing Then Return RadiantDesignMode.Heating
                 Return m_Document.RadiantDesignDefaults.PrimaryDesignMode
             End Get

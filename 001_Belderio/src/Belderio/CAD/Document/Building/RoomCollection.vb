@@ -77,7 +77,7 @@ Namespace Belderio.CAD.Document.Building
             End Get
         End Property
 
-        ''' <summary>The names of the rooms, as one text separated by commas.</summary>
+        ''' <summary>The names of the rooms, joined with commas.</summary>
         Public ReadOnly Property Names As String
             Get
                 Return String.Join(", ", Me.Select(Function(r) r.Name))

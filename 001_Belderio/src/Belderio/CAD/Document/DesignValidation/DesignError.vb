@@ -253,13 +253,13 @@ Namespace Belderio.CAD.Document.DesignValidation
 
     ''' <summary>An error whose solutions are added to it one by one.</summary>
     Public Class DesignErrorSimple
-        Inherits DesignError
+        Inherits DesignErrorSimpleNoSolution
 
         Private ReadOnly m_Solutions As New DesignSolutionCollection
 
         ''' <summary>Makes an error about an object.</summary>
         Public Sub New(ByVal name As String, ByVal entity As Object, ByVal severity As ErrorSeverity)
-            MyBase.New(entity)
+            MyBase.New(name, entity, severity)
             m_Name = name
             m_Description = name
             m_Severity = severity
@@ -267,6 +267,7 @@ Namespace Belderio.CAD.Document.DesignValidation
 
         ''' <summary>Makes an error about no particular object, with its key, name, description and severity.</summary>
         Public Sub New(ByVal key As String, ByVal name As String, ByVal description As String, ByVal severity As ErrorSeverity)
+            MyBase.New(key, name, description, severity)
             m_Key = key
             m_Name = name
             m_Description = description
@@ -311,10 +312,10 @@ Namespace Belderio.CAD.Document.DesignValidation
             Next
         End Sub
 
-        ''' <summary>True when any error is severe enough to stop the design (Halt).</summary>
+        ''' <summary>True when any error stops the design (its HaltDesign).</summary>
         Public ReadOnly Property HasAnyHaltErrors As Boolean
             Get
-                Return Me.Any(Function(e) e.Severity >= ErrorSeverity.Halt)
+                Return Me.Any(Function(e) e.HaltDesign)
             End Get
         End Property
 

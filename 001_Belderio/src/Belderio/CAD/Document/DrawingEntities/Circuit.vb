@@ -111,6 +111,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public Overrides Function Clone() As CADEntity
             Dim c = DirectCast(MyBase.Clone(), Circuit)
             c.m_Polyline = m_Polyline.Clone()
+            c.m_TubingAreas = Nothing
             Return c
         End Function
 #End Region
@@ -255,7 +256,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The rotation of the manifold's symbol, in degrees.</summary>
+        ''' <summary>The rotation of the manifold's symbol, in radians.</summary>
         Public Property Rotation As Double
             Get
                 Return m_Rotation
@@ -294,7 +295,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>The circuits of the document connected to this manifold, by number.</summary>
-        Public ReadOnly Property Circuits As CircuitsCollection
+        Public Overridable ReadOnly Property Circuits As CircuitsCollection
             Get
                 Dim result As New CircuitsCollection
                 Dim doc = Document

@@ -368,10 +368,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The room's second heating type, or Nothing.</summary>
+        ''' <summary>The heating that meets the room's supplemental load (Other unless set).</summary>
         Public Property SecondaryHeatingType As Global.Belderio.HeatLoss.HeatingType
             Get
-                If m_SecondaryHeatingTypeID Is Nothing Then Return Nothing
+                If m_SecondaryHeatingTypeID Is Nothing Then Return Global.Belderio.HeatLoss.HeatingType.Other
                 Return Global.Belderio.HeatLoss.HeatingType.FromID(m_SecondaryHeatingTypeID)
             End Get
             Set(value As Global.Belderio.HeatLoss.HeatingType)
@@ -395,12 +395,15 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The number of the room's zone (0 with no zone).</summary>
-        Public ReadOnly Property ZoneNumber As Integer
+        ''' <summary>The number of the room's zone (0 with no zone). Setting it puts the room in the document's zone of that number, made when there is none; 0 takes it out of its zone.</summary>
+        Public Property ZoneNumber As Integer
             Get
                 If m_Zone Is Nothing Then Return 0
                 Return m_Zone.Number
             End Get
+            Set(value As Integer)
+                m_Zone = ZoneOfNumber(value)
+            End Set
         End Property
 
         ''' <summary>The name of the room's zone (empty with no zone).</summary>
@@ -519,14 +522,21 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The heat supplied by other means than the floor, as worked out or typed in.</summary>
-        Public Property SupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
+        ''' <summary>The heat supplied by other means than the floor: the worked-out value when IsAutoSupplemental, else the typed-in one.</summary>
+        Public Property SupplementalHeat As Measure(Of UnitPower)
+            Get
+                Return If(m_IsAutoSupplemental, AutoSupplementalHeat, m_UserSupplementalHeat)
+            End Get
+            Set(value As Measure(Of UnitPower))
+                If m_IsAutoSupplemental Then AutoSupplementalHeat = value Else UserSupplementalHeat = value
+            End Set
+        End Property
 
         ''' <summary>The cooling supplied by other means than the floor.</summary>
         Public Property Cooling_Supplemental As Measure(Of UnitPower) = UnitPower.Zero
 
-        ''' <summary>Whether the supplemental heat is worked out (True) or typed in.</summary>
-        Public Property AutoSupplementalHeat As Boolean = True
+        ''' <summary>The supplemental heat the radiant design works out: the heat loss its floor does not cover.</summary>
+        Public Property AutoSupplementalHeat As Measure(Of UnitPower) = UnitPower.Zero
 
         ''' <summary>The back loss as a percentage of the panel's output, when set by hand.</summary>
         Public Property BacklossPercent As Double
@@ -576,6 +586,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             hs.Name = Name
             hs.Area = Area
             hs.InteriorArea = InteriorArea
+            hs.Volume = Volume
             hs.RoomTemperature = HeatingDesignTemperature
             hs.WallLoss = AboveGradeWallLoss
             hs.DoorLoss = DoorLoss
