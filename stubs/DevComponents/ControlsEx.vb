@@ -553,6 +553,7 @@ Namespace DevComponents.DotNetBar.Controls
         End Sub
 
         Private Sub Grid_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs)
+            ShowDropDownButton(e)
             If m_Button IsNot Nothing AndAlso m_Button.Parent IsNot Nothing Then m_Button.Parent.Controls.Remove(m_Button)
             If m_Grid.CurrentCell Is Nothing OrElse m_Grid.CurrentCell.ColumnIndex <> Index OrElse Not ButtonCustom.Visible Then Return
             If m_Button Is Nothing Then

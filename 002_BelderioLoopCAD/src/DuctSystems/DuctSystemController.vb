@@ -1,6 +1,7 @@
 Imports Belderio.CAD.Document
 Imports Belderio.HeatLoss.ManualJ.DuctLoads
 Imports Belderio.Units
+Imports FloorplanListItem = Belderio.LoopCAD.DuctSystems.MJFloorplanReference
 
 Namespace DuctSystems
     ''' <summary>

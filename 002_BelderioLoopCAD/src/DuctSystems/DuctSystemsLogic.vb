@@ -8,6 +8,7 @@ Imports Belderio.HeatLoss.ManualJ.DuctLoads
 Imports Belderio.LoopCAD.DuctSystems
 Imports Belderio.LoopCAD.DuctSystems.Calculations
 Imports Belderio.LoopCAD.EvenSplitColumn
+Imports MJFloorplan = Belderio.LoopCAD.DuctSystems.MJFloorplanReference
 
 Namespace DuctSystems
 
