@@ -663,9 +663,13 @@ Namespace Belderio.CAD.Document
         End Function
 
         ''' <summary>The ducts of every floorplan.</summary>
-        Public ReadOnly Property AllDucts As List(Of AirDuct)
+        Public ReadOnly Property AllDucts As DuctCollection
             Get
-                Return m_Floorplans.SelectMany(Function(fp) fp.Entities.OfType(Of AirDuct)()).ToList()
+                Dim result As New DuctCollection
+                For Each d In m_Floorplans.SelectMany(Function(fp) fp.Entities.OfType(Of AirDuct)())
+                    result.Add(d)
+                Next
+                Return result
             End Get
         End Property
 

@@ -81,6 +81,8 @@ Namespace Belderio.CAD.Document
         Source_AllSystem
         ''' <summary>The heating supply and return piping (the supply and return system).</summary>
         Heating = SupplyReturn
+        ''' <summary>The forced-air ducts (the ducting).</summary>
+        DuctHVAC = Ducting
     End Enum
 
     ''' <summary>Which side of a duct system a connector is on.</summary>

@@ -263,35 +263,13 @@ Namespace Belderio.CAD.Document
     Public Class SupplyAirGrill
         Inherits AirGrill
 
-        Private m_HeatingCFM As Double
-        Private m_CoolingCFM As Double
         Private m_AutoReturn As Boolean = True
         Private m_ReturnAirGrill As ReturnAirGrill
-
-        ''' <summary>The air flow in heating.</summary>
-        Public Property HeatingCFM As Measure(Of UnitVolumetricFlowRate)
-            Get
-                Return m_HeatingCFM * UnitVolumetricFlowRate.CFM
-            End Get
-            Set(value As Measure(Of UnitVolumetricFlowRate))
-                m_HeatingCFM = value.ConvertTo(UnitVolumetricFlowRate.CFM)
-            End Set
-        End Property
-
-        ''' <summary>The air flow in cooling.</summary>
-        Public Property CoolingCFM As Measure(Of UnitVolumetricFlowRate)
-            Get
-                Return m_CoolingCFM * UnitVolumetricFlowRate.CFM
-            End Get
-            Set(value As Measure(Of UnitVolumetricFlowRate))
-                m_CoolingCFM = value.ConvertTo(UnitVolumetricFlowRate.CFM)
-            End Set
-        End Property
 
         ''' <summary>The flow the grill is sized for: the larger of the heating and cooling flows.</summary>
         Public ReadOnly Property DesignCFM As Measure(Of UnitVolumetricFlowRate)
             Get
-                Return Math.Max(m_HeatingCFM, m_CoolingCFM) * UnitVolumetricFlowRate.CFM
+                Return Math.Max(m_HeatingCFMValue, m_CoolingCFMValue) * UnitVolumetricFlowRate.CFM
             End Get
         End Property
 
