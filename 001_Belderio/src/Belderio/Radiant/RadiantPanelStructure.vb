@@ -58,6 +58,16 @@ Namespace Belderio.Radiant
         Public Property AttachmentMethod As String = String.Empty
 
         ''' <summary>
+        ''' ID of the attachment method of the tubes, or Nothing when the structure names none.
+        ''' </summary>
+        Public ReadOnly Property CircuitAttachmentMethodID As String
+            Get
+                If String.IsNullOrEmpty(AttachmentMethod) Then Return Nothing
+                Return AttachmentMethod
+            End Get
+        End Property
+
+        ''' <summary>
         ''' ID of the fastener type.
         ''' </summary>
         Public Property FastenerTypeID As String = String.Empty

@@ -21,7 +21,7 @@ Namespace Belderio.CAD.Application
         Protected m_SnowMeltViews As New RenderViewCollection
         ''' <summary>The commands the step puts on the Advanced menu.</summary>
         Protected m_AdvancedTools As New CommandCollection
-        Private ReadOnly m_ActiveRenderingViews As New RenderViewCollection
+        Private m_ActiveRenderingViews As New RenderViewCollection
         Private m_HelpTopic As String = ""
 #End Region
 
@@ -147,10 +147,13 @@ Namespace Belderio.CAD.Application
         End Property
 
         ''' <summary>The render views applied now.</summary>
-        Public ReadOnly Property ActiveRenderingViews As RenderViewCollection
+        Public Property ActiveRenderingViews As RenderViewCollection
             Get
                 Return m_ActiveRenderingViews
             End Get
+            Set(value As RenderViewCollection)
+                m_ActiveRenderingViews = value
+            End Set
         End Property
 
         ''' <summary>A key pressed in the drawing; Escape cancels the running operation.</summary>

@@ -334,12 +334,18 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The snow melting load per area worked out by the snow melt method.</summary>
         Public Property CalculatedUnitLoad As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
 
-        ''' <summary>The snow melting load per area: the user's when chosen and set, else the worked-out one.</summary>
-        Public ReadOnly Property UnitLoad As Measure(Of UnitPowerFlux)
+        ''' <summary>
+        ''' The snow melting load per area: the user's when chosen and set, else the worked-out one.
+        ''' The calculations set the worked-out one through it; the user's is left as it is.
+        ''' </summary>
+        Public Property UnitLoad As Measure(Of UnitPowerFlux)
             Get
                 If IsUserUnitLoad AndAlso UserUnitLoad IsNot Nothing Then Return UserUnitLoad
                 Return CalculatedUnitLoad
             End Get
+            Set(value As Measure(Of UnitPowerFlux))
+                CalculatedUnitLoad = value
+            End Set
         End Property
 
         ''' <summary>The snow melting load: unit load x area.</summary>
