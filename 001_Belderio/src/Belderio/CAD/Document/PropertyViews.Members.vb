@@ -5,7 +5,7 @@ Imports Belderio.Units
 
 ' What the property grid views of rooms, zones and manifolds read from the document: the quick
 ' design areas of a zone, the totals of the areas a manifold serves, the zones and area of
-' circuits, and a room's loads and supply grill count.
+' circuits, and a room's cooling load.
 Namespace Belderio.CAD.Document
 
     Partial Public Class Zone
@@ -172,30 +172,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     Partial Public Class Room
 
-        Private m_SupplyGrillsCountOverride As Integer?
-
-        ''' <summary>The heat the water gives the room's floor panel: its output plus its back loss.</summary>
-        Public ReadOnly Property TotalHeatingLoad As Measure(Of UnitPower)
-            Get
-                Return FloorRadiantPanel.TotalRadiantLoad
-            End Get
-        End Property
-
         ''' <summary>The cooling the water gives the room (its panel's cooling output plus back gain).</summary>
         Public ReadOnly Property Cooling_TotalLoad As Measure(Of UnitPower)
             Get
                 Return Cooling_TotalRadiantLoad
             End Get
-        End Property
-
-        ''' <summary>The number of supply grills the user set for the room, or Nothing to have it worked out.</summary>
-        Public Property SupplyGrillsCountOverride As Integer?
-            Get
-                Return m_SupplyGrillsCountOverride
-            End Get
-            Set(value As Integer?)
-                m_SupplyGrillsCountOverride = value
-            End Set
         End Property
 
     End Class
