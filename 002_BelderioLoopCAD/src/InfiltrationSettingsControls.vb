@@ -326,7 +326,7 @@ Public Class InfiltrationSettingsCSA2012
         AddChoice("Building type:", a, "ProjectBuildingType")
         AddChoice("Foundation:", a, "BuildingFoundation")
         AddChoice("Air tightness:", a, "BuildingAirTightness")
-        AddNumber("Air changes at 50 Pa:", a, "ACH_50Pa", 0, 50, 2)
+        AddMeasure("Air changes at 50 Pa:", a, "ACH_50Pa", Templates.AirChangesInputTemplate)
         AddMeasure("Equivalent leakage area:", a, "ELAUser", AreaTemplate)
         AddChoice("Leakage area pressure:", a, "ELAPressureOption")
         AddMeasure("Highest ceiling height:", a, "HighestCeilingHeight", Templates.CeilingHeightInputTemplate)

@@ -14,12 +14,13 @@ Namespace LoopCAD
             Dim before = doc.InfiltrationSettings.AIM2.ACH_50Pa
             Using tab As New InfiltrationSettingsCSA2012
                 CType(tab, ISettingsTab).ReadProperties()
-                Dim achField = AllControls(tab).OfType(Of NumericUpDown).First()
-                achField.Value = 7.5D
+                Dim achField = AllControls(tab).OfType(Of Belderio.UI.MeasureInputTextBox).First(Function(b) b.DataBindings.Count > 0 AndAlso b.DataBindings(0).BindingMemberInfo.BindingField = "ACH_50Pa")
+                achField.Text = "7.5"
+                Assert.True(achField.CommitEntry())
                 Assert.Equal(before, doc.InfiltrationSettings.AIM2.ACH_50Pa)
                 CType(tab, ISettingsTab).ApplyProperties()
             End Using
-            Assert.Equal(7.5, doc.InfiltrationSettings.AIM2.ACH_50Pa)
+            Assert.Equal(7.5, doc.InfiltrationSettings.AIM2.ACH_50Pa.ConvertTo(Belderio.Units.UnitRate.PerHour), 6)
             doc.Undo()
             Assert.Equal(before, doc.InfiltrationSettings.AIM2.ACH_50Pa)
         End Sub

@@ -116,12 +116,12 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
         End Property
 
         ''' <summary>Air changes per hour at 50 Pa used with the Custom class.</summary>
-        Public Property ACH_50Pa As Double
+        Public Property ACH_50Pa As Measure(Of UnitRate)
             Get
-                Return m_ACH50Pa
+                Return m_ACH50Pa * UnitRate.PerHour
             End Get
-            Set(value As Double)
-                m_ACH50Pa = value
+            Set(value As Measure(Of UnitRate))
+                m_ACH50Pa = value.ConvertTo(UnitRate.PerHour)
             End Set
         End Property
 
