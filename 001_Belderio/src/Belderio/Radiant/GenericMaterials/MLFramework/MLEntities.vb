@@ -195,7 +195,7 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
 
         Private m_TotalCircuitArea As Measure(Of UnitArea)
 
-        ''' <summary>The area circuits can cover, as set from the drawing; until set, the area of the tubing areas.</summary>
+        ''' <summary>Area the circuits can cover: as set when the list is made, else the area of the tubing areas.</summary>
         Public Property TotalCircuitArea As Measure(Of UnitArea)
             Get
                 If m_TotalCircuitArea IsNot Nothing Then Return m_TotalCircuitArea
