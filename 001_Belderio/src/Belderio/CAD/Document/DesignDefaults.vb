@@ -23,8 +23,14 @@ Namespace Belderio.CAD.Document
         ManualInput
         ''' <summary>Ground heat transfer of the ISO 13370 method.</summary>
         ISO13070
+        ''' <summary>The basement and slab tables of the earlier CSA F280-M90.</summary>
+        CSALegacy
         ''' <summary>The CSA F280-12 foundations (the names the callers give <see cref="CSA"/>).</summary>
         CSA2012 = CSA
+        CSA_F280_12 = CSA
+        ''' <summary>The names the callers give <see cref="CSALegacy"/>.</summary>
+        CSA_F280_90 = CSALegacy
+        Legacy = CSALegacy
         ''' <summary>Basement and slab tables mapped onto CSA F280-12 foundations, worked out by <see cref="CSA"/>.</summary>
         MappedBasement = CSA
         ''' <summary>The standard method of the basement and slab tables with a soil factor (the names the callers give <see cref="Early1980s"/>).</summary>
