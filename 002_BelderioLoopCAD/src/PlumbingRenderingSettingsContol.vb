@@ -38,14 +38,14 @@ Public Class PlumbingRenderingSettingsContol
         ' something. Otherwise each node keeps its own visibility.
         If ShowTeeLabelsCheckboxX.Checked = True Then
             Dim atLeastOneLabel As Boolean = False
-            For Each pnn As CAD.Document.PathNetworkNode In CAD.Application.App.AW.CurrentDocument.GetEntitiesByType(GetType(CAD.Document.PipeNetworkNodeEntity))
+            For Each pnn As PathNetworkNode In CAD.Application.App.AW.CurrentDocument.GetEntitiesByType(GetType(CAD.Document.PipeNetworkNodeEntity))
                 If pnn.Label.Visible = True Then
                     atLeastOneLabel = True
                     Exit For
                 End If
             Next
             If atLeastOneLabel = False Then
-                For Each pnn As CAD.Document.PathNetworkNode In CAD.Application.App.AW.CurrentDocument.GetEntitiesByType(GetType(CAD.Document.PipeNetworkNodeEntity))
+                For Each pnn As PathNetworkNode In CAD.Application.App.AW.CurrentDocument.GetEntitiesByType(GetType(CAD.Document.PipeNetworkNodeEntity))
                     pnn.Label.Visible = True
                 Next
             End If

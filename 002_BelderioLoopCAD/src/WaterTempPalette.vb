@@ -163,7 +163,7 @@ Partial Public Class WaterTempPalette
             For Each Temp In m_WaterTemps
                 If Temp.NodeControl.WaterTemp Is Nothing Then Continue For
                 If App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.Contains(Temp.NodeControl.WaterTemp) Then
-                    Temp.NodeControl.BuildTree()
+                    Temp.NodeControl.RefreshTree()
                     Temp.GroupItem.Text = GetTempMessage(Temp.NodeControl.WaterTemp)
                 Else
                     Me.ExplorerBar1.Groups.Remove(Temp.GroupItem)

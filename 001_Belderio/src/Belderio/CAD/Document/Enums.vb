@@ -115,6 +115,8 @@ Namespace Belderio.CAD.Document
         CalculateFromParameters
         ''' <summary>A percentage of the panel's output, taken as an absolute load.</summary>
         UseAbsolute
+        ''' <summary>The percentage the panel's back loss is of the area's heat loss, as worked out.</summary>
+        LINBETWEEN_PERCENT
     End Enum
 
 End Namespace

@@ -119,11 +119,14 @@ Namespace Belderio.CAD.Document
 
 #Region "Zone and heating"
         ''' <summary>The number of the room's zone (0 with no zone).</summary>
-        Public ReadOnly Property ZoneNumber As Integer
+        Public Property ZoneNumber As Integer
             Get
                 If Zone Is Nothing Then Return 0
                 Return Zone.Number
             End Get
+            Set(value As Integer)
+                Zone = QuickZoneOfNumber(value)
+            End Set
         End Property
 
         ''' <summary>The name of the room's zone (empty with no zone).</summary>

@@ -21,6 +21,10 @@ Namespace Belderio.CAD.Document
         ManifoldBased
         ''' <summary>By floorplan: the floorplan's letter, then the circuit's.</summary>
         Floorplan
+        ''' <summary>By manifold (same as ManifoldBased).</summary>
+        ByManifold = ManifoldBased
+        ''' <summary>By floorplan (same as Floorplan).</summary>
+        ByFloorplan = Floorplan
     End Enum
 
     ''' <summary>How the drawing labels rooms and circuits.</summary>
