@@ -15,7 +15,7 @@ Public Class PipeEditor
 
 #Region "Fields"
     Private ReadOnly m_Entity As Pipe
-    Private m_EditPath As Polyline
+    Private m_EditPath As PathBase
     ''' <summary>What the pipe snaps to; filled by SetupSnap.</summary>
     Protected m_SnapData As SnapData
 #End Region
@@ -26,7 +26,7 @@ Public Class PipeEditor
     End Sub
 
     ''' <summary>The path as edited so far: the pipe's own until a drag starts.</summary>
-    Protected ReadOnly Property EditPath As Polyline
+    Protected ReadOnly Property EditPath As PathBase
         Get
             If m_EditPath Is Nothing Then Return m_Entity.Path
             Return m_EditPath
@@ -41,8 +41,8 @@ Public Class PipeEditor
         If floorplan Is Nothing Then Return
         For Each other As Pipe In floorplan.Entities.EntitiesByType(Of Pipe)()
             If other Is m_Entity OrElse other.Path Is Nothing Then Continue For
-            m_SnapData.SnapPoints.AddPoints(other.Path.Points)
-            m_SnapData.SnapVectors.Add(other.Path.SequentialVectorization())
+            m_SnapData.SnapPoints.AddPoints(other.Path.ControlPoints)
+            m_SnapData.SnapVectors.Add(other.Path.Tesselate().SequentialVectorization())
         Next
     End Sub
 
@@ -60,8 +60,8 @@ Public Class PipeEditor
             Dim result As New EditorThingCollection
             Dim path = EditPath
             If path Is Nothing Then Return result
-            For i As Integer = 0 To path.Points.Count - 1
-                result.Add(New GripPoint(path.Points(i), i.ToString(), m_Entity))
+            For i As Integer = 0 To path.ControlPoints.Count - 1
+                result.Add(New GripPoint(path.ControlPoints(i), i.ToString(), m_Entity))
             Next
             Return result
         End Get
@@ -78,10 +78,10 @@ Public Class PipeEditor
     Public Overrides Sub MoveGripPoint(gripPoint As GripPoint, startPoint As PointG, newPoint As PointG, snapResult As SnapResult)
         If m_EditPath Is Nothing OrElse gripPoint Is Nothing Then Return
         Dim index As Integer
-        If Not Integer.TryParse(gripPoint.ID, index) OrElse index < 0 OrElse index >= m_EditPath.Points.Count Then Return
+        If Not Integer.TryParse(gripPoint.ID, index) OrElse index < 0 OrElse index >= m_EditPath.ControlPoints.Count Then Return
         Dim target As PointG = newPoint
         If snapResult IsNot Nothing AndAlso snapResult.IsSnapped AndAlso snapResult.SnappedLocation IsNot Nothing Then target = snapResult.SnappedLocation
-        Dim moved = m_EditPath.Points(index)
+        Dim moved = m_EditPath.ControlPoints(index)
         moved.X = target.X
         moved.Y = target.Y
     End Sub
@@ -90,7 +90,7 @@ Public Class PipeEditor
     Public Overrides Sub Translate(deltaX As Double, deltaY As Double, deltaZ As Double, snapResult As SnapResult)
         If m_Entity.Path Is Nothing Then Return
         m_EditPath = m_Entity.Path.Clone()
-        For Each p In m_EditPath.Points
+        For Each p In m_EditPath.ControlPoints
             p.Translate(deltaX, deltaY, deltaZ)
         Next
     End Sub
@@ -98,7 +98,7 @@ Public Class PipeEditor
     ''' <summary>A path of two or more distinct points.</summary>
     Public Overrides ReadOnly Property IsEditValid As Boolean
         Get
-            Return m_EditPath IsNot Nothing AndAlso m_EditPath.Points.Count > 1 AndAlso m_EditPath.Length > 0
+            Return m_EditPath IsNot Nothing AndAlso m_EditPath.ControlPoints.Count > 1 AndAlso m_EditPath.ApproximateLength > 0
         End Get
     End Property
 
@@ -123,7 +123,7 @@ Public Class PipeEditor
     Public Overrides Sub Render(renderer As ViewRenderer)
         If m_EditPath IsNot Nothing Then
             renderer.SetPen(Color.Yellow, 2)
-            renderer.DrawPolyline(m_EditPath)
+            renderer.DrawPolyline(m_EditPath.Tesselate())
         End If
         MyBase.Render(renderer)
     End Sub

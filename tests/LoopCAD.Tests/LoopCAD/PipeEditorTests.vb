@@ -30,20 +30,20 @@ Namespace LoopCAD
 
                 editor.StartDrag(New PointG(100, 100))
                 editor.Drag(New PointG(201, 1))
-                Assert.Equal(100, pipe.Path.Points(2).X, 6)
+                Assert.Equal(100, pipe.Path.ControlPoints(2).X, 6)
                 editor.EndDrag()
-                Assert.Equal(203, pipe.Path.Points(2).X, 6)
-                Assert.Equal(2, pipe.Path.Points(2).Y, 6)
-                Assert.Equal(0, pipe.Path.Points(0).X, 6)
+                Assert.Equal(203, pipe.Path.ControlPoints(2).X, 6)
+                Assert.Equal(2, pipe.Path.ControlPoints(2).Y, 6)
+                Assert.Equal(0, pipe.Path.ControlPoints(0).X, 6)
                 Assert.Equal("Edit Pipe", doc.UndoManager.UndoName)
                 doc.Undo()
-                Assert.Equal(100, pipe.Path.Points(2).X, 6)
+                Assert.Equal(100, pipe.Path.ControlPoints(2).X, 6)
 
                 editor.StartDrag(New PointG(50, 0))
                 editor.Drag(New PointG(60, 10))
                 editor.EndDrag()
-                Assert.Equal(10, pipe.Path.Points(0).X, 6)
-                Assert.Equal(110, pipe.Path.Points(2).Y, 6)
+                Assert.Equal(10, pipe.Path.ControlPoints(0).X, 6)
+                Assert.Equal(110, pipe.Path.ControlPoints(2).Y, 6)
 
                 Dim shortPipe As New Pipe(New Polyline({New PointG(0, 500), New PointG(10, 500)}))
                 fp.Entities.Add(shortPipe)
@@ -52,7 +52,7 @@ Namespace LoopCAD
                 shortEditor.Drag(New PointG(0, 500))
                 Assert.False(shortEditor.IsEditValid)
                 shortEditor.EndDrag()
-                Assert.Equal(10, shortPipe.Path.Points(1).X, 6)
+                Assert.Equal(10, shortPipe.Path.ControlPoints(1).X, 6)
             Finally
                 aw.CurrentDocument = Nothing
             End Try

@@ -414,7 +414,7 @@ Namespace Belderio.CAD.Document
                 ElseIf TypeOf e Is Circuit Then
                     hit = PathEntityCollection.DistanceToPath(p, DirectCast(e, Circuit).Polyline) <= tolerance
                 ElseIf TypeOf e Is PathEntityBase Then
-                    hit = PathEntityCollection.DistanceToPath(p, DirectCast(e, PathEntityBase).Path) <= tolerance
+                    hit = PathEntityCollection.DistanceToPath(p, DirectCast(e, PathEntityBase).Path.Tesselate) <= tolerance
                 ElseIf TypeOf e Is EdgeBase Then
                     Dim v = DirectCast(e, EdgeBase).Vector
                     hit = PathEntityCollection.DistanceToPath(p, New Polyline({v.Point1, v.Point2})) <= tolerance

@@ -52,7 +52,7 @@ Namespace Belderio.CAD.Document
                 Dim result As New PathEntityCollection(Of PathEntityBase)
                 If m_Owner Is Nothing OrElse m_Owner.ParentDrawing Is Nothing Then Return result
                 For Each path In m_Owner.ParentDrawing.Entities.OfType(Of PathEntityBase)()
-                    If path.Path Is Nothing OrElse path.Path.Points.Count = 0 Then Continue For
+                    If path.Path Is Nothing OrElse path.Path.ControlPoints.Count = 0 Then Continue For
                     Dim p = TryCast(path, Pipe)
                     If p IsNot Nothing AndAlso Not p.Domain.IsSameSystem(m_Domain) Then Continue For
                     If ContainsPoint(path.Path.StartPoint) OrElse ContainsPoint(path.Path.EndPoint) Then result.Add(path)

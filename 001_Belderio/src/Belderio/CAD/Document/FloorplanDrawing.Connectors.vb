@@ -17,7 +17,7 @@ Namespace Belderio.CAD.Document
                 connectors.AddRange(e.Connectors)
             Next
             For Each path In Entities.OfType(Of PathEntityBase)()
-                Dim pts = path.Path.Points
+                Dim pts = path.Path.ControlPoints
                 If pts.Count < 2 Then Continue For
                 For Each index In {0, pts.Count - 1}
                     Dim p = pts(index)

@@ -61,7 +61,7 @@ Namespace Belderio.CAD.Document
         Public Function FindEntitiesAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PathEntityCollection(Of T)
             Dim result As New PathEntityCollection(Of T)
             For Each e In Me
-                If DistanceToPath(p, e.Path) <= tolerance Then result.Add(e)
+                If DistanceToPath(p, e.Path.Tesselate) <= tolerance Then result.Add(e)
             Next
             Return result
         End Function
@@ -79,7 +79,7 @@ Namespace Belderio.CAD.Document
         Public Function FindPipesAtPoint(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PathEntityCollection(Of T)
             Dim result As New PathEntityCollection(Of T)
             For Each e In Me
-                If e.Path.Points.Count = 0 Then Continue For
+                If e.Path.ControlPoints.Count = 0 Then Continue For
                 If e.Path.StartPoint.DistancePointToPoint(p) <= tolerance OrElse e.Path.EndPoint.DistancePointToPoint(p) <= tolerance Then result.Add(e)
             Next
             Return result
@@ -134,7 +134,7 @@ Namespace Belderio.CAD.Document
         Public Function FindEntitiesAtPoint2D(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PipeCollection
             Dim result As New PipeCollection
             For Each e In Me
-                If DistanceToPath(p, e.Path) <= tolerance Then result.Add(e)
+                If DistanceToPath(p, e.Path.Tesselate) <= tolerance Then result.Add(e)
             Next
             Return result
         End Function

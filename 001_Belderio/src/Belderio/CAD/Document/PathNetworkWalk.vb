@@ -39,7 +39,7 @@ Namespace Belderio.CAD.Document
         ' target test (it is then the last of the list). parent holds the path each was reached from.
         Private Function Walk(Of T As PathEntityBase)(ByVal paths As IEnumerable(Of T), ByVal start As PointG, ByVal isTarget As Func(Of PointG, Boolean), ByRef parent As Dictionary(Of T, T)) As List(Of T)
             parent = New Dictionary(Of T, T)
-            Dim all = paths.Where(Function(p) p.Path IsNot Nothing AndAlso p.Path.Points.Count > 0).ToList()
+            Dim all = paths.Where(Function(p) p.Path IsNot Nothing AndAlso p.Path.ControlPoints.Count > 0).ToList()
             Dim reached As New List(Of T)
             Dim queue As New Queue(Of KeyValuePair(Of PointG, T))
             queue.Enqueue(New KeyValuePair(Of PointG, T)(start, Nothing))

@@ -12,7 +12,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_DuctSize As Duct.DuctSize
 
         ''' <summary>Makes a duct along the given path (world coordinates).</summary>
-        Public Sub New(ByVal path As Polyline)
+        Public Sub New(ByVal path As PathBase)
             MyBase.New(path)
         End Sub
 

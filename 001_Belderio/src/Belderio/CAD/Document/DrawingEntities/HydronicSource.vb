@@ -23,7 +23,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Dim result As New PipeCollection
                 If ParentDrawing Is Nothing OrElse Point Is Nothing Then Return result
                 Dim pipes = ParentDrawing.Entities.OfType(Of Pipe)().Where(Function(p) p.Domain.IsSameSystem(Domain))
-                Dim starts = pipes.Where(Function(p) p.Path.Points.Count > 0 AndAlso
+                Dim starts = pipes.Where(Function(p) p.Path.ControlPoints.Count > 0 AndAlso
                                              (p.Path.StartPoint.DistancePointToPoint(Point) <= Connector.Tolerance OrElse p.Path.EndPoint.DistancePointToPoint(Point) <= Connector.Tolerance)).ToList()
                 For Each s In starts
                     Dim startPoint = If(s.Path.StartPoint.DistancePointToPoint(Point) <= Connector.Tolerance, s.Path.StartPoint, s.Path.EndPoint)

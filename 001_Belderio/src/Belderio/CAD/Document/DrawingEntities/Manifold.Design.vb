@@ -255,7 +255,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Dim port = Connectors.FirstOrDefault(Function(c) c.SubType = side)
             If port Is Nothing Then Return Nothing
             For Each p In ParentDrawing.Entities.OfType(Of Pipe)()
-                If p.Domain <> ConnectorSystemDomain.SupplyReturn OrElse p.Path Is Nothing OrElse p.Path.Points.Count < 2 Then Continue For
+                If p.Domain <> ConnectorSystemDomain.SupplyReturn OrElse p.Path Is Nothing OrElse p.Path.ControlPoints.Count < 2 Then Continue For
                 If port.ContainsPoint(p.Path.StartPoint) OrElse port.ContainsPoint(p.Path.EndPoint) Then Return p
             Next
             Return Nothing
@@ -282,7 +282,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Dim first = AttachedSupplyPipe()
                 If first Is Nothing Then Return UnitLength.Zero
                 Dim port = Connectors.First(Function(c) c.SubType = ConnectorSystemSubType.DuctSupply)
-                Dim pipes = ParentDrawing.Entities.OfType(Of Pipe)().Where(Function(p) p.Domain = ConnectorSystemDomain.SupplyReturn AndAlso p.Path IsNot Nothing AndAlso p.Path.Points.Count >= 2).ToList()
+                Dim pipes = ParentDrawing.Entities.OfType(Of Pipe)().Where(Function(p) p.Domain = ConnectorSystemDomain.SupplyReturn AndAlso p.Path IsNot Nothing AndAlso p.Path.ControlPoints.Count >= 2).ToList()
                 Dim visited As New HashSet(Of Pipe) From {first}
                 Dim total As Measure(Of UnitLength) = first.Length
                 Dim open As New Queue(Of PointG)

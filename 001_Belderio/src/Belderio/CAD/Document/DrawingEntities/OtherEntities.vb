@@ -8,19 +8,19 @@ Namespace Belderio.CAD.Document.DrawingEntities
     Public MustInherit Class PathEntityBase
         Inherits CADEntity
 
-        Protected m_Path As Polyline
+        Protected m_Path As PathBase
 
         ''' <summary>Makes the entity along the given path (world coordinates).</summary>
-        Protected Sub New(ByVal path As Polyline)
+        Protected Sub New(ByVal path As PathBase)
             m_Path = path
         End Sub
 
         ''' <summary>The path, in world coordinates.</summary>
-        Public Property Path As Polyline
+        Public Property Path As PathBase
             Get
                 Return m_Path
             End Get
-            Set(value As Polyline)
+            Set(value As PathBase)
                 m_Path = value
             End Set
         End Property
@@ -28,8 +28,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The drawn length of the path.</summary>
         Public ReadOnly Property DrawingLength As Measure(Of UnitLength)
             Get
-                If Floorplan IsNot Nothing Then Return Floorplan.ConvertFromWorld(m_Path.Length)
-                Return m_Path.Length * UnitLength.Inches
+                If Floorplan IsNot Nothing Then Return Floorplan.ConvertFromWorld(m_Path.ApproximateLength)
+                Return m_Path.ApproximateLength * UnitLength.Inches
             End Get
         End Property
 
@@ -54,7 +54,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
         Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
-            Return m_Path.Points
+            Return m_Path.ControlPoints
         End Function
 
         ''' <summary>A copy with its own path, on no drawing.</summary>
@@ -136,7 +136,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>Makes a pipe along the given path (world coordinates).</summary>
-        Public Sub New(ByVal path As Polyline)
+        Public Sub New(ByVal path As PathBase)
             MyBase.New(path)
         End Sub
 
@@ -216,7 +216,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         ''' <summary>The direction a path leaves the node in: from the node along the path's first segment.</summary>
         Public Function VectorForPath(ByVal path As PathEntityBase) As Vector
-            Dim pts = path.Path.Points
+            Dim pts = path.Path.ControlPoints
             If pts.Count < 2 Then Return Nothing
             If pts(0).DistancePointToPoint(m_Point) <= PointG.Tolerance Then Return New Vector(pts(0).Clone(), pts(1).Clone())
             Return New Vector(pts(pts.Count - 1).Clone(), pts(pts.Count - 2).Clone())

@@ -26,13 +26,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The direction of the header's bar, in radians.</summary>
-        Public Property Rotation As Double
+        ''' <summary>The direction of the header's bar.</summary>
+        Public Property Rotation As Geometry2.Angle
             Get
-                Return m_Rotation
+                Return New Geometry2.Angle(m_Rotation)
             End Get
-            Set(value As Double)
-                m_Rotation = value
+            Set(value As Geometry2.Angle)
+                m_Rotation = value.AsRadians
             End Set
         End Property
 
@@ -49,8 +49,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Dim a As New PointG(m_Point.X - h * Math.Cos(m_Rotation), m_Point.Y - h * Math.Sin(m_Rotation))
                 Dim b As New PointG(m_Point.X + h * Math.Cos(m_Rotation), m_Point.Y + h * Math.Sin(m_Rotation))
                 For Each p In ParentDrawing.Entities.OfType(Of Pipe)()
-                    If p.Path Is Nothing OrElse p.Path.Points.Count < 2 Then Continue For
-                    Dim pts = p.Path.Points
+                    If p.Path Is Nothing OrElse p.Path.ControlPoints.Count < 2 Then Continue For
+                    Dim pts = p.Path.ControlPoints
                     For Each i In {0, pts.Count - 1}
                         Dim e = pts(i)
                         If DistanceToBar(e, a, b) > Connector.Tolerance Then Continue For
