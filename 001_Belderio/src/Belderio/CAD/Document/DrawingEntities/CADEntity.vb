@@ -38,7 +38,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The document of the drawing that holds this entity, or Nothing.</summary>
         Public Overrides ReadOnly Property Document As CADDocument
             Get
-                If m_ParentDrawing Is Nothing Then Return Nothing
+                If m_ParentDrawing Is Nothing Then Return m_DetachedDocument
                 Return m_ParentDrawing.Document
             End Get
         End Property

@@ -61,6 +61,19 @@ Namespace Belderio.CAD.Document.DrawingEntities
             m_Rotation += angleRadians
         End Sub
 
+        ''' <summary>
+        ''' The document of the drawing that holds the header; a header on no drawing (the editor's
+        ''' preview) can be given one to be drawn with its settings.
+        ''' </summary>
+        Public Shadows Property Document As CADDocument
+            Get
+                Return MyBase.Document
+            End Get
+            Set(value As CADDocument)
+                m_DetachedDocument = value
+            End Set
+        End Property
+
     End Class
 
 End Namespace
