@@ -60,6 +60,7 @@ Namespace Belderio.Radiant.GenericMaterials
 
         ''' <summary>Adds the component to the components and to the folder of the path (folders split by /).</summary>
         Public Sub AddToFolder(ByVal folderPath As String, ByVal component As Component)
+            component.Source = ID
             Components.Add(component)
             Components.GetFolder(folderPath).ComponentIDs.Add(component.ID)
         End Sub
