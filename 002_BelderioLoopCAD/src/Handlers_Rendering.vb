@@ -201,16 +201,16 @@ Public Class OverHeatedRoomsView
 
 			rm.Label.Text = rm.Name & vbCrLf &
 				"Zone:" & rm.Zone.Name & vbCrLf &
-				"Load:" & Belderio.LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(rm.HeatingUnitLoad) & vbCrLf &
-				"Peak:" & Belderio.LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(rm.FloorRadiantPanel.Heating_ActualUnitOutputTotalArea)
+				"Load:" & Belderio.LoopCAD.LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(rm.HeatingUnitLoad) & vbCrLf &
+				"Peak:" & Belderio.LoopCAD.LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(rm.FloorRadiantPanel.Heating_ActualUnitOutputTotalArea)
 
 			' maxdif stays Nothing for rooms without tubing. Values within 0.1 of zero get no
 			' suffix.
 			If maxdif IsNot Nothing AndAlso Not maxdif.ApproxEqualTo(0 * UnitPowerFlux.Btu_per_Hour_per_ft2, 0.1) Then
 				If maxdif > 0 * UnitPowerFlux.Btu_per_Hour_per_ft2 Then
-					rm.Label.Text &= " (+" & Belderio.LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(maxdif) & ")"
+					rm.Label.Text &= " (+" & Belderio.LoopCAD.LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(maxdif) & ")"
 				Else
-					rm.Label.Text &= " (" & Belderio.LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(maxdif) & ")"
+					rm.Label.Text &= " (" & Belderio.LoopCAD.LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(maxdif) & ")"
 				End If
 			End If
 
