@@ -296,7 +296,6 @@ Namespace Belderio.CAD.Document
 
         Private m_Settings As New FloorplanSettings
         Private m_LevelNumber As Integer
-        Private m_StructureType As HeatLoss.FloorplanStructureType = HeatLoss.FloorplanStructureType.AboveGrade
 
         ''' <summary>Makes an empty floorplan.</summary>
         Public Sub New()
@@ -324,17 +323,17 @@ Namespace Belderio.CAD.Document
         ''' <summary>The kind of level (basement, slab on grade, above grade ...).</summary>
         Public Property StructureType As HeatLoss.FloorplanStructureType
             Get
-                Return m_StructureType
+                Return m_Settings.StructureType
             End Get
             Set(value As HeatLoss.FloorplanStructureType)
-                m_StructureType = value
+                m_Settings.StructureType = value
             End Set
         End Property
 
         ''' <summary>The kind of level in words ("Slab On Grade", "Basement" ...).</summary>
         Public ReadOnly Property StructureTypeText As String
             Get
-                Return System.Text.RegularExpressions.Regex.Replace(m_StructureType.ToString(), "(?<=[a-z])(?=[A-Z])", " ")
+                Return System.Text.RegularExpressions.Regex.Replace(m_Settings.StructureType.ToString(), "(?<=[a-z])(?=[A-Z])", " ")
             End Get
         End Property
 

@@ -182,14 +182,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
 #Region "Geometry"
         ''' <summary>The room on the left of the wall (same as <see cref="LeftRoom"/>).</summary>
-        Public ReadOnly Property LeftArea As Room
+        Public Shadows ReadOnly Property LeftArea As Room
             Get
                 Return LeftRoom
             End Get
         End Property
 
         ''' <summary>The room on the right of the wall (same as <see cref="RightRoom"/>).</summary>
-        Public ReadOnly Property RightArea As Room
+        Public Shadows ReadOnly Property RightArea As Room
             Get
                 Return RightRoom
             End Get
@@ -200,7 +200,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' reversed when the outside is on its left. A wall that is not exposed gives a line of no
         ''' length at its first point.
         ''' </summary>
-        Public ReadOnly Property ExposedVector As Vector
+        Public Shadows ReadOnly Property ExposedVector As Vector
             Get
                 If m_Vector Is Nothing Then Return Nothing
                 Dim l = LeftRoom, r = RightRoom

@@ -13,13 +13,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     ''' <summary>An edge drawn on a floorplan: a straight line between two points.</summary>
     <Serializable()>
-    Public MustInherit Class EdgeBase
+    Public Class EdgeBase
         Inherits FloorplanEntity
 
         Protected m_Vector As Vector
 
         ''' <summary>Makes an edge along the given line (world coordinates).</summary>
-        Protected Sub New(ByVal vector As Vector)
+        Public Sub New(ByVal vector As Vector)
             m_Vector = vector
         End Sub
 
@@ -145,7 +145,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>True when a room lies on one side of the wall only.</summary>
-        Public ReadOnly Property IsExposed As Boolean
+        Public Shadows ReadOnly Property IsExposed As Boolean
             Get
                 Return (LeftRoom Is Nothing) Xor (RightRoom Is Nothing)
             End Get
