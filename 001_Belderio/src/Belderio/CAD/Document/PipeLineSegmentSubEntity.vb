@@ -17,7 +17,7 @@ Namespace Belderio.CAD.Document
         ''' <summary>The segment of the pipe's path that starts at the point of the given index.</summary>
         Public Sub New(ByVal pipe As Pipe, ByVal segmentIndex As Integer)
             If pipe Is Nothing Then Throw New ArgumentNullException(NameOf(pipe))
-            If segmentIndex < 0 OrElse segmentIndex > pipe.Path.Points.Count - 2 Then Throw New ArgumentOutOfRangeException(NameOf(segmentIndex))
+            If segmentIndex < 0 OrElse segmentIndex > pipe.Path.ControlPoints.Count - 2 Then Throw New ArgumentOutOfRangeException(NameOf(segmentIndex))
             m_Pipe = pipe
             m_SegmentIndex = segmentIndex
         End Sub
@@ -40,7 +40,7 @@ Namespace Belderio.CAD.Document
         ''' <summary>The segment as it is now, from its start point to its end point (the path's own points).</summary>
         Public ReadOnly Property Vector As Vector
             Get
-                Dim pts = m_Pipe.Path.Points
+                Dim pts = m_Pipe.Path.ControlPoints
                 Return New Vector(pts(m_SegmentIndex), pts(m_SegmentIndex + 1))
             End Get
         End Property

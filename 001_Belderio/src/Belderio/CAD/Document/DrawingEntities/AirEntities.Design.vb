@@ -72,7 +72,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public ReadOnly Property PipesAtEnd As DuctCollection
             Get
                 Dim result As New DuctCollection
-                If ParentDrawing Is Nothing OrElse m_Path Is Nothing OrElse m_Path.Points.Count = 0 Then Return result
+                If ParentDrawing Is Nothing OrElse m_Path Is Nothing OrElse m_Path.ControlPoints.Count = 0 Then Return result
                 Dim all As New DuctCollection
                 For Each d In ParentDrawing.Entities.OfType(Of AirDuct)()
                     If d IsNot Me AndAlso d.Path IsNot Nothing Then all.Add(d)
@@ -254,7 +254,7 @@ Namespace Belderio.CAD.Document
         Public ReadOnly Property AirHandler As DrawingEntities.AirHandler
             Get
                 If ParentDrawing Is Nothing Then Return Nothing
-                Dim ducts = ParentDrawing.Entities.OfType(Of DrawingEntities.AirDuct)().Where(Function(d) d.Path IsNot Nothing AndAlso d.Path.Points.Count > 0).ToList()
+                Dim ducts = ParentDrawing.Entities.OfType(Of DrawingEntities.AirDuct)().Where(Function(d) d.Path IsNot Nothing AndAlso d.Path.ControlPoints.Count > 0).ToList()
                 Dim handlers = ParentDrawing.Entities.OfType(Of DrawingEntities.AirHandler)().ToList()
                 Dim seen As New HashSet(Of DrawingEntities.AirDuct)
                 Dim open As New Queue(Of PointG)
