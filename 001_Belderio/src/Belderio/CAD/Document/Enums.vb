@@ -83,6 +83,8 @@ Namespace Belderio.CAD.Document
         Heating = SupplyReturn
         ''' <summary>The forced-air ducts (the ducting).</summary>
         DuctHVAC = Ducting
+        ''' <summary>The heating supply and return piping (same as SupplyReturn), as the snow melt pipe tool names it.</summary>
+        Heating_Supply_Return = SupplyReturn
     End Enum
 
     ''' <summary>Which side of a duct system a connector is on.</summary>

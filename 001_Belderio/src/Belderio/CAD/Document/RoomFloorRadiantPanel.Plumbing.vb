@@ -3,8 +3,7 @@ Imports Belderio.Units
 Namespace Belderio.CAD.Document
 
     ' What the snow melt and radiant area views read and reset of a floor panel: its back loss as a
-    ' percentage, its largest circuit head loss, its output per whole floor area, and the reset of
-    ' its circuits and tubing area.
+    ' percentage, its largest circuit head loss, and the reset of its circuits and tubing area.
     Partial Public Class RoomFloorRadiantPanel
 
         Private m_BacklossPercent As Double
@@ -44,26 +43,6 @@ Namespace Belderio.CAD.Document
                 Return result
             End Get
         End Property
-
-        ''' <summary>The heat output the tubing areas give per whole floor area of the owner (zero without area).</summary>
-        Public ReadOnly Property Heating_ActualUnitOutputTotalArea As Measure(Of UnitPowerFlux)
-            Get
-                Return PerOwnerArea(RadiantTubingAreas.Heating_TotalActualOutput)
-            End Get
-        End Property
-
-        ''' <summary>The cooling output the tubing areas give per whole floor area of the owner (zero without area).</summary>
-        Public ReadOnly Property Cooling_ActualUnitOutputTotalArea As Measure(Of UnitPowerFlux)
-            Get
-                Return PerOwnerArea(RadiantTubingAreas.Cooling_TotalActualOutput)
-            End Get
-        End Property
-
-        Private Function PerOwnerArea(ByVal output As Measure(Of UnitPower)) As Measure(Of UnitPowerFlux)
-            Dim area = OwnerArea
-            If output Is Nothing OrElse area Is Nothing OrElse area.ConvertTo(UnitArea.Meters2) <= 0 Then Return UnitPowerFlux.Zero
-            Return (output.ConvertTo(UnitPower.Watts) / area.ConvertTo(UnitArea.Meters2)) * UnitPowerFlux.Watts_Per_m2
-        End Function
 #End Region
 
 #Region "Reset"
