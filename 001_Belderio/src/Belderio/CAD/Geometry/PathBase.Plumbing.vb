@@ -4,6 +4,13 @@ Namespace Belderio.CAD.Geometry
     ' polyline taken as the straight-run path through its points.
     Partial Public MustInherit Class PathBase
 
+        ''' <summary>The control points (the same list as ControlPoints), as for a polyline.</summary>
+        Public ReadOnly Property Points As PointCollection
+            Get
+                Return m_ControlPoints
+            End Get
+        End Property
+
         ''' <summary>A path of the same kind through copies of the control points.</summary>
         Public Function Clone() As PathBase
             Dim c = DirectCast(MemberwiseClone(), PathBase)
