@@ -2,8 +2,9 @@ Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
-    ' The circuit layout settings of a quick heated panel the circuit views edit: the leader
-    ' length, the area covered by objects, the target circuit length, and a new circuit count.
+    ' The circuit layout settings of a quick heated panel the circuit views edit (the leader length,
+    ' the area covered by objects, the target circuit length), a new circuit count, and the reset of
+    ' its circuits and tubing area.
     Partial Public Class QuickHeatedPanel
 
         Private m_LeaderLength As Measure(Of UnitLength) = UnitLength.Zero
@@ -37,8 +38,26 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>
+        ''' Lays the circuits out anew as a reset does: as many as the target length needs over the
+        ''' area's floor less the covered area, at the spacing a reset goes back to, with the panel's
+        ''' leader length; the multiple spacings and the customization are dropped.
+        ''' </summary>
+        Public Sub ResetCircuitsToDefaults()
+            MultiSpacing = Nothing
+            Dim s = If(RadiantPanel Is Nothing, Nothing, RadiantPanel.GetResetSpacing())
+            If s Is Nothing Then s = Spacing
+            m_Circuits.SetupPanel(TargetLength, UncoveredArea, s, LeaderLength)
+            OwnCircuits()
+        End Sub
+
+        ''' <summary>Sets the tubing area back to the area's floor less the covered area.</summary>
+        Public Sub ResetTubingArea()
+            TubingArea = UncoveredArea
+        End Sub
+
         ' Setting NumCircuits: a different count lays the circuits out anew in equal shares of the
-        ' tubing area (the owner's area without one) at the panel's spacing; the same count keeps them.
+        ' tubing area (the area's floor without one) at the panel's spacing; the same count keeps them.
         Private Sub SetNumCircuits(ByVal value As Integer)
             If value = m_Circuits.Count Then Exit Sub
             Dim area = TubingArea
@@ -47,7 +66,25 @@ Namespace Belderio.CAD.Document
             If s Is Nothing AndAlso RadiantPanel IsNot Nothing Then s = RadiantPanel.GetResetSpacing()
             MultiSpacing = Nothing
             m_Circuits.SetupPanel(value, area, s, LeaderLength)
+            OwnCircuits()
         End Sub
+
+        ' The circuits laid out lie in this panel and run from its manifold.
+        Private Sub OwnCircuits()
+            For Each c In m_Circuits
+                c.RadiantArea = Me
+                c.ManifoldID = ManifoldID
+            Next
+        End Sub
+
+        ' The area's floor less the covered area, never below zero (zero without an area).
+        Private ReadOnly Property UncoveredArea As Measure(Of UnitArea)
+            Get
+                Dim area As Measure(Of UnitArea) = If(Room Is Nothing OrElse Room.Area Is Nothing, UnitArea.Zero, Room.Area)
+                If CoveredArea IsNot Nothing Then area = area - CoveredArea
+                Return Measure(Of UnitArea).Max(area, UnitArea.Zero)
+            End Get
+        End Property
 
     End Class
 

@@ -2,8 +2,8 @@ Imports Belderio.Units
 
 Namespace Belderio.CAD.Document
 
-    ' What the snow melt and radiant area views read and reset of a floor panel: its back loss as a
-    ' percentage, its largest circuit head loss, and the reset of its circuits and tubing area.
+    ' What the snow melt and radiant area views read of a floor panel: its back loss as a percentage
+    ' and its largest circuit head loss.
     Partial Public Class RoomFloorRadiantPanel
 
         Private m_BacklossPercent As Double
@@ -41,34 +41,6 @@ Namespace Belderio.CAD.Document
                     If c.Headloss IsNot Nothing Then result = Measure(Of UnitPressure).Max(result, c.Headloss)
                 Next
                 Return result
-            End Get
-        End Property
-#End Region
-
-#Region "Reset"
-        ''' <summary>
-        ''' Lays the circuits out anew as a reset does: as many as the target length needs over the
-        ''' owner's floor area less the covered area, at the spacing a reset goes back to, with the
-        ''' panel's leader length; the multiple spacings and the customization are dropped.
-        ''' </summary>
-        Public Sub ResetCircuitsToDefaults()
-            MultiSpacing = Nothing
-            Dim spacing = RadiantPanel.GetResetSpacing()
-            If spacing Is Nothing Then spacing = Me.Spacing
-            Circuits.SetupPanel(TargetLength, UncoveredArea, spacing, LeaderLength)
-        End Sub
-
-        ''' <summary>Sets the tubing area back to the owner's floor area less the covered area.</summary>
-        Public Sub ResetTubingArea()
-            TubingArea = UncoveredArea
-        End Sub
-
-        ' The owner's floor area less the covered area, never below zero.
-        Private ReadOnly Property UncoveredArea As Measure(Of UnitArea)
-            Get
-                Dim area = If(OwnerArea, UnitArea.Zero)
-                If CoveredArea IsNot Nothing Then area = area - CoveredArea
-                Return Measure(Of UnitArea).Max(area, UnitArea.Zero)
             End Get
         End Property
 #End Region
