@@ -593,7 +593,7 @@ Public Class SnowMeltSpreadsheetView
                 Case "CIRCUITLENGTHTEXT"
                     Dim thisTubeType As TubeType = LoopCADAddOnBase.RadiantProvider.SafeGetTubeType(view.SourceObject.FloorHeatingPanel.TubeTypeID)
 
-                    Dim thisProjectCategory As ProjectCategory = App.AW.CurrentDocument.DesignSettings.ProjectCategory
+                    Dim thisProjectCategory As ProjectCategoryEnum = App.AW.CurrentDocument.DesignSettings.ProjectCategory
 
                     ' Red when the longest circuit exceeds the panel's circuit warning limit.
                     If view.MaxCircuitLength > view.SourceObject.FloorHeatingPanel.RadiantPanel.CircuitWarningLimit Then
