@@ -116,6 +116,13 @@ Namespace Plumbing
             Assert.Equal(-70 * Math.PI / 180, op.RotationTo(q), 9)
         End Sub
 
+        <Fact>
+        Public Sub AWallFacesTheWayOfItsOutsideNormal()
+            Assert.Equal(Belderio.HeatLoss.ManualJ.Fenestration.Exposure.S, New Wall(New Vector(0, 0, 10, 0)).Exposure)
+            Assert.Equal(Belderio.HeatLoss.ManualJ.Fenestration.Exposure.E, New Wall(New Vector(0, 0, 0, 10)).Exposure)
+            Assert.Equal(Belderio.HeatLoss.ManualJ.Fenestration.Exposure.NW, New Wall(New Vector(0, 0, -10, -10)).Exposure)
+        End Sub
+
     End Class
 
 End Namespace
