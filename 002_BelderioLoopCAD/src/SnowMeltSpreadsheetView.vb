@@ -130,7 +130,7 @@ Public Class SnowMeltSpreadsheetView
         Dim centerDataGridViewContentAlignment As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleCenter
 
         'Apply current document labels
-        FooterLabel.Text = RadiantSpreadsheetView.GetFooterString
+        FooterLabel.Text = RadiantSpreadsheetView.GetGridFooterText
 
         Dim column As DataGridViewColumn
 
