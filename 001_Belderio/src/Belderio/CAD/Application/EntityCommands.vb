@@ -292,6 +292,7 @@ Namespace Belderio.CAD.Application
 
         Public Overrides Sub Execute()
             App.AW.HidePopup()
+            If m_Entities IsNot Nothing AndAlso m_Entities.Count > 1 Then ShowAllProperties() : Exit Sub
             Using dialog As New EntityPropertiesDialog
                 Dim control = App.AW.GetEntityPropertiesControl(m_Entity)
                 If control IsNot Nothing Then
