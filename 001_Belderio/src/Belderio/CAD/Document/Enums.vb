@@ -83,6 +83,8 @@ Namespace Belderio.CAD.Document
         Heating = SupplyReturn
         ''' <summary>The forced-air ducts (the ducting).</summary>
         DuctHVAC = Ducting
+        ''' <summary>The heating supply and return piping (same as SupplyReturn), as the snow melt pipe tool names it.</summary>
+        Heating_Supply_Return = SupplyReturn
     End Enum
 
     ''' <summary>Which side of a duct system a connector is on.</summary>
@@ -117,6 +119,8 @@ Namespace Belderio.CAD.Document
         CalculateFromParameters
         ''' <summary>A percentage of the panel's output, taken as an absolute load.</summary>
         UseAbsolute
+        ''' <summary>The percentage the panel's back loss is of the area's heat loss, as worked out.</summary>
+        LINBETWEEN_PERCENT
     End Enum
 
 End Namespace
