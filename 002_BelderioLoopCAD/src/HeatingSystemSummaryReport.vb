@@ -71,7 +71,7 @@ Public Class HeatingSystemSummaryReport
         End If
 
         ZoneSubReport.Report = GetZoneHeatingSummaryReport()
-        SupplySubReport.Report = Belderio.CAD.Application.ReportFunctions.CreateSupplyReport(Project, Me.SupplySubReport.Width)
+        SupplySubReport.Report = ReportFunctions.CreateSupplyReport(Project, Me.SupplySubReport.Width)
 
     End Sub
 

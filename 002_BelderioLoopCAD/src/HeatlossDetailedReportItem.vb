@@ -57,7 +57,7 @@ Implements IReport
 
             ' Runs the full radiant calculation first when the radiant design is not valid, so the
             ' report is built from current figures.
-            If Not App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid Then RadiantCalculations.FullCalculation()
+            If Not App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid Then LoopCADAddOnBase.RadiantCalculations.FullCalculation()
             report = New HeatlossDetailedReport(App.AW.CurrentDocument)
             With report
                 .PageSettings.Orientation = DataDynamics.ActiveReports.Document.PageOrientation.Landscape
@@ -66,7 +66,7 @@ Implements IReport
                 ' The disclaimer is built in this order: heat loss defaults, the instance
                 ' disclaimer, then the commercial message. Only this line assigns; the later lines
                 ' append, so it must stay first. Each part is followed by a blank line.
-                If GetHeatlossDefaults(App.AW.CurrentDocument).Disclaimer <> String.Empty Then .Disclaimer = GetHeatlossDefaults(App.AW.CurrentDocument).Disclaimer & ControlChars.NewLine & ControlChars.NewLine
+                If SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then .Disclaimer = SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer & ControlChars.NewLine & ControlChars.NewLine
 
                 If Instance.ReportDisclaimer <> String.Empty Then report.Disclaimer &= Instance.ReportDisclaimer & ControlChars.NewLine & ControlChars.NewLine
 
@@ -80,7 +80,7 @@ Implements IReport
 
                 .WarningText = Instance.CustomReportNotes(Me, App.AW.CurrentDocument)
                 ' A defaults name of "Basement" gives the subtitle "Basement Load Calculation".
-                .ReportSubTitle = GetHeatlossDefaults(App.AW.CurrentDocument).Name & " Load Calculation"
+                .ReportSubTitle = SafeGetHeatlossMethod(App.AW.CurrentDocument).Name & " Load Calculation"
             End With
 
             Return report

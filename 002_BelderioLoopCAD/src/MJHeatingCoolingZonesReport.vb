@@ -33,8 +33,8 @@ Public Class MJHeatingCoolingZonesReport
             ' Cooling needs a positive peak sensible load and at least one cooled room. And
             ' evaluates both sides.
             If building.ZoneLoad.PeakCoolingSeasonLoad.TotalSensibleLoad > UnitPower.Zero And building.AllRooms.CooledRooms.Count > 0 Then
-                CoolingZonesSubReport.Report = New MJCoolingZonesReport(building)
-                CoolingRoomsSubReport.Report = New MJCoolingRoomsReport(building)
+                CoolingZonesSubReport.Report = New MJCoolingZonesTableFromBuilding(building)
+                CoolingRoomsSubReport.Report = New MJCoolingRoomsTableFromBuilding(building)
             Else
                 CoolingZonesSubReport.Height = 0
                 CoolingRoomsSubReport.Height = 0

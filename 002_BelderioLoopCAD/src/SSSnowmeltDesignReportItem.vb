@@ -14,10 +14,10 @@ Public Class SSSnowmeltDesignReportItem
             ' Recalculate first so the report never shows results from a design that is out of
             ' date.
             If Not App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid Then
-                RadiantCalculations.FullCalculation()
+                LoopCADAddOnBase.RadiantCalculations.FullCalculation()
             End If
 
-            Dim rpt = New SSSnowmeltDesignReport(App.AW.CurrentDocument)
+            Dim rpt = New SnowmeltDesignReport(App.AW.CurrentDocument)
             rpt.PageSettings.Orientation = DataDynamics.ActiveReports.Document.PageOrientation.Landscape
             ' When the snow melt load is calculated rather than entered by hand, the disclaimer
             ' starts with the add-on's own disclaimer. Otherwise it starts empty so the appends
@@ -56,7 +56,7 @@ Public Class SSSnowmeltDesignReportItem
     Private ReadOnly Property IReport_Enabled As String Implements IReport.Enabled
         Get
             ' Offered only while a document is open and a debugger is attached.
-            Return App.AW.CurrentDocument IsNot Nothing And Diagnostics.Debugger.IsAttached
+            Return App.AW.CurrentDocument IsNot Nothing And System.Diagnostics.Debugger.IsAttached
         End Get
     End Property
 
