@@ -188,8 +188,8 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The circuits of the pieces, each once, in order of first appearance.</summary>
-        Public Function GetUniqueCircuits() As Collection(Of Circuit)
-            Dim result As New Collection(Of Circuit)
+        Public Function GetUniqueCircuits() As CircuitsCollection
+            Dim result As New CircuitsCollection
             For Each s In Me
                 If s.Circuit IsNot Nothing AndAlso Not result.Contains(s.Circuit) Then result.Add(s.Circuit)
             Next

@@ -193,16 +193,21 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
             End Get
         End Property
 
-        ''' <summary>Area of the tubing areas.</summary>
-        Public ReadOnly Property TotalCircuitArea As Measure(Of UnitArea)
+        ''' <summary>Area the circuits may cover, as the materials list sets it; else the area of the tubing areas.</summary>
+        Public Property TotalCircuitArea As Measure(Of UnitArea)
             Get
+                If m_TotalCircuitArea IsNot Nothing Then Return m_TotalCircuitArea
                 Dim a As Measure(Of UnitArea) = UnitArea.Zero
                 For Each t As MLTubingArea In TubingAreas
                     a += t.Area
                 Next
                 Return a
             End Get
+            Set(value As Measure(Of UnitArea))
+                m_TotalCircuitArea = value
+            End Set
         End Property
+        Private m_TotalCircuitArea As Measure(Of UnitArea)
 
     End Class
 
