@@ -237,7 +237,7 @@ Public Class CSAInternalLoadsControl
             roomNames = "---"
             If AreAnyRoomsOccupied(floor) Then
                 'At least one room is occupied; list them
-                For Each room In floor.Rooms
+                For Each room As RoomView In floor.Rooms
                     ' "---" is cleared at the first room, so an occupied floor lists only room
                     ' names.
                     If roomNames = "---" Then roomNames = ""
@@ -277,7 +277,7 @@ Public Class CSAInternalLoadsControl
     Private Function AreAnyRoomsOccupied(floorplan As FloorplanView) As Boolean
         Dim success As Boolean = False
 
-        For Each room In floorplan.Rooms
+        For Each room As RoomView In floorplan.Rooms
             If room.IsOccupiedAtPeakCooling Then success = True
         Next
 

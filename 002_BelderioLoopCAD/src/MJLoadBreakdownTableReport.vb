@@ -123,7 +123,7 @@ Public Class MJLoadBreakdownTableReport
         Dim report As TableReport = ReportFunctions.FormatTableReport(New TableReport)
 
         With report
-            .DataSource = GetJZoneLoadSummaryList(jzoneLoad)
+            .DataSource = MJReportFunctions.GetJZoneLoadSummaryList(jzoneLoad)
             .AddColumn("Name", _colSize(0), "Name", TextAlignment.Left)
             .AddColumn("Heating", _colSize(1), "Heating", TextAlignment.Right)
             .AddColumn("Sensible", _colSize(2), "Sensible", TextAlignment.Right)

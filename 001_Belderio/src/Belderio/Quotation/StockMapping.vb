@@ -159,8 +159,8 @@ Namespace Belderio.Quotation
         ''' <summary>
         ''' The group titles of the pieces of stock, each once, in order.
         ''' </summary>
-        Public Function Groups() As Collection(Of String)
-            Dim result As New Collection(Of String)
+        Public Function Groups() As Specialized.StringCollection
+            Dim result As New Specialized.StringCollection
             For Each s In m_StockItems
                 If Not result.Contains(s.GroupTitle) Then result.Add(s.GroupTitle)
             Next
