@@ -36,7 +36,7 @@ Public Class MJHotWaterPipingSummary
                 If item.Value = value Then
                     ' The key comes back as a general Enum, so it goes through its integer value
                     ' to become the pipe type enum.
-                    mPipe.PipeType = CType(CInt(item.Key), Belderio.HeatLoss.ManualJ.JHotWaterPipeType)
+                    mPipe.PipeType = CType(CInt(CObj(item.Key)), Belderio.HeatLoss.ManualJ.JHotWaterPipeType)
                     Exit For
                 End If
             Next

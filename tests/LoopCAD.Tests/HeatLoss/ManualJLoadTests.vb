@@ -194,7 +194,7 @@ Namespace HeatLoss
             With b.InternalLoadsBlock
                 .NumOccupants = 3
                 .MediumPlants = 1
-                .Scenario = JInternalLoadScenario.Standard
+                .Scenario = InternalLoadScenario.Standard
                 .Loads.Add(New JInternalLoadItem("Television", 150, 0))
             End With
             Dim big = Room()

@@ -170,9 +170,9 @@ Namespace Belderio.HeatLoss.ManualJ
         End Property
 
         ''' <summary>Items offered for adding (typical residential values, Btu/h).</summary>
-        Public Shared ReadOnly Property LoadList As List(Of JInternalLoadItem)
+        Public Shared ReadOnly Property LoadList As ObjectModel.Collection(Of JInternalLoadItem)
             Get
-                Return New List(Of JInternalLoadItem) From {
+                Return New ObjectModel.Collection(Of JInternalLoadItem) From {
                     New JInternalLoadItem("Refrigerator", 300, 0),
                     New JInternalLoadItem("Freezer", 300, 0),
                     New JInternalLoadItem("Range and oven (cooking)", 1200, 300),
@@ -229,7 +229,7 @@ Namespace Belderio.HeatLoss.ManualJ
     End Class
 
     ''' <summary>Appliance allowance of a whole house.</summary>
-    Public Enum JInternalLoadScenario
+    Public Enum InternalLoadScenario
         <Description("No appliance allowance")> None = 0
         <Description("Appliance allowance, 1200 Btu/h")> Standard = 1
         <Description("Appliance allowance, 2400 Btu/h (entertainment)")> Entertainment = 2
@@ -239,14 +239,14 @@ Namespace Belderio.HeatLoss.ManualJ
     Public Class JInternalLoadsBlockSettings
         Inherits JInternalLoadsRoomSettings
 
-        Private m_Scenario As JInternalLoadScenario = JInternalLoadScenario.Standard
+        Private m_Scenario As InternalLoadScenario = InternalLoadScenario.Standard
 
         ''' <summary>Appliance allowance.</summary>
-        Public Property Scenario As JInternalLoadScenario
+        Public Property Scenario As InternalLoadScenario
             Get
                 Return m_Scenario
             End Get
-            Set(value As JInternalLoadScenario)
+            Set(value As InternalLoadScenario)
                 m_Scenario = value
             End Set
         End Property
@@ -274,7 +274,7 @@ Namespace Belderio.HeatLoss.ManualJ
         ''' <summary>Takes the settings and the allowance from stored values.</summary>
         Public Overrides Sub RestoreState(storage As Library.Storage)
             MyBase.RestoreState(storage)
-            m_Scenario = CType(storage.ReadInteger("Scenario", CInt(JInternalLoadScenario.Standard)), JInternalLoadScenario)
+            m_Scenario = CType(storage.ReadInteger("Scenario", CInt(InternalLoadScenario.Standard)), InternalLoadScenario)
         End Sub
     End Class
 End Namespace
