@@ -138,12 +138,12 @@ Public Class CSAMaxSolarGainBuildingOrientationView
 
         For Each wall As AboveGradeWall In building.Rooms.Walls
             wall.Exposure = Calculations.RotateExposure(wall.Exposure, -1)
-            For Each win As Window In wall.Windows
+            For Each win As Belderio.HeatLoss.CSA2012.Window In wall.Windows
                 win.Exposure = wall.Exposure
             Next
         Next
 
-        For Each sk As Skylight In building.Rooms.Ceilings.Skylights
+        For Each sk As Belderio.HeatLoss.CSA2012.Skylight In building.Rooms.Ceilings.Skylights
             If Not sk.IsHorizontal Then
                 sk.Exposure = Calculations.RotateExposure(sk.Exposure, -1)
 

@@ -134,7 +134,7 @@ Public Class MJFormJ1Report
 
             ' The component subreport is only attached when a building is set. Otherwise it stays
             ' empty.
-            FormJ1SubReport.Report = New MJFormJ1ComponentReport(JBuilding_0)
+            FormJ1SubReport.Report = New MJFormJRoomReport1(JBuilding_0)
         End If
     End Sub
 

@@ -17,13 +17,13 @@ Public Class MJFormJ1RoomReportItem
     ''' </summary>
     Private ReadOnly Property CreateReport() As DataDynamics.ActiveReports.ActiveReport Implements IReport.CreateReport
         Get
-            Dim mjr As MJRoomsReport = Nothing
+            Dim mjr As FormJ1RoomsReport = Nothing
             If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance().IsManualJ Then
                 ' Loads are recalculated from the current document each time the report is built.
                 Dim jb As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
-                mjr = New MJRoomsReport(jb.AllRooms)
-                mjr.JBuilding = jb ' our new building objecxt
+                mjr = New FormJ1RoomsReport(jb.AllRooms)
+                mjr.Building = jb ' our new building objecxt
 
                 mjr.Project = App.AW.CurrentDocument
 

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Public Class MJLoadSummaryReport
+Partial Public Class MJConstructionReport
     Inherits DataDynamics.ActiveReports.ActiveReport
 
     'ActiveReport overrides dispose to clean up the component list.
@@ -16,7 +16,7 @@ Partial Public Class MJLoadSummaryReport
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeReport()
-        Dim resources As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager(GetType(MJLoadSummaryReport))
+        Dim resources As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager(GetType(MJConstructionReport))
         Me.Detail1 = New DataDynamics.ActiveReports.Detail()
         Me.lblConstructionType = New DataDynamics.ActiveReports.Label()
         Me.ConstructionSubReport = New DataDynamics.ActiveReports.SubReport()

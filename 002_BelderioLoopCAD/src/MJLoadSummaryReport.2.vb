@@ -4,7 +4,7 @@ Imports Belderio.HeatLoss.ManualJ
 ''' Prints a "Constructions" heading, then, for each construction type, its name and a table of its
 ''' constructions.
 ''' </summary>
-Public Class MJLoadSummaryReport
+Public Class MJConstructionReport
 
 #Region "    Constructor"
 

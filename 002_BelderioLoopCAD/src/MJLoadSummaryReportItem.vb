@@ -65,7 +65,7 @@ Public Class MJLoadSummaryReportItem
     Private ReadOnly Property CreateReport() As DataDynamics.ActiveReports.ActiveReport Implements Belderio.CAD.Application.IReport.CreateReport
 
         Get
-            Dim report As MJLoadReport = New MJLoadReport
+            Dim report As MJLoadSummaryReport = New MJLoadSummaryReport
 
             If App.ApplicationWorkspace.CurrentDocument Is Nothing Then
 
@@ -81,9 +81,9 @@ Public Class MJLoadSummaryReportItem
             ' reflects unsaved changes.
             Dim building As Belderio.HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
-            report.Building = building
+            report.JBuilding = building
             report.Project = App.AW.CurrentDocument
-            report.ShowUValue = UValue
+            report.IsProposedDesign = UValue
 
             ' This assignment must stay first because the later disclaimer parts append with
             ' +=. The parts go in this order: document, add-on, commercial notice, built-in

@@ -76,7 +76,7 @@ Public Class RoomHeatlossDetails
             'Adds the correct report for rooms based on their heating type
             Select Case room.HeatingType
                 Case HeatLoss.HeatingType.Radiant
-                    Me.RoomHeatingSystemSubReport.Report = New RoomRadiantDetailsReport(room)
+                    Me.RoomHeatingSystemSubReport.Report = New RoomRHDetailsReport(room)
                 Case HeatLoss.HeatingType.Baseboard
                     Me.RoomHeatingSystemSubReport.Report = New RoomBaseboardDetailsReport(room)
                 Case HeatLoss.HeatingType.ForcedAir

@@ -63,7 +63,7 @@ Public Class rptFloorplanLoopSummary
 
     End Function
     Private Sub reportHeader1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReportHeader1.Format
-        Dim info As DocumentHeader = _floorplan.Document.Header
+        Dim info As DocumentFileHeader = _floorplan.Document.Header
 
         fldProjectNumber.Text = info.Number
         fldProjectName.Text = info.Name

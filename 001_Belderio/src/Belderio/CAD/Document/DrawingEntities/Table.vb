@@ -57,6 +57,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Dim c = DirectCast(Me.MemberwiseClone(), TableStyle)
             c.m_DefaultStyle = m_DefaultStyle.Clone()
             c.m_FooterStyle = m_FooterStyle.Clone()
+            c.CopyTitleAndHeaderStylesFrom(Me)
             Return c
         End Function
 
