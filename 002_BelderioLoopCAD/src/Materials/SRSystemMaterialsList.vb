@@ -357,7 +357,7 @@ Namespace Materials
 
             RaiseProgressStatusDescriptionChangedEvent("Calculating Pipe Splices...")
 
-            Dim oemComponentData As OEMRadiantComponentData = CType(LoopCADAddOnBase.Instance().ComponentData, OEMRadiantComponentData)
+            Dim oemComponentData As GenericMaterials.ComponentsData = CType(LoopCADAddOnBase.Instance().ComponentData, GenericMaterials.ComponentsData)
             Dim tubingCoilComponents As TubingCoilComponentCollection = Nothing
 
             Dim tubeTypesWithSplices As New TubeTypeCollection
@@ -491,7 +491,7 @@ Namespace Materials
             ' of a percent are lost before GetSRTubingComponents rebuilds the factor.
             safetyPercent = document.Settings.SupplyReturnSettings.PipeLengthFactor * 100
 
-            Dim oemComponentData As OEMRadiantComponentData = CType(LoopCADAddOnBase.Instance().ComponentData, OEMRadiantComponentData)
+            Dim oemComponentData As GenericMaterials.ComponentsData = CType(LoopCADAddOnBase.Instance().ComponentData, GenericMaterials.ComponentsData)
             For Each cst As CircuitTubeTypeSummary In pipeTubeTypeSummary
                 ' Get the supply return piping products
                 Dim newProducts As QuoteItemCollection = _
