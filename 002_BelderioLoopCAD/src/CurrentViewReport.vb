@@ -52,7 +52,7 @@ Public Class CurrentViewReport
             ' A viewport narrower than 1 unit is treated as unusable, so the whole 2D drawing
             ' extent is printed instead.
             If rect.Width < 1 Then
-                rect = App.AW.CurrentDocument.CurrentFloorplan.DrawList2D.BoundingRectangle
+                rect = App.AW.CurrentDocument.CurrentFloorplan.CachedList2D.BoundingRectangle
             End If
 
             Dim view As DrawingReportView = New DrawingReportView("CurrentView", App.AW.CurrentDocument.CurrentDrawing.ID, rect)

@@ -48,6 +48,7 @@ Namespace Belderio.CAD.Application
             Dim p1 = m_Viewer.ScreenToWorld(r.Left, r.Bottom)
             Dim p2 = m_Viewer.ScreenToWorld(r.Right, r.Top)
             App.AW.VisibleWorldRectangle = RectangleF.FromLTRB(p1.X, p1.Y, p2.X, p2.Y)
+            If App.AW.CurrentDocument IsNot Nothing AndAlso App.AW.CurrentDocument.CurrentDrawing IsNot Nothing Then App.AW.CurrentDocument.CurrentDrawing.LastViewport = App.AW.VisibleWorldRectangle
         End Sub
 
         Private Sub Viewer_AfterRender(ByVal sender As Object, ByVal e As ViewRenderEventArgs)
