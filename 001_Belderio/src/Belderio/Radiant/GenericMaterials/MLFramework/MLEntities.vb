@@ -193,7 +193,9 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
             End Get
         End Property
 
-        ''' <summary>Area the circuits may cover, as the materials list sets it; else the area of the tubing areas.</summary>
+        Private m_TotalCircuitArea As Measure(Of UnitArea)
+
+        ''' <summary>Area the circuits can cover: as set when the list is made, else the area of the tubing areas.</summary>
         Public Property TotalCircuitArea As Measure(Of UnitArea)
             Get
                 If m_TotalCircuitArea IsNot Nothing Then Return m_TotalCircuitArea
@@ -207,7 +209,6 @@ Namespace Belderio.Radiant.GenericMaterials.MLFramework
                 m_TotalCircuitArea = value
             End Set
         End Property
-        Private m_TotalCircuitArea As Measure(Of UnitArea)
 
     End Class
 
