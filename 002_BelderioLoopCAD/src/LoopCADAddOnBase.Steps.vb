@@ -38,6 +38,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' </summary>
     Private Sub AddReports(reports As ReportCollection)
         If Edition <> LoopCADEditions.HeatCAD Then reports.Add(New MLHeatingSystemReportItem)
+        If Edition <> LoopCADEditions.HeatCAD Then reports.Add(New MLRadiantCoolingSummaryReportItem)
         reports.Add(New HeatCADHeatingSystemSummaryItem)
         reports.Add(New HeatingSystemDesignReportItem)
         reports.Add(New HeatingSystemSummaryReportItem)
