@@ -861,7 +861,7 @@ Public Class BuildingGridStep
             Return (App.AW.CurrentDocument IsNot Nothing) AndAlso
                 ((Not App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject) _
                 And (Not App.AW.CurrentDocument.DesignSettings.DrawingOnly) _
-                And (App.AW.CurrentDocument.DocumentType = Document.DocumentType.Radiant))
+                And (App.AW.CurrentDocument.DocumentType = CAD.Document.DocumentType.Radiant))
         End Get
     End Property
 

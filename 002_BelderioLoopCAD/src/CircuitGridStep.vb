@@ -966,7 +966,7 @@ Public Class CircuitGridStep
             ' The step is visible only for heat loss documents, and it is hidden when no document
             ' is open.
             If AW.CurrentDocument IsNot Nothing Then
-                Return AW.CurrentDocument.DocumentType = Document.DocumentType.HeatLoss
+                Return AW.CurrentDocument.DocumentType = CAD.Document.DocumentType.HeatLoss
             End If
             Return False
         End Get

@@ -25,6 +25,8 @@ Namespace Belderio.Units
         Function ParseMeasure(ByVal text As String) As MeasureBase
         ''' <summary>The unit's symbol.</summary>
         ReadOnly Property UnitsText As String
+        ''' <summary>The unit values are typed in.</summary>
+        ReadOnly Property Unit As Unit
     End Interface
 
 End Namespace

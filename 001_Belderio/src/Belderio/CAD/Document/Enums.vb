@@ -42,6 +42,30 @@ Namespace Belderio.CAD.Document
         HeatCAD
         ''' <summary>A quick heat loss and radiant estimate.</summary>
         QuickHeat
+        ''' <summary>A heat loss project of the heat loss program (the name some callers give HeatCAD).</summary>
+        HeatCAD_Project = HeatCAD
+        ''' <summary>A heat loss document of the heat loss program (the name some callers give HeatCAD).</summary>
+        HeatCadDocument = HeatCAD
+        ''' <summary>A radiant design project of this program (the name some callers give LoopCAD).</summary>
+        LoopCAD_Project = LoopCAD
+        ''' <summary>A project template (the name some callers give Template).</summary>
+        ProjectTemplate = Template
+        ''' <summary>A project drawn on floor plans (the name some callers give Floorplan).</summary>
+        Desktop = Floorplan
+        ''' <summary>A set of projects.</summary>
+        ProjectSet
+        ''' <summary>A template of reports.</summary>
+        ReportTemplate
+        ''' <summary>A spreadsheet design split into segments.</summary>
+        Segmented
+        ''' <summary>A residential project.</summary>
+        Residential
+        ''' <summary>A CAD drawing.</summary>
+        CADDrawing
+        ''' <summary>A price estimate.</summary>
+        Estimate
+        ''' <summary>A template drawn over a bitmap.</summary>
+        BitmapTemplate
     End Enum
 
     ''' <summary>Whether a radiant design is worked out for heating or for cooling.</summary>

@@ -66,6 +66,15 @@ Namespace Belderio.CAD.Document
         ''' <summary>The heat the water takes from the area's panel in cooling.</summary>
         ReadOnly Property Cooling_TotalRadiantLoad As Measure(Of UnitPower)
 
+        ''' <summary>The name the area is listed under.</summary>
+        ReadOnly Property Name As String
+
+        ''' <summary>The heating supply water temperature the area needs (the same as Heating_RequiredSupplyTemp).</summary>
+        ReadOnly Property Heating_RequiredWaterTemp As Measure(Of UnitTemperature)
+
+        ''' <summary>The cooling supply water temperature the area needs (the same as Cooling_RequiredSupplyTemp).</summary>
+        ReadOnly Property Cooling_RequiredWaterTemp As Measure(Of UnitTemperature)
+
     End Interface
 
 End Namespace

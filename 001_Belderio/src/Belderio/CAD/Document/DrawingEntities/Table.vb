@@ -209,8 +209,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
     <Serializable()>
     Public Class TableConfigData
 
-        ''' <summary>The columns, in order.</summary>
-        Public Property Fields As New Application.TableFieldCollection
+        ''' <summary>The columns, in order: their IDs separated by commas (read with TableFieldCollection.GetListFromString).</summary>
+        Public Property Fields As String = ""
 
         ''' <summary>The ID of the column the rows are sorted by (empty for the builder's order).</summary>
         Public Property SortColumnID As String = ""

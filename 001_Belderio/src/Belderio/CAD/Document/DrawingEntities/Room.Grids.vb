@@ -1,0 +1,29 @@
+Imports Belderio.Units
+
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    Partial Public Class Room
+
+#Region "Quick design panel (grids)"
+        Private ReadOnly Property QuickDesignPanelName As String Implements IQuickDrawingDesignPanelInfo.Name
+            Get
+                Return Name
+            End Get
+        End Property
+
+        Private ReadOnly Property QuickDesignHeatingRequiredWaterTemp As Measure(Of UnitTemperature) Implements IQuickDrawingDesignPanelInfo.Heating_RequiredWaterTemp
+            Get
+                Return DirectCast(Me, IQuickDrawingDesignPanelInfo).Heating_RequiredSupplyTemp
+            End Get
+        End Property
+
+        Private ReadOnly Property QuickDesignCoolingRequiredWaterTemp As Measure(Of UnitTemperature) Implements IQuickDrawingDesignPanelInfo.Cooling_RequiredWaterTemp
+            Get
+                Return DirectCast(Me, IQuickDrawingDesignPanelInfo).Cooling_RequiredSupplyTemp
+            End Get
+        End Property
+#End Region
+
+    End Class
+
+End Namespace
