@@ -469,13 +469,16 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The floorplan right below this one in the document, or Nothing.</summary>
-        Public ReadOnly Property FloorplanBelow As FloorplanDrawing
+        Public Property FloorplanBelow As FloorplanDrawing
             Get
-                If m_Document Is Nothing Then Return Nothing
+                If m_Document Is Nothing OrElse m_IsUnstacked Then Return Nothing
                 Dim i = m_Document.Floorplans.IndexOf(Me)
                 If i <= 0 Then Return Nothing
                 Return m_Document.Floorplans(i - 1)
             End Get
+            Set(value As FloorplanDrawing)
+                SetFloorplanBelow(value)
+            End Set
         End Property
 
         ''' <summary>The floorplan right above this one in the document, or Nothing.</summary>
