@@ -95,15 +95,15 @@ Public Class OverCoolededRoomsView
             If rm.IsRadiantCooling = False Then c = Color.White
 
             rm.Label.Text = rm.Name & vbCrLf & "Zone:" & rm.Zone.Name & vbCrLf & _
-                "Load:" & UnitHeatLossTemplate.ValueUnitsText(rm.ManualUnitCoolingLoss) & vbCrLf & _
-                "Peak:" & UnitHeatLossTemplate.ValueUnitsText(rm.FloorRadiantPanel.Cooling_ActualUnitOutput)
+                "Load:" & LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(rm.ManualUnitCoolingLoss) & vbCrLf & _
+                "Peak:" & LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(rm.FloorRadiantPanel.Cooling_ActualUnitOutput)
             If leastdelta IsNot Nothing Then
                 ' Differences within 0.1 of zero are left off the label.
                 If Not leastdelta.ApproxEqualTo(0 * UnitPowerFlux.Btu_per_Hour_per_ft2, 0.1) Then
                     If leastdelta > 0 * UnitPowerFlux.Btu_per_Hour_per_ft2 Then
-                        rm.Label.Text += " (+" & UnitHeatLossTemplate.ValueUnitsText(leastdelta) & ")"
+                        rm.Label.Text += " (+" & LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(leastdelta) & ")"
                     Else
-                        rm.Label.Text += " (" & UnitHeatLossTemplate.ValueUnitsText(leastdelta) & ")"
+                        rm.Label.Text += " (" & LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(leastdelta) & ")"
                     End If
                 End If
             End If
