@@ -236,7 +236,7 @@ Namespace WizardAutoDefaultTemplates
 
                 ' A value of 0 is treated as unset and replaced before the template is applied.
                 If restoredTemplate.DesignSettings.FoundationLossModel = 0 Then
-                    restoredTemplate.DesignSettings.FoundationLossModel = FoundationLossModel.DeBeerMacroEU
+                    restoredTemplate.DesignSettings.FoundationLossModel = CAD.Document.FoundationLossModel.DeBeerMacroEU
                 End If
                 project = restoredTemplate.ApplyTemplateToProject(project)
                 ' Validation runs after the template is applied, so settings the template made
