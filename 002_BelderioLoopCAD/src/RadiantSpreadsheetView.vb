@@ -1,4 +1,5 @@
 Imports Belderio.CAD.Application.TypeConversion
+Imports Belderio.UI
 Imports Belderio.UI.DataGridViewColumns
 Imports Belderio.Units
 Imports Belderio.Radiant
