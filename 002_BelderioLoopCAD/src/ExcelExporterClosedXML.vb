@@ -1773,7 +1773,7 @@ Public Class ExcelExporterClosedXML
             ' the heat-loss method's disclaimer when it is not empty.
             If mlProject.IsSnowMeltProject Then
                 If App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowmeltManualLoad = False Then
-                    Dim snowmeltmethod As ISnowMelt = LoopCADAddOnBase.Instance().SafeGetSnowMeltMethod(App.AW.CurrentDocument.RadiantDesignDefaults.SnowMeltMethodID)
+                    Dim snowmeltmethod As ISnowMeltMethod = LoopCADAddOnBase.Instance().SafeGetSnowMeltMethod(App.AW.CurrentDocument.RadiantDesignDefaults.SnowMeltMethodID)
                     strDisclaimer = snowmeltmethod.Disclaimer & vbCrLf & vbCrLf
                     xlsheet.Cell(csvItemCount, 2).Value = strDisclaimer
                     xlsheet.Cell(csvItemCount, 2).Style.Alignment.WrapText = True

@@ -23,6 +23,19 @@ Namespace Belderio.CAD.Document
             m_IsDirty = False
         End Sub
 
+        ''' <summary>
+        ''' The design errors and warnings the last validation found (see DesignErrors), each as
+        ''' its description and severity; empty before any validation.
+        ''' </summary>
+        Public Function GetAllDocumentErrors() As Library.DocumentErrorCollection
+            Dim result As New Library.DocumentErrorCollection
+            If DesignErrors Is Nothing Then Return result
+            For Each e As DesignValidation.DesignError In DesignErrors
+                result.Add(New Library.DocumentError(e.Description, e.Severity))
+            Next
+            Return result
+        End Function
+
     End Class
 
 End Namespace

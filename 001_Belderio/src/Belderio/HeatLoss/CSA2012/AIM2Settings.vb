@@ -29,6 +29,7 @@ Namespace Belderio.HeatLoss.CSA2012.AIM2
             <Description("Average (3.57 ACH50)")> Average = 3
             <Description("Loose (4.55 ACH50)")> Loose = 4
             <Description("Assumed (average, 3.57 ACH50)")> Assumed = 5
+            <Description("Extra tight (tested: leakage area or ACH50 entered)")> Extra_Tight_Website = 6
         End Enum
 
         ''' <summary>Terrain around the building site.</summary>
