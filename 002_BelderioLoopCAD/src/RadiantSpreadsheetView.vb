@@ -801,7 +801,7 @@ Public Class RadiantSpreadsheetView
       Next
       SortAlphaNum.SortByAlphaNum(Of String)(circAssignmentItems)
 
-      For Each str In circAssignmentItems
+      For Each str As String In circAssignmentItems
         e.Items.Add(str, str)
       Next
     End If

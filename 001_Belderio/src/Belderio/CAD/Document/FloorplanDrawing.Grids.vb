@@ -29,3 +29,32 @@ Namespace Belderio.CAD.Document
     End Class
 
 End Namespace
+
+Namespace Belderio.CAD.Document
+
+    Partial Public Class FloorplanDrawing
+
+        ''' <summary>
+        ''' The zone number a new area of the level is put in: the lowest number of the level's
+        ''' zones, or the next free number of the document when the level has none.
+        ''' </summary>
+        Public ReadOnly Property DefaultZoneNumber As Integer
+            Get
+                Dim zones = Me.Zones
+                If zones.Count > 0 Then Return zones.Min(Function(z) z.Number)
+                Return GetNextZoneNumber()
+            End Get
+        End Property
+
+    End Class
+
+    Partial Public Class ZoneCollection
+
+        ''' <summary>Makes a list of zones that belongs to no document (a choice list, for example).</summary>
+        Public Sub New()
+            Me.New(Nothing)
+        End Sub
+
+    End Class
+
+End Namespace

@@ -338,17 +338,23 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The panel's circuits.</summary>
-        Public ReadOnly Property Circuits As QuickCircuitsCollection
+        Public Property Circuits As QuickCircuitsCollection
             Get
                 Return m_Circuits
             End Get
+            Set(value As QuickCircuitsCollection)
+                m_Circuits = If(value, New QuickCircuitsCollection)
+            End Set
         End Property
 
         ''' <summary>The number of circuits in the panel.</summary>
-        Public ReadOnly Property NumCircuits As Integer
+        Public Property NumCircuits As Integer
             Get
                 Return m_Circuits.Count
             End Get
+            Set(value As Integer)
+                SetNumCircuits(value)
+            End Set
         End Property
 
         ''' <summary>The quick design manifold location the panel's circuits run from, or empty.</summary>
