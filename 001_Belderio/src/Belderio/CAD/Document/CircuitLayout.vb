@@ -285,6 +285,8 @@ Namespace Belderio.CAD.Document
         ReadOnly Property IsRadiantHeating As Boolean
         ''' <summary>The manifold the quick design gives the area's circuits, or Nothing.</summary>
         Property QuickDesignManifold As Manifold
+        ''' <summary>Where the area's circuits may be laid: its outline with the outlines standing on its floor as holes (world coordinates).</summary>
+        ReadOnly Property LoopArea As Geometry.GeneralPolygon
     End Interface
 
     ''' <summary>

@@ -13,6 +13,18 @@ Namespace Belderio.CAD.Document
         Custom
         ''' <summary>The name and the design values.</summary>
         All
+        ''' <summary>The name and the heating figures (no cooling or supplemental lines).</summary>
+        Simple
+        ''' <summary>The name and the design values (the name some callers give All).</summary>
+        Verbose = All
+        ''' <summary>The name and the design values (the name some callers give All).</summary>
+        FullDetail = All
+        ''' <summary>The name only (the name some callers give Basic).</summary>
+        Normal = Basic
+        ''' <summary>The name only (the name some callers give Basic).</summary>
+        TextOnly = Basic
+        ''' <summary>The text the user typed in (the name some callers give Custom).</summary>
+        CustomLabel = Custom
     End Enum
 
     ''' <summary>How circuits are numbered.</summary>

@@ -1,3 +1,4 @@
+Imports Belderio.CAD.Geometry
 Imports Belderio.Units
 
 Namespace Belderio.CAD.Document.DrawingEntities
@@ -23,6 +24,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 #End Region
+
+        Private ReadOnly Property RadiantLoopArea As GeneralPolygon Implements IRadiantArea.LoopArea
+            Get
+                Return LoopArea
+            End Get
+        End Property
 
     End Class
 

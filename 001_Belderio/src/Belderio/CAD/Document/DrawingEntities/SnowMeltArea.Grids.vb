@@ -1,3 +1,4 @@
+Imports Belderio.CAD.Geometry
 Imports Belderio.Units
 
 Namespace Belderio.CAD.Document.DrawingEntities
@@ -23,6 +24,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 #End Region
+
+        ''' <summary>Where the area's circuits may be laid: its outline (world coordinates).</summary>
+        Public ReadOnly Property LoopArea As GeneralPolygon Implements IRadiantArea.LoopArea
+            Get
+                Return New GeneralPolygon(Polygon)
+            End Get
+        End Property
 
     End Class
 
