@@ -41,7 +41,7 @@ Public Class HeatTransferPlateView
                         ' The clone is filleted so the circuit's own polyline is left as it is.
                         filletPolyline.Fillet(6)
 
-                        For Each fv In filletPolyline.FilletVectors
+                        For Each fv As Vector In filletPolyline.FilletVectors
                             newVectorCollection.Add(fv)
                         Next
 
