@@ -1,4 +1,5 @@
 Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.Quotation.Extensions
 Imports Belderio.CAD.Rendering.Entities2D
 Imports Belderio.CAD.Geometry

@@ -260,6 +260,8 @@ Namespace Belderio.CAD.Document
         ReadOnly Property Drawing As CADDrawing
         ''' <summary>True when it is on a drawing of a document.</summary>
         ReadOnly Property IsInDocument As Boolean
+        ''' <summary>The radiant panel its circuits are laid in (tube spacing, structure, whether the tubing runs in joists).</summary>
+        ReadOnly Property RadiantPanelSettings As Radiant.RadiantPanel
     End Interface
 
     ''' <summary>An area that is heated or cooled by radiant tubing: a room, a snow melt area, a circuit area.</summary>

@@ -31,6 +31,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
+        ''' <summary>The radiant panel the area's circuits are laid in: its floor panel's.</summary>
+        Public ReadOnly Property RadiantPanelSettings As Radiant.RadiantPanel Implements ICircuitLayoutArea.RadiantPanelSettings
+            Get
+                Return FloorRadiantPanel.RadiantPanel
+            End Get
+        End Property
+
     End Class
 
 End Namespace
