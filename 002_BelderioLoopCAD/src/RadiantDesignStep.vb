@@ -18,7 +18,7 @@ Public Class RadiantDesignStep
     Public Sub New()
         MyBase.New()
         m_PaletteCollection.Add(New RadiantDesignToolPalette)
-        m_TempPalette.Control.Dock = DockStyle.Fill
+        DirectCast(m_TempPalette, IToolPalette).Control.Dock = DockStyle.Fill
     End Sub
 
     ''' <summary>
