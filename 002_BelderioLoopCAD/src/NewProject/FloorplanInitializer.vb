@@ -4,63 +4,48 @@ Imports Belderio.HeatLoss
 Namespace NewProject
 
     ''' <summary>
-    ''' Sets up the levels of a new radiant project: a bottom level of the chosen kind with the
-    ''' above-grade levels stacked on it, named as a house's floors are.
+    ''' Lays out a new project's levels: a bottom level of the construction chosen for it and the
+    ''' floors stacked above it, each over the one below.
     ''' </summary>
     Public NotInheritable Class FloorplanInitializer
+
+        Private Shared ReadOnly FloorNames As String() = {"Main Floor", "Second Floor", "Third Floor", "Fourth Floor", "Fifth Floor"}
 
         Private Sub New()
         End Sub
 
-        ''' <summary>The names of the above-grade floors, bottom up; floors past these are "Floor n".</summary>
-        Private Shared ReadOnly s_FloorNames As String() = {"Main Floor", "Second Floor", "Third Floor", "Fourth Floor"}
-
-        ''' <summary>
-        ''' Replaces the project's levels by count levels (at least one): the bottom one of
-        ''' bottomType, the rest above grade. The bottom level becomes the current one.
-        ''' </summary>
+        ''' <summary>Replaces the project's levels by count levels with a bottom level of bottomType.</summary>
         Public Shared Sub SetupFloorplans(ByVal project As CADDocument, ByVal count As Integer, ByVal bottomType As FloorplanStructureType)
-            Dim floorplans = project.Floorplans
-            InitializeFloorplansForRadiant(floorplans, count, bottomType)
-            If floorplans.Count > 0 Then project.CurrentFloorplan = floorplans(0)
+            InitializeFloorplansForRadiant(project.Floorplans, count, bottomType)
         End Sub
 
         ''' <summary>
-        ''' Empties the collection and fills it with count levels (at least one): the bottom one of
-        ''' bottomType, the rest above grade, numbered from the bottom.
+        ''' Replaces the levels of floorplans by count levels (at least one): the bottom one of
+        ''' bottomType, named for it when it is a basement or crawl space, and the floors above it
+        ''' (Main Floor, Second Floor ...) each over the level below.
         ''' </summary>
-        Public Shared Sub InitializeFloorplansForRadiant(ByRef floorPlans As DocumentFloorplanCollection, ByVal count As Integer, ByVal bottomType As FloorplanStructureType)
-            count = Math.Max(1, count)
-            floorPlans.Clear()
-            Dim belowGrade As Boolean = IsBelowGrade(bottomType)
-            Dim aboveIndex As Integer = 0
-            If belowGrade Then
-                floorPlans.CreateFloorplan("Basement", bottomType)
-            Else
-                floorPlans.CreateFloorplan(FloorName(0), bottomType)
-                aboveIndex = 1
-            End If
-            While floorPlans.Count < count
-                floorPlans.CreateFloorplan(FloorName(aboveIndex), FloorplanStructureType.AboveGrade)
-                aboveIndex += 1
+        Public Shared Sub InitializeFloorplansForRadiant(ByVal floorplans As DocumentFloorplanCollection, ByVal count As Integer, ByVal bottomType As FloorplanStructureType)
+            floorplans.Clear()
+            Dim floor As Integer = 0
+            Select Case bottomType
+                Case FloorplanStructureType.Basement
+                    floorplans.CreateFloorplan("Basement", bottomType)
+                Case FloorplanStructureType.CrawlSpace
+                    floorplans.CreateFloorplan("Crawl Space", bottomType)
+                Case Else
+                    floorplans.CreateFloorplan(FloorName(floor), bottomType)
+                    floor += 1
+            End Select
+            While floorplans.Count < Math.Max(1, count)
+                floorplans.CreateFloorplan(FloorName(floor), FloorplanStructureType.Floating)
+                floor += 1
             End While
         End Sub
 
-        ''' <summary>True for the kinds of level that lie below grade (basements).</summary>
-        Private Shared Function IsBelowGrade(ByVal structureType As FloorplanStructureType) As Boolean
-            Select Case structureType
-                Case FloorplanStructureType.Basement, FloorplanStructureType.BasementSlab, FloorplanStructureType.BelowGrade,
-                     FloorplanStructureType.HeatedBasement, FloorplanStructureType.UnheatedBasement, FloorplanStructureType.BelowGradeHeating
-                    Return True
-                Case Else
-                    Return False
-            End Select
-        End Function
-
-        ''' <summary>The name of the above-grade floor at index (0 for the main floor).</summary>
-        Private Shared Function FloorName(ByVal index As Integer) As String
-            If index < s_FloorNames.Length Then Return s_FloorNames(index)
-            Return "Floor " & (index + 1).ToString()
+        ''' <summary>The name of the n-th floor above grade (0 is the main floor).</summary>
+        Private Shared Function FloorName(ByVal n As Integer) As String
+            If n < FloorNames.Length Then Return FloorNames(n)
+            Return "Floor " & (n + 1).ToString
         End Function
 
     End Class

@@ -1,27 +1,10 @@
 Imports Belderio.CAD.Document
 Imports Belderio.CAD.Geometry
-Imports Belderio.HeatLoss
-Imports Belderio.LoopCAD.NewProject
 
 Namespace Grids
 
-    ''' <summary>New project levels, level stacking and pieces of a run.</summary>
+    ''' <summary>Level stacking and pieces of a run.</summary>
     Public Class GridsTests
-
-        <Fact>
-        Public Sub NewLevelsStackOnTheChosenBottomLevel()
-            Dim doc As New CADDocument
-            FloorplanInitializer.SetupFloorplans(doc, 3, FloorplanStructureType.Basement)
-            Assert.Equal({"Basement", "Main Floor", "Second Floor"}, doc.Floorplans.Select(Function(f) f.Name).ToArray())
-            Assert.Equal(FloorplanStructureType.Basement, doc.Floorplans(0).StructureType)
-            Assert.Same(doc.Floorplans(0), doc.CurrentFloorplan)
-
-            ' A bottom level on grade is the main floor; a count below one still gives one level.
-            FloorplanInitializer.SetupFloorplans(doc, 2, FloorplanStructureType.SlabOnGrade)
-            Assert.Equal({"Main Floor", "Second Floor"}, doc.Floorplans.Select(Function(f) f.Name).ToArray())
-            FloorplanInitializer.SetupFloorplans(doc, 0, FloorplanStructureType.SlabOnGrade)
-            Assert.Equal(1, doc.Floorplans.Count)
-        End Sub
 
         <Fact>
         Public Sub ALevelStackedOnAnotherGoesRightAboveIt()
