@@ -48,13 +48,5 @@ Namespace Belderio.CAD.Document
 
     End Class
 
-    Partial Public Class ZoneCollection
-
-        ''' <summary>Makes a list of zones that belongs to no document (a choice list, for example).</summary>
-        Public Sub New()
-            Me.New(Nothing)
-        End Sub
-
-    End Class
 
 End Namespace
