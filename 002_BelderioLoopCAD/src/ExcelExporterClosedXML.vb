@@ -10,6 +10,8 @@ Imports Belderio.Units
 Imports Belderio.HeatLoss
 Imports Belderio.HeatLoss.ManualJ
 Imports Belderio.HeatLoss.CSA2012
+Imports MLRadiantRoomHeatingSummary = Belderio.LoopCAD.ML_RoomSummaryView
+Imports MLWaterTempSuppySummary = Belderio.LoopCAD.MLWaterTempSupplySummaryView
 
 
 ''' <summary>
