@@ -36,14 +36,6 @@ Namespace Belderio.CAD.Document
         ''' <summary>The standard method of the basement and slab tables with a soil factor (the names the callers give <see cref="Early1980s"/>).</summary>
         Standard = Early1980s
         StandardMethod = Early1980s
-        ''' <summary>The older CSA F280-M90 foundations.</summary>
-        CSALegacy
-        ''' <summary>The CSA F280-M90 foundations (the name some callers give CSALegacy).</summary>
-        CSA_F280_90 = CSALegacy
-        ''' <summary>The CSA F280-12 foundations (the name some callers give CSA).</summary>
-        CSA_F280_12 = CSA
-        ''' <summary>The foundation tables used before CSA F280-12 (the name some callers give Early1980s).</summary>
-        Legacy = Early1980s
         ''' <summary>The below-grade and slab heat transfer of Manual J.</summary>
         ManualJ
         ''' <summary>The foundation losses of a residential building.</summary>
