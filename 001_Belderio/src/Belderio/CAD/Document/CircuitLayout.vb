@@ -260,6 +260,8 @@ Namespace Belderio.CAD.Document
         ReadOnly Property Drawing As CADDrawing
         ''' <summary>True when it is on a drawing of a document.</summary>
         ReadOnly Property IsInDocument As Boolean
+        ''' <summary>The radiant panel its circuits are laid in (tube spacing, structure, whether the tubing runs in joists).</summary>
+        ReadOnly Property RadiantPanelSettings As Radiant.RadiantPanel
     End Interface
 
     ''' <summary>An area that is heated or cooled by radiant tubing: a room, a snow melt area, a circuit area.</summary>
@@ -285,6 +287,8 @@ Namespace Belderio.CAD.Document
         ReadOnly Property IsRadiantHeating As Boolean
         ''' <summary>The manifold the quick design gives the area's circuits, or Nothing.</summary>
         Property QuickDesignManifold As Manifold
+        ''' <summary>Where the area's circuits may be laid: its outline with the outlines standing on its floor as holes (world coordinates).</summary>
+        ReadOnly Property LoopArea As Geometry.GeneralPolygon
     End Interface
 
     ''' <summary>

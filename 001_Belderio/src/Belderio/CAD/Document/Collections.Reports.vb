@@ -33,21 +33,6 @@ Namespace Belderio.CAD.Document
     End Class
 
     ' The supplies' figures the heating system header report prints.
-    Partial Public Class WaterTempSupplyCollection
-
-        ''' <summary>The largest head loss a supply's pump must overcome (Nothing when none is worked out).</summary>
-        Public ReadOnly Property MaxHeadloss As Measure(Of UnitPressure)
-            Get
-                Dim best As Measure(Of UnitPressure) = Nothing
-                For Each w In Me
-                    If w.MaxHeadloss IsNot Nothing AndAlso (best Is Nothing OrElse w.MaxHeadloss > best) Then best = w.MaxHeadloss
-                Next
-                Return best
-            End Get
-        End Property
-
-    End Class
-
     ' The snow melt total the heating system header report prints.
     Partial Public Class RadiantHeatingSystem
 

@@ -36,6 +36,14 @@ Namespace Belderio.CAD.Document
         ''' <summary>The standard method of the basement and slab tables with a soil factor (the names the callers give <see cref="Early1980s"/>).</summary>
         Standard = Early1980s
         StandardMethod = Early1980s
+        ''' <summary>The below-grade and slab heat transfer of Manual J.</summary>
+        ManualJ
+        ''' <summary>The foundation losses of a residential building.</summary>
+        Residential
+        ''' <summary>The foundation losses of a commercial building.</summary>
+        Commercial
+        ''' <summary>The European ground heat transfer model.</summary>
+        DeBeerMacroEU
     End Enum
 
     ''' <summary>
