@@ -21,7 +21,7 @@ Inherits DrawCircuitOperation
       _count = Count
 
       Me.AllowOverlap = True
-      vmethod_0()
+      CreateOuterPoints()
       SetupSnap()
    End Sub
 
@@ -32,13 +32,13 @@ Inherits DrawCircuitOperation
       _count = Count
 
       ' Cloned so the operation holds its own copy of the start point.
-      If startPoint IsNot Nothing Then vmethod_1(startPoint.Clone)
+      If startPoint IsNot Nothing Then SetPointStart(startPoint.Clone)
       ' The spacing overrides the document-wide default while the operation runs. The previous
       ' value is kept and put back by Cancel and FinishCircuits.
       _originalSpacing = CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing
       CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing = spacing
 
-      vmethod_0()
+      CreateOuterPoints()
       SetupSnap()
    End Sub
 
@@ -48,7 +48,7 @@ Inherits DrawCircuitOperation
 
       _count = Count
 
-      If startPoint IsNot Nothing Then vmethod_1(startPoint.Clone)
+      If startPoint IsNot Nothing Then SetPointStart(startPoint.Clone)
       _LastPointTerminationDragFill = lastPointTerminationDragFill
       _originalSpacing = CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing
       CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing = spacing
@@ -84,7 +84,7 @@ Inherits DrawCircuitOperation
 #Region " Snap Data "
 
    Private Sub CreateOuterPoints()
-      vectorCollection_2 = New CAD.Geometry.VectorCollection
+      m_ExlusionZones = New CAD.Geometry.VectorCollection
       For Each room As CAD.Document.DrawingEntities.Room In CAD.Application.App.AW.CurrentDocument.CurrentFloorplan.Rooms
          Dim polygon As CAD.Geometry.Polygon = room.RoomBoundary.Polygon.Clone
          ' Shrinks by 3 + SpacingWorld × (_count - 1) / 2: 2 circuits at 6 give 3 + 12 × 1 / 2 =
@@ -92,9 +92,9 @@ Inherits DrawCircuitOperation
          polygon = polygon.ShrinkPolygon(3.0 + (SpacingWorld * (_count - 1) / 2))
          For Each vect As CAD.Geometry.Vector In polygon.EdgeVectors.DeepClone
             vect.SetLength(vect.Length + 36.0)
-            vectorCollection_2.Add(vect)
+            m_ExlusionZones.Add(vect)
          Next
-         vectorCollection_2.Add(room.FloorRadiantPanel.GetCircuitObstacles.EdgeVectors)
+         m_ExlusionZones.Add(room.FloorRadiantPanel.GetCircuitObstacles.EdgeVectors)
       Next
 
       ' Adds already drawn circuits.
@@ -102,7 +102,7 @@ Inherits DrawCircuitOperation
          For Each vect As CAD.Geometry.Vector In circuit.PermimeterPolygon.EdgeVectors
             Dim outerVect As CAD.Geometry.Vector = vect.Clone
             outerVect.SetLength(vect.Length + 12.0)
-            vectorCollection_2.Add(outerVect)
+            m_ExlusionZones.Add(outerVect)
          Next
       Next
    End Sub
@@ -112,8 +112,8 @@ Inherits DrawCircuitOperation
 
       ' The base snap data is built once and reused. Each call starts from a shallow clone and
       ' adds the path-specific vectors.
-      If snapData_0 Is Nothing Then snapData_0 = GeneratePolylineSnapData()
-      m_SnapData = snapData_0.ShallowClone
+      If m_SnapDataCache Is Nothing Then m_SnapDataCache = GeneratePolylineSnapData()
+      m_SnapData = m_SnapDataCache.ShallowClone
       m_SnapData.FilterToViewport = True
 
       ' Adds points.
@@ -260,7 +260,7 @@ Inherits DrawCircuitOperation
             End If
 
             ' Tweaks the loops when they overlap the tubes by a few inches.
-            EditorFunctions.smethod_4(CAD.Application.App.AW.CurrentDocument.CurrentFloorplan.Circuits)
+            EditorFunctions.CreateCircuitsFromDisconnectedCircuitsInCircuitsCollection(CAD.Application.App.AW.CurrentDocument.CurrentFloorplan.Circuits)
 
          End If
 
@@ -308,7 +308,7 @@ Inherits DrawCircuitOperation
             ' Of each resulting line only the final one or two vectors are shown.
             If m_DefinedPoints.Count > 2 Then polyline.Points.Add(m_DefinedPoints.Item(m_DefinedPoints.Count - 2))
             polyline.Points.Add(m_DefinedPoints.LastPoint)
-            polyline.Points.AddPoints(Me.vectorCollection_0.Points)
+            polyline.Points.AddPoints(Me.m_DragEntities.Points)
             polyline.RemoveSequentialDuplicatePoints()
 
             Dim polylines As CAD.Geometry.PolylineCollection = GeneratePolylines(polyline)
@@ -317,7 +317,7 @@ Inherits DrawCircuitOperation
             For Each polyline In polylines
                Dim vectors As CAD.Geometry.VectorCollection = polyline.SequentialVectorization
 
-               If Me.vectorCollection_0.Count > 1 And vectors.Count > 1 Then
+               If Me.m_DragEntities.Count > 1 And vectors.Count > 1 Then
                   dragObjects.AddVector(vectors(vectors.Count - 2))
                End If
 
@@ -588,14 +588,14 @@ Inherits DrawCircuitOperation
       Dim halfCircuitSpacing As Double = SpacingEach * (_count - 1) / 2.0
 
       snapData.Clear()
-      pointCollection_0 = New CAD.Geometry.PointCollection
+      m_SnapCircuits = New CAD.Geometry.PointCollection
       _snapStartPoints = New CAD.Geometry.PointCollection
-      manifoldCollection_0 = New CAD.Document.ManifoldCollection
+      m_Manifolds = New CAD.Document.ManifoldCollection
 
       ' Adds every Point of every manifold.
       For Each manifold As CAD.Document.DrawingEntities.Manifold In CAD.Application.App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan.Manifolds
-         pointCollection_0.Add(manifold.Point)
-         manifoldCollection_0.Add(manifold)
+         m_SnapCircuits.Add(manifold.Point)
+         m_Manifolds.Add(manifold)
          _snapStartPoints.Add(manifold.Point)
 
          ' The snap region is the manifold vector's bounding polygon grown by 3.
@@ -604,7 +604,7 @@ Inherits DrawCircuitOperation
       Next manifold
 
       ' Adds every point and vector at every existing circuit.
-      circuitsCollection_0 = CAD.Application.App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan.Circuits
+      m_Circuits = CAD.Application.App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan.Circuits
 
       ' Adds the midpoint of every circuit entry.
       _snapTerminationPoints = New CAD.Geometry.PointCollection
@@ -620,7 +620,7 @@ Inherits DrawCircuitOperation
       ' Generate list of snap points and vectors from zones/regions/panels
 
       Dim joistAreas As CAD.Document.JoistAreaCollection = CAD.Application.App.AW.CurrentDocument.CurrentFloorplan.JoistAreas
-      vectorCollection_1 = New CAD.Geometry.VectorCollection
+      m_Rooms = New CAD.Geometry.VectorCollection
 
       For Each room As CAD.Document.DrawingEntities.Room In CAD.Application.App.AW.CurrentDocument.CurrentFloorplan.Rooms
          Dim zoneOffset As Double = room.Floorplan.ConvertToWorld(room.LayoutSettings.OffsetFromWalls)
@@ -700,7 +700,7 @@ Inherits DrawCircuitOperation
 
       ' Existing perimeters grow by circleOffset, which is SpacingEach + halfCircuitSpacing - 12:
       ' 4 circuits at 6 give 3. A value within 0.001 of zero skips the inflate.
-      For Each circuit As CAD.Document.DrawingEntities.Circuit In circuitsCollection_0
+      For Each circuit As CAD.Document.DrawingEntities.Circuit In m_Circuits
          Try
             Dim circuitPermimterPolygon = circuit.PermimeterPolygon
 

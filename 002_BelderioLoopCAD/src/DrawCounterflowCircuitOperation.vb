@@ -31,7 +31,7 @@ Friend Class DrawCounterflowCircuitOperation
 
 
     Protected Overrides Sub Finish()
-        Me.method_14()
+        Me.AddLastPointDragFill()
 
         FinishCircuits(True)
     End Sub
@@ -42,9 +42,9 @@ Friend Class DrawCounterflowCircuitOperation
         ' vmethod_6 fails.
         Try
 
-            result = vmethod_6(sourcePolyline)
-            vmethod_9(sourcePolyline, result)
-            vmethod_7(sourcePolyline, result)
+            result = CreateLineGroups(sourcePolyline)
+            AdjustFirstPointsAtEntries(sourcePolyline, result)
+            SnapFirstPointsToStart(sourcePolyline, result)
 
 
         Catch ex As System.Exception

@@ -18,7 +18,7 @@ Friend Class DrawJoistCircuitPairOperation
         ' The base is built with 2. The snapping and start-joining steps below only run when int_0
         ' is 2.
         MyBase.New(2)
-        pointCollection_0 = New PointCollection
+        m_SnapCircuits = New PointCollection
     End Sub
 
     Protected Overrides Sub Finish()
@@ -33,14 +33,14 @@ Friend Class DrawJoistCircuitPairOperation
         m_SnapData.ApparentVectors.Clear()
         ' Existing circuit edges are gathered once, on the first setup, and then reused. Circuits
         ' added later in this operation are not in the cache.
-        If int_0 = 2 And vectorCollection_3 Is Nothing Then
-            vectorCollection_3 = New VectorCollection
+        If _count = 2 And _snapLines Is Nothing Then
+            _snapLines = New VectorCollection
             For Each c As Circuit In App.AW.CurrentDocument.CurrentFloorplan.Circuits
-                vectorCollection_3.Add(c.Polyline.SequentialVectorization)
+                _snapLines.Add(c.Polyline.SequentialVectorization)
             Next
         End If
-        If vectorCollection_3 IsNot Nothing Then
-            m_SnapData.SnapVectors.Add(vectorCollection_3)
+        If _snapLines IsNot Nothing Then
+            m_SnapData.SnapVectors.Add(_snapLines)
         End If
     End Sub
 
@@ -49,8 +49,8 @@ Friend Class DrawJoistCircuitPairOperation
         Dim v As New PolylineCollection
         ' The offsets are centred on the drawn path. With int_0 = 2 and SpacingEach = 6,
         ' absoluteSpacing is 6 and the offsets are -3 and +3.
-        Dim absoluteSpacing As Double = CDbl((int_0 - 1) * SpacingEach)
-        For i As Integer = 0 To int_0 - 1
+        Dim absoluteSpacing As Double = CDbl((_count - 1) * SpacingEach)
+        For i As Integer = 0 To _count - 1
             Dim pl As New Polyline(path.MiterPolylinePoints(-absoluteSpacing / 2.0 + i * SpacingEach, Vector.avVectorSide.Left))
             v.Add(pl)
         Next
@@ -67,9 +67,9 @@ Friend Class DrawJoistCircuitPairOperation
             If m_DefinedPoints.Count > 1 Then
                 Dim circuitEdges As PolylineCollection = GeneratePolylines(New Polyline(m_DefinedPoints))
 
-                If int_0 = 2 Then
+                If _count = 2 Then
                     'Make sure the two passed-edges connect to the start-points of each edge-polyline.
-                    Dim v = vectorCollection_3.VectorAtPoint(m_DefinedPoints.FirstPoint)
+                    Dim v = _snapLines.VectorAtPoint(m_DefinedPoints.FirstPoint)
                     If v IsNot Nothing Then
                         circuitEdges(0).Points.FirstPoint.SetEqualTo(v.LineIntersection(circuitEdges(0).StartVector)) 'Changing this point vector... the polylines are implictly changed
                     End If
@@ -85,7 +85,7 @@ Friend Class DrawJoistCircuitPairOperation
                     End If
                 End If
 
-                If int_0 = 2 And joinPair Then
+                If _count = 2 And joinPair Then
 
                     ' Edge 0 followed by edge 1 reversed gives one U-shaped circuit: out along one
                     ' side and back along the other.
@@ -115,7 +115,7 @@ Friend Class DrawJoistCircuitPairOperation
                     Next
                 End If
 
-                EditorFunctions.smethod_4(App.AW.CurrentDocument.CurrentFloorplan.Circuits)
+                EditorFunctions.CreateCircuitsFromDisconnectedCircuitsInCircuitsCollection(App.AW.CurrentDocument.CurrentFloorplan.Circuits)
 
 
             End If

@@ -9,7 +9,7 @@ Public Class EditorFunctions
     ''' circuit entries come first. If none are found, it falls back to the only area on the
     ''' floorplan, then to the area under the last mouse-down point. The result may be empty.
     ''' </summary>
-    Friend Shared Function FindIntersectingCircuits() As Document.EntityCollection
+    Friend Shared Function GetSelectedAreas() As Document.EntityCollection
 
         'Get any selected circuit entries.
         Dim coll As Document.EntityCollection = Application.App.AW.CurrentDocument.SelectedObjects.FilterByType(GetType(Document.CircuitEntry))
@@ -67,7 +67,7 @@ Public Class EditorFunctions
     ''' Gathers the circuits behind selected vectors, circuits and circuit labels, each added
     ''' once. Labels attached to anything other than a circuit are ignored.
     ''' </summary>
-    Friend Shared Function GetSelectedRadiantAreas() As Document.CircuitsCollection
+    Friend Shared Function QuerySelectedCircuits() As Document.CircuitsCollection
 
         'Get any selected vectors
         Dim circuitCollection As New Document.CircuitsCollection

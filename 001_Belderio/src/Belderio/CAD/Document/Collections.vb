@@ -328,10 +328,10 @@ Namespace Belderio.CAD.Document
             Return Me.FirstOrDefault(Function(m) String.Equals(m.Name, name, StringComparison.CurrentCultureIgnoreCase))
         End Function
 
-        ''' <summary>The names of the manifolds.</summary>
-        Public ReadOnly Property Names As List(Of String)
+        ''' <summary>The names of the manifolds, joined with commas.</summary>
+        Public ReadOnly Property Names As String
             Get
-                Return Me.Select(Function(m) m.Name).ToList()
+                Return String.Join(", ", Me.Select(Function(m) m.Name))
             End Get
         End Property
 

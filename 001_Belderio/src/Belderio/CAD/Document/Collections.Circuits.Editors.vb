@@ -1,0 +1,131 @@
+Imports Belderio.CAD.Geometry
+Imports Belderio.CAD.Document.DrawingEntities
+
+Namespace Belderio.CAD.Document
+
+    ' What the circuit editors ask of a list of circuits.
+    Partial Public Class CircuitsCollection
+
+#Region "Editing"
+        ''' <summary>
+        ''' The circuits cut to the polygon: a circuit wholly inside is returned as it is; of one
+        ''' crossing the edge, each run of its path inside becomes a copy (same properties, new ID,
+        ''' on no drawing) holding that run. Circuits wholly outside are left out.
+        ''' </summary>
+        Public Function ClippedCircuitsInsidePolygon(ByVal polygon As Polygon) As CircuitsCollection
+            Dim result As New CircuitsCollection
+            If polygon Is Nothing Then Return result
+            Dim edges As VectorCollection = polygon.EdgeVectors
+            For Each c As Circuit In Me
+                If c.Polyline Is Nothing OrElse c.Polyline.Points.Count < 2 Then Continue For
+                If polygon.IsPointsInside(c.Polyline.Points) AndAlso Not CrossesEdges(c.Polyline, edges) Then
+                    result.Add(c)
+                    Continue For
+                End If
+                For Each run As PointCollection In RunsInside(c.Polyline, polygon, edges)
+                    Dim piece = DirectCast(c.Clone(), Circuit)
+                    piece.ID = Guid.NewGuid()
+                    piece.Polyline = New Polyline(run)
+                    result.Add(piece)
+                Next
+            Next
+            Return result
+        End Function
+
+        Private Shared Function CrossesEdges(ByVal path As Polyline, ByVal edges As VectorCollection) As Boolean
+            For Each v As Vector In path.SequentialVectorization()
+                For Each e As Vector In edges
+                    Dim p = v.IntersectPoint(e, False)
+                    If p IsNot Nothing AndAlso Not p.IsEqualTo(v.Point1) AndAlso Not p.IsEqualTo(v.Point2) Then Return True
+                Next
+            Next
+            Return False
+        End Function
+
+        Private Shared Function RunsInside(ByVal path As Polyline, ByVal polygon As Polygon, ByVal edges As VectorCollection) As List(Of PointCollection)
+            Dim runs As New List(Of PointCollection)
+            Dim current As PointCollection = Nothing
+            For Each v As Vector In path.SequentialVectorization()
+                ' The segment is cut where it meets the outline; each piece is in or out as a whole.
+                Dim cuts As New List(Of PointG) From {v.Point1.Clone()}
+                For Each e As Vector In edges
+                    Dim p = v.IntersectPoint(e, True)
+                    If p IsNot Nothing Then cuts.Add(p)
+                Next
+                cuts.Add(v.Point2.Clone())
+                cuts = cuts.OrderBy(Function(p) v.Point1.DistancePointToPoint(p)).ToList()
+                For i As Integer = 0 To cuts.Count - 2
+                    Dim a = cuts(i), b = cuts(i + 1)
+                    If a.IsEqualTo(b) Then Continue For
+                    Dim mid As New PointG((a.X + b.X) / 2, (a.Y + b.Y) / 2)
+                    If polygon.IsPointInside(mid) Then
+                        If current Is Nothing Then
+                            current = New PointCollection
+                            current.Add(a.Clone())
+                        End If
+                        current.Add(b.Clone())
+                    ElseIf current IsNot Nothing Then
+                        runs.Add(current)
+                        current = Nothing
+                    End If
+                Next
+            Next
+            If current IsNot Nothing Then runs.Add(current)
+            For Each run In runs
+                run.RemoveSequentialDuplicatePoints()
+            Next
+            Return runs.Where(Function(r) r.Count > 1).ToList()
+        End Function
+
+        ''' <summary>
+        ''' Sets the direction of flow of every circuit connected to a manifold: the end nearer the
+        ''' manifold becomes the start (supply), so the flow leaves the manifold.
+        ''' </summary>
+        Public Sub AutoFlow()
+            For Each c As Circuit In Me
+                If c.Manifold Is Nothing OrElse c.Manifold.Point Is Nothing OrElse c.Polyline Is Nothing OrElse c.Polyline.Points.Count < 2 Then Continue For
+                Dim m = c.Manifold.Point
+                If c.Polyline.EndPoint.DistancePointToPoint(m) < c.Polyline.StartPoint.DistancePointToPoint(m) - PointG.Tolerance Then
+                    c.OpenForWrite()
+                    c.ReverseFlow()
+                    c.Regen()
+                End If
+            Next
+        End Sub
+
+        ''' <summary>Regenerates every circuit (after properties that change their drawing were set).</summary>
+        Public Sub RegenAll()
+            For Each c As Circuit In Me
+                c.Regen()
+            Next
+        End Sub
+#End Region
+
+#Region "Summary"
+        ''' <summary>The rooms any of the circuits runs through, each once.</summary>
+        Public ReadOnly Property RoomsServed As Building.RoomCollection
+            Get
+                Dim result As New Building.RoomCollection
+                For Each c As Circuit In Me
+                    For Each r In c.RoomsServed
+                        If Not result.Contains(r) Then result.Add(r)
+                    Next
+                Next
+                Return result
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' True when the actuators were set circuit by circuit: some circuits have one and some
+        ''' do not.
+        ''' </summary>
+        Public ReadOnly Property HasCustomizedActuators As Boolean
+            Get
+                Return Me.Any(Function(c) c.HasActuator) AndAlso Me.Any(Function(c) Not c.HasActuator)
+            End Get
+        End Property
+#End Region
+
+    End Class
+
+End Namespace
