@@ -226,7 +226,7 @@ Public Class CircuitVectorEditor
     Public Overrides ReadOnly Property ToolTipData() As UI.ToolTipData
         Get
             Dim returnValue As New UI.ToolTipData
-            returnValue = CircuitEditor.GetToolTip(circuitVector.Circuit)
+            returnValue = CircuitEditor.GetToolTipData(circuitVector.Circuit)
             Return returnValue
 
         End Get

@@ -1,3 +1,4 @@
+Imports Belderio.CAD
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
 

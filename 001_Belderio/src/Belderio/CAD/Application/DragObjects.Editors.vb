@@ -64,6 +64,7 @@ Namespace Belderio.CAD.Application
     End Class
 
     Partial Public Class DragObjectsCollection
+        Implements IDragObject
 
 #Region "Fields"
         Private m_LastDrawPoint As Point
@@ -93,13 +94,18 @@ Namespace Belderio.CAD.Application
             End Set
         End Property
 
-        ''' <summary>Adds every shape of other (a shape set is added as its shapes).</summary>
-        Public Overloads Sub Add(ByVal other As DragObjectsCollection)
-            AddRange(other)
+        ''' <summary>Adds a shape; a shape set is added as its shapes.</summary>
+        Public Overloads Sub Add(ByVal item As IDragObject)
+            If item Is Nothing Then Exit Sub
+            If TypeOf item Is DragObjectsCollection Then
+                AddRange(DirectCast(item, DragObjectsCollection))
+            Else
+                MyBase.Add(DirectCast(item, DragObjectBase))
+            End If
         End Sub
 
         ''' <summary>Draws every shape straight onto the view.</summary>
-        Public Sub Draw(ByVal renderer As ViewRenderer)
+        Public Sub Draw(ByVal renderer As ViewRenderer) Implements IDragObject.Draw
             Render(renderer)
         End Sub
 

@@ -289,6 +289,7 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>The popup with the properties item last.</summary>
         Public Function PopupItems() As MenuItemCollection
+            RecordPopupMenuPoint()
             Dim items = CreatePopup()
             Dim properties = CreatePropertiesMenuItem()
             If properties IsNot Nothing Then

@@ -1,0 +1,33 @@
+Imports Belderio.CAD.Geometry
+
+Namespace Belderio.CAD.Application
+
+    Partial Public MustInherit Class EntityEditor
+
+        ''' <summary>Where the popup menu was opened: pixels of the drawing control.</summary>
+        Protected m_PopupMenuPoint As Point
+
+        ''' <summary>The popup with the properties item last (the same as PopupItems).</summary>
+        Public Function GetPopUpItems() As MenuItemCollection
+            Return PopupItems()
+        End Function
+
+        ''' <summary>Keeps the pointer's place on the drawing control as the popup's point.</summary>
+        Private Sub RecordPopupMenuPoint()
+            Dim view = If(App.AW IsNot Nothing, App.AW.CurrentDrawingViewport, Nothing)
+            If view Is Nothing Then Exit Sub
+            m_PopupMenuPoint = view.CADTool.PointToClient(Cursor.Position)
+        End Sub
+
+    End Class
+
+    Partial Public Class DrawingForm
+
+        ''' <summary>The drawing point under the pixel p of the drawing control.</summary>
+        Public Function ScreenToWorld(ByVal p As Point) As PointG
+            Return ScreenToWorld(p.X, p.Y)
+        End Function
+
+    End Class
+
+End Namespace
