@@ -20,7 +20,7 @@ Public Class ResetPanelsCommand
                 Next
                 For Each area In fpd.SnowMeltAreas
                     area.OpenForWrite()
-                    area.SnowMeltPanel.ResetPanelToDefaults()
+                    area.SnowMeltPanel.ResetPanelToDefault()
                 Next
                 ' This loop sits inside the floorplan loop, so it runs once for each
                 ' floorplan.
