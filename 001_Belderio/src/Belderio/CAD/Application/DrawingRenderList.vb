@@ -36,6 +36,8 @@ Namespace Belderio.CAD.Application
             For Each v In views
                 v.AfterRenderDrawing(drawing, result)
             Next
+            Dim floorplan = TryCast(drawing, FloorplanDrawing)
+            If floorplan IsNot Nothing AndAlso floorplan.DebugOverlay.Count > 0 Then result.AddRange(floorplan.DebugOverlay)
             Return result
         End Function
 

@@ -215,7 +215,11 @@ Namespace Belderio.CAD.Application.Snap
             ' The grid.
             If Not data.SuppressSnapToGrid AndAlso App.AW.Settings.SnapSettings.SnapToGrid Then
                 Dim size As Double = App.AW.Settings.SnapSettings.GridSize
-                If size > 0 Then
+                Dim floorplan = If(App.AW.CurrentDocument IsNot Nothing, App.AW.CurrentDocument.CurrentFloorplan, Nothing)
+                If floorplan IsNot Nothing AndAlso (size > 0 OrElse floorplan.Grid.Spacing.ConvertTo(Units.UnitLength.Inches) > 0) Then
+                    result.SnappedLocation = floorplan.Grid.NearestPoint(raw.X, raw.Y, size)
+                    result.SnapType = avSnapPointType.GridPoint
+                ElseIf size > 0 Then
                     result.SnappedLocation = New PointG(Math.Round(raw.X / size) * size, Math.Round(raw.Y / size) * size)
                     result.SnapType = avSnapPointType.GridPoint
                 End If
