@@ -14,7 +14,7 @@ Namespace Belderio.CAD.Document
         Private m_Vector As Vector
         Private m_Room As Room
         Private m_NumCircuits As Integer = 1
-        Private m_GeneratedCircuits As New List(Of Circuit)
+        Private m_GeneratedCircuits As New CircuitsCollection
         Private m_EntrySpacing As Double = 2
 
         ''' <summary>The colour index of the entry's circuits (see RenderingSettings.GetNextCircuitColorIndex).</summary>
@@ -90,7 +90,7 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The circuits laid out from this entry.</summary>
-        Public ReadOnly Property GeneratedCircuits As List(Of Circuit)
+        Public ReadOnly Property GeneratedCircuits As CircuitsCollection
             Get
                 Return m_GeneratedCircuits
             End Get
