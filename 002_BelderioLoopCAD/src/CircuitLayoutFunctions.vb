@@ -368,7 +368,7 @@ Public Class CircuitLayoutFunctions
     ''' </summary>
     Private Shared Function GetCircuitTubeTypeID(oEntry As CircuitEntry) As String
         Try
-            Dim baseFloorplan As Floorplan = oEntry.Floorplan
+            Dim baseFloorplan As FloorplanDrawing = oEntry.Floorplan
             If baseFloorplan Is Nothing Then
                 Return String.Empty
             End If

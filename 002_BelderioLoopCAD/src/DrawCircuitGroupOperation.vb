@@ -619,7 +619,7 @@ Inherits DrawCircuitOperation
 #Region "Snap Points and Vectors from Zones "
       ' Generate list of snap points and vectors from zones/regions/panels
 
-      Dim joistAreas As CAD.Document.JoistAreaCollection = CAD.Application.App.AW.CurrentDocument.CurrentFloorplan.JoistAreas
+      Dim joistAreas As CAD.Document.DrawingEntities.JoistAreaCollection = CAD.Application.App.AW.CurrentDocument.CurrentFloorplan.JoistAreas
       m_Rooms = New CAD.Geometry.VectorCollection
 
       For Each room As CAD.Document.DrawingEntities.Room In CAD.Application.App.AW.CurrentDocument.CurrentFloorplan.Rooms

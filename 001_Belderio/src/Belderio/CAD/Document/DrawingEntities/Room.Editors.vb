@@ -1,0 +1,52 @@
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    ''' <summary>An entity on a drawing of a document.</summary>
+    Public Interface IDrawingEntity
+        ''' <summary>The document that holds it.</summary>
+        ReadOnly Property Document As CADDocument
+        ''' <summary>The drawing that holds it.</summary>
+        ReadOnly Property ParentDrawing As CADDrawing
+    End Interface
+
+    Partial Public Class CADEntity
+        Implements IDrawingEntity
+
+        Private ReadOnly Property IDrawingEntity_Document As CADDocument Implements IDrawingEntity.Document
+            Get
+                Return Document
+            End Get
+        End Property
+
+        Private ReadOnly Property IDrawingEntity_ParentDrawing As CADDrawing Implements IDrawingEntity.ParentDrawing
+            Get
+                Return ParentDrawing
+            End Get
+        End Property
+    End Class
+
+    ' The room's panel as the circuit editors read it.
+    Partial Public Class Room
+        Implements IRadiantPanel
+
+        ''' <summary>The radiant panel the room's floor is built with (its floor panel's).</summary>
+        Public ReadOnly Property RadiantPanelSettings As Radiant.RadiantPanel
+            Get
+                If FloorRadiantPanel Is Nothing Then Return Nothing
+                Return FloorRadiantPanel.RadiantPanel
+            End Get
+        End Property
+
+        Private ReadOnly Property IRadiantPanel_TubingAreas As RadiantTubingAreaCollection Implements IRadiantPanel.TubingAreas
+            Get
+                Return FloorRadiantPanel.TubingAreas
+            End Get
+        End Property
+
+        Private ReadOnly Property IRadiantPanel_CircuitSegments As CircuitSegmentCollection Implements IRadiantPanel.CircuitSegments
+            Get
+                Return FloorRadiantPanel.CircuitSegments
+            End Get
+        End Property
+    End Class
+
+End Namespace
