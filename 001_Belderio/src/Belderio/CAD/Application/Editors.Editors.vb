@@ -12,6 +12,12 @@ Namespace Belderio.CAD.Application
             Return PopupItems()
         End Function
 
+        ''' <summary>Tells the user text in the drawing's instruction line.</summary>
+        Protected Sub RaiseInstructionEvent(ByVal text As String)
+            Dim view = If(App.AW IsNot Nothing, App.AW.CurrentDrawingViewport, Nothing)
+            If view IsNot Nothing Then view.ShowInstruction(text)
+        End Sub
+
         ''' <summary>Keeps the pointer's place on the drawing control as the popup's point.</summary>
         Private Sub RecordPopupMenuPoint()
             Dim view = If(App.AW IsNot Nothing, App.AW.CurrentDrawingViewport, Nothing)
@@ -22,6 +28,11 @@ Namespace Belderio.CAD.Application
     End Class
 
     Partial Public Class DrawingForm
+
+        ''' <summary>Shows text in the instruction line over the drawing (hidden when empty).</summary>
+        Public Sub ShowInstruction(ByVal text As String)
+            Controller_InstructionChanged(Me, text)
+        End Sub
 
         ''' <summary>The drawing point under the pixel p of the drawing control.</summary>
         Public Function ScreenToWorld(ByVal p As Point) As PointG

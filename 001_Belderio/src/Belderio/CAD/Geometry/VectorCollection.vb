@@ -139,8 +139,8 @@ Namespace Belderio.CAD.Geometry
         End Function
 
         ''' <summary>The distinct directions of the vectors, in radians, each also reversed.</summary>
-        Public Function GetDistinctAngles() As Collection(Of Double)
-            Dim angles As New Collection(Of Double)
+        Public Function GetDistinctAngles() As List(Of Double)
+            Dim angles As New List(Of Double)
             For Each v As Vector In Me
                 If v.IsZeroLength Then Continue For
                 For Each a As Double In {v.AngleRadians, Vector.NormalizeAngle(v.AngleRadians + Math.PI)}
