@@ -20,9 +20,9 @@ Public Class CircuitZoneView
         ' Zone colours and the control-issue lists are computed once per drawing pass, so the
         ' per-entity calls only run Contains lookups.
         drawing.Document.Zones.SetZoneColors()
-        roomList = RadiantCalculations.FindControlIssues()
+        roomList = LoopCADAddOnBase.RadiantCalculations.FindControlIssues()
         If drawing.Document.RadiantDesignDefaults.IsCoolingEnabled Then
-            cadCoolingList = RadiantCalculations.FindControlIssues_Cooling()
+            cadCoolingList = LoopCADAddOnBase.RadiantCalculations.FindControlIssues_Cooling()
         Else
             ' Nothing marks cooling as off. AfterRenderEntity checks for it before use.
             cadCoolingList = Nothing
