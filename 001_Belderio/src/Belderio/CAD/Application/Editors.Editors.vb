@@ -1,3 +1,4 @@
+Imports Belderio.CAD.Document
 Imports Belderio.CAD.Geometry
 
 Namespace Belderio.CAD.Application
@@ -11,6 +12,23 @@ Namespace Belderio.CAD.Application
         Public Function GetPopUpItems() As MenuItemCollection
             Return PopupItems()
         End Function
+
+        ''' <summary>
+        ''' Shows the properties dialog of the entities: the entity's own properties control when there
+        ''' is one entity that has one, else their common properties.
+        ''' </summary>
+        Public Shared Sub ShowPropertiesDialog(ByVal entities As EntityCollection)
+            If entities Is Nothing OrElse entities.Count = 0 Then Exit Sub
+            App.AW.HidePopup()
+            Using dialog As New EntityPropertiesDialog
+                Dim control = If(entities.Count = 1, App.AW.GetEntityPropertiesControl(entities(0)), Nothing)
+                If control IsNot Nothing Then
+                    dialog.ShowDialog(control, entities(0))
+                Else
+                    dialog.ShowDialog(entities)
+                End If
+            End Using
+        End Sub
 
         ''' <summary>Tells the user text in the drawing's instruction line.</summary>
         Protected Sub RaiseInstructionEvent(ByVal text As String)
