@@ -68,7 +68,6 @@ Namespace Belderio.CAD.Application
 
 #Region "Fields"
         Private m_LastDrawPoint As Point
-        Private m_UseOverlay As Boolean
 #End Region
 
         ''' <summary>
@@ -81,16 +80,6 @@ Namespace Belderio.CAD.Application
             End Get
             Set(value As Point)
                 m_LastDrawPoint = value
-            End Set
-        End Property
-
-        ''' <summary>True when the shapes are drawn on the view's overlay rather than into the drawing.</summary>
-        Public Property UseOverlay As Boolean
-            Get
-                Return m_UseOverlay
-            End Get
-            Set(value As Boolean)
-                m_UseOverlay = value
             End Set
         End Property
 

@@ -4,16 +4,6 @@ Imports Belderio.CAD.Rendering.Entities2D
 
 Namespace Belderio.CAD.Document.DrawingEntities
 
-    Partial Public Class TableCellStyle
-
-        ''' <summary>The cell's fill colour (Color.Empty for none).</summary>
-        Public Property BackColor As Color = Color.Empty
-
-        ''' <summary>The typeface of the text.</summary>
-        Public Property FontName As String = "Arial"
-
-    End Class
-
     Partial Public Class TableStyle
 
         Private m_TitleStyle As TableCellStyle
