@@ -86,6 +86,18 @@ Namespace Editors
             Assert.False(a.IsEqualTo(Square(0, 0, 11)))
         End Sub
 
+        <Fact>
+        Public Sub JogStepsTheRestOfTheEdgeToTheSideOfTheSecondPoint()
+            Dim area As New CircuitArea(Square(0, 0, 100))
+            Dim outline = Belderio.LoopCAD.InsertCircuitAreaJogOperation.JoggedOutline(area, 0, New PointG(40, 0), New PointG(60, -10))
+            Assert.Equal(6, outline.Points.Count)
+            Assert.True(outline.Points(2).IsEqualTo(New PointG(40, -10)))
+            Assert.True(outline.Points(3).IsEqualTo(New PointG(100, -10)))
+            Assert.Equal(100 * 100 + 60 * 10, outline.Area, 6)
+            ' A second point on the edge's own line makes no step.
+            Assert.Null(Belderio.LoopCAD.InsertCircuitAreaJogOperation.JoggedOutline(area, 0, New PointG(40, 0), New PointG(70, 0)))
+        End Sub
+
     End Class
 
 End Namespace
