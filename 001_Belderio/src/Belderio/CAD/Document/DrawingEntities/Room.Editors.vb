@@ -28,6 +28,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
     Partial Public Class Room
         Implements IRadiantPanel
 
+        ' The exposed ceiling area the user gave in place of the one worked out, or Nothing.
+        Private m_GrossExposedCeilingAreaOverride As Units.Measure(Of Units.UnitArea)
+
         ''' <summary>The radiant panel the room's floor is built with (its floor panel's).</summary>
         Public ReadOnly Property RadiantPanelSettings As Radiant.RadiantPanel
             Get

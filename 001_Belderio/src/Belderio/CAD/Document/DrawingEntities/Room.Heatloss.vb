@@ -112,12 +112,16 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The exposed ceiling area in real units; zero before it is worked out.</summary>
-        Public ReadOnly Property GrossExposedCeilingArea As Measure(Of UnitArea)
+        ''' <summary>The exposed ceiling area in real units: the user's when given, else the one worked out (zero before it is).</summary>
+        Public Property GrossExposedCeilingArea As Measure(Of UnitArea)
             Get
+                If m_GrossExposedCeilingAreaOverride IsNot Nothing Then Return m_GrossExposedCeilingAreaOverride
                 If m_ExposedCeilingAreas Is Nothing Then Return UnitArea.Zero
                 Return AreaFromWorld(m_ExposedCeilingAreas.Area)
             End Get
+            Set(value As Measure(Of UnitArea))
+                m_GrossExposedCeilingAreaOverride = value
+            End Set
         End Property
 
         ''' <summary>The area inside the room's outline, in world units (square inches).</summary>

@@ -159,11 +159,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The wall's height (the same all along).</summary>
-        Public ReadOnly Property AverageHeight As Measure(Of UnitLength)
+        ''' <summary>The wall's height (the same all along); set to Nothing it follows the floorplan's wall height again.</summary>
+        Public Property AverageHeight As Measure(Of UnitLength)
             Get
                 Return Height
             End Get
+            Set(value As Measure(Of UnitLength))
+                If value Is Nothing Then m_Height = 0 Else Height = value
+            End Set
         End Property
 
         ''' <summary>True for a wall on a basement level.</summary>
