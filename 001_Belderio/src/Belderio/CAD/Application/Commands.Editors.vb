@@ -39,12 +39,4 @@ Namespace Belderio.CAD.Application
         End Property
     End Class
 
-    Partial Public Class MenuItemCollection
-
-        ''' <summary>Adds command only when it can run now.</summary>
-        Public Sub AddIfExecutable(ByVal command As ICommand)
-            If command IsNot Nothing AndAlso command.CanExecute() Then Add(command)
-        End Sub
-    End Class
-
 End Namespace

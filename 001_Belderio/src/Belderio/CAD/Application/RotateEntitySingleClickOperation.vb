@@ -1,30 +1,41 @@
-Imports System.Drawing.Drawing2D
-Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.CAD.Geometry
-Imports Belderio.CAD.Application.Snap
 
 Namespace Belderio.CAD.Application
 
     ''' <summary>
-    ''' Turns an entity about a point with one click: the entity's outline (its drawing vectors)
-    ''' turns so that its first line points from the pivot toward the pointer; the click turns the
-    ''' entity by that angle, in one undo step.
+    ''' Turns an entity about a point with one click: the direction from the point to the pointer is
+    ''' shown (snapped to the nearest of the given directions when within SnapAngleDegrees), and a left
+    ''' click turns the entity (its Rotate(center, angleRadians)) by the angle from the reference direction
+    ''' to it, in one undo step.
     ''' </summary>
     Public Class RotateEntitySingleClickOperation
-        Inherits PickSinglePointOperation
+        Inherits DrawingOperationBase
 
 #Region "Fields"
+        ''' <summary>How near (degrees) the pointer's direction must be to a snap direction to take it.</summary>
+        Public Const SnapAngleDegrees As Double = 7.5
         Private ReadOnly m_Entity As CADEntity
-        Private ReadOnly m_Pivot As PointG
-        Private ReadOnly m_DrawingVectors As VectorCollection
+        Private ReadOnly m_Center As PointG
+        Private ReadOnly m_ReferenceAngle As Double
+        Private ReadOnly m_SnapAngles As New List(Of Double)
+        Private m_Pointer As PointG
 #End Region
 
-        ''' <summary>Turns entity about pivot; drawingVectors are the lines shown turning with the pointer.</summary>
-        Public Sub New(ByVal entity As CADEntity, ByVal pivot As PointG, ByVal drawingVectors As VectorCollection)
+        ''' <summary>
+        ''' Turns entity about center. With firstIsReference the first of directions is the entity's
+        ''' present direction (the angle is measured from it) and the others are snap directions; else
+        ''' the angle is measured from the X axis and all are snap directions.
+        ''' </summary>
+        Public Sub New(ByVal entity As CADEntity, ByVal center As PointG, ByVal directions As VectorCollection, ByVal firstIsReference As Boolean)
             m_Entity = entity
-            m_Pivot = If(pivot, New PointG(0, 0))
-            m_DrawingVectors = If(drawingVectors, New VectorCollection)
+            m_Center = center
+            Dim list = If(directions, New VectorCollection).Cast(Of Vector)().Where(Function(v) v IsNot Nothing AndAlso v.Length > 0).ToList()
+            If firstIsReference AndAlso list.Count > 0 Then
+                m_ReferenceAngle = list(0).AngleRadians
+                list.RemoveAt(0)
+            End If
+            m_SnapAngles.AddRange(list.Select(Function(v) v.AngleRadians))
         End Sub
 
         Public Overrides ReadOnly Property OperationText As String
@@ -35,58 +46,52 @@ Namespace Belderio.CAD.Application
 
         Public Overrides Sub Start()
             MyBase.Start()
-            RaiseEventInstruction("Pick the direction to turn to.")
+            RaiseEventInstruction("Click to set the direction.")
         End Sub
 
-        ''' <summary>The turn (radians, counterclockwise) that makes the first drawing line point from the pivot to point.</summary>
-        Public Function RotationAngle(ByVal point As PointG) As Double
-            If point Is Nothing Then Return 0
-            Dim target = Math.Atan2(point.Y - m_Pivot.Y, point.X - m_Pivot.X)
-            Dim current = If(m_DrawingVectors.Count > 0 AndAlso Not m_DrawingVectors(0).IsZeroLength, m_DrawingVectors(0).AngleRadians, 0.0)
-            Return target - current
+        ''' <summary>The direction (radians) from the center to p, snapped to the nearest snap direction within SnapAngleDegrees.</summary>
+        Public Function DirectionTo(ByVal p As PointG) As Double
+            Dim a = Math.Atan2(p.Y - m_Center.Y, p.X - m_Center.X)
+            Dim best = a, bestDiff = SnapAngleDegrees * Math.PI / 180
+            For Each s In m_SnapAngles
+                Dim d = Math.Abs(Math.IEEERemainder(a - s, 2 * Math.PI))
+                If d <= bestDiff Then
+                    best = s
+                    bestDiff = d
+                End If
+            Next
+            Return best
         End Function
 
-        ''' <summary>The matrix turning by angle (radians) about the pivot.</summary>
-        Private Function RotationMatrix(ByVal angle As Double) As Matrix
-            Dim m As New Matrix
-            m.RotateAt(CSng(angle * 180 / Math.PI), New PointF(CSng(m_Pivot.X), CSng(m_Pivot.Y)))
-            Return m
+        ''' <summary>The turn (radians, counterclockwise) that brings the reference direction to the direction of p.</summary>
+        Public Function RotationTo(ByVal p As PointG) As Double
+            Return Math.IEEERemainder(DirectionTo(p) - m_ReferenceAngle, 2 * Math.PI)
         End Function
 
-        Protected Overrides Function GetDragObjects(ByVal point As PointG, ByVal snap As SnapResult) As DragObjectsCollection
-            Dim result As New DragObjectsCollection
-            Using m = RotationMatrix(RotationAngle(point))
-                For Each v As Vector In m_DrawingVectors
-                    Dim turned = v.Clone()
-                    turned.Translate(m)
-                    result.AddVector(turned, 1, Color.Blue)
-                Next
-            End Using
-            If point IsNot Nothing Then result.AddVector(New Vector(m_Pivot.Clone(), point.Clone()), 1, Color.Gray)
-            Return result
-        End Function
+        Public Overrides Sub MouseMove(ByVal button As MouseButtons, ByVal x As Long, ByVal y As Long, ByVal wx As Double, ByVal wy As Double)
+            m_Pointer = New PointG(wx, wy)
+            RefreshWorkspace()
+        End Sub
 
-        Protected Overrides Sub Finish()
-            If m_Entity Is Nothing OrElse SelectedPoint Is Nothing Then Exit Sub
-            Dim angle = RotationAngle(SelectedPoint)
-            App.AW.BeginTransaction("Rotate")
+        Public Overrides Sub MouseDown(ByVal button As MouseButtons, ByVal x As Long, ByVal y As Long, ByVal wx As Double, ByVal wy As Double)
+            If button <> MouseButtons.Left Then Exit Sub
+            Dim p As New PointG(wx, wy)
+            If p.DistancePointToPoint(m_Center) <= PointG.Tolerance Then Exit Sub
+            Dim turn = RotationTo(p)
+            App.AW.BeginTransaction(OperationText)
             m_Entity.OpenForWrite()
-            Using m = RotationMatrix(angle)
-                m_Entity.Transform(m)
-            End Using
-            Dim manifold = TryCast(m_Entity, Manifold)
-            If manifold IsNot Nothing Then manifold.Rotation += angle
+            CObj(m_Entity).Rotate(m_Center, turn)
             App.AW.CommitTransaction()
+            RaiseEventDone()
         End Sub
 
-    End Class
-
-    ''' <summary>Turns a circuit area (or another drawn area) about a point with one click; its outline shows the turn.</summary>
-    Public Class RotateRoomObjectOperation
-        Inherits RotateEntitySingleClickOperation
-
-        Public Sub New(ByVal area As CircuitArea, ByVal pivot As PointG)
-            MyBase.New(area, pivot, If(area IsNot Nothing AndAlso area.Polygon IsNot Nothing, area.Polygon.EdgeVectors, New VectorCollection))
+        ''' <summary>The line from the center in the chosen direction, as long as the pointer is far.</summary>
+        Public Overrides Sub Paint(ByVal renderer As ViewRenderer)
+            If m_Pointer Is Nothing Then Exit Sub
+            Dim a = DirectionTo(m_Pointer)
+            Dim l = m_Center.DistancePointToPoint(m_Pointer)
+            renderer.SetPen(Color.Blue, 1)
+            renderer.DrawVector(New Vector(m_Center.X, m_Center.Y, m_Center.X + l * Math.Cos(a), m_Center.Y + l * Math.Sin(a)))
         End Sub
 
     End Class

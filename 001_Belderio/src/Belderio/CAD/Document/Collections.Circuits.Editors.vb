@@ -93,12 +93,6 @@ Namespace Belderio.CAD.Document
             Next
         End Sub
 
-        ''' <summary>Regenerates every circuit (after properties that change their drawing were set).</summary>
-        Public Sub RegenAll()
-            For Each c As Circuit In Me
-                c.Regen()
-            Next
-        End Sub
 #End Region
 
 #Region "Summary"

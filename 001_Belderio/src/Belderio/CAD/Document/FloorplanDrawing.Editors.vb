@@ -87,11 +87,6 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The edges of the floorplan that are not walls: the outlines of snow melt areas.</summary>
-        Public Function SnowMeltEdges() As List(Of EdgeBase)
-            Return Entities.OfType(Of EdgeBase)().Where(Function(e) Not TypeOf e Is Wall).ToList()
-        End Function
-
         ''' <summary>Shapes drawn over the floorplan for checking a calculation (never saved).</summary>
         Public Property DebugOverlay As EntityList2D
             Get

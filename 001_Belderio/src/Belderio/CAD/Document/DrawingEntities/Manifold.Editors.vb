@@ -40,6 +40,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
             own.CreateCircuits()
         End Sub
 
+        ''' <summary>Turns the manifold by angleRadians (counterclockwise) about center: its point moves round center and its symbol turns with it.</summary>
+        Public Sub Rotate(ByVal center As PointG, ByVal angleRadians As Double)
+            If center IsNot Nothing AndAlso m_Point IsNot Nothing Then
+                Dim dx = m_Point.X - center.X, dy = m_Point.Y - center.Y
+                Dim c = Math.Cos(angleRadians), s = Math.Sin(angleRadians)
+                m_Point.X = center.X + dx * c - dy * s
+                m_Point.Y = center.Y + dx * s + dy * c
+            End If
+            m_Rotation += angleRadians
+        End Sub
+
     End Class
 
 End Namespace
