@@ -59,7 +59,7 @@ Namespace Belderio.CAD.Document
 
     End Class
 
-    ' The drawing mode, grid, snow melt edges and debug overlay of a floorplan.
+    ' The drawing mode, grid and debug overlay of a floorplan.
     Partial Public Class FloorplanDrawing
 
         Private m_DrawingMode As FloorplanDrawingMode = FloorplanDrawingMode.WallCenterline
