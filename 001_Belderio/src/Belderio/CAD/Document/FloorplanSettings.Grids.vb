@@ -39,11 +39,14 @@ Namespace Belderio.CAD.Document
         ''' <summary>
         ''' The floor joists of this level: along the X axis, 16 in apart until set.
         ''' </summary>
-        Public ReadOnly Property JoistSettings As JoistSettings
+        Public Property JoistSettings As JoistSettings
             Get
                 If m_JoistSettings Is Nothing Then m_JoistSettings = New JoistSettings(New Vector(0, 0, 1, 0), 16)
                 Return m_JoistSettings
             End Get
+            Set(value As JoistSettings)
+                m_JoistSettings = value
+            End Set
         End Property
 
     End Class
