@@ -373,7 +373,7 @@ Partial Public Class RadiantCalculations
 
     Protected Overridable Sub CalcDuctSystems()
         If LoopCADAddOnBase.Instance.IsProjectDuctEnabled(App.AW.CurrentDocument) Then
-            DuctDesignCalculator.UpdateDesign(App.AW.CurrentDocument)
+            HeatingDuctUpdate.UpdateDesign(App.AW.CurrentDocument)
         End If
     End Sub
 
