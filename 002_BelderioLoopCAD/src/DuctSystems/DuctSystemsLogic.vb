@@ -130,7 +130,7 @@ Namespace DuctSystems
         ''' <summary>
         ''' Creates a name for a duct system adding a code such as "System 4"
         ''' </summary>
-        Public Function GetDuctSystemDefaultName(ductSystems As MJDuctSystemsCollection) As String
+        Public Function GetUniqueDuctSystemName(ductSystems As MJDuctSystemsCollection) As String
 
             'changed to align with the defaults when creating a new heating or cooling system
             Dim defaultNameAttempt As String = JDuctLossSettings.Defaults.SystemName
@@ -172,7 +172,7 @@ Namespace DuctSystems
         ''' Returns OnRoof only when the code matches an on-roof construction, and Attic otherwise,
         ''' including when the code is in neither list.
         ''' </summary>
-        Public Function GetLocationFromAtticConstruction(atticConstruction As JDuctAtticConstruction) As DuctLocation
+        Public Function ConvertToDuctLocationFromAtticConstruction(atticConstruction As JDuctAtticConstruction) As DuctLocation
 
             Dim location As DuctLocation = DuctLocation.Attic
 

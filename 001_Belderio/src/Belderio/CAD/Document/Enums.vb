@@ -83,6 +83,8 @@ Namespace Belderio.CAD.Document
         Heating = SupplyReturn
         ''' <summary>The forced-air ducts (the ducting).</summary>
         DuctHVAC = Ducting
+        ''' <summary>The heating supply and return piping (the supply and return system).</summary>
+        Heating_Supply_Return = SupplyReturn
     End Enum
 
     ''' <summary>Which side of a duct system a connector is on.</summary>

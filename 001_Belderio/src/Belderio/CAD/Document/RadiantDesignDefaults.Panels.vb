@@ -13,6 +13,16 @@ Namespace Belderio.CAD.Document
         Custom
         ''' <summary>The name and the design values.</summary>
         All
+        ''' <summary>The name and the main design value (a room's unit load).</summary>
+        Simple
+        ''' <summary>The name only (same as Basic).</summary>
+        Name = Basic
+        ''' <summary>The name only (same as Basic).</summary>
+        Normal = Basic
+        ''' <summary>The name and the design values (same as All).</summary>
+        Full = All
+        ''' <summary>The name and the design values (same as All).</summary>
+        Verbose = All
     End Enum
 
     ''' <summary>How circuits are numbered.</summary>

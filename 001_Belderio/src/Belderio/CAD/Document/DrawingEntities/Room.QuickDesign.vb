@@ -93,7 +93,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>Each circuit's tube: its share of the tube in the room plus both leaders.</summary>
-        Public ReadOnly Property QuickDesignCircuitLength As Measure(Of UnitLength) Implements IQuickDrawingDesignPanelInfo.CircuitLength
+        Public ReadOnly Property CircuitLength As Measure(Of UnitLength) Implements IQuickDrawingDesignPanelInfo.CircuitLength
             Get
                 Dim n = QuickDesignNumCircuits
                 If n = 0 Then Return UnitLength.Zero

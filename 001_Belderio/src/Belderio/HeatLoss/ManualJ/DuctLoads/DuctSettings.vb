@@ -228,8 +228,8 @@ Namespace Belderio.HeatLoss.ManualJ.DuctLoads
         Public Property ReturnRisersDrops As Double
         ''' <summary>Heating supply air temperature.</summary>
         Public Property HeatingDischargeTemp As Measure(Of UnitTemperature) = 120.0 * UnitTemperature.Fahernheit
-        ''' <summary>Design return air flow per grille, CFM.</summary>
-        Public Property TargetReturnCFM As Double = 200
+        ''' <summary>Design return air flow per grille.</summary>
+        Public Property TargetReturnCFM As Measure(Of UnitVolumetricFlowRate) = 200 * UnitVolumetricFlowRate.CFM
         ''' <summary>True to use <see cref="SupplyArea"/> instead of 27 % of the floor served.</summary>
         Public Property IsSupplyAreaOverridden As Boolean
         ''' <summary>Supply duct surface area entered.</summary>

@@ -19,6 +19,7 @@ Namespace Belderio.Duct.UI.ManualD.Fittings.Defaults
         Private m_ShapeFilter As DuctShape = DuctShape.Round
         Private m_SelectedFitting As String
         Private m_Filling As Boolean
+        Private m_Fittings As DuctFittingCollection
 #End Region
 
 #Region "Events"
@@ -30,6 +31,15 @@ Namespace Belderio.Duct.UI.ManualD.Fittings.Defaults
         ''' A control listing the round supply fittings.
         ''' </summary>
         Public Sub New()
+            Me.New(Nothing)
+        End Sub
+
+        ''' <summary>
+        ''' A control listing the round supply fittings of the given catalogue (the standard
+        ''' fittings when Nothing).
+        ''' </summary>
+        Public Sub New(ByVal fittings As DuctFittingCollection)
+            m_Fittings = fittings
             Dim layout As New TableLayoutPanel With {.ColumnCount = 1, .RowCount = 3, .Dock = DockStyle.Fill, .AutoSize = True}
             m_TitleLabel.AutoSize = True
             m_TitleLabel.Font = New Font(Me.Font, FontStyle.Bold)
@@ -94,10 +104,17 @@ Namespace Belderio.Duct.UI.ManualD.Fittings.Defaults
 #End Region
 
 #Region "Methods"
+        ''' <summary>The fittings listed: the catalogue given, else the standard fittings.</summary>
+        Private ReadOnly Property Catalogue As DuctFittingCollection
+            Get
+                Return If(m_Fittings, DuctFittingCollection.Standard)
+            End Get
+        End Property
+
         Private Sub FillList()
             m_Filling = True
             m_FittingComboBox.Items.Clear()
-            For Each f In DuctFittingCollection.Standard.Filter(m_FlowTypeFilter, m_ShapeFilter)
+            For Each f In Catalogue.Filter(m_FlowTypeFilter, m_ShapeFilter)
                 m_FittingComboBox.Items.Add(f)
             Next
             m_Filling = False
@@ -106,7 +123,7 @@ Namespace Belderio.Duct.UI.ManualD.Fittings.Defaults
 
         Private Sub ShowSelection()
             m_Filling = True
-            Dim fitting = DuctFittingCollection.Standard.Find(m_SelectedFitting)
+            Dim fitting = Catalogue.Find(m_SelectedFitting)
             m_FittingComboBox.SelectedItem = If(fitting IsNot Nothing AndAlso m_FittingComboBox.Items.Contains(fitting), fitting, Nothing)
             m_DetailLabel.Text = If(fitting Is Nothing, String.Empty, "Loss coefficient C = " & fitting.LossCoefficient.ToString("0.00"))
             m_Filling = False
