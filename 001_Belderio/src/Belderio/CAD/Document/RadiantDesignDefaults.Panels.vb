@@ -23,6 +23,8 @@ Namespace Belderio.CAD.Document
         Full = All
         ''' <summary>The name and the design values (same as All).</summary>
         Verbose = All
+        ''' <summary>The name only (same as Basic).</summary>
+        Minimal = Basic
     End Enum
 
     ''' <summary>How circuits are numbered.</summary>
