@@ -16,11 +16,50 @@ Namespace DevComponents.DotNetBar.Controls
         ''' <summary>The control shown under the cell when the drop-down button is clicked.</summary>
         Public Property DropDownControl As Control
 
+        ''' <summary>The border style of the cells' editor.</summary>
+        Public Property BackgroundStyle As New ElementStyle
+        ''' <summary>The text the editor starts with when the cell is empty.</summary>
+        Public Property Text As String = ""
+        ''' <summary>The input method mode of the editor.</summary>
+        Public Property ImeMode As ImeMode = ImeMode.NoControl
+        ''' <summary>The character the editor shows in place of each typed one (none when zero).</summary>
+        Public Property PasswordChar As Char
+        ''' <summary>Whether the editor's text runs right to left.</summary>
+        Public Property RightToLeft As RightToLeft = RightToLeft.No
+
+        ''' <summary>The cells' background colour.</summary>
+        Public Property BackColor As Color
+            Get
+                Return DefaultCellStyle.BackColor
+            End Get
+            Set(value As Color)
+                DefaultCellStyle.BackColor = value
+            End Set
+        End Property
+
+        ''' <summary>The cells' text colour.</summary>
+        Public Property ForeColor As Color
+            Get
+                Return DefaultCellStyle.ForeColor
+            End Get
+            Set(value As Color)
+                DefaultCellStyle.ForeColor = value
+            End Set
+        End Property
+
         ''' <summary>Puts the drop-down button on the editing control of this column's cell (when ButtonDropDown is visible).</summary>
         Private Sub ShowDropDownButton(ByVal e As DataGridViewEditingControlShowingEventArgs)
             If m_DropDownButton IsNot Nothing AndAlso m_DropDownButton.Parent IsNot Nothing Then m_DropDownButton.Parent.Controls.Remove(m_DropDownButton)
             Dim grid = DataGridView
-            If grid Is Nothing OrElse grid.CurrentCell Is Nothing OrElse grid.CurrentCell.ColumnIndex <> Index OrElse Not ButtonDropDown.Visible Then Return
+            If grid Is Nothing OrElse grid.CurrentCell Is Nothing OrElse grid.CurrentCell.ColumnIndex <> Index Then Return
+            e.Control.ImeMode = ImeMode
+            e.Control.RightToLeft = RightToLeft
+            Dim box = TryCast(e.Control, TextBox)
+            If box IsNot Nothing Then
+                box.PasswordChar = PasswordChar
+                If box.Text = "" AndAlso Text <> "" Then box.Text = Text
+            End If
+            If Not ButtonDropDown.Visible Then Return
             If m_DropDownButton Is Nothing Then
                 m_DropDownButton = New Button With {.Dock = DockStyle.Right, .Width = 20, .Cursor = Cursors.Default, .Text = "v"}
                 AddHandler m_DropDownButton.Click, Sub() OpenDropDown()
