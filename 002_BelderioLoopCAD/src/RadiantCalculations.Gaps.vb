@@ -43,30 +43,14 @@ Partial Public Class RadiantCalculations
     End Sub
 
     ''' <summary>
-    ''' Hydronic part 1: each manifold's required supply temperature, the water temperature
-    ''' supplies grouped from them and assigned to the manifolds, and the heating temperature of
-    ''' each supply the user has not set. The supply groups do not change after this step.
+    ''' Hydronic part 1: each manifold's required supply temperature, then the water temperature
+    ''' supplies grouped from them and assigned to the manifolds (a supply not set by the user
+    ''' then runs at the highest temperature its manifolds need). The supply groups do not change
+    ''' after this step.
     ''' </summary>
     Private Sub CalculateHydronicCoolingPart1(ByVal proj As CADDocument)
         CalculateZoneTemps(proj)
         XcalculateRequiredSurfaceTemps(proj)
-        AssignSupplyHeatingTemperatures(proj)
-    End Sub
-
-    ''' <summary>
-    ''' The heating temperature of each heating supply the user has not set: the highest supply
-    ''' temperature its manifolds need, never above the project's maximum water temperature.
-    ''' </summary>
-    Private Sub AssignSupplyHeatingTemperatures(ByVal proj As CADDocument)
-        For Each wt As WaterTemperatureSupply In proj.RadiantHeatingSystem.WaterTempSupplies
-            If Not wt.IsHeatingEnabled OrElse wt.IsUserHeatingTemp Then Continue For
-            Dim highest As Measure(Of UnitTemperature) = Nothing
-            For Each mnf As Manifold In wt.Manifolds
-                If mnf.NumberOfCircuits = 0 OrElse mnf.Heating_SupplyTempRequired Is Nothing Then Continue For
-                If highest Is Nothing OrElse mnf.Heating_SupplyTempRequired > highest Then highest = mnf.Heating_SupplyTempRequired
-            Next
-            If highest IsNot Nothing Then wt.Heating_Temperature = Measure(Of UnitTemperature).Min(highest, proj.RadiantDesignDefaults.MaxWaterTemperature)
-        Next
     End Sub
 
     ''' <summary>
@@ -163,6 +147,8 @@ Partial Public Class RadiantCalculations
     Private Sub AssignDummyRadiantHeatingWaterTempSupply(ByVal manifold As Manifold, ByVal proj As CADDocument)
         Dim dummy As New WaterTemperatureSupply(GetWaterTemperatureLabel(proj.RadiantDesignDefaults.DefaultWaterTempControlSchemeSettings.SchemeID))
         dummy.Document = proj
+        ' held at the maximum, not worked out from the manifold's need
+        dummy.IsUserHeatingTemp = True
         dummy.Heating_Temperature = proj.RadiantDesignDefaults.MaxWaterTemperature
         dummy.Fluid = proj.RadiantDesignDefaults.DefaultHeatingFluid
         manifold.WaterTemperatureSupply = dummy
