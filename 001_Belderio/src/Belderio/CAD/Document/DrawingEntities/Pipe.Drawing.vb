@@ -48,6 +48,33 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     End Class
 
+    Partial Public Class InlineFitting
+
+        Private m_Position As Double
+        Private m_LastLocation As PointG
+
+        ''' <summary>Where the fitting is along its pipe: the distance from the pipe's start.</summary>
+        Public Property Position As Measure(Of UnitLength)
+            Get
+                Return m_Position * UnitLength.Inches
+            End Get
+            Set(value As Measure(Of UnitLength))
+                m_Position = If(value Is Nothing, 0, value.ConvertTo(UnitLength.Inches))
+            End Set
+        End Property
+
+        ''' <summary>The point (world coordinates) the fitting was last placed or drawn at; Nothing before.</summary>
+        Public Property LastLocation As PointG
+            Get
+                Return m_LastLocation
+            End Get
+            Set(value As PointG)
+                m_LastLocation = value
+            End Set
+        End Property
+
+    End Class
+
 End Namespace
 
 Namespace Belderio.CAD.Document
