@@ -79,6 +79,13 @@ Namespace AirDucts
             Assert.Equal(38.0, door.Vector.X2, 6)
         End Sub
 
+        <Fact>
+        Public Sub EnumListShowsEachValueOnce()
+            ' The label details the views name in other words (Name, Full ...) are listed once each.
+            Dim items = Belderio.EnumHelper.EnumHelper.EnumToList(GetType(LabelDetail)).Cast(Of KeyValuePair(Of [Enum], String)).ToList()
+            Assert.Equal({"None", "Basic", "Custom", "All", "Simple"}, items.Select(Function(kv) kv.Value).ToArray())
+        End Sub
+
     End Class
 
 End Namespace

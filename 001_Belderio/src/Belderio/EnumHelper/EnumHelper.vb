@@ -57,6 +57,8 @@ Namespace Belderio.EnumHelper
             Dim list As New ArrayList
             For Each field In enumType.GetFields(BindingFlags.Public Or BindingFlags.Static)
                 Dim member = CType(field.GetValue(Nothing), [Enum])
+                ' A second name for a value already listed (an alias) is not listed again.
+                If list.Cast(Of KeyValuePair(Of [Enum], String)).Any(Function(kv) kv.Key.Equals(member)) Then Continue For
                 list.Add(New KeyValuePair(Of [Enum], String)(member, GetDescription(member)))
             Next
             Return list

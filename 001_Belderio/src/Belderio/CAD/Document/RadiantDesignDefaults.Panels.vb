@@ -8,23 +8,23 @@ Namespace Belderio.CAD.Document
         ''' <summary>No label.</summary>
         None
         ''' <summary>The name (a circuit's number or length) only.</summary>
-        Basic
+        <System.ComponentModel.Description("Basic")> Basic
         ''' <summary>The text the user typed in.</summary>
         Custom
         ''' <summary>The name and the design values.</summary>
-        All
+        <System.ComponentModel.Description("All")> All
         ''' <summary>The name and the main design value (a room's unit load).</summary>
         Simple
         ''' <summary>The name only (same as Basic).</summary>
-        Name = Basic
+        <System.ComponentModel.Description("Basic")> Name = Basic
         ''' <summary>The name only (same as Basic).</summary>
-        Normal = Basic
+        <System.ComponentModel.Description("Basic")> Normal = Basic
         ''' <summary>The name and the design values (same as All).</summary>
-        Full = All
+        <System.ComponentModel.Description("All")> Full = All
         ''' <summary>The name and the design values (same as All).</summary>
-        Verbose = All
+        <System.ComponentModel.Description("All")> Verbose = All
         ''' <summary>The name only (same as Basic).</summary>
-        Minimal = Basic
+        <System.ComponentModel.Description("Basic")> Minimal = Basic
     End Enum
 
     ''' <summary>How circuits are numbered.</summary>
