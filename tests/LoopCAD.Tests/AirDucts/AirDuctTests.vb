@@ -80,6 +80,27 @@ Namespace AirDucts
         End Sub
 
         <Fact>
+        Public Sub SupplyServingHeatingOnlyAndCoolingOnlyRoomsIsMixed()
+            Dim doc As New CADDocument
+            doc.RadiantDesignDefaults.IsCoolingEnabled = True
+            Dim fp = doc.Floorplans.CreateFloorplan("Main")
+            Dim kitchen As New Room("Kitchen", New RectangleG(0, 0, 120, 96).Polygon) With {.HeatingType = Belderio.HeatLoss.HeatingType.Radiant, .IsHeated = True, .IsCooled = False}
+            Dim den As New Room("Den", New RectangleG(200, 0, 120, 96).Polygon) With {.HeatingType = Belderio.HeatLoss.HeatingType.Radiant, .IsHeated = False, .IsCooled = True}
+            Dim m As New Manifold("M1", New PointG(150, 150))
+            For Each e As CADEntity In {kitchen, den, m}
+                fp.Entities.Add(e)
+            Next
+            For Each x In {60.0, 260.0}
+                fp.Entities.Add(New Circuit(New Polyline(New PointCollection From {New PointG(x, 10), New PointG(x, 80)})) With {.Manifold = m})
+            Next
+            Dim manifolds As New ManifoldCollection From {m}
+            Assert.True(manifolds.HasMixedHeatingAndCooling)
+            ' A room both heated and cooled mixes with either.
+            den.IsHeated = True
+            Assert.False(manifolds.HasMixedHeatingAndCooling)
+        End Sub
+
+        <Fact>
         Public Sub EnumListShowsEachValueOnce()
             ' The label details the views name in other words (Name, Full ...) are listed once each.
             Dim items = Belderio.EnumHelper.EnumHelper.EnumToList(GetType(LabelDetail)).Cast(Of KeyValuePair(Of [Enum], String)).ToList()
