@@ -12,7 +12,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' </summary>
     <Serializable()>
     Partial Public Class Circuit
-        Inherits CADEntity
+        Inherits FloorplanEntity
 
 #Region "Fields"
         Private m_Polyline As Polyline
@@ -226,7 +226,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ''' <summary>A manifold: the point on the floorplan where circuits start and end.</summary>
     <Serializable()>
     Partial Public Class Manifold
-        Inherits CADEntity
+        Inherits FloorplanEntity
 
 #Region "Fields"
         Private m_Point As PointG = New PointG(0, 0)
