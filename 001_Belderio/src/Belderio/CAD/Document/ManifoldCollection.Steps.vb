@@ -42,3 +42,22 @@ Namespace Belderio.CAD.Document
     End Class
 
 End Namespace
+
+Namespace Belderio.CAD.Document
+
+    Partial Public Class WaterTemperatureSupply
+
+        ''' <summary>The cooling the supply delivers: the sum of its manifolds' worked-out cooling loads.</summary>
+        Public ReadOnly Property Cooling_TotalPower As Measure(Of UnitPower)
+            Get
+                Dim total As Measure(Of UnitPower) = UnitPower.Zero
+                For Each m In Manifolds
+                    If m.Cooling_TotalLoad IsNot Nothing Then total = total + m.Cooling_TotalLoad
+                Next
+                Return total
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
