@@ -61,3 +61,25 @@ Namespace Belderio.CAD.Document
     End Class
 
 End Namespace
+
+Namespace Belderio.CAD.Document.DrawingEntities
+
+    Partial Public Class Manifold
+
+        ''' <summary>The manifold's supply and return connector on the supply side (the first of its connectors).</summary>
+        Public ReadOnly Property SRConnector1 As Connector
+            Get
+                Return Connectors(0)
+            End Get
+        End Property
+
+        ''' <summary>The manifold's supply and return connector on the return side (the second of its connectors).</summary>
+        Public ReadOnly Property SRConnector2 As Connector
+            Get
+                Return Connectors(1)
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
