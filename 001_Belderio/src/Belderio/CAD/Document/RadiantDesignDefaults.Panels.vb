@@ -8,23 +8,29 @@ Namespace Belderio.CAD.Document
         ''' <summary>No label.</summary>
         None
         ''' <summary>The name (a circuit's number or length) only.</summary>
-        Basic
+        <System.ComponentModel.Description("Basic")> Basic
         ''' <summary>The text the user typed in.</summary>
-        Custom
+        <System.ComponentModel.Description("Custom")> Custom
         ''' <summary>The name and the design values.</summary>
-        All
+        <System.ComponentModel.Description("All")> All
         ''' <summary>The name and the heating figures (no cooling or supplemental lines).</summary>
         Simple
         ''' <summary>The name and the design values (the name some callers give All).</summary>
-        Verbose = All
+        <System.ComponentModel.Description("All")> Verbose = All
         ''' <summary>The name and the design values (the name some callers give All).</summary>
-        FullDetail = All
+        <System.ComponentModel.Description("All")> FullDetail = All
         ''' <summary>The name only (the name some callers give Basic).</summary>
-        Normal = Basic
+        <System.ComponentModel.Description("Basic")> Normal = Basic
         ''' <summary>The name only (the name some callers give Basic).</summary>
-        TextOnly = Basic
+        <System.ComponentModel.Description("Basic")> TextOnly = Basic
         ''' <summary>The text the user typed in (the name some callers give Custom).</summary>
-        CustomLabel = Custom
+        <System.ComponentModel.Description("Custom")> CustomLabel = Custom
+        ''' <summary>The name only (the name some callers give Basic).</summary>
+        <System.ComponentModel.Description("Basic")> Name = Basic
+        ''' <summary>The name only (the name some callers give Basic).</summary>
+        <System.ComponentModel.Description("Basic")> Minimal = Basic
+        ''' <summary>The name and the design values (the name some callers give All).</summary>
+        <System.ComponentModel.Description("All")> Full = All
     End Enum
 
     ''' <summary>How circuits are numbered.</summary>
