@@ -1,4 +1,5 @@
 Imports Belderio.CAD.Application.TypeConversion
+Imports Belderio.UI
 Imports Belderio.UI.DataGridViewColumns
 Imports Belderio.Units
 Imports Belderio.Radiant
@@ -800,7 +801,7 @@ Public Class RadiantSpreadsheetView
       Next
       SortAlphaNum.SortByAlphaNum(Of String)(circAssignmentItems)
 
-      For Each str In circAssignmentItems
+      For Each str As String In circAssignmentItems
         e.Items.Add(str, str)
       Next
     End If

@@ -18,15 +18,6 @@ Namespace Belderio.CAD.Application
 
     End Class
 
-    Partial Public Class MenuItemCollection
-
-        ''' <summary>Adds the command when it can run now.</summary>
-        Public Sub AddIfExecutable(ByVal command As ICommand)
-            If command IsNot Nothing AndAlso command.CanExecute() Then Add(command)
-        End Sub
-
-    End Class
-
     ''' <summary>Zooms the drawing view to the selected entities.</summary>
     Public Class ZoomSelectedCommand
         Inherits CommandBase
@@ -67,21 +58,6 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>How strongly the layer's entities keep their colour while the layer is disabled (1 full colour, 0 white).</summary>
         Public Property DisabledFadeFactor As Double = 0.5
-
-        ''' <summary>How strongly the layer's entities keep their colour while it is enabled (1 full colour, 0 white).</summary>
-        Public Property NormalFadeFactor As Double = 1.0
-
-    End Class
-
-    Partial Public Class EntityCollection
-
-        ''' <summary>Takes each of the given entities out of the list.</summary>
-        Public Overloads Sub Remove(ByVal entities As EntityCollection)
-            If entities Is Nothing Then Exit Sub
-            For Each e In entities.ToList()
-                MyBase.Remove(e)
-            Next
-        End Sub
 
     End Class
 

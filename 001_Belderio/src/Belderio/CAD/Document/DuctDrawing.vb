@@ -38,7 +38,7 @@ Namespace Belderio.CAD.Document
         Public Function FindEntitiesAtPoint2D(ByVal p As PointG, Optional ByVal tolerance As Double = 1.0) As PathEntityCollection
             Dim result As New PathEntityCollection
             For Each e In Me
-                If DistanceToPath(p, e.Path) <= tolerance Then result.Add(e)
+                If DistanceToPath(p, e.Path.Tesselate()) <= tolerance Then result.Add(e)
             Next
             Return result
         End Function

@@ -10,21 +10,27 @@ Namespace Belderio.CAD.Document
         ''' <summary>The name (a circuit's number or length) only.</summary>
         <System.ComponentModel.Description("Basic")> Basic
         ''' <summary>The text the user typed in.</summary>
-        Custom
+        <System.ComponentModel.Description("Custom")> Custom
         ''' <summary>The name and the design values.</summary>
         <System.ComponentModel.Description("All")> All
-        ''' <summary>The name and the main design value (a room's unit load).</summary>
+        ''' <summary>The name and the heating figures (no cooling or supplemental lines).</summary>
         Simple
-        ''' <summary>The name only (same as Basic).</summary>
-        <System.ComponentModel.Description("Basic")> Name = Basic
-        ''' <summary>The name only (same as Basic).</summary>
-        <System.ComponentModel.Description("Basic")> Normal = Basic
-        ''' <summary>The name and the design values (same as All).</summary>
-        <System.ComponentModel.Description("All")> Full = All
-        ''' <summary>The name and the design values (same as All).</summary>
+        ''' <summary>The name and the design values (the name some callers give All).</summary>
         <System.ComponentModel.Description("All")> Verbose = All
-        ''' <summary>The name only (same as Basic).</summary>
+        ''' <summary>The name and the design values (the name some callers give All).</summary>
+        <System.ComponentModel.Description("All")> FullDetail = All
+        ''' <summary>The name only (the name some callers give Basic).</summary>
+        <System.ComponentModel.Description("Basic")> Normal = Basic
+        ''' <summary>The name only (the name some callers give Basic).</summary>
+        <System.ComponentModel.Description("Basic")> TextOnly = Basic
+        ''' <summary>The text the user typed in (the name some callers give Custom).</summary>
+        <System.ComponentModel.Description("Custom")> CustomLabel = Custom
+        ''' <summary>The name only (the name some callers give Basic).</summary>
+        <System.ComponentModel.Description("Basic")> Name = Basic
+        ''' <summary>The name only (the name some callers give Basic).</summary>
         <System.ComponentModel.Description("Basic")> Minimal = Basic
+        ''' <summary>The name and the design values (the name some callers give All).</summary>
+        <System.ComponentModel.Description("All")> Full = All
     End Enum
 
     ''' <summary>How circuits are numbered.</summary>
@@ -33,6 +39,10 @@ Namespace Belderio.CAD.Document
         ManifoldBased
         ''' <summary>By floorplan: the floorplan's letter, then the circuit's.</summary>
         Floorplan
+        ''' <summary>By manifold (same as ManifoldBased).</summary>
+        ByManifold = ManifoldBased
+        ''' <summary>By floorplan (same as Floorplan).</summary>
+        ByFloorplan = Floorplan
     End Enum
 
     ''' <summary>How the drawing labels rooms and circuits.</summary>

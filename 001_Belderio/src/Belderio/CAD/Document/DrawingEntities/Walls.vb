@@ -13,13 +13,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     ''' <summary>An edge drawn on a floorplan: a straight line between two points.</summary>
     <Serializable()>
-    Public MustInherit Class EdgeBase
+    Public Class EdgeBase
         Inherits FloorplanEntity
 
         Protected m_Vector As Vector
 
         ''' <summary>Makes an edge along the given line (world coordinates).</summary>
-        Protected Sub New(ByVal vector As Vector)
+        Public Sub New(ByVal vector As Vector)
             m_Vector = vector
         End Sub
 
@@ -145,7 +145,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Property
 
         ''' <summary>True when a room lies on one side of the wall only.</summary>
-        Public ReadOnly Property IsExposed As Boolean
+        Public Shadows ReadOnly Property IsExposed As Boolean
             Get
                 Return (LeftRoom Is Nothing) Xor (RightRoom Is Nothing)
             End Get
@@ -159,11 +159,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The wall's height (the same all along).</summary>
-        Public ReadOnly Property AverageHeight As Measure(Of UnitLength)
+        ''' <summary>The wall's height (the same all along); set to Nothing it follows the floorplan's wall height again.</summary>
+        Public Property AverageHeight As Measure(Of UnitLength)
             Get
                 Return Height
             End Get
+            Set(value As Measure(Of UnitLength))
+                If value Is Nothing Then m_Height = 0 Else Height = value
+            End Set
         End Property
 
         ''' <summary>True for a wall on a basement level.</summary>

@@ -1,0 +1,15 @@
+Imports Belderio.CAD.Document
+
+' The snow melt method whose disclaimer heads the snow melt design report; it waits with
+' LoopCADAddOnBase.Methods.vb, which holds the add-on's snow melt methods.
+Partial Public MustInherit Class LoopCADAddOnBase
+
+    ''' <summary>
+    ''' The snow melt method document's loads are calculated with; its Disclaimer heads the snow
+    ''' melt design report.
+    ''' </summary>
+    Public Shared Function CreateDisclaimer(ByVal document As CADDocument) As ISnowMeltMethod
+        Return Instance().SafeGetSnowMeltMethod(document.RadiantDesignDefaults.SnowMeltMethodID)
+    End Function
+
+End Class
