@@ -145,7 +145,7 @@ Public Class DrawDuctOperation
             If d.Path.Points.Count = 0 Then Continue For
             m_SnapData.SnapPoints.Add(d.Path.StartPoint.Clone())
             m_SnapData.SnapPoints.Add(d.Path.EndPoint.Clone())
-            m_SnapData.SnapVectors.Add(d.Path.SequentialVectorization)
+            m_SnapData.SnapVectors.Add(d.Path.Tesselate.SequentialVectorization)
         Next
         For Each e As CADEntity In fp.Entities
             For Each c In e.Connectors.FilterByDomain(ConnectorSystemDomain.Ducting)
@@ -160,7 +160,7 @@ Public Class DrawDuctOperation
         pts.RemoveSequentialDuplicatePoints3D()
         If pts.Count > 1 Then
             App.AW.BeginTransaction("Draw Duct")
-            App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(New AirDuct(New Polyline(pts)))
+            App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(New AirDuct(New PolylinePath(pts)))
             App.AW.CommitTransaction()
         End If
         RaiseEventDone()
@@ -216,7 +216,7 @@ Public Class JoinTwoDuctSegments
         For i = 1 To pb.Count - 1
             pa.Add(pb(i))
         Next
-        a.Path = a.Path.MergeCollinearPoints3D()
+        a.Path = New PolylinePath(a.Path.Tesselate.MergeCollinearPoints3D().Points)
         b.Delete()
     End Sub
 

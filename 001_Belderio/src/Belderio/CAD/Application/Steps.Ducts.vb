@@ -58,6 +58,7 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>How strongly the layer's entities keep their colour while the layer is disabled (1 full colour, 0 white).</summary>
         Public Property DisabledFadeFactor As Double = 0.5
+
     End Class
 
 End Namespace
