@@ -68,6 +68,7 @@ Namespace LoopCAD
             Public Property Folder As String
             Public Sub New(edition As LoopCADEditions?, ParamArray methods As IHeatlossMethod())
                 m_Edition = edition
+                m_HeatlossMethods.Clear()
                 For Each m In methods
                     m_HeatlossMethods.Add(m)
                 Next
@@ -123,6 +124,17 @@ Namespace LoopCAD
                 Return Nothing
             End Function
             Public Overrides Function GetCurrencyNoteForID(currencyID As String) As String
+                Return Nothing
+            End Function
+            Public Overrides ReadOnly Property ProjectTemplateOverrides As ProjectTemplates.ProjectTemplateOverride()
+                Get
+                    Return {}
+                End Get
+            End Property
+            Public Overrides Function GetSupplyReturnDefaults() As Belderio.CAD.Document.SupplyReturn.SupplyReturnDefaults
+                Return New Belderio.CAD.Document.SupplyReturn.SupplyReturnDefaults
+            End Function
+            Protected Overrides Function DoMaterialsListCalculation() As Belderio.Quotation.MaterialsCalculationResult
                 Return Nothing
             End Function
         End Class
