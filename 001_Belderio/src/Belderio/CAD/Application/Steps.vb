@@ -30,17 +30,26 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
-        ''' <summary>Adds tab (a control) as a page of the step; a disabled tab gets no page.</summary>
+        ''' <summary>
+        ''' Adds tab (a control) to the step. Whether it is enabled depends on the document, so
+        ''' its page is made when the step is shown.
+        ''' </summary>
         Public Sub AddSettingTab(ByVal tab As ISettingsTab)
             m_Tabs.Add(tab)
-            If Not tab.TabEnabled Then Exit Sub
-            Dim page As New TabPage(tab.TabName) With {.ToolTipText = tab.Description, .Tag = tab}
-            Dim c = TryCast(tab, Control)
-            If c IsNot Nothing Then
-                c.Dock = DockStyle.Fill
-                page.Controls.Add(c)
-            End If
-            m_TabControl.TabPages.Add(page)
+        End Sub
+
+        ' A page for each tab that is enabled now, in order.
+        Private Sub BuildPages()
+            m_TabControl.TabPages.Clear()
+            For Each settingsTab In EnabledTabs
+                Dim page As New TabPage(settingsTab.TabName) With {.ToolTipText = settingsTab.Description, .Tag = settingsTab}
+                Dim c = TryCast(settingsTab, Control)
+                If c IsNot Nothing Then
+                    c.Dock = DockStyle.Fill
+                    page.Controls.Add(c)
+                End If
+                m_TabControl.TabPages.Add(page)
+            Next
         End Sub
 
         Private ReadOnly Property EnabledTabs As IEnumerable(Of ISettingsTab)
@@ -121,8 +130,9 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
-        ''' <summary>Reads the settings into every tab.</summary>
+        ''' <summary>Makes a page for each enabled tab and reads the settings into it.</summary>
         Public Sub ShowStep() Implements IViewInterface.ShowStep
+            BuildPages()
             For Each settingsTab In EnabledTabs
                 settingsTab.ReadProperties()
             Next
