@@ -253,7 +253,7 @@ Public Class ManifoldQuickDesignControl
 
                 'Get current Supply Return Information
                 Dim supplyReturnInfo = manifold.SupplyReturnInfo
-                Dim hasFittingData = Belderio.CAD.Application.LoopCADAddOnBase.RadiantProvider.ComponentsData.HasSupplyReturnFittings
+                Dim hasFittingData = LoopCADAddOnBase.RadiantProvider.ComponentsData.HasSupplyReturnFittings
                 ' Holds the negation of DesignSettings.DrawingOnly, so it is True when design
                 ' calculations are on, and Init receives it in that form.
                 Dim drawingOnly = Not Belderio.CAD.Application.App.AW.CurrentDocument.DesignSettings.DrawingOnly
@@ -389,7 +389,7 @@ Public Class ManifoldQuickDesignControl
                 'Update sup/ret info if single
                 If _EntityCollection.Count = 1 Then
 
-                    Dim fittingData = Belderio.CAD.Application.LoopCADAddOnBase.RadiantProvider.ComponentsData.HasSupplyReturnFittings
+                    Dim fittingData = LoopCADAddOnBase.RadiantProvider.ComponentsData.HasSupplyReturnFittings
                     Dim drawingOnly = Not App.AW.CurrentDocument.DesignSettings.DrawingOnly
 
                     ' Supply/return is recalculated for the new manifold type before the control

@@ -110,7 +110,7 @@ Public Class SSManifoldPropertiesDialog
     ''' </summary>
     Private Function IsManifoldNameUnique(id As String, Optional manifold As QuickDesignManifold = Nothing) As Object
 
-        For Each toCheck In _Project.QuickDesignSettings.Manifolds
+        For Each toCheck As QuickDesignManifold In _Project.QuickDesignSettings.Manifolds
 
             ' The manifold being edited is skipped, so keeping its current name is not a clash.
             If toCheck Is manifold Then

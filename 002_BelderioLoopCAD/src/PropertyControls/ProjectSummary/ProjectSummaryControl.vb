@@ -144,7 +144,7 @@ Public Class ProjectSummaryControl
 
     ' Save the given defaults.
     Private Sub ButtonSaveDefaultsToTemplate(sender As Object, e As System.EventArgs)
-        WizardAutoDefaultTemplates.WizardAutoDefaultTemplates.SaveAutoDefaults(_Document)
+        WizardAutoDefaultTemplates.WizardAutoDefaultTemplates.SetDefaultProjectTemplateSettings(_Document)
         MsgBox("The current settings have been saved as your project defaults.", MsgBoxStyle.Information, "Defaults Saved")
     End Sub
 

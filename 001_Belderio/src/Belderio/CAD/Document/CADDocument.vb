@@ -216,17 +216,25 @@ Namespace Belderio.CAD.Document
 
 #Region "Settings"
         ''' <summary>The project's heat loss design values.</summary>
-        Public ReadOnly Property DesignSettings As DesignSettings
+        Public Property DesignSettings As DesignSettings
             Get
                 Return m_DesignSettings
             End Get
+            Set(value As DesignSettings)
+                m_DesignSettings = value
+                If value IsNot Nothing Then value.AttachDocument(Me)
+            End Set
         End Property
 
         ''' <summary>The project's radiant design values.</summary>
-        Public ReadOnly Property RadiantDesignDefaults As RadiantDesignDefaults
+        Public Property RadiantDesignDefaults As RadiantDesignDefaults
             Get
                 Return m_RadiantDesignDefaults
             End Get
+            Set(value As RadiantDesignDefaults)
+                m_RadiantDesignDefaults = value
+                If value IsNot Nothing Then value.AttachDocument(Me)
+            End Set
         End Property
 
         ''' <summary>The constructions new building parts of the project get.</summary>

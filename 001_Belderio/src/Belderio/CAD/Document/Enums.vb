@@ -66,6 +66,20 @@ Namespace Belderio.CAD.Document
         Estimate
         ''' <summary>A template drawn over a bitmap.</summary>
         BitmapTemplate
+        ''' <summary>A design drawn on floor plans (the design settings' drawing mode; same as Floorplan).</summary>
+        DrawingModeRegular = Floorplan
+        ''' <summary>A design entered in the spreadsheet (the design settings' spreadsheet mode; same as Spreadsheet).</summary>
+        DrawingModeEss = Spreadsheet
+        ''' <summary>A spreadsheet (applicator) design (same as Spreadsheet).</summary>
+        ExcelApplicatorData = Spreadsheet
+        ''' <summary>A heat loss design of this program (same as Heatloss).</summary>
+        Heatloss_LoopCAD = Heatloss
+        ''' <summary>A radiant design with no heat loss or snow melt part (same as Radiant).</summary>
+        RadiantStandAlone = Radiant
+        ''' <summary>A design drawn on floor plans, with its pipes (same as Floorplan).</summary>
+        LoopDocument = Floorplan
+        ''' <summary>A forced-air (duct) design (same as Duct).</summary>
+        HVAC = Duct
     End Enum
 
     ''' <summary>Whether a radiant design is worked out for heating or for cooling.</summary>
@@ -82,6 +96,10 @@ Namespace Belderio.CAD.Document
         AbsoluteTemperatures
         ''' <summary>Heating and cooling, with the loads typed in.</summary>
         Heating_Cooling_ManualLoadInput
+        ''' <summary>Heating, the usual mode: the heating temperature drop is set (same as Heating).</summary>
+        Standard = Heating
+        ''' <summary>Cooling, where flows keep between their least and most: the cooling temperature drop is set (same as Cooling).</summary>
+        MinMaxFlow = Cooling
     End Enum
 
     ''' <summary>The kind of building a radiant project is for.</summary>

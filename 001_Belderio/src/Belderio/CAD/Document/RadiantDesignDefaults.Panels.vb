@@ -31,6 +31,12 @@ Namespace Belderio.CAD.Document
         <System.ComponentModel.Description("Basic")> Minimal = Basic
         ''' <summary>The name and the design values (the name some callers give All).</summary>
         <System.ComponentModel.Description("All")> Full = All
+        ''' <summary>The name and the design values (the name some callers give All).</summary>
+        <System.ComponentModel.Description("All")> Standard = All
+        ''' <summary>The name and the design values (the name some callers give All).</summary>
+        <System.ComponentModel.Description("All")> Detailed = All
+        ''' <summary>The name only (the name some callers give Basic).</summary>
+        <System.ComponentModel.Description("Basic")> Medium = Basic
     End Enum
 
     ''' <summary>How circuits are numbered.</summary>
