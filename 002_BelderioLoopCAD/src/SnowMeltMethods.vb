@@ -350,19 +350,16 @@ Public Class ASHRAESnowMeltMethod
 
 End Class
 
-''' <summary>The ASHRAE snow melt settings as a group: the disclaimer shown under them.</summary>
+''' <summary>
+''' The ASHRAE snow melt settings as a group: the ASHRAE method, whose ID names the settings' help link
+''' and whose disclaimer is shown under them.
+''' </summary>
 Public Class SnowMeltMethodASHRAEGroup
-    Implements IProjectPropertyControlGroup
+    Inherits ASHRAESnowMeltMethod
 
     ''' <summary>The text of the ASHRAE method's disclaimer.</summary>
     Public Const DisclaimerText As String =
         "Snow melt loads are calculated by the ASHRAE method from the snowfall, air temperature and wind " &
         "recorded at the chosen design location for the selected frequency. Local conditions (exposure, " &
         "drifting, shading) are not accounted for; review the loads for the site."
-
-    Public ReadOnly Property Disclaimer As String Implements IProjectPropertyControlGroup.Disclaimer
-        Get
-            Return DisclaimerText
-        End Get
-    End Property
 End Class
