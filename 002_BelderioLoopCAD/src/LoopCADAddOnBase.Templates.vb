@@ -45,6 +45,12 @@ Partial Public MustInherit Class LoopCADAddOnBase
     Private Sub ApplyDocumentDefaults(doc As CADDocument)
         doc.ConstructionDefaults.RestoreState(Settings.ConstructionDefaults.SaveState())
         doc.RadiantDesignDefaults.OEMProjectSettings = GetNewOEMSettings(doc)
+        ' The design conditions need a location: the heat loss method's Chicago (as its checks fall back to), else its first.
+        Dim method = SafeGetHeatlossMethod(doc)
+        Dim locations = If(method Is Nothing, Nothing, method.DesignLocations)
+        If doc.DesignSettings.DesignLocation Is Nothing AndAlso locations IsNot Nothing AndAlso locations.Count > 0 Then
+            doc.DesignSettings.DesignLocation = locations.SafeFindEquivalentLocation(Nothing, "Chicago")
+        End If
     End Sub
 #End Region
 
