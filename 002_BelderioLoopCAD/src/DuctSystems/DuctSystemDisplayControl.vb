@@ -1,3 +1,5 @@
+Imports Belderio.HeatLoss.ManualJ.DuctLoads
+
 Namespace DuctSystems
 Public Class DuctSystemDisplayControl
 

@@ -2,8 +2,27 @@
 Namespace DuctSystems
 
     Partial Class DuctSystemWizard
+        Inherits System.Windows.Forms.Form
 
 #Region "Designer controls"
+        ''' <summary>
+        ''' Holds the components InitializeComponent creates with a container (the tool tip).
+        ''' </summary>
+        Private components As System.ComponentModel.IContainer
+
+        ''' <summary>
+        ''' Disposes the designer's components with the form.
+        ''' </summary>
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso components IsNot Nothing Then
+                    components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Friend WithEvents DuctSystemWizardControl As DevComponents.DotNetBar.Wizard
         Friend WithEvents WizardPageStep1Information As DevComponents.DotNetBar.WizardPage
         Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel

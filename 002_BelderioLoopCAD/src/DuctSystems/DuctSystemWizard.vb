@@ -8,17 +8,14 @@ Imports Belderio.HeatLoss.ManualJ.DuctLoads
 Imports Belderio.Units
 Imports Belderio.Units.Input
 Imports Belderio.EnumHelper
+Imports Enumerations = Belderio.HeatLoss.ManualJ.DuctLoads
 
 Namespace DuctSystems
 Partial Friend Class DuctSystemWizard
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents labelX1 As DevComponents.DotNetBar.LabelX
-    Friend WithEvents labelX2 As DevComponents.DotNetBar.LabelX
     Friend WithEvents TableLayoutPanel7 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
     Friend WithEvents TableLayoutPanel8 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
     Friend WithEvents ToolTipRiserDrops As System.Windows.Forms.ToolTip
 
     ''' <summary>
@@ -434,7 +431,7 @@ Partial Friend Class DuctSystemWizard
         Dim idn As KeyValuePair(Of System.Enum, String) = CType(Me.cmbScenario.SelectedItem, KeyValuePair(Of System.Enum, String))
         ' The enum key is converted through its integer value. For example, a key whose value is 2
         ' becomes JFloorplanScenario value 2, so both enums must share numbering.
-        Dim scenario As JFloorplanScenario = CType(CInt(idn.Key), JFloorplanScenario)
+        Dim scenario As JFloorplanScenario = CType(CInt(CObj(idn.Key)), JFloorplanScenario)
         Me.DuctSystemController.Scenario = scenario
     End Sub
 

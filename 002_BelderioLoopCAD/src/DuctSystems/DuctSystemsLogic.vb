@@ -34,7 +34,7 @@ Namespace DuctSystems
             Dim encapsulatedAtticEnabled As Boolean = Me.ActiveDuctSystem.EncapsulatedAttic
 
             'ATTIC OPTION
-            Me.EncapsulatedAtticLabel.Visible = encapsulatedAtticEnabled
+            Me.EncapsulationNoteLocationLabel.Visible = encapsulatedAtticEnabled
 
             Me.PrimaryAreaTextBox.Enabled = Not (encapsulatedAtticEnabled)
             Me.SecondaryAreaTextBox.Enabled = Not (encapsulatedAtticEnabled)
