@@ -3,6 +3,7 @@ Imports Belderio.HeatLoss
 Imports Belderio.HeatLoss.CSA2012.Basements
 Imports Belderio.HeatLoss.CSA2012
 Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Document
 Imports Belderio.Units
 
 ''' <summary>
