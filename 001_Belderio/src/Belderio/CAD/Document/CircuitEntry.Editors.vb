@@ -38,7 +38,9 @@ Namespace Belderio.CAD.Document
                 Dim offset = settings.OffsetFromWalls.ConvertTo(Units.UnitLength.Inches)
                 If offset > 0 Then outline = outline.ShrinkPolygon(offset)
             End If
-            Return New GeneralPolygon(outline, m_Room.FloorRadiantPanel.GetCircuitObstacles())
+            Dim rm = TryCast(m_Room, Room)
+            If rm Is Nothing OrElse rm.FloorRadiantPanel Is Nothing Then Return New GeneralPolygon(outline, New PolygonCollection)
+            Return New GeneralPolygon(outline, rm.FloorRadiantPanel.GetCircuitObstacles())
         End Function
 
         ''' <summary>Finds the entry's room again, on its own floorplan or the one given (for an entry not yet on a drawing).</summary>

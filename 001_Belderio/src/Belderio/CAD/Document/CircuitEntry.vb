@@ -12,7 +12,7 @@ Namespace Belderio.CAD.Document
         Inherits CADEntity
 
         Private m_Vector As Vector
-        Private m_Room As Room
+        Private m_Room As ICircuitLayoutArea
         Private m_NumCircuits As Integer = 1
         Private m_GeneratedCircuits As New CircuitsCollection
         Private m_EntrySpacing As Double = 2
@@ -70,11 +70,11 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The room the circuits enter.</summary>
-        Public Property Room As Room
+        Public Property Room As ICircuitLayoutArea
             Get
                 Return m_Room
             End Get
-            Set(value As Room)
+            Set(value As ICircuitLayoutArea)
                 m_Room = value
             End Set
         End Property

@@ -11,16 +11,21 @@ Namespace Belderio.CAD.Document
         ''' </summary>
         Public ReadOnly Property RadiantPanelSettings As Radiant.RadiantPanel Implements ICircuitLayoutArea.RadiantPanelSettings
             Get
-                Dim fp = TryCast(ParentDrawing, FloorplanDrawing)
-                If fp Is Nothing OrElse m_Polygon Is Nothing Then Return Nothing
-                Dim middle = m_Polygon.Centroid
-                For Each r As Room In fp.Rooms
-                    If r.Polygon IsNot Nothing AndAlso r.Polygon.IsPointInside(middle) Then Return r.FloorRadiantPanel.RadiantPanel
-                Next
-                If Document Is Nothing Then Return Nothing
-                Return Document.RadiantDesignDefaults.GetDefaultPanel(fp.StructureType)
+                If m_CachedPanelSettings Is Nothing Then m_CachedPanelSettings = FindPanelSettings()
+                Return m_CachedPanelSettings
             End Get
         End Property
+
+        Private Function FindPanelSettings() As Radiant.RadiantPanel
+            Dim fp = TryCast(ParentDrawing, FloorplanDrawing)
+            If fp Is Nothing OrElse m_Polygon Is Nothing Then Return Nothing
+            Dim middle = m_Polygon.Centroid
+            For Each r As Room In fp.Rooms
+                If r.Polygon IsNot Nothing AndAlso r.Polygon.IsPointInside(middle) Then Return r.FloorRadiantPanel.RadiantPanel
+            Next
+            If Document Is Nothing Then Return Nothing
+            Return Document.RadiantDesignDefaults.GetDefaultPanel(fp.StructureType)
+        End Function
 
     End Class
 

@@ -262,6 +262,8 @@ Namespace Belderio.CAD.Document
         ReadOnly Property IsInDocument As Boolean
         ''' <summary>The radiant panel its circuits are laid in (tube spacing, structure, whether the tubing runs in joists).</summary>
         ReadOnly Property RadiantPanelSettings As Radiant.RadiantPanel
+        ''' <summary>The floor area inside the outline.</summary>
+        ReadOnly Property Area As Measure(Of UnitArea)
     End Interface
 
     ''' <summary>An area that is heated or cooled by radiant tubing: a room, a snow melt area, a circuit area.</summary>
@@ -271,8 +273,6 @@ Namespace Belderio.CAD.Document
         ReadOnly Property ID As Guid
         ''' <summary>The area's name.</summary>
         Property Name As String
-        ''' <summary>The floor area inside the outline.</summary>
-        ReadOnly Property Area As Measure(Of UnitArea)
         ''' <summary>The name shown for the area in lists.</summary>
         ReadOnly Property AreaName As String
         ''' <summary>Whether the area is heated.</summary>
@@ -342,7 +342,7 @@ Namespace Belderio.CAD.Document
         End Property
 
         ''' <summary>The area inside the outline.</summary>
-        Public ReadOnly Property Area As Measure(Of UnitArea)
+        Public ReadOnly Property Area As Measure(Of UnitArea) Implements ICircuitLayoutArea.Area
             Get
                 Return m_Polygon.Area * UnitArea.Inches2
             End Get
