@@ -375,6 +375,8 @@ Namespace LoopCAD
         Public Sub Start_PutsTheMenuCommandsInTheWindowsMenus_TestCommandsOnlyInPrototypeMode()
             Dim aw = Belderio.CAD.Application.App.AW
             Dim addOn As New TestAddOn(Nothing)
+            Dim previous = aw.MainAddOn
+            aw.LoadMainAddon(addOn)
             Try
                 For Each prototype In {False, True}
                     aw.PrototypeMode = prototype
@@ -390,6 +392,7 @@ Namespace LoopCAD
             Finally
                 aw.MainForm = Nothing
                 aw.PrototypeMode = False
+                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
             End Try
         End Sub
 
