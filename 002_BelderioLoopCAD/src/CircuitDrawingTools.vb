@@ -140,11 +140,13 @@ Partial Public Class CircuitDrawingTools
         cmd.Execute()
     End Sub
 
+#If CADAPP = "Belderio.HeatCAD" Then
     Private Sub SettingsButton_Click(sender As Object, e As EventArgs)
         Dim wSidebar As New WaterTempSideBar
         wSidebar.UpdateTree()
         App.AW.MainForm.ShowPropertiesSideBar(wSidebar)
     End Sub
+#End If
 
     Private Sub m_InnerSpacingCombo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles m_InnerSpacingCombo.KeyDown
         ' Enter forces validation so a typed spacing is applied at once; marking it handled stops

@@ -200,7 +200,7 @@ Public Class DrawFloorplanStep
                 ' These views are offered only in prototype mode.
                 If App.AW.PrototypeMode Then
                     r.Add(New TestExteriorWallRenderView)
-                    r.Add(New GClass19)
+                    r.Add(New DWGSnapRenderView)
                     r.Add(New RoomGrossAreaView)
                     r.Add(New WallVectorView)
                     r.Add(New PolygonLabelPointDebugView)
