@@ -829,7 +829,7 @@ Namespace DevComponents.DotNetBar
     Public Class ComboBoxItem
         Inherits BaseItem
 
-        Private ReadOnly m_Combo As New ComboBox
+        Private ReadOnly m_Combo As New Controls.ComboBoxEx
 
         ''' <summary>Raised when the selected item changes.</summary>
         Public Event SelectedIndexChanged As EventHandler
@@ -864,7 +864,7 @@ Namespace DevComponents.DotNetBar
         End Property
 
         ''' <summary>The WinForms combo box.</summary>
-        Public ReadOnly Property ComboBoxEx As ComboBox
+        Public ReadOnly Property ComboBoxEx As Controls.ComboBoxEx
             Get
                 Return m_Combo
             End Get
