@@ -61,21 +61,23 @@ Namespace Belderio.CAD.Application
             End Select
         End Function
 
-        ''' <summary>Closes the current document (after the save prompt) and makes a new one.</summary>
+        ''' <summary>Closes the current document (after the save prompt), makes a new one and shows the step after the current one.</summary>
         Public Function NewDocument() As Boolean
             If Not ConfirmCloseDocument() Then Return False
             App.AW.CloseDocument()
             App.AW.NewDocument()
+            ShowView(NextView(m_Views.IndexOf(m_CurrentView), 1))
             UpdateUI()
             Return True
         End Function
 
-        ''' <summary>Closes the current document (after the save prompt) and opens fileName.</summary>
+        ''' <summary>Closes the current document (after the save prompt), opens fileName and shows the step after the current one.</summary>
         Public Function OpenDocument(ByVal fileName As String) As Boolean
             If String.IsNullOrEmpty(fileName) OrElse Not ConfirmCloseDocument() Then Return False
             App.AW.CloseDocument()
             App.AW.OpenDocument(fileName)
             RefreshRecentFiles()
+            ShowView(NextView(m_Views.IndexOf(m_CurrentView), 1))
             UpdateUI()
             Return True
         End Function

@@ -395,6 +395,8 @@ Namespace Belderio.CAD.Application
         ''' </summary>
         Public Overridable Sub UpdateUI()
             If m_UpdateUIDepth > 0 Then Exit Sub
+            ' The step list shows while a project is open (the start page shows without it).
+            Me.NavigationBar.Visible = App.AW.CurrentDocument IsNot Nothing
             UpdateEditMenu()
             RefreshExportMenu()
             RefreshAnalysisMenu()
