@@ -40,12 +40,12 @@ Namespace Belderio.HeatLoss.ManualJ
     End Enum
 
     ''' <summary>
-    ''' Mechanical ventilation at the heating condition.
+    ''' Mechanical ventilation at a design condition: the outdoor air rates, the recovery
+    ''' efficiencies, and the load of that air.
     ''' </summary>
-    Public Class JHeatingVentilation
+    Public MustInherit Class JVentilation
 
 #Region "Fields"
-        Private m_VentilationType As HeatingVentilationType
         Private m_UseDefaultVentilation As Boolean
         Private m_Rate As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
         Private m_VentilatorRate As Measure(Of UnitVolumetricFlowRate)
@@ -55,20 +55,9 @@ Namespace Belderio.HeatLoss.ManualJ
         Private m_VentExitTemp As Measure(Of UnitTemperature)
         Private m_ExitGrains As Double
         Private m_DefaultVentilationRate As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
-        Private m_Load As JAirLoad = New JAirLoad
 #End Region
 
 #Region "Properties"
-        ''' <summary>Kind of ventilation.</summary>
-        Public Property VentilationType As HeatingVentilationType
-            Get
-                Return m_VentilationType
-            End Get
-            Set(value As HeatingVentilationType)
-                m_VentilationType = value
-            End Set
-        End Property
-
         ''' <summary>True to ventilate at the default rate the calculation works out.</summary>
         Public Property UseDefaultVentilation As Boolean
             Get
@@ -159,22 +148,15 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Load of the outdoor air at the heating condition (set by the calculation).</summary>
-        Public Property Load As JAirLoad
-            Get
-                Return m_Load
-            End Get
-            Set(value As JAirLoad)
-                m_Load = value
-            End Set
-        End Property
+        ''' <summary>The name of the kind of ventilation (the member of the condition's enum).</summary>
+        Protected MustOverride ReadOnly Property VentilationTypeName As String
 
 #End Region
 
         ''' <summary>True for ventilators that recover heat (and, for the enthalpy kinds, moisture) from the exhaust.</summary>
         Public ReadOnly Property IsRecovery As Boolean
             Get
-                Select Case m_VentilationType.ToString
+                Select Case VentilationTypeName
                     Case "HRV", "ERV", "Heatrecovery", "Recovery", "Enthalpy", "TotalRecovery", "SensAndLat", "Integrated"
                         Return True
                 End Select
@@ -209,6 +191,48 @@ Namespace Belderio.HeatLoss.ManualJ
             Dim lat = 0.68 * acf * Math.Max(0, deltaGrains) * (through * (1 - ler) + rest)
             Return New JAirLoad With {.Sensible = sens * UnitPower.Btu_per_Hour, .Latent = lat * UnitPower.Btu_per_Hour, .NetFlow = total * UnitVolumetricFlowRate.CFM}
         End Function
+    End Class
+
+
+    ''' <summary>
+    ''' Mechanical ventilation at the heating condition.
+    ''' </summary>
+    Public Class JHeatingVentilation
+        Inherits JVentilation
+
+#Region "Fields"
+        Private m_VentilationType As HeatingVentilationType
+        Private m_Load As JAirLoad = New JAirLoad
+#End Region
+
+#Region "Properties"
+        ''' <summary>Kind of ventilation.</summary>
+        Public Property VentilationType As HeatingVentilationType
+            Get
+                Return m_VentilationType
+            End Get
+            Set(value As HeatingVentilationType)
+                m_VentilationType = value
+            End Set
+        End Property
+
+        ''' <summary>Load of the outdoor air at the heating condition (set by the calculation).</summary>
+        Public Property Load As JAirLoad
+            Get
+                Return m_Load
+            End Get
+            Set(value As JAirLoad)
+                m_Load = value
+            End Set
+        End Property
+
+#End Region
+
+        Protected Overrides ReadOnly Property VentilationTypeName As String
+            Get
+                Return m_VentilationType.ToString
+            End Get
+        End Property
 
         ''' <summary>A copy of the settings.</summary>
         Public Function Clone() As JHeatingVentilation
@@ -220,18 +244,10 @@ Namespace Belderio.HeatLoss.ManualJ
     ''' Mechanical ventilation at the cooling condition.
     ''' </summary>
     Public Class JCoolingVentilation
+        Inherits JVentilation
 
 #Region "Fields"
         Private m_VentilationType As CoolingVentilationType
-        Private m_UseDefaultVentilation As Boolean
-        Private m_Rate As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
-        Private m_VentilatorRate As Measure(Of UnitVolumetricFlowRate)
-        Private m_Exhaust As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
-        Private m_SER_Percent As Double
-        Private m_LER_Percent As Double
-        Private m_VentExitTemp As Measure(Of UnitTemperature)
-        Private m_ExitGrains As Double
-        Private m_DefaultVentilationRate As Measure(Of UnitVolumetricFlowRate) = UnitVolumetricFlowRate.Zero
         Private m_LoadSummer As JAirLoad = New JAirLoad
         Private m_LoadFall As JAirLoad = New JAirLoad
 #End Region
@@ -244,96 +260,6 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
             Set(value As CoolingVentilationType)
                 m_VentilationType = value
-            End Set
-        End Property
-
-        ''' <summary>True to ventilate at the default rate the calculation works out.</summary>
-        Public Property UseDefaultVentilation As Boolean
-            Get
-                Return m_UseDefaultVentilation
-            End Get
-            Set(value As Boolean)
-                m_UseDefaultVentilation = value
-            End Set
-        End Property
-
-        ''' <summary>Outdoor air rate.</summary>
-        Public Property Rate As Measure(Of UnitVolumetricFlowRate)
-            Get
-                Return m_Rate
-            End Get
-            Set(value As Measure(Of UnitVolumetricFlowRate))
-                m_Rate = value
-            End Set
-        End Property
-
-        ''' <summary>Air through the recovery ventilator; Nothing for all of the rate.</summary>
-        Public Property VentilatorRate As Measure(Of UnitVolumetricFlowRate)
-            Get
-                Return m_VentilatorRate
-            End Get
-            Set(value As Measure(Of UnitVolumetricFlowRate))
-                m_VentilatorRate = value
-            End Set
-        End Property
-
-        ''' <summary>Air exhausted.</summary>
-        Public Property Exhaust As Measure(Of UnitVolumetricFlowRate)
-            Get
-                Return m_Exhaust
-            End Get
-            Set(value As Measure(Of UnitVolumetricFlowRate))
-                m_Exhaust = value
-            End Set
-        End Property
-
-        ''' <summary>Sensible recovery efficiency, percent.</summary>
-        Public Property SER_Percent As Double
-            Get
-                Return m_SER_Percent
-            End Get
-            Set(value As Double)
-                m_SER_Percent = value
-            End Set
-        End Property
-
-        ''' <summary>Latent recovery efficiency, percent.</summary>
-        Public Property LER_Percent As Double
-            Get
-                Return m_LER_Percent
-            End Get
-            Set(value As Double)
-                m_LER_Percent = value
-            End Set
-        End Property
-
-        ''' <summary>Temperature of the air leaving the ventilator, where given.</summary>
-        Public Property VentExitTemp As Measure(Of UnitTemperature)
-            Get
-                Return m_VentExitTemp
-            End Get
-            Set(value As Measure(Of UnitTemperature))
-                m_VentExitTemp = value
-            End Set
-        End Property
-
-        ''' <summary>Moisture of the air leaving the ventilator, grains per pound.</summary>
-        Public Property ExitGrains As Double
-            Get
-                Return m_ExitGrains
-            End Get
-            Set(value As Double)
-                m_ExitGrains = value
-            End Set
-        End Property
-
-        ''' <summary>Default outdoor air rate (set by the calculation).</summary>
-        Public Property DefaultVentilationRate As Measure(Of UnitVolumetricFlowRate)
-            Get
-                Return m_DefaultVentilationRate
-            End Get
-            Set(value As Measure(Of UnitVolumetricFlowRate))
-                m_DefaultVentilationRate = value
             End Set
         End Property
 
@@ -359,44 +285,11 @@ Namespace Belderio.HeatLoss.ManualJ
 
 #End Region
 
-        ''' <summary>True for ventilators that recover heat (and, for the enthalpy kinds, moisture) from the exhaust.</summary>
-        Public ReadOnly Property IsRecovery As Boolean
+        Protected Overrides ReadOnly Property VentilationTypeName As String
             Get
-                Select Case m_VentilationType.ToString
-                    Case "HRV", "ERV", "Heatrecovery", "Recovery", "Enthalpy", "TotalRecovery", "SensAndLat", "Integrated"
-                        Return True
-                End Select
-                Return False
+                Return m_VentilationType.ToString
             End Get
         End Property
-
-        ''' <summary>
-        ''' Outdoor air brought in: the ventilator's rate, or the exhaust where more is exhausted
-        ''' than supplied (the difference leaks in).
-        ''' </summary>
-        Public ReadOnly Property TotalOutdoorAirRate As Measure(Of UnitVolumetricFlowRate)
-            Get
-                Dim r = If(m_Rate Is Nothing, 0, m_Rate.ConvertTo(UnitVolumetricFlowRate.CFM))
-                Dim ex = If(m_Exhaust Is Nothing, 0, m_Exhaust.ConvertTo(UnitVolumetricFlowRate.CFM))
-                Return Math.Max(r, ex) * UnitVolumetricFlowRate.CFM
-            End Get
-        End Property
-
-        ''' <summary>
-        ''' Sensible and latent load of the outdoor air for a temperature and moisture difference
-        ''' (°F, grains per pound): 1.1·ACF·CFM·ΔT and 0.68·ACF·CFM·Δgr, the ventilator's flow
-        ''' reduced by its sensible and latent recovery, air beyond it at full load.
-        ''' </summary>
-        Public Function AirLoad(deltaF As Double, deltaGrains As Double, acf As Double) As JAirLoad
-            Dim total = TotalOutdoorAirRate.ConvertTo(UnitVolumetricFlowRate.CFM)
-            Dim through = If(IsRecovery, Math.Min(total, If(m_VentilatorRate Is Nothing, total, m_VentilatorRate.ConvertTo(UnitVolumetricFlowRate.CFM))), 0)
-            Dim rest = total - through
-            Dim ser = If(IsRecovery, Math.Max(0, Math.Min(100, m_SER_Percent)) / 100, 0)
-            Dim ler = If(IsRecovery, Math.Max(0, Math.Min(100, m_LER_Percent)) / 100, 0)
-            Dim sens = 1.1 * acf * Math.Max(0, deltaF) * (through * (1 - ser) + rest)
-            Dim lat = 0.68 * acf * Math.Max(0, deltaGrains) * (through * (1 - ler) + rest)
-            Return New JAirLoad With {.Sensible = sens * UnitPower.Btu_per_Hour, .Latent = lat * UnitPower.Btu_per_Hour, .NetFlow = total * UnitVolumetricFlowRate.CFM}
-        End Function
 
         ''' <summary>A copy of the settings.</summary>
         Public Function Clone() As JCoolingVentilation

@@ -82,22 +82,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' </summary>
         Public ReadOnly Property QuickDesignNumCircuits As Integer Implements IQuickDrawingDesignPanelInfo.NumCircuits
             Get
-                Dim tube = QuickDesignTubeInPanel.RawValue
-                If tube <= 0 Then Return 0
-                Dim target = FloorRadiantPanel.RadiantPanel.TargetLength
-                If target Is Nothing Then Return 1
-                Dim perCircuit = target.RawValue - 2 * QuickDesignLeader.RawValue
-                If perCircuit <= 0 Then Return 1
-                Return CInt(Math.Ceiling(tube / perCircuit - 0.000000001))
+                Return QuickDesignCircuitRules.NumCircuits(QuickDesignTubeInPanel, FloorRadiantPanel.RadiantPanel.TargetLength, QuickDesignLeader)
             End Get
         End Property
 
         ''' <summary>Each circuit's tube: its share of the tube in the room plus both leaders.</summary>
         Public ReadOnly Property CircuitLength As Measure(Of UnitLength) Implements IQuickDrawingDesignPanelInfo.CircuitLength
             Get
-                Dim n = QuickDesignNumCircuits
-                If n = 0 Then Return UnitLength.Zero
-                Return QuickDesignTubeInPanel / n + 2 * QuickDesignLeader
+                Return QuickDesignCircuitRules.CircuitLength(QuickDesignTubeInPanel, QuickDesignNumCircuits, QuickDesignLeader)
             End Get
         End Property
 
