@@ -253,6 +253,13 @@ Namespace Belderio.CAD.Application
             Next
         End Sub
 
+        ''' <summary>Asks each command shown here whether it can run now and enables its button so.</summary>
+        Public Sub RefreshCommands()
+            For Each pair In m_Commands
+                pair.Value.Enabled = pair.Key.CanExecute()
+            Next
+        End Sub
+
         ''' <summary>
         ''' Adds entry under name. An entry already under that name is removed and disposed first,
         ''' so a step shown twice does not show its entry twice.
@@ -329,6 +336,20 @@ Namespace Belderio.CAD.Application
                 Return m_AdvancedMenu
             End Get
         End Property
+
+        ''' <summary>Brings the buttons of every site up to date with their commands (RefreshCommands).</summary>
+        Public Sub RefreshCommands()
+            For Each site In {m_ToolBar, m_ToolsMenu, m_EditMenu, m_AdvancedMenu}
+                site.RefreshCommands()
+            Next
+        End Sub
+    End Class
+
+    Partial Public Class Desktop
+        ''' <summary>A menu that opens asks its commands whether they can run now.</summary>
+        Private Sub CommandMenu_PopupOpen(ByVal sender As Object, ByVal e As EventArgs) Handles EditMenu.PopupOpen, AdvancedButton.PopupOpen, ToolsMenuButton.PopupOpen
+            m_MenuSites.RefreshCommands()
+        End Sub
     End Class
 
 End Namespace

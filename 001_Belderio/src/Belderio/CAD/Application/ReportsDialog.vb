@@ -72,7 +72,9 @@ Namespace Belderio.CAD.Application
             Me.Controls.Add(m_Description)
             Me.Controls.Add(m_List)
             Me.Controls.Add(buttons)
-            m_List.DisplayMember = "Name"
+            ' Reports implement Name privately as often as publicly: the list asks the interface.
+            m_List.FormattingEnabled = True
+            AddHandler m_List.Format, Sub(s, e) e.Value = CType(e.ListItem, IReport).Name
             For Each report In reports.EnabledReports().OrderBy(Function(r) r.Category)
                 m_List.Items.Add(report)
             Next
