@@ -3,6 +3,21 @@ Imports Belderio.LoopCAD
 
 Namespace Menus
 
+    ''' <summary>A drawing step recording the selection its popup is asked for.</summary>
+    Public Class PopupProbeStep
+        Inherits DrawingViewBase
+        Public Asked As Belderio.CAD.Document.EntityCollection
+        Public Overrides ReadOnly Property ID As String
+            Get
+                Return "PROBE"
+            End Get
+        End Property
+        Public Overrides Function CustomPopupCommands(selectedEntities As Belderio.CAD.Document.EntityCollection) As MenuItemCollection
+            Asked = selectedEntities
+            Return New MenuItemCollection
+        End Function
+    End Class
+
     <Collection("Workspace")>
     Public Class MenuWalkTests
 
@@ -80,6 +95,29 @@ Namespace Menus
                 Assert.True(advanced().DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Count").Enabled)
                 edit.HideDropDown()
             End Using
+        End Sub
+
+        <Fact>
+        Public Sub A_right_click_in_a_drawing_without_operation_or_editor_shows_the_steps_popup_for_the_selection()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            aw.LoadMainAddon(New Global.LoopCAD.Tests.Application.TestAddOn)
+            Dim doc = aw.NewDocument()
+            doc.CurrentFloorplan = doc.Floorplans.CreateFloorplan("Main")
+            Try
+                Using form As New LoopCADDesktop, probe As New PopupProbeStep
+                    aw.MainForm = form
+                    form.AddView(probe)
+                    Assert.True(form.ShowView(probe))
+                    Dim input As IViewInputHandler = probe.CADTool.InputHandler
+                    input.MouseDown(MouseButtons.Left, 0, 0, 0, 0)
+                    Assert.Null(probe.Asked)
+                    input.MouseDown(MouseButtons.Right, 0, 0, 0, 0)
+                    Assert.Same(doc.SelectedObjects, probe.Asked)
+                End Using
+            Finally
+                aw.MainForm = Nothing
+                aw.CloseDocument()
+            End Try
         End Sub
 
     End Class

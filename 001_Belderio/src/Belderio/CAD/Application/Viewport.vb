@@ -179,6 +179,10 @@ Namespace Belderio.CAD.Application
                     ' Pressing on the edited entity starts dragging it (or its handle).
                     StartSubDrawingOperation(New DragEntityBase(m_Editor, m_LastMouseDownPoint))
                 End If
+            ElseIf button = MouseButtons.Right AndAlso App.AW.CurrentDocument IsNot Nothing Then
+                ' With neither, the step showing this drawing offers its commands for the selection.
+                Dim view = TryCast(App.AW.MainForm?.CurrentView, DrawingViewBase)
+                If view IsNot Nothing AndAlso view.CADTool Is m_Viewer Then view.ShowContextMenu(App.AW.CurrentDocument.SelectedObjects, Control.MousePosition)
             End If
         End Sub
 
