@@ -151,7 +151,7 @@ Public Class DrawingReportOptionControl
         Me.NorthIndicatorCombo.SelectedIndex = reportOptionsValue.NorthIndicatorLocation
         ' The arrow position is disabled only when cooling is excluded and the drawing setting is
         ' off. Nothing here enables it again.
-        If Not App.AW.CurrentDocument.DesignSettings.IncludeCooling AndAlso _
+        If Not App.AW.CurrentDocument.DesignSettings.IncludeCoolingLoad AndAlso _
             Not App.AW.Settings.ReportSettings.ShowNorthArrowOnDrawing Then
             Me.NorthIndicatorCombo.Enabled = False
         End If
@@ -247,6 +247,14 @@ Public Class DrawingReportOptionControl
             reportOptionsValue.LayerSettings = layers
             RaiseEvent ReportOptionsChanged()
         End If
+    End Sub
+
+    Public Sub SaveSettings(Optional ByVal saveProgramDefault As Boolean = False) Implements IReportOptionControl.SaveSettings
+        'nothing
+    End Sub
+
+    Public Sub LoadSettings(Optional ByVal loadProgramDefault As Boolean = False) Implements IReportOptionControl.LoadSettings
+        'nothing
     End Sub
 
     Private Sub LogoCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LogoCheckBox.CheckedChanged

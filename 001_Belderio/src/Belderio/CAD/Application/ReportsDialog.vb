@@ -58,6 +58,8 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_List As New ListBox With {.Dock = DockStyle.Left, .Width = 240}
         Private ReadOnly m_Options As New Panel With {.Dock = DockStyle.Fill}
         Private ReadOnly m_Description As New System.Windows.Forms.Label With {.Dock = DockStyle.Top, .Height = 36}
+        ''' <summary>The option panels shown so far, which read their stored options when first shown.</summary>
+        Private ReadOnly m_LoadedOptions As New List(Of IReportOptionControl)
         Private ReadOnly m_Preview As New Button With {.Text = "Preview"}
         Private ReadOnly m_Print As New Button With {.Text = "Print..."}
         Private ReadOnly m_Pdf As New Button With {.Text = "Save as PDF..."}
@@ -81,6 +83,7 @@ Namespace Belderio.CAD.Application
             AddHandler m_Print.Click, Sub(s, e) PrintReport()
             AddHandler m_Pdf.Click, Sub(s, e) SavePdf()
             If m_List.Items.Count > 0 Then m_List.SelectedIndex = 0
+            AddHandler Me.FormClosed, Sub(s, e) m_LoadedOptions.ForEach(Sub(o) o.SaveSettings())
         End Sub
 
         ''' <summary>The report chosen, or Nothing.</summary>
@@ -97,6 +100,10 @@ Namespace Belderio.CAD.Application
             m_Description.Text = report.Description
             Dim options = TryCast(report.OptionsControl, Control)
             If options IsNot Nothing Then
+                If Not m_LoadedOptions.Contains(report.OptionsControl) Then
+                    report.OptionsControl.LoadSettings()
+                    m_LoadedOptions.Add(report.OptionsControl)
+                End If
                 options.Dock = DockStyle.Fill
                 m_Options.Controls.Add(options)
             End If
