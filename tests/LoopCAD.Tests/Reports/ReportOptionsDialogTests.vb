@@ -20,8 +20,8 @@ Namespace Reports
                 Using dialog As New ReportsDialog(New ReportCollection From {report})
                     Assert.Equal(7, panel.ReportOptions.PenThickness)
                     panel.ReportOptions.PenThickness = 3
-                    dialog.Show()
-                    dialog.Close()
+                    ' Closed as the form closes it, without showing it.
+                    GetType(Form).GetMethod("OnFormClosed", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dialog, {New FormClosedEventArgs(CloseReason.UserClosing)})
                 End Using
                 Assert.Equal(3, doc.GenericStorage("ReportSettings.DrawingReportOptions", "LineThickness"))
             Finally
