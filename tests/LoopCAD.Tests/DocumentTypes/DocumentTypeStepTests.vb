@@ -21,6 +21,7 @@ Namespace DocumentTypes
             Dim addOn As New LoopCADAddOn
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "doctype-" & Guid.NewGuid().ToString("N") & ".xml")
             Try
+                aw.CurrentDocument = Nothing
                 aw.LoadMainAddon(addOn)
                 Using form As New LoopCADDesktop
                     aw.MainForm = form
