@@ -120,6 +120,22 @@ Namespace Menus
             End Try
         End Sub
 
+        <Fact>
+        Public Sub A_steps_palettes_open_in_the_left_dock_site_in_their_width_not_over_the_step_list()
+            Using form As New Desktop
+                Dim plain As New Global.LoopCAD.Tests.Application.TestView("A"), tools As New Global.LoopCAD.Tests.Application.TestView("B")
+                Dim palette As New PropertyViewSideBarControl
+                tools.Palettes.Add(palette)
+                form.AddView(plain)
+                form.AddView(tools)
+                Assert.True(form.ShowView(tools))
+                Assert.Same(form.DockSite1, form.PaletteHost.Parent)
+                Assert.True(form.DockSite1.Width >= palette.DefaultWidth)
+                Assert.True(form.ShowView(plain))
+                Assert.Equal(0, form.DockSite1.Width)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace

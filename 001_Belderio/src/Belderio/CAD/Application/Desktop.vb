@@ -281,21 +281,24 @@ Namespace Belderio.CAD.Application
         Private Sub ShowToolPalettes(ByVal palettes As ToolPaletteCollection)
             If m_PaletteHost Is Nothing Then
                 m_PaletteHost = New TabControl With {.Dock = DockStyle.Fill}
-                Me.NavigationPanel.Controls.Add(m_PaletteHost)
-                m_PaletteHost.BringToFront()
+                ' The left dock site: beside the view, below the step list (the strip above is too low).
+                Me.DockSite1.Controls.Add(m_PaletteHost)
             End If
             m_PaletteHost.TabPages.Clear()
+            Dim width As Integer = 0
             If palettes IsNot Nothing Then
                 For Each palette As IToolPalette In palettes
                     Dim page As New TabPage(palette.Title) With {.Tag = palette}
+                    width = Math.Max(width, palette.DefaultWidth)
                     If palette.Control IsNot Nothing Then
-                        palette.Control.Dock = DockStyle.Fill
+                        palette.Control.Dock = DockStyle.Left
                         page.Controls.Add(palette.Control)
                     End If
                     m_PaletteHost.TabPages.Add(page)
                 Next
             End If
             m_PaletteHost.Visible = m_PaletteHost.TabPages.Count > 0
+            Me.DockSite1.Width = If(m_PaletteHost.TabPages.Count > 0, width + 16, 0)
         End Sub
 
         ''' <summary>
