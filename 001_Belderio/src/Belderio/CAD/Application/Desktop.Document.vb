@@ -45,20 +45,27 @@ Namespace Belderio.CAD.Application
 
 #Region "File"
         ''' <summary>
-        ''' Lets the current document go: a changed one is saved first when the user says so.
-        ''' False when the user cancels (or the save is cancelled); True with no document.
+        ''' Lets the current document go: the step shown is left for the start page while the
+        ''' document is still open (a step puts its edits into its document as it is left), then a
+        ''' changed document is saved first when the user says so. False when the step keeps the
+        ''' user or the user cancels (or the save is cancelled): the step shows again; True with no
+        ''' document.
         ''' </summary>
         Public Function ConfirmCloseDocument() As Boolean
             Dim doc = App.AW.CurrentDocument
-            If doc Is Nothing OrElse Not doc.IsDirty Then Return True
+            If doc Is Nothing Then Return True
+            Dim shown = m_CurrentView
+            Dim start = NextView(-1, 1)
+            If start IsNot Nothing AndAlso Not ShowView(start) Then Return False
+            If Not doc.IsDirty Then Return True
             Select Case AskToSaveChanges(doc)
                 Case DialogResult.Yes
-                    Return SaveDocument(False)
+                    If SaveDocument(False) Then Return True
                 Case DialogResult.No
                     Return True
-                Case Else
-                    Return False
             End Select
+            ShowView(shown)
+            Return False
         End Function
 
         ''' <summary>Closes the current document (after the save prompt), makes a new one and shows the step after the current one.</summary>
@@ -89,6 +96,8 @@ Namespace Belderio.CAD.Application
         Public Function SaveDocument(ByVal saveAs As Boolean) As Boolean
             Dim doc = App.AW.CurrentDocument
             If doc Is Nothing Then Return False
+            ' The edits the step shown holds go into the document first (as leaving it does).
+            If m_CurrentView IsNot Nothing Then m_CurrentView.ValidateStep()
             Dim fileName = doc.Filename
             If saveAs OrElse String.IsNullOrEmpty(fileName) OrElse doc.IsReadOnly Then fileName = AskSaveFileName(doc)
             If String.IsNullOrEmpty(fileName) Then Return False
@@ -98,7 +107,7 @@ Namespace Belderio.CAD.Application
             Return True
         End Function
 
-        ''' <summary>Closes the current document after the save prompt.</summary>
+        ''' <summary>Closes the current document after the save prompt; the start page shows.</summary>
         Public Function CloseDocument() As Boolean
             If Not ConfirmCloseDocument() Then Return False
             App.AW.CloseDocument()

@@ -38,8 +38,11 @@ Namespace Belderio.CAD.Application
             m_Tabs.Add(tab)
         End Sub
 
-        ' A page for each tab that is enabled now, in order.
+        ' A page for each tab that is enabled now, in order; the tab shown stays shown. The focus
+        ' leaves the pages first: Mono's TabControl fails when the page holding it is removed.
         Private Sub BuildPages()
+            Dim shown = If(m_TabControl.SelectedTab Is Nothing, Nothing, m_TabControl.SelectedTab.Tag)
+            m_TabControl.Focus()
             m_TabControl.TabPages.Clear()
             For Each settingsTab In EnabledTabs
                 Dim page As New TabPage(settingsTab.TabName) With {.ToolTipText = settingsTab.Description, .Tag = settingsTab}
@@ -49,6 +52,7 @@ Namespace Belderio.CAD.Application
                     page.Controls.Add(c)
                 End If
                 m_TabControl.TabPages.Add(page)
+                If settingsTab Is shown Then m_TabControl.SelectedTab = page
             Next
         End Sub
 
