@@ -168,11 +168,12 @@ Namespace Belderio.CAD.Document
             Return panel
         End Function
 
-        ' Gives a copy its own default panels and label settings.
+        ' Gives a copy its own default panels (made on the source first when it has none yet, so
+        ' that the two save the same state) and label settings.
         Private Sub CloneDefaultPanels(ByVal source As RadiantDesignDefaults)
-            If source.m_DefaultPanelBelowGrade IsNot Nothing Then m_DefaultPanelBelowGrade = source.m_DefaultPanelBelowGrade.Clone()
-            If source.m_DefaultPanelAboveGrade IsNot Nothing Then m_DefaultPanelAboveGrade = source.m_DefaultPanelAboveGrade.Clone()
-            If source.m_DefaultSnowMeltPanel IsNot Nothing Then m_DefaultSnowMeltPanel = source.m_DefaultSnowMeltPanel.Clone()
+            m_DefaultPanelBelowGrade = source.DefaultPanelBelowGrade.Clone()
+            m_DefaultPanelAboveGrade = source.DefaultPanelAboveGrade.Clone()
+            m_DefaultSnowMeltPanel = source.DefaultSnowMeltPanel.Clone()
             m_LabelSettings = New LabelSettings With {.LabelDetail = source.LabelSettings.LabelDetail, .CircuitNumberScheme = source.LabelSettings.CircuitNumberScheme, .CustomCircuitLabel = source.LabelSettings.CustomCircuitLabel}
         End Sub
 #End Region

@@ -134,8 +134,10 @@ Namespace Belderio.CAD.Document.Building
         End Property
 #End Region
 
-        ' Gives a copy its own foundations.
+        ' Gives a copy its own foundations. They are read first: the project's set makes those it
+        ' has not made yet, so that it and its copy save the same state.
         Private Sub CloneFoundations(ByVal c As ConstructionDefaults)
+            Dim made As Object() = {CSABasement, CSASlab, CSABasementFoundation, CSASlabFoundation}
             If m_CSABasement IsNot Nothing Then c.m_CSABasement = m_CSABasement.Clone()
             If m_CSASlab IsNot Nothing Then c.m_CSASlab = m_CSASlab.Clone()
             If m_CSABasementFoundation IsNot Nothing Then c.m_CSABasementFoundation = DirectCast(m_CSABasementFoundation.Clone(), CSABasementSettings)
