@@ -16,6 +16,19 @@ Namespace FileWalk
             Assert.True(construction.SaveState().IsEqualTo(doc.ConstructionDefaults.SaveState()))
         End Sub
 
+        <Fact>
+        Public Sub A_Manual_J_setting_changed_on_a_copy_stays_off_the_project_until_applied_and_then_counts_as_a_change()
+            Dim doc As New CADDocument
+            Dim settings = doc.DesignSettings.Clone()
+            Assert.True(settings.SaveState().IsEqualTo(doc.DesignSettings.SaveState()))
+            settings.ManualJ.IncludeBlowerLoad = True
+            Assert.False(doc.DesignSettings.ManualJ.IncludeBlowerLoad)
+            Assert.False(settings.SaveState().IsEqualTo(doc.DesignSettings.SaveState()))
+            doc.DesignSettings.RestoreState(settings.SaveState())
+            Assert.True(doc.DesignSettings.ManualJ.IncludeBlowerLoad)
+            Assert.NotSame(settings.ManualJ, doc.DesignSettings.ManualJ)
+        End Sub
+
     End Class
 
 End Namespace

@@ -338,6 +338,7 @@ Namespace Belderio.CAD.Document
         Public Function Clone() As DesignDefaults
             Dim c = DirectCast(MemberwiseClone(), DesignDefaults)
             c.m_Document = Nothing
+            c.m_ManualJ = ManualJ.Clone()
             CloneSystems(c)
             Return c
         End Function

@@ -13,6 +13,7 @@ Namespace Belderio.CAD.Document
     ''' </summary>
     <Serializable()>
     Public Class ManualJDesignSettings
+        Implements IObjectState
 
 #Region "Fields"
         Private m_JHeatingVentilation As New JHeatingVentilation
@@ -184,6 +185,48 @@ Namespace Belderio.CAD.Document
                 m_DuctSystems = value
             End Set
         End Property
+#End Region
+
+#Region "State"
+        ''' <summary>A copy of these settings and of everything they hold.</summary>
+        Public Function Clone() As ManualJDesignSettings
+            Return FromBytes(ToBytes())
+        End Function
+
+        ''' <summary>The settings' state: them, serialized.</summary>
+        Public Function SaveState() As Storage Implements IObjectState.SaveState
+            Dim s As New Storage
+            s.WriteValue("Settings", ToBytes())
+            Return s
+        End Function
+
+        ''' <summary>Takes the values held in a state written by SaveState.</summary>
+        Public Sub RestoreState(ByVal storage As Storage) Implements IObjectState.RestoreState
+            Dim bytes = If(storage Is Nothing, Nothing, TryCast(storage.ReadValue("Settings"), Byte()))
+            If bytes Is Nothing Then Return
+            Dim v = FromBytes(bytes)
+            For Each f In GetType(ManualJDesignSettings).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                f.SetValue(Me, f.GetValue(v))
+            Next
+        End Sub
+
+        Private Function ToBytes() As Byte()
+            Using ms As New IO.MemoryStream
+                Formatter().Serialize(ms, Me)
+                Return ms.ToArray()
+            End Using
+        End Function
+
+        Private Shared Function FromBytes(ByVal bytes As Byte()) As ManualJDesignSettings
+            Using ms As New IO.MemoryStream(bytes)
+                Return DirectCast(Formatter().Deserialize(ms), ManualJDesignSettings)
+            End Using
+        End Function
+
+        ' Writes the settings as the project file does (classes not marked serializable as their fields).
+        Private Shared Function Formatter() As Runtime.Serialization.IFormatter
+            Return New Runtime.Serialization.Formatters.Binary.BinaryFormatter(New FieldSurrogateSelector(), New Runtime.Serialization.StreamingContext(Runtime.Serialization.StreamingContextStates.Clone))
+        End Function
 #End Region
 
     End Class
