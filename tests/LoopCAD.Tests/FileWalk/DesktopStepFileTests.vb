@@ -114,6 +114,30 @@ Namespace FileWalk
             aw.CloseDocument()
         End Sub
 
+        <Fact>
+        Public Sub A_project_named_on_the_command_line_opens_on_the_step_after_the_start_page()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            aw.LoadMainAddon(New TestAddOn)
+            Directory.CreateDirectory(TestAddOn.Folder)
+            Dim file = Path.Combine(TestAddOn.Folder, "Command " & Guid.NewGuid.ToString("N") & ".htg")
+            Call New Belderio.CAD.Document.CADDocument().Save(file)
+            aw.CommandLine = file
+            Try
+                Using form As New ScriptedDesktop With {.SaveAnswer = DialogResult.No}
+                    Dim start As New TestView("START"), stepView As New TestView("STEP")
+                    form.AddView(start)
+                    form.AddView(stepView)
+                    form.Show()
+                    Assert.Equal(file, aw.CurrentDocument.Filename)
+                    Assert.Same(stepView, form.CurrentView)
+                End Using
+            Finally
+                aw.CommandLine = ""
+                aw.MainForm = Nothing
+                aw.CurrentDocument = Nothing
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
