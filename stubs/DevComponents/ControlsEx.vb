@@ -119,6 +119,7 @@ Namespace DevComponents.DotNetBar.Controls
         Private m_Source As eEventSource = eEventSource.Code
         Private m_CheckBoxStyle As eCheckBoxStyle = eCheckBoxStyle.CheckBox
         Private m_Reverting As Boolean
+        Private m_RaisingChangedEx As Boolean
 
         ''' <summary>Raised after Checked changed, with the box and the source of the change; Cancel undoes it.</summary>
         Public Event CheckedChangedEx As CheckBoxXChangeEventHandler
@@ -188,7 +189,18 @@ Namespace DevComponents.DotNetBar.Controls
             Dim oldChecked As CheckBoxX = Nothing
             If m_CheckBoxStyle = eCheckBoxStyle.RadioButton AndAlso Checked Then oldChecked = RadioSiblings().FirstOrDefault(Function(c) c.Checked)
             Dim args As New CheckBoxXChangeEventArgs(Me, oldChecked, source)
-            RaiseEvent CheckedChangedEx(Me, args)
+            ' A change the box's own CheckedChangedEx handler makes is not raised again.
+            If m_RaisingChangedEx Then
+                MyBase.OnCheckedChanged(e)
+                RaiseEvent CheckValueChanged(Me, EventArgs.Empty)
+                Return
+            End If
+            m_RaisingChangedEx = True
+            Try
+                RaiseEvent CheckedChangedEx(Me, args)
+            Finally
+                m_RaisingChangedEx = False
+            End Try
             If args.Cancel Then
                 m_Reverting = True
                 Checked = Not Checked

@@ -294,7 +294,7 @@ Namespace Application
         End Sub
 
         <Fact>
-        Public Sub Desktop_moves_between_views_only_when_the_view_shown_validates()
+        Public Sub Desktop_moves_between_the_visible_views_and_shows_their_palettes()
             Dim aw = ApplicationWorkspaceClass.Instance()
             Dim addOn As New TestAddOn
             aw.LoadMainAddon(addOn)
@@ -310,10 +310,8 @@ Namespace Application
                 Assert.False(form.BackButton.Enabled)
                 Assert.True(form.NextButton.Enabled)
 
+                ' A view that only shows answers False to ValidateStep and is left all the same.
                 a.Valid = False
-                form.NextButton.RaiseClick()
-                Assert.Same(a, form.CurrentView)
-                a.Valid = True
                 ' Next skips the hidden view.
                 form.NextButton.RaiseClick()
                 Assert.Same(c, form.CurrentView)

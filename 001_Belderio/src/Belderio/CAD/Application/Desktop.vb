@@ -236,9 +236,9 @@ Namespace Belderio.CAD.Application
         End Function
 
         ''' <summary>
-        ''' Makes view the current one. The view shown now must validate first (False keeps it);
-        ''' it is then left and its control taken out of the main panel. A hidden or disabled view
-        ''' is not shown.
+        ''' Makes view the current one. The view shown now validates first (the settings step's
+        ''' False keeps it); it is then left and its control taken out of the main panel. A hidden
+        ''' or disabled view is not shown.
         ''' </summary>
         Public Function ShowView(ByVal view As IViewInterface) As Boolean
             If view Is Nothing OrElse Not view.IsVisible OrElse Not view.IsEnabled Then Return False
@@ -247,7 +247,10 @@ Namespace Belderio.CAD.Application
                 Return True
             End If
             If m_CurrentView IsNot Nothing Then
-                If Not m_CurrentView.ValidateStep() Then Return False
+                ' ValidateStep puts the view's pending edits into the document; only the settings
+                ' step's False (a tab that does not validate) keeps the user (views that only show
+                ' answer False too).
+                If Not m_CurrentView.ValidateStep() AndAlso TypeOf m_CurrentView Is SettingsStep Then Return False
                 m_CurrentView.LeaveStep()
                 If m_CurrentView.Control IsNot Nothing Then Me.MainPanel.Controls.Remove(m_CurrentView.Control)
             End If

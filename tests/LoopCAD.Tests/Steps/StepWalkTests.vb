@@ -1,0 +1,125 @@
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
+Imports Belderio.LoopCAD
+Imports Belderio.LoopCAD.PropertyControls
+
+Namespace Steps
+
+    ''' <summary>
+    ''' A new project of the program's own add-on, then each step of the step list shown in turn
+    ''' as its button shows it: no step may throw, in drawing mode and in spreadsheet mode.
+    ''' </summary>
+    <Collection("Workspace")>
+    Public Class StepWalkTests
+
+        ' Shows every view of the step list in order; the steps that threw, each with its exception.
+        Private Shared Function WalkSteps(ByVal form As Desktop, ByVal shown As List(Of String)) As List(Of String)
+            Dim faults As New List(Of String)
+            For Each view In form.Views.ToList()
+                Try
+                    Dim left = form.CurrentView
+                    If form.ShowView(view) Then
+                        shown.Add(view.Title)
+                    ElseIf view.IsVisible AndAlso view.IsEnabled Then
+                        faults.Add(view.Title & " could not be reached from " & left.Title)
+                    End If
+                Catch ex As Exception
+                    faults.Add(view.Title & " (" & view.GetType().Name & "): " & ex.ToString())
+                End Try
+            Next
+            Return faults
+        End Function
+
+        <Fact>
+        Public Sub Every_step_of_a_new_project_opens_in_drawing_and_in_spreadsheet_mode()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            Dim previous = aw.MainAddOn
+            ' Leaving the settings step applies its tabs, which keep the units as the default.
+            Dim defaultUnits = aw.Settings.DefaultUnits
+            Dim addOn As New LoopCADAddOn
+            Try
+                aw.LoadMainAddon(addOn)
+                Using form As New LoopCADDesktop
+                    aw.MainForm = form
+                    addOn.Start()
+                    Assert.True(form.NewDocument())
+                    Dim shown As New List(Of String)
+                    Dim faults = WalkSteps(form, shown)
+
+                    Dim settings As New DesignSettingsPageSettings(aw.CurrentDocument) With {.Doctype = DocumentType.DrawingModeEss}
+                    settings.SubmitChanges()
+                    Dim shownSpreadsheet As New List(Of String)
+                    faults.AddRange(WalkSteps(form, shownSpreadsheet))
+
+                    Assert.True(faults.Count = 0, String.Join(vbCrLf & vbCrLf, faults))
+                    Assert.Contains("Draw Floorplan", shown)
+                End Using
+            Finally
+                aw.MainForm = Nothing
+                aw.CurrentDocument = Nothing
+                aw.Settings.DefaultUnits = defaultUnits
+                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
+            End Try
+        End Sub
+
+        ' A settings tab whose value cannot be applied.
+        Private Class InvalidTab
+            Inherits UserControl
+            Implements ISettingsTab
+            Public ReadOnly Property ID As String Implements ISettingsTab.ID
+                Get
+                    Return "BAD"
+                End Get
+            End Property
+            Public ReadOnly Property TabName As String Implements ISettingsTab.TabName
+                Get
+                    Return "Bad"
+                End Get
+            End Property
+            Public ReadOnly Property Description As String Implements ISettingsTab.Description
+                Get
+                    Return ""
+                End Get
+            End Property
+            Public ReadOnly Property TabEnabled As Boolean Implements ISettingsTab.TabEnabled
+                Get
+                    Return True
+                End Get
+            End Property
+            Public Sub ReadProperties() Implements ISettingsTab.ReadProperties
+            End Sub
+            Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
+            End Sub
+            Public Function ValidateTab() As Boolean Implements ISettingsTab.ValidateTab
+                Return False
+            End Function
+            Public Sub Clear() Implements ISettingsTab.Clear
+            End Sub
+        End Class
+
+        <Fact>
+        Public Sub Only_the_settings_step_keeps_the_user_when_it_does_not_validate()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            Using form As New Desktop
+                Dim settings As New SettingsStep
+                settings.AddSettingTab(New InvalidTab)
+                Dim review As New Global.LoopCAD.Tests.Application.TestView("REVIEW") With {.Valid = False}
+                Dim other As New Global.LoopCAD.Tests.Application.TestView("OTHER")
+                form.AddView(review)
+                form.AddView(settings)
+                form.AddView(other)
+                aw.CurrentDocument = New CADDocument
+                Try
+                    Assert.True(form.ShowView(review))
+                    Assert.True(form.ShowView(settings))
+                    Assert.False(form.ShowView(other))
+                    Assert.Same(settings, form.CurrentView)
+                Finally
+                    aw.CurrentDocument = Nothing
+                End Try
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
