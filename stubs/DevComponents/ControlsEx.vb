@@ -357,6 +357,30 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property SelectAllSignVisible As Boolean = True
         Public Property HighlightSelectedColumnHeaders As Boolean = True
         Public Property Style As eDotNetBarStyle
+
+        Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
+            Return New ColumnCollection(Me)
+        End Function
+
+        ''' <summary>
+        ''' The grid's columns; Clear leaves the current cell first (its edit committed while its
+        ''' column is still there), as clearing the columns one by one would.
+        ''' </summary>
+        Private Class ColumnCollection
+            Inherits DataGridViewColumnCollection
+
+            Private ReadOnly m_Grid As DataGridView
+
+            Public Sub New(grid As DataGridView)
+                MyBase.New(grid)
+                m_Grid = grid
+            End Sub
+
+            Public Overrides Sub Clear()
+                If Count > 0 AndAlso m_Grid.CurrentCell IsNot Nothing Then m_Grid.CurrentCell = Nothing
+                MyBase.Clear()
+            End Sub
+        End Class
     End Class
 
     ''' <summary>A button column; Click is raised when a button of the column is clicked.</summary>

@@ -13,9 +13,9 @@ Namespace Steps
     Public Class StepWalkTests
 
         ' Shows every view of the step list in order; the steps that threw, each with its exception.
-        Private Shared Function WalkSteps(ByVal form As Desktop, ByVal shown As List(Of String)) As List(Of String)
+        Private Shared Function WalkSteps(ByVal form As Desktop, ByVal shown As List(Of String), Optional ByVal withSettings As Boolean = True) As List(Of String)
             Dim faults As New List(Of String)
-            For Each view In form.Views.ToList()
+            For Each view In form.Views.Where(Function(v) withSettings OrElse TypeOf v IsNot SettingsStep).ToList()
                 Try
                     Dim left = form.CurrentView
                     If form.ShowView(view) Then
@@ -46,7 +46,18 @@ Namespace Steps
                     Dim shown As New List(Of String)
                     Dim faults = WalkSteps(form, shown)
 
-                    Dim settings As New DesignSettingsPageSettings(aw.CurrentDocument) With {.Doctype = DocumentType.DrawingModeEss}
+                    ' Quick design, then snow melt, bring their own steps (the settings step would
+                    ' apply its own design choice).
+                    Dim doc = aw.CurrentDocument
+                    Dim shownOther As New List(Of String)
+                    doc.RadiantQuickDesign = True
+                    faults.AddRange(WalkSteps(form, shownOther, False))
+                    doc.RadiantQuickDesign = False
+                    doc.RadiantDesignDefaults.IsSnowMeltProject = True
+                    faults.AddRange(WalkSteps(form, shownOther))
+                    doc.RadiantDesignDefaults.IsSnowMeltProject = False
+
+                    Dim settings As New DesignSettingsPageSettings(doc) With {.Doctype = DocumentType.DrawingModeEss}
                     settings.SubmitChanges()
                     Dim shownSpreadsheet As New List(Of String)
                     faults.AddRange(WalkSteps(form, shownSpreadsheet))
