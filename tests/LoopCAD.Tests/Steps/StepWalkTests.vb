@@ -59,6 +59,7 @@ Namespace Steps
 
                     Dim settings As New DesignSettingsPageSettings(doc) With {.Doctype = DocumentType.DrawingModeEss}
                     settings.SubmitChanges()
+                    Call New Global.Belderio.LoopCAD.NewProject.SpreadsheetProjectInitializer().InitalizeProject(doc)
                     Dim shownSpreadsheet As New List(Of String)
                     faults.AddRange(WalkSteps(form, shownSpreadsheet))
 

@@ -12,7 +12,7 @@ Namespace Belderio.CAD.Document
     ''' </summary>
     <Serializable()>
     Public MustInherit Class CADObjectBase
-        Implements IObjectState
+        Implements IObjectState, Belderio.Library.IUndoSupport
 
 #Region "Fields"
         Protected m_ID As Guid = Guid.NewGuid()
@@ -49,7 +49,7 @@ Namespace Belderio.CAD.Document
         ''' Records the object's present state in the document's open transaction so that undo can
         ''' bring it back. Call before changing the object.
         ''' </summary>
-        Public Overridable Sub OpenForWrite()
+        Public Overridable Sub OpenForWrite() Implements Belderio.Library.IUndoSupport.OpenForWrite
             Dim doc = Document
             If doc IsNot Nothing Then doc.UndoManager.PushObjectToUndoStack(Me)
         End Sub

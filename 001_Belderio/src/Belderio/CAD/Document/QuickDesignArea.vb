@@ -181,11 +181,25 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>Moves the area to the given floorplan (off the one it was on).</summary>
+        ''' <summary>
+        ''' Moves the area to the given floorplan (off the one it was on). A new area goes into the
+        ''' level's default zone (made when the document has no zone of that number), and a floor
+        ''' panel with no structure yet takes the project's default panel of that level.
+        ''' </summary>
         Public Sub SetFloorplan(ByVal floorplan As FloorplanDrawing)
             If ParentDrawing Is floorplan Then Return
             If ParentDrawing IsNot Nothing Then ParentDrawing.Entities.Remove(Me)
-            If floorplan IsNot Nothing Then floorplan.Entities.Add(Me)
+            If floorplan Is Nothing Then Return
+            floorplan.Entities.Add(Me)
+            If m_Zone Is Nothing AndAlso Document IsNot Nothing Then
+                Dim number = floorplan.DefaultZoneNumber
+                m_Zone = Document.Zones.FirstOrDefault(Function(z) z.Number = number)
+                If m_Zone Is Nothing Then
+                    m_Zone = New Zone("Zone " & number) With {.Number = number}
+                    Document.Zones.Add(m_Zone)
+                End If
+            End If
+            If FloorRadiantPanel.RadiantPanel.PanelStructure Is Nothing Then FloorRadiantPanel.ResetToDefaults()
         End Sub
 
     End Class

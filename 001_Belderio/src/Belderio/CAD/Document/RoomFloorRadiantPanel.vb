@@ -148,8 +148,8 @@ Namespace Belderio.CAD.Document
         ''' <summary>The floor surface temperature reached.</summary>
         Public Property Heating_ActualSurfaceTemp As Measure(Of UnitTemperature)
 
-        ''' <summary>The highest floor surface temperature recommended.</summary>
-        Public Property Heating_TargetSurfaceTemp As Measure(Of UnitTemperature)
+        ''' <summary>The highest floor surface temperature recommended (until set, 85 °F, 29 °C, the comfort limit of occupied floors the radiant defaults start with).</summary>
+        Public Property Heating_TargetSurfaceTemp As Measure(Of UnitTemperature) = New Measure(Of UnitTemperature)(85, UnitTemperature.Fahernheit)
 
         ''' <summary>The supply water temperature the design needs.</summary>
         Public Property Heating_DesignRequiredWaterTemp As Measure(Of UnitTemperature)
