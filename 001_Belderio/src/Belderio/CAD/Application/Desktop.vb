@@ -199,6 +199,8 @@ Namespace Belderio.CAD.Application
             Dim button As New DevComponents.DotNetBar.ButtonItem
             button.Text = view.Title
             button.Image = view.Image
+            ' The step's title shows beside its image.
+            button.ButtonStyle = DevComponents.DotNetBar.eButtonStyle.ImageAndText
             button.Tag = view
             AddHandler button.Click, AddressOf StepButton_Click
             m_StepButtons.Add(view, button)
@@ -278,14 +280,13 @@ Namespace Belderio.CAD.Application
         End Property
 
         ''' <summary>
-        ''' Shows palettes beside the view, one tab each (in their default width); no palettes hides
-        ''' the palette area.
+        ''' Shows palettes beside the view (docked left of it), one tab each, as wide as the widest
+        ''' palette's default width; no palettes hides the palette area.
         ''' </summary>
         Private Sub ShowToolPalettes(ByVal palettes As ToolPaletteCollection)
             If m_PaletteHost Is Nothing Then
                 m_PaletteHost = New TabControl With {.Dock = DockStyle.Fill}
-                Me.NavigationPanel.Controls.Add(m_PaletteHost)
-                m_PaletteHost.BringToFront()
+                Me.DockSite1.Controls.Add(m_PaletteHost)
             End If
             m_PaletteHost.TabPages.Clear()
             If palettes IsNot Nothing Then
@@ -299,6 +300,7 @@ Namespace Belderio.CAD.Application
                 Next
             End If
             m_PaletteHost.Visible = m_PaletteHost.TabPages.Count > 0
+            Me.DockSite1.Width = If(m_PaletteHost.Visible, Math.Max(200, palettes.Max(Function(p) p.DefaultWidth) + 8), 0)
         End Sub
 
         ''' <summary>
