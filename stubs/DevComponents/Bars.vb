@@ -615,6 +615,11 @@ Namespace DevComponents.DotNetBar
             End Get
         End Property
 
+        ''' <summary>A bar that only holds context menus: never shown, from the start.</summary>
+        Public Sub New()
+            Visible = False
+        End Sub
+
         Protected Overrides Sub SetVisibleCore(value As Boolean)
             MyBase.SetVisibleCore(False)
         End Sub

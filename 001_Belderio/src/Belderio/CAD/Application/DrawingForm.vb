@@ -124,6 +124,12 @@ Namespace Belderio.CAD.Application
             Me.CADTool.Invalidate()
         End Sub
 
+        ' The drawing control fills the panel left of its vertical scroll bar and above the floor
+        ' plan tabs (both kept at the panel's edges by their anchors).
+        Private Sub Panel1_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Panel1.Resize
+            Me.CADTool.SetBounds(0, 0, Math.Max(0, Me.VScrollBar1.Left), Math.Max(0, Me.FloorplanTabStrip.Top))
+        End Sub
+
         Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
             m_Controller.Pulse()
         End Sub

@@ -83,6 +83,15 @@ Namespace Belderio.CAD.Application
 
         Public Sub New()
             InitializeComponent()
+            ' The designer leaves the grid area where it was drawn: it fills the products pane
+            ' below its tool bar and the materials grid fills it; the product browser, the errors
+            ' grid and the progress panel stay hidden until used.
+            Me.GridPanel.Dock = DockStyle.Fill
+            Me.GridPanel.BringToFront()
+            Me.MaterialsGridView.Dock = DockStyle.Fill
+            Me.ProductsAsyncListView.Visible = False
+            Me.ErrorsDataGridViewX.Visible = False
+            Me.ProgressBarPanel.Visible = False
         End Sub
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
