@@ -131,6 +131,7 @@ Namespace Belderio.CAD.Application
         Private m_MenuSites As MenuSites
         Private m_UpdateUIDepth As Integer
         Private m_PropertiesSideBar As Control
+        Private m_PropertiesSideBarWidth As Integer
         Private m_PaletteHost As TabControl
 #End Region
 
@@ -300,7 +301,7 @@ Namespace Belderio.CAD.Application
                 Next
             End If
             m_PaletteHost.Visible = m_PaletteHost.TabPages.Count > 0
-            Me.DockSite1.Width = If(m_PaletteHost.Visible, Math.Max(200, palettes.Max(Function(p) p.DefaultWidth) + 8), 0)
+            LayOutSideArea()
         End Sub
 
         ''' <summary>
@@ -426,16 +427,36 @@ Namespace Belderio.CAD.Application
         End Property
 
         ''' <summary>
-        ''' Shows control in the properties side bar, replacing what it showed; Nothing empties and
-        ''' hides the side bar.
+        ''' Shows control in the properties side bar (left of the view, below the palettes),
+        ''' replacing what it showed; Nothing empties and hides the side bar.
         ''' </summary>
         Public Sub ShowPropertiesSideBar(ByVal control As Control)
-            If m_PropertiesSideBar IsNot Nothing Then Me.NavigationPanel.Controls.Remove(m_PropertiesSideBar)
+            If m_PropertiesSideBar IsNot Nothing Then Me.DockSite1.Controls.Remove(m_PropertiesSideBar)
             m_PropertiesSideBar = control
             If control IsNot Nothing Then
-                control.Dock = DockStyle.Bottom
-                Me.NavigationPanel.Controls.Add(control)
+                ' Its own width, before the side area's docking sets it.
+                m_PropertiesSideBarWidth = control.Width
+                Me.DockSite1.Controls.Add(control)
             End If
+            LayOutSideArea()
+        End Sub
+
+        ''' <summary>
+        ''' The area left of the view: the palettes on top and the properties side bar below them
+        ''' (all of it without palettes), as wide as the widest of them (at least 200); hidden
+        ''' when it holds neither.
+        ''' </summary>
+        Private Sub LayOutSideArea()
+            Dim hasPalettes = m_PaletteHost IsNot Nothing AndAlso m_PaletteHost.Visible
+            Dim width As Integer = 0
+            If hasPalettes Then width = m_PaletteHost.TabPages.Cast(Of TabPage)().Max(Function(p) CType(p.Tag, IToolPalette).DefaultWidth) + 8
+            If m_PropertiesSideBar IsNot Nothing Then
+                m_PropertiesSideBar.Dock = If(hasPalettes, DockStyle.Bottom, DockStyle.Fill)
+                ' Docked before the palettes, which fill what is left.
+                m_PropertiesSideBar.SendToBack()
+                width = Math.Max(width, m_PropertiesSideBarWidth)
+            End If
+            Me.DockSite1.Width = If(hasPalettes OrElse m_PropertiesSideBar IsNot Nothing, Math.Max(200, width), 0)
         End Sub
 
         ''' <summary>The control the properties side bar shows, or Nothing.</summary>
