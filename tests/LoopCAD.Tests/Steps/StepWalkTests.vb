@@ -12,6 +12,14 @@ Namespace Steps
     <Collection("Workspace")>
     Public Class StepWalkTests
 
+        ' The program's main window, that drops a project's changes when asked.
+        Private Class NoSaveDesktop
+            Inherits LoopCADDesktop
+            Protected Overrides Function AskToSaveChanges(document As CADDocument) As DialogResult
+                Return DialogResult.No
+            End Function
+        End Class
+
         ' Shows every view of the step list in order; the steps that threw, each with its exception.
         Private Shared Function WalkSteps(ByVal form As Desktop, ByVal shown As List(Of String), Optional ByVal withSettings As Boolean = True) As List(Of String)
             Dim faults As New List(Of String)
@@ -39,7 +47,7 @@ Namespace Steps
             Dim addOn As New LoopCADAddOn
             Try
                 aw.LoadMainAddon(addOn)
-                Using form As New LoopCADDesktop
+                Using form As New NoSaveDesktop
                     aw.MainForm = form
                     addOn.Start()
                     Assert.True(form.NewDocument())
@@ -65,6 +73,10 @@ Namespace Steps
 
                     Assert.True(faults.Count = 0, String.Join(vbCrLf & vbCrLf, faults))
                     Assert.Contains("Draw Floorplan", shown)
+
+                    ' A new project from a late step starts again after the start page.
+                    Assert.True(form.NewDocument())
+                    Assert.IsType(Of SettingsStep)(form.CurrentView)
                 End Using
             Finally
                 aw.MainForm = Nothing

@@ -61,25 +61,30 @@ Namespace Belderio.CAD.Application
             End Select
         End Function
 
-        ''' <summary>Closes the current document (after the save prompt), makes a new one and shows the step after the current one.</summary>
+        ''' <summary>Closes the current document (after the save prompt), makes a new one and shows the first step after the start page.</summary>
         Public Function NewDocument() As Boolean
             If Not ConfirmCloseDocument() Then Return False
             App.AW.CloseDocument()
             App.AW.NewDocument()
-            ShowView(NextView(m_Views.IndexOf(m_CurrentView), 1))
+            ShowView(FirstProjectView())
             UpdateUI()
             Return True
         End Function
 
-        ''' <summary>Closes the current document (after the save prompt), opens fileName and shows the step after the current one.</summary>
+        ''' <summary>Closes the current document (after the save prompt), opens fileName and shows the first step after the start page.</summary>
         Public Function OpenDocument(ByVal fileName As String) As Boolean
             If String.IsNullOrEmpty(fileName) OrElse Not ConfirmCloseDocument() Then Return False
             App.AW.CloseDocument()
             App.AW.OpenDocument(fileName)
             RefreshRecentFiles()
-            ShowView(NextView(m_Views.IndexOf(m_CurrentView), 1))
+            ShowView(FirstProjectView())
             UpdateUI()
             Return True
+        End Function
+
+        ''' <summary>The step a new or opened project starts on: the first one after the start page that can be shown (wherever the window was).</summary>
+        Private Function FirstProjectView() As IViewInterface
+            Return NextView(m_Views.IndexOf(m_Views.OfType(Of MainMenuView)().FirstOrDefault()), 1)
         End Function
 
         ''' <summary>
