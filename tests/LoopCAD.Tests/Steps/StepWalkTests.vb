@@ -144,6 +144,18 @@ Namespace Steps
             End Using
         End Sub
 
+        <Fact>
+        Public Sub A_step_shown_by_name_is_the_one_of_that_name_the_project_shows()
+            Using form As New Desktop
+                Dim drawn As New Global.LoopCAD.Tests.Application.TestView(Desktop.BuildingDataViewID) With {.Visible = False}
+                Dim spreadsheet As New Global.LoopCAD.Tests.Application.TestView(Desktop.BuildingDataViewID)
+                form.AddView(drawn)
+                form.AddView(spreadsheet)
+                Assert.True(form.ShowViewByName(Desktop.BuildingDataViewID))
+                Assert.Same(spreadsheet, form.CurrentView)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace

@@ -231,9 +231,13 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
-        ''' <summary>Shows the view whose ID is id; False when there is none or it cannot be shown.</summary>
+        ''' <summary>
+        ''' Shows the view whose ID is id (of two with the ID, such as the drawn and the spreadsheet
+        ''' building data, the one the project shows); False when there is none or it cannot be shown.
+        ''' </summary>
         Public Function ShowViewByName(ByVal id As String) As Boolean
-            Dim view = m_Views.FindByID(id)
+            Dim view = m_Views.FirstOrDefault(Function(v) String.Equals(v.ID, id, StringComparison.OrdinalIgnoreCase) AndAlso v.IsVisible)
+            If view Is Nothing Then view = m_Views.FindByID(id)
             If view Is Nothing Then Return False
             Return ShowView(view)
         End Function
