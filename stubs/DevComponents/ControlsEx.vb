@@ -119,6 +119,7 @@ Namespace DevComponents.DotNetBar.Controls
         Private m_Source As eEventSource = eEventSource.Code
         Private m_CheckBoxStyle As eCheckBoxStyle = eCheckBoxStyle.CheckBox
         Private m_Reverting As Boolean
+        Private m_RaisingChangedEx As Boolean
 
         ''' <summary>Raised after Checked changed, with the box and the source of the change; Cancel undoes it.</summary>
         Public Event CheckedChangedEx As CheckBoxXChangeEventHandler
@@ -188,7 +189,18 @@ Namespace DevComponents.DotNetBar.Controls
             Dim oldChecked As CheckBoxX = Nothing
             If m_CheckBoxStyle = eCheckBoxStyle.RadioButton AndAlso Checked Then oldChecked = RadioSiblings().FirstOrDefault(Function(c) c.Checked)
             Dim args As New CheckBoxXChangeEventArgs(Me, oldChecked, source)
-            RaiseEvent CheckedChangedEx(Me, args)
+            ' A change the box's own CheckedChangedEx handler makes is not raised again.
+            If m_RaisingChangedEx Then
+                MyBase.OnCheckedChanged(e)
+                RaiseEvent CheckValueChanged(Me, EventArgs.Empty)
+                Return
+            End If
+            m_RaisingChangedEx = True
+            Try
+                RaiseEvent CheckedChangedEx(Me, args)
+            Finally
+                m_RaisingChangedEx = False
+            End Try
             If args.Cancel Then
                 m_Reverting = True
                 Checked = Not Checked
@@ -345,6 +357,30 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property SelectAllSignVisible As Boolean = True
         Public Property HighlightSelectedColumnHeaders As Boolean = True
         Public Property Style As eDotNetBarStyle
+
+        Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
+            Return New ColumnCollection(Me)
+        End Function
+
+        ''' <summary>
+        ''' The grid's columns; Clear leaves the current cell first (its edit committed while its
+        ''' column is still there), as clearing the columns one by one would.
+        ''' </summary>
+        Private Class ColumnCollection
+            Inherits DataGridViewColumnCollection
+
+            Private ReadOnly m_Grid As DataGridView
+
+            Public Sub New(grid As DataGridView)
+                MyBase.New(grid)
+                m_Grid = grid
+            End Sub
+
+            Public Overrides Sub Clear()
+                If Count > 0 AndAlso m_Grid.CurrentCell IsNot Nothing Then m_Grid.CurrentCell = Nothing
+                MyBase.Clear()
+            End Sub
+        End Class
     End Class
 
     ''' <summary>A button column; Click is raised when a button of the column is clicked.</summary>
