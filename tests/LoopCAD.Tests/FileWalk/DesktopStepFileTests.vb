@@ -59,7 +59,7 @@ Namespace FileWalk
             Directory.CreateDirectory(TestAddOn.Folder)
             Dim file = Path.Combine(TestAddOn.Folder, "Named " & Guid.NewGuid.ToString("N") & ".htg")
             Using form As New ScriptedDesktop With {.SaveFileName = file, .SaveAnswer = DialogResult.No}
-                Dim start As New TestView("START")
+                Dim start As New MainMenuView
                 Dim tab As New NameTab
                 Dim settings As New SettingsStep
                 settings.AddSettingTab(tab)
@@ -124,7 +124,7 @@ Namespace FileWalk
             aw.CommandLine = file
             Try
                 Using form As New ScriptedDesktop With {.SaveAnswer = DialogResult.No}
-                    Dim start As New TestView("START"), stepView As New TestView("STEP")
+                    Dim start As New MainMenuView, stepView As New TestView("STEP")
                     form.AddView(start)
                     form.AddView(stepView)
                     form.Show()

@@ -167,12 +167,12 @@ Namespace Belderio.CAD.Application
                 Me.Text = App.AW.AppName
                 App.AW.MainAddOn.Start()
             End If
+            ' A project named on the command line is opened at once.
+            If App.AW.CommandLine <> "" AndAlso IO.File.Exists(App.AW.CommandLine) Then OpenDocument(App.AW.CommandLine)
             If m_CurrentView Is Nothing Then
                 Dim first = NextView(-1, 1)
                 If first IsNot Nothing Then ShowView(first)
             End If
-            ' A project named on the command line is opened at once (going on from the first view).
-            If App.AW.CommandLine <> "" AndAlso IO.File.Exists(App.AW.CommandLine) Then OpenDocument(App.AW.CommandLine)
             UpdateUI()
         End Sub
 #End Region
