@@ -91,7 +91,7 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>The step a new or opened project starts on: the first one after the start page that can be shown (wherever the window was).</summary>
         Private Function FirstProjectView() As IViewInterface
-            Return NextView(m_Views.IndexOf(m_Views.OfType(Of MainMenuView)().FirstOrDefault()), 1)
+            Return NextView(m_Views.IndexOf(NextView(-1, 1)), 1)
         End Function
 
         ''' <summary>
