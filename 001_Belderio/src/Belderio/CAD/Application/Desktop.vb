@@ -131,6 +131,7 @@ Namespace Belderio.CAD.Application
         Private m_MenuSites As MenuSites
         Private m_UpdateUIDepth As Integer
         Private m_PropertiesSideBar As Control
+        Private m_PropertiesSideBarWidth As Integer
         Private m_PaletteHost As TabControl
 #End Region
 
@@ -199,6 +200,8 @@ Namespace Belderio.CAD.Application
             Dim button As New DevComponents.DotNetBar.ButtonItem
             button.Text = view.Title
             button.Image = view.Image
+            ' The step's title shows beside its image.
+            button.ButtonStyle = DevComponents.DotNetBar.eButtonStyle.ImageAndText
             button.Tag = view
             AddHandler button.Click, AddressOf StepButton_Click
             m_StepButtons.Add(view, button)
@@ -228,17 +231,21 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
-        ''' <summary>Shows the view whose ID is id; False when there is none or it cannot be shown.</summary>
+        ''' <summary>
+        ''' Shows the view whose ID is id (of two with the ID, such as the drawn and the spreadsheet
+        ''' building data, the one the project shows); False when there is none or it cannot be shown.
+        ''' </summary>
         Public Function ShowViewByName(ByVal id As String) As Boolean
-            Dim view = m_Views.FindByID(id)
+            Dim view = m_Views.FirstOrDefault(Function(v) String.Equals(v.ID, id, StringComparison.OrdinalIgnoreCase) AndAlso v.IsVisible)
+            If view Is Nothing Then view = m_Views.FindByID(id)
             If view Is Nothing Then Return False
             Return ShowView(view)
         End Function
 
         ''' <summary>
-        ''' Makes view the current one. The view shown now must validate first (False keeps it);
-        ''' it is then left and its control taken out of the main panel. A hidden or disabled view
-        ''' is not shown.
+        ''' Makes view the current one. The view shown now validates first (the settings step's
+        ''' False keeps it); it is then left and its control taken out of the main panel. A hidden
+        ''' or disabled view is not shown.
         ''' </summary>
         Public Function ShowView(ByVal view As IViewInterface) As Boolean
             If view Is Nothing OrElse Not view.IsVisible OrElse Not view.IsEnabled Then Return False
@@ -247,7 +254,10 @@ Namespace Belderio.CAD.Application
                 Return True
             End If
             If m_CurrentView IsNot Nothing Then
-                If Not m_CurrentView.ValidateStep() Then Return False
+                ' ValidateStep puts the view's pending edits into the document; only the settings
+                ' step's False (a tab that does not validate) keeps the user (views that only show
+                ' answer False too).
+                If Not m_CurrentView.ValidateStep() AndAlso TypeOf m_CurrentView Is SettingsStep Then Return False
                 m_CurrentView.LeaveStep()
                 If m_CurrentView.Control IsNot Nothing Then Me.MainPanel.Controls.Remove(m_CurrentView.Control)
             End If
@@ -275,30 +285,27 @@ Namespace Belderio.CAD.Application
         End Property
 
         ''' <summary>
-        ''' Shows palettes beside the view, one tab each (in their default width); no palettes hides
-        ''' the palette area.
+        ''' Shows palettes beside the view (docked left of it), one tab each, as wide as the widest
+        ''' palette's default width; no palettes hides the palette area.
         ''' </summary>
         Private Sub ShowToolPalettes(ByVal palettes As ToolPaletteCollection)
             If m_PaletteHost Is Nothing Then
                 m_PaletteHost = New TabControl With {.Dock = DockStyle.Fill}
-                ' The left dock site: beside the view, below the step list (the strip above is too low).
                 Me.DockSite1.Controls.Add(m_PaletteHost)
             End If
             m_PaletteHost.TabPages.Clear()
-            Dim width As Integer = 0
             If palettes IsNot Nothing Then
                 For Each palette As IToolPalette In palettes
                     Dim page As New TabPage(palette.Title) With {.Tag = palette}
-                    width = Math.Max(width, palette.DefaultWidth)
                     If palette.Control IsNot Nothing Then
-                        palette.Control.Dock = DockStyle.Left
+                        palette.Control.Dock = DockStyle.Fill
                         page.Controls.Add(palette.Control)
                     End If
                     m_PaletteHost.TabPages.Add(page)
                 Next
             End If
             m_PaletteHost.Visible = m_PaletteHost.TabPages.Count > 0
-            Me.DockSite1.Width = If(m_PaletteHost.TabPages.Count > 0, width + 16, 0)
+            LayOutSideArea()
         End Sub
 
         ''' <summary>
@@ -424,16 +431,36 @@ Namespace Belderio.CAD.Application
         End Property
 
         ''' <summary>
-        ''' Shows control in the properties side bar, replacing what it showed; Nothing empties and
-        ''' hides the side bar.
+        ''' Shows control in the properties side bar (left of the view, below the palettes),
+        ''' replacing what it showed; Nothing empties and hides the side bar.
         ''' </summary>
         Public Sub ShowPropertiesSideBar(ByVal control As Control)
-            If m_PropertiesSideBar IsNot Nothing Then Me.NavigationPanel.Controls.Remove(m_PropertiesSideBar)
+            If m_PropertiesSideBar IsNot Nothing Then Me.DockSite1.Controls.Remove(m_PropertiesSideBar)
             m_PropertiesSideBar = control
             If control IsNot Nothing Then
-                control.Dock = DockStyle.Bottom
-                Me.NavigationPanel.Controls.Add(control)
+                ' Its own width, before the side area's docking sets it.
+                m_PropertiesSideBarWidth = control.Width
+                Me.DockSite1.Controls.Add(control)
             End If
+            LayOutSideArea()
+        End Sub
+
+        ''' <summary>
+        ''' The area left of the view: the palettes on top and the properties side bar below them
+        ''' (all of it without palettes), as wide as the widest of them (at least 200); hidden
+        ''' when it holds neither.
+        ''' </summary>
+        Private Sub LayOutSideArea()
+            Dim hasPalettes = m_PaletteHost IsNot Nothing AndAlso m_PaletteHost.Visible
+            Dim width As Integer = 0
+            If hasPalettes Then width = m_PaletteHost.TabPages.Cast(Of TabPage)().Max(Function(p) CType(p.Tag, IToolPalette).DefaultWidth) + 8
+            If m_PropertiesSideBar IsNot Nothing Then
+                m_PropertiesSideBar.Dock = If(hasPalettes, DockStyle.Bottom, DockStyle.Fill)
+                ' Docked before the palettes, which fill what is left.
+                m_PropertiesSideBar.SendToBack()
+                width = Math.Max(width, m_PropertiesSideBarWidth)
+            End If
+            Me.DockSite1.Width = If(hasPalettes OrElse m_PropertiesSideBar IsNot Nothing, Math.Max(200, width), 0)
         End Sub
 
         ''' <summary>The control the properties side bar shows, or Nothing.</summary>
