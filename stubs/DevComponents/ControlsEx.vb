@@ -345,6 +345,27 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property SelectAllSignVisible As Boolean = True
         Public Property HighlightSelectedColumnHeaders As Boolean = True
         Public Property Style As eDotNetBarStyle
+
+        Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
+            Return New ColumnCollectionX(Me)
+        End Function
+
+        ''' <summary>
+        ''' Mono's grid takes its columns out before it ends the cell edit, which then writes to a
+        ''' column gone and leaves the grid unpaintable; as in the real grid, the edit ends first.
+        ''' </summary>
+        Private Class ColumnCollectionX
+            Inherits DataGridViewColumnCollection
+
+            Public Sub New(grid As DataGridView)
+                MyBase.New(grid)
+            End Sub
+
+            Public Overrides Sub Clear()
+                DataGridView.EndEdit()
+                MyBase.Clear()
+            End Sub
+        End Class
     End Class
 
     ''' <summary>A button column; Click is raised when a button of the column is clicked.</summary>

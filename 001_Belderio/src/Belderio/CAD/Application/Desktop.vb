@@ -280,10 +280,12 @@ Namespace Belderio.CAD.Application
         ''' </summary>
         Private Sub ShowToolPalettes(ByVal palettes As ToolPaletteCollection)
             If m_PaletteHost Is Nothing Then
-                m_PaletteHost = New TabControl With {.Dock = DockStyle.Fill}
-                Me.NavigationPanel.Controls.Add(m_PaletteHost)
-                m_PaletteHost.BringToFront()
+                ' Left of the view in the main panel (not over the step list).
+                m_PaletteHost = New TabControl With {.Dock = DockStyle.Left}
+                Me.MainPanel.Controls.Add(m_PaletteHost)
             End If
+            ' Docked before the view, which fills the rest.
+            m_PaletteHost.SendToBack()
             m_PaletteHost.TabPages.Clear()
             If palettes IsNot Nothing Then
                 For Each palette As IToolPalette In palettes
@@ -294,6 +296,7 @@ Namespace Belderio.CAD.Application
                     End If
                     m_PaletteHost.TabPages.Add(page)
                 Next
+                If palettes.Count > 0 Then m_PaletteHost.Width = palettes.Max(Function(p) p.DefaultWidth)
             End If
             m_PaletteHost.Visible = m_PaletteHost.TabPages.Count > 0
         End Sub

@@ -124,6 +124,14 @@ Namespace Belderio.CAD.Application
             Me.CADTool.Invalidate()
         End Sub
 
+        ''' <summary>
+        ''' The drawing control fills the panel up to its scroll bars (the designer anchors only
+        ''' them), so the whole view takes the mouse.
+        ''' </summary>
+        Private Sub Panel1_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Panel1.Resize
+            Me.CADTool.Bounds = Rectangle.FromLTRB(Me.CADTool.Left, Me.CADTool.Top, Me.VScrollBar1.Left, Me.HScrollBar1.Top)
+        End Sub
+
         Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
             m_Controller.Pulse()
         End Sub

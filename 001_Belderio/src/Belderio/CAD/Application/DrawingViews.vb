@@ -198,6 +198,10 @@ Namespace Belderio.CAD.Application
     Public MustInherit Class FloorplanStep
         Inherits DrawingViewBase
 
+        Public Sub New()
+            m_ToolPalettes.Add(New FloorplanTools)
+        End Sub
+
         Public Overrides ReadOnly Property ID As String
             Get
                 Return "FLOORPLAN"

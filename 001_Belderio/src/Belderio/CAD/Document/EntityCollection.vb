@@ -43,6 +43,13 @@ Namespace Belderio.CAD.Document
             MyBase.InsertItem(index, item)
             If m_ParentDrawing IsNot Nothing Then
                 item.ParentDrawing = m_ParentDrawing
+                ' A room drawn on a level starts in its default zone with its default floor panel
+                ' (the room views read both).
+                Dim room = TryCast(item, Room), level = TryCast(m_ParentDrawing, FloorplanDrawing)
+                If room IsNot Nothing AndAlso level IsNot Nothing Then
+                    If room.Zone Is Nothing Then room.ZoneNumber = level.DefaultZoneNumber
+                    If room.FloorRadiantPanel.PanelStructure Is Nothing Then room.FloorRadiantPanel.ResetToDefaults()
+                End If
                 Dim doc = Document
                 If doc IsNot Nothing Then doc.UndoManager.RecordAdded(Me, item)
             End If

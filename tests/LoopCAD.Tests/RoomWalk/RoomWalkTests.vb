@@ -1,0 +1,85 @@
+Imports Belderio.CAD.Application
+Imports Belderio.LoopCAD
+
+Namespace RoomWalk
+
+    <Collection("Workspace")>
+    Public Class RoomWalkTests
+
+        ''' <summary>
+        ''' The walk of issue 16: in a new project's floor plan step the palette's Draw Room tool,
+        ''' fed four corners and the first one again as the drawing control gives them, makes a
+        ''' room that the building data grid lists, every cell of it readable.
+        ''' </summary>
+        <Fact>
+        Public Sub A_room_drawn_in_the_floor_plan_step_is_listed_in_the_building_data()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            Dim previous = aw.MainAddOn
+            Dim addOn As New LoopCADAddOn
+            Try
+                aw.LoadMainAddon(addOn)
+                Using form As New LoopCADDesktop, data As New BuildingDataStepDataBound, host As New Form
+                    aw.MainForm = form
+                    addOn.Start()
+                    Assert.True(form.NewDocument())
+                    data.ShowStep()
+
+                    Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
+                    Assert.True(form.ShowView(floorplanStep))
+                    ' The palette stands beside the view, not over the step list; the drawing fills the view.
+                    Assert.Same(form.MainPanel, form.PaletteHost.Parent)
+                    Assert.Equal(floorplanStep.VScrollBar1.Left, floorplanStep.CADTool.Right)
+                    Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
+                    ' The palette is clicked in a shown window (a hidden button takes no click).
+                    host.Controls.Add(palette.Control)
+                    host.Show()
+                    palette.Control.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Draw Room").PerformClick()
+                    Dim input As IViewInputHandler = floorplanStep.CADTool.InputHandler
+                    For Each corner In {New PointF(0, 0), New PointF(240, 0), New PointF(240, 120), New PointF(0, 120), New PointF(0, 0)}
+                        input.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
+                    Next
+                    Assert.Null(floorplanStep.CurrentOperation)
+                    Dim room = Assert.Single(aw.CurrentDocument.CurrentFloorplan.Rooms)
+                    Assert.Equal(240.0 * 120.0, room.Polygon.Area, 3)
+
+                    data.ShowStep()
+                    Dim rows = data.DataGridViewX.Rows.Cast(Of DataGridViewRow)().ToList()
+                    Assert.Contains(rows, Function(r) CStr(r.Cells("Name").Value) = room.Name)
+                    ' Every cell of the floor and room rows reads as the grid paints it.
+                    For Each cell In rows.SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)())
+                        Assert.NotNull(cell.FormattedValue)
+                    Next
+                    aw.CloseDocument()
+                End Using
+            Finally
+                aw.MainForm = Nothing
+                aw.CurrentDocument = Nothing
+                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
+            End Try
+        End Sub
+
+        Public Class Item
+            Public Property Name As String = "Floor 1"
+        End Class
+
+        ''' <summary>
+        ''' Clearing the columns of a grid whose cell is being edited ends the edit first (as the
+        ''' building data step does each time it is shown).
+        ''' </summary>
+        <Fact>
+        Public Sub Clearing_the_columns_ends_the_cell_edit()
+            Using host As New Form, grid As New DevComponents.DotNetBar.Controls.DataGridViewX With {.AutoGenerateColumns = False}
+                host.Controls.Add(grid)
+                host.Show()
+                grid.DataSource = New List(Of Item) From {New Item}
+                grid.Columns.Add(New DataGridViewTextBoxColumn With {.DataPropertyName = "Name"})
+                grid.CurrentCell = grid.Rows(0).Cells(0)
+                Assert.True(grid.BeginEdit(False))
+                grid.Columns.Clear()
+                Assert.False(grid.IsCurrentCellInEditMode)
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
