@@ -615,6 +615,11 @@ Namespace DevComponents.DotNetBar
             End Get
         End Property
 
+        ''' <summary>A bar never shown itself (Mono shows a new control unless told otherwise).</summary>
+        Public Sub New()
+            Visible = False
+        End Sub
+
         Protected Overrides Sub SetVisibleCore(value As Boolean)
             MyBase.SetVisibleCore(False)
         End Sub

@@ -80,6 +80,16 @@ Namespace RoomWalk
             End Using
         End Sub
 
+        ''' <summary>A context menu bar on a shown window stays hidden (it only lends its menus).</summary>
+        <Fact>
+        Public Sub A_context_menu_bar_is_not_shown_on_its_window()
+            Using host As New Form, bar As New DevComponents.DotNetBar.ContextMenuBar
+                host.Controls.Add(bar)
+                host.Show()
+                Assert.False(bar.Visible)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
