@@ -87,6 +87,16 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property FocusCuesEnabled As Boolean = True
         Public Property RenderBorder As Boolean = True
         Public Property Images As ImageList
+
+        ''' <summary>Draws each item's text when the combo is owner drawn (its callers set DrawMode and draw nothing).</summary>
+        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
+            e.DrawBackground()
+            If e.Index >= 0 AndAlso e.Index < Items.Count Then
+                TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+            End If
+            e.DrawFocusRectangle()
+            MyBase.OnDrawItem(e)
+        End Sub
     End Class
 
     ''' <summary>Arguments of CheckedChangedEx: the box changed, the box of its radio group checked before, and the cause; Cancel undoes the change.</summary>
