@@ -146,6 +146,20 @@ Namespace Belderio.Radiant
         End Function
 
         ''' <summary>
+        ''' A fluid equals another of the same glycol at the same percentage (a list finds the copy a project holds).
+        ''' </summary>
+        Public Overrides Function Equals(ByVal obj As Object) As Boolean
+            Return IsEqualTo(TryCast(obj, Fluid))
+        End Function
+
+        ''' <summary>
+        ''' Hash of the glycol and its percentage.
+        ''' </summary>
+        Public Overrides Function GetHashCode() As Integer
+            Return m_GlycolType.GetHashCode() Xor Math.Round(m_GlycolPercentage, 6).GetHashCode()
+        End Function
+
+        ''' <summary>
         ''' The name.
         ''' </summary>
         Public Overrides Function ToString() As String
