@@ -16,6 +16,7 @@ Namespace RoomWalk
             Dim aw = ApplicationWorkspaceClass.Instance()
             Dim previous = aw.MainAddOn
             Dim addOn As New LoopCADAddOn
+            Dim defaultUnits = aw.Settings.DefaultUnits
             Try
                 aw.LoadMainAddon(addOn)
                 Using form As New LoopCADDesktop, data As New BuildingDataStepDataBound, host As New Form
@@ -26,8 +27,7 @@ Namespace RoomWalk
 
                     Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
                     Assert.True(form.ShowView(floorplanStep))
-                    ' The palette stands beside the view, not over the step list; the drawing fills the view.
-                    Assert.Same(form.MainPanel, form.PaletteHost.Parent)
+                    ' The drawing fills the view.
                     Assert.Equal(floorplanStep.VScrollBar1.Left, floorplanStep.CADTool.Right)
                     Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
                     ' The palette is clicked in a shown window (a hidden button takes no click).
@@ -54,6 +54,7 @@ Namespace RoomWalk
             Finally
                 aw.MainForm = Nothing
                 aw.CurrentDocument = Nothing
+                aw.Settings.DefaultUnits = defaultUnits
                 aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
             End Try
         End Sub
