@@ -239,7 +239,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' Called once the main window exists: makes the provider; with a main window, also the
     ''' start page, the settings step with the add-on's settings tabs and the design steps, shown
     ''' in that order among the window's views, and the add-on's menu commands; the add-on's
-    ''' reports join the workspace's report list.
+    ''' reports join the workspace's report list, and its Excel export the Export menu.
     ''' </summary>
     Public Overridable Sub Start() Implements IApplicationAddOn.Start
         InitProvider()
@@ -254,6 +254,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
             AddMenuCommands(App.AW.MainForm.MenuSites)
         End If
         AddReports(App.AW.Reports)
+        App.AW.FileExporters.Add(New ExcelExporterItem)
     End Sub
 
     ''' <summary>Adds the start page, first of the window's views (in the part of the class that knows it).</summary>

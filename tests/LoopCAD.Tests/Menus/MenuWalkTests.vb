@@ -69,6 +69,15 @@ Namespace Menus
                         Dim listed = list.Items.Cast(Of Object).Select(Function(r) list.GetItemText(r)).OrderBy(Function(n) n).ToList()
                         Assert.Equal(names, listed)
                     End Using
+
+                    ' File > Export offers the Excel export, which writes the project's workbook.
+                    Dim fileMenu As New List(Of String)
+                    Collect(TopMenu(form, "File"), fileMenu)
+                    Assert.Contains("Excel", fileMenu)
+                    Dim workbook = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".xlsx")
+                    aw.FileExporters.OfType(Of ExcelExporterItem)().Last().Export(aw.CurrentDocument, workbook)
+                    Assert.True(IO.File.Exists(workbook))
+                    IO.File.Delete(workbook)
                 End Using
             Finally
                 aw.MainForm = Nothing
