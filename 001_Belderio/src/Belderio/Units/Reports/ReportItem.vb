@@ -85,6 +85,14 @@ Namespace Belderio.Units
         End Function
 
         ''' <summary>
+        ''' Adds a row with a measure written by an input template of any kind, for callers that reach
+        ''' the template late bound (the workspace's input templates are typed Object).
+        ''' </summary>
+        Public Function AddNew(ByVal name As String, ByVal value As MeasureBase, ByVal template As IMeasureInputTemplate) As ReportItem
+            Return AddNew(name, template.Format(value), template.UnitsText)
+        End Function
+
+        ''' <summary>
         ''' Adds an empty row, to space groups of rows apart.
         ''' </summary>
         Public Function AddBlankRow() As ReportItem
