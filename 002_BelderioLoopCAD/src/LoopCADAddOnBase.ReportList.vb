@@ -8,9 +8,11 @@ Partial Public MustInherit Class LoopCADAddOnBase
 #Region "Reports"
     ''' <summary>
     ''' Every report of the program; each decides for the current project whether it is offered.
-    ''' The HeatCAD edition's heating system summary stands in for the materials list one.
+    ''' The HeatCAD edition's heating system summary stands in for the materials list one. A heat
+    ''' loss method's own reports (CSA F280-12's) are offered only while it is the project's.
     ''' </summary>
     Private Sub AddReports(reports As ReportCollection)
+        App.AW.DocumentReports = Function() If(App.AW.CurrentDocument Is Nothing, Nothing, SafeGetHeatlossMethod(App.AW.CurrentDocument)?.Reports)
         If Edition <> LoopCADEditions.HeatCAD Then reports.Add(New MLHeatingSystemReportItem)
         If Edition <> LoopCADEditions.HeatCAD Then reports.Add(New MLRadiantCoolingSummaryReportItem)
         reports.Add(New HeatCADHeatingSystemSummaryItem)
@@ -28,9 +30,6 @@ Partial Public MustInherit Class LoopCADAddOnBase
         reports.Add(New QuotationReportItem(QuoteItem.QuoteMode.Detailed))
         reports.Add(New BudgetQuotationReportItem(QuoteItem.QuoteMode.Budget))
         reports.Add(New CSASummarySheetReportItem)
-        reports.Add(New CSALoadSummaryReportItem)
-        reports.Add(New CSASinglePageLoadSummaryReportItem)
-        reports.Add(New CSARoomDetailsReportItem)
         reports.Add(New MJLoadSummaryReportItem)
         reports.Add(New MJSinglePageLoadSummaryReportItem)
         reports.Add(New MJFormJ1ReportEntry)

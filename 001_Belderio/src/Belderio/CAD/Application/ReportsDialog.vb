@@ -146,12 +146,33 @@ Namespace Belderio.CAD.Application
                 Return m_Reports
             End Get
         End Property
+
+        ''' <summary>
+        ''' Asked each time the Print dialog opens for the reports the current document's settings
+        ''' add to the add-on's (set by the add-on); Nothing, or a Nothing answer, adds none.
+        ''' </summary>
+        Public Property DocumentReports As Func(Of ReportCollection)
+
+        ''' <summary>The reports the Print dialog lists from: the add-on's, then the current document's.</summary>
+        Public Function PrintReports() As ReportCollection
+            Dim result As New ReportCollection
+            For Each report In m_Reports
+                result.Add(report)
+            Next
+            Dim added = If(DocumentReports Is Nothing, Nothing, DocumentReports.Invoke())
+            If added IsNot Nothing Then
+                For Each report In added
+                    result.Add(report)
+                Next
+            End If
+            Return result
+        End Function
     End Class
 
     Partial Public Class Desktop
         Private Sub Print_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PrintButton.Click, PrintToolBarButton.Click
             If App.AW.CurrentDocument Is Nothing Then Exit Sub
-            Using dialog As New ReportsDialog(App.AW.Reports)
+            Using dialog As New ReportsDialog(App.AW.PrintReports())
                 dialog.ShowDialog(Me)
             End Using
         End Sub
