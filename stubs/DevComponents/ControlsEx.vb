@@ -92,7 +92,7 @@ Namespace DevComponents.DotNetBar.Controls
         Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
             e.DrawBackground()
             If e.Index >= 0 AndAlso e.Index < Items.Count Then
-                TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+                TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.NoPrefix Or TextFormatFlags.EndEllipsis)
             End If
             e.DrawFocusRectangle()
             MyBase.OnDrawItem(e)
@@ -238,7 +238,7 @@ Namespace DevComponents.DotNetBar.Controls
             Dim size = RadioButtonRenderer.GetGlyphSize(pevent.Graphics, VisualStyles.RadioButtonState.UncheckedNormal)
             Dim y = (Height - size.Height) \ 2
             RadioButtonRenderer.DrawRadioButton(pevent.Graphics, New Point(0, y), If(Checked, If(Enabled, VisualStyles.RadioButtonState.CheckedNormal, VisualStyles.RadioButtonState.CheckedDisabled), If(Enabled, VisualStyles.RadioButtonState.UncheckedNormal, VisualStyles.RadioButtonState.UncheckedDisabled)))
-            TextRenderer.DrawText(pevent.Graphics, Markup.PlainText(Text), Font, New Rectangle(size.Width + 3, 0, Width - size.Width - 3, Height), If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+            TextRenderer.DrawText(pevent.Graphics, Markup.PlainText(Text), Font, New Rectangle(size.Width + 3, 0, Width - size.Width - 3, Height), If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.NoPrefix Or TextFormatFlags.EndEllipsis)
         End Sub
     End Class
 
