@@ -91,10 +91,11 @@ Namespace Belderio.Duct.ManualD.Fittings
 
 #Region "Methods"
         ''' <summary>
-        ''' True when the fitting is used in ducts of the flow type.
+        ''' True when the fitting is used in ducts of the flow type. A return fitting also serves
+        ''' exhaust ducts: both draw the air toward the fan.
         ''' </summary>
         Public Function AppliesTo(ByVal flowType As DuctFlowType) As Boolean
-            Return Not m_FlowType.HasValue OrElse m_FlowType.Value = flowType
+            Return Not m_FlowType.HasValue OrElse m_FlowType.Value = flowType OrElse (m_FlowType.Value = DuctFlowType.Return AndAlso flowType = DuctFlowType.Exhaust)
         End Function
 
         ''' <summary>
