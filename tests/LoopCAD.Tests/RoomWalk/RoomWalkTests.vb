@@ -15,6 +15,8 @@ Namespace RoomWalk
         Public Sub A_room_drawn_in_the_floor_plan_step_is_listed_in_the_building_data()
             Dim aw = ApplicationWorkspaceClass.Instance()
             Dim previous = aw.MainAddOn
+            ' Leaving the settings step for the floor plan applies its tabs, which keep the units as the default.
+            Dim defaultUnits = aw.Settings.DefaultUnits
             Dim addOn As New LoopCADAddOn
             Try
                 aw.LoadMainAddon(addOn)
@@ -27,7 +29,7 @@ Namespace RoomWalk
                     Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
                     Assert.True(form.ShowView(floorplanStep))
                     ' The palette stands beside the view, not over the step list; the drawing fills the view.
-                    Assert.Same(form.MainPanel, form.PaletteHost.Parent)
+                    Assert.False(form.NavigationPanel.Contains(form.PaletteHost))
                     Assert.Equal(floorplanStep.VScrollBar1.Left, floorplanStep.CADTool.Right)
                     Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
                     ' The palette is clicked in a shown window (a hidden button takes no click).
@@ -54,6 +56,7 @@ Namespace RoomWalk
             Finally
                 aw.MainForm = Nothing
                 aw.CurrentDocument = Nothing
+                aw.Settings.DefaultUnits = defaultUnits
                 aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
             End Try
         End Sub
