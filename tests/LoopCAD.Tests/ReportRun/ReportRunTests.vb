@@ -7,11 +7,11 @@ Namespace ReportRun
     Public Class ReportRunTests
 
         ''' <summary>
-        ''' Runs every report the Print dialog lists as its Preview does and names each that fails.
+        ''' Runs every report the Print dialog lists as its Preview does; fails naming each that throws.
         ''' The Equipment Report opens its default-data dialog (by design) only with a main form, so
         ''' it runs with none.
         ''' </summary>
-        Private Shared Function Failures(aw As ApplicationWorkspaceClass) As String
+        Private Shared Sub AllLayOut(aw As ApplicationWorkspaceClass)
             Dim failed As New List(Of String)
             For Each report In aw.PrintReports().EnabledReports()
                 Dim form = aw.MainForm
@@ -24,32 +24,54 @@ Namespace ReportRun
                     aw.MainForm = form
                 End Try
             Next
-            Return String.Join(vbLf & vbLf, failed)
-        End Function
+            Assert.True(failed.Count = 0, String.Join(vbLf & vbLf, failed))
+        End Sub
 
         ''' <summary>Starts the add-on in a main window, makes a new project with File > New and runs check on it.</summary>
-        Private Shared Sub WithNewProject(check As Action(Of ApplicationWorkspaceClass))
+        Private Shared Sub WithNewProject(check As Action(Of ApplicationWorkspaceClass), Optional drawRoom As Boolean = False)
             Dim aw = ApplicationWorkspaceClass.Instance()
             Dim previous = aw.MainAddOn
+            ' Leaving the settings step for the floor plan applies its tabs, which keep the units as the default.
+            Dim defaultUnits = aw.Settings.DefaultUnits
             Dim addOn As New LoopCADAddOn
             Try
                 aw.LoadMainAddon(addOn)
-                Using form As New LoopCADDesktop
+                Using form As New LoopCADDesktop, host As New Form
                     aw.MainForm = form
                     addOn.Start()
                     Assert.True(form.NewDocument())
+                    If drawRoom Then
+                        ' As the room walk draws it: the floor plan step's Draw Room tool fed four corners and the first again.
+                        Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
+                        Assert.True(form.ShowView(floorplanStep))
+                        Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
+                        host.Controls.Add(palette.Control)
+                        host.Show()
+                        palette.Control.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Draw Room").PerformClick()
+                        Dim input As IViewInputHandler = floorplanStep.CADTool.InputHandler
+                        For Each corner In {New PointF(0, 0), New PointF(240, 0), New PointF(240, 120), New PointF(0, 120), New PointF(0, 0)}
+                            input.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
+                        Next
+                        Assert.Single(aw.CurrentDocument.CurrentFloorplan.Rooms)
+                    End If
                     check(aw)
                 End Using
             Finally
                 aw.MainForm = Nothing
                 aw.CurrentDocument = Nothing
+                aw.Settings.DefaultUnits = defaultUnits
                 aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
             End Try
         End Sub
 
         <Fact>
         Public Sub Every_report_of_a_new_project_lays_out()
-            WithNewProject(Sub(aw) Assert.Equal("", Failures(aw)))
+            WithNewProject(Sub(aw) AllLayOut(aw))
+        End Sub
+
+        <Fact>
+        Public Sub Every_report_of_a_project_with_a_drawn_room_lays_out()
+            WithNewProject(Sub(aw) AllLayOut(aw), drawRoom:=True)
         End Sub
 
         <Fact>
@@ -59,7 +81,7 @@ Namespace ReportRun
                                Assert.Empty(csa())
                                aw.CurrentDocument.DesignSettings.HeatlossMethodID = CSA2012Heatloss.MethodID
                                Assert.Equal({"CSA Load Details", "CSA Load Summary", "CSA Room Details"}, csa().OrderBy(Function(n) n))
-                               Assert.Equal("", Failures(aw))
+                               AllLayOut(aw)
                            End Sub)
         End Sub
 

@@ -82,10 +82,15 @@ Namespace Belderio.CAD.Document
         ''' <summary>The mean tube spacing, as worked out.</summary>
         Public Property TubeSpacing_Average As Measure(Of UnitLength)
 
-        ''' <summary>The mean tube spacing (same as TubeSpacing_Average).</summary>
+        ''' <summary>
+        ''' The mean tube spacing: TubeSpacing_Average once worked out, else the tubing areas' mean,
+        ''' else (before circuits are laid) the spacing the panel lays them at.
+        ''' </summary>
         Public ReadOnly Property TubeSpacingAverage As Measure(Of UnitLength)
             Get
-                Return TubeSpacing_Average
+                If TubeSpacing_Average IsNot Nothing Then Return TubeSpacing_Average
+                If RadiantTubingAreas.TubeSpacingAverage IsNot Nothing Then Return RadiantTubingAreas.TubeSpacingAverage
+                Return If(m_RadiantPanel Is Nothing, Nothing, m_RadiantPanel.GetResetSpacing())
             End Get
         End Property
 
