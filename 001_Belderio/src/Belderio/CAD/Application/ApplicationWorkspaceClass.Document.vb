@@ -53,6 +53,8 @@ Namespace Belderio.CAD.Application
         Public Event DocumentTransactionComplete As EventHandler(Of TransactionEventArgs)
         ''' <summary>Raised after the design of the current document has been brought up to date.</summary>
         Public Event AfterDesignUpdate As EventHandler
+        ''' <summary>Raised when DesignErrors holds other errors (a validation ran, another document became current).</summary>
+        Public Event DesignErrorsChanged As EventHandler
 #End Region
 
 #Region "Current document"
@@ -66,8 +68,9 @@ Namespace Belderio.CAD.Application
             End Get
             Set(ByVal value As CADDocument)
                 m_CurrentDocument = value
-                m_DesignErrors = New DesignErrorCollection
+                m_DesignErrors = If(value Is Nothing, New DesignErrorCollection, value.DesignErrors)
                 RaiseEvent CurrentDrawingChanged(Me, New DocumentEventArgs(value))
+                RaiseEvent DesignErrorsChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -247,10 +250,15 @@ Namespace Belderio.CAD.Application
             RaiseEvent AfterDesignUpdate(Me, EventArgs.Empty)
         End Sub
 
-        ''' <summary>Validates the current document in full and keeps the errors found.</summary>
+        ''' <summary>
+        ''' Validates the current document in full, keeps the errors found here and in the document
+        ''' (its DesignErrors) and tells the views.
+        ''' </summary>
         Public Sub DetailedValidateDocument()
             If m_CurrentDocument Is Nothing Then Exit Sub
             m_DesignErrors = DocumentValidator.Validate(m_MainAddOn, m_CurrentDocument)
+            m_CurrentDocument.DesignErrors = m_DesignErrors
+            RaiseEvent DesignErrorsChanged(Me, EventArgs.Empty)
         End Sub
 
         ''' <summary>Makes the materials list of the current document again.</summary>

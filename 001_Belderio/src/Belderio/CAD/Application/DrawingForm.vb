@@ -1,4 +1,8 @@
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DesignValidation
+Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.CAD.Geometry
+Imports Belderio.Library
 
 Namespace Belderio.CAD.Application
 
@@ -75,6 +79,7 @@ Namespace Belderio.CAD.Application
 
 #Region "Fields"
         Private m_Controller As DrawingViewportController
+        Private m_Workspace As ApplicationWorkspaceClass
 #End Region
 
 #Region "Construction"
@@ -82,10 +87,14 @@ Namespace Belderio.CAD.Application
             InitializeComponent()
             m_Controller = New DrawingViewportController(Me.CADTool)
             AddHandler m_Controller.InstructionChanged, AddressOf Controller_InstructionChanged
+            m_Workspace = App.AW
+            AddHandler m_Workspace.DesignErrorsChanged, AddressOf Workspace_DesignErrorsChanged
+            RefreshErrorList()
         End Sub
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             Try
+                If disposing AndAlso m_Workspace IsNot Nothing Then RemoveHandler m_Workspace.DesignErrorsChanged, AddressOf Workspace_DesignErrorsChanged
                 If disposing AndAlso components IsNot Nothing Then components.Dispose()
             Finally
                 MyBase.Dispose(disposing)
@@ -170,6 +179,125 @@ Namespace Belderio.CAD.Application
         Public Sub StartEntityEditor(ByVal editor As EntityEditor) Implements IOperationHost.StartEntityEditor
             m_Controller.StartEntityEditor(editor)
         End Sub
+#End Region
+
+#Region "Error list"
+        ''' <summary>
+        ''' Fills the Errors/Warnings list with a row per design error of the workspace: the icon of
+        ''' its severity with its name, the name of the entity it concerns, that entity's floorplan and
+        ''' the description; the error's tooltip text shows when the pointer rests on the row.
+        ''' </summary>
+        Public Sub RefreshErrorList()
+            Me.ErrorListView.BeginUpdate()
+            Try
+                Me.ErrorListView.Items.Clear()
+                For Each designError As DesignError In m_Workspace.DesignErrors
+                    Dim entity = TryCast(designError.Entity, CADObjectBase)
+                    Dim floorplan = TryCast(designError.Entity, CADEntity)?.Floorplan
+                    Dim row As New ListViewItem(designError.Name, SeverityImageKey(designError.Severity))
+                    row.SubItems.Add(If(entity?.Name, ""))
+                    row.SubItems.Add(If(floorplan?.Name, ""))
+                    row.SubItems.Add(designError.Description)
+                    row.ToolTipText = designError.ToolTipText
+                    row.Tag = designError
+                    Me.ErrorListView.Items.Add(row)
+                Next
+            Finally
+                Me.ErrorListView.EndUpdate()
+            End Try
+        End Sub
+
+        ''' <summary>The key of the error list's image for severity: Error from Error up, Warning from Warning up, else Information.</summary>
+        Private Shared Function SeverityImageKey(ByVal severity As ErrorSeverity) As String
+            If severity >= ErrorSeverity.Error Then Return "Error"
+            If severity >= ErrorSeverity.Warning Then Return "Warning"
+            Return "Information"
+        End Function
+
+        ' Validation may run off the drawing's thread; the list is filled on its own.
+        Private Sub Workspace_DesignErrorsChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If Me.IsDisposed Then Exit Sub
+            If Me.ErrorListView.InvokeRequired Then
+                Me.ErrorListView.BeginInvoke(New MethodInvoker(AddressOf RefreshErrorList))
+            Else
+                RefreshErrorList()
+            End If
+        End Sub
+
+        ''' <summary>The menu entries of the row's error: one per solution, each running it (advice only shows, disabled).</summary>
+        Friend Function ErrorSolutionItems(ByVal row As ListViewItem) As MenuItemCollection
+            Dim items As New MenuItemCollection
+            Dim designError = TryCast(row?.Tag, DesignError)
+            If designError Is Nothing Then Return items
+            For Each solution As IDesignErrorSolution In designError.GetSolutions()
+                items.Add(New DesignErrorSolutionCommand(solution))
+            Next
+            Return items
+        End Function
+
+        ' A right click on a row selects it and offers its error's solutions.
+        Private Sub ErrorListView_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ErrorListView.MouseUp
+            If e.Button <> MouseButtons.Right Then Exit Sub
+            Dim row = Me.ErrorListView.GetItemAt(e.X, e.Y)
+            If row Is Nothing Then Exit Sub
+            row.Selected = True
+            Dim items = ErrorSolutionItems(row)
+            If items.Count > 0 Then App.AW.ShowPopup(items, Me.ErrorListView.PointToScreen(e.Location))
+        End Sub
+
+        ' A double click on a row goes to its error: the entity's floorplan becomes current, the
+        ' entity is selected and the drawing is centred on the error's location.
+        Private Sub ErrorListView_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles ErrorListView.DoubleClick
+            If Me.ErrorListView.SelectedItems.Count = 0 Then Exit Sub
+            GoToError(TryCast(Me.ErrorListView.SelectedItems(0).Tag, DesignError))
+        End Sub
+
+        ''' <summary>Shows where designError lies: its entity's floorplan, the entity selected, the drawing centred on its location.</summary>
+        Friend Sub GoToError(ByVal designError As DesignError)
+            If designError Is Nothing OrElse App.AW.CurrentDocument Is Nothing Then Exit Sub
+            Dim entity = TryCast(designError.Entity, CADEntity)
+            If entity?.Floorplan IsNot Nothing AndAlso App.AW.CurrentDocument.Floorplans.Contains(entity.Floorplan) Then
+                App.AW.CurrentDocument.CurrentFloorplan = entity.Floorplan
+                App.AW.SelectedEntities.Clear()
+                App.AW.SelectedEntities.Add(entity)
+            End If
+            Dim location = designError.Location
+            If location IsNot Nothing Then Me.CADTool.Center = New PointF(CSng(location.X), CSng(location.Y))
+            Dim view = TryCast(Me, IViewInterface)
+            If view IsNot Nothing Then view.RefreshView() Else Me.Refresh()
+        End Sub
+
+        ''' <summary>A design error's solution as a menu command; running it validates the design again.</summary>
+        Private Class DesignErrorSolutionCommand
+            Inherits CommandBase
+
+            Private ReadOnly m_Solution As IDesignErrorSolution
+
+            Public Sub New(ByVal solution As IDesignErrorSolution)
+                m_Solution = solution
+            End Sub
+
+            Public Overrides ReadOnly Property Text As String
+                Get
+                    Return m_Solution.Name
+                End Get
+            End Property
+
+            Public Overrides ReadOnly Property ToolTipText As String
+                Get
+                    Return m_Solution.Description
+                End Get
+            End Property
+
+            Public Overrides Function CanExecute() As Boolean
+                Return m_Solution.IsExecutable
+            End Function
+
+            Public Overrides Sub Execute()
+                m_Solution.Execute()
+                App.AW.DetailedValidateDocument()
+            End Sub
+        End Class
 #End Region
 
     End Class
