@@ -62,11 +62,11 @@ Namespace Belderio.Units
         End Function
 
         ''' <summary>
-        ''' value limited to the range from min to max.
+        ''' value limited to the range from min to max; a bound that is Nothing does not limit.
         ''' </summary>
         Public Shared Function Clamp(ByVal value As Measure(Of TUnit), ByVal min As Measure(Of TUnit), ByVal max As Measure(Of TUnit)) As Measure(Of TUnit)
-            If value < min Then Return min
-            If value > max Then Return max
+            If min IsNot Nothing AndAlso value < min Then Return min
+            If max IsNot Nothing AndAlso value > max Then Return max
             Return value
         End Function
 
