@@ -79,6 +79,16 @@ Namespace ErrorList
             Assert.Equal(20.0, Measure(Of UnitPowerFlux).Clamp(q, Nothing, 20 * UnitPowerFlux.Btu_per_Hour_per_ft2).ConvertTo(UnitPowerFlux.Btu_per_Hour_per_ft2), 6)
         End Sub
 
+        ''' <summary>Update Calculations on a room without circuits needs a spacing: the panel's default stands in until one is worked out.</summary>
+        <Fact>
+        Public Sub A_room_without_tubing_has_its_panels_default_spacing_until_one_is_worked_out()
+            Dim rm As New Room("Den", New Polygon({New PointG(0, 0), New PointG(10, 0), New PointG(10, 10), New PointG(0, 10)}))
+            rm.FloorRadiantPanel.RadiantPanel = New Belderio.Radiant.RadiantPanel With {.DefaultSpacing = 9 * UnitLength.Inches}
+            Assert.Equal(9.0, rm.FloorRadiantPanel.TubeSpacingAverage.ConvertTo(UnitLength.Inches), 6)
+            rm.FloorRadiantPanel.TubeSpacing_Average = 6 * UnitLength.Inches
+            Assert.Equal(6.0, rm.FloorRadiantPanel.TubeSpacingAverage.ConvertTo(UnitLength.Inches), 6)
+        End Sub
+
     End Class
 
 End Namespace

@@ -247,9 +247,9 @@ Namespace Belderio.CAD.Application
 
         ' A double click on a row goes to its error: the entity's floorplan becomes current, the
         ' entity is selected and the drawing is centred on the error's location.
-        Private Sub ErrorListView_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles ErrorListView.DoubleClick
-            If Me.ErrorListView.SelectedItems.Count = 0 Then Exit Sub
-            GoToError(TryCast(Me.ErrorListView.SelectedItems(0).Tag, DesignError))
+        Private Sub ErrorListView_MouseDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ErrorListView.MouseDoubleClick
+            Dim row = Me.ErrorListView.GetItemAt(e.X, e.Y)
+            If row IsNot Nothing Then GoToError(TryCast(row.Tag, DesignError))
         End Sub
 
         ''' <summary>Shows where designError lies: its entity's floorplan, the entity selected, the drawing centred on its location.</summary>

@@ -82,10 +82,10 @@ Namespace Belderio.CAD.Document
         ''' <summary>The mean tube spacing, as worked out.</summary>
         Public Property TubeSpacing_Average As Measure(Of UnitLength)
 
-        ''' <summary>The mean tube spacing (same as TubeSpacing_Average).</summary>
+        ''' <summary>The mean tube spacing: the worked-out TubeSpacing_Average, else the tubing areas', else the panel's default spacing.</summary>
         Public ReadOnly Property TubeSpacingAverage As Measure(Of UnitLength)
             Get
-                Return TubeSpacing_Average
+                Return If(TubeSpacing_Average, If(RadiantTubingAreas.TubeSpacingAverage, RadiantPanel?.DefaultSpacing))
             End Get
         End Property
 
