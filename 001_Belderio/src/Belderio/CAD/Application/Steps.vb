@@ -14,6 +14,7 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_TabControl As New TabControl
         Private ReadOnly m_ID As String
         Private ReadOnly m_Title As String
+        Private m_RefreshPending As Boolean
 #End Region
 
         Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
@@ -147,13 +148,25 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>Empties every tab.</summary>
         Public Sub HideStep() Implements IViewInterface.HideStep
+            m_RefreshPending = False
             For Each settingsTab In EnabledTabs
                 settingsTab.Clear()
             Next
         End Sub
 
+        ''' <summary>
+        ''' Reads the settings into every tab again; while the window is disabled (Mono disables it
+        ''' under a modal dialog, and its controls then read as disabled, which a tab takes for an
+        ''' option not offered), once it is enabled again.
+        ''' </summary>
         Public Sub RefreshView() Implements IViewInterface.RefreshView
-            ShowStep()
+            m_RefreshPending = Not Me.Enabled
+            If Not m_RefreshPending Then ShowStep()
+        End Sub
+
+        Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
+            MyBase.OnEnabledChanged(e)
+            If m_RefreshPending AndAlso Me.Enabled Then RefreshView()
         End Sub
 
         ''' <summary>Leaving the step applies the changes; invalid values keep the user on it.</summary>
