@@ -415,6 +415,9 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>A copy of these values, in no document, with its own supply and return defaults.</summary>
         Public Function Clone() As RadiantDesignDefaults
+            ' The default fluids are made first (a fluid made saves no value, one not made saves
+            ' none), so that the project and a copy read and left unchanged save the same state.
+            Dim fluids As Object() = {DefaultHeatingFluid, DefaultSnowMeltFluid}
             Dim c = DirectCast(MemberwiseClone(), RadiantDesignDefaults)
             c.m_Document = Nothing
             c.CircuitDrawSpacingChangedEvent = Nothing
