@@ -44,44 +44,57 @@ Namespace Steps
             Dim previous = aw.MainAddOn
             ' Leaving the settings step applies its tabs, which keep the units as the default.
             Dim defaultUnits = aw.Settings.DefaultUnits
+            ' The program's application object (made when the add-on first reads its version) sends
+            ' window exceptions to its modal error dialog; that handler is taken off afterwards, so
+            ' that a later test's window exception does not wait on a dialog no one closes.
+            Dim threadException = GetType(System.Windows.Forms.Application).GetField("ThreadException", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
             Dim addOn As New LoopCADAddOn
             Try
                 aw.LoadMainAddon(addOn)
                 Using form As New NoSaveDesktop
-                    aw.MainForm = form
-                    addOn.Start()
-                    Assert.True(form.NewDocument())
-                    Dim shown As New List(Of String)
-                    Dim faults = WalkSteps(form, shown)
+                    Try
+                        aw.MainForm = form
+                        addOn.Start()
+                        Assert.True(form.NewDocument())
+                        Dim shown As New List(Of String)
+                        Dim faults = WalkSteps(form, shown)
 
-                    ' Quick design, then snow melt, bring their own steps (the settings step would
-                    ' apply its own design choice).
-                    Dim doc = aw.CurrentDocument
-                    Dim shownOther As New List(Of String)
-                    doc.RadiantQuickDesign = True
-                    faults.AddRange(WalkSteps(form, shownOther, False))
-                    doc.RadiantQuickDesign = False
-                    doc.RadiantDesignDefaults.IsSnowMeltProject = True
-                    faults.AddRange(WalkSteps(form, shownOther))
-                    doc.RadiantDesignDefaults.IsSnowMeltProject = False
+                        ' Quick design, then snow melt, bring their own steps (the settings step would
+                        ' apply its own design choice).
+                        Dim doc = aw.CurrentDocument
+                        Dim shownOther As New List(Of String)
+                        doc.RadiantQuickDesign = True
+                        faults.AddRange(WalkSteps(form, shownOther, False))
+                        doc.RadiantQuickDesign = False
+                        doc.RadiantDesignDefaults.IsSnowMeltProject = True
+                        faults.AddRange(WalkSteps(form, shownOther))
+                        doc.RadiantDesignDefaults.IsSnowMeltProject = False
 
-                    Dim settings As New DesignSettingsPageSettings(doc) With {.Doctype = DocumentType.DrawingModeEss}
-                    settings.SubmitChanges()
-                    Call New Global.Belderio.LoopCAD.NewProject.SpreadsheetProjectInitializer().InitalizeProject(doc)
-                    Dim shownSpreadsheet As New List(Of String)
-                    faults.AddRange(WalkSteps(form, shownSpreadsheet))
+                        Dim settings As New DesignSettingsPageSettings(doc) With {.Doctype = DocumentType.DrawingModeEss}
+                        settings.SubmitChanges()
+                        Call New Global.Belderio.LoopCAD.NewProject.SpreadsheetProjectInitializer().InitalizeProject(doc)
+                        Dim shownSpreadsheet As New List(Of String)
+                        faults.AddRange(WalkSteps(form, shownSpreadsheet))
 
-                    Assert.True(faults.Count = 0, String.Join(vbCrLf & vbCrLf, faults))
-                    Assert.Contains("Draw Floorplan", shown)
+                        Assert.True(faults.Count = 0, String.Join(vbCrLf & vbCrLf, faults))
+                        Assert.Contains("Draw Floorplan", shown)
 
-                    ' A new project from a late step starts again after the start page.
-                    Assert.True(form.NewDocument())
-                    Assert.IsType(Of SettingsStep)(form.CurrentView)
+                        ' A new project from a late step starts again after the start page.
+                        Assert.True(form.NewDocument())
+                        Assert.IsType(Of SettingsStep)(form.CurrentView)
+                    Finally
+                        ' The steps' controls (and their timers) go with the window, as when the
+                        ' program closes.
+                        For Each view In form.Views.ToList()
+                            If view.Control IsNot Nothing Then view.Control.Dispose()
+                        Next
+                    End Try
                 End Using
             Finally
                 aw.MainForm = Nothing
                 aw.CurrentDocument = Nothing
                 aw.Settings.DefaultUnits = defaultUnits
+                If threadException IsNot Nothing Then threadException.SetValue(Nothing, Nothing)
                 aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
             End Try
         End Sub
