@@ -87,6 +87,16 @@ Namespace DevComponents.DotNetBar.Controls
         Public Property FocusCuesEnabled As Boolean = True
         Public Property RenderBorder As Boolean = True
         Public Property Images As ImageList
+
+        ''' <summary>Draws each item's text when the combo is owner drawn (its callers set DrawMode and draw nothing).</summary>
+        Protected Overrides Sub OnDrawItem(e As DrawItemEventArgs)
+            e.DrawBackground()
+            If e.Index >= 0 AndAlso e.Index < Items.Count Then
+                TextRenderer.DrawText(e.Graphics, GetItemText(Items(e.Index)), e.Font, e.Bounds, e.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.NoPrefix Or TextFormatFlags.EndEllipsis)
+            End If
+            e.DrawFocusRectangle()
+            MyBase.OnDrawItem(e)
+        End Sub
     End Class
 
     ''' <summary>Arguments of CheckedChangedEx: the box changed, the box of its radio group checked before, and the cause; Cancel undoes the change.</summary>
@@ -228,7 +238,7 @@ Namespace DevComponents.DotNetBar.Controls
             Dim size = RadioButtonRenderer.GetGlyphSize(pevent.Graphics, VisualStyles.RadioButtonState.UncheckedNormal)
             Dim y = (Height - size.Height) \ 2
             RadioButtonRenderer.DrawRadioButton(pevent.Graphics, New Point(0, y), If(Checked, If(Enabled, VisualStyles.RadioButtonState.CheckedNormal, VisualStyles.RadioButtonState.CheckedDisabled), If(Enabled, VisualStyles.RadioButtonState.UncheckedNormal, VisualStyles.RadioButtonState.UncheckedDisabled)))
-            TextRenderer.DrawText(pevent.Graphics, Markup.PlainText(Text), Font, New Rectangle(size.Width + 3, 0, Width - size.Width - 3, Height), If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+            TextRenderer.DrawText(pevent.Graphics, Markup.PlainText(Text), Font, New Rectangle(size.Width + 3, 0, Width - size.Width - 3, Height), If(Enabled, ForeColor, SystemColors.GrayText), TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.NoPrefix Or TextFormatFlags.EndEllipsis)
         End Sub
     End Class
 

@@ -14,6 +14,7 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_TabControl As New TabControl
         Private ReadOnly m_ID As String
         Private ReadOnly m_Title As String
+        Private m_RefreshPending As Boolean
 #End Region
 
         Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
@@ -38,8 +39,11 @@ Namespace Belderio.CAD.Application
             m_Tabs.Add(tab)
         End Sub
 
-        ' A page for each tab that is enabled now, in order.
+        ' A page for each tab that is enabled now, in order; the tab shown stays shown. The focus
+        ' leaves the pages first: Mono's TabControl fails when the page holding it is removed.
         Private Sub BuildPages()
+            Dim shown = If(m_TabControl.SelectedTab Is Nothing, Nothing, m_TabControl.SelectedTab.Tag)
+            m_TabControl.Focus()
             m_TabControl.TabPages.Clear()
             For Each settingsTab In EnabledTabs
                 Dim page As New TabPage(settingsTab.TabName) With {.ToolTipText = settingsTab.Description, .Tag = settingsTab}
@@ -49,6 +53,7 @@ Namespace Belderio.CAD.Application
                     page.Controls.Add(c)
                 End If
                 m_TabControl.TabPages.Add(page)
+                If settingsTab Is shown Then m_TabControl.SelectedTab = page
             Next
         End Sub
 
@@ -143,13 +148,25 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>Empties every tab.</summary>
         Public Sub HideStep() Implements IViewInterface.HideStep
+            m_RefreshPending = False
             For Each settingsTab In EnabledTabs
                 settingsTab.Clear()
             Next
         End Sub
 
+        ''' <summary>
+        ''' Reads the settings into every tab again; while the window is disabled (Mono disables it
+        ''' under a modal dialog, and its controls then read as disabled, which a tab takes for an
+        ''' option not offered), once it is enabled again.
+        ''' </summary>
         Public Sub RefreshView() Implements IViewInterface.RefreshView
-            ShowStep()
+            m_RefreshPending = Not Me.Enabled
+            If Not m_RefreshPending Then ShowStep()
+        End Sub
+
+        Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
+            MyBase.OnEnabledChanged(e)
+            If m_RefreshPending AndAlso Me.Enabled Then RefreshView()
         End Sub
 
         ''' <summary>Leaving the step applies the changes; invalid values keep the user on it.</summary>
