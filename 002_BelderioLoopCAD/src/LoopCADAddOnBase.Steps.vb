@@ -9,9 +9,8 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' <summary>
     ''' The design steps in the order a project is worked: building data (drawn or spreadsheet),
     ''' heat loss and glazing grids, floor plan drawing, circuits and their areas, quick or system
-    ''' design, manifolds and circuits (and the manifold data view), snow melt, ducts, review,
-    ''' materials list and the diagnostics. Each step shows itself only for the projects (and
-    ''' modes) it applies to.
+    ''' design, manifolds and circuits, snow melt, ducts, review, materials list and the
+    ''' diagnostics. Each step shows itself only for the projects (and modes) it applies to.
     ''' </summary>
     Private Sub AddDesignSteps(desktop As Desktop)
         desktop.AddView(New BuildingDataStepDataBound)
@@ -26,7 +25,6 @@ Partial Public MustInherit Class LoopCADAddOnBase
         desktop.AddView(New RadiantSpreadsheetView)
         desktop.AddView(New CircuitGridStep)
         desktop.AddView(New CircuitGridStepSS)
-        desktop.AddView(New ManifoldGridView)
         desktop.AddView(New SnowMeltStep)
         desktop.AddView(New SnowMeltSpreadsheetView)
         desktop.AddView(New DuctStep)
