@@ -17,7 +17,7 @@ Namespace Dirty
         End Class
 
         <Fact>
-        Public Sub A_saved_project_opened_and_its_settings_step_left_unchanged_is_not_changed()
+        Public Sub A_saved_project_opened_and_its_settings_step_left_unchanged_is_not_changed_and_a_fluid_chosen_is_applied()
             Dim aw = ApplicationWorkspaceClass.Instance()
             Dim previous = aw.MainAddOn
             Dim defaultUnits = aw.Settings.DefaultUnits
@@ -37,6 +37,16 @@ Namespace Dirty
                     ' Only looking: the floor plan step is shown, so the settings step is left.
                     Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
                     Assert.False(aw.CurrentDocument.IsDirty)
+
+                    ' A fluid chosen on the Radiant Settings tab reaches the project when the step is left.
+                    Dim settings = form.Views.OfType(Of SettingsStep)().Single()
+                    Assert.True(form.ShowView(settings))
+                    Dim combo = settings.Tabs.OfType(Of RadiantSettingsControl)().Single().FluidTypeComboBox
+                    Dim glycol = combo.Items.OfType(Of Belderio.Radiant.Fluid)().First(Function(f) f.GlycolPercentage > 0)
+                    combo.SelectedItem = glycol
+                    Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
+                    Assert.True(glycol.IsEqualTo(aw.CurrentDocument.RadiantDesignDefaults.DefaultHeatingFluid))
+                    Assert.True(aw.CurrentDocument.IsDirty)
                 End Using
             Finally
                 aw.MainForm = Nothing

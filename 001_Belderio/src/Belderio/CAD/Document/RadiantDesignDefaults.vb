@@ -413,11 +413,27 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
+        ''' <summary>The state, with the default fluids as their glycol type and percentage (a fluid is no object state).</summary>
+        Public Overrides Function SaveState() As Belderio.Library.Storage
+            Dim heating = DefaultHeatingFluid, snowMelt = DefaultSnowMeltFluid
+            Dim s = MyBase.SaveState()
+            s.WriteValue("DefaultHeatingFluidGlycol", heating.GlycolType)
+            s.WriteValue("DefaultHeatingFluidPercentage", heating.GlycolPercentage)
+            s.WriteValue("DefaultSnowMeltFluidGlycol", snowMelt.GlycolType)
+            s.WriteValue("DefaultSnowMeltFluidPercentage", snowMelt.GlycolPercentage)
+            Return s
+        End Function
+
+        ''' <summary>Sets the state from one written by <see cref="SaveState"/>, the default fluids made from their glycol type and percentage.</summary>
+        Public Overrides Sub RestoreState(ByVal storage As Belderio.Library.Storage)
+            MyBase.RestoreState(storage)
+            If storage Is Nothing OrElse Not storage.ContainsKey("DefaultHeatingFluidGlycol") Then Return
+            m_DefaultHeatingFluid = New Radiant.Fluid(CDbl(storage.ReadValue("DefaultHeatingFluidPercentage")), CType(storage.ReadValue("DefaultHeatingFluidGlycol"), Radiant.Fluid.avGlycolType))
+            m_DefaultSnowMeltFluid = New Radiant.Fluid(CDbl(storage.ReadValue("DefaultSnowMeltFluidPercentage")), CType(storage.ReadValue("DefaultSnowMeltFluidGlycol"), Radiant.Fluid.avGlycolType))
+        End Sub
+
         ''' <summary>A copy of these values, in no document, with its own supply and return defaults.</summary>
         Public Function Clone() As RadiantDesignDefaults
-            ' The default fluids are made first (a fluid made saves no value, one not made saves
-            ' none), so that the project and a copy read and left unchanged save the same state.
-            Dim fluids As Object() = {DefaultHeatingFluid, DefaultSnowMeltFluid}
             Dim c = DirectCast(MemberwiseClone(), RadiantDesignDefaults)
             c.m_Document = Nothing
             c.CircuitDrawSpacingChangedEvent = Nothing
