@@ -136,7 +136,9 @@ Namespace Belderio.CAD.Application
         ''' </summary>
         Public Sub Drag(ByVal point As PointG)
             m_PointerLocation = point
-            If m_DragStart Is Nothing Then m_DragStart = point
+            ' A drag started with no point is a new entity's, made at the origin: it moves by the
+            ' pointer's own coordinates, so it lands where the pointer is.
+            If m_DragStart Is Nothing Then m_DragStart = New PointG(0, 0)
             If m_GripPoint IsNot Nothing Then
                 MoveGripPoint(m_GripPoint, m_DragStart, point, GetGripPointSnap(m_GripPoint, m_DragStart, point))
             Else
@@ -456,8 +458,8 @@ Namespace Belderio.CAD.Application
 
     ''' <summary>
     ''' The operation that drags an editor's entity: it follows the mouse from startPoint (or, with
-    ''' none, from where the mouse first is, for a new entity placed by a click) and applies the edit
-    ''' when the button is released.
+    ''' none, from the origin where a new entity is made, so a click places it at the pointer) and
+    ''' applies the edit when the button is released.
     ''' </summary>
     Public Class DragEntityBase
         Inherits DrawingOperationBase
@@ -484,7 +486,7 @@ Namespace Belderio.CAD.Application
 
         Public Overrides Sub MouseMove(ByVal button As MouseButtons, ByVal x As Long, ByVal y As Long, ByVal wx As Double, ByVal wy As Double)
             Dim p As New PointG(wx, wy)
-            If Not m_Editor.IsDragging Then m_Editor.StartDrag(If(m_StartPoint, p))
+            If Not m_Editor.IsDragging Then m_Editor.StartDrag(m_StartPoint)
             m_Editor.MakeCopy = (Control.ModifierKeys And Keys.Control) = Keys.Control
             m_Editor.Drag(p)
             RefreshWorkspace()
@@ -493,7 +495,7 @@ Namespace Belderio.CAD.Application
         ''' <summary>Releasing the button applies the edit and ends the drag.</summary>
         Public Overrides Sub MouseUp(ByVal button As MouseButtons, ByVal x As Long, ByVal y As Long, ByVal wx As Double, ByVal wy As Double)
             If button <> MouseButtons.Left Then Exit Sub
-            If Not m_Editor.IsDragging Then m_Editor.StartDrag(If(m_StartPoint, New PointG(wx, wy)))
+            If Not m_Editor.IsDragging Then m_Editor.StartDrag(m_StartPoint)
             m_Editor.Drag(New PointG(wx, wy))
             m_Editor.EndDrag()
             RaiseEventDone()
