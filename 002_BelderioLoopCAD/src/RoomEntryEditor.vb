@@ -597,7 +597,7 @@ Public Class RoomEntryEditor
     ''' whose inset fails are skipped.
     ''' </summary>
     Public Overrides Function GetTranslateSnap(ByVal deltaX As Double, ByVal deltaY As Double, ByVal deltaZ As Double, ByVal dragPoint As PointG) As Snap.SnapResult
-        EntryVector = RoomEntry.Vector
+        EntryVector = RoomEntry.Vector.Clone
         EntryVector.Translate(deltaX, deltaY, deltaZ)
         Dim Bounds As New VectorCollection
         Dim RoomBoundries As CircuitLayoutAreaCollection = App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan.CircuitLayoutAreas

@@ -55,8 +55,12 @@ Namespace Belderio.CAD.Document
             Return floorplan.CircuitLayoutAreas.FindAreaAtPoint(p)
         End Function
 
-        ''' <summary>Makes an entry with no line and no room.</summary>
+        ''' <summary>
+        ''' Makes an entry with no room and a line 12 in long centred on the origin, where a new
+        ''' entity is made (the palette drags it from there to the click).
+        ''' </summary>
         Public Sub New()
+            m_Vector = New Vector(-6, 0, 6, 0)
         End Sub
 
         ''' <summary>The entry line, in world coordinates.</summary>
