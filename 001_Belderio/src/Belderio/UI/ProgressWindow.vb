@@ -98,6 +98,16 @@ Namespace Belderio.UI
             m_StatusLabel.Text = "Cancelling..."
         End Sub
 
+        ''' <summary>
+        ''' Hiding the window while it is shown as a dialog (the job's waiter hides it when the job is
+        ''' done) ends the dialog through its result, so the window shown again afterwards still
+        ''' closes (Mono leaves a dialog ended only by a hide modal, and then Close does not close it).
+        ''' </summary>
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            MyBase.OnVisibleChanged(e)
+            If Modal AndAlso Not Visible Then DialogResult = DialogResult.Cancel
+        End Sub
+
     End Class
 
 End Namespace
