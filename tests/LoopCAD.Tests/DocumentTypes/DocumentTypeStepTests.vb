@@ -1,6 +1,7 @@
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
 Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
 Imports Belderio.LoopCAD.NewProject
 Imports Belderio.LoopCAD.PropertyControls
 
@@ -16,48 +17,41 @@ Namespace DocumentTypes
 
         <Fact>
         Public Sub A_drawn_project_shows_the_drawn_steps_and_a_spreadsheet_project_the_spreadsheet_ones()
-            Dim aw = ApplicationWorkspaceClass.Instance()
-            Dim previous = aw.MainAddOn
-            Dim addOn As New LoopCADAddOn
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "doctype-" & Guid.NewGuid().ToString("N") & ".xml")
             Try
-                aw.CurrentDocument = Nothing
-                aw.LoadMainAddon(addOn)
-                Using form As New LoopCADDesktop
-                    aw.MainForm = form
-                    addOn.Start()
-                    Assert.True(form.NewDocument())
-                    Dim doc = aw.CurrentDocument
-                    Dim views = form.Views.Cast(Of IViewInterface)().ToList()
-                    Dim drawn = {GetType(BuildingDataStepDataBound), GetType(DrawFloorplanStep), GetType(CircuitStep), GetType(CircuitGridStep)}.
-                        Select(Function(t) views.Single(Function(v) v.GetType() Is t)).ToArray()
-                    Dim spreadsheet As IViewInterface() = {New RadiantSpreadsheetView, New CircuitGridStepSS, New HeatlossSpreadsheetView}
+                ApplicationWorkspaceClass.Instance().CurrentDocument = Nothing
+                WithStartedProgram(Of LoopCADDesktop)(
+                    Sub(form, addOn)
+                        Dim aw = ApplicationWorkspaceClass.Instance()
+                        Assert.True(form.NewDocument())
+                        Dim doc = aw.CurrentDocument
+                        Dim views = form.Views.Cast(Of IViewInterface)().ToList()
+                        Dim drawn = {GetType(BuildingDataStepDataBound), GetType(DrawFloorplanStep), GetType(CircuitStep), GetType(CircuitGridStep)}.
+                            Select(Function(t) views.Single(Function(v) v.GetType() Is t)).ToArray()
+                        Dim spreadsheet As IViewInterface() = {New RadiantSpreadsheetView, New CircuitGridStepSS, New HeatlossSpreadsheetView}
 
-                    Assert.All(drawn, Sub(v) Assert.True(v.IsVisible, v.Title))
-                    Assert.All(spreadsheet, Sub(v) Assert.False(v.IsVisible, v.Title))
+                        Assert.All(drawn, Sub(v) Assert.True(v.IsVisible, v.Title))
+                        Assert.All(spreadsheet, Sub(v) Assert.False(v.IsVisible, v.Title))
 
-                    ' Spreadsheet mode as the wizard's design settings page gives it, then the
-                    ' wizard's spreadsheet set-up.
-                    Dim page As New DesignSettingsPageSettings(doc)
-                    page.Doctype = DocumentType.DrawingModeEss
-                    page.SubmitChanges()
-                    Dim initializer As New SpreadsheetProjectInitializer
-                    initializer.InitalizeProject(doc)
-                    Assert.Equal(1, doc.Floorplans(0).QuickDesignAreas.Count)
+                        ' Spreadsheet mode as the wizard's design settings page gives it, then the
+                        ' wizard's spreadsheet set-up.
+                        Dim page As New DesignSettingsPageSettings(doc)
+                        page.Doctype = DocumentType.DrawingModeEss
+                        page.SubmitChanges()
+                        Dim initializer As New SpreadsheetProjectInitializer
+                        initializer.InitalizeProject(doc)
+                        Assert.Equal(1, doc.Floorplans(0).QuickDesignAreas.Count)
 
-                    Assert.All(drawn, Sub(v) Assert.False(v.IsVisible, v.Title))
-                    Assert.All(spreadsheet, Sub(v) Assert.True(v.IsVisible, v.Title))
+                        Assert.All(drawn, Sub(v) Assert.False(v.IsVisible, v.Title))
+                        Assert.All(spreadsheet, Sub(v) Assert.True(v.IsVisible, v.Title))
 
-                    doc.Save(file)
-                    aw.CurrentDocument = CADDocument.Open(file)
-                    Assert.Equal(DocumentType.Spreadsheet, aw.CurrentDocument.DocumentType)
-                    Assert.All(spreadsheet, Sub(v) Assert.True(v.IsVisible, v.Title))
-                End Using
+                        doc.Save(file)
+                        aw.CurrentDocument = CADDocument.Open(file)
+                        Assert.Equal(DocumentType.Spreadsheet, aw.CurrentDocument.DocumentType)
+                        Assert.All(spreadsheet, Sub(v) Assert.True(v.IsVisible, v.Title))
+                    End Sub)
             Finally
                 If IO.File.Exists(file) Then IO.File.Delete(file)
-                aw.MainForm = Nothing
-                aw.CurrentDocument = Nothing
-                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
             End Try
         End Sub
 

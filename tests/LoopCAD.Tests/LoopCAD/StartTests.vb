@@ -8,14 +8,9 @@ Namespace LoopCAD
 
         <Fact>
         Public Sub The_add_on_starts_in_the_main_window_and_File_New_gives_a_project_with_a_floorplan()
-            Dim aw = ApplicationWorkspaceClass.Instance()
-            Dim previous = aw.MainAddOn
-            Dim addOn As New LoopCADAddOn
-            Try
-                aw.LoadMainAddon(addOn)
-                Using form As New LoopCADDesktop
-                    aw.MainForm = form
-                    addOn.Start()
+            WithStartedProgram(Of LoopCADDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
                     Assert.IsType(Of LoopCADMainMenu)(form.Views(0))
                     Assert.Contains(form.Views.Cast(Of IViewInterface), Function(v) TypeOf v Is SettingsStep)
 
@@ -24,12 +19,7 @@ Namespace LoopCAD
                     Assert.Equal(1, doc.Floorplans.Count)
                     Assert.Same(doc.Floorplans(0), doc.CurrentFloorplan)
                     Assert.True(addOn.IsProjectSameOEM(doc))
-                End Using
-            Finally
-                aw.MainForm = Nothing
-                aw.CurrentDocument = Nothing
-                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
-            End Try
+                End Sub)
         End Sub
 
     End Class

@@ -1,5 +1,6 @@
 Imports Belderio.CAD.Application
 Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
 
 Namespace Menus
 
@@ -39,14 +40,9 @@ Namespace Menus
 
         <Fact>
         Public Sub The_add_ons_commands_show_in_the_menus_and_its_enabled_reports_in_the_print_list()
-            Dim aw = ApplicationWorkspaceClass.Instance()
-            Dim previous = aw.MainAddOn
-            Dim addOn As New LoopCADAddOn
-            Try
-                aw.LoadMainAddon(addOn)
-                Using form As New LoopCADDesktop
-                    aw.MainForm = form
-                    addOn.Start()
+            WithStartedProgram(Of LoopCADDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
                     Assert.True(form.NewDocument())
 
                     For Each pair In {Tuple.Create("Tools", form.MenuSites.ToolsMenu), Tuple.Create("Edit", form.MenuSites.EditMenu), Tuple.Create("Edit", form.MenuSites.AdvancedMenu)}
@@ -78,12 +74,7 @@ Namespace Menus
                     aw.FileExporters.OfType(Of ExcelExporterItem)().Last().Export(aw.CurrentDocument, workbook)
                     Assert.True(IO.File.Exists(workbook))
                     IO.File.Delete(workbook)
-                End Using
-            Finally
-                aw.MainForm = Nothing
-                aw.CurrentDocument = Nothing
-                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
-            End Try
+                End Sub)
         End Sub
 
         <Fact>

@@ -1,5 +1,6 @@
 Imports Belderio.CAD.Application
 Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
 
 Namespace MethodSwitch
 
@@ -12,31 +13,23 @@ Namespace MethodSwitch
         ''' </summary>
         <Fact>
         Public Sub A_calculation_under_a_modal_dialog_keeps_the_heat_loss_method()
-            Dim aw = ApplicationWorkspaceClass.Instance()
-            Dim previous = aw.MainAddOn
-            Dim addOn As New LoopCADAddOn
-            Try
-                aw.LoadMainAddon(addOn)
-                Using form As New LoopCADDesktop, dialog As New Form
-                    aw.MainForm = form
-                    addOn.Start()
-                    Assert.True(form.NewDocument())
-                    Assert.IsType(Of SettingsStep)(form.CurrentView)
-                    form.Show()
-                    Dim method = aw.CurrentDocument.DesignSettings.HeatlossMethodID
-                    AddHandler dialog.Shown, Sub()
-                                                 LoopCADAddOnBase.RadiantCalculations.FullCalculation()
-                                                 dialog.Close()
-                                             End Sub
-                    dialog.ShowDialog(form)
-                    Assert.Equal(method, aw.CurrentDocument.DesignSettings.HeatlossMethodID)
-                    aw.CloseDocument()
-                End Using
-            Finally
-                aw.MainForm = Nothing
-                aw.CurrentDocument = Nothing
-                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
-            End Try
+            WithStartedProgram(Of LoopCADDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Using dialog As New Form
+                        Assert.True(form.NewDocument())
+                        Assert.IsType(Of SettingsStep)(form.CurrentView)
+                        form.Show()
+                        Dim method = aw.CurrentDocument.DesignSettings.HeatlossMethodID
+                        AddHandler dialog.Shown, Sub()
+                                                     LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                                                     dialog.Close()
+                                                 End Sub
+                        dialog.ShowDialog(form)
+                        Assert.Equal(method, aw.CurrentDocument.DesignSettings.HeatlossMethodID)
+                        aw.CloseDocument()
+                    End Using
+                End Sub)
         End Sub
 
     End Class

@@ -1,5 +1,6 @@
 Imports Belderio.CAD.Application
 Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
 
 Namespace ReportRun
 
@@ -29,39 +30,18 @@ Namespace ReportRun
 
         ''' <summary>Starts the add-on in a main window, makes a new project with File > New and runs check on it.</summary>
         Private Shared Sub WithNewProject(check As Action(Of ApplicationWorkspaceClass), Optional drawRoom As Boolean = False)
-            Dim aw = ApplicationWorkspaceClass.Instance()
-            Dim previous = aw.MainAddOn
-            ' Leaving the settings step for the floor plan applies its tabs, which keep the units as the default.
-            Dim defaultUnits = aw.Settings.DefaultUnits
-            Dim addOn As New LoopCADAddOn
-            Try
-                aw.LoadMainAddon(addOn)
-                Using form As New LoopCADDesktop, host As New Form
-                    aw.MainForm = form
-                    addOn.Start()
-                    Assert.True(form.NewDocument())
-                    If drawRoom Then
-                        ' As the room walk draws it: the floor plan step's Draw Room tool fed four corners and the first again.
-                        Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
-                        Assert.True(form.ShowView(floorplanStep))
-                        Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
-                        host.Controls.Add(palette.Control)
-                        host.Show()
-                        palette.Control.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Draw Room").PerformClick()
-                        Dim input As IViewInputHandler = floorplanStep.CADTool.InputHandler
-                        For Each corner In {New PointF(0, 0), New PointF(240, 0), New PointF(240, 120), New PointF(0, 120), New PointF(0, 0)}
-                            input.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
-                        Next
-                        Assert.Single(aw.CurrentDocument.CurrentFloorplan.Rooms)
-                    End If
-                    check(aw)
-                End Using
-            Finally
-                aw.MainForm = Nothing
-                aw.CurrentDocument = Nothing
-                aw.Settings.DefaultUnits = defaultUnits
-                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
-            End Try
+            WithStartedProgram(Of LoopCADDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        If drawRoom Then
+                            DrawRoomInFloorplanStep(form, host)
+                            Assert.Single(aw.CurrentDocument.CurrentFloorplan.Rooms)
+                        End If
+                        check(aw)
+                    End Using
+                End Sub)
         End Sub
 
         <Fact>

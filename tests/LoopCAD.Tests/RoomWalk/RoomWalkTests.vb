@@ -1,5 +1,6 @@
 Imports Belderio.CAD.Application
 Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
 
 Namespace RoomWalk
 
@@ -13,52 +14,31 @@ Namespace RoomWalk
         ''' </summary>
         <Fact>
         Public Sub A_room_drawn_in_the_floor_plan_step_is_listed_in_the_building_data()
-            Dim aw = ApplicationWorkspaceClass.Instance()
-            Dim previous = aw.MainAddOn
-            ' Leaving the settings step for the floor plan applies its tabs, which keep the units as the default.
-            Dim defaultUnits = aw.Settings.DefaultUnits
-            Dim addOn As New LoopCADAddOn
-            Try
-                aw.LoadMainAddon(addOn)
-                Using form As New LoopCADDesktop, data As New BuildingDataStepDataBound, host As New Form
-                    aw.MainForm = form
-                    addOn.Start()
-                    Assert.True(form.NewDocument())
-                    data.ShowStep()
+            WithStartedProgram(Of LoopCADDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Using data As New BuildingDataStepDataBound, host As New Form
+                        Assert.True(form.NewDocument())
+                        data.ShowStep()
 
-                    Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
-                    Assert.True(form.ShowView(floorplanStep))
-                    ' The palette stands beside the view, not over the step list; the drawing fills the view.
-                    Assert.False(form.NavigationPanel.Contains(form.PaletteHost))
-                    Assert.Equal(floorplanStep.VScrollBar1.Left, floorplanStep.CADTool.Right)
-                    Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
-                    ' The palette is clicked in a shown window (a hidden button takes no click).
-                    host.Controls.Add(palette.Control)
-                    host.Show()
-                    palette.Control.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Draw Room").PerformClick()
-                    Dim input As IViewInputHandler = floorplanStep.CADTool.InputHandler
-                    For Each corner In {New PointF(0, 0), New PointF(240, 0), New PointF(240, 120), New PointF(0, 120), New PointF(0, 0)}
-                        input.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
-                    Next
-                    Assert.Null(floorplanStep.CurrentOperation)
-                    Dim room = Assert.Single(aw.CurrentDocument.CurrentFloorplan.Rooms)
-                    Assert.Equal(240.0 * 120.0, room.Polygon.Area, 3)
+                        Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
+                        ' The palette stands beside the view, not over the step list; the drawing fills the view.
+                        Assert.False(form.NavigationPanel.Contains(form.PaletteHost))
+                        Assert.Equal(floorplanStep.VScrollBar1.Left, floorplanStep.CADTool.Right)
+                        Assert.Null(floorplanStep.CurrentOperation)
+                        Dim room = Assert.Single(aw.CurrentDocument.CurrentFloorplan.Rooms)
+                        Assert.Equal(240.0 * 120.0, room.Polygon.Area, 3)
 
-                    data.ShowStep()
-                    Dim rows = data.DataGridViewX.Rows.Cast(Of DataGridViewRow)().ToList()
-                    Assert.Contains(rows, Function(r) CStr(r.Cells("Name").Value) = room.Name)
-                    ' Every cell of the floor and room rows reads as the grid paints it.
-                    For Each cell In rows.SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)())
-                        Assert.NotNull(cell.FormattedValue)
-                    Next
-                    aw.CloseDocument()
-                End Using
-            Finally
-                aw.MainForm = Nothing
-                aw.CurrentDocument = Nothing
-                aw.Settings.DefaultUnits = defaultUnits
-                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
-            End Try
+                        data.ShowStep()
+                        Dim rows = data.DataGridViewX.Rows.Cast(Of DataGridViewRow)().ToList()
+                        Assert.Contains(rows, Function(r) CStr(r.Cells("Name").Value) = room.Name)
+                        ' Every cell of the floor and room rows reads as the grid paints it.
+                        For Each cell In rows.SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)())
+                            Assert.NotNull(cell.FormattedValue)
+                        Next
+                        aw.CloseDocument()
+                    End Using
+                End Sub)
         End Sub
 
         Public Class Item

@@ -1,6 +1,7 @@
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
 Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
 Imports Belderio.LoopCAD.PropertyControls
 
 Namespace Steps
@@ -11,14 +12,6 @@ Namespace Steps
     ''' </summary>
     <Collection("Workspace")>
     Public Class StepWalkTests
-
-        ' The program's main window, that drops a project's changes when asked.
-        Private Class NoSaveDesktop
-            Inherits LoopCADDesktop
-            Protected Overrides Function AskToSaveChanges(document As CADDocument) As DialogResult
-                Return DialogResult.No
-            End Function
-        End Class
 
         ' Shows every view of the step list in order; the steps that threw, each with its exception.
         Private Shared Function WalkSteps(ByVal form As Desktop, ByVal shown As List(Of String), Optional ByVal withSettings As Boolean = True) As List(Of String)
@@ -40,21 +33,10 @@ Namespace Steps
 
         <Fact>
         Public Sub Every_step_of_a_new_project_opens_in_drawing_and_in_spreadsheet_mode()
-            Dim aw = ApplicationWorkspaceClass.Instance()
-            Dim previous = aw.MainAddOn
-            ' Leaving the settings step applies its tabs, which keep the units as the default.
-            Dim defaultUnits = aw.Settings.DefaultUnits
-            ' The program's application object (made when the add-on first reads its version) sends
-            ' window exceptions to its modal error dialog; that handler is taken off afterwards, so
-            ' that a later test's window exception does not wait on a dialog no one closes.
-            Dim threadException = GetType(System.Windows.Forms.Application).GetField("ThreadException", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
-            Dim addOn As New LoopCADAddOn
-            Try
-                aw.LoadMainAddon(addOn)
-                Using form As New NoSaveDesktop
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
                     Try
-                        aw.MainForm = form
-                        addOn.Start()
                         Assert.True(form.NewDocument())
                         Dim shown As New List(Of String)
                         Dim faults = WalkSteps(form, shown)
@@ -89,14 +71,7 @@ Namespace Steps
                             If view.Control IsNot Nothing Then view.Control.Dispose()
                         Next
                     End Try
-                End Using
-            Finally
-                aw.MainForm = Nothing
-                aw.CurrentDocument = Nothing
-                aw.Settings.DefaultUnits = defaultUnits
-                If threadException IsNot Nothing Then threadException.SetValue(Nothing, Nothing)
-                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
-            End Try
+                End Sub)
         End Sub
 
         ' A settings tab whose value cannot be applied.

@@ -1,0 +1,68 @@
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
+Imports Belderio.LoopCAD
+
+Namespace LoopCAD
+
+    ''' <summary>The program's main window, that drops a project's changes when asked.</summary>
+    Public Class NoSaveDesktop
+        Inherits LoopCADDesktop
+        Protected Overrides Function AskToSaveChanges(document As CADDocument) As DialogResult
+            Return DialogResult.No
+        End Function
+    End Class
+
+    ''' <summary>The program as its start joins it, for the tests that walk it.</summary>
+    Public Module ProgramRun
+
+        ''' <summary>
+        ''' Runs body with the program's own LoopCADAddOn loaded and started in a main window of
+        ''' type TForm, as My/MyApplication starts it. Afterwards the workspace has no window and no
+        ''' project, its add-on and default units again (leaving the settings step applies them), and
+        ''' no modal handler of window exceptions (the program's application object, made when the
+        ''' add-on first reads its version, adds one, on which a later test's exception would wait).
+        ''' </summary>
+        Public Sub WithStartedProgram(Of TForm As {LoopCADDesktop, New})(body As Action(Of TForm, LoopCADAddOn))
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            Dim previous = aw.MainAddOn
+            Dim defaultUnits = aw.Settings.DefaultUnits
+            Dim threadException = GetType(System.Windows.Forms.Application).GetField("ThreadException", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+            Dim addOn As New LoopCADAddOn
+            Try
+                aw.LoadMainAddon(addOn)
+                Using form As New TForm
+                    aw.MainForm = form
+                    addOn.Start()
+                    body(form, addOn)
+                End Using
+            Finally
+                aw.MainForm = Nothing
+                aw.CurrentDocument = Nothing
+                aw.Settings.DefaultUnits = defaultUnits
+                If threadException IsNot Nothing Then threadException.SetValue(Nothing, Nothing)
+                aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Draws a room as the user does: the floor plan step shown, its Floorplan palette's Draw
+        ''' Room clicked (in host, a shown window: a hidden button takes no click), four corners and
+        ''' the first again clicked in the plan. Returns the floor plan step.
+        ''' </summary>
+        Public Function DrawRoomInFloorplanStep(form As Desktop, host As Form) As FloorplanStep
+            Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
+            Assert.True(form.ShowView(floorplanStep))
+            Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
+            host.Controls.Add(palette.Control)
+            host.Show()
+            palette.Control.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Draw Room").PerformClick()
+            Dim input As IViewInputHandler = floorplanStep.CADTool.InputHandler
+            For Each corner In {New PointF(0, 0), New PointF(240, 0), New PointF(240, 120), New PointF(0, 120), New PointF(0, 0)}
+                input.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
+            Next
+            Return floorplanStep
+        End Function
+
+    End Module
+
+End Namespace
