@@ -9,46 +9,20 @@ Namespace FileWalk
 
         ''' <summary>A settings tab holding the project name typed until the step applies it.</summary>
         Private Class NameTab
-            Inherits UserControl
-            Implements ISettingsTab
+            Inherits ProbeTab
             Public Typed As String
             Public ReadOnly Box As New TextBox
             Public Sub New()
                 Controls.Add(Box)
             End Sub
-            Public ReadOnly Property ID As String Implements ISettingsTab.ID
-                Get
-                    Return Name
-                End Get
-            End Property
-            Public ReadOnly Property TabName As String Implements ISettingsTab.TabName
-                Get
-                    Return Name
-                End Get
-            End Property
-            Public ReadOnly Property Description As String Implements ISettingsTab.Description
-                Get
-                    Return ""
-                End Get
-            End Property
-            Public ReadOnly Property TabEnabled As Boolean Implements ISettingsTab.TabEnabled
-                Get
-                    Return True
-                End Get
-            End Property
-            Public Sub ReadProperties() Implements ISettingsTab.ReadProperties
+            Public Overrides Sub ReadProperties()
                 Typed = App.AW.CurrentDocument.Header.Name
             End Sub
-            Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
+            Public Overrides Sub ApplyProperties()
                 Dim doc = App.AW.CurrentDocument
                 If doc.Header.Name = Typed Then Exit Sub
                 doc.Header.Name = Typed
                 doc.InvalidateSave()
-            End Sub
-            Public Function ValidateTab() As Boolean Implements ISettingsTab.ValidateTab
-                Return True
-            End Function
-            Public Sub Clear() Implements ISettingsTab.Clear
             End Sub
         End Class
 

@@ -74,47 +74,12 @@ Namespace Steps
                 End Sub)
         End Sub
 
-        ' A settings tab whose value cannot be applied.
-        Private Class InvalidTab
-            Inherits UserControl
-            Implements ISettingsTab
-            Public ReadOnly Property ID As String Implements ISettingsTab.ID
-                Get
-                    Return "BAD"
-                End Get
-            End Property
-            Public ReadOnly Property TabName As String Implements ISettingsTab.TabName
-                Get
-                    Return "Bad"
-                End Get
-            End Property
-            Public ReadOnly Property Description As String Implements ISettingsTab.Description
-                Get
-                    Return ""
-                End Get
-            End Property
-            Public ReadOnly Property TabEnabled As Boolean Implements ISettingsTab.TabEnabled
-                Get
-                    Return True
-                End Get
-            End Property
-            Public Sub ReadProperties() Implements ISettingsTab.ReadProperties
-            End Sub
-            Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
-            End Sub
-            Public Function ValidateTab() As Boolean Implements ISettingsTab.ValidateTab
-                Return False
-            End Function
-            Public Sub Clear() Implements ISettingsTab.Clear
-            End Sub
-        End Class
-
         <Fact>
         Public Sub Only_the_settings_step_keeps_the_user_when_it_does_not_validate()
             Dim aw = ApplicationWorkspaceClass.Instance()
             Using form As New Desktop
                 Dim settings As New SettingsStep
-                settings.AddSettingTab(New InvalidTab)
+                settings.AddSettingTab(New Global.LoopCAD.Tests.Application.ProbeTab With {.Name = "Bad", .Valid = False})
                 Dim review As New Global.LoopCAD.Tests.Application.TestView("REVIEW") With {.Valid = False}
                 Dim other As New Global.LoopCAD.Tests.Application.TestView("OTHER")
                 form.AddView(review)
