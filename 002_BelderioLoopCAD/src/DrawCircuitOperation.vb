@@ -574,7 +574,6 @@ Friend Class DrawCircuitOperation
     ''' <param name="x"></param>
     ''' <param name="y"></param>
     Public Overrides Sub MouseDown(ByVal mouseButtons As System.Windows.Forms.MouseButtons, ByVal x As Long, ByVal y As Long, ByVal wX As Double, ByVal wY As Double)
-        MyBase.MouseDown(mouseButtons, x, y, wX, wY)
         Me.m_ptStart = New Point(x, y)
         Me.m_ptgBegin = New PointG(wX, wY)
     End Sub

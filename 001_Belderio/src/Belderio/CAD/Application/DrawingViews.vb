@@ -131,8 +131,9 @@ Namespace Belderio.CAD.Application
 #End Region
 
 #Region "Drawing"
-        ''' <summary>Shows and hides the layers the step works on; nothing unless overridden.</summary>
+        ''' <summary>Shows and hides the layers the step works on; unless overridden, every layer is shown and enabled (a step before may have greyed some).</summary>
         Protected Overridable Sub SetLayerState()
+            App.AW.CurrentDocument?.CurrentFloorplan?.Layers.SetLayerState(True, True, EnititySelectionMode.Default)
         End Sub
 
         ''' <summary>Sets up entity before it is drawn (its label text ...); nothing unless overridden.</summary>

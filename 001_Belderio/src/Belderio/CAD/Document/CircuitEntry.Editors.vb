@@ -43,11 +43,11 @@ Namespace Belderio.CAD.Document
             Return New GeneralPolygon(outline, rm.FloorRadiantPanel.GetCircuitObstacles())
         End Function
 
-        ''' <summary>Finds the entry's room again, on its own floorplan or the one given (for an entry not yet on a drawing).</summary>
+        ''' <summary>Finds the entry's room (or circuit area) again, on its own floorplan or the one given (for an entry not yet on a drawing).</summary>
         Public Sub UpdatePolygons(Optional ByVal floorplan As FloorplanDrawing = Nothing)
             Dim fp = If(floorplan, Me.Floorplan)
             If fp Is Nothing OrElse m_Vector Is Nothing Then Exit Sub
-            m_Room = fp.Rooms.FindRoomAtPoint(m_Vector.GetMidPoint())
+            m_Room = FindCircuitArea(fp, m_Vector.GetMidPoint())
         End Sub
 
         ''' <summary>Puts the leaders of the entry's circuits (their runs outside the room) below the floor.</summary>

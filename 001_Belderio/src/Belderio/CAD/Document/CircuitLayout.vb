@@ -296,13 +296,12 @@ Namespace Belderio.CAD.Document
     ''' room). It is laid out like a room.
     ''' </summary>
     <Serializable()>
-    Public Class CircuitArea
+    Partial Public Class CircuitArea
         Inherits CADEntity
         Implements ICircuitLayoutArea
 
         Private m_Polygon As Polygon
         Private m_LayoutSettings As New CircuitLayoutSettings
-        Private m_CircuitEntry As CircuitEntry
 
         ''' <summary>Makes a circuit area with an empty outline.</summary>
         Public Sub New()
@@ -334,10 +333,10 @@ Namespace Belderio.CAD.Document
         ''' <summary>Where the area's circuits enter it, or Nothing.</summary>
         Public Property CircuitEntry As CircuitEntry Implements ICircuitLayoutArea.CircuitEntry
             Get
-                Return m_CircuitEntry
+                Return Global.Belderio.CAD.Document.CircuitEntry.FindEntryOf(Me)
             End Get
             Set(value As CircuitEntry)
-                m_CircuitEntry = value
+                Global.Belderio.CAD.Document.CircuitEntry.SetEntryOf(Me, value)
             End Set
         End Property
 
@@ -401,7 +400,6 @@ Namespace Belderio.CAD.Document
             Dim c = DirectCast(MyBase.Clone(), CircuitArea)
             c.m_Polygon = m_Polygon.Clone()
             c.m_LayoutSettings = m_LayoutSettings.Clone()
-            c.m_CircuitEntry = Nothing
             Return c
         End Function
 

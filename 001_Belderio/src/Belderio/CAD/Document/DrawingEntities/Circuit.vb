@@ -215,10 +215,39 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
 
 #Region "Rendering"
-        ''' <summary>Draws the circuit's path polyline.</summary>
+        ''' <summary>
+        ''' Draws the circuit's path in its colour (faded while the circuits layer is disabled), with
+        ''' rounded corners when the document fillets circuits, a dashed straight leader from each end
+        ''' to its manifold when the document draws virtual leaders and the circuit has a leader
+        ''' length, and its label text unless the label detail is None.
+        ''' </summary>
         Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
             If m_Polyline Is Nothing OrElse m_Polyline.Points.Count < 2 Then Return
-            renderList.Add(New CADPolyline(ToPointsF(m_Polyline.Points)))
+            Dim doc = Document
+            Dim penColor = LayerColor(LayerIDs.RADIANT_CIRCUITS, m_Color)
+            renderList.Add(New CADPenStyle(penColor))
+            If doc IsNot Nothing AndAlso doc.RenderingSettings.FilletCircuits Then
+                m_Polyline.Fillet(If(DisplayDesignSpacing1 Is Nothing OrElse Floorplan Is Nothing, 6.0, Floorplan.ConvertToWorld(DisplayDesignSpacing1) / 2))
+                For Each v As Vector In m_Polyline.FilletVectors
+                    renderList.Add(New CADLine(v))
+                Next
+                For Each a In m_Polyline.FilletArcs
+                    renderList.Add(New CADArc(New PointF(CSng(a.Center.X), CSng(a.Center.Y)), a.Radius, a.StartAngle / 180 * Math.PI, a.SweepAngleDegrees / 180 * Math.PI))
+                Next
+            Else
+                renderList.Add(New CADPolyline(ToPointsF(m_Polyline.Points)))
+            End If
+            If doc IsNot Nothing AndAlso doc.RenderingSettings.DrawVirtualCircuitLeaders AndAlso m_Manifold IsNot Nothing AndAlso m_Manifold.Point IsNot Nothing AndAlso m_LeaderLength > 0 Then
+                renderList.Add(New CADPenStyle(penColor, 1, Drawing2D.DashStyle.Dash))
+                For Each p In {m_Polyline.StartPoint, m_Polyline.EndPoint}
+                    renderList.Add(New CADLine(p.X, p.Y, m_Manifold.Point.X, m_Manifold.Point.Y))
+                Next
+            End If
+            If doc IsNot Nothing AndAlso doc.RadiantDesignDefaults.LabelSettings.LabelDetail <> LabelDetail.None AndAlso m_Label IsNot Nothing AndAlso Not String.IsNullOrEmpty(m_Label.Text) Then
+                Dim at = If(m_Label.Location, m_Polyline.Points(m_Polyline.Points.Count \ 2))
+                renderList.Add(New CADText(New PointF(CSng(at.X), CSng(at.Y)), m_Label.Text, 4))
+            End If
+            renderList.Add(New CADPenStyle(System.Drawing.Color.Black))
         End Sub
 #End Region
     End Class

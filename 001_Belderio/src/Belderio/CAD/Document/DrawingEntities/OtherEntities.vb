@@ -320,7 +320,6 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         Private m_Polygon As Polygon
         Private m_LayoutSettings As New CircuitLayoutSettings
-        Private m_CircuitEntry As CircuitEntry
         Private m_IsHeated As Boolean = True
         Private m_QuickDesignManifold As Manifold
         Private m_FloorRadiantPanel As RoomFloorRadiantPanel
@@ -476,10 +475,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>Where the area's circuits enter it, or Nothing.</summary>
         Public Property CircuitEntry As CircuitEntry Implements ICircuitLayoutArea.CircuitEntry
             Get
-                Return m_CircuitEntry
+                Return Global.Belderio.CAD.Document.CircuitEntry.FindEntryOf(Me)
             End Get
             Set(value As CircuitEntry)
-                m_CircuitEntry = value
+                Global.Belderio.CAD.Document.CircuitEntry.SetEntryOf(Me, value)
             End Set
         End Property
 

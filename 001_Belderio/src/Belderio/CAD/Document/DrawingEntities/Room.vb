@@ -76,7 +76,6 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_CeilingHeight As Double = 96
         Private m_IsHeated As Boolean = True
         Private m_IsCooled As Boolean
-        Private m_CircuitEntry As CircuitEntry
         Private m_LayoutSettings As New CircuitLayoutSettings
         Private m_HeatingTypeID As String = Global.Belderio.HeatLoss.HeatingType.Radiant.ID
         Private m_Skylights As New List(Of Skylight)
@@ -218,10 +217,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The circuit entry (where the circuits of this room enter it), or Nothing.</summary>
         Public Property CircuitEntry As CircuitEntry Implements ICircuitLayoutArea.CircuitEntry
             Get
-                Return m_CircuitEntry
+                Return Global.Belderio.CAD.Document.CircuitEntry.FindEntryOf(Me)
             End Get
             Set(value As CircuitEntry)
-                m_CircuitEntry = value
+                Global.Belderio.CAD.Document.CircuitEntry.SetEntryOf(Me, value)
             End Set
         End Property
 
@@ -680,10 +679,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
 
 #Region "Rendering"
-        ''' <summary>Draws the room's outline polygon and its name at the polygon's label point.</summary>
+        ''' <summary>Draws the room's outline polygon (filled with the document's room fill colour when it fills rooms) and its name at the polygon's label point.</summary>
         Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
             Dim polygon = Me.Polygon
             If polygon Is Nothing OrElse polygon.Points.Count < 2 Then Return
+            If Document IsNot Nothing AndAlso Document.RenderingSettings.FillRooms Then renderList.Add(New CADFilledPolygon(ToPointsF(polygon.Points)) With {.FillColor = Document.RenderingSettings.DefaultRoomFillColor})
             renderList.Add(New CADPolygon(ToPointsF(polygon.Points)))
             If String.IsNullOrEmpty(m_Name) Then Return
             Dim p = polygon.LabelPoint
