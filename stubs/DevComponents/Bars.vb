@@ -123,6 +123,12 @@ Namespace DevComponents.DotNetBar
             End If
             m_Strip.ShowItemToolTips = ShowToolTips
             m_Strip.LayoutStyle = If(m_LayoutOrientation = eOrientation.Vertical, ToolStripLayoutStyle.VerticalStackWithOverflow, If(MultiLine, ToolStripLayoutStyle.Flow, ToolStripLayoutStyle.HorizontalStackWithOverflow))
+            ' A column of items in a panel that scrolls shows every item on a strip as tall as they
+            ' need, and the panel scrolls it.
+            Dim scrolls = AutoScroll AndAlso m_LayoutOrientation = eOrientation.Vertical
+            m_Strip.Dock = If(scrolls, DockStyle.Top, DockStyle.Fill)
+            m_Strip.AutoSize = scrolls
+            m_Strip.CanOverflow = Not scrolls
             m_Strip.SuspendLayout()
             BaseItem.ReleaseViews(m_Strip.Items)
             For Each item In ItemsForStrip()

@@ -132,6 +132,7 @@ Namespace Belderio.CAD.Application
         Private m_UpdateUIDepth As Integer
         Private m_PropertiesSideBar As Control
         Private m_PropertiesSideBarWidth As Integer
+        Private m_PropertiesSideBarHeight As Integer
         Private m_PaletteHost As TabControl
 #End Region
 
@@ -440,6 +441,7 @@ Namespace Belderio.CAD.Application
             If control IsNot Nothing Then
                 ' Its own width, before the side area's docking sets it.
                 m_PropertiesSideBarWidth = control.Width
+                m_PropertiesSideBarHeight = control.Height
                 Me.DockSite1.Controls.Add(control)
             End If
             LayOutSideArea()
@@ -456,6 +458,8 @@ Namespace Belderio.CAD.Application
             If hasPalettes Then width = m_PaletteHost.TabPages.Cast(Of TabPage)().Max(Function(p) CType(p.Tag, IToolPalette).DefaultWidth) + 8
             If m_PropertiesSideBar IsNot Nothing Then
                 m_PropertiesSideBar.Dock = If(hasPalettes, DockStyle.Bottom, DockStyle.Fill)
+                ' Below palettes it takes at most half the area's height, so the palettes stay usable.
+                If hasPalettes Then m_PropertiesSideBar.Height = Math.Min(m_PropertiesSideBarHeight, Me.DockSite1.ClientSize.Height \ 2)
                 ' Docked before the palettes, which fill what is left.
                 m_PropertiesSideBar.SendToBack()
                 width = Math.Max(width, m_PropertiesSideBarWidth)

@@ -324,9 +324,9 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
+        ''' <summary>Starts with the points already set (an operation made with its start point keeps it).</summary>
         Public Overrides Sub Start()
             MyBase.Start()
-            m_DefinedPoints.Clear()
             m_SnapData = New SnapData
             SetupSnap()
         End Sub

@@ -78,20 +78,59 @@ Namespace Belderio.CAD.Document
         End Function
 
         ''' <summary>
-        ''' Sets the direction of flow of every circuit connected to a manifold: the end nearer the
-        ''' manifold becomes the start (supply), so the flow leaves the manifold.
+        ''' Sets the flow direction of each circuit so its water, hottest where it starts, runs first
+        ''' along the exterior walls of the rooms it serves: when the second half of its path (by
+        ''' length) runs nearer those walls on average than the first half, its flow is reversed.
+        ''' Circuits with no exterior wall are left as they are.
         ''' </summary>
         Public Sub AutoFlow()
             For Each c As Circuit In Me
-                If c.Manifold Is Nothing OrElse c.Manifold.Point Is Nothing OrElse c.Polyline Is Nothing OrElse c.Polyline.Points.Count < 2 Then Continue For
-                Dim m = c.Manifold.Point
-                If c.Polyline.EndPoint.DistancePointToPoint(m) < c.Polyline.StartPoint.DistancePointToPoint(m) - PointG.Tolerance Then
+                If c.Polyline Is Nothing OrElse c.Polyline.Points.Count < 2 Then Continue For
+                Dim walls = ExteriorWallVectors(c)
+                If walls.Count = 0 Then Continue For
+                Dim legs = c.Polyline.SequentialVectorization()
+                Dim total = legs.Cast(Of Vector)().Sum(Function(v) v.Length)
+                Dim run = 0.0, first = 0.0, firstLength = 0.0, second = 0.0, secondLength = 0.0
+                For Each v As Vector In legs
+                    Dim mid = v.GetMidPoint()
+                    Dim d = walls.Cast(Of Vector)().Min(Function(w) w.DistanceToPoint(mid))
+                    If run + v.Length / 2 <= total / 2 Then
+                        first += d * v.Length
+                        firstLength += v.Length
+                    Else
+                        second += d * v.Length
+                        secondLength += v.Length
+                    End If
+                    run += v.Length
+                Next
+                If firstLength = 0 OrElse secondLength = 0 Then Continue For
+                If second / secondLength < first / firstLength - PointG.Tolerance Then
                     c.OpenForWrite()
                     c.ReverseFlow()
                     c.Regen()
                 End If
             Next
         End Sub
+
+        ' The exterior walls of the rooms the circuit serves: a room's exposed walls, or for a room
+        ' drawn without walls the edges of its outline that no other room of the floorplan shares.
+        Private Shared Function ExteriorWallVectors(ByVal c As Circuit) As VectorCollection
+            Dim result As New VectorCollection
+            For Each r As Room In c.RoomsServed
+                Dim walls = r.ExteriorWalls
+                If walls.Count > 0 Then
+                    For Each w In walls
+                        result.Add(w.Vector)
+                    Next
+                ElseIf r.Polygon IsNot Nothing Then
+                    Dim others = c.Floorplan.Rooms.Cast(Of Room)().Where(Function(o) o IsNot r AndAlso o.Polygon IsNot Nothing).ToList()
+                    For Each e As Vector In r.Polygon.EdgeVectors
+                        If Not others.Any(Function(o) o.Polygon.EdgeVectors.IsPointOnVectors(e.GetMidPoint())) Then result.Add(e)
+                    Next
+                End If
+            Next
+            Return result
+        End Function
 
 #End Region
 

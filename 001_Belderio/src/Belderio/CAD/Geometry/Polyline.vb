@@ -11,7 +11,7 @@ Namespace Belderio.CAD.Geometry
         ''' <summary>Fillet radius used at a corner whose point carries no radius.</summary>
         Public Const DefaultFilletRadius As Double = 6.0
         Private m_Points As PointCollection
-        Private m_FilletObjects As ArrayList
+        <NonSerialized> Private m_FilletObjects As ArrayList
 #End Region
 
 #Region "Constructors"
