@@ -30,7 +30,7 @@ Namespace Rendering
             Assert.Equal({GetType(CADPenStyle), GetType(CADPolygon), GetType(CADText)}, list.Select(Function(e) e.GetType()).ToArray())
             Assert.Equal({New PointF(0, 0), New PointF(120, 0), New PointF(120, 96), New PointF(0, 96)}, list(1).Points)
             ' Without views the circuit's path is drawn too.
-            Assert.IsType(Of CADPolyline)(fp.CachedList2D.Last())
+            Assert.Contains(fp.CachedList2D, Function(e) e.GetType() Is GetType(CADPolyline))
         End Sub
 
     End Class

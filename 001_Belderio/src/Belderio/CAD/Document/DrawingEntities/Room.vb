@@ -683,7 +683,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
             Dim polygon = Me.Polygon
             If polygon Is Nothing OrElse polygon.Points.Count < 2 Then Return
-            If Document IsNot Nothing AndAlso Document.RenderingSettings.FillRooms Then renderList.Add(New CADFilledPolygon(ToPointsF(polygon.Points)) With {.FillColor = Document.RenderingSettings.DefaultRoomFillColor})
+            ' The fill goes first, below what the views drew for the room.
+            If Document IsNot Nothing AndAlso Document.RenderingSettings.FillRooms Then renderList.Insert(0, New CADFilledPolygon(ToPointsF(polygon.Points)) With {.FillColor = Document.RenderingSettings.DefaultRoomFillColor})
             renderList.Add(New CADPolygon(ToPointsF(polygon.Points)))
             If String.IsNullOrEmpty(m_Name) Then Return
             Dim p = polygon.LabelPoint
