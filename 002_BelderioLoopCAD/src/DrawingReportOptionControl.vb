@@ -173,6 +173,9 @@ Public Class DrawingReportOptionControl
 
         Dim foundpapername As Boolean = False
 
+        ' Without a valid printer there are no paper sizes to list (reading them throws).
+        If Not _printerSettings.IsValid Then Exit Sub
+
         For Each paper As Printing.PaperSize In _printerSettings.PaperSizes
 
             PaperSizeCombo.Items.Add(paper)
@@ -561,21 +564,23 @@ Public Class DrawingReportOptionControl
 
                 Dim foundpapername As Boolean = False
 
-                For Each paper As Printing.PaperSize In _printerSettings.PaperSizes
+                If _printerSettings.IsValid Then
+                    For Each paper As Printing.PaperSize In _printerSettings.PaperSizes
 
-                    If paperName = paper.PaperName Then
-                        _reportOptions.PaperSize = paper
-                        foundpapername = True
-                        Exit For
-                    End If
+                        If paperName = paper.PaperName Then
+                            _reportOptions.PaperSize = paper
+                            foundpapername = True
+                            Exit For
+                        End If
 
-                Next
+                    Next
 
-                If foundpapername = False Then
+                    If foundpapername = False Then
 
-                    If _printerSettings IsNot Nothing Then
-                        If _printerSettings.PaperSizes.Count > 0 Then
-                            _reportOptions.PaperSize = _printerSettings.PaperSizes(0)
+                        If _printerSettings IsNot Nothing Then
+                            If _printerSettings.PaperSizes.Count > 0 Then
+                                _reportOptions.PaperSize = _printerSettings.PaperSizes(0)
+                            End If
                         End If
                     End If
                 End If
@@ -640,21 +645,23 @@ Public Class DrawingReportOptionControl
 
                 Dim foundpapername As Boolean = False
 
-                For Each paper As Printing.PaperSize In _printerSettings.PaperSizes
+                If _printerSettings.IsValid Then
+                    For Each paper As Printing.PaperSize In _printerSettings.PaperSizes
 
-                    If paperName = paper.PaperName Then
-                        _reportOptions.PaperSize = paper
-                        foundpapername = True
-                        Exit For
-                    End If
+                        If paperName = paper.PaperName Then
+                            _reportOptions.PaperSize = paper
+                            foundpapername = True
+                            Exit For
+                        End If
 
-                Next
+                    Next
 
-                If foundpapername = False Then
+                    If foundpapername = False Then
 
-                    If _printerSettings IsNot Nothing Then
-                        If _printerSettings.PaperSizes.Count > 0 Then
-                            _reportOptions.PaperSize = _printerSettings.PaperSizes(0)
+                        If _printerSettings IsNot Nothing Then
+                            If _printerSettings.PaperSizes.Count > 0 Then
+                                _reportOptions.PaperSize = _printerSettings.PaperSizes(0)
+                            End If
                         End If
                     End If
                 End If

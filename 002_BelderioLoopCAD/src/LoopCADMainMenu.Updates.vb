@@ -15,7 +15,11 @@ Partial Public Class LoopCADMainMenu
     Private Sub LoopCADMainMenu_Updates_Load(sender As Object, e As EventArgs) Handles Me.Load
         PanelUpdateAvailableShadow.Visible = False
         PanelUpToDateShadow.Visible = False
-        If App.AW.Settings.InternetConsent <> InternetConsent.Deny AndAlso Not GetNewsItemsBackgroundWorker.IsBusy Then GetNewsItemsBackgroundWorker.RunWorkerAsync()
+        ' The version is read here: My.Application is one per thread, and another one, made on a
+        ' worker, would add a second handler of the window's errors.
+        If App.AW.Settings.InternetConsent <> InternetConsent.Deny AndAlso Not GetNewsItemsBackgroundWorker.IsBusy Then GetNewsItemsBackgroundWorker.RunWorkerAsync(My.Application.Info.Version)
+        ' "Check for updates when the program starts" (Program Options).
+        If App.AW.Settings.AutoCheckForUpdates AndAlso App.AW.Settings.InternetConsent <> InternetConsent.Deny Then CheckForUpdates()
     End Sub
 
     ''' <summary>
@@ -25,7 +29,7 @@ Partial Public Class LoopCADMainMenu
     Public Overrides Sub CheckForUpdates()
         If CheckUpdatesBackgroundWorker.IsBusy Then Return
         btnCheckUpdates.Enabled = False
-        CheckUpdatesBackgroundWorker.RunWorkerAsync()
+        CheckUpdatesBackgroundWorker.RunWorkerAsync(My.Application.Info.Version)
     End Sub
 
     Private Sub btnCheckUpdates_Click(sender As Object, e As EventArgs) Handles btnCheckUpdates.Click
@@ -36,7 +40,7 @@ Partial Public Class LoopCADMainMenu
     Private Sub CheckUpdatesBackgroundWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles CheckUpdatesBackgroundWorker.DoWork
         Dim addOn = App.AW.MainAddOn
         Dim service As New CheckForUdpatesService(New CheckForUpdateConnection)
-        e.Result = service.AnyUpdates(addOn.AppID, addOn.Info.OEMID, addOn.Info.CurrencyID, My.Application.Info.Version, App.AW.Info.InstallID, App.AW.Info.ActivationCode)
+        e.Result = service.AnyUpdates(addOn.AppID, addOn.Info.OEMID, addOn.Info.CurrencyID, CType(e.Argument, Version), App.AW.Info.InstallID, App.AW.Info.ActivationCode)
     End Sub
 
     ''' <summary>
@@ -72,7 +76,7 @@ Partial Public Class LoopCADMainMenu
     ''' <summary>Gets the news articles of this program and version.</summary>
     Private Sub GetNewsItemsBackgroundWorker_DoWork(sender As Object, e As DoWorkEventArgs) Handles GetNewsItemsBackgroundWorker.DoWork
         Dim addOn = App.AW.MainAddOn
-        e.Result = New NewsFeedService(New BelderioOnlineNewsFeedConnection).GetNewsFeedArticles(addOn.AppID, addOn.Info.OEMID, My.Application.Info.Version.ToString())
+        e.Result = New NewsFeedService(New BelderioOnlineNewsFeedConnection).GetNewsFeedArticles(addOn.AppID, addOn.Info.OEMID, e.Argument.ToString())
     End Sub
 
     ''' <summary>

@@ -82,9 +82,13 @@ Namespace Belderio.CAD.Application
             Return doc
         End Function
 
-        ''' <summary>Opens fileName as the current document and lists it first in the recent files.</summary>
+        ''' <summary>
+        ''' Opens fileName as the current document, in place of the one open, and lists it first in
+        ''' the recent files. A file that cannot be read throws before the open document is closed.
+        ''' </summary>
         Public Function OpenDocument(ByVal fileName As String) As CADDocument
             Dim doc As CADDocument = CADDocument.Open(fileName)
+            CloseDocument()
             CurrentDocument = doc
             m_Settings.AddRecentFile(fileName)
             Return doc
@@ -141,6 +145,7 @@ Namespace Belderio.CAD.Application
             Dim doc As CADDocument = CADDocument.Open(backupFile)
             doc.Filename = ""
             CurrentDocument = doc
+            If m_MainForm IsNot Nothing Then m_MainForm.ShowDocument()
             Return True
         End Function
 

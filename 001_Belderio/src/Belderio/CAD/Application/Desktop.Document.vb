@@ -73,21 +73,35 @@ Namespace Belderio.CAD.Application
             If Not ConfirmCloseDocument() Then Return False
             App.AW.CloseDocument()
             App.AW.NewDocument()
-            ShowView(FirstProjectView())
-            UpdateUI()
+            ShowDocument()
             Return True
         End Function
 
-        ''' <summary>Closes the current document (after the save prompt), opens fileName and shows the first step after the start page.</summary>
+        ''' <summary>
+        ''' Closes the current document (after the save prompt), opens fileName and shows the first
+        ''' step after the start page. A file that cannot be read as a project is refused with a
+        ''' message, and the open project stays on the step it was on.
+        ''' </summary>
         Public Function OpenDocument(ByVal fileName As String) As Boolean
+            Dim shown = m_CurrentView
             If String.IsNullOrEmpty(fileName) OrElse Not ConfirmCloseDocument() Then Return False
-            App.AW.CloseDocument()
-            App.AW.OpenDocument(fileName)
+            Try
+                App.AW.OpenDocument(fileName)
+            Catch ex As Exception
+                MessageBox.Show(Me, Path.GetFileName(fileName) & " cannot be opened: it is not a project file or it cannot be read." & vbCrLf & vbCrLf & ex.Message, App.AW.AppName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                If App.AW.CurrentDocument IsNot Nothing Then ShowView(shown)
+                Return False
+            End Try
             RefreshRecentFiles()
-            ShowView(FirstProjectView())
-            UpdateUI()
+            ShowDocument()
             Return True
         End Function
+
+        ''' <summary>Shows the current document (new, opened or recovered) on the first step after the start page.</summary>
+        Public Sub ShowDocument()
+            ShowView(FirstProjectView())
+            UpdateUI()
+        End Sub
 
         ''' <summary>The step a new or opened project starts on: the first one after the start page that can be shown (wherever the window was).</summary>
         Private Function FirstProjectView() As IViewInterface

@@ -1,9 +1,10 @@
 Namespace Belderio.CAD.Application
 
     ''' <summary>
-    ''' The view buttons of the main window: Plan View goes back to the last drawing view shown, the
-    ''' data views show the building and manifold grids, and Analysis lists the render views of the
-    ''' drawing view shown, each switched on or off by a click.
+    ''' The view buttons of the main window: Plan View, 3D View and Split View go back to the last
+    ''' drawing view shown with its plan, its 3D view or both; the data views show the building and
+    ''' manifold grids, and Analysis lists the render views of the drawing view shown, each switched
+    ''' on or off by a click.
     ''' </summary>
     Partial Public Class Desktop
 
@@ -26,8 +27,28 @@ Namespace Belderio.CAD.Application
             If view IsNot Nothing AndAlso TypeOf view.Control Is IOperationHost Then m_LastDrawingView = view
         End Sub
 
+        ''' <summary>Plan View: the last drawing view, its plan alone.</summary>
         Private Sub PlanView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PlanViewButton.Click
-            If m_LastDrawingView IsNot Nothing Then ShowView(m_LastDrawingView)
+            ShowDrawingPanes(True, False)
+        End Sub
+
+        ''' <summary>3D View: the last drawing view, its 3D view alone.</summary>
+        Private Sub View3D_Click(ByVal sender As Object, ByVal e As EventArgs) Handles View3DButton.Click
+            ShowDrawingPanes(False, True)
+        End Sub
+
+        ''' <summary>Split View: the last drawing view, its plan and 3D view side by side.</summary>
+        Private Sub SplitView_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SplitViewButton.Click
+            ShowDrawingPanes(True, True)
+        End Sub
+
+        ''' <summary>Shows the last drawing view (when another view shows) with the panes asked for.</summary>
+        Private Sub ShowDrawingPanes(ByVal plan As Boolean, ByVal view3D As Boolean)
+            If m_LastDrawingView Is Nothing Then Exit Sub
+            If m_LastDrawingView IsNot m_CurrentView AndAlso Not ShowView(m_LastDrawingView) Then Exit Sub
+            Dim drawing = TryCast(m_LastDrawingView.Control, DrawingForm)
+            If drawing IsNot Nothing Then drawing.ShowPanes(plan, view3D)
+            RefreshAnalysisMenu()
         End Sub
 
         Private Sub BuildingData_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BuildingDataButton.Click
@@ -40,15 +61,20 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>
         ''' The Analysis menu again: a checked item per render view of the drawing view shown (checked
-        ''' while active); none without a drawing view.
+        ''' while active); none without a drawing view. The view buttons offer the panes that view does not show.
         ''' </summary>
         Public Sub RefreshAnalysisMenu()
             Me.ViewsButton.SubItems.Clear()
             Dim drawingView = TryCast(m_CurrentView, DrawingViewBase)
+            ' The view buttons offer the panes not shown: Split View shows once one pane shows alone.
+            Dim plan = drawingView Is Nothing OrElse drawingView.ShowsPlan, view3D = drawingView Is Nothing OrElse drawingView.Shows3D
+            Me.PlanViewButton.Visible = view3D
+            Me.View3DButton.Visible = plan
+            Me.SplitViewButton.Visible = Not (plan AndAlso view3D)
             Me.ViewsButton.Enabled = drawingView IsNot Nothing AndAlso drawingView.RenderingViews.Count > 0
             If drawingView Is Nothing Then Exit Sub
             For Each renderView As IRenderView In drawingView.RenderingViews
-                Dim item As New DevComponents.DotNetBar.ButtonItem With {.Text = renderView.Name, .Tag = renderView, .Checked = drawingView.ActiveRenderingViews.Contains(renderView)}
+                Dim item As New DevComponents.DotNetBar.ButtonItem With {.Text = renderView.Name, .Tag = renderView, .Checked = ActiveOfKind(drawingView, renderView) IsNot Nothing}
                 AddHandler item.Click, AddressOf AnalysisItem_Click
                 Me.ViewsButton.SubItems.Add(item)
             Next
@@ -58,14 +84,23 @@ Namespace Belderio.CAD.Application
             Dim drawingView = TryCast(m_CurrentView, DrawingViewBase)
             If drawingView Is Nothing Then Exit Sub
             Dim renderView = CType(CType(sender, DevComponents.DotNetBar.BaseItem).Tag, IRenderView)
-            If drawingView.ActiveRenderingViews.Contains(renderView) Then
-                drawingView.ActiveRenderingViews.Remove(renderView)
+            Dim active = ActiveOfKind(drawingView, renderView)
+            If active IsNot Nothing Then
+                drawingView.ActiveRenderingViews.Remove(active)
             Else
                 drawingView.ActiveRenderingViews.Add(renderView)
             End If
             drawingView.RefreshView()
             RefreshAnalysisMenu()
         End Sub
+
+        ''' <summary>
+        ''' The active render view of renderView's kind, or Nothing: a step may make its render views
+        ''' anew each time they are listed, so they are told apart by kind.
+        ''' </summary>
+        Private Shared Function ActiveOfKind(ByVal drawingView As DrawingViewBase, ByVal renderView As IRenderView) As IRenderView
+            Return drawingView.ActiveRenderingViews.Cast(Of IRenderView)().FirstOrDefault(Function(v) v.GetType() Is renderView.GetType())
+        End Function
     End Class
 
 End Namespace

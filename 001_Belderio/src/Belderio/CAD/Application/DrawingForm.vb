@@ -182,6 +182,37 @@ Namespace Belderio.CAD.Application
 #End Region
 
 #Region "Error list"
+        Private m_ShowsPlan As Boolean = True
+        Private m_Shows3D As Boolean = True
+
+        ''' <summary>
+        ''' Shows the plan (the drawing with its tabs and scroll bars), the 3D view, or both side by
+        ''' side (as the viewport first shows): the 3D view fills the viewport when it shows alone.
+        ''' </summary>
+        Public Sub ShowPanes(ByVal plan As Boolean, ByVal view3D As Boolean)
+            m_ShowsPlan = plan
+            m_Shows3D = view3D
+            DockSite9.Visible = plan
+            DockSite2.Visible = view3D
+            DockSite2.Dock = If(plan, DockStyle.Right, DockStyle.Fill)
+            ' The filling site is docked last, in what the others leave.
+            If plan Then DockSite9.BringToFront() Else DockSite2.BringToFront()
+        End Sub
+
+        ''' <summary>Whether the plan shows.</summary>
+        Public ReadOnly Property ShowsPlan As Boolean
+            Get
+                Return m_ShowsPlan
+            End Get
+        End Property
+
+        ''' <summary>Whether the 3D view shows.</summary>
+        Public ReadOnly Property Shows3D As Boolean
+            Get
+                Return m_Shows3D
+            End Get
+        End Property
+
         ''' <summary>
         ''' Fills the Errors/Warnings list with a row per design error of the workspace: the icon of
         ''' its severity with its name, the name of the entity it concerns, that entity's floorplan and

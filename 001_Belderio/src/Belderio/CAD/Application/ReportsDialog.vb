@@ -124,7 +124,13 @@ Namespace Belderio.CAD.Application
             If SelectedReport Is Nothing Then Exit Sub
             Dim laidOut = ReportOutput.Run(SelectedReport)
             Using job = ReportOutput.CreatePrintDocument(laidOut), dialog As New PrintDialog With {.Document = job, .UseEXDialog = True}
-                If dialog.ShowDialog(Me) = DialogResult.OK Then job.Print()
+                If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                Try
+                    job.Print()
+                Catch ex As Exception When TypeOf ex Is Printing.InvalidPrinterException OrElse TypeOf ex Is ComponentModel.Win32Exception
+                    ' No printer, or the printer refused the job: the report can still be saved as PDF.
+                    MessageBox.Show(Me, "The report could not be printed: " & ex.Message, App.AW.AppName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                End Try
             End Using
         End Sub
 

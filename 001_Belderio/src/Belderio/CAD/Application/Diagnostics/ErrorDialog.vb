@@ -41,7 +41,7 @@ Namespace Belderio.CAD.Application.Diagnostics
 
             Me.Controls.AddRange(New Control() {m_MessageLabel, m_DetailsBox, m_CopyButton, m_ContinueButton, m_QuitButton})
             Me.AcceptButton = m_ContinueButton
-            Me.CancelButton = m_QuitButton
+            Me.CancelButton = m_ContinueButton
             AddHandler m_CopyButton.Click, AddressOf CopyButton_Click
         End Sub
 
