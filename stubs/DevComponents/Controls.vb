@@ -79,6 +79,19 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
+        Protected Overrides Sub OnPaintBackground(e As PaintEventArgs)
+            MyBase.OnPaintBackground(e)
+            ' A style set transparent shows the colour of the panel it stands in.
+            Dim behind = TryCast(Parent, PanelEx)
+            Dim own = Style.BackColor1.GetColor()
+            If behind Is Nothing OrElse own.IsEmpty OrElse own.A > 0 Then Return
+            Dim shown = behind.Style.BackColor1.GetColor()
+            If shown.IsEmpty OrElse shown.A = 0 Then Return
+            Using b As New SolidBrush(shown)
+                e.Graphics.FillRectangle(b, ClientRectangle)
+            End Using
+        End Sub
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             Style.Paint(e.Graphics, ClientRectangle, Text, Font, ForeColor)
             MyBase.OnPaint(e)

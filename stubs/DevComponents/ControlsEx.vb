@@ -234,7 +234,12 @@ Namespace DevComponents.DotNetBar.Controls
                 Return
             End If
             ' A radio button look: a round glyph and the text.
-            pevent.Graphics.Clear(If(BackColor.A = 0 AndAlso Parent IsNot Nothing, Parent.BackColor, BackColor))
+            ' A transparent box shows the colour of the first parent that has one.
+            Dim behind As Control = Me
+            While behind.Parent IsNot Nothing AndAlso behind.BackColor.A = 0
+                behind = behind.Parent
+            End While
+            pevent.Graphics.Clear(If(behind.BackColor.A = 0, SystemColors.Control, behind.BackColor))
             Dim size = RadioButtonRenderer.GetGlyphSize(pevent.Graphics, VisualStyles.RadioButtonState.UncheckedNormal)
             Dim y = (Height - size.Height) \ 2
             RadioButtonRenderer.DrawRadioButton(pevent.Graphics, New Point(0, y), If(Checked, If(Enabled, VisualStyles.RadioButtonState.CheckedNormal, VisualStyles.RadioButtonState.CheckedDisabled), If(Enabled, VisualStyles.RadioButtonState.UncheckedNormal, VisualStyles.RadioButtonState.UncheckedDisabled)))
@@ -342,6 +347,40 @@ Namespace DevComponents.DotNetBar.Controls
         Inherits ListView
         Public Property Border As New ElementStyle
         Public Property DisabledBackColor As Color = Color.Empty
+
+        Public Sub New()
+            OwnerDraw = True
+        End Sub
+
+        Protected Overrides Sub OnDrawColumnHeader(e As DrawListViewColumnHeaderEventArgs)
+            e.DrawDefault = True
+        End Sub
+
+        Protected Overrides Sub OnDrawItem(e As DrawListViewItemEventArgs)
+            e.DrawDefault = View <> View.Details
+        End Sub
+
+        ''' <summary>
+        ''' A row's first cell shows its icon, and its text only where the column leaves room for it
+        ''' after the icon (a narrow icon column shows the icon alone); the other cells as usual.
+        ''' </summary>
+        Protected Overrides Sub OnDrawSubItem(e As DrawListViewSubItemEventArgs)
+            Dim images = SmallImageList
+            If e.ColumnIndex > 0 OrElse images Is Nothing Then
+                e.DrawDefault = True
+                Return
+            End If
+            Dim selected = e.Item.Selected
+            Using b As New SolidBrush(If(selected, SystemColors.Highlight, BackColor))
+                e.Graphics.FillRectangle(b, e.Bounds)
+            End Using
+            Dim index = If(String.IsNullOrEmpty(e.Item.ImageKey), e.Item.ImageIndex, images.Images.IndexOfKey(e.Item.ImageKey))
+            If index >= 0 AndAlso index < images.Images.Count Then e.Graphics.DrawImage(images.Images(index), e.Bounds.X + 2, e.Bounds.Y + (e.Bounds.Height - images.ImageSize.Height) \ 2, images.ImageSize.Width, images.ImageSize.Height)
+            Dim textBounds As New Rectangle(e.Bounds.X + images.ImageSize.Width + 4, e.Bounds.Y, e.Bounds.Width - images.ImageSize.Width - 4, e.Bounds.Height)
+            If TextRenderer.MeasureText(e.Item.Text, Font).Width <= textBounds.Width Then
+                TextRenderer.DrawText(e.Graphics, e.Item.Text, Font, textBounds, If(selected, SystemColors.HighlightText, ForeColor), TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
+            End If
+        End Sub
     End Class
 
     ''' <summary>Arguments of BeforeCellPaint: the cell about to be painted.</summary>

@@ -677,7 +677,8 @@ Namespace DevComponents.DotNetBar
 
         Protected Overrides Sub ApplyTo(v As ToolStripItem)
             MyBase.ApplyTo(v)
-            v.Text = Markup.PlainText(Text)
+            ' A label shows "&" itself (a ToolStrip item would take it as a mnemonic).
+            v.Text = Markup.PlainText(Text).Replace("&", "&&")
             If Not BackColor.IsEmpty Then v.BackColor = BackColor
             If Not ForeColor.IsEmpty Then v.ForeColor = ForeColor
             If Font IsNot Nothing Then v.Font = Font
