@@ -50,11 +50,11 @@ Namespace Library
 
         <Fact>
         Public Sub ItemTablesMergeSpanCellsAndStandSideBySideInABuiltReport()
-            Dim spans As Boolean, bold As Boolean
+            Dim spans As Boolean, bold As Boolean() = Nothing
             Assert.Equal({"Location", "Ottawa, ON", ""}, ItemTableReport.RowLayout("Location:".TrimEnd(":"c), ItemTableReport.SpanMarker, "Ottawa, ON", spans, bold))
             Assert.True(spans)
-            Assert.Equal({"Panel Type:", "Slab", ""}, ItemTableReport.RowLayout("<b>Panel Type:</b>", "Slab", "", spans, bold))
-            Assert.True(bold)
+            Assert.Equal({"Panel Type:", "Heating", ""}, ItemTableReport.RowLayout("<b>Panel Type:</b>", "<b>Heating</b>", "", spans, bold))
+            Assert.Equal({True, True, False}, bold)
             Assert.False(spans)
 
             Dim left As New ItemTableReport(1.0F, 1.0F, 0.5F)

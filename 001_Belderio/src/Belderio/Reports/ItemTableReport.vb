@@ -31,7 +31,7 @@ Namespace Belderio.Reports
     ''' <summary>
     ''' A three-column table of named values (Name, Value, Units) filled through ReportItems.
     ''' A value or units text of "&lt;SPAN&gt;" lets the other one run across both columns, and a
-    ''' name written in &lt;b&gt;...&lt;/b&gt; prints bold.
+    ''' cell written in &lt;b&gt;...&lt;/b&gt; prints bold (other markup is not printed).
     ''' </summary>
     Public Class ItemTableReport
         Inherits TableReport
@@ -75,11 +75,10 @@ Namespace Belderio.Reports
         End Function
 
         ''' <summary>
-        ''' How a row is printed: the texts of the name, value and units cells, and whether the
-        ''' value cell runs across the units column.
+        ''' How a row is printed: the texts of the name, value and units cells without their markup,
+        ''' which of them are bold, and whether the value cell runs across the units column.
         ''' </summary>
-        Public Shared Function RowLayout(name As String, value As String, units As String, ByRef spansUnits As Boolean, ByRef bold As Boolean) As String()
-            Dim plainName = PlainText(name, bold)
+        Public Shared Function RowLayout(name As String, value As String, units As String, ByRef spansUnits As Boolean, ByRef bold As Boolean()) As String()
             spansUnits = False
             If String.Equals(units, SpanMarker, StringComparison.OrdinalIgnoreCase) Then
                 spansUnits = True
@@ -89,15 +88,22 @@ Namespace Belderio.Reports
                 value = units
                 units = String.Empty
             End If
-            Return New String() {plainName, If(value, String.Empty), If(units, String.Empty)}
+            Dim texts = {name, value, units}
+            bold = New Boolean(2) {}
+            For i = 0 To 2
+                texts(i) = PlainText(texts(i), bold(i))
+            Next
+            Return texts
         End Function
 
         Protected Overrides Sub ArrangeRow(texts As String(), widths As Single(), fonts As Font(), shown As Boolean())
             If texts.Length <> 3 Then Return
-            Dim spans As Boolean, bold As Boolean
+            Dim spans As Boolean, bold As Boolean() = Nothing
             Dim laid = RowLayout(texts(0), texts(1), texts(2), spans, bold)
             Array.Copy(laid, texts, 3)
-            If bold Then fonts(0) = New Font(fonts(0), FontStyle.Bold)
+            For i = 0 To 2
+                If bold(i) Then fonts(i) = New Font(fonts(i), FontStyle.Bold)
+            Next
             If spans Then
                 widths(1) += widths(2)
                 shown(2) = False
@@ -111,16 +117,16 @@ Namespace Belderio.Reports
             If boxes.Count <> 3 Then Return report
             Dim nameBox = boxes(0), valueBox = boxes(1), unitsBox = boxes(2)
             Dim valueWidth = valueBox.Width
-            Dim regularFont = nameBox.Font
-            Dim boldFont As New Font(regularFont, FontStyle.Bold)
+            Dim regularFonts = boxes.Select(Function(b) b.Font).ToArray()
+            Dim boldFonts = regularFonts.Select(Function(f) New Font(f, FontStyle.Bold)).ToArray()
             AddHandler detail.Format,
                 Sub(sender, e)
-                    Dim spans As Boolean, bold As Boolean
+                    Dim spans As Boolean, bold As Boolean() = Nothing
                     Dim texts = RowLayout(nameBox.Text, valueBox.Text, unitsBox.Text, spans, bold)
-                    nameBox.Text = texts(0)
-                    nameBox.Font = If(bold, boldFont, regularFont)
-                    valueBox.Text = texts(1)
-                    unitsBox.Text = texts(2)
+                    For i = 0 To 2
+                        boxes(i).Text = texts(i)
+                        boxes(i).Font = If(bold(i), boldFonts(i), regularFonts(i))
+                    Next
                     valueBox.Width = If(spans, valueWidth + unitsBox.Width, valueWidth)
                     unitsBox.Visible = Not spans
                 End Sub

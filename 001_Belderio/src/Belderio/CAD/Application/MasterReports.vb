@@ -106,8 +106,20 @@ Namespace Belderio.CAD.Application
 #End Region
 
 #Region "Page header and footer"
+        ''' <summary>The height in inches of a line of the footer's texts (7 pt and less).</summary>
+        Private Const FooterLineHeight As Single = 0.13!
+
         Private Sub MasterReportBase_ReportStart(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ReportStart
             m_PageNumber = 0
+            ' A label does not grow, so the footer's texts stand one under the other, each as high as
+            ' its lines, and the footer as high as they are.
+            Dim top As Single = 0
+            For Each pair In {(LegendLabel, Legend), (DisclaimerLabel, Disclaimer & GeneralDisclaimer), (PageFooterLabel, AdditionalFooter & " ")}
+                pair.Item1.Top = top
+                pair.Item1.Height = If(String.IsNullOrEmpty(pair.Item2), 0, pair.Item2.Split({vbCrLf, vbLf}, StringSplitOptions.None).Length * FooterLineHeight)
+                top += pair.Item1.Height
+            Next
+            PageFooter.Height = Math.Max(top, 0.2!)
             If Not ShowWhenInTrialMode AndAlso App.AW.Info.IsTrial Then
                 For Each s As Section In Sections
                     If s IsNot PageHeader AndAlso s IsNot PageFooter Then s.Visible = False

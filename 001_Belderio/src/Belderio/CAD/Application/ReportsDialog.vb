@@ -114,7 +114,8 @@ Namespace Belderio.CAD.Application
         Private Sub Preview()
             If SelectedReport Is Nothing Then Exit Sub
             Dim laidOut = ReportOutput.Run(SelectedReport)
-            Using form As New Form With {.Text = SelectedReport.Name, .WindowState = FormWindowState.Maximized}
+            ' The screen's size too, where no window manager maximizes the window.
+            Using form As New Form With {.Text = SelectedReport.Name, .Bounds = Screen.FromControl(Me).WorkingArea, .WindowState = FormWindowState.Maximized}
                 form.Controls.Add(New DataDynamics.ActiveReports.Viewer.Viewer With {.Dock = DockStyle.Fill, .Document = laidOut.Document})
                 form.ShowDialog(Me)
             End Using

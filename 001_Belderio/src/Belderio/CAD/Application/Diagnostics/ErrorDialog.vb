@@ -2,7 +2,8 @@ Namespace Belderio.CAD.Application.Diagnostics
 
     ''' <summary>
     ''' Tells the user an unexpected error happened, with its details to copy for support. The user
-    ''' chooses to go on (Retry) or to quit (Abort); where going on is not offered only Abort is shown.
+    ''' chooses to go on (Retry, also Escape) or to quit (Abort); where going on is not offered only
+    ''' Abort is shown.
     ''' </summary>
     Public Class ErrorDialog
         Inherits System.Windows.Forms.Form
@@ -66,7 +67,10 @@ Namespace Belderio.CAD.Application.Diagnostics
             m_MessageLabel.Text = "An unexpected error has occurred: " & If(ex Is Nothing, "(no details)", ex.Message)
             m_DetailsBox.Text = Describe(ex)
             m_ContinueButton.Visible = allowContinue
-            If Not allowContinue Then Me.AcceptButton = m_QuitButton
+            If Not allowContinue Then
+                Me.AcceptButton = m_QuitButton
+                Me.CancelButton = m_QuitButton
+            End If
         End Sub
 
         ''' <summary>Type, message and stack trace of ex and of each of its inner exceptions.</summary>
