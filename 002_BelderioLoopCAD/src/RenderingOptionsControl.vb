@@ -52,7 +52,7 @@ Public Class RenderingOptionsControl
         ' A DWG background updates its colors through the viewport; other types are only flagged
         ' to rebuild on the next refresh.
         If  App.AW.CurrentDocument.CurrentDrawing.BackgroundSettings.BackgroundType = BackgroundType.DWG Then
-             App.AW.CurrentDrawingViewport.BackgroundDWG.UpdateColorSettings
+             App.AW.CurrentDrawingViewport.BackgroundDWG?.UpdateColorSettings
         Else
             App.AW.CurrentDocument.CurrentDrawing.BackgroundSettings.ForceRefresh = True
         End If

@@ -333,6 +333,7 @@ Namespace Application
         Public Sub Error_dialog_shows_every_inner_exception_and_offers_continue_only_when_allowed()
             Dim ex As New InvalidOperationException("outer", New IOException("inner cause"))
             Using dlg As New Diagnostics.ErrorDialog
+                Assert.Equal(DialogResult.Retry, CType(dlg.CancelButton, Button).DialogResult)
                 dlg.Prepare(ex, False)
                 Assert.Contains("System.InvalidOperationException: outer", dlg.Details)
                 Assert.Contains("System.IO.IOException: inner cause", dlg.Details)

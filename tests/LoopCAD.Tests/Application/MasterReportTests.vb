@@ -82,6 +82,17 @@ Namespace Application
         End Sub
 
         <Fact>
+        Public Sub Footer_texts_of_several_lines_stand_one_under_the_other()
+            Dim report As New TallRowsReport(New CADDocument, 1) With {.Legend = "L1" & vbCrLf & "L2" & vbCrLf & "L3", .Disclaimer = "D1", .AdditionalFooter = "F1" & vbCrLf & "F2"}
+            report.Run()
+            Dim texts = report.Document.Pages(0).Items.OfType(Of TextItem)().ToList()
+            Dim ys = {"L1", "L2", "L3", "D1", "F1", "F2"}.Select(Function(t) texts.Single(Function(i) i.Text.StartsWith(t)).Y).ToList()
+            For i = 1 To ys.Count - 1
+                Assert.True(ys(i) > ys(i - 1) + 0.05, String.Join(", ", ys))
+            Next
+        End Sub
+
+        <Fact>
         Public Sub Reports_print_every_page_in_order_and_save_as_pdf_and_only_enabled_ones_are_listed()
             Dim item As New TallRowsItem
             Dim none As New TallRowsItem With {.Rows = 0}

@@ -24,6 +24,11 @@ Namespace Belderio.CAD.Application
             Return MessageBox.Show(Me, "Save changes to " & name & "?", App.AW.AppName, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
         End Function
 
+        ''' <summary>Tells the user something: a file refused, a part the licence does not offer.</summary>
+        Public Overridable Sub ShowMessage(ByVal text As String, ByVal icon As MessageBoxIcon)
+            MessageBox.Show(Me, text, App.AW.AppName, MessageBoxButtons.OK, icon)
+        End Sub
+
         ''' <summary>The file to save to, asked of the user; Nothing when cancelled.</summary>
         Protected Overridable Function AskSaveFileName(ByVal document As CADDocument) As String
             Using dialog As New SaveFileDialog With {.Filter = ProjectFileFilter, .DefaultExt = "htg", .InitialDirectory = App.AW.Settings.DefaultProjectPath}
@@ -88,7 +93,7 @@ Namespace Belderio.CAD.Application
             Try
                 App.AW.OpenDocument(fileName)
             Catch ex As Exception
-                MessageBox.Show(Me, Path.GetFileName(fileName) & " cannot be opened: it is not a project file or it cannot be read." & vbCrLf & vbCrLf & ex.Message, App.AW.AppName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                ShowMessage(Path.GetFileName(fileName) & " cannot be opened: it is not a project file or it cannot be read." & vbCrLf & vbCrLf & ex.Message, MessageBoxIcon.Exclamation)
                 If App.AW.CurrentDocument IsNot Nothing Then ShowView(shown)
                 Return False
             End Try

@@ -3,8 +3,9 @@ Imports Belderio.CAD.Document
 Namespace Belderio.CAD.Application
 
     ''' <summary>
-    ''' Shows the current floorplan's background (DWG or image) settings in a dialog; OK keeps the
-    ''' changes as one undo step, Cancel puts the settings back as they were.
+    ''' Shows the current floorplan's background (DWG or image) settings in a dialog, where Load
+    ''' Drawing... puts a drawing file in; OK keeps the changes as one undo step, Cancel puts the
+    ''' settings back as they were.
     ''' </summary>
     Public Class ShowBackGroundSettingsCommand
         Inherits CommandBase
@@ -29,8 +30,11 @@ Namespace Belderio.CAD.Application
                 Dim buttons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .FlowDirection = FlowDirection.RightToLeft, .Height = 36}
                 Dim cancelButton As New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
                 Dim okButton As New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
+                Dim loadButton As New Button With {.Text = "Load Drawing...", .AutoSize = True}
+                AddHandler loadButton.Click, Sub() LoadDrawing(dialog, grid)
                 buttons.Controls.Add(cancelButton)
                 buttons.Controls.Add(okButton)
+                buttons.Controls.Add(loadButton)
                 dialog.Controls.Add(grid)
                 dialog.Controls.Add(buttons)
                 dialog.AcceptButton = okButton
@@ -46,6 +50,27 @@ Namespace Belderio.CAD.Application
                 End If
             End Using
             If App.AW.MainForm IsNot Nothing AndAlso App.AW.MainForm.CurrentView IsNot Nothing Then App.AW.MainForm.CurrentView.RefreshView()
+        End Sub
+
+        ''' <summary>
+        ''' Load Drawing...: a drawing file the user picks becomes the floorplan's background, placed
+        ''' by the drawing view shown (where the licence allows background drawings); a file that is
+        ''' no drawing is refused with a message.
+        ''' </summary>
+        Private Shared Sub LoadDrawing(ByVal owner As Form, ByVal grid As PropertyGrid)
+            Dim viewport = App.AW.CurrentDrawingViewport
+            If viewport Is Nothing Then Exit Sub
+            Using pick As New OpenFileDialog With {.Filter = "Drawings (*.dwg)|*.dwg|All Files (*.*)|*.*", .Title = "Background Drawing"}
+                If pick.ShowDialog(owner) <> DialogResult.OK Then Exit Sub
+                Dim background = viewport.BackgroundDWG
+                If background Is Nothing Then Exit Sub
+                Try
+                    background.SetNewBackgroundDrawing(pick.FileName)
+                Catch ex As IO.InvalidDataException
+                    MessageBox.Show(owner, ex.Message, App.AW.AppName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                End Try
+                grid.Refresh()
+            End Using
         End Sub
     End Class
 
