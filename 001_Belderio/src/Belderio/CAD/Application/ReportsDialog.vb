@@ -114,7 +114,8 @@ Namespace Belderio.CAD.Application
         Private Sub Preview()
             If SelectedReport Is Nothing Then Exit Sub
             Dim laidOut = ReportOutput.Run(SelectedReport)
-            Using form As New Form With {.Text = SelectedReport.Name, .WindowState = FormWindowState.Maximized}
+            ' The screen's size too, where no window manager maximizes the window.
+            Using form As New Form With {.Text = SelectedReport.Name, .Bounds = Screen.FromControl(Me).WorkingArea, .WindowState = FormWindowState.Maximized}
                 form.Controls.Add(New DataDynamics.ActiveReports.Viewer.Viewer With {.Dock = DockStyle.Fill, .Document = laidOut.Document})
                 form.ShowDialog(Me)
             End Using
@@ -124,7 +125,13 @@ Namespace Belderio.CAD.Application
             If SelectedReport Is Nothing Then Exit Sub
             Dim laidOut = ReportOutput.Run(SelectedReport)
             Using job = ReportOutput.CreatePrintDocument(laidOut), dialog As New PrintDialog With {.Document = job, .UseEXDialog = True}
-                If dialog.ShowDialog(Me) = DialogResult.OK Then job.Print()
+                If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                Try
+                    job.Print()
+                Catch ex As Exception When TypeOf ex Is Printing.InvalidPrinterException OrElse TypeOf ex Is ComponentModel.Win32Exception
+                    ' No printer, or the printer refused the job: the report can still be saved as PDF.
+                    MessageBox.Show(Me, "The report could not be printed: " & ex.Message, App.AW.AppName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                End Try
             End Using
         End Sub
 
