@@ -40,6 +40,8 @@ Namespace My
                 End Try
                 If (ShowSplash) Then X.ShowSplash()
                 CAD.Application.App.ApplicationWorkspace = CAD.Application.ApplicationWorkspaceClass.Instance()
+                ' The test commands and diagnostics are shown only when LoopCAD.exe.config turns prototype mode on.
+                CAD.Application.App.ApplicationWorkspace.PrototypeMode = My.Settings.PrototypeMode
                 CAD.Application.App.ApplicationWorkspace.LoadMainAddon(addOn)
                 My.Application.Log.DefaultFileLogWriter.TraceOutputOptions = TraceOptions.DateTime
                 Try

@@ -79,6 +79,15 @@ Namespace My
                 Return CType(Me("NewsFeedEndpointAddress"),String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public ReadOnly Property PrototypeMode() As Boolean
+            Get
+                Return CType(Me("PrototypeMode"),Boolean)
+            End Get
+        End Property
     End Class
 End Namespace
 
