@@ -10,6 +10,16 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' prototype mode the test commands there too.
     ''' </summary>
     Protected Overridable Sub AddMenuCommands(sites As MenuSites)
+        sites.ToolsMenu.AddCommand(New Commercial.ResidentialCommercialConversionCommand)
+        sites.ToolsMenu.AddCommand(New ConvertRadiantToSnowMeltCommand)
+        sites.ToolsMenu.AddCommand(New ConvertSnowMeltToHeatingCommand)
+        sites.ToolsMenu.AddCommand(New RadiantCoolingCalculatorCommand)
+        sites.ToolsMenu.AddCommand(New RadiantHeatingCalculatorCommand)
+        sites.ToolsMenu.AddCommand(New PanelStructureSummaryCommand)
+        sites.ToolsMenu.AddCommand(New DocumentDefaultsReportCommand)
+        For Each source In {Belderio.HeatLoss.ManualJ.ClimateData2014.Source, Belderio.HeatLoss.CSA2012.CSA2012Data.Source, Belderio.HeatLoss.ASHRAE.ClimateData.Source}
+            sites.ToolsMenu.AddCommand(New ShowLocationsDialogCommand(source))
+        Next
         sites.ToolsMenu.AddCommand(New OpenFromTemplateCommand)
         sites.ToolsMenu.AddCommand(New ShowCalculationMethodsDialogCommand)
         sites.ToolsMenu.AddCommand(New ReEnableAutoCalculationsCommand)
@@ -20,9 +30,39 @@ Partial Public MustInherit Class LoopCADAddOnBase
         sites.EditMenu.AddCommand(New CircuitEntryReAttachCommand)
 
         sites.AdvancedMenu.AddCommand(New GeneratePriceFileReport)
+        sites.AdvancedMenu.AddCommand(New ExportPriceListCommand)
+        sites.AdvancedMenu.AddCommand(New RetrieveNewerPriceListCommand)
+        sites.AdvancedMenu.AddCommand(New ExportComponentsToClipboardCommand)
+        sites.AdvancedMenu.AddCommand(New ImportPanelStructuresCommand(Info.Title))
+        sites.AdvancedMenu.AddCommand(New ExportPanelStructuresCommand(Info.Title))
         If App.AW.PrototypeMode Then
             sites.AdvancedMenu.AddCommand(New TestDocumentURLsCommand)
             sites.AdvancedMenu.AddCommand(New TestProjectSearch)
+        End If
+
+        sites.FileMenu.AddCommand(New ProjectTemplates.SaveAsTemplateCommand)
+
+        ' The Testing menu holds the test commands and diagnostic windows only in prototype mode.
+        If App.AW.PrototypeMode Then
+            sites.TestingMenu.AddCommand(New TestPanelTempsCommand)
+            sites.TestingMenu.AddCommand(New TestShowProductPicturesPath)
+            sites.TestingMenu.AddCommand(New TestKHValuesCommand)
+            sites.TestingMenu.AddCommand(New TestManifoldHeadlossCommand)
+            sites.TestingMenu.AddCommand(New TestBranchesCommand)
+            sites.TestingMenu.AddCommand(New TestJoistSRCommand)
+            sites.TestingMenu.AddCommand(New TestCSA2012BasementRoom)
+            sites.TestingMenu.AddCommand(New TestCSA2012BasementWhole)
+            sites.TestingMenu.AddCommand(New CSA2012SlabWholeCommand)
+            sites.TestingMenu.AddCommand(New TestCSAValidationCommand)
+            sites.TestingMenu.AddCommand(New TestCircuitImportCommand)
+            sites.TestingMenu.AddCommand(New TestFVMCommand)
+            sites.TestingMenu.AddCommand(New TestRoomAdditionCommand)
+            sites.TestingMenu.AddCommand(New DebugRoomWaterTempCommand)
+            sites.TestingMenu.AddCommand(New TestSRFittingsCommands.SRFittingsOutputFullCommand)
+            sites.TestingMenu.AddCommand(New TestSRFittingsCommands.SRFittingsOutputNoneOnlyCommand)
+            sites.TestingMenu.AddCommand(New TestSRFittingsCommands.SRFittingsOutputFittingsOnlyCommand)
+            sites.TestingMenu.AddCommand(New ShowFloatingDiagnosticWindow)
+            sites.TestingMenu.AddCommand(New TestMatListSelectionsCommand)
         End If
     End Sub
 #End Region

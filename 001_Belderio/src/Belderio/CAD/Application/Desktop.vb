@@ -139,7 +139,8 @@ Namespace Belderio.CAD.Application
         Public Sub New()
             InitializeComponent()
             m_MenuSites = New MenuSites(New MenuSite(Me.ToolBar.Items), New MenuSite(Me.ToolsMenuButton.SubItems),
-                                        New MenuSite(Me.EditMenu.SubItems), New MenuSite(Me.AdvancedButton.SubItems))
+                                        New MenuSite(Me.EditMenu.SubItems), New MenuSite(Me.AdvancedButton.SubItems),
+                                        New MenuSite(Me.FileMenu.SubItems, Me.ExportButton), New MenuSite(Me.TestingMenu.SubItems))
             ' The designer's placeholder steps and recent file are replaced by the views the add-on
             ' adds and the files of the settings.
             Me.StepListPanel.Items.Clear()
@@ -167,6 +168,8 @@ Namespace Belderio.CAD.Application
                 Me.Text = App.AW.AppName
                 App.AW.MainAddOn.Start()
             End If
+            ' The Testing menu shows only when it holds commands (the test commands of prototype mode).
+            Me.TestingMenu.Visible = Me.TestingMenu.SubItems.Count > 0
             ' A project named on the command line is opened at once.
             If App.AW.CommandLine <> "" AndAlso IO.File.Exists(App.AW.CommandLine) Then OpenDocument(App.AW.CommandLine)
             If m_CurrentView Is Nothing Then

@@ -207,11 +207,18 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_Items As SubItemsCollection
         Private ReadOnly m_Named As New Dictionary(Of String, MenuItemBase)
         Private ReadOnly m_Commands As New Dictionary(Of ICommand, BaseItem)
+        Private ReadOnly m_InsertBefore As BaseItem
 #End Region
 
         ''' <summary>A site showing its entries in items.</summary>
         Public Sub New(ByVal items As SubItemsCollection)
             m_Items = items
+        End Sub
+
+        ''' <summary>A site showing its commands in items, before the item insertBefore.</summary>
+        Public Sub New(ByVal items As SubItemsCollection, ByVal insertBefore As BaseItem)
+            m_Items = items
+            m_InsertBefore = insertBefore
         End Sub
 
         ''' <summary>The items shown at the site.</summary>
@@ -226,7 +233,7 @@ Namespace Belderio.CAD.Application
             If m_Commands.ContainsKey(command) Then Exit Sub
             Dim item As BaseItem = New CommandMenuItem(command).Control
             m_Commands.Add(command, item)
-            m_Items.Add(item)
+            If m_InsertBefore IsNot Nothing Then m_Items.Insert(m_Items.IndexOf(m_InsertBefore), item) Else m_Items.Add(item)
         End Sub
 
         ''' <summary>Adds a button for each command.</summary>
@@ -301,6 +308,8 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_ToolsMenu As MenuSite
         Private ReadOnly m_EditMenu As MenuSite
         Private ReadOnly m_AdvancedMenu As MenuSite
+        Private ReadOnly m_FileMenu As MenuSite
+        Private ReadOnly m_TestingMenu As MenuSite
 
         Public Sub New(ByVal toolBar As MenuSite, ByVal toolsMenu As MenuSite, ByVal editMenu As MenuSite, ByVal advancedMenu As MenuSite)
             m_ToolBar = toolBar
@@ -308,6 +317,27 @@ Namespace Belderio.CAD.Application
             m_EditMenu = editMenu
             m_AdvancedMenu = advancedMenu
         End Sub
+
+        ''' <summary>The sites with the File menu and the Testing menu too.</summary>
+        Public Sub New(ByVal toolBar As MenuSite, ByVal toolsMenu As MenuSite, ByVal editMenu As MenuSite, ByVal advancedMenu As MenuSite, ByVal fileMenu As MenuSite, ByVal testingMenu As MenuSite)
+            Me.New(toolBar, toolsMenu, editMenu, advancedMenu)
+            m_FileMenu = fileMenu
+            m_TestingMenu = testingMenu
+        End Sub
+
+        ''' <summary>The File menu (its commands go before Export).</summary>
+        Public ReadOnly Property FileMenu As MenuSite
+            Get
+                Return m_FileMenu
+            End Get
+        End Property
+
+        ''' <summary>The Testing menu: the test commands of prototype mode.</summary>
+        Public ReadOnly Property TestingMenu As MenuSite
+            Get
+                Return m_TestingMenu
+            End Get
+        End Property
 
         ''' <summary>The main tool bar.</summary>
         Public ReadOnly Property ToolBar As MenuSite
@@ -339,15 +369,15 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>Brings the buttons of every site up to date with their commands (RefreshCommands).</summary>
         Public Sub RefreshCommands()
-            For Each site In {m_ToolBar, m_ToolsMenu, m_EditMenu, m_AdvancedMenu}
-                site.RefreshCommands()
+            For Each site In {m_ToolBar, m_ToolsMenu, m_EditMenu, m_AdvancedMenu, m_FileMenu, m_TestingMenu}
+                If site IsNot Nothing Then site.RefreshCommands()
             Next
         End Sub
     End Class
 
     Partial Public Class Desktop
         ''' <summary>A menu that opens asks its commands whether they can run now.</summary>
-        Private Sub CommandMenu_PopupOpen(ByVal sender As Object, ByVal e As EventArgs) Handles EditMenu.PopupOpen, AdvancedButton.PopupOpen, ToolsMenuButton.PopupOpen
+        Private Sub CommandMenu_PopupOpen(ByVal sender As Object, ByVal e As EventArgs) Handles EditMenu.PopupOpen, AdvancedButton.PopupOpen, ToolsMenuButton.PopupOpen, FileMenu.PopupOpen, TestingMenu.PopupOpen
             m_MenuSites.RefreshCommands()
         End Sub
     End Class
