@@ -11,6 +11,8 @@ Public Class CircuitStep
 
     Public Sub New()
         Me.m_ToolPalettes.Add(New CircuitDrawingTools())
+        ' Supply/return piping (building source, pipes, valves) is drawn with the manifolds.
+        If LoopCADAddOnBase.Instance.IsSupplyReturnEnabled Then Me.m_ToolPalettes.Add(New SupplyReturnToolsPalette)
 
         ' Prototype mode adds extra palettes and diagnostic views here and in RenderingViews.
         If App.AW.PrototypeMode Then
@@ -53,6 +55,17 @@ Public Class CircuitStep
         Me.m_AdvancedTools.Add(New ReNumberCircuitsCommand())
         Me.m_AdvancedTools.Add(New CircuitDeleteUnconnectedCommand())
         Me.m_AdvancedTools.Add(New ResetPanelsCommand())
+        Me.m_AdvancedTools.Add(New CircuitRefilletAllCommand)
+        Me.m_AdvancedTools.Add(New StraightenCircuitsCommand)
+        Me.m_AdvancedTools.Add(New CountCircuitBendsCommand)
+        Me.m_AdvancedTools.Add(New CountCircuitJoistPenetrationsCommand)
+        Me.m_AdvancedTools.Add(New CopyCircuitsFromOtherFloorplan)
+        Me.m_AdvancedTools.Add(New SplitManifoldCommand)
+        Me.m_AdvancedTools.Add(New ResetManifoldDeltaTCommand)
+        Me.m_AdvancedTools.Add(New ResetLabelPositionCommand)
+        Me.m_AdvancedTools.Add(New ResetAllPropertiesCommand)
+        Me.m_AdvancedTools.Add(New ShowMultiTubeSpacingDialogCommand)
+        Me.m_AdvancedTools.Add(New CircuitMappingDialogCommand)
 
     End Sub
 

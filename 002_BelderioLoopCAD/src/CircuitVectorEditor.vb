@@ -427,7 +427,7 @@ Public Class CircuitVectorEditor
         popupItems.Add(New CircuitColorMenu())
 
         If circuitVector.Circuit.IsManifoldConnected Then
-            popupItems.Add(New ButtonCommand("Reverse Flow", Nothing, AddressOf OnReverseFlow))
+            popupItems.Add(New CircuitReverseFlowCommand(circuitVector.Circuit))
         End If
 
         popupItems.Add(New ButtonCommand("Move Section Below Panel", Nothing, AddressOf DoMoveSectionBelowFloor))

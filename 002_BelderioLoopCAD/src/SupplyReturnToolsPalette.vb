@@ -45,6 +45,11 @@ Public Class SupplyReturnToolsPalette
 			' A, B, C appear as C, B, A.
 			ResetSizingButton.SubItems.Insert(0, New ButtonCommand(New SetAllPipeToAutoSizeCommand(tubeFam, ConnectorSystemDomain.SupplyReturn)).Control)
 		Next
+		' The valve button asks its command at the click (the palette is made before any drawing view shows).
+		Dim valveCommand As New AddInlineValveCommand
+		Dim valveButton As New ButtonItem("AddInlineValve", valveCommand.Text) With {.ButtonStyle = eButtonStyle.ImageAndText, .ImagePaddingHorizontal = 25}
+		AddHandler valveButton.Click, Sub() If valveCommand.CanExecute() Then valveCommand.Execute()
+		PipeToolContainer.SubItems.Add(valveButton)
 	End Sub
 
 	Public Function CreateTubeFamilyAutoSizeCommands() As MenuItemCollection
