@@ -1,0 +1,101 @@
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Geometry
+Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
+
+Namespace CommandSites
+
+    ''' <summary>The program's commands where the started program puts them (issue 27's sites).</summary>
+    <Collection("Workspace")>
+    Public Class CommandSiteTests
+
+        Private Shared Function Texts(site As MenuSite) As List(Of String)
+            Return site.Items.Cast(Of DevComponents.DotNetBar.BaseItem)().Select(Function(i) i.Text).ToList()
+        End Function
+
+        <Fact>
+        Public Sub The_Testing_menu_lists_the_test_commands_only_in_prototype_mode()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            Try
+                aw.PrototypeMode = True
+                WithStartedProgram(Of NoSaveDesktop)(
+                    Sub(form, addOn)
+                        Dim testing = Texts(form.MenuSites.TestingMenu)
+                        Assert.Contains("Test Panel Temperatures", testing)
+                        Assert.Contains("SR Fittings Output-Full", testing)
+                        Assert.Contains("Float Diagnostics", testing)
+                        Assert.Contains("Test Mat List Selections", testing)
+                        Assert.DoesNotContain(testing, Function(t) t.Contains("Edition"))
+                    End Sub)
+                aw.PrototypeMode = False
+                WithStartedProgram(Of NoSaveDesktop)(Sub(form, addOn) Assert.Empty(Texts(form.MenuSites.TestingMenu)))
+            Finally
+                aw.PrototypeMode = False
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub The_circuit_steps_Advanced_menu_holds_the_circuit_and_manifold_tools_and_the_step_the_SR_palette()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    For Each stepType In {GetType(CircuitStep), GetType(EditCircuitAreasStep)}
+                        Assert.True(form.ShowView(form.Views.First(Function(v) v.GetType() Is stepType)))
+                        Dim advanced = Texts(form.MenuSites.AdvancedMenu)
+                        Assert.Contains("Split Manifold", advanced)
+                        Assert.Contains("Coil Schedule", advanced)
+                        Assert.Contains("Renumber Circuits", advanced, StringComparer.OrdinalIgnoreCase)
+                    Next
+                    Dim palette = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep)).ToolPalettes.OfType(Of SupplyReturnToolsPalette)().Single()
+                    Dim container = palette.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().Single()
+                    Assert.Contains("Add Valve", container.Items.Cast(Of DevComponents.DotNetBar.BaseItem)().SelectMany(Function(i) If(TypeOf i Is DevComponents.DotNetBar.ItemContainer, CType(i, DevComponents.DotNetBar.ItemContainer).SubItems.Cast(Of DevComponents.DotNetBar.BaseItem)(), {i})).Select(Function(i) i.Text))
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub A_manifold_circuits_popup_reverses_its_flow()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Using host As New Form
+                        DrawRoomInFloorplanStep(form, host)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        Dim m As New Manifold("M1", New PointG(10, 10))
+                        fp.Entities.Add(m)
+                        Dim c As New Circuit({New PointG(10, 10), New PointG(100, 10), New PointG(100, 50)}) With {.Manifold = m}
+                        fp.Entities.Add(c)
+                        Dim first = c.Polyline.StartPoint
+                        Dim popup = New CircuitVectorEditor(New Belderio.CAD.Document.CircuitVector(c.Polyline.SequentialVectorization.Item(0), c), Nothing).GetPopUpItems
+                        Dim reverse = popup.OfType(Of CommandMenuItem)().Single(Function(i) i.Command.Text = "Reverse Flow")
+                        Assert.IsType(Of CircuitReverseFlowCommand)(reverse.Command)
+                        reverse.Command.Execute()
+                        Assert.NotEqual(first, c.Polyline.StartPoint)
+                    End Using
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub The_Tools_File_and_Advanced_menus_hold_the_project_tools()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim tools = Texts(form.MenuSites.ToolsMenu)
+                    For Each expected In {"Convert Project...", "Convert Radiant To Snow Melt", "Radiant Heating Calculator", "Document Defaults Report", "ASHRAE...", "CSA F280-12..."}
+                        Assert.Contains(expected, tools)
+                    Next
+                    Dim advanced = Texts(form.MenuSites.AdvancedMenu)
+                    For Each expected In {"Export Price List File", "Retrieve Newer Price List", "Export Components To Clipboard", "Import Panel Structures", "Export Panel Structures"}
+                        Assert.Contains(expected, advanced)
+                    Next
+                    ' Save as Template stands in the File menu after Save As, before Export.
+                    Dim file = form.MainMenuBar.Items.Cast(Of DevComponents.DotNetBar.ButtonItem)().First(Function(i) i.Name = "FileMenu").SubItems
+                    Dim saveAsTemplate = Texts(form.MenuSites.FileMenu).IndexOf("Save as Template...")
+                    Assert.True(saveAsTemplate >= 0)
+                    Dim fileTexts = file.ToArray().Select(Function(i) i.Text).ToList()
+                    Assert.Equal(fileTexts.IndexOf("S&ave As") + 1, fileTexts.IndexOf("Save as Template..."))
+                End Sub)
+        End Sub
+
+    End Class
+
+End Namespace
