@@ -122,6 +122,14 @@ Namespace Belderio.Radiant.PanelNumericalModel
         ' the default size, the tube size near tubes, and at least MinNodesPerLayer in each span.
         Private Function Lines(ByVal edges As IEnumerable(Of Double), ByVal alongX As Boolean, ByVal g As ModelGridSettings) As List(Of Double)
             Dim breaks = edges.Distinct().OrderBy(Function(v) v).ToList()
+            ' The section is the span of its layers: a tube on a line of symmetry (the HTP model's
+            ' left edge) reaches past it, and cells out there would lie in no region.
+            Dim layers = m_Areas.Where(Function(m) Not m.IsTube).ToList()
+            If layers.Count > 0 Then
+                Dim low As Double = layers.Min(Function(m) If(alongX, m.Bounds.Left, m.Bounds.Top))
+                Dim high As Double = layers.Max(Function(m) If(alongX, m.Bounds.Right, m.Bounds.Bottom))
+                breaks = breaks.Where(Function(v) v >= low AndAlso v <= high).ToList()
+            End If
             Dim fine As Double = g.TubeGridSize.ConvertTo(Units.UnitLength.mm)
             Dim coarse As Double = g.DefaultGridSize.ConvertTo(Units.UnitLength.mm)
             Dim offset As Double = g.TubeGridOffset.ConvertTo(Units.UnitLength.mm)
