@@ -4,8 +4,8 @@ Imports Belderio.Units
 
 Namespace CommandSites
 
-    ''' <summary>What the Testing menu's commands rest on.</summary>
-    Public Class TestCommandRuleTests
+    ''' <summary>What the placed commands rest on.</summary>
+    Public Class CommandRuleTests
 
         <Fact>
         Public Sub A_tube_on_the_sections_line_of_symmetry_meshes_only_the_section()
@@ -22,6 +22,15 @@ Namespace CommandSites
             Next
             areas.FVMModel.DoInteration()
             Assert.True(areas.FVMModel.AverageTopTemp() > 0)
+        End Sub
+
+        <Fact>
+        Public Sub A_template_saved_to_a_missing_folder_fails_with_the_reason_inside()
+            ' Save as Template's form offers the standard folder when the reason is a missing folder.
+            Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N"), "t.htgt")
+            Dim storage As New Belderio.Library.Storage
+            Dim failure = Assert.Throws(Of IO.IOException)(Sub() storage.SaveToFile(path))
+            Assert.IsType(Of IO.DirectoryNotFoundException)(failure.InnerException)
         End Sub
 
     End Class
