@@ -17,7 +17,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
         sites.ToolsMenu.AddCommand(New RadiantHeatingCalculatorCommand)
         sites.ToolsMenu.AddCommand(New PanelStructureSummaryCommand)
         sites.ToolsMenu.AddCommand(New DocumentDefaultsReportCommand)
-        For Each source In {Belderio.HeatLoss.ManualJ.ClimateData2014.Source, Belderio.HeatLoss.CSA2012.CSA2012Data.Source, Belderio.HeatLoss.ASHRAE.ClimateData.Source}
+        For Each source In {Belderio.HeatLoss.ManualJ.ClimateData.Source, Belderio.HeatLoss.CSA2012.CSA2012Data.Source, Belderio.HeatLoss.ASHRAE.ClimateData.Source}
             sites.ToolsMenu.AddCommand(New ShowLocationsDialogCommand(source))
         Next
         sites.ToolsMenu.AddCommand(New OpenFromTemplateCommand)

@@ -9,6 +9,7 @@ Imports Belderio.LoopCAD.PropertyControls
 ' The part of the add-on base that needs the program's calculation classes; it waits outside
 ' the build (.wip) until they compile.
 Partial Public MustInherit Class LoopCADAddOnBase
+    Implements IMaterialsList
 
 #Region "Fields"
     ''' <summary>The radiant calculations; set by InitProvider.</summary>
@@ -53,11 +54,16 @@ Partial Public MustInherit Class LoopCADAddOnBase
 #Region "Add-on data"
 
     ''' <summary>The product components of the radiant provider.</summary>
-    Public ReadOnly Property ComponentData As Object
+    Public ReadOnly Property ComponentData As Object Implements IMaterialsList.ComponentData
         Get
             Return m_RadiantProvider.ComponentsData
         End Get
     End Property
+
+    ''' <summary>Makes the provider again, so its components are read again (after a newer price list).</summary>
+    Public Sub ResetComponentData() Implements IMaterialsList.ResetComponentData
+        InitProvider()
+    End Sub
 
 
     ''' <summary>The options of the quote reports.</summary>
