@@ -47,9 +47,14 @@ Namespace CommandSites
                         Assert.Contains("Coil Schedule", advanced)
                         Assert.Contains("Renumber Circuits", advanced, StringComparer.OrdinalIgnoreCase)
                     Next
-                    Dim palette = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep)).ToolPalettes.OfType(Of SupplyReturnToolsPalette)().Single()
+                    ' The circuit step shows the S/R Tools palette; its Add Valve starts the valve drop in the drawing.
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    Dim palette = circuitStep.ToolPalettes.OfType(Of SupplyReturnToolsPalette)().Single()
                     Dim container = palette.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().Single()
-                    Assert.Contains("Add Valve", container.Items.Cast(Of DevComponents.DotNetBar.BaseItem)().SelectMany(Function(i) If(TypeOf i Is DevComponents.DotNetBar.ItemContainer, CType(i, DevComponents.DotNetBar.ItemContainer).SubItems.Cast(Of DevComponents.DotNetBar.BaseItem)(), {i})).Select(Function(i) i.Text))
+                    Dim items = container.Items.Cast(Of DevComponents.DotNetBar.BaseItem)().SelectMany(Function(i) If(TypeOf i Is DevComponents.DotNetBar.ItemContainer, CType(i, DevComponents.DotNetBar.ItemContainer).SubItems.Cast(Of DevComponents.DotNetBar.BaseItem)(), {i}))
+                    CType(items.Single(Function(i) i.Text = "Add Valve"), DevComponents.DotNetBar.ButtonItem).RaiseClick()
+                    Assert.IsType(Of DropInlineValveOperation)(CType(circuitStep.Control, DrawingForm).CurrentOperation)
                 End Sub)
         End Sub
 
