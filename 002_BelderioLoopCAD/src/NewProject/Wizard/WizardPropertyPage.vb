@@ -12,14 +12,16 @@ Namespace NewProject.Wizard
 #Region "Fields"
         Private WithEvents m_Control As IPropertyPageUserControl
         Private m_IsLastStep As Boolean
+        Private ReadOnly m_ServesProject As Func(Of Boolean)
 #End Region
 
         ''' <summary>Raised when the user finished on the step (for example by double clicking a choice).</summary>
         Public Event SignalFinished(sender As WizardPropertyPage)
 
-        ''' <summary>A step showing control.</summary>
-        Public Sub New(control As IPropertyPageUserControl)
+        ''' <summary>A step showing control, for the projects servesProject (when given) holds for.</summary>
+        Public Sub New(control As IPropertyPageUserControl, Optional servesProject As Func(Of Boolean) = Nothing)
             m_Control = control
+            m_ServesProject = servesProject
         End Sub
 
         ''' <summary>The page control of the step.</summary>
@@ -39,7 +41,7 @@ Namespace NewProject.Wizard
         ''' <summary>False when the step does not apply to the project and is skipped.</summary>
         Public ReadOnly Property IsVisible As Boolean
             Get
-                Return m_Control.IsVisible
+                Return m_Control.IsVisible AndAlso (m_ServesProject Is Nothing OrElse m_ServesProject())
             End Get
         End Property
 

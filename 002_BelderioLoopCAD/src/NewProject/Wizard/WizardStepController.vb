@@ -1,3 +1,4 @@
+Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
 Imports Belderio.LoopCAD.Configuration
 Imports Belderio.LoopCAD.PropertyControls
@@ -26,29 +27,44 @@ Namespace NewProject.Wizard
         Public Sub New(config As ApplicationConfiguration, project As CADDocument)
             m_Config = config
             m_Project = project
-            AddStep(New ProjectTypeControl)
-            AddStep(New ProjectTemplateSelectionControl)
-            AddStep(New ProjectInformationControl)
-            AddStep(New PropertyControls.DesignSettingsControl)
-            AddStep(New DesignConditionsControl)
-            AddStep(New HeatingSystemControl)
-            AddStep(New RadiantPanelsControl)
-            AddStep(New PropertyControls.ConstructionSettingsControl)
-            AddStep(New InfiltrationVentilationControl)
-            AddStep(New ManualUnitLoadsControl)
-            AddStep(New SnowMeltDesignControl)
-            AddStep(New FloorplanSettingsControl)
-            AddStep(New ProjectSummary.ProjectSummaryControl)
+            AddStep(New ProjectTypeControl, AllProjects)
+            AddStep(New ProjectTemplateSelectionControl, AllProjects)
+            AddStep(New ProjectInformationControl, AllProjects)
+            AddStep(New PropertyControls.DesignSettingsControl, AllProjects)
+            AddStep(New DesignConditionsControl, AllProjects)
+            AddStep(New HeatingSystemControl, Function(p) Not IsSnowMelt(p))
+            AddStep(New CommercialHeatingSystemControl, Function(p) p.DesignSettings.IsCommercialMode AndAlso Not IsSnowMelt(p))
+            AddStep(New RadiantPanelsControl, Function(p) Not IsSnowMelt(p))
+            AddStep(New PropertyControls.ConstructionSettingsControl, AddressOf HasCalculatedLoads)
+            AddStep(New InfiltrationVentilationControl, AddressOf HasCalculatedLoads)
+            AddStep(New ManualUnitLoadsControl, Function(p) Not IsSnowMelt(p) AndAlso Not p.DesignSettings.IsCommercialMode AndAlso Not HasCalculatedLoads(p))
+            AddStep(New SnowMeltDesignControl, AddressOf IsSnowMelt)
+            AddStep(New FloorplanSettingsControl, Function(p) Not IsSnowMelt(p))
+            AddStep(New ProjectSummary.ProjectSummaryControl, AllProjects)
             m_Steps(m_Steps.Count - 1).IsLastStep = True
         End Sub
 
-        Private Sub AddStep(control As IPropertyPageUserControl)
-            Dim page As New WizardPropertyPage(control)
+        ''' <summary>Adds the step of control, shown for the projects appliesTo holds for.</summary>
+        Private Sub AddStep(control As IPropertyPageUserControl, appliesTo As Func(Of CADDocument, Boolean))
+            Dim page As New WizardPropertyPage(control, Function() appliesTo(m_Project))
             AddHandler page.SignalFinished, AddressOf Step_SignalFinished
             m_Steps.Add(page)
         End Sub
 
-        ''' <summary>The project the steps work on.</summary>
+#Region "Which projects a step serves"
+        Private Shared ReadOnly AllProjects As Func(Of CADDocument, Boolean) = Function(p) True
+
+        Private Shared Function IsSnowMelt(project As CADDocument) As Boolean
+            Return project.RadiantDesignDefaults.IsSnowMeltProject
+        End Function
+
+        ''' <summary>True for a heating project whose heat loss method works its loads out (they are not entered by hand).</summary>
+        Private Shared Function HasCalculatedLoads(project As CADDocument) As Boolean
+            Return Not IsSnowMelt(project) AndAlso Not LoopCADAddOnBase.SafeGetHeatlossMethod(project).IsManual
+        End Function
+#End Region
+
+        ''' <summary>The project the steps work on; it is the current document while they do (their commands work on that).</summary>
         Public ReadOnly Property Project As CADDocument
             Get
                 Return m_Project
@@ -67,14 +83,16 @@ Namespace NewProject.Wizard
         ''' shown with the project; Nothing after the last step (the wizard may then close).
         ''' </summary>
         Public Function GetNextWizardPage(current As WizardPropertyPage) As WizardPropertyPage
-            If current IsNot Nothing AndAlso current.IsVisible Then m_Project = current.FinalizeProject()
+            If current IsNot Nothing AndAlso current.IsVisible Then TakeProject(current.FinalizeProject())
             If m_Index < m_Steps.Count Then m_Index += 1
             If m_Index >= m_Steps.Count Then
                 m_SignalWizardClose = True
                 Return Nothing
             End If
             Dim nextStep = m_Steps(m_Index)
-            nextStep.Initialize(m_Project, m_Config)
+            ' A step that does not serve the project is passed over unshown (the snow melt step
+            ' would make the floor plans snow melt ones).
+            If nextStep.IsVisible Then nextStep.Initialize(m_Project, m_Config)
             Return nextStep
         End Function
 
@@ -86,8 +104,14 @@ Namespace NewProject.Wizard
             Return m_Steps(m_Index)
         End Function
 
+        ''' <summary>Makes project (a step may hand back a new one) the steps' project and the current document.</summary>
+        Private Sub TakeProject(project As CADDocument)
+            m_Project = project
+            If App.AW.CurrentDocument IsNot project Then App.AW.CurrentDocument = project
+        End Sub
+
         Private Sub Step_SignalFinished(sender As WizardPropertyPage)
-            m_Project = sender.FinalizeProject()
+            TakeProject(sender.FinalizeProject())
             m_SignalWizardClose = True
             RaiseEvent SkipToEndSignalled()
         End Sub
