@@ -51,10 +51,10 @@ Public Class ManualSnowMeltMethod
         End Get
     End Property
 
-    ''' <summary>The page the project's manual unit load is entered on (made once).</summary>
+    ''' <summary>The page the project's manual unit load is entered on (made again once a closed wizard disposed it).</summary>
     Public ReadOnly Property DesignSettingsUI As IProjectPropertyUserControl Implements ISnowMeltMethod.DesignSettingsUI
         Get
-            If m_DesignSettingsUI Is Nothing Then m_DesignSettingsUI = New SnowMeltMethodManual
+            If m_DesignSettingsUI Is Nothing OrElse DirectCast(m_DesignSettingsUI, Control).IsDisposed Then m_DesignSettingsUI = New SnowMeltMethodManual
             Return m_DesignSettingsUI
         End Get
     End Property
@@ -226,10 +226,10 @@ Public Class ASHRAESnowMeltMethod
         End Get
     End Property
 
-    ''' <summary>The page the project's location and design conditions are set on (made once).</summary>
+    ''' <summary>The page the project's location and design conditions are set on (made again once a closed wizard disposed it).</summary>
     Public ReadOnly Property DesignSettingsUI As IProjectPropertyUserControl Implements ISnowMeltMethod.DesignSettingsUI
         Get
-            If m_DesignSettingsUI Is Nothing Then m_DesignSettingsUI = New SnowMeltMethodASHRAE
+            If m_DesignSettingsUI Is Nothing OrElse DirectCast(m_DesignSettingsUI, Control).IsDisposed Then m_DesignSettingsUI = New SnowMeltMethodASHRAE
             Return m_DesignSettingsUI
         End Get
     End Property
