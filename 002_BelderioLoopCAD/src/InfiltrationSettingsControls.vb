@@ -40,7 +40,8 @@ Public MustInherit Class InfiltrationSettingsControlBase
     End Sub
 
     Private Shared Function NewTable() As TableLayoutPanel
-        Return New TableLayoutPanel With {.ColumnCount = 2, .AutoSize = True, .Dock = DockStyle.Fill}
+        ' Placed, not docked: a group box sizes itself to what it holds only when it is not docked in it.
+        Return New TableLayoutPanel With {.ColumnCount = 2, .AutoSize = True, .Location = New Point(6, 19)}
     End Function
 
 #Region "Properties"

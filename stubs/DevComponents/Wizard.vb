@@ -235,7 +235,8 @@ Namespace DevComponents.DotNetBar
                 b.Size = New Size(75, 23)
                 m_Footer.Controls.Add(b)
             Next
-            AddHandler m_Footer.Resize, Sub() LayoutButtons()
+            ' On each layout of the footer (not only its resizing): the form's scaling sizes the buttons after the footer.
+            AddHandler m_Footer.Layout, Sub() LayoutButtons()
             AddHandler m_Footer.Paint, Sub(s, e) FooterStyle.Paint(e.Graphics, m_Footer.ClientRectangle)
             AddHandler m_Header.Paint, AddressOf Header_Paint
             AddHandler m_Header.Resize, Sub() m_Header.Invalidate()
