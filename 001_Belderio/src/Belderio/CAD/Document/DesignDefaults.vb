@@ -105,13 +105,14 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The heat loss method (its MethodID).</summary>
+        ''' <summary>The heat loss method (its MethodID); loads typed in by the plain manual method get no automatic back loss.</summary>
         Public Property HeatlossMethodID As String
             Get
                 Return m_HeatlossMethodID
             End Get
             Set(value As String)
                 m_HeatlossMethodID = value
+                m_IsAutoBacklossEnabled = value <> Global.Belderio.HeatLoss.Manual.Manual.MethodID
             End Set
         End Property
 
