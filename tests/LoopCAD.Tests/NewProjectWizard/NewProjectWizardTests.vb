@@ -1,0 +1,213 @@
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
+Imports Belderio.HeatLoss
+Imports Belderio.LoopCAD
+Imports Belderio.LoopCAD.NewProject
+Imports DevComponents.DotNetBar
+Imports LoopCAD.Tests.LoopCAD
+
+Namespace NewProjectWizard
+
+    ''' <summary>File > New in the shown main window, through the new-project wizard as the user walks it.</summary>
+    <Collection("Workspace")>
+    Public Class NewProjectWizardTests
+
+#Region "Walking the wizard"
+        ''' <summary>
+        ''' Runs File > New in form (shown) with the program started; once the wizard shows, walk
+        ''' drives it. Returns File > New's answer.
+        ''' </summary>
+        Private Shared Function FileNew(form As Desktop, walk As Action(Of Wizard)) As Boolean
+            Dim failure As Exception = Nothing
+            Using timer As New Timer With {.Interval = 50}
+                AddHandler timer.Tick,
+                    Sub()
+                        Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of NewProjectDialog)().FirstOrDefault(Function(d) d.Visible)
+                        If dialog Is Nothing Then Return
+                        timer.Stop()
+                        Try
+                            walk(dialog.Controls.OfType(Of Wizard)().Single())
+                        Catch ex As Exception
+                            failure = ex
+                        End Try
+                        If dialog.Visible Then dialog.Close()
+                    End Sub
+                timer.Start()
+                Dim answer = form.NewDocument()
+                If failure IsNot Nothing Then Throw New Xunit.Sdk.XunitException(failure.ToString())
+                Return answer
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' Clicks Next until the summary, letting onPage (when given) work on each page first, then
+        ''' Finish. Each page's inputs and the wizard's buttons must show whole in the wizard.
+        ''' Returns the pages seen.
+        ''' </summary>
+        Private Shared Function WalkToFinish(wizard As Wizard, Optional onPage As Action(Of WizardPage) = Nothing) As List(Of WizardPage)
+            Dim seen As New List(Of WizardPage)
+            Do
+                Dim page = wizard.SelectedPage
+                seen.Add(page)
+                Assert.True(seen.Count < 20, "the wizard does not end")
+                For Each field In Descendants(page).Where(Function(c) c.Visible AndAlso (TypeOf c Is TextBoxBase OrElse TypeOf c Is ComboBox OrElse TypeOf c Is UpDownBase OrElse TypeOf c Is ButtonBase))
+                    AssertShownWhole(field, wizard)
+                Next
+                If onPage IsNot Nothing Then onPage(page)
+                If page.PageTitle = "Summary" Then Exit Do
+                ClickButton(wizard, "Next >")
+            Loop
+            ClickButton(wizard, "Finish")
+            Return seen
+        End Function
+
+        Private Shared Sub ClickButton(wizard As Wizard, text As String)
+            Dim button = Descendants(wizard).OfType(Of Button)().Single(Function(b) b.Text = text)
+            AssertShownWhole(button, wizard)
+            button.PerformClick()
+        End Sub
+
+        ''' <summary>Clicks c as the mouse does.</summary>
+        Private Shared Sub Click(c As Control)
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        End Sub
+
+        Private Shared Function Find(Of T As Control)(page As Control, name As String) As T
+            Return DirectCast(page.Controls.Find(name, True).Single(), T)
+        End Function
+
+        Private Shared Iterator Function Descendants(c As Control) As IEnumerable(Of Control)
+            For Each child As Control In c.Controls
+                Yield child
+                For Each d In Descendants(child)
+                    Yield d
+                Next
+            Next
+        End Function
+
+        ''' <summary>c lies whole inside each of its parents up to the wizard's window.</summary>
+        Private Shared Sub AssertShownWhole(c As Control, wizard As Wizard)
+            Dim r = c.RectangleToScreen(c.ClientRectangle)
+            Dim p = c.Parent
+            While p IsNot Nothing
+                Dim area = p.RectangleToScreen(p.ClientRectangle)
+                Assert.True(area.Contains(r), String.Format("{0} '{1}' ({2}) is cut off by {3} ({4}) on '{5}'", c.GetType().Name, c.Text, r, p.Name, area, wizard.SelectedPage.PageTitle))
+                p = p.Parent
+            End While
+        End Sub
+
+        Private Shared Function Titles(pages As IEnumerable(Of WizardPage)) As String()
+            Return pages.Select(Function(p) p.PageTitle).ToArray()
+        End Function
+
+        ''' <summary>On the Heating &amp; Cooling page, clicks the load calculation method methodID.</summary>
+        Private Shared Function ChooseMethod(methodID As String) As Action(Of WizardPage)
+            Return Sub(page)
+                       If page.PageTitle <> "Heating && Cooling" Then Return
+                       Click(Descendants(page).OfType(Of Controls.CheckBoxX)().Single(Function(b) Object.Equals(b.Tag, methodID)))
+                   End Sub
+        End Function
+
+        ''' <summary>A residential project made with the given method: it is the current one, with its method and floors.</summary>
+        Private Shared Sub AssertResidentialProjectWith(methodID As String)
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Dim pages As List(Of WizardPage) = Nothing
+                    Assert.True(FileNew(form, Sub(w) pages = WalkToFinish(w, ChooseMethod(methodID))))
+                    Dim doc = App.AW.CurrentDocument
+                    Assert.Equal(methodID, doc.DesignSettings.HeatlossMethodID)
+                    Assert.Contains("Infiltration && Ventilation", Titles(pages))
+                    Assert.DoesNotContain("Manual Load Input", Titles(pages))
+                    Assert.True(doc.Floorplans.Count > 0)
+                    Assert.Same(doc.Floorplans(0), doc.CurrentFloorplan)
+                End Sub)
+        End Sub
+#End Region
+
+        <Fact>
+        Public Sub A_residential_Manual_J_project_has_its_floors_and_no_snow_melt_or_commercial_page()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Dim pages As List(Of WizardPage) = Nothing
+                    Assert.True(FileNew(form, Sub(w) pages = WalkToFinish(w)))
+                    Dim doc = App.AW.CurrentDocument
+                    Assert.Equal(Belderio.HeatLoss.ManualJ.ManualJHeatloss.MethodID, doc.DesignSettings.HeatlossMethodID)
+                    Assert.False(doc.RadiantDesignDefaults.IsSnowMeltProject)
+                    Assert.Equal({"Project Type", "Project Template Selection", "Project Information", "Design Settings", "Design Conditions", "Heating && Cooling",
+                                  "Radiant Panels", "Construction Settings", "Infiltration && Ventilation", "Floorplans or Levels", "Summary"}, Titles(pages))
+                    Assert.NotEmpty(doc.Floorplans)
+                    Assert.DoesNotContain(doc.Floorplans.Cast(Of FloorplanDrawing)(), Function(f) f.StructureType = FloorplanStructureType.SnowMeltFloorplan OrElse f.Name = "Snow Melt")
+                    Assert.Same(doc.Floorplans(0), doc.CurrentFloorplan)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub A_commercial_project_comes_out_commercial_with_its_heating_page()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Dim pages As List(Of WizardPage) = Nothing
+                    Dim commercialPageShown = False
+                    Assert.True(FileNew(form, Sub(w)
+                                                  Click(Find(Of Controls.CheckBoxX)(w.SelectedPage, "RadioButtonCommercial"))
+                                                  pages = WalkToFinish(w, Sub(p) commercialPageShown = commercialPageShown OrElse p.Controls.Find("ManualUnitLoadsControl1", True).Any())
+                                              End Sub))
+                    Dim doc = App.AW.CurrentDocument
+                    Assert.True(doc.DesignSettings.IsCommercialMode)
+                    Assert.Equal(Belderio.HeatLoss.ManualHeatlossMethod.MethodID, doc.DesignSettings.HeatlossMethodID)
+                    Assert.True(commercialPageShown)
+                    Assert.DoesNotContain("Snow Melt Design", Titles(pages))
+                    Assert.DoesNotContain("Manual Load Input", Titles(pages))
+                    Assert.True(doc.Floorplans.Count > 0)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub A_snow_melt_project_comes_out_snow_melt_and_File_New_works_again()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    For Each time In {1, 2}
+                        Dim pages As List(Of WizardPage) = Nothing
+                        Assert.True(FileNew(form, Sub(w)
+                                                      Click(Find(Of Controls.CheckBoxX)(w.SelectedPage, "RadioButtonSnowMelting"))
+                                                      pages = WalkToFinish(w)
+                                                  End Sub))
+                        Dim doc = App.AW.CurrentDocument
+                        Assert.True(doc.RadiantDesignDefaults.IsSnowMeltProject)
+                        Assert.Contains("Snow Melt Design", Titles(pages))
+                        Assert.DoesNotContain("Heating && Cooling", Titles(pages))
+                        Assert.Equal(FloorplanStructureType.SnowMeltFloorplan, doc.Floorplans.Cast(Of FloorplanDrawing)().Single().StructureType)
+                    Next
+                End Sub)
+        End Sub
+
+        <Fact(Skip:="ASHRAE's construction defaults file (ASHRAEDefaults.dat) is issue 31's; until it ships the Heating & Cooling page stops on reading it")>
+        Public Sub An_ASHRAE_project_finishes()
+            AssertResidentialProjectWith(Belderio.HeatLoss.CSA.ASHRAEHeatloss.MethodID)
+        End Sub
+
+        <Fact>
+        Public Sub A_CSA_F280_12_project_finishes()
+            AssertResidentialProjectWith(Belderio.HeatLoss.CSA2012.CSA2012Heatloss.MethodID)
+        End Sub
+
+        <Fact>
+        Public Sub Cancel_opens_no_project()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    FileNew(form, Sub(w)
+                                      ClickButton(w, "Next >")
+                                      ClickButton(w, "Cancel")
+                                  End Sub)
+                    Assert.Null(App.AW.CurrentDocument)
+                    Assert.IsType(Of LoopCADMainMenu)(form.CurrentView)
+                End Sub)
+        End Sub
+
+    End Class
+
+End Namespace
