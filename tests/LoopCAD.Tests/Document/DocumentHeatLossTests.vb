@@ -21,12 +21,13 @@ Namespace Document
             ' (added by the user), 500 infiltration, 300 met by supplemental heat.
             Dim kitchen As New Room("Kitchen", New RectangleG(0, 0, 120, 96).Polygon)
             kitchen.HeatingType = HeatingType.Radiant
-            kitchen.AboveGradeWallLoss = Btuh(1000)
-            kitchen.WindowLoss = Btuh(400)
             kitchen.ConductiveHeatloss = Btuh(1500)
             kitchen.InfiltrationHeatloss.SensibleHeatloss = Btuh(500)
             kitchen.SupplementalHeat = Btuh(300)
             fp.Entities.Add(kitchen)
+            Dim wall = fp.AddWall(New PointG(0, 0), New PointG(120, 0))
+            wall.AboveGradeHeatloss = Btuh(1000)
+            fp.Entities.Add(New Window(wall, 36 * UnitLength.Inches, 48 * UnitLength.Inches) With {.Heatloss = Btuh(400)})
             ' A forced air room whose 20 Btu/h ft2 over 80 ft2 is typed in (no surface losses).
             Dim den As New Room("Den", New RectangleG(200, 0, 120, 96).Polygon)
             den.HeatingType = HeatingType.ForcedAir

@@ -80,7 +80,7 @@ Namespace Library
             Dim parsed = CType(MeasureDataViewCell.ParseMeasure(template, "24 in"), Measure(Of UnitLength))
             Assert.Equal(2.0, parsed.ConvertTo(UnitLength.Feet), 9)
             Assert.Null(MeasureDataViewCell.ParseMeasure(template, " "))
-            Assert.Throws(Of FormatException)(Function() MeasureDataViewCell.ParseMeasure(template, "200"))
+            Assert.Equal(template.ValidationText, Assert.Throws(Of ArgumentOutOfRangeException)(Function() MeasureDataViewCell.ParseMeasure(template, "200")).Message)
         End Sub
 
     End Class

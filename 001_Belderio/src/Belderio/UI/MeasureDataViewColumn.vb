@@ -6,8 +6,8 @@ Namespace Belderio.UI
     ''' <summary>
     ''' A grid cell holding a measure: it shows the value through the column's input template
     ''' (value and unit symbol) and reads typed text back into a measure (a plain number is in the
-    ''' template's unit). Text that is not a valid value fails with a FormatException, which the
-    ''' grid reports through its DataError event.
+    ''' template's unit). Text that is not a valid value fails with an ArgumentOutOfRangeException
+    ''' holding the template's message, which the grid reports through its DataError event.
     ''' </summary>
     Public Class MeasureDataViewCell
         Inherits DataGridViewTextBoxCell
@@ -38,13 +38,13 @@ Namespace Belderio.UI
         End Function
 
         ''' <summary>
-        ''' The measure typed text stands for; Nothing for empty text. Throws FormatException for
-        ''' text the template refuses.
+        ''' The measure typed text stands for; Nothing for empty text. Throws ArgumentOutOfRangeException
+        ''' (its message the template's validation text) for text the template refuses.
         ''' </summary>
         Public Shared Function ParseMeasure(template As IMeasureInputTemplate, text As String) As Object
             If String.IsNullOrWhiteSpace(text) Then Return Nothing
             If template Is Nothing Then Throw New FormatException("The column has no input template.")
-            If Not template.Validate(text) Then Throw New FormatException(template.ValidationText)
+            If Not template.Validate(text) Then Throw New ArgumentOutOfRangeException(Nothing, template.ValidationText)
             Return template.ParseMeasure(text)
         End Function
 

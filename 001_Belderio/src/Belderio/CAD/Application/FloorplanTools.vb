@@ -1,30 +1,4 @@
-Imports Belderio.CAD.Document.DrawingEntities
-
 Namespace Belderio.CAD.Application
-
-    ''' <summary>
-    ''' Draws a room on the current floorplan: a polygon of its inside corners, closed on the first
-    ''' corner, Enter or Finish; snaps as a room object does. The room is added in one undo step.
-    ''' </summary>
-    Public Class DrawRoom
-        Inherits DrawRoomObject
-
-        Public Overrides ReadOnly Property OperationText As String
-            Get
-                Return "Draw Room"
-            End Get
-        End Property
-
-        ''' <summary>Adds the polygon drawn as a room, named after the rooms the floorplan holds.</summary>
-        Protected Overrides Sub Finish()
-            Dim polygon = DefinedPolygon
-            If polygon Is Nothing OrElse polygon.Points.Count < 3 OrElse polygon.Area <= 0 Then Exit Sub
-            Dim floorplan = App.AW.CurrentDocument.CurrentFloorplan
-            App.AW.BeginTransaction(OperationText)
-            floorplan.Entities.Add(New Room("Room " & (floorplan.Rooms.Count + 1), polygon))
-            App.AW.CommitTransaction()
-        End Sub
-    End Class
 
     ''' <summary>
     ''' The palette of the floor plan step: the tools that draw the floorplan.
@@ -37,9 +11,12 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_DrawRoomButton As New Button With {.Text = "Draw Room", .Width = 160}
 #End Region
 
+        ''' <summary>Makes the room tool that Draw Room starts (the program's step gives it).</summary>
+        Public Property RoomTool As Func(Of DrawingOperationBase)
+
         Public Sub New()
             m_Panel.Controls.Add(m_DrawRoomButton)
-            AddHandler m_DrawRoomButton.Click, Sub(s, e) App.AW.MainForm.StartDrawingOperation(New DrawRoom)
+            AddHandler m_DrawRoomButton.Click, Sub(s, e) App.AW.MainForm.StartDrawingOperation(RoomTool.Invoke())
         End Sub
 
 #Region "IToolPalette"

@@ -470,8 +470,15 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
-        ''' <summary>Adds guide lines to m_SnapData; none unless overridden.</summary>
+        ''' <summary>Adds guide lines to m_SnapData: the walls of the current floorplan, their lines and ends.</summary>
         Protected Overridable Sub InitAutoCompleteVectors()
+            Dim floorplan = App.AW.CurrentDocument?.CurrentFloorplan
+            If floorplan Is Nothing Then Exit Sub
+            For Each wall In floorplan.Walls
+                m_SnapData.SnapVectors.Add(wall.Vector)
+                m_SnapData.SnapPoints.SafeAdd(wall.Vector.Point1)
+                m_SnapData.SnapPoints.SafeAdd(wall.Vector.Point2)
+            Next
         End Sub
 
         Protected Overrides Sub SetupSnap()

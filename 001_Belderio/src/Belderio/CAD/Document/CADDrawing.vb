@@ -514,15 +514,44 @@ Namespace Belderio.CAD.Document
         End Function
 
         ''' <summary>
-        ''' Brings the level's derived state up to date after edits: room labels not placed by the
-        ''' user go to their room's label point, and the circuits' split into rooms is marked out of
-        ''' date.
+        ''' Brings the level's derived state up to date after edits: each room edge gets its wall,
+        ''' room labels not placed by the user go to their room's label point, and the circuits'
+        ''' split into rooms is marked out of date.
         ''' </summary>
         Public Sub Update()
+            UpdateRoomWalls()
             For Each r In Rooms
                 If r.Polygon IsNot Nothing AndAlso r.Polygon.Points.Count > 2 AndAlso Not r.Label.CustomLocation Then r.Label.Location = r.Polygon.LabelPoint
             Next
             If m_Document IsNot Nothing Then m_Document.RadiantHeatingSystem.InvalidateCircuitSegments()
+        End Sub
+
+        ' Gives every stretch of a room edge a wall of its own: walls and edges are cut where a
+        ' room corner lies on their middle, so a stretch two rooms share is one wall (interior,
+        ' a room on each side) and the rest of the edges are exterior walls (a room on one side).
+        Private Sub UpdateRoomWalls()
+            Dim edges = Rooms.Where(Function(r) r.Polygon IsNot Nothing AndAlso r.Polygon.Points.Count > 2).
+                SelectMany(Function(r) r.Polygon.EdgeVectors.Cast(Of Vector)()).ToList()
+            Dim corners = edges.Select(Function(v) v.Point1).ToList()
+            For Each p In corners
+                For Each w In Walls.Where(Function(x) FloorplanEdgeCollection.IsOnMiddle(x.Vector, p)).ToList()
+                    w.OpenForWrite()
+                    Dim rest = DirectCast(w.Clone(), Wall)
+                    rest.Vector = New Vector(p.Clone(), w.Vector.Point2.Clone())
+                    w.Vector = New Vector(w.Vector.Point1.Clone(), p.Clone())
+                    m_Entities.Add(rest)
+                Next
+            Next
+            For Each v In edges
+                Dim cuts = corners.Concat(Walls.Select(Function(w) w.Vector.Point1)).Where(Function(p) FloorplanEdgeCollection.IsOnMiddle(v, p)).
+                    OrderBy(Function(p) p.DistancePointToPoint(v.Point1)).ToList()
+                Dim start = v.Point1
+                For Each p In cuts.Concat({v.Point2})
+                    Dim piece As New Vector(start.Clone(), p.Clone())
+                    If piece.Length > PointG.Tolerance AndAlso Not Walls.Any(Function(w) FloorplanEdgeCollection.SameLine(w.Vector, piece)) Then AddWall(New Wall(piece))
+                    start = p
+                Next
+            Next
         End Sub
 
         ''' <summary>Adds the wall to the level.</summary>

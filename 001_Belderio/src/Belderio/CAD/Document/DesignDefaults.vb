@@ -115,10 +115,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>True when room loads are typed in rather than worked out.</summary>
+        ''' <summary>True when room loads are typed in rather than worked out: the heat loss method is a user entered one.</summary>
         Public Property IsManualHeatloss As Boolean
             Get
-                Return m_IsManualHeatloss
+                Return m_IsManualHeatloss OrElse m_HeatlossMethodID = Global.Belderio.HeatLoss.Manual.Manual.MethodID OrElse m_HeatlossMethodID = "MANUAL_A"
             End Get
             Set(value As Boolean)
                 m_IsManualHeatloss = value

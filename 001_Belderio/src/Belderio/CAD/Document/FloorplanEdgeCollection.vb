@@ -92,14 +92,14 @@ Namespace Belderio.CAD.Document
         End Sub
 
         ' True when p lies on v away from its ends.
-        Private Shared Function IsOnMiddle(ByVal v As Vector, ByVal p As PointG) As Boolean
+        Friend Shared Function IsOnMiddle(ByVal v As Vector, ByVal p As PointG) As Boolean
             If v Is Nothing OrElse p Is Nothing Then Return False
             If p.DistancePointToPoint(v.Point1) <= PointG.Tolerance OrElse p.DistancePointToPoint(v.Point2) <= PointG.Tolerance Then Return False
             Return v.DistanceToPoint(p) <= PointG.Tolerance
         End Function
 
         ' True when a and b join the same two points (either way round).
-        Private Shared Function SameLine(ByVal a As Vector, ByVal b As Vector) As Boolean
+        Friend Shared Function SameLine(ByVal a As Vector, ByVal b As Vector) As Boolean
             If a Is Nothing OrElse b Is Nothing Then Return False
             Return (a.Point1.DistancePointToPoint(b.Point1) <= PointG.Tolerance AndAlso a.Point2.DistancePointToPoint(b.Point2) <= PointG.Tolerance) OrElse
                    (a.Point1.DistancePointToPoint(b.Point2) <= PointG.Tolerance AndAlso a.Point2.DistancePointToPoint(b.Point1) <= PointG.Tolerance)

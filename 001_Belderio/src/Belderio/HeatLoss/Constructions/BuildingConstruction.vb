@@ -6,6 +6,7 @@ Namespace Belderio.HeatLoss
     ''' outside surface films; a construction with no layers carries its overall R value directly
     ''' (as glazing and doors usually do, from their U factor).
     ''' </summary>
+    <Serializable()>
     Public Class BuildingConstruction
         Implements IBuildingConstruction
 

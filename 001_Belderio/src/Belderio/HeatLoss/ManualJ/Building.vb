@@ -324,10 +324,10 @@ Namespace Belderio.HeatLoss.ManualJ
             End Get
         End Property
 
-        ''' <summary>Conduction through the envelope, radiant back losses not included.</summary>
+        ''' <summary>Conduction through the envelope and the load added by the user (Other_Sensible), radiant back losses not included: the room's conductive loss.</summary>
         Public ReadOnly Property TotalConductiveLoss_LessBackloss As Measure(Of UnitPower)
             Get
-                Return s_Envelope.Sum(Function(n) Part(n).ConvertTo(UnitPower.Btu_per_Hour)) * UnitPower.Btu_per_Hour
+                Return (s_Envelope.Sum(Function(n) Part(n).ConvertTo(UnitPower.Btu_per_Hour)) + Part("Other_Sensible").ConvertTo(UnitPower.Btu_per_Hour)) * UnitPower.Btu_per_Hour
             End Get
         End Property
 

@@ -480,20 +480,50 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The heat lost through walls below grade, as worked out.</summary>
         Public Property BelowGradeWallLoss As Measure(Of UnitPower) = UnitPower.Zero
 
-        ''' <summary>The heat lost through walls above grade, as worked out.</summary>
-        Public Property AboveGradeWallLoss As Measure(Of UnitPower) = UnitPower.Zero
+        ''' <summary>The heat lost through the room's walls above grade, as worked out for each wall: its exterior walls and the cold partitions it is the heated side of.</summary>
+        Public ReadOnly Property AboveGradeWallLoss As Measure(Of UnitPower)
+            Get
+                Return SumLoss(LossWalls.Select(Function(w) w.AboveGradeHeatloss))
+            End Get
+        End Property
 
         ''' <summary>The heat lost through the ceiling, as worked out.</summary>
         Public Property CeilingLoss As Measure(Of UnitPower) = UnitPower.Zero
 
-        ''' <summary>The heat lost through windows, as worked out.</summary>
-        Public Property WindowLoss As Measure(Of UnitPower) = UnitPower.Zero
+        ''' <summary>The heat lost through the windows of the walls whose loss is the room's, as worked out for each window.</summary>
+        Public ReadOnly Property WindowLoss As Measure(Of UnitPower)
+            Get
+                Return SumLoss(LossWalls.SelectMany(Function(w) w.Windows).Select(Function(o) o.Heatloss))
+            End Get
+        End Property
 
-        ''' <summary>The heat lost through doors, as worked out.</summary>
-        Public Property DoorLoss As Measure(Of UnitPower) = UnitPower.Zero
+        ''' <summary>The heat lost through the doors of the walls whose loss is the room's, as worked out for each door.</summary>
+        Public ReadOnly Property DoorLoss As Measure(Of UnitPower)
+            Get
+                Return SumLoss(LossWalls.SelectMany(Function(w) w.Doors).Select(Function(o) o.Heatloss))
+            End Get
+        End Property
 
-        ''' <summary>The heat lost through skylights, as worked out.</summary>
-        Public Property SkylightLoss As Measure(Of UnitPower) = UnitPower.Zero
+        ''' <summary>The heat lost through the room's skylights, as worked out for each skylight.</summary>
+        Public ReadOnly Property SkylightLoss As Measure(Of UnitPower)
+            Get
+                Return SumLoss(Skylights.Select(Function(k) k.Heatloss))
+            End Get
+        End Property
+
+        ' The walls whose loss is this room's: its exterior walls and the cold partitions it is
+        ' the heated side of.
+        Private ReadOnly Property LossWalls As IEnumerable(Of Wall)
+            Get
+                If ParentDrawing Is Nothing Then Return New List(Of Wall)
+                Return Walls.Where(Function(w) w.IsExposed OrElse (w.IsColdPartition AndAlso w.ColdSideRoom IsNot Me))
+            End Get
+        End Property
+
+        ' The sum of the losses worked out (a loss not yet worked out counts as zero).
+        Private Shared Function SumLoss(ByVal losses As IEnumerable(Of Measure(Of UnitPower))) As Measure(Of UnitPower)
+            Return losses.Where(Function(x) x IsNot Nothing).Sum(Function(x) x.ConvertTo(UnitPower.Btu_per_Hour)) * UnitPower.Btu_per_Hour
+        End Function
 
         ''' <summary>The heat lost by conduction through all surfaces, as worked out.</summary>
         Public Property ConductiveHeatloss As Measure(Of UnitPower) = UnitPower.Zero
@@ -509,8 +539,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>True when the loads are typed in rather than worked out.</summary>
         Public Property IsManualHeatloss As Boolean
 
-        ''' <summary>The heating load per floor area typed in.</summary>
-        Public Property ManualUnitHeatLoss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+        ''' <summary>The heating load per floor area typed in; until set (or after set to Nothing), the project's unit load for the room's level (basement or above grade).</summary>
+        Public Property ManualUnitHeatLoss As Measure(Of UnitPowerFlux)
+            Get
+                If m_ManualUnitHeatLoss IsNot Nothing OrElse Document Is Nothing Then Return If(m_ManualUnitHeatLoss, UnitPowerFlux.Zero)
+                Return If(IsBelowGrade, Document.DesignSettings.UnitLoadBasement, Document.DesignSettings.UnitLoadAboveGrade)
+            End Get
+            Set(value As Measure(Of UnitPowerFlux))
+                m_ManualUnitHeatLoss = value
+            End Set
+        End Property
+        Private m_ManualUnitHeatLoss As Measure(Of UnitPowerFlux)
 
         ''' <summary>The cooling load per floor area typed in.</summary>
         Public Property ManualUnitCoolingLoss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
@@ -680,16 +719,17 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
 
 #Region "Rendering"
-        ''' <summary>Draws the room's outline polygon and its name at the polygon's label point.</summary>
+        ''' <summary>Draws the room's outline polygon and its label's text (the name unless the step sets it) at the label's place.</summary>
         Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
             Dim polygon = Me.Polygon
             If polygon Is Nothing OrElse polygon.Points.Count < 2 Then Return
             renderList.Add(New CADPolygon(ToPointsF(polygon.Points)))
-            If String.IsNullOrEmpty(m_Name) Then Return
-            Dim p = polygon.LabelPoint
+            Dim text = Label.Text
+            If String.IsNullOrEmpty(text) Then Return
+            Dim p = If(Label.Location, polygon.LabelPoint)
             Dim r = polygon.BoundingRectangle
             Dim h = CSng(Math.Max(Math.Min(Math.Abs(r.Width), Math.Abs(r.Height)) / 10, 0.01))
-            renderList.Add(New CADText(New PointF(CSng(p.X), CSng(p.Y)), m_Name, h))
+            renderList.Add(New CADText(New PointF(CSng(p.X), CSng(p.Y)), text, h))
         End Sub
 #End Region
     End Class
