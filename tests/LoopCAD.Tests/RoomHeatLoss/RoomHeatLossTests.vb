@@ -13,9 +13,9 @@ Namespace RoomHeatLoss
         ''' <summary>
         ''' In a new project's floor plan step draws the helper's 240 x 120 in room and, with the
         ''' palette's Draw Room again, a 120 x 120 in room beside it sharing its right edge; then runs
-        ''' check on the project.
+        ''' check on the project and the step.
         ''' </summary>
-        Private Shared Sub WithTwoDrawnRooms(check As Action(Of CADDocument))
+        Private Shared Sub WithTwoDrawnRooms(check As Action(Of CADDocument, FloorplanStep))
             WithStartedProgram(Of LoopCADDesktop)(
                 Sub(form, addOn)
                     Dim aw = ApplicationWorkspaceClass.Instance()
@@ -28,7 +28,7 @@ Namespace RoomHeatLoss
                             input.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
                         Next
                         Assert.Equal(2, aw.CurrentDocument.CurrentFloorplan.Rooms.Count)
-                        check(aw.CurrentDocument)
+                        check(aw.CurrentDocument, floorplanStep)
                         aw.CloseDocument()
                     End Using
                 End Sub)
@@ -41,7 +41,7 @@ Namespace RoomHeatLoss
         <Fact>
         Public Sub Drawn_rooms_get_exterior_and_interior_walls_whose_loss_is_U_A_dT()
             WithTwoDrawnRooms(
-                Sub(doc)
+                Sub(doc, floorplanStep)
                     Dim floorplan = doc.CurrentFloorplan
                     Dim walls = floorplan.Walls
                     Assert.Equal(7, walls.Count)
@@ -60,6 +60,124 @@ Namespace RoomHeatLoss
                         Dim area = big.ExteriorWalls.Sum(Function(w) w.NetArea.ConvertTo(UnitArea.Feet2))
                         Assert.Equal(u * area * dT, big.AboveGradeWallLoss.ConvertTo(UnitPower.Btu_per_Hour), 0)
                     Next
+                End Sub)
+        End Sub
+
+        ' The larger of the two rooms (the helper's, 240 x 120 in) after a calculation by the method.
+        Private Shared Function CalculatedBigRoom(doc As CADDocument, method As String) As Room
+            doc.DesignSettings.HeatlossMethodID = method
+            LoopCADAddOnBase.SafeGetHeatlossMethod(method).CalculateHeatloss(doc)
+            Return doc.CurrentFloorplan.Rooms.OrderBy(Function(r) r.Area.RawValue).Last()
+        End Function
+
+        ' Indoor less outdoor design temperature of the room, in °F.
+        Private Shared Function DeltaT(doc As CADDocument, room As Room) As Double
+            Return room.HeatingDesignTemperature.ConvertTo(UnitTemperature.Fahernheit) - doc.DesignSettings.DesignLocation.OutdoorHeatingDesignTemp.ConvertTo(UnitTemperature.Fahernheit)
+        End Function
+
+        ''' <summary>
+        ''' A window and a door in a drawn room's exterior wall count in its window and door loss
+        ''' (U x A x dT each) and leave the wall's net area.
+        ''' </summary>
+        <Fact>
+        Public Sub Windows_and_doors_of_a_drawn_room_count_in_its_loss()
+            WithTwoDrawnRooms(
+                Sub(doc, floorplanStep)
+                    Dim big = CalculatedBigRoom(doc, Belderio.HeatLoss.ManualJ.ManualJ.MethodID)
+                    Dim wall = big.ExteriorWalls.First()
+                    doc.CurrentFloorplan.Entities.Add(New Window(wall, 36 * UnitLength.Inches, 48 * UnitLength.Inches))
+                    doc.CurrentFloorplan.Entities.Add(New Door(wall, 36 * UnitLength.Inches, 80 * UnitLength.Inches))
+                    big = CalculatedBigRoom(doc, Belderio.HeatLoss.ManualJ.ManualJ.MethodID)
+                    Dim dT = DeltaT(doc, big)
+                    Assert.Equal(12.0 / doc.ConstructionDefaults.Window.Rv.ConvertTo(UnitRValue.R) * dT, big.WindowLoss.ConvertTo(UnitPower.Btu_per_Hour), 0)
+                    Assert.Equal(20.0 / doc.ConstructionDefaults.Door.Rv.ConvertTo(UnitRValue.R) * dT, big.DoorLoss.ConvertTo(UnitPower.Btu_per_Hour), 0)
+                    Assert.Equal((400.0 - 32.0) / doc.ConstructionDefaults.Wall.Rv.ConvertTo(UnitRValue.R) * dT, big.AboveGradeWallLoss.ConvertTo(UnitPower.Btu_per_Hour), 0)
+                End Sub)
+        End Sub
+
+        ''' <summary>The floor plan draws each room's label as the step writes it: its name and its loads.</summary>
+        <Fact>
+        Public Sub The_plan_draws_the_room_labels_with_their_loads()
+            WithTwoDrawnRooms(
+                Sub(doc, floorplanStep)
+                    Dim big = CalculatedBigRoom(doc, Belderio.HeatLoss.ManualJ.ManualJ.MethodID)
+                    floorplanStep.RefreshView()
+                    Dim list As New Belderio.CAD.Rendering.EntityList2D
+                    big.DoRender2D(list)
+                    Dim text = list.OfType(Of Belderio.CAD.Rendering.Entities2D.CADText)().Single().Text
+                    Assert.Equal(big.Label.Text, text)
+                    Assert.StartsWith(big.Name & vbNewLine, text)
+                    Assert.Contains(LoopCADAddOnBase.UnitTemplates.HeatlossTemplate.ValueUnitsText(big.HeatLoss), text)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' Additional Loss under Manual J is counted once: the room's loss grows by it, Building
+        ''' Data shows it as the room's additional loss and the MJ8 reports as its Other load.
+        ''' </summary>
+        <Fact>
+        Public Sub Additional_loss_is_counted_once_under_Manual_J()
+            WithTwoDrawnRooms(
+                Sub(doc, floorplanStep)
+                    Dim method = Belderio.HeatLoss.ManualJ.ManualJ.MethodID
+                    Dim before = CalculatedBigRoom(doc, method).HeatLoss.ConvertTo(UnitPower.Btu_per_Hour)
+                    Dim big = CalculatedBigRoom(doc, method)
+                    big.AdditionalLoss = 500 * UnitPower.Btu_per_Hour
+                    big = CalculatedBigRoom(doc, method)
+                    Assert.Equal(before + 500, big.HeatLoss.ConvertTo(UnitPower.Btu_per_Hour), 3)
+                    Assert.Equal(500, big.GetHeatlossSummary().AdditionalLoss.ConvertTo(UnitPower.Btu_per_Hour), 3)
+                    Assert.Equal(500, big.JZoneLoad.Winter.Other_Sensible.ConvertTo(UnitPower.Btu_per_Hour), 3)
+                End Sub)
+        End Sub
+
+        ''' <summary>The ASHRAE method's construction defaults load from the program's data file.</summary>
+        <Fact>
+        Public Sub The_ASHRAE_construction_defaults_load()
+            Dim doc As New CADDocument
+            LoopCADAddOnBase.SafeGetHeatlossMethod(ASHRAEHeatloss.MethodID).ResetConstructionDefaults(doc)
+            Assert.Equal(0.081, 1 / doc.ConstructionDefaults.Wall.Rv.ConvertTo(UnitRValue.R), 6)
+            Assert.Equal(Belderio.HeatLoss.StructureConstructionTypes.Roof, doc.ConstructionDefaults.Roof.StructureType)
+        End Sub
+
+        ''' <summary>The User Entered method gives each drawn room the project's unit load times its area.</summary>
+        <Fact>
+        Public Sub The_user_entered_method_gives_each_room_the_unit_load()
+            WithTwoDrawnRooms(
+                Sub(doc, floorplanStep)
+                    doc.DesignSettings.UnitLoadAboveGrade = 25 * UnitPowerFlux.Btu_per_Hour_per_ft2
+                    CalculatedBigRoom(doc, ManualHeatlossMethod.MethodID)
+                    Assert.True(doc.DesignSettings.IsManualHeatloss)
+                    For Each room In doc.CurrentFloorplan.Rooms
+                        Assert.Equal(25 * room.InteriorArea.ConvertTo(UnitArea.Feet2), room.HeatLoss.ConvertTo(UnitPower.Btu_per_Hour), 3)
+                    Next
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' A new Manual J project has the current climate data (nothing to convert); one holding an
+        ''' earlier project's location is converted by the Convert Heat Loss Method dialog to the
+        ''' current location of the same city.
+        ''' </summary>
+        <Fact>
+        Public Sub The_converter_brings_old_Manual_J_climate_data_to_the_current()
+            WithStartedProgram(Of LoopCADDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    Dim doc = aw.CurrentDocument
+                    Assert.Equal(Belderio.HeatLoss.ManualJ.ManualJ.MethodID, doc.DesignSettings.HeatlossMethodID)
+                    Assert.False(ConvertHeatLossMethod.ConverterAvailable(doc))
+                    Dim old = Belderio.HeatLoss.ManualJ.ClimateData2014.Locations()("MJ14-MN-MINNEAPOLIS").Clone()
+                    old.Source = ConvertHeatLossMethod.ManualJ_LC2014Source
+                    doc.DesignSettings.DesignLocation = old
+                    Assert.True(ConvertHeatLossMethod.ConverterAvailable(doc))
+                    Using dialog As New ConvertHeatLossMethodDialog
+                        Assert.Equal(DialogResult.OK, dialog.ShowDialog(doc))
+                    End Using
+                    Assert.Equal(Belderio.HeatLoss.ManualJ.ClimateData2014.Source, doc.DesignSettings.DesignLocation.Source)
+                    Assert.Equal("MJ14-MN-MINNEAPOLIS", doc.DesignSettings.DesignLocation.ID)
+                    Assert.False(ConvertHeatLossMethod.ConverterAvailable(doc))
+                    aw.CloseDocument()
                 End Sub)
         End Sub
 

@@ -16,14 +16,16 @@ Namespace Belderio.HeatLoss.ManualJ
     End Class
 
     ''' <summary>
-    ''' Manual J 8th edition version 2 design locations (2014 tables).
+    ''' Manual J 8th edition version 2 design locations (2014 tables), as the program ships them
+    ''' now; the older "Manual J8 V2" source of earlier projects is the one the heat loss method
+    ''' converter brings to these.
     ''' </summary>
     Public NotInheritable Class ClimateData2014
         Private Sub New()
         End Sub
 
         ''' <summary>Source name the locations carry.</summary>
-        Public Const Source As String = "Manual J8 V2"
+        Public Const Source As String = "Manual J8 V2.5"
 
         ''' <summary>The locations, in file order.</summary>
         Public Shared Function Locations() As DesignLocationCollection
