@@ -51,6 +51,8 @@ Partial Public MustInherit Class LoopCADAddOnBase
         If doc.DesignSettings.DesignLocation Is Nothing AndAlso locations IsNot Nothing AndAlso locations.Count > 0 Then
             doc.DesignSettings.DesignLocation = locations.SafeFindEquivalentLocation(Nothing, "Chicago")
         End If
+        ' Its settings are made valid for the method, as the wizard leaves them (the method's kinds of constructions the Construction tab edits).
+        If method IsNot Nothing Then method.ValidateSettings(doc)
     End Sub
 #End Region
 

@@ -156,7 +156,8 @@ Namespace RoomHeatLoss
         ''' <summary>
         ''' A new Manual J project has the current climate data (nothing to convert); one holding an
         ''' earlier project's location is converted by the Convert Heat Loss Method dialog to the
-        ''' current location of the same city.
+        ''' current location of the same city. An ASHRAE project's present location is not offered
+        ''' for conversion.
         ''' </summary>
         <Fact>
         Public Sub The_converter_brings_old_Manual_J_climate_data_to_the_current()
@@ -177,6 +178,49 @@ Namespace RoomHeatLoss
                     Assert.Equal(Belderio.HeatLoss.ManualJ.ClimateData2014.Source, doc.DesignSettings.DesignLocation.Source)
                     Assert.Equal("MJ14-MN-MINNEAPOLIS", doc.DesignSettings.DesignLocation.ID)
                     Assert.False(ConvertHeatLossMethod.ConverterAvailable(doc))
+
+                    ' An ASHRAE project gets the present ASHRAE locations: nothing to convert, the command is not offered.
+                    doc.DesignSettings.HeatlossMethodID = ASHRAEHeatloss.MethodID
+                    LoopCADAddOnBase.SafeGetHeatlossMethod(doc).ValidateSettings(doc)
+                    Assert.Equal(Belderio.HeatLoss.ASHRAE.ClimateData.CurrentSource, doc.DesignSettings.DesignLocation.Source)
+                    Assert.False(New ConvertHeatLossMethodCommand().CanExecute())
+                    aw.CloseDocument()
+                End Sub)
+        End Sub
+
+        ' A construction picker that gives the construction set, as the user's pick in the selection dialog.
+        Private Class PickedConstruction
+            Inherits Belderio.Heatloss.UI.HeatlossConstructionSelectionControls
+            Public Property Pick As Belderio.HeatLoss.BuildingConstruction
+            Public Overrides Function ShowSelectionDialog(owner As IWin32Window, current As Belderio.HeatLoss.BuildingConstruction, structureType As Belderio.HeatLoss.StructureConstructionTypes, settingsPath As String) As Belderio.HeatLoss.BuildingConstruction
+                Return Pick
+            End Function
+        End Class
+
+        ''' <summary>
+        ''' An ASHRAE project's settings step shows one Construction tab, the method's own; an attic
+        ''' of R-49 picked on it is the project's once the step is left.
+        ''' </summary>
+        <Fact>
+        Public Sub One_construction_tab_per_method_keeps_its_edit()
+            WithStartedProgram(Of LoopCADDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    Dim doc = aw.CurrentDocument
+                    Dim settings = form.Views.OfType(Of SettingsStep)().Single()
+                    Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
+                    Assert.True(form.ShowView(floorplanStep))
+                    Dim method = LoopCADAddOnBase.SafeGetHeatlossMethod(ASHRAEHeatloss.MethodID)
+                    doc.DesignSettings.HeatlossMethodID = method.ID
+                    method.ResetConstructionDefaults(doc)
+                    Assert.True(form.ShowView(settings))
+                    Dim tab = Assert.Single(settings.Tabs.Where(Function(t) t.TabEnabled AndAlso t.TabName.StartsWith("Construction")))
+                    Dim ashrae = DirectCast(tab, Control).Controls.OfType(Of ConstructionSettingsASHRAE)().Single()
+                    Dim attic As New Belderio.HeatLoss.BuildingConstruction("Attic, R-49", 49 * UnitRValue.R)
+                    Assert.True(ashrae.RoofConstructionInput.SelectConstruction(Nothing, aw.MeasureDisplayTemplates, New PickedConstruction With {.Pick = attic}, ""))
+                    Assert.True(form.ShowView(floorplanStep))
+                    Assert.Equal(49, doc.ConstructionDefaults.Roof.Rv.ConvertTo(UnitRValue.R), 6)
                     aw.CloseDocument()
                 End Sub)
         End Sub

@@ -6,9 +6,8 @@ Namespace Belderio.HeatLoss
     ''' outside surface films; a construction with no layers carries its overall R value directly
     ''' (as glazing and doors usually do, from their U factor).
     ''' </summary>
-    <Serializable()>
     Public Class BuildingConstruction
-        Implements IBuildingConstruction
+        Implements IBuildingConstruction, Library.IObjectState
 
 #Region "Fields"
         Private m_Name As String = ""
@@ -216,6 +215,45 @@ Namespace Belderio.HeatLoss
             Dim c = DirectCast(MemberwiseClone(), BuildingConstruction)
             c.m_Layers = m_Layers.Clone
             Return c
+        End Function
+
+        ''' <summary>
+        ''' The construction's state: its class's and its bases' fields that hold text, numbers,
+        ''' flags, enums or measures, and its layers (so a project's defaults save and compare it).
+        ''' </summary>
+        Public Function SaveState() As Library.Storage Implements Library.IObjectState.SaveState
+            Dim st As New Library.Storage
+            For Each f In StateFields()
+                st.WriteValue(f.Name, f.GetValue(Me))
+            Next
+            For i = 0 To m_Layers.Count - 1
+                st.WriteValue("Layer" & i, m_Layers(i))
+            Next
+            Return st
+        End Function
+
+        ''' <summary>Takes the values and the layers from a state written by <see cref="SaveState"/>; values it lacks stay.</summary>
+        Public Sub RestoreState(storage As Library.Storage) Implements Library.IObjectState.RestoreState
+            For Each f In StateFields()
+                If storage.ContainsKey(f.Name) Then f.SetValue(Me, storage.ReadValue(f.Name))
+            Next
+            m_Layers = New BuildingLayerCollection
+            While storage.ContainsKey("Layer" & m_Layers.Count)
+                m_Layers.Add(DirectCast(storage.ReadObject("Layer" & m_Layers.Count), BuildingLayer))
+            End While
+        End Sub
+
+        ' The writable fields of the construction's class and its bases that hold text, numbers,
+        ' flags, enums or measures.
+        Private Function StateFields() As List(Of Reflection.FieldInfo)
+            Dim result As New List(Of Reflection.FieldInfo)
+            Dim t = Me.GetType()
+            While t IsNot GetType(Object)
+                result.AddRange(t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly).
+                    Where(Function(f) Not f.IsInitOnly AndAlso (f.FieldType.IsEnum OrElse Type.GetTypeCode(f.FieldType) <> TypeCode.Object OrElse GetType(MeasureBase).IsAssignableFrom(f.FieldType))))
+                t = t.BaseType
+            End While
+            Return result
         End Function
 
         ''' <summary>The name with the R value written with <paramref name="template"/>: "name (value)".</summary>

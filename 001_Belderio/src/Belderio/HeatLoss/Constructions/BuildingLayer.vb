@@ -4,7 +4,6 @@ Namespace Belderio.HeatLoss
     ''' <summary>
     ''' One layer of a construction: a thickness with a thermal resistance.
     ''' </summary>
-    <Serializable()>
     Public MustInherit Class BuildingLayer
         Implements Library.IObjectState
 
@@ -197,7 +196,6 @@ Namespace Belderio.HeatLoss
     ''' <summary>
     ''' The layers of a construction, outside to inside.
     ''' </summary>
-    <Serializable()>
     Public Class BuildingLayerCollection
         Inherits System.Collections.ObjectModel.Collection(Of BuildingLayer)
 
