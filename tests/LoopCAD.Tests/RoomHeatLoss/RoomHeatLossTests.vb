@@ -139,12 +139,20 @@ Namespace RoomHeatLoss
             Assert.Equal(Belderio.HeatLoss.StructureConstructionTypes.Roof, doc.ConstructionDefaults.Roof.StructureType)
         End Sub
 
-        ''' <summary>The User Entered method gives each drawn room the project's unit load times its area.</summary>
+        ''' <summary>
+        ''' The User Entered method stays the project's through its settings step and gives each
+        ''' drawn room the project's unit load times its area.
+        ''' </summary>
         <Fact>
         Public Sub The_user_entered_method_gives_each_room_the_unit_load()
             WithTwoDrawnRooms(
                 Sub(doc, floorplanStep)
+                    Dim form = DirectCast(ApplicationWorkspaceClass.Instance().MainForm, Desktop)
+                    doc.DesignSettings.HeatlossMethodID = ManualHeatlossMethod.MethodID
                     doc.DesignSettings.UnitLoadAboveGrade = 25 * UnitPowerFlux.Btu_per_Hour_per_ft2
+                    Assert.True(form.ShowView(form.Views.OfType(Of SettingsStep)().Single()))
+                    Assert.True(form.ShowView(floorplanStep))
+                    Assert.Equal(ManualHeatlossMethod.MethodID, doc.DesignSettings.HeatlossMethodID)
                     CalculatedBigRoom(doc, ManualHeatlossMethod.MethodID)
                     Assert.True(doc.DesignSettings.IsManualHeatloss)
                     For Each room In doc.CurrentFloorplan.Rooms

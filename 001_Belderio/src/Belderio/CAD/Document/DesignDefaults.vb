@@ -155,10 +155,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>Whether the heat lost downward from radiant panels is added automatically.</summary>
+        ''' <summary>Whether the heat lost downward from radiant panels is added automatically: not under the user entered method (its loads are typed in whole).</summary>
         Public Property IsAutoBacklossEnabled As Boolean
             Get
-                Return m_IsAutoBacklossEnabled
+                Return m_IsAutoBacklossEnabled AndAlso m_HeatlossMethodID <> Global.Belderio.HeatLoss.Manual.Manual.MethodID
             End Get
             Set(value As Boolean)
                 m_IsAutoBacklossEnabled = value
