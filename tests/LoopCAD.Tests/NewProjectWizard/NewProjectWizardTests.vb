@@ -184,7 +184,7 @@ Namespace NewProjectWizard
                 End Sub)
         End Sub
 
-        <Fact(Skip:="ASHRAE's construction defaults file (ASHRAEDefaults.dat) is issue 31's; until it ships the Heating & Cooling page stops on reading it")>
+        <Fact>
         Public Sub An_ASHRAE_project_finishes()
             AssertResidentialProjectWith(Belderio.HeatLoss.CSA.ASHRAEHeatloss.MethodID)
         End Sub

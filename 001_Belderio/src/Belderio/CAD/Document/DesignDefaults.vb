@@ -116,10 +116,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>True when room loads are typed in rather than worked out.</summary>
+        ''' <summary>True when room loads are typed in rather than worked out: the heat loss method is a user entered one.</summary>
         Public Property IsManualHeatloss As Boolean
             Get
-                Return m_IsManualHeatloss
+                Return m_IsManualHeatloss OrElse m_HeatlossMethodID = Global.Belderio.HeatLoss.Manual.Manual.MethodID OrElse m_HeatlossMethodID = "MANUAL_A"
             End Get
             Set(value As Boolean)
                 m_IsManualHeatloss = value
@@ -156,10 +156,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>Whether the heat lost downward from radiant panels is added automatically.</summary>
+        ''' <summary>Whether the heat lost downward from radiant panels is added automatically: not under the user entered method (its loads are typed in whole).</summary>
         Public Property IsAutoBacklossEnabled As Boolean
             Get
-                Return m_IsAutoBacklossEnabled
+                Return m_IsAutoBacklossEnabled AndAlso m_HeatlossMethodID <> Global.Belderio.HeatLoss.Manual.Manual.MethodID
             End Get
             Set(value As Boolean)
                 m_IsAutoBacklossEnabled = value
