@@ -1,7 +1,16 @@
+Imports Belderio.CAD.Application
+Imports Belderio.Quotation.Extensions.Pricing
 Imports Belderio.Radiant.GenericMaterials.MLFramework
 
-' Whether the materials list reports show supply/return piping for a materials list project.
+' Whether the materials list reports show supply/return piping for a materials list project; the
+' add-on's materials list prices (IMaterialsList) from its ComponentData, the radiant provider's.
 Partial Public MustInherit Class LoopCADAddOnBase
+    Implements IMaterialsList
+
+    ''' <summary>Prices the catalogue from the price list stored for the program (when there is one).</summary>
+    Public Sub ResetComponentData() Implements IMaterialsList.ResetComponentData
+        RadiantProvider.ComponentsData.LoadPricing(PriceListLibraryFactory.GetPriceListLibrary().ReadPriceListFileFromIsolatedStorage(PricingFileFunctions.GetPriceListFilter()))
+    End Sub
 
     ''' <summary>
     ''' Supply/return piping is designed for the materials list project: the edition designs it,

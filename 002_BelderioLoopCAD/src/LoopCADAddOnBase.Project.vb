@@ -53,7 +53,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
 #Region "Add-on data"
 
     ''' <summary>The product components of the radiant provider.</summary>
-    Public ReadOnly Property ComponentData As Object
+    Public ReadOnly Property ComponentData As Object Implements IMaterialsList.ComponentData
         Get
             Return m_RadiantProvider.ComponentsData
         End Get
@@ -100,10 +100,23 @@ Partial Public MustInherit Class LoopCADAddOnBase
         End Try
     End Function
 
-    ''' <summary>The workspace's call: the materials list of the current document, without progress.</summary>
+    ''' <summary>
+    ''' The workspace's call: the materials list of the current document, without progress, priced
+    ''' with the newest stored price list, becomes its quotation's products, supply/return stock
+    ''' and coil mapping; its errors are kept in MaterialsListErrors.
+    ''' </summary>
     Private Sub RunMaterialsList(document As CADDocument)
-        CalculateMaterialsList(Nothing)
+        Pricing.AsyncPricingUpdate.CheckForNewerAndResetComponentData()
+        Dim result = CalculateMaterialsList(Nothing)
+        document.Quotation.SelectedProducts = result.Products
+        document.Quotation.SupplyReturnStock = result.SupplyReturnStock
+        document.Quotation.StockMappingResult = result.CoilMappingSolution
+        document.Quotation.IsDirty = False
+        MaterialsListErrors = result.MaterialsListErrors
     End Sub
+
+    ''' <summary>The errors of the last materials list.</summary>
+    Public Property MaterialsListErrors As New MaterialsErrorCollection
 #End Region
 
 #Region "Settings tabs"

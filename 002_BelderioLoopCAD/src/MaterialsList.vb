@@ -4,7 +4,11 @@ Public Class MaterialsList
     Inherits Materials.MaterialsListBase
 
     Protected Overrides Sub CalcMaterials(materialsCalcResult As Quotation.MaterialsCalculationResult, document As CADDocument, materialsListProject As Radiant.GenericMaterials.MLFramework.MaterialsListProject)
-
+        CalculateTubeCoils(materialsCalcResult, materialsListProject)
+        CalcManifolds(materialsCalcResult.Products, document)
+        CalcUnions(materialsCalcResult.Products, document)
+        CalcActuators(materialsCalcResult.Products, document)
+        CalcZoneControlBoxes(materialsCalcResult.Products, document)
     End Sub
 
     ''' <summary>
