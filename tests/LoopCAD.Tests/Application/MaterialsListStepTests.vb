@@ -19,7 +19,7 @@ Namespace Application
                 Assert.Equal(1, addOn.MaterialsListed)
                 Dim shown = stepView.ShownItems.Single()
                 Assert.Equal("1/2 in tubing", shown.Description)
-                Assert.Contains(shown.PriceTotal.ToString("C2"), stepView.lblTotalPrice.Text)
+                Assert.Equal("Total Price: " & Belderio.Quotation.QuoteItemCollection.FormatPrice(shown.PriceTotal, ""), stepView.lblTotalPrice.Text)
                 aw.CloseDocument()
             End Using
         End Sub

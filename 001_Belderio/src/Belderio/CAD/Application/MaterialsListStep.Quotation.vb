@@ -6,7 +6,7 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>
         ''' Shows the selected products of the current project's quotation (part number, description,
-        ''' quantity, price and total), the project and customer names and the total price; empties
+        ''' quantity, price and total), the project, designer and customer names and the total price; empties
         ''' the grid without a project.
         ''' </summary>
         Private Sub ShowMaterials()
@@ -27,12 +27,12 @@ Namespace Belderio.CAD.Application
             Dim products = doc.Quotation.SelectedProducts
             Me.BindingSource1.DataSource = If(CType(products, Object), GetType(QuoteItem))
             Me.MaterialsGridView.DataSource = Me.BindingSource1
-            Dim total As Double = 0
-            If products IsNot Nothing Then total = products.Sum(Function(p) p.PriceTotal)
-            Me.lblTotalPrice.Text = "Total Price: " & total.ToString("C2")
-            Me.lblProject.Text = "Project: " & doc.Header.Name
-            Dim customer = doc.Quotation.Customer
-            Me.LabelCustomer.Text = "Customer: " & If(customer Is Nothing, "", customer.FullName)
+            Me.BindingSource1.ResetBindings(False)
+            ' In the quotation's currency (the culture's "C2" has none under an invariant culture).
+            Me.lblTotalPrice.Text = "Total Price: " & If(products, New QuoteItemCollection).PriceTotalText(doc.Quotation.Currency)
+            Me.lblProjectVal.Text = doc.Header.Name
+            Me.lblNameVal.Text = If(doc.Quotation.User Is Nothing, "", doc.Quotation.User.FullName)
+            Me.LabelCustomerVal.Text = If(doc.Quotation.Customer Is Nothing, "", doc.Quotation.Customer.FullName)
         End Sub
 
         ''' <summary>The quote items shown, in grid order.</summary>

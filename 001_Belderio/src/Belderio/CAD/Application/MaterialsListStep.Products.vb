@@ -1,0 +1,205 @@
+Imports Belderio.Quotation
+Imports Belderio.Radiant.GenericMaterials
+
+Namespace Belderio.CAD.Application
+
+    ' The materials list step's buttons: products added from the catalogue or as one-time items,
+    ' prices updated, lines deleted, price multipliers, grid and image views, the list copied or
+    ' exported, and the reports.
+    Partial Public Class MaterialsListStep
+
+#Region "Products"
+        ''' <summary>The line of the grid's current row, or Nothing.</summary>
+        Private ReadOnly Property CurrentItem As QuoteItem
+            Get
+                If Me.MaterialsGridView.CurrentRow Is Nothing Then Return Nothing
+                Return TryCast(Me.MaterialsGridView.CurrentRow.DataBoundItem, QuoteItem)
+            End Get
+        End Property
+
+        ''' <summary>The products of the current project's quotation, or Nothing without a project.</summary>
+        Private ReadOnly Property Products As QuoteItemCollection
+            Get
+                If App.AW.CurrentDocument Is Nothing Then Return Nothing
+                Return App.AW.CurrentDocument.Quotation.SelectedProducts
+            End Get
+        End Property
+
+        Private Sub AddFromCatalogBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddFromCatalogBtn.Click
+            Dim catalog = App.AW.AvailableComponentDatas.OfType(Of ComponentsData)().FirstOrDefault()
+            If Products Is Nothing OrElse catalog Is Nothing Then Exit Sub
+            Dim components = catalog.Components.Where(Function(c) c.IsAvailable).ToArray()
+            Using dialog As New MaterialsItemDialog("Add Product From Catalog", {"Quantity"}, {"1"}, components)
+                If dialog.ShowDialog(Me) <> DialogResult.OK OrElse dialog.SelectedChoice Is Nothing Then Exit Sub
+                Products.Add(CType(dialog.SelectedChoice, Component), dialog.IntegerValue(0), False)
+            End Using
+            ShowMaterials()
+        End Sub
+
+        Private Sub AddOneTimeItemBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddOneTimeItemBtn.Click
+            If Products Is Nothing Then Exit Sub
+            Using dialog As New MaterialsItemDialog("One Time Item", {"Part Number", "Description", "Quantity", "Price"}, {"", "", "1", "0.00"}, Nothing)
+                If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                Products.Add(New QuoteItem(Guid.NewGuid().ToString()) With {.PartNumber = dialog.Values(0), .Description = dialog.Values(1),
+                             .RequiredIndividualQuantity = dialog.IntegerValue(2), .BasePrice = dialog.DoubleValue(3), .ProductGroupName = "One Time Items"})
+            End Using
+            ShowMaterials()
+        End Sub
+
+        ''' <summary>Prices the lines (all, or the current one) at their catalogue components' current prices, after the newest stored price list.</summary>
+        Private Sub UpdatePrices(ByVal lines As IEnumerable(Of QuoteItem))
+            Dim materials = TryCast(App.AW.MainAddOn, IMaterialsList)
+            If materials IsNot Nothing Then materials.ResetComponentData()
+            For Each line In lines.Where(Function(q) q IsNot Nothing AndAlso q.Component IsNot Nothing)
+                line.BasePrice = line.Component.DisplayPrice
+            Next
+            ShowMaterials()
+        End Sub
+
+        Private Sub UpdateAllPricesBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateAllPricesBtn.Click
+            If Products IsNot Nothing Then UpdatePrices(Products)
+        End Sub
+
+        Private Sub UpdateCurrentPriceBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateCurrentPriceBtn.Click
+            If CurrentItem IsNot Nothing Then UpdatePrices({CurrentItem})
+        End Sub
+
+        Private Sub DeleteProductBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteProductBtn.Click
+            Dim line = CurrentItem
+            If line Is Nothing OrElse Products Is Nothing Then Exit Sub
+            Products.Remove(line)
+            ShowMaterials()
+        End Sub
+
+        ''' <summary>Asks a multiplier and applies it to every priced line.</summary>
+        Private Sub MultipliersButtonItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MultipliersButtonItem.Click
+            If Products Is Nothing Then Exit Sub
+            Dim current = Products.Where(Function(q) q.IsPriced).Select(Function(q) q.Multiplier).DefaultIfEmpty(1).First()
+            Using dialog As New MaterialsItemDialog("Price Multipliers", {"Multiplier"}, {current.ToString()}, Nothing)
+                If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                For Each line In Products.Where(Function(q) q.IsPriced)
+                    line.Multiplier = dialog.DoubleValue(0)
+                Next
+            End Using
+            ShowMaterials()
+        End Sub
+#End Region
+
+#Region "Views, export and reports"
+        Private Sub GridViewButtonItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GridViewButtonItem.Click
+            Me.ProductsAsyncListView.Visible = False
+            Me.MaterialsGridView.Visible = True
+        End Sub
+
+        ''' <summary>Shows the lines as pictures (the image list's placeholder where a product has none), each with its part number, description and quantity.</summary>
+        Private Sub ImageViewButtonItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ImageViewButtonItem.Click
+            Dim view = Me.ProductsAsyncListView
+            If view.NoPictureImage Is Nothing Then view.NoPictureImage = New Bitmap(64, 64)
+            view.Items.Clear()
+            view.View = System.Windows.Forms.View.LargeIcon
+            For Each line In ShownItems
+                view.Items.Add(New ListViewItem(line.PartNumber & " - " & line.Description & " (" & line.Quantity & ")") With {.ImageKey = Belderio.UI.AsyncImageListView.NoPictureKey, .Tag = line})
+            Next
+            If view.Parent IsNot Me.GridPanel Then Me.GridPanel.Controls.Add(view)
+            view.Dock = DockStyle.Fill
+            view.Visible = True
+            Me.MaterialsGridView.Visible = False
+            view.BringToFront()
+        End Sub
+
+        ''' <summary>The list as text: a header line, then one tab-separated line per product and the total.</summary>
+        Public Function MaterialsText() As String
+            Dim text As New System.Text.StringBuilder
+            text.AppendLine(String.Join(vbTab, "Part #", "Description", "Qty", "Price", "Multiplier", "Total"))
+            For Each line In ShownItems
+                text.AppendLine(String.Join(vbTab, line.PartNumber, line.Description, line.Quantity, line.BasePriceText, line.Multiplier, line.PriceTotalText))
+            Next
+            text.AppendLine(Me.lblTotalPrice.Text)
+            Return text.ToString()
+        End Function
+
+        Private Sub CopyToClipboardButtonItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyToClipboardButtonItem.Click
+            If App.AW.CurrentDocument IsNot Nothing Then Clipboard.SetText(MaterialsText())
+        End Sub
+
+        ''' <summary>Exports the project with the add-on's Excel exporter (its Materials sheet holds the list), to a file the user picks.</summary>
+        Private Sub ExportToExcelButtonItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExportToExcelButtonItem.Click
+            Dim exporter = App.AW.FileExporters.FirstOrDefault(Function(x) x.FileExtension.StartsWith("xls", StringComparison.OrdinalIgnoreCase))
+            If exporter IsNot Nothing AndAlso App.AW.MainForm IsNot Nothing Then App.AW.MainForm.ExportDocument(exporter)
+        End Sub
+
+        Private Sub ReportsButtonItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ReportsButtonItem.Click
+            If App.AW.CurrentDocument Is Nothing Then Exit Sub
+            Using dialog As New ReportsDialog(App.AW.PrintReports())
+                dialog.ShowDialog(Me)
+            End Using
+        End Sub
+#End Region
+
+    End Class
+
+    ''' <summary>
+    ''' Asks the values of a materials list action: one text box per field and, when choices are
+    ''' given, a list to pick one of them from.
+    ''' </summary>
+    Public Class MaterialsItemDialog
+        Inherits Form
+
+        Private ReadOnly m_Boxes As New List(Of TextBox)
+        Private ReadOnly m_Choices As New ListBox With {.Dock = DockStyle.Fill, .Name = "Choices"}
+
+        Public Sub New(ByVal title As String, ByVal fields As String(), ByVal values As String(), ByVal choices As IEnumerable(Of Object))
+            Me.Text = title
+            Me.StartPosition = FormStartPosition.CenterParent
+            Me.ClientSize = New Size(420, If(choices Is Nothing, 60, 360) + 30 * fields.Length)
+            Dim table As New TableLayoutPanel With {.Dock = DockStyle.Bottom, .ColumnCount = 2, .Height = 30 * fields.Length + 36}
+            For i = 0 To fields.Length - 1
+                Dim box As New TextBox With {.Text = values(i), .Width = 280, .Name = fields(i)}
+                table.Controls.Add(New System.Windows.Forms.Label With {.Text = fields(i), .AutoSize = True})
+                table.Controls.Add(box)
+                m_Boxes.Add(box)
+            Next
+            Dim ok As New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
+            Dim cancel As New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
+            table.Controls.Add(ok)
+            table.Controls.Add(cancel)
+            Me.AcceptButton = ok
+            Me.CancelButton = cancel
+            If choices IsNot Nothing Then
+                m_Choices.Items.AddRange(choices.ToArray())
+                Me.Controls.Add(m_Choices)
+            End If
+            Me.Controls.Add(table)
+        End Sub
+
+        ''' <summary>The texts entered, in the order of the fields.</summary>
+        Public ReadOnly Property Values As String()
+            Get
+                Return m_Boxes.Select(Function(b) b.Text.Trim()).ToArray()
+            End Get
+        End Property
+
+        ''' <summary>The value of field i as a whole number (0 when it is none).</summary>
+        Public Function IntegerValue(ByVal i As Integer) As Integer
+            Dim result As Integer
+            Integer.TryParse(Values(i), result)
+            Return result
+        End Function
+
+        ''' <summary>The value of field i as a number (0 when it is none).</summary>
+        Public Function DoubleValue(ByVal i As Integer) As Double
+            Dim result As Double
+            Double.TryParse(Values(i), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, result)
+            Return result
+        End Function
+
+        ''' <summary>The choice picked, or Nothing.</summary>
+        Public ReadOnly Property SelectedChoice As Object
+            Get
+                Return m_Choices.SelectedItem
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
