@@ -8,9 +8,15 @@ Namespace Pricing
     ''' </summary>
     Public Module PricingModule
 
-        ''' <summary>Imports the price list file into the user's pricing store; 0 on success, else what did not match.</summary>
+        ''' <summary>
+        ''' Imports the price list file into the user's pricing store and prices the add-on's
+        ''' catalogue with it (the import's message says it is applied); 0 on success, else what did
+        ''' not match.
+        ''' </summary>
         Public Function ManualImportPriceList(ByVal fileLocation As System.IO.FileInfo) As PriceListFilterMatch
-            Return AsyncPricingUpdate.ManualImportPriceList(fileLocation)
+            Dim result = AsyncPricingUpdate.ManualImportPriceList(fileLocation)
+            If result = PriceListFilterMatch.Match Then AsyncPricingUpdate.CheckForNewerAndResetComponentData()
+            Return result
         End Function
 
         ''' <summary>The version of the price list in use.</summary>

@@ -97,7 +97,7 @@ Namespace MaterialsList
         End Sub
 
         <Fact>
-        Public Sub Products_are_added_repriced_deleted_and_multiplied_and_the_total_follows()
+        Public Sub Products_are_added_repriced_deleted_multiplied_and_shown_as_grid_or_images_and_the_total_follows()
             WithRefreshedList(Of NoSaveDesktop)(
                 Sub(form, materialsStep)
                     Dim coil500 = Catalog.Components("PEX_1_2_C500")
@@ -130,6 +130,12 @@ Namespace MaterialsList
                         Answer(Sub(d) SetField(d, "Multiplier", "0.5"))
                         materialsStep.MultipliersButtonItem.RaiseClick()
                         Assert.Equal("Total Price: $60.00", materialsStep.lblTotalPrice.Text)
+                        materialsStep.ImageViewButtonItem.RaiseClick()
+                        Assert.True(materialsStep.ProductsAsyncListView.Visible)
+                        Assert.Equal(materialsStep.ShownItems.Count(), materialsStep.ProductsAsyncListView.Items.Count)
+                        materialsStep.GridViewButtonItem.RaiseClick()
+                        Assert.True(grid.Visible)
+                        Assert.False(materialsStep.ProductsAsyncListView.Visible)
                     Finally
                         coil500.PriceEach = price
                     End Try
@@ -186,7 +192,6 @@ Namespace MaterialsList
                         Assert.Equal(PriceListFilterMatch.Error, Global.Belderio.LoopCAD.Pricing.ManualImportPriceList(malformed))
                         Assert.Equal(PriceListFilterMatch.Match, Global.Belderio.LoopCAD.Pricing.ManualImportPriceList(file))
                         Assert.Equal(New Version(99, 0, 0, 0), Global.Belderio.LoopCAD.Pricing.CurrentPricingFileVersion)
-                        addOn.ResetComponentData()
                         Assert.Equal(80.0, Catalog.Components("PEX_1_2_C300").PriceEach)
                         Using tab As New AddOnSettingsTab
                             tab.ReadProperties()

@@ -18,6 +18,8 @@ Namespace Belderio.CAD.Application
             End If
             If Me.MaterialsGridView.Columns.Count = 0 Then
                 Me.MaterialsGridView.AutoGenerateColumns = False
+                ' The list is changed through the step's buttons: the grid adds no rows of its own.
+                Me.MaterialsGridView.AllowUserToAddRows = False
                 For Each column In {New With {.Name = "PartNumber", .Header = "Part #"}, New With {.Name = "Description", .Header = "Description"},
                                     New With {.Name = "Quantity", .Header = "Qty"}, New With {.Name = "BasePriceText", .Header = "Price"},
                                     New With {.Name = "PriceTotalText", .Header = "Total"}}
