@@ -101,12 +101,11 @@ Partial Public MustInherit Class LoopCADAddOnBase
     End Function
 
     ''' <summary>
-    ''' The workspace's call: the materials list of the current document, without progress, priced
-    ''' with the newest stored price list, becomes its quotation's products, supply/return stock
-    ''' and coil mapping; its errors are kept in MaterialsListErrors.
+    ''' The workspace's call: the materials list of the current document, without progress,
+    ''' becomes its quotation's products, supply/return stock and coil mapping; its errors are kept
+    ''' in MaterialsListErrors.
     ''' </summary>
     Private Sub RunMaterialsList(document As CADDocument)
-        Pricing.AsyncPricingUpdate.CheckForNewerAndResetComponentData()
         Dim result = CalculateMaterialsList(Nothing)
         document.Quotation.SelectedProducts = result.Products
         document.Quotation.SupplyReturnStock = result.SupplyReturnStock

@@ -236,13 +236,15 @@ Partial Public MustInherit Class LoopCADAddOnBase
     Protected MustOverride Sub InitProvider()
 
     ''' <summary>
-    ''' Called once the main window exists: makes the provider; with a main window, also the
+    ''' Called once the main window exists: makes the provider and prices its catalogue from the
+    ''' stored price list; with a main window, also the
     ''' start page, the settings step with the add-on's settings tabs and the design steps, shown
     ''' in that order among the window's views, and the add-on's menu commands; the add-on's
     ''' reports join the workspace's report list, and its Excel export the Export menu.
     ''' </summary>
     Public Overridable Sub Start() Implements IApplicationAddOn.Start
         InitProvider()
+        ResetComponentData()
         RemoveHandler App.AW.NewDocumentCreated, AddressOf OnNewDocumentCreated
         AddHandler App.AW.NewDocumentCreated, AddressOf OnNewDocumentCreated
         If App.AW.MainForm IsNot Nothing Then
