@@ -102,8 +102,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
 
     ''' <summary>
     ''' The workspace's call: the materials list of the current document, without progress,
-    ''' becomes its quotation's products, supply/return stock and coil mapping; its errors are kept
-    ''' in MaterialsListErrors.
+    ''' becomes its quotation's products, supply/return stock and coil mapping.
     ''' </summary>
     Private Sub RunMaterialsList(document As CADDocument)
         Dim result = CalculateMaterialsList(Nothing)
@@ -111,11 +110,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
         document.Quotation.SupplyReturnStock = result.SupplyReturnStock
         document.Quotation.StockMappingResult = result.CoilMappingSolution
         document.Quotation.IsDirty = False
-        MaterialsListErrors = result.MaterialsListErrors
     End Sub
-
-    ''' <summary>The errors of the last materials list.</summary>
-    Public Property MaterialsListErrors As New MaterialsErrorCollection
 #End Region
 
 #Region "Settings tabs"

@@ -27,12 +27,12 @@ Namespace Belderio.Radiant.GenericMaterials
         End Property
 
         ''' <summary>
-        ''' True when the price list stored for the filter (its PricingVersion) is newer than the one
-        ''' applied.
+        ''' True when the price list stored for the filter (its PricingVersion, 0.0.0.0 when none) is
+        ''' newer than the one applied.
         ''' </summary>
         Public Function NewerPricingToLoad(ByVal filter As PriceListFilter) As Boolean
             If filter Is Nothing OrElse filter.PricingVersion Is Nothing Then Return False
-            Return m_CurrentPricingVersion Is Nothing OrElse filter.PricingVersion > m_CurrentPricingVersion
+            Return filter.PricingVersion > If(m_CurrentPricingVersion, New Version(0, 0, 0, 0))
         End Function
 
         ''' <summary>
