@@ -47,9 +47,8 @@ Public Class MaterialsList
                 For Each MfConfigData As Library.DataItem In manifoldConfigDataList
                     description &= MfConfigData.Text & " - " & MfConfigData.Key & """, "
                 Next
-                ' Strips the trailing ", ". This needs at least one entry after "[". With "["
-                ' alone, Substring gets a length of -1 and throws.
-                description = description.Substring(0, description.Length - 2)
+                ' Strips the trailing ", " (a manifold without circuits has none).
+                description = description.TrimEnd(","c, " "c)
                 If manifold.ManifoldSettings.HasCirculator Then
                     Dim circulator As String = "<TODO: Circulator specs>"
                     description &= ", " & circulator

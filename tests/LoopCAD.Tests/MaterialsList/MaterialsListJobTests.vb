@@ -31,7 +31,7 @@ Namespace MaterialsList
 
         ''' <summary>
         ''' Starts the program, makes a project with File > New, draws a room, adds a manifold with
-        ''' two 1/2" circuits, shows the Materials List step and clicks Refresh Materials, then runs
+        ''' two 1/2" circuits and one without circuits yet, shows the Materials List step and clicks Refresh Materials, then runs
         ''' check; the 300 ft 1/2" coil is priced 100 meanwhile.
         ''' </summary>
         Private Shared Sub WithRefreshedList(Of TForm As {LoopCADDesktop, New})(check As Action(Of TForm, MaterialsListStep))
@@ -45,6 +45,7 @@ Namespace MaterialsList
                             Assert.True(form.NewDocument())
                             DrawRoomInFloorplanStep(form, host)
                             Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                            fp.Entities.Add(New Manifold("M0", New PointG(230, 10)))
                             Dim m As New Manifold("M1", New PointG(10, 10))
                             fp.Entities.Add(m)
                             For Each y In {40, 80}
@@ -87,7 +88,7 @@ Namespace MaterialsList
         Public Sub Refresh_lists_the_coil_manifold_and_fittings_the_design_needs_priced_in_the_quotations_currency()
             WithRefreshedList(Of NoSaveDesktop)(
                 Sub(form, materialsStep)
-                    Assert.Equal({"PEX_1_2_C300 1", "MANBRASS-2 2", "UNION_PEX_CRIMP_1/2"" 1", "ZONECONTROLBOX 1"},
+                    Assert.Equal({"PEX_1_2_C300 1", "MANBRASS-2 4", "UNION_PEX_CRIMP_1/2"" 1", "ZONECONTROLBOX 1"},
                                  materialsStep.ShownItems.Select(Function(q) q.PartNumber & " " & q.Quantity))
                     Assert.Equal("$100.00", Line(materialsStep, "PEX_1_2_C300").BasePriceText)
                     Assert.Equal("Total Price: $100.00", materialsStep.lblTotalPrice.Text)
