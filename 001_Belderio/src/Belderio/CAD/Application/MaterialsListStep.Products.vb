@@ -89,6 +89,8 @@ Namespace Belderio.CAD.Application
         Private Sub GridViewButtonItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GridViewButtonItem.Click
             Me.ProductsAsyncListView.Visible = False
             Me.MaterialsGridView.Visible = True
+            Me.GridViewButtonItem.Checked = True
+            Me.ImageViewButtonItem.Checked = False
         End Sub
 
         ''' <summary>Shows the lines as pictures (the image list's placeholder where a product has none), each with its part number, description and quantity.</summary>
@@ -105,6 +107,8 @@ Namespace Belderio.CAD.Application
             view.Visible = True
             Me.MaterialsGridView.Visible = False
             view.BringToFront()
+            Me.GridViewButtonItem.Checked = False
+            Me.ImageViewButtonItem.Checked = True
         End Sub
 
         ''' <summary>The list as text: a header line, then one tab-separated line per product and the total.</summary>
