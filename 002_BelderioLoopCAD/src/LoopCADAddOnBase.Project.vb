@@ -9,7 +9,6 @@ Imports Belderio.LoopCAD.PropertyControls
 ' The part of the add-on base that needs the program's calculation classes; it waits outside
 ' the build (.wip) until they compile.
 Partial Public MustInherit Class LoopCADAddOnBase
-    Implements IMaterialsList
 
 #Region "Fields"
     ''' <summary>The radiant calculations; set by InitProvider.</summary>
@@ -60,11 +59,6 @@ Partial Public MustInherit Class LoopCADAddOnBase
         End Get
     End Property
 
-    ''' <summary>Makes the provider again, so its components are read again (after a newer price list).</summary>
-    Public Sub ResetComponentData() Implements IMaterialsList.ResetComponentData
-        InitProvider()
-    End Sub
-
 
     ''' <summary>The options of the quote reports.</summary>
     Public ReadOnly Property QuoteReportOptions As QuoteReportOptions
@@ -106,9 +100,16 @@ Partial Public MustInherit Class LoopCADAddOnBase
         End Try
     End Function
 
-    ''' <summary>The workspace's call: the materials list of the current document, without progress.</summary>
+    ''' <summary>
+    ''' The workspace's call: the materials list of the current document, without progress,
+    ''' becomes its quotation's products, supply/return stock and coil mapping.
+    ''' </summary>
     Private Sub RunMaterialsList(document As CADDocument)
-        CalculateMaterialsList(Nothing)
+        Dim result = CalculateMaterialsList(Nothing)
+        document.Quotation.SelectedProducts = result.Products
+        document.Quotation.SupplyReturnStock = result.SupplyReturnStock
+        document.Quotation.StockMappingResult = result.CoilMappingSolution
+        document.Quotation.IsDirty = False
     End Sub
 #End Region
 

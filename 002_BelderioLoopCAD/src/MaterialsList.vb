@@ -4,7 +4,11 @@ Public Class MaterialsList
     Inherits Materials.MaterialsListBase
 
     Protected Overrides Sub CalcMaterials(materialsCalcResult As Quotation.MaterialsCalculationResult, document As CADDocument, materialsListProject As Radiant.GenericMaterials.MLFramework.MaterialsListProject)
-
+        CalculateTubeCoils(materialsCalcResult, materialsListProject)
+        CalcManifolds(materialsCalcResult.Products, document)
+        CalcUnions(materialsCalcResult.Products, document)
+        CalcActuators(materialsCalcResult.Products, document)
+        CalcZoneControlBoxes(materialsCalcResult.Products, document)
     End Sub
 
     ''' <summary>
@@ -43,9 +47,8 @@ Public Class MaterialsList
                 For Each MfConfigData As Library.DataItem In manifoldConfigDataList
                     description &= MfConfigData.Text & " - " & MfConfigData.Key & """, "
                 Next
-                ' Strips the trailing ", ". This needs at least one entry after "[". With "["
-                ' alone, Substring gets a length of -1 and throws.
-                description = description.Substring(0, description.Length - 2)
+                ' Strips the trailing ", " (a manifold without circuits has none).
+                description = description.TrimEnd(","c, " "c)
                 If manifold.ManifoldSettings.HasCirculator Then
                     Dim circulator As String = "<TODO: Circulator specs>"
                     description &= ", " & circulator
