@@ -150,7 +150,14 @@ Namespace MaterialsList
             WithRefreshedList(Of ExportingDesktop)(
                 Sub(form, materialsStep)
                     materialsStep.CopyToClipboardButtonItem.RaiseClick()
-                    Assert.Equal(materialsStep.MaterialsText(), Clipboard.GetText())
+                    ' Mono reads the X clipboard with a time limit, which a loaded machine can pass: read again.
+                    Dim copied = ""
+                    For attempt = 1 To 5
+                        copied = Clipboard.GetText()
+                        If copied <> "" Then Exit For
+                        Threading.Thread.Sleep(200)
+                    Next
+                    Assert.Equal(materialsStep.MaterialsText(), copied)
                     Assert.Contains("PEX_1_2_C300" & vbTab, materialsStep.MaterialsText())
                     materialsStep.ExportToExcelButtonItem.RaiseClick()
                     ' The exporter leaves the materials sheet out of the restricted (unlicensed) edition.
