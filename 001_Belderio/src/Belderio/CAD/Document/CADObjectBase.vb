@@ -7,8 +7,8 @@ Namespace Belderio.CAD.Document
     ''' <summary>
     ''' The base of the document's objects (entities, drawings, defaults): an identity, a name, the
     ''' document it belongs to, and its state saved to and loaded from a <see cref="Storage"/>. The
-    ''' state is the object's fields that hold plain values (text, numbers, flags, enums, GUIDs,
-    ''' dates, serializable values) and nested objects that save their own state.
+    ''' state is the object's fields: plain values (text, numbers, flags, enums, GUIDs, dates),
+    ''' nested objects that save their own state, and copies of any other values.
     ''' </summary>
     <Serializable()>
     Public MustInherit Class CADObjectBase
@@ -61,7 +61,11 @@ Namespace Belderio.CAD.Document
             Dim s As New Storage
             For Each f In StateFields(Me.GetType())
                 Dim v = f.GetValue(Me)
-                If v Is Nothing OrElse TypeOf v Is IObjectState OrElse IsPlain(v.GetType()) Then s.WriteValue(KeyOf(f), v)
+                If v Is Nothing OrElse TypeOf v Is IObjectState OrElse IsPlain(v.GetType()) Then
+                    s.WriteValue(KeyOf(f), v)
+                Else
+                    s.WriteValue(KeyOf(f), ToBytes(v))
+                End If
             Next
             Return s
         End Function
@@ -80,6 +84,8 @@ Namespace Belderio.CAD.Document
                     Else
                         current.RestoreState(DirectCast(v, Storage))
                     End If
+                ElseIf TypeOf v Is Byte() AndAlso f.FieldType IsNot GetType(Byte()) Then
+                    f.SetValue(Me, FromBytes(DirectCast(v, Byte())))
                 ElseIf v Is Nothing OrElse f.FieldType.IsInstanceOfType(v) Then
                     f.SetValue(Me, v)
                 End If
@@ -119,8 +125,27 @@ Namespace Belderio.CAD.Document
             Return If(f.Name.StartsWith("m_"), f.Name.Substring(2), f.Name)
         End Function
 
+        ' Any other value (a location, a panel, a construction, a measure ...) is kept as a copy
+        ' written the way the project file writes it (classes not marked serializable as their fields).
+        Private Shared Function ToBytes(ByVal value As Object) As Byte()
+            Using ms As New MemoryStream
+                Formatter().Serialize(ms, value)
+                Return ms.ToArray()
+            End Using
+        End Function
+
+        Private Shared Function FromBytes(ByVal bytes As Byte()) As Object
+            Using ms As New MemoryStream(bytes)
+                Return Formatter().Deserialize(ms)
+            End Using
+        End Function
+
+        Private Shared Function Formatter() As Runtime.Serialization.IFormatter
+            Return New Runtime.Serialization.Formatters.Binary.BinaryFormatter(New FieldSurrogateSelector(), New Runtime.Serialization.StreamingContext(Runtime.Serialization.StreamingContextStates.Clone))
+        End Function
+
         Private Shared Function IsPlain(ByVal t As Type) As Boolean
-            If t.IsEnum OrElse t Is GetType(Guid) OrElse t Is GetType(Color) Then Return True
+            If t.IsEnum OrElse t Is GetType(Guid) OrElse t Is GetType(Color) OrElse t Is GetType(Byte()) Then Return True
             Return Type.GetTypeCode(t) <> TypeCode.Object
         End Function
 

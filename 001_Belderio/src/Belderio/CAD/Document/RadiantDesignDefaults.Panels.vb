@@ -156,14 +156,17 @@ Namespace Belderio.CAD.Document
             End Select
         End Function
 
-        ' A panel with the first structure of the kind the radiant data holds, the usual 12 in
-        ' spacing and the project's heating temperature drop.
+        ' A panel with the first structure of the kind the radiant data holds, the first tube type
+        ' its attachment method offers, the usual 12 in spacing and the project's heating
+        ' temperature drop.
         Private Function NewDefaultPanel(ByVal filter As Func(Of Radiant.PanelStructureCollection, Radiant.PanelStructureCollection)) As Radiant.RadiantPanel
             Dim panel As New Radiant.RadiantPanel With {.DefaultSpacing = 12 * UnitLength.Inches, .Heating_DeltaT = Heating_DefaultDeltaT}
             Dim structures = filter(Radiant.GenericMaterials.LoopCADData.Instance.PanelStructures)
             If structures IsNot Nothing AndAlso structures.Count > 0 Then
                 panel.PanelStructure = DirectCast(structures(0).Clone(), Radiant.RadiantPanelStructure)
                 panel.Name = panel.PanelStructure.Name
+                Dim methods = Radiant.GenericMaterials.LoopCADData.Instance.AttachmentMethods
+                If methods.Contains(panel.PanelStructure.AttachmentMethod) AndAlso methods(panel.PanelStructure.AttachmentMethod).DefaultTubeType IsNot Nothing Then panel.TubeTypeID = methods(panel.PanelStructure.AttachmentMethod).DefaultTubeType.ID
             End If
             Return panel
         End Function
