@@ -387,9 +387,10 @@ Namespace Belderio.CAD.Application
 #End Region
 
 #Region "User interface state"
-        ''' <summary>Holds UpdateUI off until the matching EndUpdateUI.</summary>
+        ''' <summary>Brings the window up to date with the project: the view shown reads it again, then UpdateUI.</summary>
         Public Sub BeginUpdateUI()
-            m_UpdateUIDepth += 1
+            If m_CurrentView IsNot Nothing Then m_CurrentView.RefreshView()
+            UpdateUI()
         End Sub
 
         ''' <summary>Ends a BeginUpdateUI; the last one brings the window up to date.</summary>
