@@ -234,12 +234,16 @@ Namespace Belderio.CAD.Application
         ''' <summary>
         ''' Shows the view whose ID is id (of two with the ID, such as the drawn and the spreadsheet
         ''' building data, the one the project shows); False when there is none or it cannot be shown.
+        ''' An id "VIEW|TAB" shows the settings view VIEW on its tab TAB.
         ''' </summary>
         Public Function ShowViewByName(ByVal id As String) As Boolean
+            Dim parts = id.Split("|"c)
+            id = parts(0)
             Dim view = m_Views.FirstOrDefault(Function(v) String.Equals(v.ID, id, StringComparison.OrdinalIgnoreCase) AndAlso v.IsVisible)
             If view Is Nothing Then view = m_Views.FindByID(id)
-            If view Is Nothing Then Return False
-            Return ShowView(view)
+            If view Is Nothing OrElse Not ShowView(view) Then Return False
+            If parts.Length > 1 AndAlso TypeOf view Is SettingsStep Then Return DirectCast(view, SettingsStep).SelectTab(parts(1))
+            Return True
         End Function
 
         ''' <summary>

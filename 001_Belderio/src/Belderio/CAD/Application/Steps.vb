@@ -57,6 +57,17 @@ Namespace Belderio.CAD.Application
             Next
         End Sub
 
+        ''' <summary>Brings forward the page of the tab whose ID is id; False when no page shows such a tab.</summary>
+        Public Function SelectTab(ByVal id As String) As Boolean
+            For Each page As TabPage In m_TabControl.TabPages
+                If String.Equals(DirectCast(page.Tag, ISettingsTab).ID, id, StringComparison.OrdinalIgnoreCase) Then
+                    m_TabControl.SelectedTab = page
+                    Return True
+                End If
+            Next
+            Return False
+        End Function
+
         Private ReadOnly Property EnabledTabs As IEnumerable(Of ISettingsTab)
             Get
                 Return m_Tabs.Where(Function(t) t.TabEnabled)
