@@ -131,7 +131,7 @@ Namespace DevComponents.DotNetBar
                     If m_LayoutOrientation = eOrientation.Vertical AndAlso TypeOf v Is ToolStripButton Then
                         v.AutoSize = False
                         v.Width = Math.Max(20, Width - 4)
-                        v.Height = 24
+                        v.Height = Math.Max(24, TextRenderer.MeasureText(v.Text, v.Font).Height + 8)
                         v.TextAlign = ContentAlignment.MiddleLeft
                         v.ImageAlign = ContentAlignment.MiddleLeft
                     End If

@@ -476,7 +476,7 @@ Namespace DevComponents.DotNetBar
 
         ''' <summary>Copies the item's state onto one view.</summary>
         Protected Overridable Sub ApplyTo(v As ToolStripItem)
-            v.Text = Text
+            v.Text = Markup.PlainText(Text)
             v.Name = Name
             v.Visible = Visible
             v.Enabled = Enabled

@@ -241,7 +241,9 @@ Namespace Belderio.Library
         End Sub
 
         ''' <summary>
-        ''' Writes the storage to a file as XML, with the given header properties written first.
+        ''' Writes the storage to a file as XML, with the given header properties written first. A
+        ''' file that cannot be written (a missing or inaccessible folder) throws an IOException
+        ''' whose InnerException is the error.
         ''' </summary>
         Public Sub SaveToFile(path As String, Optional properties As NameValueCollection = Nothing)
             Dim root = ToXml()
@@ -253,7 +255,11 @@ Namespace Belderio.Library
                 root.AddFirst(header)
             End If
             Dim doc As New XDocument(root)
-            doc.Save(path)
+            Try
+                doc.Save(path)
+            Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
+                Throw New IOException(String.Format("The file '{0}' could not be written.", path), ex)
+            End Try
         End Sub
 
         ''' <summary>
