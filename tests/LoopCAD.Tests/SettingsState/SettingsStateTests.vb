@@ -1,0 +1,158 @@
+Imports System.IO
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
+Imports Belderio.HeatLoss
+Imports Belderio.LoopCAD
+Imports Belderio.LoopCAD.ProjectTemplates
+Imports Belderio.Units
+Imports LoopCAD.Tests.LoopCAD
+
+Namespace SettingsState
+
+    ''' <summary>Project settings kept through the settings tabs' copies, the project file and templates; the settings step's links and unit change.</summary>
+    <Collection("Workspace")>
+    Public Class SettingsStateTests
+
+        Private Shared Sub WithFolder(body As Action(Of String))
+            Dim folder = Path.Combine(Path.GetTempPath(), "SettingsState_" & Guid.NewGuid.ToString("N"))
+            Directory.CreateDirectory(folder)
+            Try
+                body(folder)
+            Finally
+                Directory.Delete(folder, True)
+            End Try
+        End Sub
+
+        ' Runs body, closing each modal window (a message, a results dialog) as soon as it shows.
+        Private Shared Sub ClosingDialogs(body As Action)
+            Using closer As New Timer With {.Interval = 100}
+                AddHandler closer.Tick, Sub()
+                                            For Each box In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                                                box.Close()
+                                            Next
+                                        End Sub
+                closer.Start()
+                body()
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub A_location_default_panel_and_wall_set_come_back_from_the_tabs_copies_the_project_file_and_a_template()
+            WithFolder(
+                Sub(folder)
+                    WithStartedProgram(Of NoSaveDesktop)(
+                        Sub(form, addOn)
+                            Dim aw = ApplicationWorkspaceClass.Instance()
+                            Assert.True(form.NewDocument())
+                            Dim doc = aw.CurrentDocument
+                            ' Set on copies and applied through their saved state, as the settings tabs do.
+                            Dim design = doc.DesignSettings.Clone()
+                            design.DesignLocation = LoopCADAddOnBase.SafeGetHeatlossMethod(design.HeatlossMethodID).DesignLocations.SafeFindEquivalentLocation(Nothing, "Denver")
+                            doc.DesignSettings.RestoreState(design.SaveState())
+                            Dim radiant = doc.RadiantDesignDefaults.Clone()
+                            Dim staple = Belderio.Radiant.GenericMaterials.LoopCADData.Instance.PanelStructures.First(Function(p) p.ID <> radiant.DefaultPanelAboveGrade.PanelStructureID)
+                            radiant.DefaultPanelAboveGrade.PanelStructure = staple.Clone()
+                            doc.RadiantDesignDefaults.Load(radiant.Save())
+                            Dim constructions = doc.ConstructionDefaults.Clone()
+                            constructions.Wall = New Belderio.HeatLoss.ManualJ.JWallConstruction With {.Name = "Wall R-21", .Rv = 21 * UnitRValue.R, .StructureType = StructureConstructionTypes.Wall}
+                            doc.ConstructionDefaults.RestoreState(constructions.SaveState())
+                            Dim kept = Sub(d As CADDocument)
+                                           Assert.Equal("Denver", d.DesignSettings.DesignLocation.Name)
+                                           Assert.Equal(staple.ID, d.RadiantDesignDefaults.DefaultPanelAboveGrade.PanelStructureID)
+                                           Assert.Equal("Wall R-21", d.ConstructionDefaults.Wall.Name)
+                                       End Sub
+                            kept(doc)
+
+                            aw.Settings.DefaultProjectTemplateFolder = folder
+                            Using saveForm As New ProjectTemplateSaveForm(doc)
+                                saveForm.Show()
+                                saveForm.TextBoxName.Text = "Denver house"
+                                saveForm.ButtonSave.PerformClick()
+                            End Using
+                            Dim file = Path.Combine(folder, "house.htg")
+                            doc.Save(file)
+                            Assert.True(form.OpenDocument(file))
+                            kept(aw.CurrentDocument)
+
+                            Assert.True(form.NewDocument())
+                            Dim template = New ProjectTemplatePersistanceHandler().RestoreProjectTemplate(Directory.GetFiles(folder, "*.htgt").Single())
+                            ClosingDialogs(Sub() template.ApplyTemplateToProject(aw.CurrentDocument))
+                            kept(aw.CurrentDocument)
+                        End Sub)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub A_snow_melt_project_saved_and_opened_shows_its_steps_and_its_settings_step_can_be_left()
+            WithFolder(
+                Sub(folder)
+                    WithStartedProgram(Of NoSaveDesktop)(
+                        Sub(form, addOn)
+                            Dim aw = ApplicationWorkspaceClass.Instance()
+                            Assert.True(form.NewDocument())
+                            aw.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject = True
+                            Dim file = Path.Combine(folder, "drive.htg")
+                            aw.CurrentDocument.Save(file)
+                            Assert.True(form.OpenDocument(file))
+                            Assert.True(aw.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject)
+                            Assert.IsType(Of SettingsStep)(form.CurrentView)
+                            Assert.True(form.NextButton.Enabled)
+                            form.NextButton.RaiseClick()
+                            Assert.IsNotType(Of SettingsStep)(form.CurrentView)
+                        End Sub)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub Unit_Options_apply_shows_the_project_in_the_units_chosen_and_the_steps_keep_following_Next()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    Dim settings = DirectCast(form.CurrentView, SettingsStep)
+                    Dim unitOptions = settings.Tabs.OfType(Of UnitOptionsControl)().Single()
+                    Dim metric = unitOptions.DefaultUnitsCombo.Items.OfType(Of UnitOptions)().First(Function(u) u.ID <> aw.CurrentDocument.DesignUnits.ID)
+                    unitOptions.DefaultUnitsCombo.SelectedItem = metric
+                    ClosingDialogs(Sub() GetType(UnitOptionsControl).GetMethod("ApplyUnitsToProject_LinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(unitOptions, {Nothing, Nothing}))
+                    form.NextButton.RaiseClick()
+                    Assert.Equal(metric.ID, aw.CurrentDocument.DesignUnits.ID)
+                    Assert.Equal(UnitSystem.SI, aw.UnitSettings.UnitSystem)
+                    Dim shown = form.CurrentView
+                    Assert.IsNotType(Of SettingsStep)(shown)
+                    form.NextButton.RaiseClick()
+                    Assert.NotSame(shown, form.CurrentView)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub A_review_link_to_a_settings_tab_shows_the_settings_step_on_that_tab()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
+                    Assert.True(form.ShowViewByName("SETTINGS|DESIGNCONDITIONS"))
+                    Dim settings = Assert.IsType(Of SettingsStep)(form.CurrentView)
+                    Dim tabs = settings.Controls.OfType(Of TabControl)().Single()
+                    Assert.Equal("DESIGNCONDITIONS", DirectCast(tabs.SelectedTab.Tag, ISettingsTab).ID)
+                    Assert.False(form.ShowViewByName("SETTINGS|NOSUCHTAB"))
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub A_template_saved_to_a_missing_folder_fails_with_the_folder_error_inside_and_the_template_list_shows_plain_text()
+            WithFolder(
+                Sub(folder)
+                    Dim template = New ProjectTemplateFactory().CreateProjectTemplate(New CADDocument, ProjectTemplateSettings.CurrentApplicationTemplateVersion)
+                    Dim err = Assert.ThrowsAny(Of Exception)(Sub() template.SaveToFile(Path.Combine(folder, "Templates", "t.r.htgt")))
+                    Assert.IsType(Of DirectoryNotFoundException)(err.InnerException)
+                End Sub)
+            Using panel As New DevComponents.DotNetBar.ItemPanel With {.LayoutOrientation = DevComponents.DotNetBar.eOrientation.Vertical}
+                panel.Items.AddRange(New PropertyControls.ProjectTemplateSelectionButtonListBuilder().CreateTemplateButtonList(New ProjectTypes.ProjectTypeResidentialRadiant, New List(Of ProjectTemplate), panel))
+                Dim shown = panel.Controls.OfType(Of ToolStrip)().Single().Items(0).Text
+                Assert.StartsWith("Default Template" & vbCrLf & "Proceed through wizard", shown)
+            End Using
+        End Sub
+
+    End Class
+
+End Namespace
