@@ -83,6 +83,23 @@ Namespace SettingsState
         End Sub
 
         <Fact>
+        Public Sub A_value_chosen_on_a_tab_is_applied_when_a_tab_before_it_commits_its_own_change()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    Dim settings = DirectCast(form.CurrentView, SettingsStep)
+                    ' The project now differs from what the Design Conditions tab read, so leaving the step commits its change first.
+                    aw.CurrentDocument.DesignSettings.IndoorHumidityPercent_Heating = 40
+                    Dim combo = settings.Tabs.OfType(Of RadiantSettingsControl)().Single().FluidTypeComboBox
+                    Dim glycol = combo.Items.OfType(Of Belderio.Radiant.Fluid)().First(Function(f) f.GlycolPercentage > 0)
+                    combo.SelectedItem = glycol
+                    Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
+                    Assert.True(glycol.IsEqualTo(aw.CurrentDocument.RadiantDesignDefaults.DefaultHeatingFluid))
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub A_snow_melt_project_saved_and_opened_shows_its_steps_and_its_settings_step_can_be_left()
             WithFolder(
                 Sub(folder)

@@ -15,6 +15,7 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_ID As String
         Private ReadOnly m_Title As String
         Private m_RefreshPending As Boolean
+        Private m_Applying As Boolean
 #End Region
 
         Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
@@ -79,21 +80,28 @@ Namespace Belderio.CAD.Application
         ''' returns True. The first tab that does not validate is brought forward.
         ''' </summary>
         Public Function ApplyChanges() As Boolean
-            For Each settingsTab In EnabledTabs
-                If Not settingsTab.ValidateTab() Then
-                    For Each page As TabPage In m_TabControl.TabPages
-                        If page.Tag Is settingsTab Then m_TabControl.SelectedTab = page
-                    Next
-                    Return False
-                End If
-            Next
-            Dim inDocument = App.AW.CurrentDocument IsNot Nothing
-            If inDocument Then App.AW.BeginTransaction("Project Settings")
-            For Each settingsTab In EnabledTabs
-                settingsTab.ApplyProperties()
-            Next
-            If inDocument Then App.AW.CommitTransaction()
-            Return True
+            ' A tab that commits its own change (some apply as they validate) refreshes the view;
+            ' the tabs not yet checked or applied keep their values.
+            m_Applying = True
+            Try
+                For Each settingsTab In EnabledTabs
+                    If Not settingsTab.ValidateTab() Then
+                        For Each page As TabPage In m_TabControl.TabPages
+                            If page.Tag Is settingsTab Then m_TabControl.SelectedTab = page
+                        Next
+                        Return False
+                    End If
+                Next
+                Dim inDocument = App.AW.CurrentDocument IsNot Nothing
+                If inDocument Then App.AW.BeginTransaction("Project Settings")
+                For Each settingsTab In EnabledTabs
+                    settingsTab.ApplyProperties()
+                Next
+                If inDocument Then App.AW.CommitTransaction()
+                Return True
+            Finally
+                m_Applying = False
+            End Try
         End Function
 
 #Region "IViewInterface"
@@ -168,9 +176,10 @@ Namespace Belderio.CAD.Application
         ''' <summary>
         ''' Reads the settings into every tab again; while the window is disabled (Mono disables it
         ''' under a modal dialog, and its controls then read as disabled, which a tab takes for an
-        ''' option not offered), once it is enabled again.
+        ''' option not offered), once it is enabled again; not while the tabs are being applied.
         ''' </summary>
         Public Sub RefreshView() Implements IViewInterface.RefreshView
+            If m_Applying Then Return
             m_RefreshPending = Not Me.Enabled
             If Not m_RefreshPending Then ShowStep()
         End Sub
