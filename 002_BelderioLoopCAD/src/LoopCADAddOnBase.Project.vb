@@ -125,6 +125,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
         settingsStep.AddSettingTab(New SnowMeltSettingsControl)
         settingsStep.AddSettingTab(New FloorplansControl)
         settingsStep.AddSettingTab(New ManualDFittingSettingsControl)
+        settingsStep.AddSettingTab(New GControl2)
         settingsStep.AddSettingTab(New UnitOptionsControl)
         settingsStep.AddSettingTab(New OtherOptionsControl)
     End Sub

@@ -10,7 +10,8 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' The design steps in the order a project is worked: building data (drawn or spreadsheet),
     ''' heat loss and glazing grids, floor plan drawing, circuits and their areas, quick or system
     ''' design, manifolds and circuits, snow melt, ducts, review, materials list and the
-    ''' diagnostics. Each step shows itself only for the projects (and modes) it applies to.
+    ''' diagnostics; then the data views (manifold grid, zones, Manual J worksheets, CSA details).
+    ''' Each shows itself only for the projects (and modes) it applies to.
     ''' </summary>
     Private Sub AddDesignSteps(desktop As Desktop)
         desktop.AddView(New BuildingDataStepDataBound)
@@ -32,6 +33,11 @@ Partial Public MustInherit Class LoopCADAddOnBase
         desktop.AddView(New MaterialsListStep)
         desktop.AddView(New DiagnosticsStep)
         desktop.AddView(New RadiantModelDiagnosticsStep)
+        ' The views of the project's data, under Data Views.
+        desktop.AddDataView(New ManifoldGridView)
+        desktop.AddDataView(New ZoneGridView)
+        desktop.AddDataView(New MJDiagnosticsControl)
+        desktop.AddDataView(New CSAHeatlossDetailView)
         ' The heat loss method conversion joins the Tools menu with its dialog's code.
         desktop.MenuSites.ToolsMenu.AddCommand(New ConvertHeatLossMethodCommand)
     End Sub

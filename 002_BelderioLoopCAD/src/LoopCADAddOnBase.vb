@@ -238,8 +238,9 @@ Partial Public MustInherit Class LoopCADAddOnBase
     ''' <summary>
     ''' Called once the main window exists: makes the provider; with a main window, also the
     ''' start page, the settings step with the add-on's settings tabs and the design steps, shown
-    ''' in that order among the window's views, and the add-on's menu commands; the add-on's
-    ''' reports join the workspace's report list, and its Excel export the Export menu.
+    ''' in that order among the window's views, the add-on's menu commands and its information tab
+    ''' of the program options; the add-on's reports join the workspace's report list, and its
+    ''' Excel export the Export menu.
     ''' </summary>
     Public Overridable Sub Start() Implements IApplicationAddOn.Start
         InitProvider()
@@ -252,6 +253,8 @@ Partial Public MustInherit Class LoopCADAddOnBase
             App.AW.MainForm.AddView(m_SettingsStep)
             AddDesignSteps(App.AW.MainForm)
             AddMenuCommands(App.AW.MainForm.MenuSites)
+            ' The add-on's information (and its price file) among the program options, once.
+            If Not App.AW.OptionTabs.OfType(Of AddOnSettingsTab)().Any() Then App.AW.OptionTabs.Add(New AddOnSettingsTab)
         End If
         AddReports(App.AW.Reports)
         App.AW.FileExporters.Add(New ExcelExporterItem)

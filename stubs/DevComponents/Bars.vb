@@ -736,6 +736,8 @@ Namespace DevComponents.DotNetBar
         Public Sub New()
             m_Tabs = New TabsCollection(Me)
             Controls.Add(m_Strip)
+            ' A double click on a tab (which its first click selected) is the strip's.
+            AddHandler m_Strip.MouseDoubleClick, Sub(s, e) OnMouseDoubleClick(e)
         End Sub
 
         Public Property AutoHideSystemBox As Boolean

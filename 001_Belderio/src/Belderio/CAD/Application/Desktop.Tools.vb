@@ -11,6 +11,11 @@ Namespace Belderio.CAD.Application
             Return New AboutDialog
         End Function
 
+        ''' <summary>The General tab of the options; a program shows its own by overriding this.</summary>
+        Protected Overridable Function CreateGeneralSettingsTab() As GeneralSettingsControl
+            Return New GeneralSettingsControl
+        End Function
+
         ''' <summary>Help > Check For Updates: the main menu page runs the check and shows its answer.</summary>
         Private Sub CheckForUpdates_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CheckForUpdatesButton.Click
             If ShowViewByName("MAINMENU") Then CType(CurrentView, MainMenuView).CheckForUpdates()
@@ -30,7 +35,7 @@ Namespace Belderio.CAD.Application
             Using dialog As New Form With {.Text = "Options", .StartPosition = FormStartPosition.CenterParent, .ClientSize = New Size(560, 440)}
                 Dim tabs As New SettingsStep("OPTIONS", "Options")
                 tabs.Dock = DockStyle.Fill
-                tabs.AddSettingTab(New GeneralSettingsControl)
+                tabs.AddSettingTab(CreateGeneralSettingsTab())
                 For Each optionTab In App.AW.OptionTabs
                     tabs.AddSettingTab(optionTab)
                 Next

@@ -30,6 +30,30 @@ Namespace Belderio.CAD.Application
             If m_LastDrawingView IsNot Nothing Then ShowView(m_LastDrawingView)
         End Sub
 
+        Private ReadOnly m_DataViewItems As New Dictionary(Of IViewInterface, DevComponents.DotNetBar.ButtonItem)
+
+        ''' <summary>
+        ''' Adds a view of the project's data that the Data Views menu shows, not the step list (Back
+        ''' and Next pass it by); the building and manifold grids show through the menu's own items.
+        ''' </summary>
+        Public Sub AddDataView(ByVal view As IViewInterface)
+            m_Views.Add(view)
+            If view.ID = BuildingDataViewID OrElse view.ID = ManifoldDataViewID Then Exit Sub
+            Dim item As New DevComponents.DotNetBar.ButtonItem With {.Text = view.Title, .Tag = view}
+            AddHandler item.Click, Sub() ShowView(view)
+            m_DataViewItems.Add(view, item)
+            Me.DataViewButton.SubItems.Add(item)
+        End Sub
+
+        ''' <summary>The Data Views menu lists the data views the project shows.</summary>
+        Private Sub RefreshDataViewsMenu()
+            For Each pair In m_DataViewItems
+                pair.Value.Visible = App.AW.CurrentDocument IsNot Nothing AndAlso pair.Key.IsVisible
+                pair.Value.Enabled = pair.Value.Visible AndAlso pair.Key.IsEnabled
+                pair.Value.Checked = pair.Key Is m_CurrentView
+            Next
+        End Sub
+
         Private Sub BuildingData_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BuildingDataButton.Click
             ShowViewByName(BuildingDataViewID)
         End Sub

@@ -315,7 +315,7 @@ Namespace Belderio.CAD.Application
         Private Function NextView(ByVal start As Integer, ByVal stepBy As Integer) As IViewInterface
             Dim i As Integer = start + stepBy
             While i >= 0 AndAlso i < m_Views.Count
-                If m_Views(i).IsVisible AndAlso m_Views(i).IsEnabled Then Return m_Views(i)
+                If m_StepButtons.ContainsKey(m_Views(i)) AndAlso m_Views(i).IsVisible AndAlso m_Views(i).IsEnabled Then Return m_Views(i)
                 i += stepBy
             End While
             Return Nothing
@@ -410,6 +410,7 @@ Namespace Belderio.CAD.Application
             UpdateEditMenu()
             RefreshExportMenu()
             RefreshAnalysisMenu()
+            RefreshDataViewsMenu()
             For Each pair In m_StepButtons
                 pair.Value.Visible = pair.Key.IsVisible
                 pair.Value.Enabled = pair.Key.IsEnabled

@@ -96,12 +96,13 @@ Namespace Belderio.CAD.Application
         End Sub
 
         ''' <summary>
-        ''' Labels the entities of the current floorplan for the step, gives the drawing control
+        ''' Fills the floor plan tabs, labels the entities of the current floorplan for the step, gives the drawing control
         ''' the floorplan's render list through the active render views (empty without a
         ''' floorplan) and redraws.
         ''' </summary>
         Public Overridable Sub RefreshView() Implements IViewInterface.RefreshView
             Dim floorplan = App.AW.CurrentDocument?.CurrentFloorplan
+            RefreshFloorplanTabs()
             If floorplan IsNot Nothing Then
                 For Each entity As CADEntity In floorplan.Entities
                     PreRenderEntity(entity)

@@ -46,52 +46,55 @@ Namespace Belderio.CAD.Application
     End Class
 
     ''' <summary>
-    ''' The About window: a page naming the program and its version. Links on the page go through
-    ''' OnNavigating, which a program's own About window overrides to open help pages.
+    ''' The About window: the main add-on's title, edition and version, and its web site as a link.
+    ''' A link followed goes through OnNavigating, where a program may handle its own addresses.
+    ''' (Plain labels: a web browser draws nothing where it has no engine, as under Mono.)
     ''' </summary>
     Public Class AboutDialog
         Inherits System.Windows.Forms.Form
 
-        Private WithEvents m_Browser As New WebBrowser
+        Private ReadOnly m_Page As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .FlowDirection = FlowDirection.TopDown, .WrapContents = False, .AutoScroll = True, .Padding = New Padding(16)}
 
         Public Sub New()
             Me.Text = "About"
             Me.StartPosition = FormStartPosition.CenterParent
             Me.MinimizeBox = False
             Me.MaximizeBox = False
-            m_Browser.Dock = DockStyle.Fill
-            m_Browser.AllowWebBrowserDrop = False
-            Me.Controls.Add(m_Browser)
+            Me.Controls.Add(m_Page)
         End Sub
 
-        ''' <summary>The page shown: the main add-on's title, edition and version.</summary>
-        Protected Overridable Function PageHtml() As String
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            MyBase.OnLoad(e)
+            m_Page.Controls.Clear()
             Dim title As String = App.AW.AppName
             Dim lines As New List(Of String)
+            Dim site As String = ""
             If App.AW.MainAddOn IsNot Nothing Then
                 With App.AW.MainAddOn.Info
                     If .Title <> "" Then title = .Title
                     lines.Add(.SubTitle)
                     lines.Add(.FullVersionText)
+                    site = .OEMWebSite
                 End With
             End If
-            Dim enc = Function(s As String) System.Net.WebUtility.HtmlEncode(s)
-            Return "<html><body style='font-family:Segoe UI,Arial'><h2>" & enc(title) & "</h2>" &
-                   String.Join("", lines.Where(Function(l) Not String.IsNullOrEmpty(l)).Select(Function(l) "<p>" & enc(l) & "</p>")) &
-                   "</body></html>"
-        End Function
-
-        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-            MyBase.OnLoad(e)
-            m_Browser.DocumentText = PageHtml()
+            m_Page.Controls.Add(New Label With {.Text = title, .AutoSize = True, .Font = New Font(Me.Font.FontFamily, 14.0!, FontStyle.Bold)})
+            For Each line In lines.Where(Function(l) Not String.IsNullOrEmpty(l))
+                m_Page.Controls.Add(New Label With {.Text = line, .AutoSize = True})
+            Next
+            If Not String.IsNullOrEmpty(site) Then
+                Dim link As New LinkLabel With {.Text = site, .AutoSize = True}
+                AddHandler link.LinkClicked, Sub() Follow("http://" & site)
+                m_Page.Controls.Add(link)
+            End If
         End Sub
 
-        ''' <summary>Called before the page follows a link; set e.Cancel to stay.</summary>
+        ''' <summary>Follows a link of the page: OnNavigating decides.</summary>
+        Private Sub Follow(ByVal url As String)
+            OnNavigating(Me, New WebBrowserNavigatingEventArgs(New Uri(url), ""))
+        End Sub
+
+        ''' <summary>Called when the user follows a link of the page; set e.Cancel when handled.</summary>
         Protected Overridable Sub OnNavigating(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs)
-        End Sub
-
-        Private Sub m_Browser_Navigating(ByVal sender As Object, ByVal e As WebBrowserNavigatingEventArgs) Handles m_Browser.Navigating
-            OnNavigating(sender, e)
         End Sub
     End Class
 
