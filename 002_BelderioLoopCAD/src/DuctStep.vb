@@ -54,7 +54,7 @@ Public Class DuctStep
     Public Overrides ReadOnly Property IsVisible() As Boolean
         Get
             'if commercial mode, the radiant panel rendering will not be enabled.
-            If App.AW.CurrentDocument IsNot Nothing AndAlso App.AW.CurrentDocument.DocumentType = DocumentType.Radiant AndAlso Not App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject AndAlso Not App.AW.CurrentDocument.DesignSettings.IsCommercialMode Then
+            If App.AW.CurrentDocument IsNot Nothing AndAlso App.AW.CurrentDocument.DocumentType = DocumentType.Floorplan AndAlso Not App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject AndAlso Not App.AW.CurrentDocument.DesignSettings.IsCommercialMode Then
                 Return True
             End If
             Return False

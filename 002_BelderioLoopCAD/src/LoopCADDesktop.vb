@@ -17,6 +17,19 @@ Public Class LoopCADDesktop
         Return New LoopCADGeneralSettingsControl
     End Function
 
+    ''' <summary>What's New > Application: the program maker's web site (the start page's WEBSITE link); OEM: the framework's.</summary>
+    Protected Overrides Function WhatsNewAddress(oem As Boolean) As String
+        If oem Then Return MyBase.WhatsNewAddress(oem)
+        Return LoopCADMainMenu_CalculationMethods.BelderioWebsiteRoot
+    End Function
+
+    ''' <summary>The program's log (My.Application.Log), for the diagnostics report.</summary>
+    Protected Overrides ReadOnly Property LogFileName As String
+        Get
+            Return My.Application.Log.DefaultFileLogWriter.FullLogFileName
+        End Get
+    End Property
+
     ''' <summary>
     ''' A floorplan's properties (double click on its tab): the add-on's dialog; OK writes the
     ''' general tab's edits as one undoable change.

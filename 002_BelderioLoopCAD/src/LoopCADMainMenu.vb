@@ -208,6 +208,27 @@ Partial Public Class LoopCADMainMenu
             lblProgramStatus.Text = "Not Licensed"
         End If
         PanelSubsctiption.Visible = Not info.IsValid
+        ' The designer hides the panel and its heading until the state is read.
+        For Each part As Control In {programOptionsShadow, programOptionsHeading, PanelProgramStatusShadow, LicenseItemPanel}
+            part.Visible = True
+        Next
+    End Sub
+#End Region
+
+#Region "Links"
+    ''' <summary>MORE NEWS...: the program's news on its web site, as Help, What's New, Application.</summary>
+    Private Sub LabelMoreNews_Click(sender As Object, e As EventArgs) Handles LabelMoreNews.Click
+        If App.AW.MainForm IsNot Nothing Then App.AW.MainForm.ShowWhatsNew(False)
+    End Sub
+
+    ''' <summary>MORE INFO... under the calculations: the calculation methods dialog.</summary>
+    Private Sub LabelX3_Click(sender As Object, e As EventArgs) Handles LabelX3.Click
+        Call New ShowCalculationMethodsDialogCommand().Execute()
+    End Sub
+
+    ''' <summary>SEND ERROR REPORT under a failed update check: the diagnostics report, as Help, Send Diagnostics Report.</summary>
+    Private Sub lblSendErrorReport_MarkupLinkClick(sender As Object, e As MarkupLinkClickEventArgs) Handles lblSendErrorReport.MarkupLinkClick
+        If e.HRef = "SENDERROR" AndAlso App.AW.MainForm IsNot Nothing Then App.AW.MainForm.SendDiagnosticsReport()
     End Sub
 #End Region
 

@@ -286,7 +286,7 @@ Public Class LoopCADMainMenu_CalculationMethods
     ''' The user account website root
     ''' </summary>
     ''' <returns>The website root URL</returns>
-    Private ReadOnly Property BelderioWebsiteRoot() As String
+    Friend Shared ReadOnly Property BelderioWebsiteRoot() As String
         Get
             ' This is also the prefix of the activation URL and the target of the WEBSITE link.
             Return "http://www.cadvendor.example"
