@@ -89,8 +89,8 @@ Public Class MJDiagnosticsControl
 			If (App.AW.CurrentDocument.DesignSettings.HeatlossMethodID = ManualJHeatloss.MethodID) Then
 				JBldg = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 				' Reads the season chosen in the list filled by UpdateSeasonData. Every worksheet
-				' below is built for that season.
-				Dim season = DirectCast(cbSeason.SelectedItem, KeyValuePair(Of CoolingSeason, String))
+				' below is built for that season (the peak one while no list shows: no cooling load).
+				Dim season = DirectCast(If(cbSeason.SelectedItem, New KeyValuePair(Of CoolingSeason, String)(JBldg.ZoneLoad.PeakCoolingSeason, "")), KeyValuePair(Of CoolingSeason, String))
 				Dim zone = season.Key
 
 

@@ -170,9 +170,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The fluid the supply delivers; water unless set.</summary>
+        ''' <summary>The fluid the supply delivers: its FluidOverride when one is set, else water unless set.</summary>
         Public Property Fluid As Radiant.Fluid
             Get
+                If FluidOverride IsNot Nothing Then Return FluidOverride
                 If m_Fluid Is Nothing Then m_Fluid = Radiant.Fluid.Water
                 Return m_Fluid
             End Get
