@@ -85,7 +85,8 @@ Public MustInherit Class InfiltrationSettingsControlBase
         Next
     End Sub
 
-    Private Sub AddRow(label As String, field As Control, ventilation As Boolean)
+    ''' <summary>A row of the infiltration (or ventilation) fields: the label and its field.</summary>
+    Protected Sub AddRow(label As String, field As Control, ventilation As Boolean)
         Dim table = If(ventilation, m_Ventilation, m_Fields)
         table.RowCount = table.Controls.Count \ 2 + 1
         table.Controls.Add(New Label With {.Text = label, .AutoSize = True, .Anchor = AnchorStyles.Left}, 0, table.RowCount - 1)
@@ -133,6 +134,13 @@ Public MustInherit Class InfiltrationSettingsControlBase
         Dim box As New MeasureInputTextBox With {.Width = 140}
         AddRow(label, box, ventilation)
         box.BindValue(source, propertyName, template)
+    End Sub
+
+    ''' <summary>A link under the fields above that opens show's window with their details.</summary>
+    Protected Sub AddDetails(text As String, show As Action)
+        Dim link As New LinkLabel With {.Text = text, .AutoSize = True}
+        AddHandler link.LinkClicked, Sub() show()
+        AddRow("", link, False)
     End Sub
 
     ''' <summary>Shows settings in the fields; they edit it from now on.</summary>
@@ -230,6 +238,11 @@ Public Class InfiltrationSettingsASHRAEControl
 
     Protected Overrides Sub AddInfiltrationFields(settings As InfiltrationSettings)
         AddChoice("Construction:", settings.ASHRAE, "ConstructionCategory", HeatLoss.ASHRAE.UnitLeakage.UnitLeakageAreaItem.Items, Function(a, b) a.Name = b.Name)
+        AddDetails("Unit leakage areas...", Sub()
+                                                Using popup As New UnitLeakageAreasPopup
+                                                    popup.ShowDialog(Me)
+                                                End Using
+                                            End Sub)
         AddNumber("Fireplaces:", settings.ASHRAE, "NumFirePlaces", 0, 20, 0)
     End Sub
 End Class
@@ -262,6 +275,8 @@ Public Class InfiltrationManualJControl
     Inherits InfiltrationSettingsControlBase
 
     Private m_ManualJ As ManualJDesignSettings
+    Private m_Project As CADDocument
+    Private m_WizardMode As Boolean
 
     ''' <summary>
     ''' Edits settings in place, with the heating and cooling ventilation of manualJ; as the
@@ -269,6 +284,8 @@ Public Class InfiltrationManualJControl
     ''' </summary>
     Public Sub Init(project As CADDocument, settings As InfiltrationSettings, manualJ As ManualJDesignSettings, wizardMode As Boolean)
         m_ManualJ = manualJ
+        m_Project = project
+        m_WizardMode = wizardMode
         InitSettings(settings)
         ShowVentilation = Not wizardMode
     End Sub
@@ -279,6 +296,11 @@ Public Class InfiltrationManualJControl
         AddChoice("Construction:", j, "ConstructionCategory")
         AddNumber("Storeys:", j, "Storeys", 1, 10, 0)
         AddChoice("Wind shielding:", j, "WindShielding")
+        AddDetails("Wind shielding classes...", Sub()
+                                                    Using popup As New MJWindShieldingDetailsPopup(j.ExposureCategory)
+                                                        popup.ShowDialog()
+                                                    End Using
+                                                End Sub)
         AddChoice("Exposure:", j, "ExposureCategory")
         AddNumber("Fireplaces:", j, "NumFirePlaces", 0, 20, 0)
         AddChoice("Fireplace:", j, "FireplaceCategory")
@@ -287,6 +309,28 @@ Public Class InfiltrationManualJControl
         AddNumber("Blower door n:", j.BlowerDoorData, "Test_n_Value", 0.5D, 1, 2)
         AddNumber("Maximum air changes per hour:", j, "MaxACH", 0, 100, 2)
         AddMeasure("Maximum air changes at 50 Pa:", j, "MaxACH50", Templates.AirChangesInputTemplate)
+        AddDetails("Infiltration details for Manual J...", Sub()
+                                                               Using popup As New MJInfiltrationDetailsPopup
+                                                                   popup.ShowDialog(Me)
+                                                               End Using
+                                                           End Sub)
+        AddFreshAir()
+    End Sub
+
+    ''' <summary>The project's fresh air: air changes or a flow, as the mode chosen (InfiltrationManualJFreshAirController).</summary>
+    Private Sub AddFreshAir()
+        Dim project = If(m_Project, App.AW.CurrentDocument)
+        If project Is Nothing Then Return
+        Dim mode As New DevComponents.DotNetBar.Controls.ComboBoxEx With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 120}
+        Dim airChanges As New MeasureInputTextBox With {.Width = 120}
+        Dim flow As New MeasureInputTextBox With {.Width = 120}
+        Dim fields As New FlowLayoutPanel With {.AutoSize = True, .WrapContents = False}
+        fields.Controls.AddRange(New Control() {mode, airChanges, flow})
+        AddRow("Fresh air:", fields, False)
+        Dim controller As New InfiltrationManualJFreshAirController(mode, airChanges, flow)
+        controller.Initialize(project, m_WizardMode)
+        controller.Bind()
+        AddHandler mode.SelectionChangeCommitted, Sub() controller.Toggle()
     End Sub
 
     Protected Overrides Sub AddVentilationFields(settings As InfiltrationSettings)

@@ -187,6 +187,30 @@ Namespace OpenedViews
                 End Sub)
         End Sub
 
+        <Fact>
+        Public Sub The_Manual_J_infiltration_page_opens_its_popups_and_sets_the_fresh_air_mode()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Dim doc = App.AW.CurrentDocument
+                    Using page As New InfiltrationManualJControl
+                        page.Init(doc, doc.InfiltrationSettings, doc.DesignSettings.ManualJ, True)
+                        Dim links = AllControls(page).OfType(Of LinkLabel)().ToList()
+                        Dim click = GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                        WhenShown(Of MJWindShieldingDetailsPopup)(Sub() click.Invoke(links(0), {New LinkLabelLinkClickedEventArgs(links(0).Links(0))}), Sub(p) Assert.Equal(doc.InfiltrationSettings.ManualJ.ExposureCategory, p.Exposure))
+                        WhenShown(Of MJInfiltrationDetailsPopup)(Sub() click.Invoke(links(1), {New LinkLabelLinkClickedEventArgs(links(1).Links(0))}), Sub(p) Return)
+
+                        ' The fresh air mode chosen is the project's, its value converted.
+                        Dim mode = AllControls(page).OfType(Of DevComponents.DotNetBar.Controls.ComboBoxEx)().Single()
+                        Dim fresh = doc.DesignSettings.ManualJ.FreshAirRequirements
+                        Dim other = If(fresh.FreshAirMode = Belderio.HeatLoss.ManualJ.JFreshAirMode.AirChanges, 1, 0)
+                        mode.SelectedIndex = other
+                        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mode, {EventArgs.Empty})
+                        Assert.Equal(If(other = 1, Belderio.HeatLoss.ManualJ.JFreshAirMode.Flow, Belderio.HeatLoss.ManualJ.JFreshAirMode.AirChanges), fresh.FreshAirMode)
+                    End Using
+                End Sub)
+        End Sub
+
         Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
             Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
         End Function
