@@ -294,6 +294,11 @@ Public Class InfiltrationManualJControl
         Dim j = settings.ManualJ
         AddChoice("Method:", j, "InfiltrationMethod")
         AddChoice("Construction:", j, "ConstructionCategory")
+        AddDetails("Construction categories...", Sub()
+                                                     Using popup As New ConstructionDetailsPopup
+                                                         popup.ShowDialog(Me)
+                                                     End Using
+                                                 End Sub)
         AddNumber("Storeys:", j, "Storeys", 1, 10, 0)
         AddChoice("Wind shielding:", j, "WindShielding")
         AddDetails("Wind shielding classes...", Sub()

@@ -108,6 +108,10 @@ Public Class ProjectTemplateSaveForm
 
             Try
                 projectTemplateNew.SaveToFile(saveFileFullPath)
+                ' Says it is saved, and offers to add a folder not yet listed to the template folders.
+                Using confirmation As New ProjectTemplateSaveConfirmationForm(IO.Path.GetDirectoryName(saveFileFullPath))
+                    confirmation.ShowDialog(Me)
+                End Using
                 ' The dialog closes only after a write succeeds, so on failure the entered name
                 ' and description stay.
                 Me.Close()

@@ -197,8 +197,13 @@ Namespace OpenedViews
                         page.Init(doc, doc.InfiltrationSettings, doc.DesignSettings.ManualJ, True)
                         Dim links = AllControls(page).OfType(Of LinkLabel)().ToList()
                         Dim click = GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                        WhenShown(Of MJWindShieldingDetailsPopup)(Sub() click.Invoke(links(0), {New LinkLabelLinkClickedEventArgs(links(0).Links(0))}), Sub(p) Assert.Equal(doc.InfiltrationSettings.ManualJ.ExposureCategory, p.Exposure))
-                        WhenShown(Of MJInfiltrationDetailsPopup)(Sub() click.Invoke(links(1), {New LinkLabelLinkClickedEventArgs(links(1).Links(0))}), Sub(p) Return)
+                        Dim follow = Sub(text As String)
+                                         Dim link = links.Single(Function(l) l.Text.StartsWith(text))
+                                         click.Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+                                     End Sub
+                        WhenShown(Of ConstructionDetailsPopup)(Sub() follow("Construction"), Sub(p) Return)
+                        WhenShown(Of MJWindShieldingDetailsPopup)(Sub() follow("Wind"), Sub(p) Assert.Equal(doc.InfiltrationSettings.ManualJ.ExposureCategory, p.Exposure))
+                        WhenShown(Of MJInfiltrationDetailsPopup)(Sub() follow("Infiltration"), Sub(p) Return)
 
                         ' The fresh air mode chosen is the project's, its value converted.
                         Dim mode = AllControls(page).OfType(Of DevComponents.DotNetBar.Controls.ComboBoxEx)().Single()
