@@ -255,6 +255,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
         End If
         AddReports(App.AW.Reports)
         App.AW.FileExporters.Add(New ExcelExporterItem)
+        RegisterEntityPropertyControls(App.AW)
     End Sub
 
     ''' <summary>Adds the start page, first of the window's views (in the part of the class that knows it).</summary>

@@ -181,10 +181,16 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>Shows the popup for the selected entities at point (screen).</summary>
         Public Sub ShowContextMenu(ByVal selectedItem As EntityCollection, ByVal point As Point)
-            Dim items = CustomPopupCommands(selectedItem)
-            BeforeShowContext(selectedItem, items)
+            Dim items = ContextMenuItems(selectedItem)
             If items.Count > 0 Then App.AW.ShowPopup(items, point)
         End Sub
+
+        ''' <summary>The popup's items for the selected entities (as ShowContextMenu shows them).</summary>
+        Public Function ContextMenuItems(ByVal selectedItem As EntityCollection) As MenuItemCollection
+            Dim items = CustomPopupCommands(selectedItem)
+            BeforeShowContext(selectedItem, items)
+            Return items
+        End Function
 
         ''' <summary>The entities that stay selected after a pick; all of them unless overridden.</summary>
         Public Overridable Function PostProcessEntitySelection(ByVal selectedObjects As EntityCollection) As EntityCollection

@@ -154,6 +154,12 @@ Namespace Belderio.CAD.Application
             m_GripPoint = Nothing
         End Sub
 
+        ''' <summary>Ends the drag leaving the entity as it was.</summary>
+        Public Sub CancelDrag()
+            m_IsDragging = False
+            m_GripPoint = Nothing
+        End Sub
+
         ''' <summary>The snap of the entity moved by the deltas while dragged at dragPoint.</summary>
         Public Overridable Function GetTranslateSnap(ByVal deltaX As Double, ByVal deltaY As Double, ByVal deltaZ As Double, ByVal dragPoint As PointG) As SnapResult
             Return SnapCalculator.SnapPoint(GetSnapData(), dragPoint)
@@ -273,8 +279,9 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
-        ''' <summary>Shows the entity's properties; nothing unless overridden.</summary>
+        ''' <summary>Shows the selected entities' properties (their property control for one).</summary>
         Protected Overridable Sub ShowPropertiesDialog()
+            ShowPropertiesDialog(App.AW.SelectedEntities)
         End Sub
 
         ''' <summary>The properties item of the popup.</summary>
@@ -432,11 +439,18 @@ Namespace Belderio.CAD.Application
             Return result
         End Function
 
-        ''' <summary>Writes the dragged polygon into the entity (within the caller's transaction).</summary>
+        ''' <summary>
+        ''' Writes the dragged polygon into the entity, within the caller's transaction or, with
+        ''' none open, in one of its own named after the entity ("Edit Room").
+        ''' </summary>
         Public Overrides Sub Apply()
+            Dim doc = App.AW.CurrentDocument
+            Dim own = doc IsNot Nothing AndAlso Not doc.UndoManager.InTransaction
+            If own Then App.AW.BeginTransaction("Edit " & m_Entity.GetType().Name)
             Dim oldPolygon = EntityPolygon.Clone()
             OnApply(oldPolygon, m_dragpolygon.Clone())
             m_StartPolygon = Nothing
+            If own Then App.AW.CommitTransaction()
         End Sub
 
         ''' <summary>Sets the entity's polygon to newPolygon.</summary>
@@ -495,6 +509,12 @@ Namespace Belderio.CAD.Application
         ''' <summary>Releasing the button applies the edit and ends the drag.</summary>
         Public Overrides Sub MouseUp(ByVal button As MouseButtons, ByVal x As Long, ByVal y As Long, ByVal wx As Double, ByVal wy As Double)
             If button <> MouseButtons.Left Then Exit Sub
+            ' A click on a placed entity that did not move it is no edit.
+            If m_StartPoint IsNot Nothing AndAlso m_StartPoint.DistancePointToPoint(New PointG(wx, wy)) < App.AW.LengthInWorld(2) Then
+                m_Editor.CancelDrag()
+                RaiseEventDone()
+                Exit Sub
+            End If
             If Not m_Editor.IsDragging Then m_Editor.StartDrag(m_StartPoint)
             m_Editor.Drag(New PointG(wx, wy))
             m_Editor.EndDrag()

@@ -1,3 +1,5 @@
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.CAD.Geometry
 
 Namespace Belderio.CAD.Application
@@ -17,6 +19,7 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_SuspendedOperations As New Stack(Of DrawingOperationBase)
         Private m_Editor As EntityEditor
         Private m_LastMouseDownPoint As New PointG(0, 0)
+        Private m_EditedSelection As New List(Of Object)
 #End Region
 
         ''' <summary>Raised with the running operation's instruction (empty when none).</summary>
@@ -53,6 +56,8 @@ Namespace Belderio.CAD.Application
 
         Private Sub Viewer_AfterRender(ByVal sender As Object, ByVal e As ViewRenderEventArgs)
             UpdateWorkspaceScale()
+            FollowSelection()
+            If App.AW.CurrentDocument IsNot Nothing Then EntitySelection.RenderSelection(e.Renderer, App.AW.CurrentDocument.SelectedObjects)
             If m_Editor IsNot Nothing Then m_Editor.Render(e.Renderer)
             If m_Operation IsNot Nothing Then
                 m_Operation.Paint(e.Renderer)
@@ -113,6 +118,7 @@ Namespace Belderio.CAD.Application
         ''' <summary>Makes editor the current one (Nothing for none).</summary>
         Public Sub StartEntityEditor(ByVal editor As EntityEditor) Implements IOperationHost.StartEntityEditor
             m_Editor = editor
+            m_EditedSelection = If(App.AW.CurrentDocument IsNot Nothing, App.AW.CurrentDocument.SelectedObjects.Cast(Of Object)().ToList(), New List(Of Object))
             m_Viewer.Invalidate()
         End Sub
 
@@ -172,18 +178,66 @@ Namespace Belderio.CAD.Application
                 Else
                     m_Operation.MouseDown(button, xScreen, yScreen, xWorld, yWorld)
                 End If
-            ElseIf m_Editor IsNot Nothing Then
-                If button = MouseButtons.Right Then
-                    App.AW.ShowPopup(m_Editor.PopupItems(), Control.MousePosition)
-                ElseIf button = MouseButtons.Left Then
-                    ' Pressing on the edited entity starts dragging it (or its handle).
-                    StartSubDrawingOperation(New DragEntityBase(m_Editor, m_LastMouseDownPoint))
-                End If
             ElseIf button = MouseButtons.Right AndAlso App.AW.CurrentDocument IsNot Nothing Then
-                ' With neither, the step showing this drawing offers its commands for the selection.
-                Dim view = TryCast(App.AW.MainForm?.CurrentView, DrawingViewBase)
-                If view IsNot Nothing AndAlso view.CADTool Is m_Viewer Then view.ShowContextMenu(App.AW.CurrentDocument.SelectedObjects, Control.MousePosition)
+                ' The editor's popup, then the step's commands for the selection.
+                Dim items = If(m_Editor IsNot Nothing, m_Editor.PopupItems(), New MenuItemCollection)
+                Dim view = ShowingView()
+                If view IsNot Nothing Then
+                    Dim stepItems = view.ContextMenuItems(App.AW.CurrentDocument.SelectedObjects)
+                    If items.Count > 0 AndAlso stepItems.Count > 0 Then items.AddSeparator()
+                    For Each item In stepItems.ToList()
+                        ' The editor's popup has its own Delete.
+                        If m_Editor IsNot Nothing AndAlso TypeOf TryCast(item, CommandMenuItem)?.Command Is DrawingDeleteCommand Then Continue For
+                        items.Add(item)
+                    Next
+                End If
+                If items.Count > 0 Then App.AW.ShowPopup(items, Control.MousePosition)
+            ElseIf button = MouseButtons.Left AndAlso App.AW.CurrentDocument IsNot Nothing Then
+                Dim selection = App.AW.CurrentDocument.SelectedObjects
+                Dim picked = PickAt(m_LastMouseDownPoint)
+                If m_Editor IsNot Nothing AndAlso (m_Editor.GripPointAtPoint(m_LastMouseDownPoint) IsNot Nothing OrElse (Control.ModifierKeys = Keys.None AndAlso EntitySelection.IsSelected(selection, picked))) Then
+                    ' Pressing on the edited entity or its handle starts dragging it.
+                    StartSubDrawingOperation(New DragEntityBase(m_Editor, m_LastMouseDownPoint))
+                Else
+                    ' Shift or Ctrl adds to the selection; a click on nothing clears it.
+                    If (Control.ModifierKeys And (Keys.Shift Or Keys.Control)) = Keys.None Then selection.Clear()
+                    If picked IsNot Nothing AndAlso Not EntitySelection.IsSelected(selection, picked) Then
+                        Dim view = ShowingView()
+                        Dim pick As New EntityCollection From {picked}
+                        If view IsNot Nothing Then pick = view.PostProcessEntitySelection(pick)
+                        selection.AddRange(pick)
+                    End If
+                    FollowSelection()
+                End If
             End If
+        End Sub
+
+        ' The step showing this drawing, or Nothing.
+        Private Function ShowingView() As DrawingViewBase
+            Dim view = TryCast(App.AW.MainForm?.CurrentView, DrawingViewBase)
+            If view IsNot Nothing AndAlso view.CADTool Is m_Viewer Then Return view
+            Return Nothing
+        End Function
+
+        ' The entity of the current floorplan under point, as the showing step draws it.
+        Private Function PickAt(ByVal point As PointG) As CADEntity
+            Dim view = ShowingView()
+            Return EntitySelection.PickEntity(App.AW.CurrentDocument.CurrentFloorplan, point, Snap.SnapCalculator.CurrentWorldSnapSize(), If(view IsNot Nothing, view.ActiveRenderingViews, Nothing))
+        End Function
+
+        ''' <summary>
+        ''' Keeps the editor on the selection: deleted entities leave it, and a changed selection
+        ''' starts the editor of the new one (none for none); the window's menus follow.
+        ''' </summary>
+        Public Sub FollowSelection()
+            If App.AW.CurrentDocument Is Nothing OrElse m_Operation IsNot Nothing Then Exit Sub
+            Dim selection = App.AW.CurrentDocument.SelectedObjects
+            For Each gone In selection.Cast(Of CADEntity)().Where(Function(e) If(TryCast(e, CircuitVector)?.Circuit, e).ParentDrawing Is Nothing).ToList()
+                selection.Remove(gone)
+            Next
+            If selection.Cast(Of Object)().SequenceEqual(m_EditedSelection) Then Exit Sub
+            StartEntityEditor(EntitySelection.CreateEditor(selection))
+            App.AW.MainForm?.UpdateUI()
         End Sub
 
         Private Sub Input_MouseMove(ByVal button As MouseButtons, ByVal xScreen As Long, ByVal yScreen As Long, ByVal xWorld As Double, ByVal yWorld As Double) Implements IViewInputHandler.MouseMove
@@ -197,8 +251,10 @@ Namespace Belderio.CAD.Application
         Private Sub Input_KeyDown(ByVal keyCode As Keys, ByVal shift As Integer) Implements IViewInputHandler.KeyDown
             If m_Operation IsNot Nothing Then
                 m_Operation.KeyDown(keyCode, shift)
-            ElseIf m_Editor IsNot Nothing Then
-                If m_Editor.HandleKeyDown(keyCode, shift) Then m_Viewer.Invalidate()
+            ElseIf m_Editor IsNot Nothing AndAlso m_Editor.HandleKeyDown(keyCode, shift) Then
+                m_Viewer.Invalidate()
+            Else
+                ShowingView()?.KeyDown(keyCode, shift)
             End If
         End Sub
 #End Region

@@ -21,6 +21,11 @@ Namespace Belderio.CAD.Document.Building
             Next
         End Sub
 
+        ''' <summary>Makes a list of the rooms among the entities (a selection).</summary>
+        Public Sub New(ByVal entities As EntityCollection)
+            Me.New(entities.OfType(Of Room)())
+        End Sub
+
         ''' <summary>The rooms' heat loss summaries added together.</summary>
         Public Function GetHeatlossSummary() As Global.Belderio.HeatLoss.HeatlossSummary
             Dim hs As New Global.Belderio.HeatLoss.HeatlossSummary

@@ -1,0 +1,112 @@
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
+
+Namespace Selection
+
+    <Collection("Workspace")>
+    Public Class SelectionTests
+
+        ' The program started on a new project with two rooms side by side drawn in its floor
+        ' plan step; body gets the step and the document.
+        Private Shared Sub WithTwoRooms(body As Action(Of Desktop, FloorplanStep, CADDocument))
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        App.AW.NewDocument()
+                        Dim doc = App.AW.CurrentDocument
+                        Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
+                        Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
+                        palette.Control.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Draw Room").PerformClick()
+                        For Each corner In {New PointF(240, 0), New PointF(400, 0), New PointF(400, 120), New PointF(240, 120), New PointF(240, 0)}
+                            floorplanStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
+                        Next
+                        body(form, floorplanStep, doc)
+                    End Using
+                End Sub)
+        End Sub
+
+        Private Shared Sub Click(view As DrawingViewBase, x As Double, y As Double, Optional button As MouseButtons = MouseButtons.Left)
+            view.CADTool.InputHandler.MouseDown(button, 0, 0, x, y)
+            view.CADTool.InputHandler.MouseUp(button, 0, 0, x, y)
+        End Sub
+
+        ' The texts of the popup's command items.
+        Private Shared Function Texts(items As MenuItemCollection) As List(Of String)
+            Return items.OfType(Of CommandMenuItem)().Select(Function(i) i.Command.Text).ToList()
+        End Function
+
+        Private Shared Function Item(items As MenuItemCollection, text As String) As ICommand
+            Return items.OfType(Of CommandMenuItem)().First(Function(i) i.Command.Text = text).Command
+        End Function
+
+        ''' <summary>
+        ''' Rooms: a click in a room selects it and starts the polygon editor on it, a click on
+        ''' nothing clears the selection; two rooms selected offer Merge Rooms, which merges them as
+        ''' one undo step; one room offers Move Room (the add-on's room operation), and Delete
+        ''' removes it.
+        ''' </summary>
+        <Fact>
+        Public Sub Clicked_rooms_are_selected_edited_merged_moved_and_deleted()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Click(floorplanStep, 100, 60)
+                    Dim room = Assert.IsType(Of Room)(Assert.Single(App.AW.SelectedEntities))
+                    Assert.IsType(Of PolygonObjectEditor)(floorplanStep.CurrentEditor)
+                    Item(floorplanStep.ContextMenuItems(App.AW.SelectedEntities), "Move Room").Execute()
+                    Assert.IsType(Of CopyMoveLoopCADRoomOperation)(floorplanStep.CurrentOperation)
+                    floorplanStep.CancelDrawingOperation()
+                    Click(floorplanStep, 600, 600)
+                    Assert.Empty(App.AW.SelectedEntities)
+                    Assert.Null(floorplanStep.CurrentEditor)
+                    Click(floorplanStep, 100, 60)
+                    App.AW.SelectedEntities.Add(doc.CurrentFloorplan.Rooms.Cast(Of Room)().Single(Function(r) r IsNot room))
+                    Item(floorplanStep.ContextMenuItems(App.AW.SelectedEntities), "Merge Rooms").Execute()
+                    Assert.Equal(1, doc.CurrentFloorplan.Rooms.Count)
+                    Assert.Equal("Merge Rooms", doc.UndoManager.UndoName)
+                    Click(floorplanStep, 300, 60)
+                    floorplanStep.CADTool.InputHandler.KeyDown(Keys.Delete, 0)
+                    Assert.Equal(0, doc.CurrentFloorplan.Rooms.Count)
+                    Assert.Equal("Delete", doc.UndoManager.UndoName)
+                End Sub)
+        End Sub
+
+        ''' <summary>A clicked room's properties show the room property control registered for rooms, filled from it.</summary>
+        <Fact>
+        Public Sub A_clicked_room_shows_its_property_control()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Click(floorplanStep, 100, 60)
+                    Dim room = Assert.IsType(Of Room)(Assert.Single(App.AW.SelectedEntities))
+                    Dim control = Assert.IsType(Of MJLoopCADRoomPropertiesControl)(App.AW.GetEntityPropertiesControl(room))
+                    Assert.Equal(room.IsRadiantHeating, control.IsRadiantHeating)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' Manifolds: in the Circuits step a click on a placed manifold starts the manifold editor,
+        ''' whose popup offers Supply/Return Piping... with the manifold's property control.
+        ''' </summary>
+        <Fact>
+        Public Sub A_clicked_manifold_starts_its_editor_and_popup()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    circuitStep.StartDrawingOperation(New DragEntityBase(New ManifoldEditor(New Manifold), Nothing))
+                    circuitStep.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, 120, 100)
+                    Click(circuitStep, 120, 100)
+                    Dim manifold = Assert.Single(doc.CurrentFloorplan.Manifolds)
+                    Click(circuitStep, 120, 100)
+                    Assert.Same(manifold, Assert.Single(App.AW.SelectedEntities))
+                    Dim editor = Assert.IsType(Of ManifoldEditor)(circuitStep.CurrentEditor)
+                    Assert.Contains("Supply/Return Piping...", Texts(editor.PopupItems()))
+                    Assert.IsType(Of ManifoldQuickDesignControl)(App.AW.GetEntityPropertiesControl(manifold))
+                End Sub)
+        End Sub
+
+    End Class
+
+End Namespace
