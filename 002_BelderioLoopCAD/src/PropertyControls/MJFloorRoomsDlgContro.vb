@@ -34,11 +34,11 @@ Partial Class MJFloorRoomsDlgContro
         ' Calls the framework's non-public Control.CreateControl(Boolean) with True, which creates
         ' the handle even when the panel is hidden. Bindings added to a control whose handle has
         ' never been created may not push values, and several of these panels start hidden by
-        ' binding. If the method cannot be found, GetMethod returns Nothing and the Invoke below
-        ' throws.
+        ' binding. Where the method does not exist (Mono), reading Handle creates the handle.
         Dim create As Reflection.MethodInfo = ctrl.GetType.GetMethod("CreateControl",
                                                                      Reflection.BindingFlags.Instance Or
                                                                      Reflection.BindingFlags.NonPublic)
+        If create Is Nothing Then ctrl.Handle.ToInt64() : Return
         Dim args As Reflection.ParameterInfo() = create.GetParameters()
         create.Invoke(ctrl, New Object() {True})
     End Sub

@@ -45,11 +45,12 @@ Friend Class MJRadiantRoomsDlgControl
 
 	''' <summary>
 	''' Calls the non-public CreateControl(Boolean) with True so the control is created even while
-	''' it is hidden. This lets bindings on panels that start invisible take effect. GetMethod
-	''' returns Nothing if the method is not found, and the Invoke would then throw.
+	''' it is hidden. This lets bindings on panels that start invisible take effect. Where the
+	''' method does not exist (Mono), reading Handle creates the handle.
 	''' </summary>
 	Private Sub CreateControlRecursive(control As Control)
 		Dim mi As MethodInfo = control.GetType().GetMethod("CreateControl", BindingFlags.Instance Or BindingFlags.NonPublic)
+		If mi Is Nothing Then control.Handle.ToInt64() : Return
 		Dim pi As ParameterInfo() = mi.GetParameters()
 		mi.Invoke(control, New Object() {True})
 	End Sub

@@ -75,13 +75,18 @@ Namespace Application
         <Fact>
         Public Sub Property_controls_are_found_by_the_entitys_type_or_its_base()
             Dim aw = ApplicationWorkspaceClass.Instance()
-            Dim wall As New Wall(New Vector(0, 0, 1, 0))
-            Assert.Null(aw.GetEntityPropertiesControl(wall))
+            ' An entity type of its own: the started add-on registers controls for the program's types.
+            Dim shape As New ProbeShape
+            Assert.Null(aw.GetEntityPropertiesControl(shape))
             Dim made As New List(Of CADEntity)
-            aw.RegisterEntityPropertyControl(GetType(EdgeBase), Function() New ProbeControl(made))
-            Assert.NotNull(aw.GetEntityPropertiesControl(wall))
-            Assert.Same(wall, made.Single())
+            aw.RegisterEntityPropertyControl(GetType(PolygonObject), Function() New ProbeControl(made))
+            Assert.NotNull(aw.GetEntityPropertiesControl(shape))
+            Assert.Same(shape, made.Single())
         End Sub
+
+        Private Class ProbeShape
+            Inherits PolygonObject
+        End Class
 
         Private Class ProbeControl
             Implements IEntityPropertyControl

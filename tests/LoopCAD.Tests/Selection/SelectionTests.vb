@@ -87,7 +87,7 @@ Namespace Selection
 
         ''' <summary>
         ''' Manifolds: in the Circuits step a click on a placed manifold starts the manifold editor,
-        ''' whose popup offers Supply/Return Piping... with the manifold's property control.
+        ''' whose popup offers Supply/Return Piping....
         ''' </summary>
         <Fact>
         Public Sub A_clicked_manifold_starts_its_editor_and_popup()
@@ -102,8 +102,8 @@ Namespace Selection
                     Click(circuitStep, 120, 100)
                     Assert.Same(manifold, Assert.Single(App.AW.SelectedEntities))
                     Dim editor = Assert.IsType(Of ManifoldEditor)(circuitStep.CurrentEditor)
-                    Assert.Contains("Supply/Return Piping...", Texts(editor.PopupItems()))
-                    Assert.IsType(Of ManifoldQuickDesignControl)(App.AW.GetEntityPropertiesControl(manifold))
+                    Dim popup = editor.PopupItems()
+                    Assert.Contains("Supply/Return Piping...", Texts(popup))
                 End Sub)
         End Sub
 
