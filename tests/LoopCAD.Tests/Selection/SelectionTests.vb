@@ -107,6 +107,38 @@ Namespace Selection
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' Circuits: in the Circuits step a click on a circuit selects the segment under the pointer
+        ''' and starts the segment editor; the step's popup offers Move Circuits, Copy Circuits and
+        ''' Select Related Circuits, and Move Circuits moves the circuit by two picked points as one
+        ''' undo step.
+        ''' </summary>
+        <Fact>
+        Public Sub A_clicked_circuit_is_moved_from_the_steps_popup()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim circuit As New Circuit({New Belderio.CAD.Geometry.PointG(20, 20), New Belderio.CAD.Geometry.PointG(200, 20), New Belderio.CAD.Geometry.PointG(200, 40), New Belderio.CAD.Geometry.PointG(20, 40)})
+                    doc.CurrentFloorplan.Entities.Add(circuit)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    Click(circuitStep, 100, 21)
+                    Dim segment = Assert.IsType(Of CircuitVector)(Assert.Single(App.AW.SelectedEntities))
+                    Assert.Same(circuit, segment.Circuit)
+                    Assert.Equal(20.0, segment.Vector.Y1, 6)
+                    Assert.IsType(Of CircuitVectorEditor)(circuitStep.CurrentEditor)
+                    Dim popup = circuitStep.ContextMenuItems(App.AW.SelectedEntities)
+                    Assert.Contains("Copy Circuits", Texts(popup))
+                    Assert.Contains("Select Related Circuits", Texts(popup))
+                    Item(popup, "Move Circuits").Execute()
+                    Assert.IsType(Of CopyMoveCircuitOperation)(circuitStep.CurrentOperation)
+                    circuitStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, 100, 20)
+                    circuitStep.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, 100, 80)
+                    circuitStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, 100, 80)
+                    Assert.Equal("Move Circuits", doc.UndoManager.UndoName)
+                    Assert.Equal(80.0, circuit.Polyline.Points(0).Y, 6)
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
