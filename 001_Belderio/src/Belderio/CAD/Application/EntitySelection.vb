@@ -19,7 +19,7 @@ Namespace Belderio.CAD.Application
 #Region "Pick"
         ''' <summary>
         ''' The entity of drawing under point, as the views draw it: the one whose drawn lines pass
-        ''' nearest, within aperture; else the smallest outline holding the point. A circuit is
+        ''' nearest, within aperture; else the smallest outline holding the point (of equal ones the one drawn last, on top). A circuit is
         ''' picked as its segment under the point. Nothing when none is.
         ''' </summary>
         Public Shared Function PickEntity(ByVal drawing As CADDrawing, ByVal point As PointG, ByVal aperture As Double, ByVal views As IEnumerable(Of IRenderView)) As CADEntity
@@ -41,7 +41,7 @@ Namespace Belderio.CAD.Application
                         d = aperture
                         area = Math.Abs(SignedArea(pts))
                     End If
-                    If d < bestDistance OrElse (d = bestDistance AndAlso area < bestArea) Then
+                    If d < bestDistance OrElse (d = bestDistance AndAlso area <= bestArea) Then
                         best = entity
                         bestDistance = d
                         bestArea = area
