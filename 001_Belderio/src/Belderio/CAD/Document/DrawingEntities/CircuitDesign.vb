@@ -127,14 +127,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The water temperature leaving the circuit in cooling.</summary>
+        ''' <summary>The water temperature leaving the circuit in cooling; Nothing (no cooling supply) leaves it unset.</summary>
         Public Property Cooling_Tout As Measure(Of UnitTemperature)
             Get
                 Return New Measure(Of UnitTemperature)(m_Cooling_Tout, UnitTemperature.Fahernheit)
             End Get
             Set(value As Measure(Of UnitTemperature))
-                m_Cooling_Tout = value.ConvertTo(UnitTemperature.Fahernheit)
-                m_Cooling_ToutSet = True
+                m_Cooling_ToutSet = value IsNot Nothing
+                If value IsNot Nothing Then m_Cooling_Tout = value.ConvertTo(UnitTemperature.Fahernheit)
             End Set
         End Property
 
