@@ -19,18 +19,18 @@ Namespace Belderio.Radiant.GenericMaterials
                     <FittingGroup id="COPPER" text="Copper"/>
                 </FittingGroups>
                 <TubeFamilies>
-                    <TubeFamily id="PEX" name="PEX" material="Pex" fittingGroup="PEX"/>
+                    <TubeFamily id="BPEX" name="PEX" material="Pex" fittingGroup="PEX"/>
                     <TubeFamily id="COPPERL" name="Copper Type L" material="Copper" fittingGroup="COPPER"/>
                 </TubeFamilies>
                 <TubeTypes>
-                    <TubeType id="PEX_3_8" family="PEX" size="3/8" outer="0.500" inner="0.360" radiant="true" sr="false" target="200" max="250" targetCommercial="250" maxCommercial="300"/>
-                    <TubeType id="PEX_1_2" family="PEX" size="1/2" outer="0.625" inner="0.485" radiant="true" sr="true" target="300" max="330" targetCommercial="350" maxCommercial="400"/>
-                    <TubeType id="PEX_5_8" family="PEX" size="5/8" outer="0.750" inner="0.584" radiant="true" sr="true" target="400" max="450" targetCommercial="450" maxCommercial="500"/>
-                    <TubeType id="PEX_3_4" family="PEX" size="3/4" outer="0.875" inner="0.681" radiant="true" sr="true" target="500" max="600" targetCommercial="600" maxCommercial="650"/>
-                    <TubeType id="PEX_1" family="PEX" size="1" outer="1.125" inner="0.875" radiant="true" sr="true" target="700" max="800" targetCommercial="800" maxCommercial="900"/>
-                    <TubeType id="PEX_1_1_4" family="PEX" size="1-1/4" outer="1.375" inner="1.069" radiant="false" sr="true"/>
-                    <TubeType id="PEX_1_1_2" family="PEX" size="1-1/2" outer="1.625" inner="1.263" radiant="false" sr="true"/>
-                    <TubeType id="PEX_2" family="PEX" size="2" outer="2.125" inner="1.653" radiant="false" sr="true"/>
+                    <TubeType id="PEX_3_8" family="BPEX" size="3/8" outer="0.500" inner="0.360" radiant="true" sr="false" target="200" max="250" targetCommercial="250" maxCommercial="300"/>
+                    <TubeType id="PEX_1_2" family="BPEX" size="1/2" outer="0.625" inner="0.485" radiant="true" sr="true" target="300" max="330" targetCommercial="350" maxCommercial="400"/>
+                    <TubeType id="PEX_5_8" family="BPEX" size="5/8" outer="0.750" inner="0.584" radiant="true" sr="true" target="400" max="450" targetCommercial="450" maxCommercial="500"/>
+                    <TubeType id="PEX_3_4" family="BPEX" size="3/4" outer="0.875" inner="0.681" radiant="true" sr="true" target="500" max="600" targetCommercial="600" maxCommercial="650"/>
+                    <TubeType id="PEX_1" family="BPEX" size="1" outer="1.125" inner="0.875" radiant="true" sr="true" target="700" max="800" targetCommercial="800" maxCommercial="900"/>
+                    <TubeType id="PEX_1_1_4" family="BPEX" size="1-1/4" outer="1.375" inner="1.069" radiant="false" sr="true"/>
+                    <TubeType id="PEX_1_1_2" family="BPEX" size="1-1/2" outer="1.625" inner="1.263" radiant="false" sr="true"/>
+                    <TubeType id="PEX_2" family="BPEX" size="2" outer="2.125" inner="1.653" radiant="false" sr="true"/>
                     <TubeType id="CUL_1_2" family="COPPERL" size="1/2" outer="0.625" inner="0.545" radiant="false" sr="true"/>
                     <TubeType id="CUL_3_4" family="COPPERL" size="3/4" outer="0.875" inner="0.785" radiant="false" sr="true"/>
                     <TubeType id="CUL_1" family="COPPERL" size="1" outer="1.125" inner="1.025" radiant="false" sr="true"/>
