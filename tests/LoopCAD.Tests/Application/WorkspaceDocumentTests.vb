@@ -48,14 +48,15 @@ Namespace Application
 
                 aw.UpdateDocumentDesign()
                 aw.UpdateDesignFull()
-                Assert.Equal({False, True}, addOn.Updates)
+                ' The committed change brought the design up to date first.
+                Assert.Equal({False, False, True}, addOn.Updates)
 
                 aw.CloseDocument()
                 Assert.Null(aw.CurrentDocument)
-                Assert.Equal({"new", "tx:Add Wall", "design", "design", "closed"}, events)
+                Assert.Equal({"new", "design", "tx:Add Wall", "design", "design", "closed"}, events)
                 ' With no document there is nothing to update.
                 aw.UpdateDocumentDesign()
-                Assert.Equal(2, addOn.Updates.Count)
+                Assert.Equal(3, addOn.Updates.Count)
             Finally
                 RemoveHandler aw.NewDocumentCreated, onNew
                 RemoveHandler aw.DocumentClosed, onClosed

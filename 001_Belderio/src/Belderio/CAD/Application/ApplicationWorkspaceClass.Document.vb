@@ -156,6 +156,8 @@ Namespace Belderio.CAD.Application
         End Sub
 
         Private Sub m_CurrentDocument_TransactionComplete(ByVal sender As Object, ByVal e As TransactionEventArgs) Handles m_CurrentDocument.TransactionComplete
+            ' A committed change brings the design up to date (the add-on skips it while its automatic calculations are off).
+            UpdateDocumentDesign()
             RaiseEvent DocumentTransactionComplete(Me, e)
         End Sub
 #End Region
