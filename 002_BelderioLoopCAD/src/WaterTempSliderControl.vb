@@ -41,6 +41,7 @@ Public Class WaterTempSliderControl
         Get
             If m_Item Is Nothing Then
                 m_Unit = LoopCADAddOnBase.MeasureInputTemplates.WaterTemperatureTemplate.Unit
+                m_Label = New Label With {.AutoSize = False, .Width = 60, .Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft}
                 m_Slider = New TrackBar With {.Width = 160, .TickStyle = TickStyle.None, .Dock = DockStyle.Left}
                 m_Slider.Minimum = CInt(Math.Ceiling((MinTempF * UnitTemperature.Fahernheit).ConvertTo(m_Unit)))
                 m_Slider.Maximum = CInt(Math.Floor((MaxTempF * UnitTemperature.Fahernheit).ConvertTo(m_Unit)))
@@ -48,7 +49,6 @@ Public Class WaterTempSliderControl
                 If current IsNot Nothing Then
                     m_Slider.Value = Math.Max(m_Slider.Minimum, Math.Min(m_Slider.Maximum, CInt(Math.Round(current.ConvertTo(m_Unit)))))
                 End If
-                m_Label = New Label With {.AutoSize = False, .Width = 60, .Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft}
                 m_Panel = New Panel With {.Width = 224, .Height = 32}
                 m_Panel.Controls.Add(m_Label)
                 m_Panel.Controls.Add(m_Slider)

@@ -23,6 +23,12 @@ Namespace Belderio.CAD.Document
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As WaterTemperatureSupply)
             MyBase.InsertItem(index, item)
             item.Document = m_Document
+            ' An unnamed supply (made by the design or by a command) is numbered as the quick design names its supplies.
+            Dim number = 1
+            While String.IsNullOrEmpty(item.Name)
+                If Not Me.Any(Function(w) w.Name = "Water Temp " & number) Then item.Name = "Water Temp " & number
+                number += 1
+            End While
         End Sub
 
         ''' <summary>The supply with the ID, or Nothing.</summary>
