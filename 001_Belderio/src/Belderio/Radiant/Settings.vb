@@ -238,9 +238,20 @@ Namespace Belderio.Radiant
     ''' tube lengths they need (area over spacing) shared by a number of circuits.
     ''' </summary>
     Public Class MultipleSpacing
+        Implements System.ComponentModel.INotifyPropertyChanged
 
         Private ReadOnly m_TotalArea As Measure(Of UnitArea)
         Private ReadOnly m_Settings As MultipleSpacingSettings
+        Private m_NumCircuits As Integer
+
+        ''' <summary>Raised for the lengths and average spacing when an area, a spacing or the number of circuits changes.</summary>
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+
+        Private Sub OnResultsChanged()
+            For Each name In {"Length1", "Length2", "SpacingAverage", "AverageLength"}
+                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(name))
+            Next
+        End Sub
 
         ''' <summary>The area and its spacing settings.</summary>
         Public Sub New(ByVal totalArea As Measure(Of UnitArea), ByVal settings As MultipleSpacingSettings)
@@ -265,6 +276,14 @@ Namespace Belderio.Radiant
 
         ''' <summary>Number of circuits sharing the tube.</summary>
         Public Property NumCircuits As Integer
+            Get
+                Return m_NumCircuits
+            End Get
+            Set(value As Integer)
+                m_NumCircuits = value
+                OnResultsChanged()
+            End Set
+        End Property
 
         ''' <summary>Area at Spacing1; setting it moves the rest to Area2.</summary>
         Public Property Area1 As Measure(Of UnitArea)
@@ -273,6 +292,7 @@ Namespace Belderio.Radiant
             End Get
             Set(value As Measure(Of UnitArea))
                 m_Settings.Area1Fraction = If(m_TotalArea.RawValue = 0, 1.0, Math.Max(0.0, Math.Min(1.0, value.RawValue / m_TotalArea.RawValue)))
+                OnResultsChanged()
             End Set
         End Property
 
@@ -293,6 +313,7 @@ Namespace Belderio.Radiant
             End Get
             Set(value As Measure(Of UnitLength))
                 m_Settings.Spacing1 = value
+                OnResultsChanged()
             End Set
         End Property
 
@@ -303,6 +324,7 @@ Namespace Belderio.Radiant
             End Get
             Set(value As Measure(Of UnitLength))
                 m_Settings.Spacing2 = value
+                OnResultsChanged()
             End Set
         End Property
 
