@@ -6,8 +6,8 @@ Imports Belderio.CAD.Geometry
 
 ''' <summary>
 ''' Places a snow melt area of a given shape: the outline follows the pointer (its reference point
-''' on the snapped pointer), and a click puts snow melt edges along its sides on the current floorplan,
-''' joined into the edges already there, whose update makes the snow melt area, in one undo step.
+''' on the snapped pointer), and a click puts it on the current floorplan as a snow melt area with
+''' snow melt edges along its sides, joined into the edges already there, in one undo step.
 ''' </summary>
 Public Class DragSnowMeltAreaOperation
     Inherits PickSinglePointOperation
@@ -64,7 +64,7 @@ Public Class DragSnowMeltAreaOperation
         Return point IsNot Nothing AndAlso CurrentFloorplan() IsNot Nothing AndAlso m_Shape IsNot Nothing AndAlso m_Shape.Points.Count > 2
     End Function
 
-    ''' <summary>Puts the edges on the floorplan; its Update makes the snow melt area (with its panel) they enclose.</summary>
+    ''' <summary>Puts the area and its edges on the floorplan.</summary>
     Protected Overrides Sub Finish()
         Dim fp = CurrentFloorplan()
         Dim outline = PlacedShape(SelectedPoint)
@@ -72,6 +72,7 @@ Public Class DragSnowMeltAreaOperation
         For Each v As Vector In outline.EdgeVectors
             fp.AddSnowMeltEdge(New EdgeBase(v.Clone()))
         Next
+        fp.Entities.Add(New SnowMeltArea(outline))
         fp.Update()
         App.AW.CommitTransaction()
     End Sub
