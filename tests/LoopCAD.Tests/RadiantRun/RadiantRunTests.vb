@@ -1,0 +1,140 @@
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Geometry
+Imports Belderio.LoopCAD
+Imports Belderio.Units
+Imports LoopCAD.Tests.LoopCAD
+
+Namespace RadiantRun
+
+    ''' <summary>The radiant design of a drawn project, run as the program runs it.</summary>
+    <Collection("Workspace")>
+    Public Class RadiantRunTests
+
+        ''' <summary>
+        ''' File > New, Room 1 drawn in Draw Floorplan (0..240 by 0..120) and Room 2 beside it
+        ''' (240..480), the palette's Manifold placed on their shared wall in Circuits, and in each
+        ''' room a circuit from the manifold and back (as a freehand circuit ends on it), which the
+        ''' manifold takes (ManifoldCollection.CreateCircuits).
+        ''' </summary>
+        Private Shared Sub WithTwoRoomDesign(check As Action(Of LoopCADDesktop, CADDocument))
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
+                        Dim input As IViewInputHandler = floorplanStep.CADTool.InputHandler
+                        host.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of Button)()).Single(Function(b) b.Text = "Draw Room").PerformClick()
+                        For Each corner In {New PointF(240, 0), New PointF(480, 0), New PointF(480, 120), New PointF(240, 120), New PointF(240, 0)}
+                            input.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
+                        Next
+                        Dim doc = App.AW.CurrentDocument
+                        Dim fp = doc.CurrentFloorplan
+                        Assert.Equal(2, fp.Rooms.Count)
+                        Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
+                        Assert.True(form.ShowView(circuitStep))
+                        Dim palette As IToolPalette = circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single()
+                        palette.Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Manifold").RaiseClick()
+                        input = circuitStep.CADTool.InputHandler
+                        input.MouseMove(MouseButtons.None, 0, 0, 239, 99)
+                        input.MouseMove(MouseButtons.None, 0, 0, 240, 100)
+                        input.MouseDown(MouseButtons.Left, 0, 0, 240, 100)
+                        input.MouseUp(MouseButtons.Left, 0, 0, 240, 100)
+                        Dim manifold = fp.Manifolds.Single()
+                        App.AW.BeginTransaction("Draw Circuits")
+                        For Each side In {-1, 1}
+                            Dim x = Function(d As Double) 240 + side * d
+                            fp.Entities.Add(New Circuit({New PointG(240, 100), New PointG(x(220), 100), New PointG(x(220), 20), New PointG(x(20), 20), New PointG(x(20), 90), New PointG(240, 100)}) With {.TubeTypeID = LoopCADAddOnBase.RadiantProvider.SafeGetTubeType("").ID})
+                        Next
+                        fp.Manifolds.CreateCircuits()
+                        App.AW.CommitTransaction()
+                        Assert.Equal(2, manifold.Circuits.Count)
+                        check(form, doc)
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>Runs Update Calculations' full calculation as its command does, letting a failure through (the command's Catch hides it).</summary>
+        Private Shared Sub UpdateCalculations()
+            LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+        End Sub
+
+        ''' <summary>
+        ''' Update on a heating-only design with circuits (no cooling supply) works the circuits out
+        ''' and runs the design rules into the Errors/Warnings list, and the design's reports lay out.
+        ''' </summary>
+        <Fact>
+        Public Sub Update_works_out_a_drawn_design_and_its_reports_lay_out()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  UpdateCalculations()
+                                  Assert.NotEmpty(App.AW.DesignErrors)
+                                  Assert.All(doc.CurrentFloorplan.Circuits, Sub(c) Assert.NotNull(c.Heating_SupplyTemperature))
+                                  For Each name In {"Heating System Summary", "Heating System Detail", "Water Supply Summary"}
+                                      Assert.NotEmpty(ReportOutput.Run(App.AW.PrintReports().EnabledReports().First(Function(r) r.Name = name)).Document.Pages)
+                                  Next
+                              End Sub)
+        End Sub
+
+        ''' <summary>A new project's default supply/return tube family is one the generic data has, so validation keeps it.</summary>
+        <Fact>
+        Public Sub A_new_projects_supply_return_defaults_pass_validation()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    App.AW.DetailedValidateDocument()
+                    Assert.DoesNotContain(App.AW.DesignErrors, Function(e) e.Description.Contains("supply/return settings are no longer supported"))
+                End Sub)
+        End Sub
+
+        ''' <summary>A room drawn gets its load at once (no Building Data edit needed).</summary>
+        <Fact>
+        Public Sub A_drawn_room_gets_its_load_at_once()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        DrawRoomInFloorplanStep(form, host)
+                        Assert.True(App.AW.CurrentDocument.CurrentFloorplan.Rooms.Single().HeatLoss.RawValue > 0)
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>The supply the design makes is named, and its popup's temperature slider opens on it.</summary>
+        <Fact>
+        Public Sub The_designs_water_temperature_is_named_and_its_slider_opens()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  UpdateCalculations()
+                                  Dim supply = doc.RadiantHeatingSystem.WaterTempSupplies.Single()
+                                  Assert.Equal("Water Temp 1", supply.Name)
+                                  Dim item = DirectCast(New WaterTempSliderControl(supply).Control, DevComponents.DotNetBar.ControlContainerItem)
+                                  Assert.Contains(item.Control.Controls.OfType(Of Label)(), Function(l) l.Text.EndsWith(LoopCADAddOnBase.MeasureInputTemplates.WaterTemperatureTemplate.Unit.Symbol))
+                              End Sub)
+        End Sub
+
+        ''' <summary>The Multiple Tube Spacings dialog's lengths follow its areas and spacings.</summary>
+        <Fact>
+        Public Sub The_multiple_spacing_dialog_shows_lengths_for_its_areas_and_spacings()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using dialog As New MultiTubeSpacingDialog(100 * UnitArea.Feet2, 12 * UnitLength.Inches, Nothing, Nothing)
+                        dialog.Show()
+                        dialog.MultiSpacing.Area1 = 60 * UnitArea.Feet2
+                        dialog.MultiSpacing.Spacing2 = 6 * UnitLength.Inches
+                        Dim all As New List(Of Control)
+                        Dim walk As Action(Of Control) = Sub(c)
+                                                             all.Add(c)
+                                                             For Each child As Control In c.Controls
+                                                                 walk(child)
+                                                             Next
+                                                         End Sub
+                        walk(dialog)
+                        Dim texts = all.OfType(Of Belderio.UI.MeasureLabel)().Select(Function(l) l.Text).ToList()
+                        Assert.True(texts.Contains("60 ft") AndAlso texts.Contains("80 ft"), String.Join(" | ", texts))
+                    End Using
+                End Sub)
+        End Sub
+
+    End Class
+
+End Namespace
