@@ -67,7 +67,8 @@ Namespace SettingsState
                             Using saveForm As New ProjectTemplateSaveForm(doc)
                                 saveForm.Show()
                                 saveForm.TextBoxName.Text = "Denver house"
-                                saveForm.ButtonSave.PerformClick()
+                                ' The save confirms itself in a window of its own.
+                                ClosingDialogs(Sub() saveForm.ButtonSave.PerformClick())
                             End Using
                             Dim file = Path.Combine(folder, "house.htg")
                             doc.Save(file)
