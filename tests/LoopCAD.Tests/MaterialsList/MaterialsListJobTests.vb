@@ -45,10 +45,12 @@ Namespace MaterialsList
                             Assert.True(form.NewDocument())
                             DrawRoomInFloorplanStep(form, host)
                             Dim fp = App.AW.CurrentDocument.CurrentFloorplan
-                            ' Added as one change, as the program adds them (its design follows each change).
+                            ' Added as one change, as the program adds them (its design follows each change),
+                            ' of the catalogue's manifold type, the default of a project the wizard validated.
+                            Dim manifoldType = CType(addOn.RadiantProvider, LoopCADData).GetDefaultRadiantManifoldType.ManifoldSettings
                             App.AW.BeginTransaction("Add Manifolds")
-                            fp.Entities.Add(New Manifold("M0", New PointG(230, 10)))
-                            Dim m As New Manifold("M1", New PointG(10, 10))
+                            fp.Entities.Add(New Manifold("M0", New PointG(230, 10)) With {.ManifoldSettings = manifoldType})
+                            Dim m As New Manifold("M1", New PointG(10, 10)) With {.ManifoldSettings = manifoldType}
                             fp.Entities.Add(m)
                             For Each y In {40, 80}
                                 fp.Entities.Add(New Circuit({New PointG(10, 10), New PointG(200, y), New PointG(10, 10)}) With {.Manifold = m, .TubeTypeID = "PEX_1_2"})
