@@ -10,7 +10,7 @@ Namespace RadiantRun
 
     ''' <summary>The radiant design of a drawn project, run as the program runs it.</summary>
     <Collection("Workspace")>
-    Public Class RadiantRunTests
+    Partial Public Class RadiantRunTests
 
         ''' <summary>
         ''' File > New, Room 1 drawn in Draw Floorplan (0..240 by 0..120) and Room 2 beside it
@@ -96,6 +96,21 @@ Namespace RadiantRun
                         Assert.True(form.NewDocument())
                         DrawRoomInFloorplanStep(form, host)
                         Assert.True(App.AW.CurrentDocument.CurrentFloorplan.Rooms.Single().HeatLoss.RawValue > 0)
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>While the project's DisableAutoCalcs is set (once the settings step is left), a room drawn is not calculated by itself.</summary>
+        <Fact>
+        Public Sub A_drawn_room_waits_for_Update_while_auto_calculations_are_off()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        Assert.True(form.ShowView(form.Views.OfType(Of FloorplanStep)().Single()))
+                        App.AW.CurrentDocument.DesignSettings.DisableAutoCalcs = True
+                        DrawRoomInFloorplanStep(form, host)
+                        Assert.Equal(0, App.AW.CurrentDocument.CurrentFloorplan.Rooms.Single().HeatLoss.RawValue)
                     End Using
                 End Sub)
         End Sub

@@ -161,8 +161,8 @@ Namespace Belderio.CAD.Application
         End Sub
 
         Private Sub m_CurrentDocument_TransactionComplete(ByVal sender As Object, ByVal e As TransactionEventArgs) Handles m_CurrentDocument.TransactionComplete
-            ' A committed change brings the design up to date (the add-on skips it while its automatic calculations are off).
-            UpdateDocumentDesign()
+            ' A committed change brings the design up to date, but not while the project's automatic calculations are off.
+            If Not m_CurrentDocument.DesignSettings.DisableAutoCalcs Then UpdateDocumentDesign()
             RaiseEvent DocumentTransactionComplete(Me, e)
         End Sub
 #End Region
