@@ -10,7 +10,7 @@ Namespace RadiantRun
 
     ''' <summary>The radiant design of a drawn project, run as the program runs it.</summary>
     <Collection("Workspace")>
-    Partial Public Class RadiantRunTests
+    Public Class RadiantRunTests
 
         ''' <summary>
         ''' File > New, Room 1 drawn in Draw Floorplan (0..240 by 0..120) and Room 2 beside it
@@ -73,6 +73,23 @@ Namespace RadiantRun
                                   For Each name In {"Heating System Summary", "Heating System Detail", "Water Supply Summary"}
                                       Assert.NotEmpty(ReportOutput.Run(App.AW.PrintReports().EnabledReports().First(Function(r) r.Name = name)).Document.Pages)
                                   Next
+                              End Sub)
+        End Sub
+
+        ''' <summary>File > Export > Excel on the drawn design writes a workbook whose Rooms sheet lists both rooms.</summary>
+        <Fact>
+        Public Sub Export_to_Excel_writes_a_workbook_with_the_rooms()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".xlsx")
+                                  Try
+                                      Dim exporter As Exporters.IFileExporter = New ExcelExporterItem()
+                                      exporter.Export(doc, file)
+                                      Using workbook As New ClosedXML.Excel.XLWorkbook(file)
+                                          Assert.Equal(2, workbook.Worksheet("Rooms").CellsUsed().Count(Function(c) c.GetString() = doc.CurrentFloorplan.Rooms.First().Name))
+                                      End Using
+                                  Finally
+                                      IO.File.Delete(file)
+                                  End Try
                               End Sub)
         End Sub
 
