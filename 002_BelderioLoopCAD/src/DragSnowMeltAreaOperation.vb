@@ -72,7 +72,10 @@ Public Class DragSnowMeltAreaOperation
         For Each v As Vector In outline.EdgeVectors
             fp.AddSnowMeltEdge(New EdgeBase(v.Clone()))
         Next
-        fp.Entities.Add(New SnowMeltArea(outline))
+        Dim area As New SnowMeltArea(outline)
+        fp.Entities.Add(area)
+        ' The area takes the project's snow melt panel, as a drawn room takes its level's panel.
+        area.SnowMeltPanel.ResetToDefaults()
         fp.Update()
         App.AW.CommitTransaction()
     End Sub

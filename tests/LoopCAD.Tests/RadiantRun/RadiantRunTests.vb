@@ -93,6 +93,25 @@ Namespace RadiantRun
                               End Sub)
         End Sub
 
+        ''' <summary>A snow melt area placed as Custom Size places it takes the project's snow melt panel, and Update works it out.</summary>
+        <Fact>
+        Public Sub A_custom_size_snow_melt_area_gets_its_panel_and_Update_works_it_out()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        Dim input As IViewInputHandler = DrawRoomInFloorplanStep(form, host).CADTool.InputHandler
+                        App.AW.MainForm.StartDrawingOperation(New DragSnowMeltAreaOperation(New Polygon({New PointG(0, 0), New PointG(120, 0), New PointG(120, 120), New PointG(0, 120)}), PointG.Origin))
+                        input.MouseMove(MouseButtons.None, 0, 0, 400, 0)
+                        input.MouseDown(MouseButtons.Left, 0, 0, 400, 0)
+                        input.MouseUp(MouseButtons.Left, 0, 0, 400, 0)
+                        Dim area = App.AW.CurrentDocument.AllSnowMeltAreas.Single()
+                        Assert.Equal(App.AW.CurrentDocument.RadiantDesignDefaults.DefaultSnowMeltPanel.PanelStructure.ID, area.SnowMeltPanel.PanelStructure.ID)
+                        UpdateCalculations()
+                    End Using
+                End Sub)
+        End Sub
+
         ''' <summary>A new project's default supply/return tube family is one the generic data has, so validation keeps it.</summary>
         <Fact>
         Public Sub A_new_projects_supply_return_defaults_pass_validation()
