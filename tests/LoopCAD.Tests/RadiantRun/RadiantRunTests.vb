@@ -76,6 +76,42 @@ Namespace RadiantRun
                               End Sub)
         End Sub
 
+        ''' <summary>File > Export > Excel on the drawn design writes a workbook whose Rooms sheet lists both rooms.</summary>
+        <Fact>
+        Public Sub Export_to_Excel_writes_a_workbook_with_the_rooms()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".xlsx")
+                                  Try
+                                      Dim exporter As Exporters.IFileExporter = New ExcelExporterItem()
+                                      exporter.Export(doc, file)
+                                      Using workbook As New ClosedXML.Excel.XLWorkbook(file)
+                                          Assert.Equal(2, workbook.Worksheet("Rooms").CellsUsed().Count(Function(c) c.GetString() = doc.CurrentFloorplan.Rooms.First().Name))
+                                      End Using
+                                  Finally
+                                      IO.File.Delete(file)
+                                  End Try
+                              End Sub)
+        End Sub
+
+        ''' <summary>A snow melt area placed as Custom Size places it takes the project's snow melt panel, and Update works it out.</summary>
+        <Fact>
+        Public Sub A_custom_size_snow_melt_area_gets_its_panel_and_Update_works_it_out()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        Dim input As IViewInputHandler = DrawRoomInFloorplanStep(form, host).CADTool.InputHandler
+                        App.AW.MainForm.StartDrawingOperation(New DragSnowMeltAreaOperation(New Polygon({New PointG(0, 0), New PointG(120, 0), New PointG(120, 120), New PointG(0, 120)}), PointG.Origin))
+                        input.MouseMove(MouseButtons.None, 0, 0, 400, 0)
+                        input.MouseDown(MouseButtons.Left, 0, 0, 400, 0)
+                        input.MouseUp(MouseButtons.Left, 0, 0, 400, 0)
+                        Dim area = App.AW.CurrentDocument.AllSnowMeltAreas.Single()
+                        Assert.Equal(App.AW.CurrentDocument.RadiantDesignDefaults.DefaultSnowMeltPanel.PanelStructure.ID, area.SnowMeltPanel.PanelStructure.ID)
+                        UpdateCalculations()
+                    End Using
+                End Sub)
+        End Sub
+
         ''' <summary>A new project's default supply/return tube family is one the generic data has, so validation keeps it.</summary>
         <Fact>
         Public Sub A_new_projects_supply_return_defaults_pass_validation()
@@ -96,6 +132,21 @@ Namespace RadiantRun
                         Assert.True(form.NewDocument())
                         DrawRoomInFloorplanStep(form, host)
                         Assert.True(App.AW.CurrentDocument.CurrentFloorplan.Rooms.Single().HeatLoss.RawValue > 0)
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>While the project's DisableAutoCalcs is set (once the settings step is left), a room drawn is not calculated by itself.</summary>
+        <Fact>
+        Public Sub A_drawn_room_waits_for_Update_while_auto_calculations_are_off()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        Assert.True(form.ShowView(form.Views.OfType(Of FloorplanStep)().Single()))
+                        App.AW.CurrentDocument.DesignSettings.DisableAutoCalcs = True
+                        DrawRoomInFloorplanStep(form, host)
+                        Assert.Equal(0, App.AW.CurrentDocument.CurrentFloorplan.Rooms.Single().HeatLoss.RawValue)
                     End Using
                 End Sub)
         End Sub
