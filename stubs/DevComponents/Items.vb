@@ -289,7 +289,7 @@ Namespace DevComponents.DotNetBar
         ''' <summary>True while its popup is open.</summary>
         Public Property Expanded As Boolean
             Get
-                Return m_Views.OfType(Of ToolStripDropDownItem).Any(Function(v) v.DropDownItems.Count > 0 AndAlso v.DropDown.Visible)
+                Return m_Views.OfType(Of ToolStripDropDownItem).Any(Function(v) v.HasDropDownItems AndAlso v.DropDown.Visible)
             End Get
             Set(value As Boolean)
                 For Each v In m_Views.OfType(Of ToolStripDropDownItem)()
@@ -310,10 +310,15 @@ Namespace DevComponents.DotNetBar
         End Property
 
         ''' <summary>Takes views off a ToolStrip collection: the items stop updating them, and they are disposed
-        ''' except control hosts, whose controls live on with their items.</summary>
+        ''' (with their drop-downs, which a disposed item leaves open under Mono) except control hosts,
+        ''' whose controls live on with their items.</summary>
         Friend Shared Sub ReleaseViews(items As ToolStripItemCollection)
             For Each v In items.Cast(Of ToolStripItem)().ToList()
-                If TypeOf v Is ToolStripDropDownItem Then ReleaseViews(CType(v, ToolStripDropDownItem).DropDownItems)
+                Dim dropDownItem = TryCast(v, ToolStripDropDownItem)
+                If dropDownItem IsNot Nothing AndAlso dropDownItem.HasDropDownItems Then
+                    ReleaseViews(dropDownItem.DropDownItems)
+                    dropDownItem.DropDown.Dispose()
+                End If
                 Dim b = TryCast(v.Tag, BaseItem)
                 If b IsNot Nothing Then b.m_Views.Remove(v)
                 items.Remove(v)
@@ -427,13 +432,18 @@ Namespace DevComponents.DotNetBar
 
         ''' <summary>Fills a drop-down from the sub items when it opens, raising PopupOpen first.</summary>
         Protected Sub HookDropDown(v As ToolStripDropDownItem)
-            FillDropDown(v.DropDownItems)
+            RefillDropDown(v)
             AddHandler v.DropDownOpening, Sub()
                                               OnPopupOpen()
-                                              ReleaseViews(v.DropDownItems)
-                                              FillDropDown(v.DropDownItems)
+                                              RefillDropDown(v)
                                           End Sub
             AddHandler v.DropDownClosed, Sub() OnPopupClose()
+        End Sub
+
+        ''' <summary>Shows the sub items in v's drop-down again; an item with none gets no drop-down (each is a window).</summary>
+        Private Sub RefillDropDown(v As ToolStripDropDownItem)
+            If v.HasDropDownItems Then ReleaseViews(v.DropDownItems)
+            If SubItems.Count > 0 Then FillDropDown(v.DropDownItems)
         End Sub
 
         ''' <summary>Adds views of the visible sub items, with separators before groups.</summary>
@@ -449,8 +459,7 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Called when the sub items changed: views that show them are refilled.</summary>
         Protected Friend Overridable Sub SubItemsChanged()
             For Each v In m_Views.OfType(Of ToolStripDropDownItem)().ToList()
-                ReleaseViews(v.DropDownItems)
-                FillDropDown(v.DropDownItems)
+                RefillDropDown(v)
             Next
             ' A top-level item shown as a plain button needs a drop-down now: its host shows it again.
             If m_Parent Is Nothing AndAlso m_Host IsNot Nothing AndAlso (m_Views.Count = 0 OrElse m_Views.Any(Function(v) Not TypeOf v Is ToolStripDropDownItem)) Then m_Host.ItemsChanged()

@@ -21,24 +21,40 @@ Namespace LoopCAD
         ''' project, its add-on and default units again (leaving the settings step applies them), and
         ''' no modal handler of window exceptions (the program's application object, made when the
         ''' add-on first reads its version, adds one, on which a later test's exception would wait).
+        ''' The window's views are closed with it, and the workspace's event handlers and reports are
+        ''' those from before: the started add-on's views would otherwise follow every later test's
+        ''' documents, and the suite slow down with each test.
         ''' </summary>
         Public Sub WithStartedProgram(Of TForm As {LoopCADDesktop, New})(body As Action(Of TForm, LoopCADAddOn))
             Dim aw = ApplicationWorkspaceClass.Instance()
             Dim previous = aw.MainAddOn
             Dim defaultUnits = aw.Settings.DefaultUnits
             Dim threadException = GetType(System.Windows.Forms.Application).GetField("ThreadException", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+            Dim handlers = GetType(ApplicationWorkspaceClass).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) GetType([Delegate]).IsAssignableFrom(f.FieldType)).ToDictionary(Function(f) f, Function(f) f.GetValue(aw))
+            Dim reports = aw.Reports.ToList()
             Dim addOn As New LoopCADAddOn
             Try
                 aw.LoadMainAddon(addOn)
                 Using form As New TForm
                     aw.MainForm = form
                     addOn.Start()
-                    body(form, addOn)
+                    Try
+                        body(form, addOn)
+                    Finally
+                        For Each view In form.Views.Cast(Of IViewInterface)().ToList()
+                            If view.Control IsNot Nothing AndAlso view.Control.Parent Is Nothing Then view.Control.Dispose()
+                        Next
+                    End Try
                 End Using
             Finally
                 aw.MainForm = Nothing
                 aw.CurrentDocument = Nothing
                 aw.Settings.DefaultUnits = defaultUnits
+                For Each handler In handlers
+                    handler.Key.SetValue(aw, handler.Value)
+                Next
+                aw.Reports.Clear()
+                reports.ForEach(AddressOf aw.Reports.Add)
                 If threadException IsNot Nothing Then threadException.SetValue(Nothing, Nothing)
                 aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
             End Try

@@ -40,7 +40,6 @@ Namespace Belderio.UI
             m_Watermark = New Label With {.AutoSize = False, .ForeColor = SystemColors.GrayText, .BackColor = SystemColors.Window, .Visible = False, .Cursor = Cursors.IBeam}
             m_UnitsLabel = New Label With {.AutoSize = True}
             m_AdditionalLabel = New Label With {.AutoSize = True, .Visible = False}
-            m_ToolTip = New ToolTip
             m_TextBox.Controls.Add(m_Watermark)
             Controls.AddRange(New Control() {m_TextBox, m_Button, m_UnitsLabel, m_AdditionalLabel})
             LayoutParts()
@@ -178,8 +177,15 @@ Namespace Belderio.UI
 
         Protected Overrides Sub OnEntryRefused(text As String)
             If Template IsNot Nothing AndAlso IsHandleCreated AndAlso Visible Then
+                ' The tip is a window of its own, made when first needed and closed with the box.
+                If m_ToolTip Is Nothing Then m_ToolTip = New ToolTip
                 m_ToolTip.Show(Template.ValidationText, m_TextBox, 0, m_TextBox.Height, 3000)
             End If
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing AndAlso m_ToolTip IsNot Nothing Then m_ToolTip.Dispose()
+            MyBase.Dispose(disposing)
         End Sub
 
         Private Sub LayoutParts()
