@@ -312,12 +312,12 @@ Public Class RadiantSettingsControl
 
     ''' <summary>
     ''' Both slab structure types are reset inside one transaction, so they form a single undo step.
-    ''' Pending edits from this page are applied inside that same transaction.
+    ''' Pending edits from this page are applied first inside that same transaction, so the panels take them.
     ''' </summary>
     Private Sub ResetSlabPanelsLink_Click(sender As Object, e As EventArgs) Handles ResetSlabPanelsLink.Click
 
         App.AW.BeginTransaction("Applying Slab Panel Defaults to All")
-
+        ApplyProperties()
 
         Dim command As New ResetPanelAndCircuitsToDefaultsCommand(FloorplanStructureType.GradeModularSlabPanel)
         command.Execute()
@@ -325,17 +325,16 @@ Public Class RadiantSettingsControl
         command = New ResetPanelAndCircuitsToDefaultsCommand(FloorplanStructureType.GradeSlabPanel)
         command.Execute()
 
-        ApplyProperties()
         App.AW.CommitTransaction()
     End Sub
 
     Private Sub ResetSuspendedPanelsLink_Click(sender As Object, e As EventArgs) Handles ResetSuspendedPanelsLink.Click
         App.AW.BeginTransaction("Applying Suspended Panel Defaults to All")
+        ApplyProperties()
 
         Dim command As New ResetPanelAndCircuitsToDefaultsCommand(FloorplanStructureType.SuspendedPanel)
         command.Execute()
 
-        ApplyProperties()
         App.AW.CommitTransaction()
 
     End Sub

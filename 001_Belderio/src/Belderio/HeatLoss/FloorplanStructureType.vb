@@ -27,10 +27,10 @@ Namespace Belderio.HeatLoss
         GarageAttached = 11
         ''' <summary>Basement slab floor.</summary>
         BasementSlab = 12
-        ''' <summary>Radiant panel hung in a suspended floor.</summary>
-        SuspendedPanel = 13
-        ''' <summary>Radiant panel in a slab on grade.</summary>
-        GradeSlabPanel = 14
+        ''' <summary>Radiant panel of a level above grade: same as AboveGrade.</summary>
+        SuspendedPanel = AboveGrade
+        ''' <summary>Radiant panel in a slab on grade: same as SlabOnGrade.</summary>
+        GradeSlabPanel = SlabOnGrade
         ''' <summary>Modular radiant panel on a slab on grade.</summary>
         GradeModularSlabPanel = 15
         ''' <summary>Unheated space.</summary>

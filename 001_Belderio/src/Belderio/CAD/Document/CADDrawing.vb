@@ -330,10 +330,11 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The kind of level in words ("Slab On Grade", "Basement" ...).</summary>
+        ''' <summary>The kind of level in words ("Slab On Grade", "Basement" ...), by the first name declared for it (its other names are aliases).</summary>
         Public ReadOnly Property StructureTypeText As String
             Get
-                Return System.Text.RegularExpressions.Regex.Replace(m_Settings.StructureType.ToString(), "(?<=[a-z])(?=[A-Z])", " ")
+                Dim name = GetType(HeatLoss.FloorplanStructureType).GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static).First(Function(f) f.GetValue(Nothing).Equals(m_Settings.StructureType)).Name
+                Return System.Text.RegularExpressions.Regex.Replace(name, "(?<=[a-z])(?=[A-Z])", " ")
             End Get
         End Property
 
