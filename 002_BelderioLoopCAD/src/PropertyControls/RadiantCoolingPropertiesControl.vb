@@ -104,7 +104,16 @@ Public Class RadiantCoolingPropertiesControl
 
         ' The transaction runs only if either settings object differs from its baseline, so an
         ' unchanged page adds no empty undo step.
-        If Not currentSettings.SaveState.Equals(newSettings) Or Not currentRadiantCoolingSettings.Save.Equals(newRadiantCoolingSettings) Then
+        If Not currentSettings.SaveState.IsEqualTo(newSettings.SaveState) Or Not currentRadiantCoolingSettings.Save.IsEqualTo(newRadiantCoolingSettings.Save) Then
+            ' The page's values go onto copies read afresh, so what other tabs wrote since it read
+            ' the document (a duct system, the calculations switched off) stays.
+            Dim edited = _propertiesView
+            ReadProperties()
+            _propertiesView.DefaultRoomTemperature = edited.DefaultRoomTemperature
+            _propertiesView.IndoorHumidity = edited.IndoorHumidity
+            _propertiesView.MinimumSupplyWaterTemperature = edited.MinimumSupplyWaterTemperature
+            _propertiesView.MinimumSurfaceTemperature = edited.MinimumSurfaceTemperature
+            _propertiesView.DesignDeltaT = edited.DesignDeltaT
 
             ' Both assignments sit between Begin and Commit, so they undo together as one step.
             App.AW.BeginTransaction("Update Radiant Cooling Settings")

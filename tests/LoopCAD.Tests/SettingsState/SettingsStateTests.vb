@@ -101,6 +101,68 @@ Namespace SettingsState
         End Sub
 
         <Fact>
+        Public Sub A_default_panel_chosen_unlike_the_drawn_rooms_panels_shows_Reset_Existing_Panels_which_gives_the_rooms_that_panel()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    Using host As New Form
+                        DrawRoomInFloorplanStep(form, host)
+                        Dim room = aw.CurrentDocument.AllRadiantAreas.OfType(Of Belderio.CAD.Document.DrawingEntities.Room)().Single()
+                        form.Show()
+                        Assert.True(form.ShowViewByName("SETTINGS|RADIANT"))
+                        Dim radiant = DirectCast(form.CurrentView, SettingsStep).Tabs.OfType(Of RadiantSettingsControl)().Single()
+                        Assert.False(radiant.ResetSuspendedPanelsLink.Visible)
+                        ' The panel dialog picks a panel the room does not have and is closed with OK.
+                        Dim chosen As Belderio.Radiant.RadiantPanelStructure = Nothing
+                        Using picker As New Timer With {.Interval = 100}
+                            AddHandler picker.Tick, Sub()
+                                                        Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of PanelConstructionDialog)().FirstOrDefault()
+                                                        If dialog Is Nothing Then Return
+                                                        picker.Stop()
+                                                        Dim list = AllControls(dialog).OfType(Of ListBox)().Single()
+                                                        list.SelectedItem = list.Items.Cast(Of Belderio.Radiant.RadiantPanelStructure)().First(Function(p) p.ID <> room.RadiantPanel.PanelStructure.ID)
+                                                        chosen = DirectCast(list.SelectedItem, Belderio.Radiant.RadiantPanelStructure)
+                                                        AllControls(dialog).OfType(Of Button)().Single(Function(b) b.Text = "OK").PerformClick()
+                                                    End Sub
+                            picker.Start()
+                            GetType(DefaultPanelSettingsControl).GetMethod("DefaultPanelTextBox_ButtonCustomClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(radiant.AboveGradePanelSettingsControl, {Nothing, EventArgs.Empty})
+                        End Using
+                        Assert.True(radiant.ResetSuspendedPanelsLink.Visible)
+                        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(radiant.ResetSuspendedPanelsLink, {EventArgs.Empty})
+                        Assert.Equal(chosen.ID, aw.CurrentDocument.RadiantDesignDefaults.DefaultPanelAboveGrade.PanelStructureID)
+                        Assert.Equal(chosen.ID, room.RadiantPanel.PanelStructure.ID)
+                    End Using
+                End Sub)
+        End Sub
+
+        Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
+            Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+        End Function
+
+        <Fact>
+        Public Sub Radiant_cooling_options_applied_keep_a_duct_system_added_and_the_calculations_switched_off_since_they_were_read()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    Dim doc = aw.CurrentDocument
+                    doc.RadiantDesignDefaults.IsCoolingEnabled = True
+                    Dim cooling = DirectCast(form.CurrentView, SettingsStep).Tabs.OfType(Of RadiantCoolingSettingsControl)().Single()
+                    cooling.ReadProperties()
+                    ' The Forced Air Duct Loads tab writes its systems at once; a slow update switches the calculations off.
+                    doc.DesignSettings.ManualJ.DuctSystems.Add(New MJDuctSystem With {.Name = "Main"})
+                    doc.DesignSettings.DisableAutoCalcs = True
+                    Dim view = GetType(PropertyControls.RadiantCoolingPropertiesControl).GetProperty("_propertiesView", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(cooling.RadiantCoolingProperties)
+                    DirectCast(view, PropertyControls.RadiantCoolingPropertiesView).IndoorHumidity = 42
+                    cooling.ApplyProperties()
+                    Assert.Equal(42, aw.CurrentDocument.DesignSettings.IndoorHumidityPercent_Cooling)
+                    Assert.Equal("Main", aw.CurrentDocument.DesignSettings.ManualJ.DuctSystems.Single().Name)
+                    Assert.True(aw.CurrentDocument.DesignSettings.DisableAutoCalcs)
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub A_snow_melt_project_saved_and_opened_shows_its_steps_and_its_settings_step_can_be_left()
             WithFolder(
                 Sub(folder)
