@@ -210,7 +210,9 @@ Namespace DevComponents.DotNetBar
         End Sub
 
         Public Overrides Function GetPreferredSize(proposedSize As Size) As Size
-            Using g = CreateGraphics(), sf = Format()
+            ' Measured on a bitmap: CreateGraphics would make the window of a label not yet shown,
+            ' and Mono then keeps it off its parent's window (a link shown later stayed unseen).
+            Using bmp As New Bitmap(1, 1), g = Graphics.FromImage(bmp), sf = Format()
                 Dim maxW = If(m_WordWrap AndAlso proposedSize.Width > 0 AndAlso proposedSize.Width < Integer.MaxValue, proposedSize.Width, If(MaximumSize.Width > 0, MaximumSize.Width, 100000))
                 Dim s = g.MeasureString(If(PlainText = "", " ", PlainText), TextFont(), maxW, sf)
                 Return New Size(CInt(Math.Ceiling(s.Width)) + PaddingLeft + PaddingRight + Padding.Horizontal + 2, CInt(Math.Ceiling(s.Height)) + PaddingTop + PaddingBottom + Padding.Vertical)
