@@ -31,9 +31,9 @@ Namespace Radiant
             Assert.False(embedded.IsSpacingValid(20 * UnitLength.Inches))
             Assert.Equal("PEX_1_2", embedded.GetDefaultTubeType(ProjectCategoryEnum.Residential).ID)
             Assert.Equal("PEX_3_4", embedded.GetDefaultTubeType(ProjectCategoryEnum.Commercial).ID)
-            ' Fasteners follow the structure's attachment method; plates need none.
+            ' Fasteners follow the structure's attachment method; each structure names one of them (Building Data shows it).
             Assert.Equal("FAST_TIES", data.GetDefaultFastenerID(slab))
-            Assert.Equal(String.Empty, data.GetDefaultFastenerID(data.SafeGetPanelStructure("STAPLE_UP")))
+            Assert.Equal(data.SafeGetPanelStructure("STAPLE_UP").FastenerTypeID, data.GetDefaultFastenerID(data.SafeGetPanelStructure("STAPLE_UP")))
         End Sub
 
         <Fact>

@@ -73,6 +73,7 @@ Namespace Belderio.Radiant.GenericMaterials
                         <Fastener id="FAST_CLIPS" text="Suspension clips"/>
                     </AttachmentMethod>
                     <AttachmentMethod id="ID_PLATES" name="Heat transfer plates" maxWaterF="160" minSpacing="8" maxSpacing="8" tubes="PEX_1_2 PEX_3_8" resetSpacing="true">
+                        <Fastener id="FAST_PLATE_STAPLES" text="Staples through plates"/>
                         <Plate id="PLATE_AL_6" name="Aluminium plate 6&quot;" thickness="0.04" length="24" width="6"/>
                     </AttachmentMethod>
                     <AttachmentMethod id="ID_SNOWMELT" name="Snow melt slab" maxWaterF="140" minSpacing="6" maxSpacing="12" tubes="PEX_5_8 PEX_1_2 PEX_3_4">
@@ -130,7 +131,7 @@ Namespace Belderio.Radiant.GenericMaterials
                         <MaterialLayer name="Plywood subfloor" thickness="0.75" k="0.12"/>
                         <MaterialLayer name="Fibreglass batt" thickness="6" k="0.04" edit="true"/>
                     </PanelStructure>
-                    <PanelStructure id="STAPLE_UP" name="Staple-up with plates" category="Suspended" type="PreFabPanel" attachment="ID_PLATES" maxSpacing="8">
+                    <PanelStructure id="STAPLE_UP" name="Staple-up with plates" category="Suspended" type="PreFabPanel" attachment="ID_PLATES" fastener="FAST_PLATE_STAPLES" maxSpacing="8">
                         <SimpleLayer name="Subfloor" thickness="0.75" rsi="0.11"/>
                         <TubingLayer name="Aluminium plates" thickness="0.75" k="5.0" offset="0.375" offsetFrom="fromTop" spacing="8"/>
                         <MaterialLayer name="Fibreglass batt" thickness="6" k="0.04" edit="true"/>
