@@ -123,6 +123,7 @@ Public Class ProjectTemplateSaveForm
                 If confirmed = System.Windows.Forms.DialogResult.OK Then
                     Dim projectTemplateSettingsView As New ProjectTemplateSettingsView()
                     projectTemplateSettingsView.FallbackToDefaultFolder()
+                    saveFileFullPath = App.ApplicationWorkspace.Settings.DefaultProjectTemplateFolder & "\" & saveFilename
                     Try
                         projectTemplateNew.SaveToFile(saveFileFullPath)
                         Me.Close()

@@ -63,13 +63,19 @@ Namespace SettingsState
                                        End Sub
                             kept(doc)
 
+                            Dim templateFolder = aw.Settings.DefaultProjectTemplateFolder
                             aw.Settings.DefaultProjectTemplateFolder = folder
-                            Using saveForm As New ProjectTemplateSaveForm(doc)
-                                saveForm.Show()
-                                saveForm.TextBoxName.Text = "Denver house"
-                                ' The save confirms itself in a window of its own.
-                                ClosingDialogs(Sub() saveForm.ButtonSave.PerformClick())
-                            End Using
+                            Try
+                                Using saveForm As New ProjectTemplateSaveForm(doc)
+                                    saveForm.Show()
+                                    saveForm.TextBoxName.Text = "Denver house"
+                                    ' The save confirms itself in a window of its own.
+                                    ClosingDialogs(Sub() saveForm.ButtonSave.PerformClick())
+                                End Using
+                            Finally
+                                ' The folder is gone after the test: a settings save later in the run would keep it.
+                                aw.Settings.DefaultProjectTemplateFolder = templateFolder
+                            End Try
                             Dim file = Path.Combine(folder, "house.htg")
                             doc.Save(file)
                             Assert.True(form.OpenDocument(file))
