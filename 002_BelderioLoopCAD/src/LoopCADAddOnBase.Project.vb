@@ -122,6 +122,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
         settingsStep.AddSettingTab(New DesignSettingsControl)
         settingsStep.AddSettingTab(New DesignConditionsSettingsControl)
         settingsStep.AddSettingTab(New ConstructionSettingsControl)
+        settingsStep.AddSettingTab(New InfiltrationSettingsControl)
         settingsStep.AddSettingTab(New MJInternalLoadsSettings)
         settingsStep.AddSettingTab(New CSAInternalLoadsControl)
         settingsStep.AddSettingTab(New MJHotWaterPipesSettings)

@@ -211,15 +211,23 @@ Namespace SettingsState
         End Sub
 
         <Fact>
-        Public Sub A_review_link_to_a_settings_tab_shows_the_settings_step_on_that_tab()
+        Public Sub Each_review_link_followed_as_the_Review_step_follows_it_shows_its_step_or_settings_tab()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Assert.True(form.NewDocument())
-                    Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
-                    Assert.True(form.ShowViewByName("SETTINGS|DESIGNCONDITIONS"))
-                    Dim settings = Assert.IsType(Of SettingsStep)(form.CurrentView)
-                    Dim tabs = settings.Controls.OfType(Of TabControl)().Single()
-                    Assert.Equal("DESIGNCONDITIONS", DirectCast(tabs.SelectedTab.Tag, ISettingsTab).ID)
+                    Dim review = form.Views.OfType(Of ReviewStep)().Single()
+                    Dim navigating = GetType(ReviewStep).GetMethod("WebBrowser1_Navigating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                    ' The links the review page holds (ReviewHTML's stepLink calls).
+                    For Each link In {"SETTINGS|DESIGNCONDITIONS", "SETTINGS|INFILTRATION", "SETTINGS|CONSTRUCTIONSETTINGS", "SETTINGS|MJInternalLoads", "SETTINGS|MJDUCTLOADS", "SETTINGS|MJHOTWATERPIPES", "SETTINGS|DESIGNSETTINGS", "MJGLAZING"}
+                        Assert.True(form.ShowView(review))
+                        navigating.Invoke(review, {Nothing, New WebBrowserNavigatingEventArgs(New Uri("step:" & link), "")})
+                        Dim parts = link.Split("|"c)
+                        Assert.Equal(parts(0), form.CurrentView.ID)
+                        If parts.Length > 1 Then
+                            Dim tabs = DirectCast(form.CurrentView, SettingsStep).Controls.OfType(Of TabControl)().Single()
+                            Assert.Equal(parts(1), DirectCast(tabs.SelectedTab.Tag, ISettingsTab).ID)
+                        End If
+                    Next
                     Assert.False(form.ShowViewByName("SETTINGS|NOSUCHTAB"))
                 End Sub)
         End Sub
