@@ -263,7 +263,7 @@ Public Class ManifoldQuickDesignControl
                                                    supplyReturnInfo, _
                                                    Belderio.CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.SupplyReturnDefaults, _
                                                    manifold.FlowRate, _
-                                                   manifold.WaterTemperatureSupply.Fluid, _
+                                                   manifold.Fluid, _
                                                    manifold.Heating_EstimatedAverageTemperature,
                                                    manifold.Floorplan.Name, drawingOnly, hasFittingData, Belderio.CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.OEMProjectSettings)
             Else
@@ -399,7 +399,7 @@ Public Class ManifoldQuickDesignControl
                                                                                        SupplyReturnSelectionControl1.SupplyReturnInfo,
                                                                                        App.AW.CurrentDocument.RadiantDesignDefaults.SupplyReturnDefaults,
                                                                                        manifold.FlowRate,
-                                                                                       manifold.WaterTemperatureSupply.Fluid,
+                                                                                       manifold.Fluid,
                                                                                        manifold.Heating_EstimatedAverageTemperature, manifold.Document.RadiantDesignDefaults.OEMProjectSettings)
 
                     SupplyReturnSelectionControl1.Init(selection.Selection,
@@ -407,7 +407,7 @@ Public Class ManifoldQuickDesignControl
                                                        SupplyReturnSelectionControl1.SupplyReturnInfo,
                                                        App.AW.CurrentDocument.RadiantDesignDefaults.SupplyReturnDefaults,
                                                        manifold.FlowRate,
-                                                       manifold.WaterTemperatureSupply.Fluid,
+                                                       manifold.Fluid,
                                                        manifold.Heating_EstimatedAverageTemperature,
                                                        manifold.Floorplan.Name, drawingOnly, fittingData, Belderio.CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.OEMProjectSettings)
                 End If

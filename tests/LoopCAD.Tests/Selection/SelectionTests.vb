@@ -38,6 +38,10 @@ Namespace Selection
             Return items.OfType(Of CommandMenuItem)().Select(Function(i) i.Command.Text).ToList()
         End Function
 
+        Private Shared Function GetAllControls(parent As Control) As IEnumerable(Of Control)
+            Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(GetAllControls(c)))
+        End Function
+
         Private Shared Function Item(items As MenuItemCollection, text As String) As ICommand
             Return items.OfType(Of CommandMenuItem)().First(Function(i) i.Command.Text = text).Command
         End Function
@@ -87,7 +91,8 @@ Namespace Selection
 
         ''' <summary>
         ''' Manifolds: in the Circuits step a click on a placed manifold starts the manifold editor,
-        ''' whose popup offers Supply/Return Piping....
+        ''' whose popup offers Supply/Return Piping..., which shows
+        ''' its property control (also before the design and without a water supply) and writes it on OK.
         ''' </summary>
         <Fact>
         Public Sub A_clicked_manifold_starts_its_editor_and_popup()
@@ -104,6 +109,27 @@ Namespace Selection
                     Dim editor = Assert.IsType(Of ManifoldEditor)(circuitStep.CurrentEditor)
                     Dim popup = editor.PopupItems()
                     Assert.Contains("Supply/Return Piping...", Texts(popup))
+                    Assert.Single(Texts(popup).Where(Function(t) t = "Delete"))
+                    ' Before the design has run, and without a water supply, the popup's piping item
+                    ' shows the manifold's property control on its Supply/Return page; OK writes it.
+                    CType(manifold, Manifold).WaterTemperatureSupply = Nothing
+                    Dim shown As ManifoldQuickDesignControl = Nothing, onSupplyReturnPage = False
+                    Using timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                        AddHandler timer.Tick,
+                            Sub()
+                                Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of EntityPropertiesDialog)().FirstOrDefault(Function(d) d.Visible)
+                                If dialog Is Nothing Then Return
+                                timer.Stop()
+                                shown = GetAllControls(dialog).OfType(Of ManifoldQuickDesignControl)().FirstOrDefault()
+                                onSupplyReturnPage = shown IsNot Nothing AndAlso shown.TabControl1.SelectedTab Is shown.SupplyReturnPage
+                                dialog.DialogResult = DialogResult.OK
+                            End Sub
+                        timer.Start()
+                        Item(popup, "Supply/Return Piping...").Execute()
+                    End Using
+                    Assert.NotNull(shown)
+                    Assert.True(onSupplyReturnPage)
+                    Assert.Equal("Manifold Properties", doc.UndoManager.UndoName)
                 End Sub)
         End Sub
 

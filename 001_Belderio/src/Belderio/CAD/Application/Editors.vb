@@ -289,11 +289,9 @@ Namespace Belderio.CAD.Application
             Return New CommandMenuItem(New ButtonCommand(PropertiesCaption, Nothing, AddressOf ShowPropertiesDialog))
         End Function
 
-        ''' <summary>The popup of the entity: Delete; editors add their own items.</summary>
+        ''' <summary>The popup of the entity: empty; editors add their own items (Delete where they offer it, else the step's).</summary>
         Protected Overridable Function CreatePopup() As MenuItemCollection
-            Dim items As New MenuItemCollection
-            items.Add(New ButtonCommand("Delete", Nothing, Sub() HandleKeyDown(Keys.Delete, 0)))
-            Return items
+            Return New MenuItemCollection
         End Function
 
         ''' <summary>The popup with the properties item last.</summary>

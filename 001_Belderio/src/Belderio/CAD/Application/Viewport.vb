@@ -186,8 +186,8 @@ Namespace Belderio.CAD.Application
                     Dim stepItems = view.ContextMenuItems(App.AW.CurrentDocument.SelectedObjects)
                     If items.Count > 0 AndAlso stepItems.Count > 0 Then items.AddSeparator()
                     For Each item In stepItems.ToList()
-                        ' The editor's popup has its own Delete.
-                        If m_Editor IsNot Nothing AndAlso TypeOf TryCast(item, CommandMenuItem)?.Command Is DrawingDeleteCommand Then Continue For
+                        ' Where the editor's popup has its own Delete, the step's is left out.
+                        If TypeOf TryCast(item, CommandMenuItem)?.Command Is DrawingDeleteCommand AndAlso items.OfType(Of CommandMenuItem)().Any(Function(i) TypeOf i.Command Is DrawingDeleteCommand OrElse TypeOf i.Command Is DeleteEntityCommand OrElse i.Command.Text = "Delete") Then Continue For
                         items.Add(item)
                     Next
                 End If

@@ -91,20 +91,20 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #End Region
 
 #Region "Calculated values"
-        ''' <summary>The heat the manifold's circuits deliver in heating, as worked out (Nothing before the design).</summary>
+        ''' <summary>The heat the manifold's circuits deliver in heating, as worked out (zero before the design).</summary>
         Public Property Heating_TotalLoad As Measure(Of UnitPower)
             Get
-                Return m_Heating_TotalLoad
+                Return If(m_Heating_TotalLoad, UnitPower.Zero)
             End Get
             Set(value As Measure(Of UnitPower))
                 m_Heating_TotalLoad = value
             End Set
         End Property
 
-        ''' <summary>The heat the manifold's circuits take up in cooling, as worked out (Nothing before the design).</summary>
+        ''' <summary>The heat the manifold's circuits take up in cooling, as worked out (zero before the design).</summary>
         Public Property Cooling_TotalLoad As Measure(Of UnitPower)
             Get
-                Return m_Cooling_TotalLoad
+                Return If(m_Cooling_TotalLoad, UnitPower.Zero)
             End Get
             Set(value As Measure(Of UnitPower))
                 m_Cooling_TotalLoad = value
