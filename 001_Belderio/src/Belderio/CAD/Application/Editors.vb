@@ -284,8 +284,9 @@ Namespace Belderio.CAD.Application
             ShowPropertiesDialog(App.AW.SelectedEntities)
         End Sub
 
-        ''' <summary>The properties item of the popup.</summary>
+        ''' <summary>The properties item of the popup; none where the editor's caption is empty.</summary>
         Protected Overridable Function CreatePropertiesMenuItem() As MenuItemBase
+            If String.IsNullOrEmpty(PropertiesCaption) Then Return Nothing
             Return New CommandMenuItem(New ButtonCommand(PropertiesCaption, Nothing, AddressOf ShowPropertiesDialog))
         End Function
 

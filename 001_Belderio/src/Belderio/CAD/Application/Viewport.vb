@@ -186,8 +186,9 @@ Namespace Belderio.CAD.Application
                     Dim stepItems = view.ContextMenuItems(App.AW.CurrentDocument.SelectedObjects)
                     If items.Count > 0 AndAlso stepItems.Count > 0 Then items.AddSeparator()
                     For Each item In stepItems.ToList()
-                        ' Where the editor's popup has its own Delete, the step's is left out.
-                        If TypeOf TryCast(item, CommandMenuItem)?.Command Is DrawingDeleteCommand AndAlso items.OfType(Of CommandMenuItem)().Any(Function(i) TypeOf i.Command Is DrawingDeleteCommand OrElse TypeOf i.Command Is DeleteEntityCommand OrElse i.Command.Text = "Delete") Then Continue For
+                        ' What the editor's popup has already (its own Delete, its label item) the step's leaves out.
+                        Dim command = TryCast(item, CommandMenuItem)?.Command
+                        If command IsNot Nothing AndAlso items.OfType(Of CommandMenuItem)().Any(Function(i) i.Command.Text = command.Text OrElse (TypeOf command Is DrawingDeleteCommand AndAlso (TypeOf i.Command Is DrawingDeleteCommand OrElse TypeOf i.Command Is DeleteEntityCommand))) Then Continue For
                         items.Add(item)
                     Next
                 End If
