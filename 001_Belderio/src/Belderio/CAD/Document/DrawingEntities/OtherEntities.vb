@@ -59,6 +59,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Return m_Path.ControlPoints
         End Function
 
+        ''' <summary>Draws the path as a line through its points.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            Dim line = m_Path?.Tesselate()
+            If line IsNot Nothing AndAlso line.Points.Count > 1 Then renderList.Add(New CADPolyline(ToPointsF(line.Points)))
+        End Sub
+
         ''' <summary>A copy with its own path, on no drawing.</summary>
         Public Overrides Function Clone() As CADEntity
             Dim c = DirectCast(MyBase.Clone(), PathEntityBase)
@@ -200,6 +206,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
+        ''' <summary>The radius of the node's circle, in world units.</summary>
+        Public Const SymbolRadius As Double = 4
+
+        ''' <summary>Draws the node as a small circle at its point.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Point IsNot Nothing Then renderList.Add(New CADCircle(New PointF(CSng(m_Point.X), CSng(m_Point.Y)), SymbolRadius))
+        End Sub
+
         ''' <summary>The paths of the kind this node joins that have an end on it.</summary>
         Public ReadOnly Property AllPaths As List(Of PathEntityBase)
             Get
@@ -310,6 +324,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The points that place the entity (moved by Translate and Transform).</summary>
         Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
             Return {m_Point}
+        End Function
+
+        ''' <summary>A copy with a point of its own (the editor moves its copy's point).</summary>
+        Public Overrides Function Clone() As CADEntity
+            Dim c = DirectCast(MyBase.Clone(), WaterSource)
+            If m_Point IsNot Nothing Then c.m_Point = m_Point.Clone()
+            Return c
         End Function
 
         ''' <summary>The side of the source's square symbol, in world units.</summary>
