@@ -165,6 +165,122 @@ Namespace Selection
                 End Sub)
         End Sub
 
+        ' Places entity through its editor at x, y as the palettes' buttons do: the editor is dragged
+        ' from the pointer and applied by the click.
+        Private Shared Sub Place(view As DrawingViewBase, editor As EntityEditor, x As Double, y As Double)
+            view.StartDrawingOperation(New DragEntityBase(editor, Nothing))
+            view.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, x, y)
+            Click(view, x, y)
+        End Sub
+
+        ''' <summary>
+        ''' Circuit entries: a clicked entry starts the room entry editor, whose Select Manifold item
+        ''' connects the entry's circuits to the manifold chosen; then its leaders menu offers Move
+        ''' Room Leaders Below Panel, which runs as one undo step.
+        ''' </summary>
+        <Fact>
+        Public Sub A_clicked_circuit_entry_is_connected_and_its_leaders_moved_from_its_popup()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    Place(circuitStep, New ManifoldEditor(New Manifold), 120, 100)
+                    Place(circuitStep, New RoomEntryEditor(New CircuitEntry), 300, 120)
+                    Click(circuitStep, 600, 600)
+                    Click(circuitStep, 303, 119.9)
+                    Dim editor = Assert.IsType(Of RoomEntryEditor)(circuitStep.CurrentEditor)
+                    Dim entry = Assert.IsType(Of CircuitEntry)(Assert.Single(App.AW.SelectedEntities))
+                    Assert.NotEmpty(entry.GeneratedCircuits)
+                    Dim manifolds = CType(editor.PopupItems().OfType(Of CircuitManifoldMenu)().Single().Control, DevComponents.DotNetBar.ButtonItem)
+                    manifolds.SubItems(0).RaiseClick()
+                    Assert.Equal("Set Circuit Manifold", doc.UndoManager.UndoName)
+                    Assert.True(entry.HasLeaders)
+                    Dim leaders = editor.PopupItems().OfType(Of PopUpMenu)().Single(Function(m) m.SubMenuItems.OfType(Of CommandMenuItem)().Any(Function(i) TypeOf i.Command Is MoveLeadersBelowFloorCommand))
+                    Item(leaders.SubMenuItems, "Move Room Leaders Below Panel").Execute()
+                    Assert.Equal("Move Leaders Below Panel", doc.UndoManager.UndoName)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' Circuit areas: in the Edit Circuit Areas step an area drawn in a room is picked over the
+        ''' room and starts the circuit area editor, whose popup (no blank properties item) moves it
+        ''' by two picked points as one undo step.
+        ''' </summary>
+        <Fact>
+        Public Sub A_clicked_circuit_area_is_moved_from_its_popup()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim areaStep = form.Views.OfType(Of EditCircuitAreasStep)().First()
+                    Assert.True(form.ShowView(areaStep))
+                    Call New SplitRoomIntoCircuitAreasCommand().Execute()
+                    For Each corner In {New PointF(20, 20), New PointF(200, 20), New PointF(200, 100), New PointF(20, 100), New PointF(20, 20)}
+                        areaStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
+                    Next
+                    areaStep.CancelDrawingOperation()
+                    Click(areaStep, 100, 60)
+                    Dim area = Assert.IsType(Of CircuitArea)(Assert.Single(App.AW.SelectedEntities))
+                    Dim editor = Assert.IsType(Of CircuitAreaEditor)(areaStep.CurrentEditor)
+                    Dim popup = editor.PopupItems()
+                    Assert.DoesNotContain("", Texts(popup))
+                    Item(popup, "Move Circuit Area").Execute()
+                    For Each p In {New PointF(100, 60), New PointF(100, 260)}
+                        areaStep.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, p.X, p.Y)
+                        areaStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, p.X, p.Y)
+                    Next
+                    Assert.Equal("Move Circuit Area", doc.UndoManager.UndoName)
+                    Assert.Equal(220.0, area.Polygon.Points.Min(Function(pt) pt.Y), 6)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' Supply/return piping: a building source lands where it is placed and a pipe drawn from it
+        ''' is drawn, so clicks pick them: the source's editor offers one Delete, the pipe's its
+        ''' Insert Node; the source's Delete removes it as one undo step.
+        ''' </summary>
+        <Fact>
+        Public Sub Clicked_sources_and_pipes_start_their_editors()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    Place(circuitStep, New WaterSourceEditor(New HydronicSource), 100, 300)
+                    Dim source = doc.CurrentFloorplan.Entities.OfType(Of WaterSource)().Single()
+                    Assert.Equal(300.0, source.Point.Y, 6)
+                    circuitStep.StartDrawingOperation(New DrawSnowMeltSupplyReturnPipeOperation(LoopCADAddOnBase.RadiantProvider.SupplyReturnPlumbingData.TubeTypes.TubeFamilies(0).ID, String.Empty))
+                    For Each p In {New PointF(100, 300), New PointF(100, 400), New PointF(300, 400), New PointF(300, 400)}
+                        circuitStep.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, p.X, p.Y)
+                        circuitStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, p.X, p.Y)
+                    Next
+                    Assert.Equal("Draw Pipe", doc.UndoManager.UndoName)
+                    Click(circuitStep, 200, 401)
+                    Assert.IsType(Of Pipe)(Assert.Single(App.AW.SelectedEntities))
+                    Assert.Contains("Insert Node", Texts(Assert.IsType(Of SRPipeEditor)(circuitStep.CurrentEditor).PopupItems()))
+                    Click(circuitStep, 600, 600)
+                    Click(circuitStep, 104, 296)
+                    Assert.Same(source, Assert.Single(App.AW.SelectedEntities))
+                    Dim popup = Assert.IsType(Of WaterSourceEditor)(circuitStep.CurrentEditor).PopupItems()
+                    Assert.Single(Texts(popup).Where(Function(t) t = "Delete"))
+                    Item(popup, "Delete").Execute()
+                    Assert.Empty(doc.CurrentFloorplan.Entities.OfType(Of WaterSource)())
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' The Properties bar of the drawing shows the property control of the one entity clicked,
+        ''' under the control's title, and is emptied when a click selects nothing.
+        ''' </summary>
+        <Fact>
+        Public Sub The_properties_bar_shows_the_clicked_entitys_control()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Click(floorplanStep, 100, 60)
+                    Dim control = Assert.IsType(Of MJLoopCADRoomPropertiesControl)(floorplanStep.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
+                    Assert.Equal(CType(control, IEntityPropertyControl).Title, floorplanStep.PropertiesBar.Text)
+                    Click(floorplanStep, 600, 600)
+                    Assert.Empty(floorplanStep.PropertiesDockContainer.Controls)
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace

@@ -87,6 +87,7 @@ Namespace Belderio.CAD.Application
             InitializeComponent()
             m_Controller = New DrawingViewportController(Me.CADTool)
             AddHandler m_Controller.InstructionChanged, AddressOf Controller_InstructionChanged
+            AddHandler m_Controller.SelectionFollowed, AddressOf Controller_SelectionFollowed
             m_Workspace = App.AW
             AddHandler m_Workspace.DesignErrorsChanged, AddressOf Workspace_DesignErrorsChanged
             RefreshErrorList()
@@ -146,6 +147,30 @@ Namespace Belderio.CAD.Application
         Private Sub Controller_InstructionChanged(ByVal sender As Object, ByVal text As String)
             Me.InstructionPanel.Text = text
             Me.InstructionPanel.Visible = Not String.IsNullOrEmpty(text)
+        End Sub
+
+        ' The Properties bar shows the property control of the one entity selected, under the
+        ' control's title; it hides for no selection, several, or an entity with no such control.
+        Private Sub Controller_SelectionFollowed(ByVal sender As Object, ByVal e As EventArgs)
+            For Each old In Me.PropertiesDockContainer.Controls.Cast(Of Control)().ToList()
+                old.Dispose()
+            Next
+            Dim selection = App.AW.SelectedEntities
+            Dim shown As IEntityPropertyControl = Nothing
+            ' A control that can't be filled from the entity (Edit > Properties... shows why) leaves
+            ' the bar hidden rather than stopping the click that selected it.
+            Try
+                If selection.Count = 1 Then shown = App.AW.GetEntityPropertiesControl(CType(selection(0), CADEntity))
+            Catch ex As Exception
+                shown = Nothing
+            End Try
+            Dim control = TryCast(shown, Control)
+            If control IsNot Nothing Then
+                control.Dock = DockStyle.Fill
+                Me.PropertiesDockContainer.Controls.Add(control)
+                Me.PropertiesBar.Text = shown.Title
+            End If
+            Me.PropertiesBar.Visible = control IsNot Nothing
         End Sub
 #End Region
 

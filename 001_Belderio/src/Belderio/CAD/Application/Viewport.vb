@@ -25,6 +25,9 @@ Namespace Belderio.CAD.Application
         ''' <summary>Raised with the running operation's instruction (empty when none).</summary>
         Public Event InstructionChanged(ByVal sender As Object, ByVal text As String)
 
+        ''' <summary>Raised when the editor has followed a changed selection.</summary>
+        Public Event SelectionFollowed(ByVal sender As Object, ByVal e As EventArgs)
+
         ''' <summary>Takes over viewer's input and paints over it.</summary>
         Public Sub New(ByVal viewer As CADViewer2)
             m_Viewer = viewer
@@ -239,6 +242,7 @@ Namespace Belderio.CAD.Application
             If selection.Cast(Of Object)().SequenceEqual(m_EditedSelection) Then Exit Sub
             StartEntityEditor(EntitySelection.CreateEditor(selection))
             App.AW.MainForm?.UpdateUI()
+            RaiseEvent SelectionFollowed(Me, EventArgs.Empty)
         End Sub
 
         Private Sub Input_MouseMove(ByVal button As MouseButtons, ByVal xScreen As Long, ByVal yScreen As Long, ByVal xWorld As Double, ByVal yWorld As Double) Implements IViewInputHandler.MouseMove

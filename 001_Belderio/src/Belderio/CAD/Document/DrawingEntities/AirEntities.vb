@@ -1,3 +1,5 @@
+Imports Belderio.CAD.Rendering
+Imports Belderio.CAD.Rendering.Entities2D
 Imports Belderio.CAD.Geometry
 Imports Belderio.Units
 
@@ -104,6 +106,24 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Protected Overrides Function GeometryPoints() As IEnumerable(Of PointG)
             Return {m_Point}
         End Function
+
+        ''' <summary>A copy with a point of its own (the editor moves its copy's point).</summary>
+        Public Overrides Function Clone() As CADEntity
+            Dim c = DirectCast(MyBase.Clone(), DuctRiser)
+            If m_Point IsNot Nothing Then c.m_Point = m_Point.Clone()
+            Return c
+        End Function
+
+        ''' <summary>The side of the riser's square symbol, in world units.</summary>
+        Public Const SymbolSize As Double = 12
+
+        ''' <summary>Draws the riser's symbol at its point: a square with one diagonal.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Point Is Nothing Then Return
+            Dim h = CSng(SymbolSize / 2), x = CSng(m_Point.X), y = CSng(m_Point.Y)
+            renderList.Add(New CADPolygon({New PointF(x - h, y - h), New PointF(x + h, y - h), New PointF(x + h, y + h), New PointF(x - h, y + h)}))
+            renderList.Add(New CADLine(x - h, y - h, x + h, y + h))
+        End Sub
 
     End Class
 
