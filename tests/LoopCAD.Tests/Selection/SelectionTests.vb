@@ -266,6 +266,32 @@ Namespace Selection
         End Sub
 
         ''' <summary>
+        ''' Ducts: in the Duct Design step a placed air handler and duct riser land where they are
+        ''' placed and are drawn, so clicks pick them and start their editors; the air handler's
+        ''' property control fills (its available static pressure label recoloured).
+        ''' </summary>
+        <Fact>
+        Public Sub Clicked_air_handlers_and_risers_start_their_editors()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim ductStep = form.Views.OfType(Of DuctStep)().First()
+                    Assert.True(form.ShowView(ductStep))
+                    Place(ductStep, New AirHandlerEditor(New AirHandler), 100, 300)
+                    Place(ductStep, New AirDuctRiserEditor(New DuctRiser(ConnectorSystemSubType.SupplyAir)), 300, 300)
+                    Dim riser = doc.CurrentFloorplan.Entities.OfType(Of DuctRiser)().Single()
+                    Assert.Equal(300.0, riser.Point.X, 6)
+                    Click(ductStep, 600, 600)
+                    Click(ductStep, 300, 300)
+                    Assert.Same(riser, Assert.Single(App.AW.SelectedEntities))
+                    Assert.IsType(Of AirDuctRiserEditor)(ductStep.CurrentEditor)
+                    Click(ductStep, 100, 300)
+                    Dim handler = Assert.IsType(Of AirHandler)(Assert.Single(App.AW.SelectedEntities))
+                    Assert.IsType(Of AirHandlerEditor)(ductStep.CurrentEditor)
+                    Assert.IsType(Of AirHandlerPropertiesControl)(App.AW.GetEntityPropertiesControl(handler))
+                End Sub)
+        End Sub
+
+        ''' <summary>
         ''' The Properties bar of the drawing shows the property control of the one entity clicked,
         ''' under the control's title, and is emptied when a click selects nothing.
         ''' </summary>

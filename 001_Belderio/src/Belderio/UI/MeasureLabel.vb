@@ -11,11 +11,12 @@ Namespace Belderio.UI
     Public Class MeasureLabel
         Inherits MeasureValueControl
 
-        Private m_Label As Label
+        ' The label showing the text: a DotNetBar LabelX, the first child the property controls recolour.
+        Private m_Label As DevComponents.DotNetBar.LabelX
 
         Public Sub New()
             MyBase.New()
-            m_Label = New Label With {.AutoSize = True, .Location = New Point(0, 0)}
+            m_Label = New DevComponents.DotNetBar.LabelX With {.AutoSize = True, .Location = New Point(0, 0)}
             Controls.Add(m_Label)
             TabStop = False
         End Sub

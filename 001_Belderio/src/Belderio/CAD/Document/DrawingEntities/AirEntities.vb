@@ -172,6 +172,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
+        ''' <summary>Draws the air handler's footprint: a rectangle about its point.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Point Is Nothing Then Return
+            Dim w = CSng(m_Width / 2), d = CSng(m_Depth / 2), x = CSng(m_Point.X), y = CSng(m_Point.Y)
+            renderList.Add(New CADPolygon({New PointF(x - w, y - d), New PointF(x + w, y - d), New PointF(x + w, y + d), New PointF(x - w, y + d)}))
+        End Sub
+
         ''' <summary>True when the point (world coordinates) is on the air handler's footprint.</summary>
         Public Function ContainsPoint(ByVal p As PointG) As Boolean
             Return Math.Abs(p.X - m_Point.X) <= m_Width / 2 AndAlso Math.Abs(p.Y - m_Point.Y) <= m_Depth / 2
@@ -256,6 +263,14 @@ Namespace Belderio.CAD.Document
                                   If(isSupply, ConnectorFlowDirection.FlowIntoNode, ConnectorFlowDirection.FlowOutOfNode))}
             End Get
         End Property
+
+        ''' <summary>Draws the grill: a rectangle of its width along its rotation and its length across.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As DrawingEntities.EntityRenderingContext = DrawingEntities.EntityRenderingContext.Normal)
+            If m_Point Is Nothing Then Return
+            Dim a = m_RotationDeg * Math.PI / 180, w = m_Width / 2, l = m_Length / 2
+            Dim corner = Function(u As Double, v As Double) New PointF(CSng(m_Point.X + u * Math.Cos(a) - v * Math.Sin(a)), CSng(m_Point.Y + u * Math.Sin(a) + v * Math.Cos(a)))
+            renderList.Add(New CADPolygon({corner(-w, -l), corner(w, -l), corner(w, l), corner(-w, l)}))
+        End Sub
 
         ''' <summary>The room of the floorplan the grill is in, or Nothing.</summary>
         Public ReadOnly Property Room As DrawingEntities.Room
