@@ -25,6 +25,9 @@ Namespace Belderio.CAD.Application
         ''' <summary>Raised with the running operation's instruction (empty when none).</summary>
         Public Event InstructionChanged(ByVal sender As Object, ByVal text As String)
 
+        ''' <summary>Raised when the editor has followed a changed selection.</summary>
+        Public Event SelectionFollowed(ByVal sender As Object, ByVal e As EventArgs)
+
         ''' <summary>Takes over viewer's input and paints over it.</summary>
         Public Sub New(ByVal viewer As CADViewer2)
             m_Viewer = viewer
@@ -186,8 +189,9 @@ Namespace Belderio.CAD.Application
                     Dim stepItems = view.ContextMenuItems(App.AW.CurrentDocument.SelectedObjects)
                     If items.Count > 0 AndAlso stepItems.Count > 0 Then items.AddSeparator()
                     For Each item In stepItems.ToList()
-                        ' The editor's popup has its own Delete.
-                        If m_Editor IsNot Nothing AndAlso TypeOf TryCast(item, CommandMenuItem)?.Command Is DrawingDeleteCommand Then Continue For
+                        ' What the editor's popup has already (its own Delete, its label item) the step's leaves out.
+                        Dim command = TryCast(item, CommandMenuItem)?.Command
+                        If command IsNot Nothing AndAlso items.OfType(Of CommandMenuItem)().Any(Function(i) i.Command.Text = command.Text OrElse (TypeOf command Is DrawingDeleteCommand AndAlso (TypeOf i.Command Is DrawingDeleteCommand OrElse TypeOf i.Command Is DeleteEntityCommand))) Then Continue For
                         items.Add(item)
                     Next
                 End If
@@ -238,6 +242,7 @@ Namespace Belderio.CAD.Application
             If selection.Cast(Of Object)().SequenceEqual(m_EditedSelection) Then Exit Sub
             StartEntityEditor(EntitySelection.CreateEditor(selection))
             App.AW.MainForm?.UpdateUI()
+            RaiseEvent SelectionFollowed(Me, EventArgs.Empty)
         End Sub
 
         Private Sub Input_MouseMove(ByVal button As MouseButtons, ByVal xScreen As Long, ByVal yScreen As Long, ByVal xWorld As Double, ByVal yWorld As Double) Implements IViewInputHandler.MouseMove

@@ -1,3 +1,5 @@
+Imports Belderio.CAD.Rendering
+Imports Belderio.CAD.Rendering.Entities2D
 Imports Belderio.CAD.Geometry
 Imports Belderio.Units
 
@@ -105,6 +107,24 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Return {m_Point}
         End Function
 
+        ''' <summary>A copy with a point of its own (the editor moves its copy's point).</summary>
+        Public Overrides Function Clone() As CADEntity
+            Dim c = DirectCast(MyBase.Clone(), DuctRiser)
+            If m_Point IsNot Nothing Then c.m_Point = m_Point.Clone()
+            Return c
+        End Function
+
+        ''' <summary>The side of the riser's square symbol, in world units.</summary>
+        Public Const SymbolSize As Double = 12
+
+        ''' <summary>Draws the riser's symbol at its point: a square with one diagonal.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Point Is Nothing Then Return
+            Dim h = CSng(SymbolSize / 2), x = CSng(m_Point.X), y = CSng(m_Point.Y)
+            renderList.Add(New CADPolygon({New PointF(x - h, y - h), New PointF(x + h, y - h), New PointF(x + h, y + h), New PointF(x - h, y + h)}))
+            renderList.Add(New CADLine(x - h, y - h, x + h, y + h))
+        End Sub
+
     End Class
 
     ''' <summary>The air handler (furnace, fan coil) of a forced-air system, with the ducts it feeds.</summary>
@@ -151,6 +171,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
                     New Connector(Me, rp, New Vector(rp, New PointG(rp.X - 1, rp.Y)), ConnectorSystemDomain.Ducting, ConnectorSystemSubType.DuctReturn, ConnectorFlowDirection.FlowIntoNode)}
             End Get
         End Property
+
+        ''' <summary>Draws the air handler's footprint: a rectangle about its point.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Point Is Nothing Then Return
+            Dim w = CSng(m_Width / 2), d = CSng(m_Depth / 2), x = CSng(m_Point.X), y = CSng(m_Point.Y)
+            renderList.Add(New CADPolygon({New PointF(x - w, y - d), New PointF(x + w, y - d), New PointF(x + w, y + d), New PointF(x - w, y + d)}))
+        End Sub
 
         ''' <summary>True when the point (world coordinates) is on the air handler's footprint.</summary>
         Public Function ContainsPoint(ByVal p As PointG) As Boolean
@@ -236,6 +263,14 @@ Namespace Belderio.CAD.Document
                                   If(isSupply, ConnectorFlowDirection.FlowIntoNode, ConnectorFlowDirection.FlowOutOfNode))}
             End Get
         End Property
+
+        ''' <summary>Draws the grill: a rectangle of its width along its rotation and its length across.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As DrawingEntities.EntityRenderingContext = DrawingEntities.EntityRenderingContext.Normal)
+            If m_Point Is Nothing Then Return
+            Dim a = m_RotationDeg * Math.PI / 180, w = m_Width / 2, l = m_Length / 2
+            Dim corner = Function(u As Double, v As Double) New PointF(CSng(m_Point.X + u * Math.Cos(a) - v * Math.Sin(a)), CSng(m_Point.Y + u * Math.Sin(a) + v * Math.Cos(a)))
+            renderList.Add(New CADPolygon({corner(-w, -l), corner(w, -l), corner(w, l), corner(-w, l)}))
+        End Sub
 
         ''' <summary>The room of the floorplan the grill is in, or Nothing.</summary>
         Public ReadOnly Property Room As DrawingEntities.Room
