@@ -93,7 +93,11 @@ Namespace RadiantRun
                               End Sub)
         End Sub
 
-        ''' <summary>A snow melt area placed as Custom Size places it takes the project's snow melt panel, and Update works it out.</summary>
+        ''' <summary>
+        ''' A snow melt area placed as Custom Size places it takes the project's snow melt panel, and
+        ''' Update works it out, also in a snow melt project with no weather station (no outdoor
+        ''' design temperature for the back loss).
+        ''' </summary>
         <Fact>
         Public Sub A_custom_size_snow_melt_area_gets_its_panel_and_Update_works_it_out()
             WithStartedProgram(Of NoSaveDesktop)(
@@ -101,6 +105,7 @@ Namespace RadiantRun
                     Using host As New Form
                         Assert.True(form.NewDocument())
                         Dim input As IViewInputHandler = DrawRoomInFloorplanStep(form, host).CADTool.InputHandler
+                        App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject = True
                         App.AW.MainForm.StartDrawingOperation(New DragSnowMeltAreaOperation(New Polygon({New PointG(0, 0), New PointG(120, 0), New PointG(120, 120), New PointG(0, 120)}), PointG.Origin))
                         input.MouseMove(MouseButtons.None, 0, 0, 400, 0)
                         input.MouseDown(MouseButtons.Left, 0, 0, 400, 0)
