@@ -161,7 +161,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Return m_CeilingHeight * UnitLength.Inches
             End Get
             Set(value As Measure(Of UnitLength))
-                m_CeilingHeight = value.ConvertTo(UnitLength.Inches)
+                m_CeilingHeight = If(value Is Nothing, 96, value.ConvertTo(UnitLength.Inches))
             End Set
         End Property
 
