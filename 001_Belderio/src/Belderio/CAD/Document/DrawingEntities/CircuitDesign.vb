@@ -122,8 +122,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Return New Measure(Of UnitTemperature)(m_Heating_Tout, UnitTemperature.Fahernheit)
             End Get
             Set(value As Measure(Of UnitTemperature))
-                m_Heating_Tout = value.ConvertTo(UnitTemperature.Fahernheit)
-                m_Heating_ToutSet = True
+                ' Nothing (a circuit on no manifold takes its supply temperature, Nothing) leaves it unset.
+                m_Heating_ToutSet = value IsNot Nothing
+                If value IsNot Nothing Then m_Heating_Tout = value.ConvertTo(UnitTemperature.Fahernheit)
             End Set
         End Property
 
