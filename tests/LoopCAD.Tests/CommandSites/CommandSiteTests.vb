@@ -81,6 +81,23 @@ Namespace CommandSites
         End Sub
 
         <Fact>
+        Public Sub Convert_Radiant_To_Snow_Melt_updates_a_design_with_a_circuit_on_no_manifold()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Using host As New Form
+                        DrawRoomInFloorplanStep(form, host)
+                        App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(New Circuit({New PointG(10, 10), New PointG(100, 10), New PointG(100, 50)}))
+                        ' The committed conversion's update gives the loose circuit its supply temperature, Nothing (it threw).
+                        Dim convert = New ConvertRadiantToSnowMeltCommand
+                        convert.Execute()
+                        Assert.True(App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject)
+                        Assert.Empty(App.AW.CurrentDocument.CurrentFloorplan.Rooms)
+                    End Using
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub The_Tools_File_and_Advanced_menus_hold_the_project_tools()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
