@@ -29,9 +29,10 @@ Public Class SRPipePropertyControl
 
         Public ReadOnly Property Velocity() As Measure(Of UnitVelocity)
             Get
-                ' Velocity is computed only when every selected pipe shares one tube type and one
-                ' flow rate. Otherwise it is Nothing.
-                If Not (TubeTypeID.HasMultipleValues Or FlowRate.HasMultipleValues) Then
+                ' Velocity is computed only when every selected pipe shares one known tube type and
+                ' one flow rate. Otherwise it is Nothing: a drawn pipe is unsized (tube type "")
+                ' until sized, and shows no velocity, as the pipe editor's tooltip.
+                If Not (TubeTypeID.HasMultipleValues Or FlowRate.HasMultipleValues) AndAlso LoopCADAddOnBase.RadiantProvider.SupplyReturnPlumbingData.TubeTypes.Contains(TubeTypeID.Value) Then
 
                     Dim v As Measure(Of UnitVelocity)
                     Dim t = LoopCADAddOnBase.RadiantProvider.SupplyReturnPlumbingData.TubeTypes(TubeTypeID.Value)

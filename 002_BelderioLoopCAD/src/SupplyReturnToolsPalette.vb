@@ -145,6 +145,6 @@ Public Class SupplyReturnToolsPalette
 	End Sub
 
 	Private Sub AddSourceButton_Click(sender As Object, e As EventArgs) Handles AddSourceButton.Click
-		ApplicationWorkspace.MainForm.StartDrawingOperation(New DragEntityBase(New WaterSourceEditor(New HydronicSource), Nothing))
+		ApplicationWorkspace.MainForm.StartDrawingOperation(New DragEntityBase(New WaterSourceEditor(New PlumbingHydronicSourceEntity), Nothing))
 	End Sub
 End Class

@@ -265,6 +265,89 @@ Namespace Selection
                 End Sub)
         End Sub
 
+        ' Shows the Edit menu's Properties... for the selection, lets edit change the dialog's
+        ' property control and closes it with OK; gives the control shown.
+        Private Shared Function EditProperties(Of T As Control)(form As Desktop, edit As Action(Of T)) As T
+            Dim shown As T = Nothing
+            Using timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                AddHandler timer.Tick,
+                    Sub()
+                        Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of EntityPropertiesDialog)().FirstOrDefault(Function(d) d.Visible)
+                        If dialog Is Nothing Then Return
+                        timer.Stop()
+                        shown = GetAllControls(dialog).OfType(Of T)().FirstOrDefault()
+                        If shown IsNot Nothing Then edit(shown)
+                        dialog.DialogResult = DialogResult.OK
+                    End Sub
+                timer.Start()
+                form.PropertiesMenuItem.RaiseClick()
+            End Using
+            Return shown
+        End Function
+
+        ''' <summary>
+        ''' A supply/return pipe drawn with the S/R tools' tube family button is unsized until the
+        ''' design sizes it: clicked, the Properties bar and Edit > Properties... show its property
+        ''' control (no velocity without a tube type), and an additional length typed there is
+        ''' committed as Pipe Properties.
+        ''' </summary>
+        <Fact>
+        Public Sub A_drawn_supply_return_pipe_shows_its_property_control()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    Place(circuitStep, New ManifoldEditor(New Manifold), 120, 100)
+                    Dim palette = circuitStep.ToolPalettes.OfType(Of SupplyReturnToolsPalette)().Single()
+                    palette.PipeToolContainer.SubItems(0).RaiseClick()
+                    For Each p In {New PointF(100, 300), New PointF(100, 400), New PointF(300, 400), New PointF(300, 400)}
+                        circuitStep.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, p.X, p.Y)
+                        circuitStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, p.X, p.Y)
+                    Next
+                    Click(circuitStep, 600, 600)
+                    Click(circuitStep, 200, 401)
+                    Dim pipe = Assert.IsType(Of Pipe)(Assert.Single(App.AW.SelectedEntities))
+                    Assert.Equal(String.Empty, pipe.TubeTypeID)
+                    Assert.IsType(Of SRPipePropertyControl)(circuitStep.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
+                    Dim shown = EditProperties(Of SRPipePropertyControl)(form,
+                        Sub(control)
+                            control.AdditionalLengthMeasureInputTextBox.Text = "3"
+                            control.AdditionalLengthMeasureInputTextBox.CommitEntry()
+                        End Sub)
+                    Assert.NotNull(shown)
+                    Assert.Equal("Pipe Properties", doc.UndoManager.UndoName)
+                    Assert.True(pipe.AdditionalLength > Belderio.Units.UnitLength.Zero)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' The S/R tools' Add Building Source places the supply/return piping's building source,
+        ''' whose Edit > Properties... shows the building source control; a height typed there is
+        ''' committed as Building Source.
+        ''' </summary>
+        <Fact>
+        Public Sub A_placed_building_source_shows_its_property_control()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    circuitStep.ToolPalettes.OfType(Of SupplyReturnToolsPalette)().Single().AddSourceButton.RaiseClick()
+                    circuitStep.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, 100, 300)
+                    Click(circuitStep, 100, 300)
+                    Click(circuitStep, 600, 600)
+                    Click(circuitStep, 104, 296)
+                    Dim source = Assert.IsType(Of PlumbingHydronicSourceEntity)(Assert.Single(App.AW.SelectedEntities))
+                    Dim shown = EditProperties(Of PlumbingHydronicSourceControl)(form,
+                        Sub(control)
+                            control.HeightAboveFloorMeasureInputTextBox.Text = "12"
+                            control.HeightAboveFloorMeasureInputTextBox.CommitEntry()
+                        End Sub)
+                    Assert.NotNull(shown)
+                    Assert.Equal("Building Source", doc.UndoManager.UndoName)
+                    Assert.True(source.FloorOffset > Belderio.Units.UnitLength.Zero)
+                End Sub)
+        End Sub
+
         ''' <summary>
         ''' Ducts: in the Duct Design step a placed air handler and duct riser land where they are
         ''' placed and are drawn, so clicks pick them and start their editors; the air handler's

@@ -219,6 +219,12 @@ Namespace Belderio.UI
         Private Sub WriteBoundProperty()
             If Not IsValueBound Then Return
             Dim source = m_ValueBinding.DataSource
+            ' A dotted name ("AdditionalLength.value") is written into the object its path leads to.
+            For Each part In m_ValueBinding.BindingMemberInfo.BindingPath.Split("."c).Where(Function(p) p.Length > 0)
+                Dim member = TypeDescriptor.GetProperties(source).Find(part, True)
+                If member Is Nothing Then Return
+                source = member.GetValue(source)
+            Next
             Dim path = m_ValueBinding.BindingMemberInfo.BindingField
             Dim prop = TypeDescriptor.GetProperties(source).Find(path, True)
             If prop Is Nothing OrElse prop.IsReadOnly Then Return
