@@ -289,7 +289,7 @@ Namespace Selection
         ''' A supply/return pipe drawn with the S/R tools' tube family button is unsized until the
         ''' design sizes it: clicked, the Properties bar and Edit > Properties... show its property
         ''' control (no velocity without a tube type), and an additional length typed there is
-        ''' committed as Pipe Properties.
+        ''' committed as Pipe Properties and shown again in the bar.
         ''' </summary>
         <Fact>
         Public Sub A_drawn_supply_return_pipe_shows_its_property_control()
@@ -308,7 +308,7 @@ Namespace Selection
                     Click(circuitStep, 200, 401)
                     Dim pipe = Assert.IsType(Of Pipe)(Assert.Single(App.AW.SelectedEntities))
                     Assert.Equal(String.Empty, pipe.TubeTypeID)
-                    Assert.IsType(Of SRPipePropertyControl)(circuitStep.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
+                    Dim bar = Assert.IsType(Of SRPipePropertyControl)(circuitStep.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
                     Dim shown = EditProperties(Of SRPipePropertyControl)(form,
                         Sub(control)
                             control.AdditionalLengthMeasureInputTextBox.Text = "3"
@@ -317,6 +317,7 @@ Namespace Selection
                     Assert.NotNull(shown)
                     Assert.Equal("Pipe Properties", doc.UndoManager.UndoName)
                     Assert.True(pipe.AdditionalLength > Belderio.Units.UnitLength.Zero)
+                    Assert.Equal(pipe.AdditionalLength, bar.AdditionalLengthMeasureInputTextBox.Value)
                 End Sub)
         End Sub
 

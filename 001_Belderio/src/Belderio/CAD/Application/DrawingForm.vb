@@ -90,12 +90,14 @@ Namespace Belderio.CAD.Application
             AddHandler m_Controller.SelectionFollowed, AddressOf Controller_SelectionFollowed
             m_Workspace = App.AW
             AddHandler m_Workspace.DesignErrorsChanged, AddressOf Workspace_DesignErrorsChanged
+            AddHandler m_Workspace.DocumentTransactionComplete, AddressOf Workspace_DocumentTransactionComplete
             RefreshErrorList()
         End Sub
 
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             Try
                 If disposing AndAlso m_Workspace IsNot Nothing Then RemoveHandler m_Workspace.DesignErrorsChanged, AddressOf Workspace_DesignErrorsChanged
+                If disposing AndAlso m_Workspace IsNot Nothing Then RemoveHandler m_Workspace.DocumentTransactionComplete, AddressOf Workspace_DocumentTransactionComplete
                 If disposing AndAlso components IsNot Nothing Then components.Dispose()
             Finally
                 MyBase.Dispose(disposing)
@@ -171,6 +173,16 @@ Namespace Belderio.CAD.Application
                 Me.PropertiesBar.Text = shown.Title
             End If
             Me.PropertiesBar.Visible = control IsNot Nothing
+        End Sub
+
+        ' A committed change (Edit > Properties..., an editor's) shows again in the Properties bar,
+        ' while its one entity is still drawn (a deleted one leaves the bar when the selection follows).
+        Private Sub Workspace_DocumentTransactionComplete(ByVal sender As Object, ByVal e As EventArgs)
+            Dim selection = App.AW.SelectedEntities
+            If selection.Count <> 1 OrElse CType(selection(0), CADEntity).ParentDrawing Is Nothing Then Exit Sub
+            For Each shown In Me.PropertiesDockContainer.Controls.OfType(Of IEntityPropertyControl)().ToList()
+                shown.RefreshDisplay()
+            Next
         End Sub
 #End Region
 
