@@ -27,6 +27,21 @@ Public Class GenericProjectSettingsValidator
     End Function
 
     ''' <summary>
+    ''' An unsupported manifold type is replaced by the catalogue's default radiant manifold.
+    ''' </summary>
+    Protected Overrides Function GetManifoldSettingsReplacement(Settings As ManifoldSettings) As ManifoldSettings
+        Return GetNewDefaultRadiantManifoldSettings(Settings)
+    End Function
+
+    ''' <summary>
+    ''' An unknown tube (a circuit laid out with none, for one) is replaced by the catalogue's
+    ''' default tube, the one the calculation gives a circuit that has none.
+    ''' </summary>
+    Protected Overrides Function GetTubeTypeReplacement(tubeTypeID As String) As String
+        Return Provider.SafeGetTubeType(tubeTypeID).ID
+    End Function
+
+    ''' <summary>
     ''' An unknown TypeID is invalid. Display fields are copied from the catalogue in place, while
     ''' differing capability flags or setting counts make the settings invalid. TypeName and
     ''' Description may already be overwritten when False is returned.

@@ -14,11 +14,11 @@ Namespace RadiantRun
 
         ''' <summary>
         ''' File > New, Room 1 drawn in Draw Floorplan (0..240 by 0..120) and Room 2 beside it
-        ''' (240..480), the palette's Manifold placed on their shared wall in Circuits, and in each
-        ''' room a circuit from the manifold and back (as a freehand circuit ends on it), which the
-        ''' manifold takes (ManifoldCollection.CreateCircuits).
+        ''' (240..480); in Circuits the palette's Manifold placed on their shared wall and a Circuit
+        ''' Entry in each room beside it (each lays out its room's circuit), and, unless connect is
+        ''' False, the manifold editor's Auto Connect joining them to the manifold.
         ''' </summary>
-        Private Shared Sub WithTwoRoomDesign(check As Action(Of LoopCADDesktop, CADDocument))
+        Private Shared Sub WithTwoRoomDesign(check As Action(Of LoopCADDesktop, CADDocument), Optional connect As Boolean = True)
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
@@ -35,21 +35,22 @@ Namespace RadiantRun
                         Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
                         Assert.True(form.ShowView(circuitStep))
                         Dim palette As IToolPalette = circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single()
-                        palette.Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Manifold").RaiseClick()
                         input = circuitStep.CADTool.InputHandler
-                        input.MouseMove(MouseButtons.None, 0, 0, 239, 99)
-                        input.MouseMove(MouseButtons.None, 0, 0, 240, 100)
-                        input.MouseDown(MouseButtons.Left, 0, 0, 240, 100)
-                        input.MouseUp(MouseButtons.Left, 0, 0, 240, 100)
-                        Dim manifold = fp.Manifolds.Single()
-                        App.AW.BeginTransaction("Draw Circuits")
-                        For Each side In {-1, 1}
-                            Dim x = Function(d As Double) 240 + side * d
-                            fp.Entities.Add(New Circuit({New PointG(240, 100), New PointG(x(220), 100), New PointG(x(220), 20), New PointG(x(20), 20), New PointG(x(20), 90), New PointG(240, 100)}) With {.TubeTypeID = LoopCADAddOnBase.RadiantProvider.SafeGetTubeType("").ID})
+                        For Each tool In {New With {.Name = "Manifold", .X = 240}, New With {.Name = "Circuit Entry", .X = 200}, New With {.Name = "Circuit Entry", .X = 280}}
+                            palette.Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = tool.Name).RaiseClick()
+                            input.MouseMove(MouseButtons.None, 0, 0, tool.X - 1, 1)
+                            input.MouseMove(MouseButtons.None, 0, 0, tool.X, 0)
+                            input.MouseDown(MouseButtons.Left, 0, 0, tool.X, 0)
+                            input.MouseUp(MouseButtons.Left, 0, 0, tool.X, 0)
                         Next
-                        fp.Manifolds.CreateCircuits()
-                        App.AW.CommitTransaction()
-                        Assert.Equal(2, manifold.Circuits.Count)
+                        Dim manifold = fp.Manifolds.Single()
+                        Assert.Equal(2, fp.Circuits.Count)
+                        If connect Then
+                            App.AW.MainForm.StartDrawingOperation(New ManifoldAutoConnectOperation(manifold))
+                            input.MouseMove(MouseButtons.None, 0, 0, 240, 60)
+                            input.MouseUp(MouseButtons.Left, 0, 0, 240, 60)
+                            Assert.Equal(2, manifold.Circuits.Count)
+                        End If
                         check(form, doc)
                     End Using
                 End Sub)
@@ -61,19 +62,45 @@ Namespace RadiantRun
         End Sub
 
         ''' <summary>
-        ''' Update on a heating-only design with circuits (no cooling supply) works the circuits out
-        ''' and runs the design rules into the Errors/Warnings list, and the design's reports lay out.
+        ''' Update on a heating-only design (no cooling supply) works out each circuit's flow and
+        ''' head loss and its supply's water temperature, the design rules fill the Errors/Warnings
+        ''' list, and each radiant report saves a PDF that lists the circuits.
         ''' </summary>
         <Fact>
-        Public Sub Update_works_out_a_drawn_design_and_its_reports_lay_out()
+        Public Sub Update_works_out_a_drawn_design_and_its_reports_save_as_PDF()
             WithTwoRoomDesign(Sub(form, doc)
                                   UpdateCalculations()
                                   Assert.NotEmpty(App.AW.DesignErrors)
-                                  Assert.All(doc.CurrentFloorplan.Circuits, Sub(c) Assert.NotNull(c.Heating_SupplyTemperature))
-                                  For Each name In {"Heating System Summary", "Heating System Detail", "Water Supply Summary"}
-                                      Assert.NotEmpty(ReportOutput.Run(App.AW.PrintReports().EnabledReports().First(Function(r) r.Name = name)).Document.Pages)
+                                  Assert.All(doc.CurrentFloorplan.Circuits, Sub(c)
+                                                                                Assert.True(c.FlowRate.RawValue > 0 AndAlso c.Headloss.RawValue > 0)
+                                                                                Assert.True(c.Heating_SupplyTemperature > 80 * UnitTemperature.Fahernheit)
+                                                                            End Sub)
+                                  For Each name In {"Heating System Summary", "Heating System Detail", "Water Supply Summary", "Current View Only"}
+                                      Dim pdf = SavedPdf(name)
+                                      Assert.True(If(name = "Current View Only", pdf.Contains("/Subtype /Image"), pdf.Contains(doc.CurrentFloorplan.Rooms(1).Name) AndAlso (name = "Heating System Summary" OrElse pdf.Contains("Manifold 1-2"))), name)
                                   Next
                               End Sub)
+        End Sub
+
+        ''' <summary>The text of the PDF that the Print dialog's Save as PDF writes for the report of that name (laid out as its Preview lays it out).</summary>
+        Private Shared Function SavedPdf(name As String) As String
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".pdf")
+            Try
+                ReportOutput.ExportPdf(ReportOutput.Run(App.AW.PrintReports().EnabledReports().First(Function(r) r.Name = name)), file)
+                Return IO.File.ReadAllText(file)
+            Finally
+                IO.File.Delete(file)
+            End Try
+        End Function
+
+        ''' <summary>Update with a circuit entry's circuits joined to no manifold gives them the catalogue's tube and says so.</summary>
+        <Fact>
+        Public Sub Update_with_circuits_on_no_manifold_gives_them_a_tube_and_warns()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  UpdateCalculations()
+                                  Assert.All(doc.CurrentFloorplan.Circuits, Sub(c) Assert.Equal(LoopCADAddOnBase.RadiantProvider.SafeGetTubeType("").ID, c.TubeTypeID))
+                                  Assert.Contains(App.AW.DesignErrors, Function(e) e.Description.Contains("tubing that is not supported"))
+                              End Sub, connect:=False)
         End Sub
 
         ''' <summary>File > Export > Excel on the drawn design writes a workbook whose Rooms sheet lists both rooms.</summary>

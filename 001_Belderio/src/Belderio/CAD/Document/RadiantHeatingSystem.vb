@@ -171,8 +171,6 @@ Namespace Belderio.CAD.Document
         Private m_Document As CADDocument
         Private m_WaterTempSupplies As WaterTempSupplyCollection
         <NonSerialized()> Private m_IsRadiantDesignValid As Boolean
-        <NonSerialized()> Private m_IsCircuitSegmentsValid As Boolean
-        <NonSerialized()> Private m_IsCircuitAreasValid As Boolean
 
         ''' <summary>Makes the radiant system of a document.</summary>
         Public Sub New(ByVal document As CADDocument)
@@ -264,35 +262,40 @@ Namespace Belderio.CAD.Document
             m_IsRadiantDesignValid = False
         End Sub
 
-        ''' <summary>True while the circuits' split into segments per room matches their paths.</summary>
+        ''' <summary>True while the circuits' split into segments per room matches their paths on every floorplan (each floorplan's settings keep its own).</summary>
         Public Property IsCircuitSegmentsValid As Boolean
             Get
-                Return m_IsCircuitSegmentsValid
+                Return m_Document.Floorplans.All(Function(f) f.Settings.IsCircuitSegmentsValid)
             End Get
             Set(value As Boolean)
-                m_IsCircuitSegmentsValid = value
+                For Each f In m_Document.Floorplans
+                    f.Settings.IsCircuitSegmentsValid = value
+                Next
             End Set
         End Property
 
-        ''' <summary>Marks the circuit segments out of date, and with them the design.</summary>
+        ''' <summary>Marks the circuit segments (and tubing areas) of every floorplan out of date, and with them the design.</summary>
         Public Sub InvalidateCircuitSegments()
-            m_IsCircuitSegmentsValid = False
+            For Each f In m_Document.Floorplans
+                f.Settings.InvalidateCircuitSegments()
+            Next
             m_IsRadiantDesignValid = False
         End Sub
 
-        ''' <summary>True while the areas covered by tubing match the circuits.</summary>
+        ''' <summary>True while the areas covered by tubing match the circuits on every floorplan.</summary>
         Public Property IsCircuitAreasValid As Boolean
             Get
-                Return m_IsCircuitAreasValid
+                Return m_Document.Floorplans.All(Function(f) f.Settings.IsCircuitAreasValid)
             End Get
             Set(value As Boolean)
-                m_IsCircuitAreasValid = value
+                For Each f In m_Document.Floorplans
+                    f.Settings.IsCircuitAreasValid = value
+                Next
             End Set
         End Property
 
         ''' <summary>Marks the tubing areas out of date, and with them the segments and the design.</summary>
         Public Sub InvalidateCircuitAreas()
-            m_IsCircuitAreasValid = False
             InvalidateCircuitSegments()
         End Sub
 #End Region
