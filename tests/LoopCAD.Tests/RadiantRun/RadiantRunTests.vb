@@ -163,6 +163,35 @@ Namespace RadiantRun
                 End Sub)
         End Sub
 
+        ''' <summary>A design setting changed in Project Settings (the heating room temperature) gives the drawn room its new load once the step is left.</summary>
+        <Fact>
+        Public Sub A_changed_setting_recalculates_the_loads()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
+                        Dim room = App.AW.CurrentDocument.CurrentFloorplan.Rooms.Single()
+                        Dim before = room.HeatLoss.RawValue
+                        Dim settingsStep = form.Views.OfType(Of SettingsStep)().Single()
+                        Assert.True(form.ShowView(settingsStep))
+                        Dim all As New List(Of Control)
+                        Dim walk As Action(Of Control) = Sub(c)
+                                                             all.Add(c)
+                                                             For Each child As Control In c.Controls
+                                                                 walk(child)
+                                                             Next
+                                                         End Sub
+                        walk(settingsStep.Control)
+                        Dim box = all.OfType(Of Belderio.UI.MeasureInputTextBox)().First(Function(b) b.Name = "TextBoxRoomTempAboveGradeHeating")
+                        box.Controls.OfType(Of TextBox)().First().Text = "75"
+                        Assert.True(box.CommitEntry())
+                        Assert.True(form.ShowView(floorplanStep))
+                        Assert.True(room.HeatLoss.RawValue > before, before & " -> " & room.HeatLoss.RawValue)
+                    End Using
+                End Sub)
+        End Sub
+
         ''' <summary>While the project's DisableAutoCalcs is set (once the settings step is left), a room drawn is not calculated by itself.</summary>
         <Fact>
         Public Sub A_drawn_room_waits_for_Update_while_auto_calculations_are_off()
