@@ -139,6 +139,32 @@ Namespace RadiantRun
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' A snow melt project as the wizard makes one (its snow melt floorplan, no snow melt location,
+        ''' so no outdoor design temperature): the Snow Melt Areas step's Rectangle places an area,
+        ''' which the design follows, and Update works it out.
+        ''' </summary>
+        <Fact>
+        Public Sub A_snow_melt_area_placed_in_a_snow_melt_project_is_worked_out()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Dim doc = App.AW.CurrentDocument
+                    doc.RadiantDesignDefaults.IsSnowMeltProject = True
+                    Call New NewProject.SnowMeltProjectInitializer().InitializeProject(doc)
+                    Dim snowMeltStep = form.Views.OfType(Of SnowMeltStep)().Single()
+                    Assert.True(form.ShowView(snowMeltStep))
+                    DirectCast(snowMeltStep.ToolPalettes.OfType(Of SnowMeltTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Rectangle").RaiseClick()
+                    Dim input = snowMeltStep.CADTool.InputHandler
+                    input.MouseMove(MouseButtons.None, 0, 0, 1, 1)
+                    input.MouseMove(MouseButtons.None, 0, 0, 0, 0)
+                    input.MouseDown(MouseButtons.Left, 0, 0, 0, 0)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 0, 0)
+                    Assert.Single(doc.AllSnowMeltAreas)
+                    UpdateCalculations()
+                End Sub)
+        End Sub
+
         ''' <summary>A new project's default supply/return tube family is one the generic data has, so validation keeps it.</summary>
         <Fact>
         Public Sub A_new_projects_supply_return_defaults_pass_validation()
