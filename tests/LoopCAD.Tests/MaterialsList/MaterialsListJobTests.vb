@@ -185,6 +185,23 @@ Namespace MaterialsList
         End Sub
 
         <Fact>
+        Public Sub Program_options_closed_keep_the_add_on_information_tab_for_the_next_opening()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim timer As New Timer With {.Interval = 50}
+                    AddHandler timer.Tick, Sub()
+                                               Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(d) d.Visible AndAlso d.Text = "Options")
+                                               If dialog Is Nothing Then Exit Sub
+                                               timer.Stop()
+                                               dialog.DialogResult = DialogResult.Cancel
+                                           End Sub
+                    timer.Start()
+                    form.ShowOptions()
+                    Assert.False(App.AW.OptionTabs.OfType(Of AddOnSettingsTab)().Single().IsDisposed)
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub A_price_file_is_imported_prices_the_list_is_refused_when_malformed_and_is_removed()
             Dim header As New PriceListHeader("Net 30", New Version(1, 0), "", "LOOPCAD", Nothing, "", "") With {.VersionNumber = New Version(99, 0, 0, 0)}
             Dim products As New PriceListProductCollection

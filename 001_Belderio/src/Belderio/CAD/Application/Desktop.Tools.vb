@@ -57,7 +57,12 @@ Namespace Belderio.CAD.Application
                 dialog.Controls.Add(buttons)
                 dialog.CancelButton = cancel
                 tabs.ShowStep()
-                Return dialog.ShowDialog(Me)
+                Dim result = dialog.ShowDialog(Me)
+                ' The registered tabs outlive the dialog: taken out before it disposes its controls.
+                For Each optionTab In App.AW.OptionTabs.OfType(Of Control)()
+                    optionTab.Parent = Nothing
+                Next
+                Return result
             End Using
         End Function
 
