@@ -317,6 +317,7 @@ Namespace Selection
                     Assert.NotNull(shown)
                     Assert.Equal("Pipe Properties", doc.UndoManager.UndoName)
                     Assert.True(pipe.AdditionalLength > Belderio.Units.UnitLength.Zero)
+                    bar = Assert.IsType(Of SRPipePropertyControl)(circuitStep.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
                     Assert.Equal(pipe.AdditionalLength, bar.AdditionalLengthMeasureInputTextBox.Value)
                 End Sub)
         End Sub
@@ -377,7 +378,8 @@ Namespace Selection
 
         ''' <summary>
         ''' The Properties bar of the drawing shows the property control of the one entity clicked,
-        ''' under the control's title, and is emptied when a click selects nothing.
+        ''' under the control's title, shows it again after a change is committed (a new control: the
+        ''' room's fills its bindings once), and is emptied when a click selects nothing.
         ''' </summary>
         <Fact>
         Public Sub The_properties_bar_shows_the_clicked_entitys_control()
@@ -386,6 +388,14 @@ Namespace Selection
                     Click(floorplanStep, 100, 60)
                     Dim control = Assert.IsType(Of MJLoopCADRoomPropertiesControl)(floorplanStep.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
                     Assert.Equal(CType(control, IEntityPropertyControl).Title, floorplanStep.PropertiesBar.Text)
+                    ' A change committed to the room (Edit > Properties... OK) shows in the bar again.
+                    Dim room = CType(App.AW.SelectedEntities(0), Room)
+                    App.AW.BeginTransaction("Rename")
+                    room.OpenForWrite()
+                    room.Name = "Kitchen"
+                    App.AW.CommitTransaction()
+                    Dim shown = Assert.IsType(Of MJLoopCADRoomPropertiesControl)(floorplanStep.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
+                    Assert.NotSame(control, shown)
                     Click(floorplanStep, 600, 600)
                     Assert.Empty(floorplanStep.PropertiesDockContainer.Controls)
                 End Sub)

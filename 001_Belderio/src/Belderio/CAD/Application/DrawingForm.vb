@@ -176,13 +176,12 @@ Namespace Belderio.CAD.Application
         End Sub
 
         ' A committed change (Edit > Properties..., an editor's) shows again in the Properties bar,
-        ' while its one entity is still drawn (a deleted one leaves the bar when the selection follows).
+        ' while its one entity is still drawn (a deleted one leaves the bar when the selection follows):
+        ' the bar gets a new control, as the room's fills its bindings only once.
         Private Sub Workspace_DocumentTransactionComplete(ByVal sender As Object, ByVal e As EventArgs)
             Dim selection = App.AW.SelectedEntities
             If selection.Count <> 1 OrElse CType(selection(0), CADEntity).ParentDrawing Is Nothing Then Exit Sub
-            For Each shown In Me.PropertiesDockContainer.Controls.OfType(Of IEntityPropertyControl)().ToList()
-                shown.RefreshDisplay()
-            Next
+            Controller_SelectionFollowed(Me, EventArgs.Empty)
         End Sub
 #End Region
 
