@@ -63,7 +63,7 @@ Namespace RadiantRun
 
         ''' <summary>
         ''' Update on a heating-only design (no cooling supply) works out each circuit's flow and
-        ''' head loss and its supply's water temperature, the design rules fill the Errors/Warnings
+        ''' head loss and its supply's water temperature (the manifold's load is its circuits'), the design rules fill the Errors/Warnings
         ''' list, and each radiant report saves a PDF that lists the circuits.
         ''' </summary>
         <Fact>
@@ -75,6 +75,7 @@ Namespace RadiantRun
                                                                                 Assert.True(c.FlowRate.RawValue > 0 AndAlso c.Headloss.RawValue > 0)
                                                                                 Assert.True(c.Heating_SupplyTemperature > 80 * UnitTemperature.Fahernheit)
                                                                             End Sub)
+                                  Assert.True(doc.CurrentFloorplan.Manifolds.Single().Heating_TotalLoad.RawValue > 0)
                                   For Each name In {"Heating System Summary", "Heating System Detail", "Water Supply Summary", "Current View Only"}
                                       Dim pdf = SavedPdf(name)
                                       Assert.True(If(name = "Current View Only", pdf.Contains("/Subtype /Image"), pdf.Contains(doc.CurrentFloorplan.Rooms(1).Name) AndAlso (name = "Heating System Summary" OrElse pdf.Contains("Manifold 1-2"))), name)

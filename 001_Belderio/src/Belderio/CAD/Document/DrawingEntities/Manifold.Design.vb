@@ -91,20 +91,33 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #End Region
 
 #Region "Calculated values"
-        ''' <summary>The heat the manifold's circuits deliver in heating, as worked out (zero before the design).</summary>
+        ''' <summary>
+        ''' The heat the manifold's circuits deliver in heating: as set by the design, else the sum of
+        ''' its circuits' required powers (zero before the design), as FlowRate sums their flows.
+        ''' </summary>
         Public Property Heating_TotalLoad As Measure(Of UnitPower)
             Get
-                Return If(m_Heating_TotalLoad, UnitPower.Zero)
+                If m_Heating_TotalLoad IsNot Nothing Then Return m_Heating_TotalLoad
+                Dim total = UnitPower.Zero
+                For Each c In Circuits
+                    If c.Heating_TotalRequiredPower IsNot Nothing Then total = total + c.Heating_TotalRequiredPower
+                Next
+                Return total
             End Get
             Set(value As Measure(Of UnitPower))
                 m_Heating_TotalLoad = value
             End Set
         End Property
 
-        ''' <summary>The heat the manifold's circuits take up in cooling, as worked out (zero before the design).</summary>
+        ''' <summary>The heat the manifold's circuits take up in cooling: as set by the design, else the sum of its circuits' required powers.</summary>
         Public Property Cooling_TotalLoad As Measure(Of UnitPower)
             Get
-                Return If(m_Cooling_TotalLoad, UnitPower.Zero)
+                If m_Cooling_TotalLoad IsNot Nothing Then Return m_Cooling_TotalLoad
+                Dim total = UnitPower.Zero
+                For Each c In Circuits
+                    If c.Cooling_TotalRequiredPower IsNot Nothing Then total = total + c.Cooling_TotalRequiredPower
+                Next
+                Return total
             End Get
             Set(value As Measure(Of UnitPower))
                 m_Cooling_TotalLoad = value
