@@ -266,14 +266,14 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>The highest mean water temperature the areas need (Nothing when none is worked out).</summary>
+        ''' <summary>The highest mean water temperature the areas need (0 °C when none is worked out, as a manifold's unset required temperature).</summary>
         Public ReadOnly Property Heating_MaxRequiredAverageTemp As Measure(Of UnitTemperature)
             Get
                 Dim t As Measure(Of UnitTemperature) = Nothing
                 For Each a In Me
                     If a.Heating_TemperatureAverageRequired IsNot Nothing AndAlso (t Is Nothing OrElse a.Heating_TemperatureAverageRequired > t) Then t = a.Heating_TemperatureAverageRequired
                 Next
-                Return t
+                Return If(t, 0 * UnitTemperature.Celcius)
             End Get
         End Property
 

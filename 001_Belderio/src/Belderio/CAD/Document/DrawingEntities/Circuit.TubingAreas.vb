@@ -43,8 +43,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>
         ''' The supply temperature the circuit needs in heating: the mean water temperature it needs
         ''' plus half its design drop, at least 75 °F and at least the warmest room it runs through
-        ''' plus the design drop (so the water leaves above room temperature). Nothing when no mean
-        ''' temperature is worked out.
+        ''' plus the design drop (so the water leaves above room temperature).
         ''' </summary>
         Public Overridable ReadOnly Property Heating_SupplyTempRequired As Measure(Of UnitTemperature)
             Get
