@@ -247,10 +247,10 @@ Partial Public MustInherit Class LoopCADAddOnBase
     End Function
 
     ''' <summary>
-    ''' An add-on's chance to adjust the outline circuits are laid out in before a room's circuits
+    ''' An add-on's chance to adjust the outline circuits are laid out in before an area's circuits
     ''' are made; the generic add-on lays out in the outline as it is.
     ''' </summary>
-    Public Overridable Sub PreprocessCircuitLayout(room As Belderio.CAD.Document.DrawingEntities.Room, entry As CircuitEntry, loopPolygon As Belderio.CAD.Geometry.GeneralPolygon)
+    Public Overridable Sub PreprocessCircuitLayout(room As Belderio.CAD.Document.ICircuitLayoutArea, entry As CircuitEntry, loopPolygon As Belderio.CAD.Geometry.GeneralPolygon)
     End Sub
 
     ''' <summary>

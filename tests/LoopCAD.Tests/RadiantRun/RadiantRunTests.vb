@@ -142,7 +142,8 @@ Namespace RadiantRun
         ''' <summary>
         ''' A snow melt project as the wizard makes one (its snow melt floorplan, no snow melt location,
         ''' so no outdoor design temperature): the Snow Melt Areas step's Rectangle places an area,
-        ''' which the design follows, and Update works it out.
+        ''' which the design follows, Update works it out, and the Snow Melt Design(Legacy) report
+        ''' of the area without circuits saves a PDF naming it.
         ''' </summary>
         <Fact>
         Public Sub A_snow_melt_area_placed_in_a_snow_melt_project_is_worked_out()
@@ -162,6 +163,40 @@ Namespace RadiantRun
                     input.MouseUp(MouseButtons.Left, 0, 0, 0, 0)
                     Assert.Single(doc.AllSnowMeltAreas)
                     UpdateCalculations()
+                    Assert.Contains(doc.AllSnowMeltAreas.Single().Name, SavedPdf("Snow Melt Design(Legacy)"))
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' In a wizard-made snow melt project the Snow Melt Areas step's Rectangle places a 120 by
+        ''' 120 area at the origin, and the circuits step's Circuit Entry on its lower edge lays out
+        ''' the area's circuits.
+        ''' </summary>
+        <Fact>
+        Public Sub A_circuit_entry_in_a_snow_melt_area_lays_out_its_circuits()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Dim doc = App.AW.CurrentDocument
+                    doc.RadiantDesignDefaults.IsSnowMeltProject = True
+                    Call New NewProject.SnowMeltProjectInitializer().InitializeProject(doc)
+                    Dim snowMeltStep = form.Views.OfType(Of SnowMeltStep)().Single()
+                    Assert.True(form.ShowView(snowMeltStep))
+                    DirectCast(snowMeltStep.ToolPalettes.OfType(Of SnowMeltTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Rectangle").RaiseClick()
+                    Dim input = snowMeltStep.CADTool.InputHandler
+                    input.MouseMove(MouseButtons.None, 0, 0, 1, 1)
+                    input.MouseMove(MouseButtons.None, 0, 0, 0, 0)
+                    input.MouseDown(MouseButtons.Left, 0, 0, 0, 0)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 0, 0)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    input = circuitStep.CADTool.InputHandler
+                    DirectCast(circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Circuit Entry").RaiseClick()
+                    input.MouseMove(MouseButtons.None, 0, 0, 59, 1)
+                    input.MouseMove(MouseButtons.None, 0, 0, 60, 0)
+                    input.MouseDown(MouseButtons.Left, 0, 0, 60, 0)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 60, 0)
+                    Assert.NotEmpty(doc.CurrentFloorplan.Circuits)
                 End Sub)
         End Sub
 
