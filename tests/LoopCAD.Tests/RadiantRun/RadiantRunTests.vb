@@ -169,11 +169,12 @@ Namespace RadiantRun
 
         ''' <summary>
         ''' In a wizard-made snow melt project the Snow Melt Areas step's Rectangle places a 120 by
-        ''' 120 area at the origin, and the circuits step's Circuit Entry on its lower edge lays out
-        ''' the area's circuits.
+        ''' 120 area at the origin, the circuits step's Manifold and Circuit Entry on its lower edge
+        ''' lay out the area's circuits, and once Auto Connect joins them to the manifold and Update
+        ''' works the design out, the Snow Melt Design(Legacy) PDF names the area and a circuit.
         ''' </summary>
         <Fact>
-        Public Sub A_circuit_entry_in_a_snow_melt_area_lays_out_its_circuits()
+        Public Sub A_circuit_entry_in_a_snow_melt_area_lays_out_circuits_that_the_legacy_report_lists()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Assert.True(form.NewDocument())
@@ -191,12 +192,24 @@ Namespace RadiantRun
                     Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
                     Assert.True(form.ShowView(circuitStep))
                     input = circuitStep.CADTool.InputHandler
-                    DirectCast(circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Circuit Entry").RaiseClick()
-                    input.MouseMove(MouseButtons.None, 0, 0, 59, 1)
-                    input.MouseMove(MouseButtons.None, 0, 0, 60, 0)
-                    input.MouseDown(MouseButtons.Left, 0, 0, 60, 0)
-                    input.MouseUp(MouseButtons.Left, 0, 0, 60, 0)
-                    Assert.NotEmpty(doc.CurrentFloorplan.Circuits)
+                    For Each tool In {New With {.Name = "Manifold", .X = 20}, New With {.Name = "Circuit Entry", .X = 60}}
+                        DirectCast(circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = tool.Name).RaiseClick()
+                        input.MouseMove(MouseButtons.None, 0, 0, tool.X - 1, 1)
+                        input.MouseMove(MouseButtons.None, 0, 0, tool.X, 0)
+                        input.MouseDown(MouseButtons.Left, 0, 0, tool.X, 0)
+                        input.MouseUp(MouseButtons.Left, 0, 0, tool.X, 0)
+                    Next
+                    Dim circuits = doc.CurrentFloorplan.Circuits
+                    Assert.NotEmpty(circuits)
+                    Dim manifold = doc.CurrentFloorplan.Manifolds.Single()
+                    App.AW.MainForm.StartDrawingOperation(New ManifoldAutoConnectOperation(manifold))
+                    input.MouseMove(MouseButtons.None, 0, 0, 60, 60)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 60, 60)
+                    Assert.Equal(circuits.Count, manifold.Circuits.Count)
+                    UpdateCalculations()
+                    Dim pdf = SavedPdf("Snow Melt Design(Legacy)")
+                    Assert.Contains(doc.AllSnowMeltAreas.Single().Name, pdf)
+                    Assert.Contains(circuits.First().Name, pdf)
                 End Sub)
         End Sub
 

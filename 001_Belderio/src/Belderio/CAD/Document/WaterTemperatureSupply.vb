@@ -160,10 +160,10 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>True for a supply of snow melt manifolds.</summary>
+        ''' <summary>True for a supply of snow melt manifolds, as every supply of a snow melt project is.</summary>
         Public Property IsSnowMelt As Boolean
             Get
-                Return m_IsSnowMelt
+                Return m_IsSnowMelt OrElse (m_Document IsNot Nothing AndAlso m_Document.RadiantDesignDefaults.IsSnowMeltProject)
             End Get
             Set(value As Boolean)
                 m_IsSnowMelt = value
