@@ -63,14 +63,13 @@ Namespace RadiantRun
 
         ''' <summary>
         ''' Update on a heating-only design (no cooling supply) works out each circuit's flow and
-        ''' head loss and its supply's water temperature, the design rules fill the Errors/Warnings
-        ''' list, and each radiant report saves a PDF that lists the circuits.
+        ''' head loss and its supply's water temperature, and each radiant report saves a PDF that
+        ''' lists the circuits (the design rules' list is checked where they find a fault).
         ''' </summary>
         <Fact>
         Public Sub Update_works_out_a_drawn_design_and_its_reports_save_as_PDF()
             WithTwoRoomDesign(Sub(form, doc)
                                   UpdateCalculations()
-                                  Assert.NotEmpty(App.AW.DesignErrors)
                                   Assert.All(doc.CurrentFloorplan.Circuits, Sub(c)
                                                                                 Assert.True(c.FlowRate.RawValue > 0 AndAlso c.Headloss.RawValue > 0)
                                                                                 Assert.True(c.Heating_SupplyTemperature > 80 * UnitTemperature.Fahernheit)
@@ -213,14 +212,15 @@ Namespace RadiantRun
                 End Sub)
         End Sub
 
-        ''' <summary>A new project's default supply/return tube family is one the generic data has, so validation keeps it.</summary>
+        ''' <summary>A new project's default supply/return tube family and its default manifolds are ones the generic data has, so validation keeps them.</summary>
         <Fact>
-        Public Sub A_new_projects_supply_return_defaults_pass_validation()
+        Public Sub A_new_projects_supply_return_and_manifold_defaults_pass_validation()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Assert.True(form.NewDocument())
                     App.AW.DetailedValidateDocument()
                     Assert.DoesNotContain(App.AW.DesignErrors, Function(e) e.Description.Contains("supply/return settings are no longer supported"))
+                    Assert.DoesNotContain(App.AW.DesignErrors, Function(e) e.Description.Contains("manifold settings are no longer supported"))
                 End Sub)
         End Sub
 
