@@ -45,9 +45,11 @@ Partial Public MustInherit Class LoopCADAddOnBase
     Private Sub ApplyDocumentDefaults(doc As CADDocument)
         doc.ConstructionDefaults.RestoreState(Settings.ConstructionDefaults.SaveState())
         doc.RadiantDesignDefaults.OEMProjectSettings = GetNewOEMSettings(doc)
-        ' The default manifolds are the catalogue's, as the project validator puts them back.
-        doc.RadiantDesignDefaults.DefaultManifoldSettings = m_RadiantProvider.GetDefaultRadiantManifoldType().ManifoldSettings
-        doc.RadiantDesignDefaults.DefaultSnowMeltManifoldSettings = m_RadiantProvider.GetDefaultSnowMeltManifoldType().ManifoldSettings
+        ' The default manifolds are the catalogue's (once it is loaded), as the project validator puts them back.
+        If m_RadiantProvider IsNot Nothing Then
+            doc.RadiantDesignDefaults.DefaultManifoldSettings = m_RadiantProvider.GetDefaultRadiantManifoldType().ManifoldSettings
+            doc.RadiantDesignDefaults.DefaultSnowMeltManifoldSettings = m_RadiantProvider.GetDefaultSnowMeltManifoldType().ManifoldSettings
+        End If
         ' The design conditions need a location: the heat loss method's Chicago (as its checks fall back to), else its first.
         Dim method = SafeGetHeatlossMethod(doc)
         Dim locations = If(method Is Nothing, Nothing, method.DesignLocations)

@@ -43,12 +43,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>
         ''' The supply temperature the circuit needs in heating: the mean water temperature it needs
         ''' plus half its design drop, at least 75 °F and at least the warmest room it runs through
-        ''' plus the design drop (so the water leaves above room temperature).
+        ''' plus the design drop (so the water leaves above room temperature). Nothing when no mean
+        ''' temperature is worked out.
         ''' </summary>
         Public Overridable ReadOnly Property Heating_SupplyTempRequired As Measure(Of UnitTemperature)
             Get
                 Dim average = Heating_AverageWaterTempRequired
-                If average Is Nothing Then Return Nothing
+                If Not TubingAreas.Any(Function(a) a.Heating_TemperatureAverageRequired IsNot Nothing) Then Return Nothing
                 Dim required As Measure(Of UnitTemperature) = average + Heating_DesignDeltaT / 2
                 Dim floor As Measure(Of UnitTemperature) = 75 * UnitTemperature.Fahernheit
                 If required < floor Then required = floor
