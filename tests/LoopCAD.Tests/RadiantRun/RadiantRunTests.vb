@@ -63,14 +63,14 @@ Namespace RadiantRun
 
         ''' <summary>
         ''' Update on a heating-only design (no cooling supply) works out each circuit's flow and
-        ''' head loss and its supply's water temperature (the manifold's load is its circuits'), the design rules fill the Errors/Warnings
-        ''' list, and each radiant report saves a PDF that lists the circuits.
+        ''' head loss and its supply's water temperature (the manifold's load is its circuits'), and
+        ''' each radiant report saves a PDF that lists the circuits (the design rules' list is checked
+        ''' where they find a fault).
         ''' </summary>
         <Fact>
         Public Sub Update_works_out_a_drawn_design_and_its_reports_save_as_PDF()
             WithTwoRoomDesign(Sub(form, doc)
                                   UpdateCalculations()
-                                  Assert.NotEmpty(App.AW.DesignErrors)
                                   Assert.All(doc.CurrentFloorplan.Circuits, Sub(c)
                                                                                 Assert.True(c.FlowRate.RawValue > 0 AndAlso c.Headloss.RawValue > 0)
                                                                                 Assert.True(c.Heating_SupplyTemperature > 80 * UnitTemperature.Fahernheit)
@@ -143,7 +143,8 @@ Namespace RadiantRun
         ''' <summary>
         ''' A snow melt project as the wizard makes one (its snow melt floorplan, no snow melt location,
         ''' so no outdoor design temperature): the Snow Melt Areas step's Rectangle places an area,
-        ''' which the design follows, and Update works it out.
+        ''' which the design follows, Update works it out, and the Snow Melt Design(Legacy) report
+        ''' of the area without circuits saves a PDF naming it.
         ''' </summary>
         <Fact>
         Public Sub A_snow_melt_area_placed_in_a_snow_melt_project_is_worked_out()
@@ -163,17 +164,65 @@ Namespace RadiantRun
                     input.MouseUp(MouseButtons.Left, 0, 0, 0, 0)
                     Assert.Single(doc.AllSnowMeltAreas)
                     UpdateCalculations()
+                    Assert.Contains(doc.AllSnowMeltAreas.Single().Name, SavedPdf("Snow Melt Design(Legacy)"))
                 End Sub)
         End Sub
 
-        ''' <summary>A new project's default supply/return tube family is one the generic data has, so validation keeps it.</summary>
+        ''' <summary>
+        ''' In a wizard-made snow melt project the Snow Melt Areas step's Rectangle places a 120 by
+        ''' 120 area at the origin, the circuits step's Manifold and Circuit Entry on its lower edge
+        ''' lay out the area's circuits, and once Auto Connect joins them to the manifold and Update
+        ''' works the design out, the Snow Melt Design(Legacy) PDF names the area and a circuit.
+        ''' </summary>
         <Fact>
-        Public Sub A_new_projects_supply_return_defaults_pass_validation()
+        Public Sub A_circuit_entry_in_a_snow_melt_area_lays_out_circuits_that_the_legacy_report_lists()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Dim doc = App.AW.CurrentDocument
+                    doc.RadiantDesignDefaults.IsSnowMeltProject = True
+                    Call New NewProject.SnowMeltProjectInitializer().InitializeProject(doc)
+                    Dim snowMeltStep = form.Views.OfType(Of SnowMeltStep)().Single()
+                    Assert.True(form.ShowView(snowMeltStep))
+                    DirectCast(snowMeltStep.ToolPalettes.OfType(Of SnowMeltTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Rectangle").RaiseClick()
+                    Dim input = snowMeltStep.CADTool.InputHandler
+                    input.MouseMove(MouseButtons.None, 0, 0, 1, 1)
+                    input.MouseMove(MouseButtons.None, 0, 0, 0, 0)
+                    input.MouseDown(MouseButtons.Left, 0, 0, 0, 0)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 0, 0)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    input = circuitStep.CADTool.InputHandler
+                    For Each tool In {New With {.Name = "Manifold", .X = 20}, New With {.Name = "Circuit Entry", .X = 60}}
+                        DirectCast(circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = tool.Name).RaiseClick()
+                        input.MouseMove(MouseButtons.None, 0, 0, tool.X - 1, 1)
+                        input.MouseMove(MouseButtons.None, 0, 0, tool.X, 0)
+                        input.MouseDown(MouseButtons.Left, 0, 0, tool.X, 0)
+                        input.MouseUp(MouseButtons.Left, 0, 0, tool.X, 0)
+                    Next
+                    Dim circuits = doc.CurrentFloorplan.Circuits
+                    Assert.NotEmpty(circuits)
+                    Dim manifold = doc.CurrentFloorplan.Manifolds.Single()
+                    App.AW.MainForm.StartDrawingOperation(New ManifoldAutoConnectOperation(manifold))
+                    input.MouseMove(MouseButtons.None, 0, 0, 60, 60)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 60, 60)
+                    Assert.Equal(circuits.Count, manifold.Circuits.Count)
+                    UpdateCalculations()
+                    Dim pdf = SavedPdf("Snow Melt Design(Legacy)")
+                    Assert.Contains(doc.AllSnowMeltAreas.Single().Name, pdf)
+                    Assert.Contains(circuits.First().Name, pdf)
+                End Sub)
+        End Sub
+
+        ''' <summary>A new project's default supply/return tube family and its default manifolds are ones the generic data has, so validation keeps them.</summary>
+        <Fact>
+        Public Sub A_new_projects_supply_return_and_manifold_defaults_pass_validation()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Assert.True(form.NewDocument())
                     App.AW.DetailedValidateDocument()
                     Assert.DoesNotContain(App.AW.DesignErrors, Function(e) e.Description.Contains("supply/return settings are no longer supported"))
+                    Assert.DoesNotContain(App.AW.DesignErrors, Function(e) e.Description.Contains("manifold settings are no longer supported"))
                 End Sub)
         End Sub
 

@@ -49,7 +49,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Public Overridable ReadOnly Property Heating_SupplyTempRequired As Measure(Of UnitTemperature)
             Get
                 Dim average = Heating_AverageWaterTempRequired
-                If average Is Nothing Then Return Nothing
+                If Not TubingAreas.Any(Function(a) a.Heating_TemperatureAverageRequired IsNot Nothing) Then Return Nothing
                 Dim required As Measure(Of UnitTemperature) = average + Heating_DesignDeltaT / 2
                 Dim floor As Measure(Of UnitTemperature) = 75 * UnitTemperature.Fahernheit
                 If required < floor Then required = floor
