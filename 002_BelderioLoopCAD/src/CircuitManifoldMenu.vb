@@ -90,9 +90,7 @@ Public Class CircuitManifoldMenu
         Next
         For Each c As Circuit In m_Circuits
             If c.Manifold Is selected Then Continue For
-            c.OpenForWrite()
-            c.Manifold = selected
-            c.IsVirtualManifold = False
+            c.SetVirtualManifold(selected)
         Next
         App.AW.CommitTransaction()
         If App.AW.CurrentView IsNot Nothing Then App.AW.CurrentView.RefreshView()
