@@ -17,7 +17,9 @@ Namespace Belderio.Quotation
         Private m_UnassignedParts As New PartItem.PartItemCollection
         Private m_MappingErrors As New MaterialsErrorCollection
         Private m_IsUserEdit As Boolean
-        Private m_CoilMappingPreferences As Storage
+        ' Not written to the project file: a Storage's dictionary does not open again there (under Mono);
+        ' the project keeps its coil mapping settings in its radiant design defaults.
+        <NonSerialized()> Private m_CoilMappingPreferences As Storage
 #End Region
 
 #Region "Properties"
