@@ -141,13 +141,11 @@ Namespace RadiantRun
         End Sub
 
         ''' <summary>
-        ''' A snow melt project as the wizard makes one (its snow melt floorplan, no snow melt location,
-        ''' so no outdoor design temperature): the Snow Melt Areas step's Rectangle places an area,
-        ''' which the design follows, Update works it out, and the Snow Melt Design(Legacy) report
-        ''' of the area without circuits saves a PDF naming it.
+        ''' File > New made a snow melt project as the wizard makes one (its snow melt floorplan, no
+        ''' snow melt location, so no outdoor design temperature), and the Snow Melt Areas step's
+        ''' Rectangle clicked at the origin (a 120 by 120 area).
         ''' </summary>
-        <Fact>
-        Public Sub A_snow_melt_area_placed_in_a_snow_melt_project_is_worked_out()
+        Private Shared Sub WithSnowMeltArea(check As Action(Of LoopCADDesktop, CADDocument))
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Assert.True(form.NewDocument())
@@ -162,6 +160,20 @@ Namespace RadiantRun
                     input.MouseMove(MouseButtons.None, 0, 0, 0, 0)
                     input.MouseDown(MouseButtons.Left, 0, 0, 0, 0)
                     input.MouseUp(MouseButtons.Left, 0, 0, 0, 0)
+                    check(form, doc)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' A snow melt project as the wizard makes one (its snow melt floorplan, no snow melt location,
+        ''' so no outdoor design temperature): the Snow Melt Areas step's Rectangle places an area,
+        ''' which the design follows, Update works it out, and the Snow Melt Design(Legacy) report
+        ''' of the area without circuits saves a PDF naming it.
+        ''' </summary>
+        <Fact>
+        Public Sub A_snow_melt_area_placed_in_a_snow_melt_project_is_worked_out()
+            WithSnowMeltArea(
+                Sub(form, doc)
                     Assert.Single(doc.AllSnowMeltAreas)
                     UpdateCalculations()
                     Assert.Contains(doc.AllSnowMeltAreas.Single().Name, SavedPdf("Snow Melt Design(Legacy)"))
@@ -176,23 +188,11 @@ Namespace RadiantRun
         ''' </summary>
         <Fact>
         Public Sub A_circuit_entry_in_a_snow_melt_area_lays_out_circuits_that_the_legacy_report_lists()
-            WithStartedProgram(Of NoSaveDesktop)(
-                Sub(form, addOn)
-                    Assert.True(form.NewDocument())
-                    Dim doc = App.AW.CurrentDocument
-                    doc.RadiantDesignDefaults.IsSnowMeltProject = True
-                    Call New NewProject.SnowMeltProjectInitializer().InitializeProject(doc)
-                    Dim snowMeltStep = form.Views.OfType(Of SnowMeltStep)().Single()
-                    Assert.True(form.ShowView(snowMeltStep))
-                    DirectCast(snowMeltStep.ToolPalettes.OfType(Of SnowMeltTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Rectangle").RaiseClick()
-                    Dim input = snowMeltStep.CADTool.InputHandler
-                    input.MouseMove(MouseButtons.None, 0, 0, 1, 1)
-                    input.MouseMove(MouseButtons.None, 0, 0, 0, 0)
-                    input.MouseDown(MouseButtons.Left, 0, 0, 0, 0)
-                    input.MouseUp(MouseButtons.Left, 0, 0, 0, 0)
+            WithSnowMeltArea(
+                Sub(form, doc)
                     Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
                     Assert.True(form.ShowView(circuitStep))
-                    input = circuitStep.CADTool.InputHandler
+                    Dim input = circuitStep.CADTool.InputHandler
                     For Each tool In {New With {.Name = "Manifold", .X = 20}, New With {.Name = "Circuit Entry", .X = 60}}
                         DirectCast(circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = tool.Name).RaiseClick()
                         input.MouseMove(MouseButtons.None, 0, 0, tool.X - 1, 1)
