@@ -180,6 +180,18 @@ Namespace RadiantRun
                 End Sub)
         End Sub
 
+        ''' <summary>A click inside a placed snow melt area selects the area (its outline is drawn, as a room's).</summary>
+        <Fact>
+        Public Sub A_click_inside_a_snow_melt_area_selects_it()
+            WithSnowMeltArea(
+                Sub(form, doc)
+                    Dim input = form.Views.OfType(Of SnowMeltStep)().Single().CADTool.InputHandler
+                    input.MouseDown(MouseButtons.Left, 0, 0, 60, 60)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 60, 60)
+                    Assert.Same(doc.AllSnowMeltAreas.Single(), Assert.Single(App.AW.SelectedEntities))
+                End Sub)
+        End Sub
+
         ''' <summary>
         ''' In a wizard-made snow melt project the Snow Melt Areas step's Rectangle places a 120 by
         ''' 120 area at the origin, the circuits step's Manifold and Circuit Entry on its lower edge

@@ -543,6 +543,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Return m_Polygon.Points
         End Function
 
+        ''' <summary>Draws the area's outline (so a click inside it picks the area, as a room's does).</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            If m_Polygon Is Nothing OrElse m_Polygon.Points.Count < 2 Then Return
+            renderList.Add(New CADPolygon(ToPointsF(m_Polygon.Points)))
+        End Sub
+
 #Region "Interfaces"
         Private ReadOnly Property RadiantID As Guid Implements IRadiantArea.ID
             Get
