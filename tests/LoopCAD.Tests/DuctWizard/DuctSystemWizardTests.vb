@@ -4,6 +4,7 @@ Imports Belderio.LoopCAD.DuctSystems
 Imports Belderio.LoopCAD
 Imports Belderio.Units
 Imports Belderio.Units.Templates
+Imports LoopCAD.Tests.LoopCAD
 
 Namespace DuctWizard
 
@@ -62,15 +63,6 @@ Namespace DuctWizard
                 Return New LoopCADInputTemplates(displayTemplates)
             End Function
         End Class
-
-        Private Shared Iterator Function AllControls(parent As Control) As IEnumerable(Of Control)
-            For Each c As Control In parent.Controls
-                Yield c
-                For Each child In AllControls(c)
-                    Yield child
-                Next
-            Next
-        End Function
 
     End Class
 

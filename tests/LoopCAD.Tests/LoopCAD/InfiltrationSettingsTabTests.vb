@@ -25,15 +25,6 @@ Namespace LoopCAD
             Assert.Equal(before, doc.InfiltrationSettings.AIM2.ACH_50Pa)
         End Sub
 
-        Private Shared Iterator Function AllControls(parent As Control) As IEnumerable(Of Control)
-            For Each c As Control In parent.Controls
-                Yield c
-                For Each child In AllControls(c)
-                    Yield child
-                Next
-            Next
-        End Function
-
     End Class
 
 End Namespace

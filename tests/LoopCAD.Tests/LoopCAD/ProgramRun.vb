@@ -60,6 +60,11 @@ Namespace LoopCAD
             End Try
         End Sub
 
+        ''' <summary>The controls inside parent, at every depth.</summary>
+        Public Function AllControls(parent As Control) As IEnumerable(Of Control)
+            Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+        End Function
+
         ''' <summary>
         ''' Draws a room as the user does: the floor plan step shown, its Floorplan palette's Draw
         ''' Room clicked (in host, a shown window: a hidden button takes no click), four corners and

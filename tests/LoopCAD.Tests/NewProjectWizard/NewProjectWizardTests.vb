@@ -50,7 +50,7 @@ Namespace NewProjectWizard
                 Dim page = wizard.SelectedPage
                 seen.Add(page)
                 Assert.True(seen.Count < 20, "the wizard does not end")
-                For Each field In Descendants(page).Where(Function(c) c.Visible AndAlso (TypeOf c Is TextBoxBase OrElse TypeOf c Is ComboBox OrElse TypeOf c Is UpDownBase OrElse TypeOf c Is ButtonBase))
+                For Each field In AllControls(page).Where(Function(c) c.Visible AndAlso (TypeOf c Is TextBoxBase OrElse TypeOf c Is ComboBox OrElse TypeOf c Is UpDownBase OrElse TypeOf c Is ButtonBase))
                     AssertShownWhole(field, wizard)
                 Next
                 If onPage IsNot Nothing Then onPage(page)
@@ -62,7 +62,7 @@ Namespace NewProjectWizard
         End Function
 
         Private Shared Sub ClickButton(wizard As Wizard, text As String)
-            Dim button = Descendants(wizard).OfType(Of Button)().Single(Function(b) b.Text = text)
+            Dim button = AllControls(wizard).OfType(Of Button)().Single(Function(b) b.Text = text)
             AssertShownWhole(button, wizard)
             button.PerformClick()
         End Sub
@@ -74,15 +74,6 @@ Namespace NewProjectWizard
 
         Private Shared Function Find(Of T As Control)(page As Control, name As String) As T
             Return DirectCast(page.Controls.Find(name, True).Single(), T)
-        End Function
-
-        Private Shared Iterator Function Descendants(c As Control) As IEnumerable(Of Control)
-            For Each child As Control In c.Controls
-                Yield child
-                For Each d In Descendants(child)
-                    Yield d
-                Next
-            Next
         End Function
 
         ''' <summary>c lies whole inside each of its parents up to the wizard's window.</summary>
@@ -104,7 +95,7 @@ Namespace NewProjectWizard
         Private Shared Function ChooseMethod(methodID As String) As Action(Of WizardPage)
             Return Sub(page)
                        If page.PageTitle <> "Heating && Cooling" Then Return
-                       Click(Descendants(page).OfType(Of Controls.CheckBoxX)().Single(Function(b) Object.Equals(b.Tag, methodID)))
+                       Click(AllControls(page).OfType(Of Controls.CheckBoxX)().Single(Function(b) Object.Equals(b.Tag, methodID)))
                    End Sub
         End Function
 

@@ -216,10 +216,6 @@ Namespace OpenedViews
                 End Sub)
         End Sub
 
-        Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-            Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-        End Function
-
     End Class
 
 End Namespace

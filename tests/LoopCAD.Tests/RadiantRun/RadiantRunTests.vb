@@ -263,14 +263,7 @@ Namespace RadiantRun
                         Dim before = room.HeatLoss.RawValue
                         Dim settingsStep = form.Views.OfType(Of SettingsStep)().Single()
                         Assert.True(form.ShowView(settingsStep))
-                        Dim all As New List(Of Control)
-                        Dim walk As Action(Of Control) = Sub(c)
-                                                             all.Add(c)
-                                                             For Each child As Control In c.Controls
-                                                                 walk(child)
-                                                             Next
-                                                         End Sub
-                        walk(settingsStep.Control)
+                        Dim all = AllControls(settingsStep.Control).ToList()
                         Dim box = all.OfType(Of Belderio.UI.MeasureInputTextBox)().First(Function(b) b.Name = "TextBoxRoomTempAboveGradeHeating")
                         box.Controls.OfType(Of TextBox)().First().Text = "75"
                         Assert.True(box.CommitEntry())
@@ -316,14 +309,7 @@ Namespace RadiantRun
                         dialog.Show()
                         dialog.MultiSpacing.Area1 = 60 * UnitArea.Feet2
                         dialog.MultiSpacing.Spacing2 = 6 * UnitLength.Inches
-                        Dim all As New List(Of Control)
-                        Dim walk As Action(Of Control) = Sub(c)
-                                                             all.Add(c)
-                                                             For Each child As Control In c.Controls
-                                                                 walk(child)
-                                                             Next
-                                                         End Sub
-                        walk(dialog)
+                        Dim all = AllControls(dialog).ToList()
                         Dim texts = all.OfType(Of Belderio.UI.MeasureLabel)().Select(Function(l) l.Text).ToList()
                         Assert.True(texts.Contains("60 ft") AndAlso texts.Contains("80 ft"), String.Join(" | ", texts))
                     End Using

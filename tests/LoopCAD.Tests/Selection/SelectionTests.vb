@@ -38,8 +38,11 @@ Namespace Selection
             Return items.OfType(Of CommandMenuItem)().Select(Function(i) i.Command.Text).ToList()
         End Function
 
-        Private Shared Function GetAllControls(parent As Control) As IEnumerable(Of Control)
-            Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(GetAllControls(c)))
+        ' The program's Circuits step (not a step derived from it), shown.
+        Private Shared Function ShowCircuitStep(form As Desktop) As CircuitStep
+            Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+            Assert.True(form.ShowView(circuitStep))
+            Return circuitStep
         End Function
 
         Private Shared Function Item(items As MenuItemCollection, text As String) As ICommand
@@ -98,8 +101,7 @@ Namespace Selection
         Public Sub A_clicked_manifold_starts_its_editor_and_popup()
             WithTwoRooms(
                 Sub(form, floorplanStep, doc)
-                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
-                    Assert.True(form.ShowView(circuitStep))
+                    Dim circuitStep = ShowCircuitStep(form)
                     circuitStep.StartDrawingOperation(New DragEntityBase(New ManifoldEditor(New Manifold), Nothing))
                     circuitStep.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, 120, 100)
                     Click(circuitStep, 120, 100)
@@ -120,7 +122,7 @@ Namespace Selection
                                 Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of EntityPropertiesDialog)().FirstOrDefault(Function(d) d.Visible)
                                 If dialog Is Nothing Then Return
                                 timer.Stop()
-                                shown = GetAllControls(dialog).OfType(Of ManifoldQuickDesignControl)().FirstOrDefault()
+                                shown = AllControls(dialog).OfType(Of ManifoldQuickDesignControl)().FirstOrDefault()
                                 onSupplyReturnPage = shown IsNot Nothing AndAlso shown.TabControl1.SelectedTab Is shown.SupplyReturnPage
                                 dialog.DialogResult = DialogResult.OK
                             End Sub
@@ -145,8 +147,7 @@ Namespace Selection
                 Sub(form, floorplanStep, doc)
                     Dim circuit As New Circuit({New Belderio.CAD.Geometry.PointG(20, 20), New Belderio.CAD.Geometry.PointG(200, 20), New Belderio.CAD.Geometry.PointG(200, 40), New Belderio.CAD.Geometry.PointG(20, 40)})
                     doc.CurrentFloorplan.Entities.Add(circuit)
-                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
-                    Assert.True(form.ShowView(circuitStep))
+                    Dim circuitStep = ShowCircuitStep(form)
                     Click(circuitStep, 100, 21)
                     Dim segment = Assert.IsType(Of CircuitVector)(Assert.Single(App.AW.SelectedEntities))
                     Assert.Same(circuit, segment.Circuit)
@@ -182,8 +183,7 @@ Namespace Selection
         Public Sub A_clicked_circuit_entry_is_connected_and_its_leaders_moved_from_its_popup()
             WithTwoRooms(
                 Sub(form, floorplanStep, doc)
-                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
-                    Assert.True(form.ShowView(circuitStep))
+                    Dim circuitStep = ShowCircuitStep(form)
                     Place(circuitStep, New ManifoldEditor(New Manifold), 120, 100)
                     Place(circuitStep, New RoomEntryEditor(New CircuitEntry), 300, 120)
                     Click(circuitStep, 600, 600)
@@ -241,8 +241,7 @@ Namespace Selection
         Public Sub Clicked_sources_and_pipes_start_their_editors()
             WithTwoRooms(
                 Sub(form, floorplanStep, doc)
-                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
-                    Assert.True(form.ShowView(circuitStep))
+                    Dim circuitStep = ShowCircuitStep(form)
                     Place(circuitStep, New WaterSourceEditor(New HydronicSource), 100, 300)
                     Dim source = doc.CurrentFloorplan.Entities.OfType(Of WaterSource)().Single()
                     Assert.Equal(300.0, source.Point.Y, 6)
@@ -275,7 +274,7 @@ Namespace Selection
                         Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of EntityPropertiesDialog)().FirstOrDefault(Function(d) d.Visible)
                         If dialog Is Nothing Then Return
                         timer.Stop()
-                        shown = GetAllControls(dialog).OfType(Of T)().FirstOrDefault()
+                        shown = AllControls(dialog).OfType(Of T)().FirstOrDefault()
                         If shown IsNot Nothing Then edit(shown)
                         dialog.DialogResult = DialogResult.OK
                     End Sub
@@ -295,8 +294,7 @@ Namespace Selection
         Public Sub A_drawn_supply_return_pipe_shows_its_property_control()
             WithTwoRooms(
                 Sub(form, floorplanStep, doc)
-                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
-                    Assert.True(form.ShowView(circuitStep))
+                    Dim circuitStep = ShowCircuitStep(form)
                     Place(circuitStep, New ManifoldEditor(New Manifold), 120, 100)
                     Dim palette = circuitStep.ToolPalettes.OfType(Of SupplyReturnToolsPalette)().Single()
                     palette.PipeToolContainer.SubItems(0).RaiseClick()
@@ -331,8 +329,7 @@ Namespace Selection
         Public Sub A_placed_building_source_shows_its_property_control()
             WithTwoRooms(
                 Sub(form, floorplanStep, doc)
-                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
-                    Assert.True(form.ShowView(circuitStep))
+                    Dim circuitStep = ShowCircuitStep(form)
                     circuitStep.ToolPalettes.OfType(Of SupplyReturnToolsPalette)().Single().AddSourceButton.RaiseClick()
                     circuitStep.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, 100, 300)
                     Click(circuitStep, 100, 300)

@@ -142,10 +142,6 @@ Namespace SettingsState
                 End Sub)
         End Sub
 
-        Private Shared Function AllControls(parent As Control) As IEnumerable(Of Control)
-            Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-        End Function
-
         <Fact>
         Public Sub Radiant_cooling_options_applied_keep_a_duct_system_added_and_the_calculations_switched_off_since_they_were_read()
             WithStartedProgram(Of NoSaveDesktop)(
