@@ -1,4 +1,6 @@
 Imports Belderio.CAD.Geometry
+Imports Belderio.CAD.Rendering
+Imports Belderio.CAD.Rendering.Entities2D
 Imports Belderio.Units
 
 Namespace Belderio.CAD.Document.DrawingEntities
@@ -38,6 +40,20 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 End Select
             End Get
         End Property
+
+        ''' <summary>Half the length and half the width of an inline fitting's symbol, in world units.</summary>
+        Public Const FittingSymbolSize As Double = 4
+
+        ''' <summary>Draws the path and, at each inline fitting's distance along it (a valve put there with Add Valve), a valve's bow tie across it.</summary>
+        Public Overrides Sub DoRender2D(ByVal renderList As EntityList2D, Optional ByVal context As EntityRenderingContext = EntityRenderingContext.Normal)
+            MyBase.DoRender2D(renderList, context)
+            If Path Is Nothing Then Return
+            For Each f In InlineFittings
+                Dim d = f.Position.ConvertTo(UnitLength.Inches)
+                renderList.Add(New CADPolygon(ToPointsF({Path.PerpendicularPointAt(d - FittingSymbolSize, FittingSymbolSize), Path.PerpendicularPointAt(d - FittingSymbolSize, -FittingSymbolSize),
+                                                         Path.PerpendicularPointAt(d + FittingSymbolSize, FittingSymbolSize), Path.PerpendicularPointAt(d + FittingSymbolSize, -FittingSymbolSize)})))
+            Next
+        End Sub
 
         ''' <summary>The pipe's whole head loss: along the pipe plus through its fittings.</summary>
         Public ReadOnly Property TotalHeadloss As Measure(Of UnitPressure)
