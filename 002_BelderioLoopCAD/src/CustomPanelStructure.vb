@@ -27,6 +27,10 @@ Public Class CustomPanelStructure
         Public Property Conductivity As Double?
         ''' <summary>For the tubing layer: the tubes' offset from its face, inches.</summary>
         Public Property TubeOffsetInches As Double?
+        ''' <summary>For the tubing layer: the face the offset is measured from (fromTop ...).</summary>
+        Public Property TubeOffsetFrom As String
+        ''' <summary>For the tubing layer: the tube spacing, inches.</summary>
+        Public Property SpacingInches As Double?
     End Class
 #End Region
 
@@ -56,6 +60,8 @@ Public Class CustomPanelStructure
                     Dim t = DirectCast(l, TubingLayer)
                     material = t.Material
                     If t.TubeOffset IsNot Nothing Then item.TubeOffsetInches = t.TubeOffset.ConvertTo(UnitLength.Inches)
+                    item.TubeOffsetFrom = t.TubeOffSetMode.ToString()
+                    If t.Spacing IsNot Nothing Then item.SpacingInches = t.Spacing.ConvertTo(UnitLength.Inches)
                 ElseIf TypeOf l Is BuildingLayerMaterial Then
                     material = DirectCast(l, BuildingLayerMaterial).Material
                 End If

@@ -33,6 +33,22 @@ Namespace CommandSites
             Assert.IsType(Of IO.DirectoryNotFoundException)(failure.InnerException)
         End Sub
 
+        <Fact>
+        Public Sub An_exported_panel_structure_imports_as_the_same_structure()
+            ' Export Panel Structures writes each custom structure's JSON; Import Panel Structures reads it back.
+            Dim panel = Belderio.Radiant.GenericMaterials.LoopCADData.Instance.PanelStructures.First(Function(p) p.ID = "STAPLE_UP")
+            Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".txt")
+            IO.File.WriteAllText(path, Newtonsoft.Json.JsonConvert.SerializeObject(New Belderio.LoopCAD.CustomPanelStructure(panel), Newtonsoft.Json.Formatting.Indented, New Newtonsoft.Json.JsonSerializerSettings With {.NullValueHandling = Newtonsoft.Json.NullValueHandling.Ignore}))
+            Try
+                Dim imported As New Belderio.Radiant.RadiantPanelStructure
+                Assert.Equal(String.Empty, imported.LoadFromFile(path))
+                Assert.True(imported.IsEqualTo(panel))
+                Assert.True(imported.IsCustom)
+            Finally
+                IO.File.Delete(path)
+            End Try
+        End Sub
+
     End Class
 
 End Namespace

@@ -221,13 +221,14 @@ Namespace Belderio.Radiant
         End Function
 
         ''' <summary>
-        ''' Reads the structure from a file holding one PanelStructure element (the catalogue's
-        ''' form) and marks it custom. Returns an empty string, or the reason the file could not
-        ''' be read.
+        ''' Reads the structure from a file holding its export form (the JSON that the export of
+        ''' custom panel structures writes) or one PanelStructure element (the catalogue's form)
+        ''' and marks it custom. Returns an empty string, or the reason the file could not be read.
         ''' </summary>
         Public Function LoadFromFile(ByVal path As String) As String
             Try
-                Dim read As RadiantPanelStructure = GenericMaterials.LoopCADData.ReadPanelStructure(XElement.Load(path))
+                Dim text As String = IO.File.ReadAllText(path)
+                Dim read As RadiantPanelStructure = If(text.TrimStart().StartsWith("{"), ReadExportForm(text), GenericMaterials.LoopCADData.ReadPanelStructure(XElement.Parse(text)))
                 ID = read.ID
                 Name = read.Name
                 Category = read.Category
@@ -236,11 +237,55 @@ Namespace Belderio.Radiant
                 PanelType = read.PanelType
                 MaxSpacingForWaterTempCalculation = read.MaxSpacingForWaterTempCalculation
                 PanelAssembly = read.PanelAssembly
+                CompatibleTubeTypeIDs = read.CompatibleTubeTypeIDs
+                Notes = read.Notes
                 IsCustom = True
                 Return String.Empty
             Catch ex As Exception
                 Return "The panel structure file '" & path & "' could not be read: " & ex.Message & vbCrLf
             End Try
+        End Function
+
+        ' The structure in its export form: JSON with its identity, type, tube types, notes and
+        ' layers (top first, lengths in inches, resistances and conductivities in SI).
+        Private Shared Function ReadExportForm(ByVal json As String) As RadiantPanelStructure
+            Dim j As XElement
+            Using reader = Runtime.Serialization.Json.JsonReaderWriterFactory.CreateJsonReader(Text.Encoding.UTF8.GetBytes(json), Xml.XmlDictionaryReaderQuotas.Max)
+                j = XElement.Load(reader)
+            End Using
+            Dim p As New RadiantPanelStructure With {
+                .ID = j.<ID>.Value, .Name = j.<Name>.Value, .Category = j.<Category>.Value, .Description = j.<Description>.Value,
+                .AttachmentMethod = j.<AttachmentMethod>.Value, .Notes = If(j.<Notes>.Value, String.Empty),
+                .PanelType = CType([Enum].Parse(GetType(RadiantPanelType), j.<PanelType>.Value), RadiantPanelType),
+                .CompatibleTubeTypeIDs = j.<CompatibleTubeTypeIDs>.<item>.Select(Function(i) i.Value).ToList()}
+            If j.<MaxSpacingInches>.Value IsNot Nothing Then p.MaxSpacingForWaterTempCalculation = Number(j.<MaxSpacingInches>.Value) * UnitLength.Inches
+            p.PanelAssembly.Name = p.Name
+            p.PanelAssembly.StructureType = StructureConstructionTypes.Radiant
+            For Each l As XElement In j.<Layers>.<item>
+                Dim thickness = Number(l.<ThicknessInches>.Value) * UnitLength.Inches
+                Dim material = If(l.<Material>.Value Is Nothing, Nothing, New BuildingMaterial(l.<Material>.Value, Number(l.<Conductivity>.Value) * UnitThermalConductivity.k_SI))
+                Dim layer As BuildingLayer
+                Select Case l.<LayerType>.Value
+                    Case "TubingLayer"
+                        Dim tubing As New TubingLayer With {.Material = material, .TubeOffset = Number(l.<TubeOffsetInches>.Value) * UnitLength.Inches, .AllowEditThickness = True, .AllowEditTubeOffset = True}
+                        If l.<TubeOffsetFrom>.Value IsNot Nothing Then tubing.TubeOffSetMode = CType([Enum].Parse(GetType(TubingLayer.avTubeOffsetLocation), l.<TubeOffsetFrom>.Value), TubingLayer.avTubeOffsetLocation)
+                        If l.<SpacingInches>.Value IsNot Nothing Then tubing.Spacing = Number(l.<SpacingInches>.Value) * UnitLength.Inches
+                        layer = tubing
+                    Case "BuildingLayerMaterial"
+                        layer = New BuildingLayerMaterial(material, thickness)
+                    Case Else
+                        layer = New BuildingLayerSimple(l.<Name>.Value, thickness, Number(l.<RSI>.Value) * UnitRValue.RSI)
+                End Select
+                layer.Name = l.<Name>.Value
+                layer.Thickness = thickness
+                p.PanelAssembly.Layers.Add(layer)
+            Next
+            Return p
+        End Function
+
+        ' A number of the export form (0 where the form leaves it out).
+        Private Shared Function Number(ByVal text As String) As Double
+            Return If(text Is Nothing, 0, Double.Parse(text, Globalization.CultureInfo.InvariantCulture))
         End Function
 
         ''' <summary>
