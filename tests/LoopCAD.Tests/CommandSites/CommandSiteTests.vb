@@ -98,6 +98,26 @@ Namespace CommandSites
         End Sub
 
         <Fact>
+        Public Sub The_radiant_heating_calculator_computes_from_values_typed_in_the_programs_units()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using calculator As New RadiantHeatingCalculationDialog
+                        calculator.Init()
+                        Dim inputs = ComponentModel.TypeDescriptor.GetProperties(calculator.Inputs)
+                        calculator.Calculate()
+                        Dim before = calculator.Outputs.HeatingLoad
+                        inputs("HeatingSupplyTemp").SetValue(calculator.Inputs, "120")
+                        inputs("Area").SetValue(calculator.Inputs, "500")
+                        Assert.Equal("120 °F", inputs("HeatingSupplyTemp").GetValue(calculator.Inputs))
+                        Assert.Equal(500, calculator.Inputs.Area.ConvertTo(Belderio.Units.UnitArea.Feet2), 6)
+                        calculator.Calculate()
+                        Assert.NotEqual(before.Value, calculator.Outputs.HeatingLoad.Value)
+                        Assert.EndsWith("Btu/h", CStr(ComponentModel.TypeDescriptor.GetProperties(calculator.Outputs)("HeatingLoad").GetValue(calculator.Outputs)))
+                    End Using
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub The_Tools_File_and_Advanced_menus_hold_the_project_tools()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)

@@ -1,4 +1,5 @@
 Imports System.ComponentModel
+Imports Belderio.Units
 
 Namespace Dialogs.RadiantPanelCalculator
 
@@ -28,10 +29,12 @@ Namespace Dialogs.RadiantPanelCalculator
             MinimizeBox = False
             MaximizeBox = False
             ShowInTaskbar = False
-            Dim split As New SplitContainer With {.Dock = DockStyle.Fill, .SplitterDistance = 380}
+            Dim split As New SplitContainer With {.Dock = DockStyle.Fill}
             split.Panel1.Controls.Add(m_InputGrid)
             split.Panel2.Controls.Add(m_OutputGrid)
             Controls.Add(split)
+            ' Set once the split has the form's width (a new split is narrower than 380).
+            split.SplitterDistance = 380
             Controls.Add(m_Messages)
             Controls.Add(m_CalculateButton)
             Controls.Add(m_CloseButton)
@@ -56,6 +59,8 @@ Namespace Dialogs.RadiantPanelCalculator
         Public Overridable Sub Init()
             m_Inputs = New RadiantPanelCalculatorInputView(LoopCADAddOnBase.Instance.IsRadiantCoolingAvailable)
             m_Outputs.ClearValues()
+            TypeDescriptor.AddProvider(New MeasureTextProvider(m_Inputs), m_Inputs)
+            TypeDescriptor.AddProvider(New MeasureTextProvider(m_Outputs), m_Outputs)
             m_InputGrid.SelectedObject = m_Inputs
             m_OutputGrid.SelectedObject = m_Outputs
             m_Messages.Text = String.Empty
@@ -82,6 +87,111 @@ Namespace Dialogs.RadiantPanelCalculator
         Private Sub m_CalculateButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles m_CalculateButton.Click
             Calculate()
         End Sub
+
+#Region "Measures as text"
+        ''' <summary>
+        ''' The template a measure property is shown and typed in: the program's units for its
+        ''' kind (spacings in the short length unit), or Nothing for a property that is no measure.
+        ''' </summary>
+        Private Shared Function MeasureTemplate(ByVal p As PropertyDescriptor) As Object
+            Dim templates = CAD.Application.App.AW.MeasureDisplayTemplates
+            Select Case p.PropertyType
+                Case GetType(Measure(Of UnitArea)) : Return templates.AreaTemplate
+                Case GetType(Measure(Of UnitTemperature)) : Return templates.TemperatureTemplate
+                Case GetType(Measure(Of UnitTemperatureDiff)) : Return templates.TemperatureDiffTemplate
+                Case GetType(Measure(Of UnitLength)) : Return If(p.Name.Contains("Spacing"), templates.ShortLengthTemplate, templates.LongLengthTemplate)
+                Case GetType(Measure(Of UnitPower)) : Return templates.HeatlossTemplate
+                Case GetType(Measure(Of UnitPowerFlux)) : Return templates.UnitHeatLossTemplate
+                Case GetType(Measure(Of UnitPressure)) : Return templates.PressureTemplate
+                Case GetType(Measure(Of UnitVolumetricFlowRate)) : Return LoopCADAddOnBase.MeasureInputTemplates.CircuitFlowTemplate
+            End Select
+            Return Nothing
+        End Function
+
+        ''' <summary>Gives one object's measure properties as text properties in a property grid.</summary>
+        Private Class MeasureTextProvider
+            Inherits TypeDescriptionProvider
+
+            Public Sub New(ByVal instance As Object)
+                MyBase.New(TypeDescriptor.GetProvider(instance))
+            End Sub
+
+            Public Overrides Function GetTypeDescriptor(ByVal objectType As Type, ByVal instance As Object) As ICustomTypeDescriptor
+                Return New MeasureTextTypeDescriptor(MyBase.GetTypeDescriptor(objectType, instance))
+            End Function
+        End Class
+
+        Private Class MeasureTextTypeDescriptor
+            Inherits CustomTypeDescriptor
+
+            Public Sub New(ByVal parent As ICustomTypeDescriptor)
+                MyBase.New(parent)
+            End Sub
+
+            Public Overrides Function GetProperties() As PropertyDescriptorCollection
+                Return GetProperties(Nothing)
+            End Function
+
+            Public Overrides Function GetProperties(ByVal attributes As Attribute()) As PropertyDescriptorCollection
+                Return New PropertyDescriptorCollection(MyBase.GetProperties(attributes).Cast(Of PropertyDescriptor)().
+                    Select(Function(p) If(MeasureTemplate(p) Is Nothing, p, New MeasureTextProperty(p))).ToArray())
+            End Function
+        End Class
+
+        ''' <summary>
+        ''' A measure property as text: the value and symbol in the template's unit; typed text is a
+        ''' number in that unit or a number and a unit of the kind (other text leaves the value as it was).
+        ''' </summary>
+        Private Class MeasureTextProperty
+            Inherits PropertyDescriptor
+
+            Private ReadOnly m_Measure As PropertyDescriptor
+
+            Public Sub New(ByVal measure As PropertyDescriptor)
+                MyBase.New(measure)
+                m_Measure = measure
+            End Sub
+
+            Public Overrides ReadOnly Property ComponentType As Type
+                Get
+                    Return m_Measure.ComponentType
+                End Get
+            End Property
+
+            Public Overrides ReadOnly Property IsReadOnly As Boolean
+                Get
+                    Return m_Measure.IsReadOnly
+                End Get
+            End Property
+
+            Public Overrides ReadOnly Property PropertyType As Type
+                Get
+                    Return GetType(String)
+                End Get
+            End Property
+
+            Public Overrides Function GetValue(ByVal component As Object) As Object
+                Dim value = m_Measure.GetValue(component)
+                If value Is Nothing Then Return String.Empty
+                Return MeasureTemplate(m_Measure).ValueUnitsText(value)
+            End Function
+
+            Public Overrides Sub SetValue(ByVal component As Object, ByVal value As Object)
+                m_Measure.SetValue(component, MeasureTemplate(m_Measure).Parse(CStr(value)))
+            End Sub
+
+            Public Overrides Function CanResetValue(ByVal component As Object) As Boolean
+                Return False
+            End Function
+
+            Public Overrides Sub ResetValue(ByVal component As Object)
+            End Sub
+
+            Public Overrides Function ShouldSerializeValue(ByVal component As Object) As Boolean
+                Return False
+            End Function
+        End Class
+#End Region
 
     End Class
 
