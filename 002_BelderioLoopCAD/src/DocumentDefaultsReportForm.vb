@@ -76,7 +76,7 @@ Public Class DocumentDefaultsReportForm
                 Catch
                     Continue For
                 End Try
-                rows.Add(New DefaultsRow With {.Section = s.Key, .Name = p.Name, .Value = ValueText(value)})
+                rows.Add(New DefaultsRow With {.Section = s.Key, .Name = p.Name, .Value = ValueText(value, p.Name)})
             Next
         Next
         Return rows
@@ -88,9 +88,12 @@ Public Class DocumentDefaultsReportForm
         Return u Is GetType(String) OrElse u.IsPrimitive OrElse u.IsEnum OrElse u Is GetType(Decimal) OrElse u Is GetType(Date) OrElse GetType(MeasureBase).IsAssignableFrom(u)
     End Function
 
-    ' A value as the report writes it: enums by their description, yes/no, empty for none.
-    Private Shared Function ValueText(ByVal value As Object) As String
+    ' A value as the report writes it: enums by their description, yes/no, measures in the
+    ' program's units, empty for none.
+    Private Shared Function ValueText(ByVal value As Object, ByVal name As String) As String
         If value Is Nothing Then Return String.Empty
+        Dim template = If(TypeOf value Is MeasureBase, TemplateFor(value.GetType(), name), Nothing)
+        If template IsNot Nothing Then Return template.ValueUnitsText(value)
         If TypeOf value Is [Enum] Then Return Belderio.EnumHelper.EnumHelper.GetDescription(DirectCast(value, [Enum]))
         If TypeOf value Is Boolean Then Return If(CBool(value), "Yes", "No")
         Return value.ToString()

@@ -62,6 +62,8 @@ Namespace Reports
             Dim rows = Belderio.LoopCAD.DocumentDefaultsReportForm.GetRows(New CADDocument)
             Assert.Contains(rows, Function(r) r.Section = "Design Settings" AndAlso r.Name = "DrawingOnly" AndAlso (r.Value = "Yes" OrElse r.Value = "No"))
             Assert.Contains(rows, Function(r) r.Section = "Radiant Design")
+            ' Measures in the program's units, not in SI base units (a room at 294.26 K).
+            Assert.Contains(rows, Function(r) r.Name = "RoomTempAboveGrade" AndAlso (r.Value.EndsWith("°F") OrElse r.Value.EndsWith("°C")))
             Assert.DoesNotContain(rows, Function(r) r.Value Is Nothing)
         End Sub
 

@@ -89,23 +89,9 @@ Namespace Dialogs.RadiantPanelCalculator
         End Sub
 
 #Region "Measures as text"
-        ''' <summary>
-        ''' The template a measure property is shown and typed in: the program's units for its
-        ''' kind (spacings in the short length unit), or Nothing for a property that is no measure.
-        ''' </summary>
+        ' The template a measure property is shown and typed in, or Nothing for no measure.
         Private Shared Function MeasureTemplate(ByVal p As PropertyDescriptor) As Object
-            Dim templates = CAD.Application.App.AW.MeasureDisplayTemplates
-            Select Case p.PropertyType
-                Case GetType(Measure(Of UnitArea)) : Return templates.AreaTemplate
-                Case GetType(Measure(Of UnitTemperature)) : Return templates.TemperatureTemplate
-                Case GetType(Measure(Of UnitTemperatureDiff)) : Return templates.TemperatureDiffTemplate
-                Case GetType(Measure(Of UnitLength)) : Return If(p.Name.Contains("Spacing"), templates.ShortLengthTemplate, templates.LongLengthTemplate)
-                Case GetType(Measure(Of UnitPower)) : Return templates.HeatlossTemplate
-                Case GetType(Measure(Of UnitPowerFlux)) : Return templates.UnitHeatLossTemplate
-                Case GetType(Measure(Of UnitPressure)) : Return templates.PressureTemplate
-                Case GetType(Measure(Of UnitVolumetricFlowRate)) : Return LoopCADAddOnBase.MeasureInputTemplates.CircuitFlowTemplate
-            End Select
-            Return Nothing
+            Return TemplateFor(p.PropertyType, p.Name)
         End Function
 
         ''' <summary>Gives one object's measure properties as text properties in a property grid.</summary>
