@@ -54,17 +54,6 @@ Public Class EditCircuitAreasStep
         m_AdvancedTools.Add(New ReNumberCircuitsCommand)
         m_AdvancedTools.Add(New CircuitDeleteUnconnectedCommand)
         m_AdvancedTools.Add(New ResetPanelsCommand)
-        m_AdvancedTools.Add(New CircuitRefilletAllCommand)
-        m_AdvancedTools.Add(New StraightenCircuitsCommand)
-        m_AdvancedTools.Add(New CountCircuitBendsCommand)
-        m_AdvancedTools.Add(New CountCircuitJoistPenetrationsCommand)
-        m_AdvancedTools.Add(New CopyCircuitsFromOtherFloorplan)
-        m_AdvancedTools.Add(New SplitManifoldCommand)
-        m_AdvancedTools.Add(New ResetManifoldDeltaTCommand)
-        m_AdvancedTools.Add(New ResetLabelPositionCommand)
-        m_AdvancedTools.Add(New ResetAllPropertiesCommand)
-        m_AdvancedTools.Add(New ShowMultiTubeSpacingDialogCommand)
-        m_AdvancedTools.Add(New CircuitMappingDialogCommand)
 
     End Sub
     Public Overrides ReadOnly Property Image As System.Drawing.Image

@@ -203,7 +203,8 @@ Namespace Application
             Dim commands As New CommandCollection From {New CountingCommand, New CountingCommand}
             site.AddCommands(commands)
             site.AddCommand(commands(0))
-            Assert.Equal(3, bar.Items.Count)
+            ' Two commands of one kind under one text show once.
+            Assert.Equal(2, bar.Items.Count)
             site.RemoveCommands(commands)
             site.RemoveItemAndDispose("OPTIONS")
             Assert.Equal(0, bar.Items.Count)

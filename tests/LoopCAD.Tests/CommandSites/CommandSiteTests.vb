@@ -46,6 +46,8 @@ Namespace CommandSites
                         Assert.Contains("Split Manifold", advanced)
                         Assert.Contains("Coil Schedule", advanced)
                         Assert.Contains("Renumber Circuits", advanced, StringComparer.OrdinalIgnoreCase)
+                        ' Edit Circuit Areas adds its base step's commands again; each shows once.
+                        Assert.Equal(advanced.Distinct().Count(), advanced.Count)
                     Next
                     ' The circuit step shows the S/R Tools palette; its Add Valve starts the valve drop in the drawing.
                     Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))

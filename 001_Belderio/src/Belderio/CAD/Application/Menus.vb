@@ -228,9 +228,12 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
-        ''' <summary>Adds a button running command; a command already there is not added twice.</summary>
+        ''' <summary>
+        ''' Adds a button running command; a command already there is not added twice, nor one of its
+        ''' kind under its text (a step that adds its base step's commands again shows them once).
+        ''' </summary>
         Public Sub AddCommand(ByVal command As ICommand)
-            If m_Commands.ContainsKey(command) Then Exit Sub
+            If m_Commands.Keys.Any(Function(c) c Is command OrElse (c.GetType() Is command.GetType() AndAlso c.Text = command.Text)) Then Exit Sub
             Dim item As BaseItem = New CommandMenuItem(command).Control
             m_Commands.Add(command, item)
             If m_InsertBefore IsNot Nothing Then m_Items.Insert(m_Items.IndexOf(m_InsertBefore), item) Else m_Items.Add(item)
