@@ -210,7 +210,9 @@ Public Class CircuitMappingDialog
 
             ' Columns are generated from CoilStockListItem's public properties, and the column
             ' names used below must match them.
-            Me.TubeTypesGridView.DataSource = m_coilStockList
+            ' Through a BindingSource: Mono's grid leaves the Allow and Preferred checkboxes read-only
+            ' on a plain list.
+            Me.TubeTypesGridView.DataSource = New BindingSource(m_coilStockList, Nothing)
             Me.TubeTypesGridView.AllowUserToAddRows = False
             Me.TubeTypesGridView.AllowUserToDeleteRows = False
 
