@@ -64,18 +64,18 @@ Public Class CSA2012SlabWholeCommand
             Dim hcSlab = hcFloorplan.Rooms(0).SlabFloor.SlabSettings
             For Each hcSpace In hcFloorplan.Rooms
                 Dim doSlabRoom = CType(hcSpace.SourceObject, Belderio.CAD.Document.DrawingEntities.Room)
-                ' Rooms without a basement floor add nothing to the area, the exposed length or
+                ' Rooms without a slab floor add nothing to the area, the exposed length or
                 ' the averages.
-                If hcSpace.BasementFloor IsNot Nothing Then
-                    totalArea += hcSpace.BasementFloor.Area
-                    totalExposedLength += hcSpace.BasementFloor.ExposedLength
+                If hcSpace.SlabFloor IsNot Nothing Then
+                    totalArea += hcSpace.SlabFloor.Area
+                    totalExposedLength += hcSpace.SlabFloor.ExposedLength
                     ' Area-weighted sums in Kelvin, divided by the total area below. Example: 20
                     ' m² at 300 K and 10 m² at 303 K give 9030 / 30 = 301 K.
-                    aveSlabTemp += hcSpace.BasementFloor.Area.ConvertTo(UnitArea.Meters2) * hcSpace.BasementFloor.SlabTemperature.ConvertTo(UnitTemperature.Kelvin)
-                    aveSpaceTemp += hcSpace.BasementFloor.Area.ConvertTo(UnitArea.Meters2) * hcSpace.HeatingDesignTemperature.ConvertTo(UnitTemperature.Kelvin)
+                    aveSlabTemp += hcSpace.SlabFloor.Area.ConvertTo(UnitArea.Meters2) * hcSpace.SlabFloor.SlabTemperature.ConvertTo(UnitTemperature.Kelvin)
+                    aveSpaceTemp += hcSpace.SlabFloor.Area.ConvertTo(UnitArea.Meters2) * hcSpace.HeatingDesignTemperature.ConvertTo(UnitTemperature.Kelvin)
                 End If
             Next
-            ' If no room has a basement floor, the divisor here is zero.
+            ' If no room has a slab floor, the divisor here is zero.
             Dim averageSlabTemp As Measure(Of UnitTemperature) = aveSlabTemp / totalArea.ConvertTo(UnitArea.Meters2) * UnitTemperature.Kelvin
             Dim averageSpaceTemp As Measure(Of UnitTemperature) = aveSpaceTemp / totalArea.ConvertTo(UnitArea.Meters2) * UnitTemperature.Kelvin
             totalHeatLoss = CSA2012.Basements.CSASlabCalculation.CalculateSlabHeating(designLocation, hcSlab, designLocation.MeanSoilTemp, soilKValue,
