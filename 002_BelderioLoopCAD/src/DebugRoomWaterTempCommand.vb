@@ -23,12 +23,11 @@ Public Class DebugRoomWaterTempCommand : Inherits CommandBase
                 Dim waterTemp As Measure(Of UnitTemperature) = LoopCADAddOnBase.RadiantCalculations.CalculateAverageWaterTemp(oRoom, fluxMeasure)
                 Dim surfaceTemp As Measure(Of UnitTemperature) = LoopCADAddOnBase.RadiantCalculations.CalculateRadiantPanelSurfaceTemperature(fluxMeasure, oRoom.HeatingDesignTemperature)
 
-                fluxMeasure += 0.1 * UnitPowerFlux.Btu_per_Hour_per_ft2
-
                 ' log into a tab delimited string
                 str &= CStr(fluxMeasure.ConvertTo(UnitPowerFlux.Btu_per_Hour_per_ft2)) & vbTab & CStr(waterTemp.ConvertTo(UnitTemperature.Fahernheit)) & _
                 vbTab & _
                 CStr(surfaceTemp.ConvertTo(UnitTemperature.Fahernheit)) & vbNewLine
+                fluxMeasure += 0.1 * UnitPowerFlux.Btu_per_Hour_per_ft2
             End While
             Clipboard.SetText(str)
             MsgBox("Data copied to clipboard")
