@@ -212,7 +212,7 @@ Namespace Belderio.CAD.Geometry
                 Dim outward As PointG = m.OffsetPolar(1.0, e.AngleRadians + If(ccw, -Math.PI / 2, Math.PI / 2))
                 Dim foot As PointG = bounding.PointPerpendicularToPoint(m)
                 Dim onSpan As Boolean = bounding.IsPointOnVector(foot, Math.Max(PointG.Tolerance, bounding.Length * 0.000001))
-                Dim facing As Boolean = onSpan AndAlso outward.DistancePointToPoint(foot) < m.DistancePointToPoint(foot)
+                Dim facing As Boolean = onSpan AndAlso (m.DistancePointToPoint(foot) <= PointG.Tolerance OrElse outward.DistancePointToPoint(foot) < m.DistancePointToPoint(foot))
                 If facing Then
                     If current Is Nothing Then
                         current = New Polyline
