@@ -233,6 +233,29 @@ Namespace RoomHeatLoss
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' Under CSA F280-12 a drawn radiant room on a slab-on-grade plan has its slab at the floor's
+        ''' surface temperature plus the rise through the layers above the tubing, and its panel loses
+        ''' the slab's back loss at that temperature.
+        ''' </summary>
+        <Fact>
+        Public Sub A_CSA_radiant_slab_is_the_surface_temperature_plus_the_rise_above_the_tubing()
+            WithTwoDrawnRooms(
+                Sub(doc, floorplanStep)
+                    doc.CurrentFloorplan.StructureType = Belderio.HeatLoss.FloorplanStructureType.SlabOnGrade
+                    doc.DesignSettings.HeatlossMethodID = CSA2012Heatloss.MethodID
+                    LoopCADAddOnBase.SafeGetHeatlossMethod(CSA2012Heatloss.MethodID).ResetConstructionDefaults(doc)
+                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                    Dim big = doc.CurrentFloorplan.Rooms.OrderBy(Function(r) r.Area.RawValue).Last()
+                    Dim panel = big.FloorRadiantPanel
+                    ' The rise is R × output, e.g. R 0.15 × 15.8 Btu/h·ft² = 2.4 °F.
+                    Dim rise = (big.FloorCovering.Rv + panel.RadiantPanel.PanelStructure.RvAboveTubingLayer).ConvertTo(UnitRValue.R) * panel.Heating_RequiredUnitPanelOutput.ConvertTo(UnitPowerFlux.Btu_per_Hour_per_ft2)
+                    Dim slab = big.Cached_CSARoom.SlabFloor
+                    Assert.Equal(panel.Heating_RequiredSurfaceTemp.ConvertTo(UnitTemperature.Fahernheit) + rise, slab.SlabTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+                    Assert.Equal(slab.HeatedPanelBackLoss.ConvertTo(UnitPower.Btu_per_Hour), panel.Heating_BacklossExterior.ConvertTo(UnitPower.Btu_per_Hour), 6)
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace

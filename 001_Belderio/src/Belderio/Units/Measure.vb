@@ -266,6 +266,12 @@ Namespace Belderio.Units
             Return Make(a.RawValue + b.RawValue, a.Dimension)
         End Operator
 
+        ''' <summary>A temperature difference (or a measure of combined kinds of the temperature dimension) plus a temperature is a temperature.</summary>
+        Public Shared Operator +(ByVal a As Measure(Of TUnit), ByVal b As Measure(Of UnitTemperature)) As Measure(Of UnitTemperature)
+            a.CheckSameDimension(b)
+            Return New Measure(Of UnitTemperature)(a.RawValue + b.RawValue, a.Dimension)
+        End Operator
+
         ''' <summary>Difference.</summary>
         Public Shared Operator -(ByVal a As Measure(Of TUnit), ByVal b As Measure(Of TUnit)) As Measure(Of TUnit)
             a.CheckSameDimension(b)
