@@ -128,8 +128,8 @@ Public Class ManifoldAutoConnectOperation
 
     ''' <summary>
     ''' The order matters. First, circuit entries inside the circle lose their leaders and their
-    ''' circuits are extended. Next, unconnected circuits are gathered and trimmed or deleted.
-    ''' CreateCircuits runs last, on the edited polylines.
+    ''' circuits are extended and joined to the manifold. Next, unconnected circuits are gathered
+    ''' and trimmed or deleted. CreateCircuits runs again last, on the edited polylines.
     ''' </summary>
     Private Sub Connect(ByRef pickCircle As CAD.Geometry.Circle)
         Dim Circuits As EntityCollection = mManifold.Floorplan.Entities.EntitiesByType(GetType(Circuit))
@@ -170,6 +170,7 @@ Public Class ManifoldAutoConnectOperation
                 End If
             End If
         Next
+        mManifold.CreateCircuits()
 
         ' This loop works from the collection read at the top of Connect, not a fresh query.
         For Each c As CADEntity In Circuits

@@ -196,8 +196,9 @@ Namespace LoopLayout
         End Function
 
         ''' <summary>
-        ''' The supply and return points of n circuits on the entry, 2n points evenly along it, in
-        ''' order across the entry; all at the frame's origin without an entry line.
+        ''' The supply and return points of n circuits on the entry, 2n points evenly along it from end
+        ''' to end (as CircuitEntry.GetEntryPoints), in order across the entry; all at the frame's
+        ''' origin without an entry line.
         ''' </summary>
         Friend Shared Function EntryPoints(entry As CircuitEntry, frame As LayoutFrame, n As Integer) As List(Of PointG)
             Dim result As New List(Of PointG)
@@ -206,7 +207,7 @@ Namespace LoopLayout
                 If v Is Nothing Then
                     result.Add(frame.ToWorld(0, 0))
                 Else
-                    Dim f = (i + 0.5) / (2 * n)
+                    Dim f = i / (2 * n - 1)
                     result.Add(New PointG(v.X1 + f * v.DeltaX, v.Y1 + f * v.DeltaY))
                 End If
             Next

@@ -55,6 +55,38 @@ Namespace CircuitDrawing
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' The manifold's Auto Connect with a circle that holds the whole room (its entry of two
+        ''' circuits far from the manifold) joins the entry's circuits to the manifold and keeps their
+        ''' tubing.
+        ''' </summary>
+        <Fact>
+        Public Sub Auto_connect_joins_a_far_entrys_circuits_to_the_manifold()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim input = ShowCircuitStep(form, host)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        Dim manifold As New Manifold("M1", New PointG(0, 60))
+                        fp.Entities.Add(manifold)
+                        With fp.Rooms.Cast(Of Room)().Single().LayoutSettings
+                            .AutoCalculateNumCircuits = False
+                            .NumCircuits = 2
+                        End With
+                        form.StartDrawingOperation(New DragEntityBase(New RoomEntryEditor(New CircuitEntry()), Nothing))
+                        input.MouseMove(MouseButtons.None, 0, 0, 190, 0)
+                        Click(input, 200, 0)
+                        Dim circuits = fp.Circuits.Cast(Of Circuit)().ToList()
+                        Dim tubing = circuits.Sum(Function(c) c.Polyline.Length)
+                        Assert.Equal(2, circuits.Count)
+                        form.StartDrawingOperation(New ManifoldAutoConnectOperation(manifold))
+                        Click(input, 240, 120)
+                        Assert.Equal(circuits, manifold.Circuits.Cast(Of Circuit)().OrderBy(Function(c) circuits.IndexOf(c)))
+                        Assert.True(circuits.Sum(Function(c) c.Polyline.Length) > tubing)
+                    End Using
+                End Sub)
+        End Sub
+
         ''' <summary>Freehand Circuit draws a circuit from clicks, ended on a manifold.</summary>
         <Fact>
         Public Sub Freehand_circuit_draws_a_circuit_from_clicks()

@@ -99,13 +99,15 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>How many circuits enter through this entry.</summary>
+        ''' <summary>How many circuits enter through this entry: its room's layout settings' number when it has a room.</summary>
         Public Property NumCircuits As Integer
             Get
+                If LayoutSettings IsNot Nothing Then Return LayoutSettings.NumCircuits
                 Return m_NumCircuits
             End Get
             Set(value As Integer)
                 m_NumCircuits = value
+                If LayoutSettings IsNot Nothing Then LayoutSettings.NumCircuits = value
             End Set
         End Property
 
@@ -214,14 +216,15 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>
         ''' The points where the circuits enter: supply and return of each circuit, spaced evenly along
-        ''' the entry line (2 x NumCircuits points, the first and last at the line's ends' quarter spacing).
+        ''' the entry line (2 x NumCircuits points, the first and last at the line's ends, where laying
+        ''' the circuits out puts the line again).
         ''' </summary>
         Public Function GetEntryPoints() As PointCollection
             Dim result As New PointCollection
-            If m_Vector Is Nothing OrElse m_NumCircuits <= 0 Then Return result
-            Dim n = 2 * m_NumCircuits
+            If m_Vector Is Nothing OrElse NumCircuits <= 0 Then Return result
+            Dim n = 2 * NumCircuits
             For i = 0 To n - 1
-                Dim t = (i + 0.5) / n
+                Dim t = i / (n - 1)
                 result.Add(New PointG(m_Vector.X1 + t * m_Vector.DeltaX, m_Vector.Y1 + t * m_Vector.DeltaY))
             Next
             Return result
