@@ -100,6 +100,22 @@ Namespace CommandSites
         End Sub
 
         <Fact>
+        Public Sub Tools_Convert_Radiant_To_Snow_Melt_leaves_the_drawing_step_it_drops_for_the_projects_first_step()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Using host As New Form
+                        Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
+                        Dim convert = form.MenuSites.ToolsMenu.Items.Cast(Of DevComponents.DotNetBar.BaseItem)().Single(Function(i) i.Text = "Convert Radiant To Snow Melt")
+                        convert.RaiseClick()
+                        ' A snow melt project lists no Draw Floorplan step: Project Settings shows (it stayed shown).
+                        Assert.False(floorplanStep.IsVisible)
+                        Assert.IsType(Of SettingsStep)(form.CurrentView)
+                    End Using
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub The_radiant_heating_calculator_computes_from_values_typed_in_the_programs_units()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)

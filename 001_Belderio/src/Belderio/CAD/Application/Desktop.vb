@@ -414,6 +414,8 @@ Namespace Belderio.CAD.Application
         ''' </summary>
         Public Overridable Sub UpdateUI()
             If m_UpdateUIDepth > 0 Then Exit Sub
+            ' A step that leaves the list (the project's kind changed) gives way to the project's first step.
+            If m_CurrentView IsNot Nothing AndAlso Not m_CurrentView.IsVisible AndAlso ShowView(FirstProjectView()) Then Exit Sub
             ' The step list shows while a project is open (the start page shows without it).
             Me.NavigationBar.Visible = App.AW.CurrentDocument IsNot Nothing
             UpdateEditMenu()
