@@ -227,8 +227,16 @@ Namespace DevComponents.DotNetBar
                 Return m_Visible
             End Get
             Set(value As Boolean)
+                Dim changed = value <> m_Visible
                 m_Visible = value
                 UpdateViews()
+                ' Mono's ToolStrip leaves an item that comes back from its overflow at its place there
+                ' (over the first item) until the next layout: the strips lay out once more.
+                If changed Then
+                    For Each v In m_Views
+                        If v.Owner IsNot Nothing Then v.Owner.PerformLayout()
+                    Next
+                End If
             End Set
         End Property
 
