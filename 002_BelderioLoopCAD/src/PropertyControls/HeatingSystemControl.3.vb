@@ -562,6 +562,7 @@ Partial Public Class HeatingSystemControl
                     hlm.ValidateSettings(App.AW.CurrentDocument)
                     App.AW.CurrentDocument.CommitTransactionNoEvents()
                     App.AW.UpdateDocumentDesign()
+                    If App.AW.MainForm IsNot Nothing Then App.AW.MainForm.CurrentView.RefreshView()
 
                 End If
 

@@ -243,6 +243,22 @@ Namespace SettingsState
             End Using
         End Sub
 
+        <Fact>
+        Public Sub A_heat_loss_method_clicked_on_Design_Settings_is_the_projects_after_the_step_is_left()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    form.Show()
+                    Dim ashrae = AllControls(form.CurrentView.Control).OfType(Of DevComponents.DotNetBar.Controls.CheckBoxX)().Single(Function(c) c.Text = "ASHRAE Fundamentals")
+                    Assert.NotEqual(CStr(ashrae.Tag), aw.CurrentDocument.DesignSettings.HeatlossMethodID)
+                    ' The other tabs read the project before the click; leaving the step applies them.
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ashrae, {EventArgs.Empty})
+                    Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
+                    Assert.Equal(CStr(ashrae.Tag), aw.CurrentDocument.DesignSettings.HeatlossMethodID)
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
