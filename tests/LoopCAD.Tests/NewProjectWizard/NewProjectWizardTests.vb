@@ -18,25 +18,9 @@ Namespace NewProjectWizard
         ''' drives it. Returns File > New's answer.
         ''' </summary>
         Private Shared Function FileNew(form As Desktop, walk As Action(Of Wizard)) As Boolean
-            Dim failure As Exception = Nothing
-            Using timer As New Timer With {.Interval = 50}
-                AddHandler timer.Tick,
-                    Sub()
-                        Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of NewProjectDialog)().FirstOrDefault(Function(d) d.Visible)
-                        If dialog Is Nothing Then Return
-                        timer.Stop()
-                        Try
-                            walk(dialog.Controls.OfType(Of Wizard)().Single())
-                        Catch ex As Exception
-                            failure = ex
-                        End Try
-                        If dialog.Visible Then dialog.Close()
-                    End Sub
-                timer.Start()
-                Dim answer = form.NewDocument()
-                If failure IsNot Nothing Then Throw New Xunit.Sdk.XunitException(failure.ToString())
-                Return answer
-            End Using
+            Dim answer As Boolean
+            WhenShown(Of NewProjectDialog)(Sub() answer = form.NewDocument(), Sub(dialog) walk(dialog.Controls.OfType(Of Wizard)().Single()))
+            Return answer
         End Function
 
         ''' <summary>

@@ -34,32 +34,6 @@ Namespace OpenedViews
     <Collection("Workspace")>
     Public Class OpenedViewsTests
 
-        ' Runs open, which shows a modal window; once a window of type T shows, act runs on it and
-        ' the window is closed. Fails when no such window showed.
-        Private Shared Sub WhenShown(Of T As Form)(open As Action, act As Action(Of T))
-            Dim shown As T = Nothing
-            Dim fault As Exception = Nothing
-            Using timer As New System.Windows.Forms.Timer With {.Interval = 50}
-                AddHandler timer.Tick,
-                    Sub()
-                        Dim window = System.Windows.Forms.Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-                        If window Is Nothing Then Return
-                        timer.Stop()
-                        shown = window
-                        Try
-                            act(window)
-                        Catch ex As Exception
-                            fault = ex
-                        End Try
-                        If window.Visible AndAlso window.DialogResult = DialogResult.None Then window.Close()
-                    End Sub
-                timer.Start()
-                open()
-            End Using
-            If fault IsNot Nothing Then Throw New Exception("In " & GetType(T).Name, fault)
-            Assert.NotNull(shown)
-        End Sub
-
         <Fact>
         Public Sub The_data_views_show_their_data_and_Manifold_Design_changes_a_manifolds_fluid()
             WithStartedProgram(Of NoSaveDesktop)(

@@ -116,19 +116,13 @@ Namespace Selection
                     ' shows the manifold's property control on its Supply/Return page; OK writes it.
                     CType(manifold, Manifold).WaterTemperatureSupply = Nothing
                     Dim shown As ManifoldQuickDesignControl = Nothing, onSupplyReturnPage = False
-                    Using timer As New System.Windows.Forms.Timer With {.Interval = 50}
-                        AddHandler timer.Tick,
-                            Sub()
-                                Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of EntityPropertiesDialog)().FirstOrDefault(Function(d) d.Visible)
-                                If dialog Is Nothing Then Return
-                                timer.Stop()
-                                shown = AllControls(dialog).OfType(Of ManifoldQuickDesignControl)().FirstOrDefault()
-                                onSupplyReturnPage = shown IsNot Nothing AndAlso shown.TabControl1.SelectedTab Is shown.SupplyReturnPage
-                                dialog.DialogResult = DialogResult.OK
-                            End Sub
-                        timer.Start()
-                        Item(popup, "Supply/Return Piping...").Execute()
-                    End Using
+                    WhenShown(Of EntityPropertiesDialog)(
+                        Sub() Item(popup, "Supply/Return Piping...").Execute(),
+                        Sub(dialog)
+                            shown = AllControls(dialog).OfType(Of ManifoldQuickDesignControl)().FirstOrDefault()
+                            onSupplyReturnPage = shown IsNot Nothing AndAlso shown.TabControl1.SelectedTab Is shown.SupplyReturnPage
+                            dialog.DialogResult = DialogResult.OK
+                        End Sub)
                     Assert.NotNull(shown)
                     Assert.True(onSupplyReturnPage)
                     Assert.Equal("Manifold Properties", doc.UndoManager.UndoName)
@@ -268,19 +262,13 @@ Namespace Selection
         ' property control and closes it with OK; gives the control shown.
         Private Shared Function EditProperties(Of T As Control)(form As Desktop, edit As Action(Of T)) As T
             Dim shown As T = Nothing
-            Using timer As New System.Windows.Forms.Timer With {.Interval = 50}
-                AddHandler timer.Tick,
-                    Sub()
-                        Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of EntityPropertiesDialog)().FirstOrDefault(Function(d) d.Visible)
-                        If dialog Is Nothing Then Return
-                        timer.Stop()
-                        shown = AllControls(dialog).OfType(Of T)().FirstOrDefault()
-                        If shown IsNot Nothing Then edit(shown)
-                        dialog.DialogResult = DialogResult.OK
-                    End Sub
-                timer.Start()
-                form.PropertiesMenuItem.RaiseClick()
-            End Using
+            WhenShown(Of EntityPropertiesDialog)(
+                Sub() form.PropertiesMenuItem.RaiseClick(),
+                Sub(dialog)
+                    shown = AllControls(dialog).OfType(Of T)().FirstOrDefault()
+                    If shown IsNot Nothing Then edit(shown)
+                    dialog.DialogResult = DialogResult.OK
+                End Sub)
             Return shown
         End Function
 
