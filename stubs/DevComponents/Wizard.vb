@@ -180,12 +180,12 @@ Namespace DevComponents.DotNetBar
         End Sub
 
         Protected Overrides Sub OnRemoveComplete(index As Integer, value As Object)
-            m_Owner.PageRemoved(CType(value, WizardPage))
+            m_Owner.PageRemoved(index, CType(value, WizardPage))
         End Sub
 
         Protected Overrides Sub OnClear()
             For Each p As WizardPage In InnerList.Cast(Of WizardPage)().ToList()
-                m_Owner.PageRemoved(p)
+                m_Owner.PageRemoved(InnerList.IndexOf(p), p)
             Next
         End Sub
     End Class
@@ -205,6 +205,10 @@ Namespace DevComponents.DotNetBar
         Private ReadOnly m_Cancel As New Button With {.Text = "Cancel"}
         Private ReadOnly m_Help As New Button With {.Text = "Help"}
         Private m_Selected As WizardPage
+        ' While Back or Next raises its click events: where the shown page stood when a handler
+        ' removed it (-1 while it stays), so that the step is taken once, from there.
+        Private m_Clicking As Boolean
+        Private m_SelectedRemovedAt As Integer = -1
         Private m_HeaderImage As Image
         Private m_FormAcceptButton As eWizardFormAcceptButton = eWizardFormAcceptButton.FinishAndNext
 #End Region
@@ -431,16 +435,39 @@ Namespace DevComponents.DotNetBar
 #Region "Navigation"
         ''' <summary>Goes to the next page unless a NextButtonClick handler cancels it.</summary>
         Public Sub NavigateNext()
-            If Not ClickButton(eWizardButton.Next) Then Return
-            Dim i = m_Pages.IndexOf(m_Selected)
-            If i + 1 < m_Pages.Count Then ChangePage(m_Pages(i + 1), eWizardPageChangeSource.NextButton)
+            Navigate(eWizardButton.Next, eWizardPageChangeSource.NextButton)
         End Sub
 
         ''' <summary>Goes to the previous page unless a BackButtonClick handler cancels it.</summary>
         Public Sub NavigateBack()
-            If Not ClickButton(eWizardButton.Back) Then Return
-            Dim i = m_Pages.IndexOf(m_Selected)
-            If i > 0 Then ChangePage(m_Pages(i - 1), eWizardPageChangeSource.BackButton)
+            Navigate(eWizardButton.Back, eWizardPageChangeSource.BackButton)
+        End Sub
+
+        ''' <summary>
+        ''' Raises button's click events, then steps one page on or back from the page shown. Its
+        ''' handlers may remove and add pages: a removed shown page is stepped from where it stood.
+        ''' </summary>
+        Private Sub Navigate(button As eWizardButton, source As eWizardPageChangeSource)
+            m_SelectedRemovedAt = -1
+            m_Clicking = True
+            Dim clicked As Boolean
+            Try
+                clicked = ClickButton(button)
+            Finally
+                m_Clicking = False
+            End Try
+            Dim target As Integer
+            If m_Selected Is Nothing AndAlso m_SelectedRemovedAt >= 0 Then
+                ' The pages after the removed one moved up into its place.
+                target = If(Not clicked, m_SelectedRemovedAt, If(button = eWizardButton.Back, m_SelectedRemovedAt - 1, m_SelectedRemovedAt))
+                target = Math.Max(0, Math.Min(target, m_Pages.Count - 1))
+                source = If(clicked, source, eWizardPageChangeSource.Code)
+            ElseIf clicked Then
+                target = m_Pages.IndexOf(m_Selected) + If(button = eWizardButton.Back, -1, 1)
+            Else
+                Return
+            End If
+            If target >= 0 AndAlso target < m_Pages.Count Then ChangePage(m_Pages(target), source)
         End Sub
 
         ''' <summary>Raises the events of a button; returns False when a handler cancelled.</summary>
@@ -489,18 +516,22 @@ Namespace DevComponents.DotNetBar
         Friend Sub PageAdded(page As WizardPage)
             page.Visible = False
             m_Body.Controls.Add(page)
-            If m_Selected Is Nothing Then
+            If m_Selected Is Nothing AndAlso Not m_Clicking Then
                 ChangePage(page, eWizardPageChangeSource.Code)
             Else
                 UpdateButtons()
             End If
         End Sub
 
-        Friend Sub PageRemoved(page As WizardPage)
+        Friend Sub PageRemoved(index As Integer, page As WizardPage)
             If page.Parent Is m_Body Then m_Body.Controls.Remove(page)
             If page Is m_Selected Then
                 m_Selected = Nothing
-                If m_Pages.Count > 0 Then ChangePage(m_Pages(Math.Max(0, m_Pages.Count - 1)), eWizardPageChangeSource.Code)
+                If m_Clicking Then
+                    m_SelectedRemovedAt = index
+                ElseIf m_Pages.Count > 0 Then
+                    ChangePage(m_Pages(Math.Max(0, m_Pages.Count - 1)), eWizardPageChangeSource.Code)
+                End If
             End If
             UpdateButtons()
         End Sub

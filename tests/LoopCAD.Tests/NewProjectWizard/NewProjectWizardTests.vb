@@ -170,6 +170,42 @@ Namespace NewProjectWizard
         End Sub
 
         <Fact>
+        Public Sub Back_from_the_summary_shows_the_page_before_it_and_Next_comes_back_to_the_summary()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Dim shown As New List(Of String)
+                    Assert.True(FileNew(form, Sub(w)
+                                                  For i = 1 To 20
+                                                      If w.SelectedPage.PageTitle = "Summary" Then Exit For
+                                                      ClickButton(w, "Next >")
+                                                  Next
+                                                  ClickButton(w, "< Back")
+                                                  shown.Add(w.SelectedPage.PageTitle)
+                                                  ClickButton(w, "Next >")
+                                                  shown.Add(w.SelectedPage.PageTitle)
+                                                  ClickButton(w, "Finish")
+                                              End Sub))
+                    Assert.Equal({"Floorplans or Levels", "Summary"}, shown)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub Finish_on_the_first_page_gives_the_kind_of_project_chosen_there()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Assert.True(FileNew(form, Sub(w)
+                                                  Click(Find(Of Controls.CheckBoxX)(w.SelectedPage, "RadioButtonSnowMelting"))
+                                                  ClickButton(w, "Finish")
+                                              End Sub))
+                    Dim doc = App.AW.CurrentDocument
+                    Assert.True(doc.RadiantDesignDefaults.IsSnowMeltProject)
+                    Assert.Equal(FloorplanStructureType.SnowMeltFloorplan, doc.Floorplans.Cast(Of FloorplanDrawing)().Single().StructureType)
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub Cancel_opens_no_project()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)

@@ -8,7 +8,7 @@ Namespace NewProject.Wizard
     ''' <summary>
     ''' The order of the new-project wizard's steps and the project they work on: each step is shown
     ''' with the project as the steps before it left it, and writes its values into it when the user
-    ''' goes on.
+    ''' goes on or finishes on it.
     ''' </summary>
     Public Class WizardStepController
 
@@ -48,6 +48,8 @@ Namespace NewProject.Wizard
         Private Sub AddStep(control As IPropertyPageUserControl, appliesTo As Func(Of CADDocument, Boolean))
             Dim page As New WizardPropertyPage(control, Function() appliesTo(m_Project))
             AddHandler page.SignalFinished, AddressOf Step_SignalFinished
+            ' Finish on the step's page closes the wizard there: the step's values are taken as on Next.
+            AddHandler page.WizardPage.FinishButtonClick, Sub() TakeProject(page.FinalizeProject())
             m_Steps.Add(page)
         End Sub
 
