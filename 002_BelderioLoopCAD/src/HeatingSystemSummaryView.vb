@@ -124,7 +124,7 @@ Public Class HeatingSystemSummaryView
             Return unitLoadTemplate.ValueText(Me.UnitLoad)
         End Get
     End Property
-    Public ReadOnly Property TotalRHLoadText As String
+    Public ReadOnly Property RHLoadText As String
         Get
             Return heatLossTemplate.ValueText(Me.TotalRadiantLoad)
         End Get
