@@ -36,10 +36,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The most head loss the pump must overcome on the supply, as worked out (Nothing before the design).</summary>
+        ''' <summary>The most head loss the pump must overcome on the supply: the one the design sets, else the standard one, the largest of its manifolds'.</summary>
         Public Property MaxHeadloss As Measure(Of UnitPressure)
             Get
-                Return m_MaxHeadloss
+                Return If(m_MaxHeadloss, Manifolds.MaxHeadloss)
             End Get
             Set(value As Measure(Of UnitPressure))
                 m_MaxHeadloss = value
