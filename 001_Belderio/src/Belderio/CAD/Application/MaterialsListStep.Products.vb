@@ -50,8 +50,9 @@ Namespace Belderio.CAD.Application
         Private Sub UpdatePrices(ByVal lines As IEnumerable(Of QuoteItem))
             Dim materials = TryCast(App.AW.MainAddOn, IMaterialsList)
             If materials IsNot Nothing Then materials.ResetComponentData()
+            Dim catalog = App.AW.AvailableComponentDatas.OfType(Of ComponentsData)().FirstOrDefault()
             For Each line In lines.Where(Function(q) q IsNot Nothing AndAlso q.Component IsNot Nothing)
-                line.BasePrice = line.Component.DisplayPrice
+                line.BasePrice = If(catalog IsNot Nothing AndAlso catalog.Components.Contains(line.SourceComponentID), catalog.Components(line.SourceComponentID), line.Component).DisplayPrice
             Next
             ShowMaterials()
         End Sub
