@@ -18,7 +18,7 @@ Namespace RadiantRun
         ''' Entry in each room beside it (each lays out its room's circuit), and, unless connect is
         ''' False, the manifold editor's Auto Connect joining them to the manifold.
         ''' </summary>
-        Private Shared Sub WithTwoRoomDesign(check As Action(Of LoopCADDesktop, CADDocument), Optional connect As Boolean = True)
+        Friend Shared Sub WithTwoRoomDesign(check As Action(Of LoopCADDesktop, CADDocument), Optional connect As Boolean = True)
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
