@@ -80,6 +80,12 @@ Namespace Belderio.CAD.Application
 #Region "Fields"
         Private m_Controller As DrawingViewportController
         Private m_Workspace As ApplicationWorkspaceClass
+        ' The Properties bar's control, its entity, whether a value was typed or picked in it since
+        ' the last commit, and whether that commit is running.
+        Private m_BarControl As IEntityPropertyControl
+        Private m_BarEntities As EntityCollection
+        Private m_BarEdited As Boolean
+        Private m_CommittingBar As Boolean
 #End Region
 
 #Region "Construction"
@@ -157,6 +163,8 @@ Namespace Belderio.CAD.Application
             For Each old In Me.PropertiesDockContainer.Controls.Cast(Of Control)().ToList()
                 old.Dispose()
             Next
+            m_BarControl = Nothing
+            m_BarEdited = False
             Dim selection = App.AW.SelectedEntities
             Dim shown As IEntityPropertyControl = Nothing
             ' A control that can't be filled from the entity (Edit > Properties... shows why) leaves
@@ -171,17 +179,88 @@ Namespace Belderio.CAD.Application
                 control.Dock = DockStyle.Fill
                 Me.PropertiesDockContainer.Controls.Add(control)
                 Me.PropertiesBar.Text = shown.Title
+                m_BarControl = shown
+                m_BarEntities = New EntityCollection From {CType(selection(0), CADEntity)}
+                WatchBarEdits(control)
             End If
             Me.PropertiesBar.Visible = control IsNot Nothing
         End Sub
 
         ' A committed change (Edit > Properties..., an editor's) shows again in the Properties bar,
-        ' while its one entity is still drawn (a deleted one leaves the bar when the selection follows):
-        ' the bar gets a new control, as the room's fills its bindings only once.
+        ' while its one entity is still drawn (a deleted one leaves the bar when the selection follows;
+        ' a picked circuit segment is drawn with its circuit): the bar gets a new control, as the
+        ' room's fills its bindings only once. The new control comes once the input that made the
+        ' change is handled, not under a control of the bar still handling it (a value typed there).
         Private Sub Workspace_DocumentTransactionComplete(ByVal sender As Object, ByVal e As EventArgs)
             Dim selection = App.AW.SelectedEntities
-            If selection.Count <> 1 OrElse CType(selection(0), CADEntity).ParentDrawing Is Nothing Then Exit Sub
-            Controller_SelectionFollowed(Me, EventArgs.Empty)
+            If selection.Count <> 1 Then Exit Sub
+            Dim entity = CType(selection(0), CADEntity)
+            If If(entity.ParentEntity, entity).ParentDrawing Is Nothing Then Exit Sub
+            If Me.IsHandleCreated Then
+                Me.BeginInvoke(New Action(Sub() If Not Me.IsDisposed Then Controller_SelectionFollowed(Me, EventArgs.Empty)))
+            Else
+                Controller_SelectionFollowed(Me, EventArgs.Empty)
+            End If
+        End Sub
+
+        ' A value typed or picked in the bar's control is committed as the Properties dialog's OK
+        ' commits it, once the entry is taken (Enter, or leaving the box): one undo step named by the
+        ' control's title. Property grids commit their own edits.
+        Private Sub WatchBarEdits(ByVal parent As Control)
+            For Each c As Control In parent.Controls
+                If TypeOf c Is PropertyGrid Then Continue For
+                If TypeOf c Is Belderio.UI.MeasureValueControl Then
+                    ' A box's own entry (Enter, or leaving it) writes the value: that is the edit taken.
+                    If Not TypeOf c Is Belderio.UI.MeasureLabel Then AddHandler DirectCast(c, Belderio.UI.MeasureValueControl).ValueChanged, AddressOf BarEntry_Taken
+                    Continue For
+                End If
+                If TypeOf c Is TextBoxBase OrElse TypeOf c Is ComboBox Then AddHandler c.TextChanged, AddressOf BarValue_Changed
+                If TypeOf c Is CheckBox Then AddHandler DirectCast(c, CheckBox).CheckedChanged, AddressOf BarValue_Changed
+                If TypeOf c Is RadioButton Then AddHandler DirectCast(c, RadioButton).CheckedChanged, AddressOf BarValue_Changed
+                If TypeOf c Is NumericUpDown Then AddHandler DirectCast(c, NumericUpDown).ValueChanged, AddressOf BarValue_Changed
+                AddHandler c.Validated, AddressOf BarControl_Validated
+                AddHandler c.KeyDown, AddressOf BarControl_KeyDown
+                WatchBarEdits(c)
+            Next
+        End Sub
+
+        Private Sub BarValue_Changed(ByVal sender As Object, ByVal e As EventArgs)
+            If Not m_CommittingBar Then m_BarEdited = True
+        End Sub
+
+        Private Sub BarEntry_Taken(ByVal sender As Object, ByVal e As EventArgs)
+            If m_CommittingBar Then Exit Sub
+            m_BarEdited = True
+            CommitBarEdit()
+        End Sub
+
+        Private Sub BarControl_Validated(ByVal sender As Object, ByVal e As EventArgs)
+            CommitBarEdit()
+        End Sub
+
+        ' Enter takes the entry: the box's bindings are written, as leaving it writes them, and the edit committed.
+        Private Sub BarControl_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+            If e.KeyCode <> Keys.Enter OrElse Not m_BarEdited Then Exit Sub
+            For Each binding As Binding In DirectCast(sender, Control).DataBindings
+                binding.WriteValue()
+            Next
+            CommitBarEdit()
+        End Sub
+
+        Private Sub CommitBarEdit()
+            If Not m_BarEdited OrElse m_BarControl Is Nothing OrElse m_CommittingBar OrElse App.AW.CurrentDocument Is Nothing Then Exit Sub
+            m_BarEdited = False
+            m_CommittingBar = True
+            Try
+                App.AW.BeginTransaction(m_BarControl.Title)
+                For Each entity As CADEntity In m_BarEntities
+                    entity.OpenForWrite()
+                Next
+                m_BarControl.DoUpdate()
+                App.AW.CommitTransaction()
+            Finally
+                m_CommittingBar = False
+            End Try
         End Sub
 #End Region
 
