@@ -22,6 +22,9 @@ Partial Public MustInherit Class LoopCADAddOnBase
         workspace.RegisterEntityPropertyControl(GetType(PipeNetworkNodeEntity), Function() New SRPipeNodePropertyControl)
         workspace.RegisterEntityPropertyControl(GetType(AirHandler), Function() New AirHandlerPropertiesControl)
         workspace.RegisterEntityPropertyControl(GetType(DuctNetworkNodeEntity), Function() New DuctNodePropertiesControl)
+        workspace.RegisterEntityPropertyControl(GetType(SupplyAirGrill), Function() New SupplyAirGrillPropertiesControl)
+        workspace.RegisterEntityPropertyControl(GetType(ReturnAirGrill), Function() New ReturnAirGrillPropertiesControl)
+        workspace.RegisterEntityPropertyControl(GetType(SnowMeltArea), Function() New SnowMeltPropertyControl)
     End Sub
 
 End Class

@@ -72,12 +72,22 @@ Namespace PropertyViews
             End Get
         End Property
 
+        ''' <summary>The snow melting load per area; a value typed becomes the area's own unit load, which Update keeps.</summary>
         <Category(SNOWMELTCATEGORY)>
         <DisplayName("Unit Load")>
-        Public ReadOnly Property UnitLoad As String
+        Public Property UnitLoad As String
             Get
                 Return App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText(m_SnowMelt.UnitLoad)
             End Get
+            Set(value As String)
+                ' A text that is no unit load is refused before anything changes; the change is one undo step.
+                Dim load = LoopCADAddOnBase.MeasureInputTemplates.UnitLoadTemplate.Parse(value)
+                App.AW.BeginTransaction(UndoText())
+                m_SnowMelt.OpenForWrite()
+                m_SnowMelt.UserUnitLoad = load
+                m_SnowMelt.IsUserUnitLoad = True
+                App.AW.CommitTransaction()
+            End Set
         End Property
 
         <Category(SNOWMELTCATEGORY)>
