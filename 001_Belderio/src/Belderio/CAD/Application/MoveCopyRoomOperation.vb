@@ -45,16 +45,40 @@ Namespace Belderio.CAD.Application
             Return result
         End Function
 
-        ''' <summary>Moves the room by the vector between the two points, in one undo step.</summary>
+        ''' <summary>
+        ''' Moves the room with its walls (and their windows and doors) and its label by the vector
+        ''' between the two points, in one undo step. A wall the room shares stays with the room on
+        ''' its other side and the moved room takes a copy of it; the floorplan then gives the moved
+        ''' room's edges their walls where it meets other rooms.
+        ''' </summary>
         Protected Overrides Sub Finish()
             Dim dx = SelectedPoints(1).X - SelectedPoints(0).X
             Dim dy = SelectedPoints(1).Y - SelectedPoints(0).Y
             If m_Room Is Nothing OrElse (dx = 0 AndAlso dy = 0) Then Exit Sub
+            Dim floorplan = m_Room.Floorplan
+            Dim walls = m_Room.Walls
             App.AW.BeginTransaction(OperationText)
             Using m As New Drawing2D.Matrix(1, 0, 0, 1, CSng(dx), CSng(dy))
+                For Each wall In walls
+                    If wall.LeftRoom IsNot Nothing AndAlso wall.RightRoom IsNot Nothing Then
+                        Dim copy = DirectCast(wall.Clone(), Wall)
+                        copy.Vector = New Vector(wall.Vector.Point1.Clone(), wall.Vector.Point2.Clone())
+                        copy.Transform(m)
+                        floorplan.AddWall(copy)
+                    Else
+                        For Each opening In wall.WallOpenings
+                            opening.OpenForWrite()
+                            opening.Transform(m)
+                        Next
+                        wall.OpenForWrite()
+                        wall.Transform(m)
+                    End If
+                Next
                 m_Room.OpenForWrite()
+                m_Room.Document?.UndoManager.PushObjectToUndoStack(m_Room.Label)
                 m_Room.Transform(m)
             End Using
+            floorplan?.Update()
             App.AW.CommitTransaction()
         End Sub
     End Class
