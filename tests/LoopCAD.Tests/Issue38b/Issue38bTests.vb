@@ -189,7 +189,7 @@ Namespace Issue38b
                         Assert.All(doc.CurrentFloorplan.Walls, Sub(w) Assert.True(w.Vector.X1 >= 600 AndAlso w.Vector.X2 >= 600))
                         Assert.Equal(label.X + 600, room.Label.Location.X, 6)
                         Assert.Equal(load.RawValue, room.Heatloss.RawValue, 6)
-                        doc.UndoManager.Undo()
+                        Assert.True(form.Undo())
                         Assert.Equal(0.0, room.Polygon.Points.Min(Function(pt) pt.X), 6)
                         Assert.Equal(label.X, room.Label.Location.X, 6)
                         Assert.Equal(4, room.Walls.Count)

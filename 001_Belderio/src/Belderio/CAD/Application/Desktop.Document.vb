@@ -212,7 +212,10 @@ Namespace Belderio.CAD.Application
             Return True
         End Function
 
+        ' The design follows what Undo or Redo brought back (loads of rooms whose walls came back),
+        ' as it follows a committed change, unless the project's automatic calculations are off.
         Private Sub AfterDocumentChange()
+            If Not App.AW.CurrentDocument.DesignSettings.DisableAutoCalcs Then App.AW.UpdateDocumentDesign()
             If m_CurrentView IsNot Nothing Then m_CurrentView.RefreshView()
             UpdateUI()
         End Sub

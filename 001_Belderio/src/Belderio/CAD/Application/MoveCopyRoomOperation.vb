@@ -80,6 +80,8 @@ Namespace Belderio.CAD.Application
             End Using
             floorplan?.Update()
             App.AW.CommitTransaction()
+            ' The selected room's editor shows its handles where the room now is.
+            App.AW.CurrentDrawingViewport?.StartEntityEditor(EntitySelection.CreateEditor(App.AW.SelectedEntities))
         End Sub
     End Class
 
