@@ -213,9 +213,11 @@ Namespace Belderio.CAD.Application
         End Function
 
         ' The design follows what Undo or Redo brought back (loads of rooms whose walls came back),
-        ' as it follows a committed change, unless the project's automatic calculations are off.
+        ' as it follows a committed change, unless the project's automatic calculations are off; the
+        ' selection's editor and the Properties bar show the entities as they now are.
         Private Sub AfterDocumentChange()
             If Not App.AW.CurrentDocument.DesignSettings.DisableAutoCalcs Then App.AW.UpdateDocumentDesign()
+            CurrentDrawingViewport?.Controller.FollowSelection(True)
             If m_CurrentView IsNot Nothing Then m_CurrentView.RefreshView()
             UpdateUI()
         End Sub

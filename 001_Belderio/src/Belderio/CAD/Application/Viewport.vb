@@ -231,15 +231,16 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>
         ''' Keeps the editor on the selection: deleted entities leave it, and a changed selection
-        ''' starts the editor of the new one (none for none); the window's menus follow.
+        ''' (or any, when renew: the entities changed under their editor) starts the editor of the
+        ''' new one (none for none); the window's menus follow.
         ''' </summary>
-        Public Sub FollowSelection()
+        Public Sub FollowSelection(Optional ByVal renew As Boolean = False)
             If App.AW.CurrentDocument Is Nothing OrElse m_Operation IsNot Nothing Then Exit Sub
             Dim selection = App.AW.CurrentDocument.SelectedObjects
             For Each gone In selection.Cast(Of CADEntity)().Where(Function(e) If(TryCast(e, CircuitVector)?.Circuit, e).ParentDrawing Is Nothing).ToList()
                 selection.Remove(gone)
             Next
-            If selection.Cast(Of Object)().SequenceEqual(m_EditedSelection) Then Exit Sub
+            If Not renew AndAlso selection.Cast(Of Object)().SequenceEqual(m_EditedSelection) Then Exit Sub
             StartEntityEditor(EntitySelection.CreateEditor(selection))
             App.AW.MainForm?.UpdateUI()
             RaiseEvent SelectionFollowed(Me, EventArgs.Empty)
