@@ -9,6 +9,8 @@ Namespace Belderio.CAD.Application
 #Region "Fields"
         Private ReadOnly m_Panel As New FlowLayoutPanel With {.FlowDirection = FlowDirection.TopDown}
         Private ReadOnly m_DrawRoomButton As New Button With {.Text = "Draw Room", .Width = 160}
+        Private ReadOnly m_AddWindowButton As New Button With {.Text = "Add Window", .Width = 160}
+        Private ReadOnly m_AddDoorButton As New Button With {.Text = "Add Door", .Width = 160}
 #End Region
 
         ''' <summary>Makes the room tool that Draw Room starts (the program's step gives it).</summary>
@@ -17,6 +19,20 @@ Namespace Belderio.CAD.Application
         Public Sub New()
             m_Panel.Controls.Add(m_DrawRoomButton)
             AddHandler m_DrawRoomButton.Click, Sub(s, e) App.AW.MainForm.StartDrawingOperation(RoomTool.Invoke())
+            m_Panel.Controls.Add(m_AddWindowButton)
+            m_Panel.Controls.Add(m_AddDoorButton)
+            AddHandler m_AddWindowButton.Click, AddressOf AddWindow
+            AddHandler m_AddDoorButton.Click, AddressOf AddDoor
+        End Sub
+
+        ' Add Window and Add Door place a window or a door of the first commit's sizes: it follows
+        ' the pointer along the nearest wall and goes into that wall where clicked.
+        Private Sub AddWindow(ByVal sender As Object, ByVal e As EventArgs)
+            App.AW.MainForm.StartDrawingOperation(New DragEntityBase(New OpeningEditor(New Document.DrawingEntities.Window(48, 48)), Nothing))
+        End Sub
+
+        Private Sub AddDoor(ByVal sender As Object, ByVal e As EventArgs)
+            App.AW.MainForm.StartDrawingOperation(New DragEntityBase(New OpeningEditor(New Document.DrawingEntities.Door(32, 72)), Nothing))
         End Sub
 
 #Region "IToolPalette"

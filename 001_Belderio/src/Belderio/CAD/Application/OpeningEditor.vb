@@ -58,9 +58,16 @@ Namespace Belderio.CAD.Application
             Dim w = NearestWall()
             If w Is Nothing Then Exit Sub
             App.AW.BeginTransaction(If(TypeOf m_Opening Is Door, "Add Door", "Add Window"))
+            m_Opening.OpenForWrite()
             m_Opening.ParentWall = w
+            m_Opening.OffsetAlongWall = w.Vector.Point1.DistancePointToPoint(w.Vector.ClosestPointOnVector(PointerLocation))
             If Not App.AW.CurrentDocument.CurrentFloorplan.Entities.Contains(m_Opening) Then App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(m_Opening)
             App.AW.CommitTransaction()
+        End Sub
+
+        ''' <summary>Takes the opening out of its wall and the floorplan.</summary>
+        Public Overrides Sub Delete()
+            m_Opening.Delete()
         End Sub
 
     End Class

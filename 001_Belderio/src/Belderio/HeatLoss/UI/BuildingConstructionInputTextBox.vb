@@ -220,7 +220,8 @@ Namespace Belderio.Heatloss.UI
         ''' </summary>
         Public Sub BindValue(source As Object, propertyName As String, template As IMeasureInputTemplate)
             If source Is Nothing Then Throw New ArgumentNullException(NameOf(source))
-            Dim prop = source.GetType.GetProperty(propertyName)
+            ' The name is matched as Visual Basic and the form bindings match it: in any case ("value").
+            Dim prop = source.GetType.GetProperty(propertyName, Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
             If prop Is Nothing Then Throw New ArgumentException("'" & source.GetType.Name & "' has no property '" & propertyName & "'.", NameOf(propertyName))
             m_BoundSource = source
             m_BoundProperty = prop
