@@ -80,7 +80,10 @@ Namespace Issue38a
                 End Sub)
         End Sub
 
-        ''' <summary>The Glazing step lists the placed window (the door, not glass, stays out).</summary>
+        ''' <summary>
+        ''' The Glazing step lists the placed window (the door, not glass, stays out); the row's
+        ''' Edit shows the window's property control, whose width typed and OK'd is the window's.
+        ''' </summary>
         <Fact>
         Public Sub The_glazing_step_lists_the_placed_window()
             WithWindowAndDoor(
@@ -88,7 +91,19 @@ Namespace Issue38a
                     Dim glazing = form.Views.OfType(Of MJFenestrationStep)().Single()
                     Assert.True(form.ShowView(glazing))
                     Dim row = Assert.Single(glazing.GlazingGridView.Rows.Cast(Of DataGridViewRow)())
-                    Assert.Same(doc.CurrentFloorplan.Entities.OfType(Of Window)().Single(), CType(row.DataBoundItem, MJFenestrationStep.GlazingView).Source)
+                    Dim window = doc.CurrentFloorplan.Entities.OfType(Of Window)().Single()
+                    Assert.Same(window, CType(row.DataBoundItem, MJFenestrationStep.GlazingView).Source)
+                    row.Selected = True
+                    Dim cellClick = GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                    WhenShown(Of EntityPropertiesDialog)(
+                        Sub() cellClick.Invoke(glazing.GlazingGridView, {New DataGridViewCellEventArgs(glazing.EditColumn.Index, 0)}),
+                        Sub(dialog)
+                            Dim box = AllControls(dialog).OfType(Of MJWindowPropertyControl)().Single().WidthTextBox
+                            box.Controls.OfType(Of TextBox)().First().Text = "60"
+                            Assert.True(box.CommitEntry())
+                            dialog.DialogResult = DialogResult.OK
+                        End Sub)
+                    Assert.Equal(60.0, window.Width.ConvertTo(UnitLength.Inches), 6)
                 End Sub)
         End Sub
 

@@ -385,8 +385,13 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>Shows control filled from entity; OK writes its values.</summary>
         Public Overloads Function ShowDialog(ByVal control As IEntityPropertyControl, ByVal entity As CADEntity) As DialogResult
+            Return ShowControl(control, New EntityCollection From {entity})
+        End Function
+
+        ' Shows control filled from entities; OK writes its values into them.
+        Private Function ShowControl(ByVal control As IEntityPropertyControl, ByVal entities As EntityCollection) As DialogResult
             m_Control = control
-            m_Entities = New EntityCollection From {entity}
+            m_Entities = entities
             Me.Text = control.Title
             Dim c = TryCast(control, Control)
             If c IsNot Nothing Then
@@ -396,8 +401,14 @@ Namespace Belderio.CAD.Application
             Return MyBase.ShowDialog()
         End Function
 
-        ''' <summary>Shows the entities in a property grid; OK keeps the edits as one undo step.</summary>
+        ''' <summary>
+        ''' Shows the property control of the entities' type filled from them all (the Glazing
+        ''' step's selected windows); entities of several types, or of one with no control, in a
+        ''' property grid. OK keeps the edits as one undo step.
+        ''' </summary>
         Public Overloads Function ShowDialog(ByVal entities As EntityCollection) As DialogResult
+            Dim control = App.AW.GetEntityPropertiesControl(entities)
+            If control IsNot Nothing Then Return ShowControl(control, entities)
             m_Entities = entities
             m_Grid = New PropertyGrid With {.Dock = DockStyle.Fill}
             m_Grid.SelectedObjects = entities.Cast(Of Object)().ToArray()
@@ -477,6 +488,24 @@ Namespace Belderio.CAD.Application
                 t = t.BaseType
             End While
             Return Nothing
+        End Function
+
+        ''' <summary>
+        ''' A new property control for entities all of one type, filled from them all (a control
+        ''' edits several at once): the one registered for their type or its nearest base type;
+        ''' Nothing for entities of several types, or when none is registered.
+        ''' </summary>
+        Public Function GetEntityPropertiesControl(ByVal entities As EntityCollection) As IEntityPropertyControl
+            Dim types = entities.Cast(Of Object)().Select(Function(e) e.GetType()).Distinct().ToList()
+            If types.Count <> 1 Then Return Nothing
+            Dim t = types(0)
+            While t IsNot Nothing AndAlso Not m_PropertyControls.ContainsKey(t)
+                t = t.BaseType
+            End While
+            If t Is Nothing Then Return Nothing
+            Dim control = m_PropertyControls(t)()
+            control.Initialize(entities)
+            Return control
         End Function
     End Class
 
