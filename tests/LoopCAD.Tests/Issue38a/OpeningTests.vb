@@ -15,6 +15,8 @@ Namespace Issue38a
         ' bottom (exterior) wall at x 100 and a door by Add Door on its top wall at x 60, as the
         ' user does: the button, the pointer moved to the wall, a click.
         Private Shared Sub WithWindowAndDoor(body As Action(Of Desktop, FloorplanStep, CADDocument))
+            ' The program starts with no project open (a test before may have left one current).
+            ApplicationWorkspaceClass.Instance().CurrentDocument = Nothing
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
@@ -60,7 +62,8 @@ Namespace Issue38a
 
         ''' <summary>
         ''' A click on a placed window selects it and the Properties bar shows the window's
-        ''' property control; Edit > Properties... shows it too. A clicked door shows the door's.
+        ''' property control; Edit > Properties... shows it too; dragged to the room's left wall it
+        ''' moves there as Move Window. A clicked door shows the door's.
         ''' </summary>
         <Fact>
         Public Sub Clicked_window_and_door_show_their_property_controls()
@@ -74,6 +77,12 @@ Namespace Issue38a
                         Sub() form.PropertiesMenuItem.RaiseClick(),
                         Sub(dialog) shown = AllControls(dialog).OfType(Of MJWindowPropertyControl)().FirstOrDefault())
                     Assert.NotNull(shown)
+                    Dim window = CType(App.AW.SelectedEntities(0), Window)
+                    floorplanStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, 110, 0)
+                    floorplanStep.CADTool.InputHandler.MouseMove(MouseButtons.Left, 0, 0, 2, 60)
+                    floorplanStep.CADTool.InputHandler.MouseUp(MouseButtons.Left, 0, 0, 2, 60)
+                    Assert.Equal("Move Window", doc.UndoManager.UndoName)
+                    Assert.Equal(0.0, window.Vector.GetMidPoint().X, 6)
                     Click(floorplanStep, 60, 120)
                     Assert.IsType(Of Door)(Assert.Single(App.AW.SelectedEntities))
                     Assert.IsType(Of MJDoorPropertyControl)(floorplanStep.PropertiesDockContainer.Controls.Cast(Of Control)().Single())

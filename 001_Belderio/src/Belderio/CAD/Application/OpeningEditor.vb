@@ -5,8 +5,8 @@ Namespace Belderio.CAD.Application
 
     ''' <summary>
     ''' Places a wall opening (a window or a door): while dragged it follows the pointer, shown as
-    ''' its width along the nearest wall; when dropped it goes into that wall on the current
-    ''' floorplan, as one undo step. Dropped with no wall near, it is not placed.
+    ''' its width along the nearest wall; when dropped it goes into that wall there, on the current
+    ''' floorplan (a placed one is moved), as one undo step. Dropped with no wall near, it is not placed.
     ''' </summary>
     Public Class OpeningEditor
         Inherits EntityEditor
@@ -57,11 +57,13 @@ Namespace Belderio.CAD.Application
         Public Overrides Sub Apply()
             Dim w = NearestWall()
             If w Is Nothing Then Exit Sub
-            App.AW.BeginTransaction(If(TypeOf m_Opening Is Door, "Add Door", "Add Window"))
+            ' A placed opening dragged to another spot is moved; a new one is added.
+            Dim placed = App.AW.CurrentDocument.CurrentFloorplan.Entities.Contains(m_Opening)
+            App.AW.BeginTransaction(If(placed, "Move ", "Add ") & If(TypeOf m_Opening Is Door, "Door", "Window"))
             m_Opening.OpenForWrite()
             m_Opening.ParentWall = w
             m_Opening.OffsetAlongWall = w.Vector.Point1.DistancePointToPoint(w.Vector.ClosestPointOnVector(PointerLocation))
-            If Not App.AW.CurrentDocument.CurrentFloorplan.Entities.Contains(m_Opening) Then App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(m_Opening)
+            If Not placed Then App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(m_Opening)
             App.AW.CommitTransaction()
         End Sub
 
