@@ -195,6 +195,7 @@ Public Class ConvertHeatLossMethod
                 LoopCADAddOnBase.SafeGetHeatlossMethod(CAD.Application.App.AW.CurrentDocument.DesignSettings.HeatlossMethodID).ValidateSettings(CAD.Application.App.AW.CurrentDocument)
             End If
             CAD.Application.App.AW.UpdateDocumentDesign()
+            CAD.Application.App.AW.InvokeRefreshView()
         End If
 
         Return message

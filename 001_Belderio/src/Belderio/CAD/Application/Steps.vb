@@ -16,6 +16,7 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_Title As String
         Private m_RefreshPending As Boolean
         Private m_Applying As Boolean
+        Private m_ReadStates As Belderio.Library.Storage()
 #End Region
 
         Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
@@ -85,7 +86,7 @@ Namespace Belderio.CAD.Application
             m_Applying = True
             Try
                 For Each settingsTab In EnabledTabs
-                    If Not settingsTab.ValidateTab() Then
+                    If Not KeepingChangesSinceRead(AddressOf settingsTab.ValidateTab) Then
                         For Each page As TabPage In m_TabControl.TabPages
                             If page.Tag Is settingsTab Then m_TabControl.SelectedTab = page
                         Next
@@ -95,13 +96,53 @@ Namespace Belderio.CAD.Application
                 Dim inDocument = App.AW.CurrentDocument IsNot Nothing
                 If inDocument Then App.AW.BeginTransaction("Project Settings")
                 For Each settingsTab In EnabledTabs
-                    settingsTab.ApplyProperties()
+                    KeepingChangesSinceRead(Function() As Boolean
+                                                settingsTab.ApplyProperties()
+                                                Return True
+                                            End Function)
                 Next
                 If inDocument Then App.AW.CommitTransaction()
                 Return True
             Finally
                 m_Applying = False
             End Try
+        End Function
+
+        ' The project's settings the tabs hold whole copies of (read when the step shows).
+        Private Shared Function SettingsObjects() As CAD.Document.CADObjectBase()
+            Dim doc = App.AW.CurrentDocument
+            If doc Is Nothing Then Return {}
+            Return {doc.DesignSettings, doc.RadiantDesignDefaults, doc.ConstructionDefaults}
+        End Function
+
+        ' Runs a tab's check or apply. A tab writes back its whole copy; a value it puts back as it
+        ' was read, that was changed since (by a tab applied before it, a conversion, or a slow
+        ' update switching the calculations off), is changed back, in an undo step of its own.
+        Private Function KeepingChangesSinceRead(ByVal tabAction As Func(Of Boolean)) As Boolean
+            Dim objects = SettingsObjects()
+            If m_ReadStates Is Nothing OrElse m_ReadStates.Length <> objects.Length Then Return tabAction()
+            Dim before = objects.Select(Function(o) o.SaveState()).ToArray()
+            Dim result = tabAction()
+            For i = 0 To objects.Length - 1
+                Dim after = objects(i).SaveState()
+                Dim kept As New Belderio.Library.Storage
+                For Each key In after.Keys
+                    Dim value = after.ReadValue(key)
+                    If SameValue(value, m_ReadStates(i).ReadValue(key)) AndAlso Not SameValue(value, before(i).ReadValue(key)) Then kept.WriteValue(key, before(i).ReadValue(key))
+                Next
+                If kept.Keys.Count = 0 Then Continue For
+                App.AW.BeginTransaction("Project Settings")
+                App.AW.CurrentDocument.UndoManager.PushObjectToUndoStack(objects(i))
+                objects(i).RestoreState(kept)
+                App.AW.CommitTransaction()
+            Next
+            Return result
+        End Function
+
+        Private Shared Function SameValue(ByVal a As Object, ByVal b As Object) As Boolean
+            If TypeOf a Is Belderio.Library.Storage AndAlso TypeOf b Is Belderio.Library.Storage Then Return DirectCast(a, Belderio.Library.Storage).IsEqualTo(DirectCast(b, Belderio.Library.Storage))
+            If TypeOf a Is Byte() AndAlso TypeOf b Is Byte() Then Return DirectCast(a, Byte()).SequenceEqual(DirectCast(b, Byte()))
+            Return Object.Equals(a, b)
         End Function
 
 #Region "IViewInterface"
@@ -160,6 +201,7 @@ Namespace Belderio.CAD.Application
             For Each settingsTab In EnabledTabs
                 settingsTab.ReadProperties()
             Next
+            m_ReadStates = SettingsObjects().Select(Function(o) o.SaveState()).ToArray()
         End Sub
 
         Public Sub LeaveStep() Implements IViewInterface.LeaveStep
@@ -168,6 +210,7 @@ Namespace Belderio.CAD.Application
         ''' <summary>Empties every tab.</summary>
         Public Sub HideStep() Implements IViewInterface.HideStep
             m_RefreshPending = False
+            m_ReadStates = Nothing
             For Each settingsTab In EnabledTabs
                 settingsTab.Clear()
             Next
