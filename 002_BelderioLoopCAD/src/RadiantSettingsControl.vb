@@ -312,12 +312,12 @@ Public Class RadiantSettingsControl
 
     ''' <summary>
     ''' Both slab structure types are reset inside one transaction, so they form a single undo step.
-    ''' Pending edits from this page are applied first inside that same transaction, so the panels take them.
+    ''' Pending edits of the settings step's tabs are applied first, so the panels take this page's and the other tabs keep theirs.
     ''' </summary>
     Private Sub ResetSlabPanelsLink_Click(sender As Object, e As EventArgs) Handles ResetSlabPanelsLink.Click
 
+        If Not App.AW.ValidateAndCommitSettingStep() Then Return
         App.AW.BeginTransaction("Applying Slab Panel Defaults to All")
-        ApplyProperties()
 
         Dim command As New ResetPanelAndCircuitsToDefaultsCommand(FloorplanStructureType.GradeModularSlabPanel)
         command.Execute()
@@ -329,8 +329,8 @@ Public Class RadiantSettingsControl
     End Sub
 
     Private Sub ResetSuspendedPanelsLink_Click(sender As Object, e As EventArgs) Handles ResetSuspendedPanelsLink.Click
+        If Not App.AW.ValidateAndCommitSettingStep() Then Return
         App.AW.BeginTransaction("Applying Suspended Panel Defaults to All")
-        ApplyProperties()
 
         Dim command As New ResetPanelAndCircuitsToDefaultsCommand(FloorplanStructureType.SuspendedPanel)
         command.Execute()

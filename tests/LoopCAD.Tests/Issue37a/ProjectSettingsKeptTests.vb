@@ -70,6 +70,28 @@ Namespace Issue37a
                 End Sub)
         End Sub
 
+        <Fact>
+        Public Sub A_wall_chosen_on_Construction_then_Apply_To_All_clicked_on_Radiant_Settings_is_the_projects_after_the_step_is_left()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    Using host As New Form
+                        DrawRoomInFloorplanStep(form, host)
+                        form.Show()
+                        Assert.True(form.ShowViewByName("SETTINGS"))
+                        Dim settings = DirectCast(form.CurrentView, SettingsStep)
+                        ' The wall box's pick writes the tab's copy.
+                        Dim construction = AllControls(settings).OfType(Of MJConstructionSettingsControl)().Single()
+                        Dim copy = DirectCast(GetType(MJConstructionSettingsControl).GetField("_BuildingConstructionSettingsCopy", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(construction), Belderio.CAD.Document.Building.ConstructionDefaults)
+                        copy.Wall = New Belderio.HeatLoss.ManualJ.JWallConstruction With {.Name = "Wall R-21", .Rv = 21 * UnitRValue.R, .StructureType = Belderio.HeatLoss.StructureConstructionTypes.Wall}
+                        Click(settings.Tabs.OfType(Of RadiantSettingsControl)().Single().ResetSuspendedPanelsLink)
+                        Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
+                        Assert.Equal("Wall R-21", aw.CurrentDocument.ConstructionDefaults.Wall.Name)
+                    End Using
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
