@@ -10,6 +10,11 @@ Namespace Issue37a
     <Collection("Workspace")>
     Public Class ProjectSettingsKeptTests
 
+        ' The program starts without a project: a test before may leave one of its own (without a location) in the workspace.
+        Public Sub New()
+            ApplicationWorkspaceClass.Instance().CurrentDocument = Nothing
+        End Sub
+
         ' Clicks c as the user does, answering each message it shows (a method change warns first).
         Private Shared Sub Click(c As Control)
             Using closer As New Timer With {.Interval = 100}
