@@ -208,7 +208,14 @@ Public Class EditorFunctions
 
                 If mc.ManifoldAtPoint(circuit.Polyline.StartPoint) Is Nothing Then
                     Dim circuit2 As Document.DrawingEntities.Circuit = disconnectedCircuits.FindCircuitAtEndPoint(circuit.Polyline.StartPoint, circuit)
-                    If circuit2 IsNot Nothing Then AppendCircuits(circuit, circuit2)
+                    ' AppendCircuits looks for the joint at the first circuit's end first, so the
+                    ' circuit is turned round to put its start there (where both ends of the two
+                    ' meet, as at a manifold, the joint is then the one found here).
+                    If circuit2 IsNot Nothing Then
+                        circuit.OpenForWrite()
+                        circuit.ReverseFlow()
+                        AppendCircuits(circuit, circuit2)
+                    End If
                 End If
 
                 ' The end point is read again after any join at the start, which may have
@@ -221,6 +228,7 @@ Public Class EditorFunctions
             End If
 
         Next
+        mc.CreateCircuits()
 
     End Sub
 

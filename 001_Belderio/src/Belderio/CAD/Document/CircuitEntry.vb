@@ -15,7 +15,6 @@ Namespace Belderio.CAD.Document
         Private m_Room As ICircuitLayoutArea
         Private m_NumCircuits As Integer = 1
         Private m_GeneratedCircuits As New CircuitsCollection
-        Private m_EntrySpacing As Double = 2
 
         ''' <summary>The colour index of the entry's circuits (see RenderingSettings.GetNextCircuitColorIndex).</summary>
         Public Property ColorIndex As Integer
@@ -131,14 +130,16 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>The spacing of the tubes where they enter.</summary>
-        Public Property EntrySpacing As Units.Measure(Of Units.UnitLength)
+        ''' <summary>
+        ''' The spacing of the tubes where they enter: the distance between neighbouring entry points
+        ''' (see GetEntryPoints), where the circuits' ends lie, so that leaders drawn that far apart
+        ''' from an end of the line meet them.
+        ''' </summary>
+        Public ReadOnly Property EntrySpacing As Units.Measure(Of Units.UnitLength)
             Get
-                Return m_EntrySpacing * Units.UnitLength.Inches
+                If m_Vector Is Nothing Then Return 0 * Units.UnitLength.Inches
+                Return m_Vector.Length / Math.Max(1, 2 * NumCircuits - 1) * Units.UnitLength.Inches
             End Get
-            Set(value As Units.Measure(Of Units.UnitLength))
-                m_EntrySpacing = value.ConvertTo(Units.UnitLength.Inches)
-            End Set
         End Property
 
         ''' <summary>The room of the entry's floorplan that holds the middle of the entry line (or touches it), or Nothing.</summary>

@@ -1,0 +1,124 @@
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Geometry
+Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
+
+Namespace Issue36b
+
+    ''' <summary>The Circuits step's Connect To Manifold, Counterflow Spiral and Draw Circuit Area on a project made as the program makes it (issue 36).</summary>
+    <Collection("Workspace")>
+    Public Class CircuitToolsTests
+
+        ' File > New, a room drawn (0..240 by 0..120), the Circuits step shown with its palette in
+        ' host; a Circuit Entry placed with the palette at (180, 0) unless entryX is 0. Returns the
+        ' step.
+        Private Shared Function ShowCircuitStep(form As Desktop, host As Form, Optional entryX As Double = 180) As CircuitStep
+            Assert.True(form.NewDocument())
+            DrawRoomInFloorplanStep(form, host)
+            Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
+            Assert.True(form.ShowView(circuitStep))
+            If entryX <> 0 Then PlaceWithPalette(circuitStep, "Circuit Entry", entryX)
+            Return circuitStep
+        End Function
+
+        ' The palette button named clicked and the pointer clicked on the room's bottom wall at x.
+        Private Shared Sub PlaceWithPalette(circuitStep As CircuitStep, name As String, x As Double)
+            PaletteButton(circuitStep, name).RaiseClick()
+            Dim input = circuitStep.CADTool.InputHandler
+            input.MouseMove(MouseButtons.None, 0, 0, x - 1, 1)
+            Click(input, x, 0)
+        End Sub
+
+        Private Shared Function PaletteButton(circuitStep As CircuitStep, name As String) As DevComponents.DotNetBar.ButtonItem
+            Dim palette As IToolPalette = circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single()
+            Return palette.Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = name)
+        End Function
+
+        Private Shared Sub Click(input As IViewInputHandler, x As Double, y As Double)
+            input.MouseMove(MouseButtons.None, 0, 0, x, y)
+            input.MouseDown(MouseButtons.Left, 0, 0, x, y)
+            input.MouseUp(MouseButtons.Left, 0, 0, x, y)
+        End Sub
+
+        ''' <summary>
+        ''' A manifold and an entry of two circuits on the room's wall; the entry selected, Connect
+        ''' To Manifold drawn below the room to the manifold: each of the room's circuits runs from
+        ''' the manifold back to it, is the manifold's, and Update gives it a flow.
+        ''' </summary>
+        <Fact>
+        Public Sub Connect_to_manifold_leaves_the_rooms_circuits_on_the_manifold()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim circuitStep = ShowCircuitStep(form, host, 0)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        With fp.Rooms.Cast(Of Room)().Single().LayoutSettings
+                            .AutoCalculateNumCircuits = False
+                            .NumCircuits = 2
+                        End With
+                        PlaceWithPalette(circuitStep, "Manifold", 40)
+                        PlaceWithPalette(circuitStep, "Circuit Entry", 180)
+                        Dim manifold = fp.Manifolds.Single()
+                        Dim entry = fp.Entities.OfType(Of CircuitEntry)().Single()
+                        Assert.Equal(2, entry.GeneratedCircuits.Count)
+                        Dim input = circuitStep.CADTool.InputHandler
+                        Click(input, entry.Vector.GetMidPoint().X, entry.Vector.GetMidPoint().Y)
+                        PaletteButton(circuitStep, "Connect To Manifold").RaiseClick()
+                        For Each p In {New PointG(180, -40), New PointG(40, -40), manifold.Point}
+                            Click(input, p.X, p.Y)
+                        Next
+                        Dim circuits = fp.Circuits.Cast(Of Circuit)().ToList()
+                        Assert.Equal(2, circuits.Count)
+                        Assert.All(circuits, Sub(c)
+                                                 Assert.Same(manifold, c.Manifold)
+                                                 Assert.True(c.Polyline.StartPoint.IsEqualTo(manifold.Point) AndAlso c.Polyline.EndPoint.IsEqualTo(manifold.Point))
+                                             End Sub)
+                        LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                        Assert.All(circuits, Sub(c) Assert.True(c.FlowRate.RawValue > 0))
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>The room's layout set to Counterflow Spiral and the palette's Refresh: the room's circuits are laid out again.</summary>
+        <Fact>
+        Public Sub Counterflow_spiral_lays_out_the_rooms_circuits()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim circuitStep = ShowCircuitStep(form, host)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        Dim entry = fp.Entities.OfType(Of CircuitEntry)().Single()
+                        Dim before = entry.GeneratedCircuits.Cast(Of Circuit)().ToList()
+                        entry.Room.LayoutSettings.LayoutPatternID = LoopLayout.SpiralPattern.PatternID
+                        PaletteButton(circuitStep, "Refresh").RaiseClick()
+                        Dim after = entry.GeneratedCircuits.Cast(Of Circuit)().ToList()
+                        Assert.NotEmpty(after)
+                        Assert.DoesNotContain(before(0), after)
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>Draw Circuit Area's command, corners clicked in the room and the first again: a circuit area of that outline.</summary>
+        <Fact>
+        Public Sub Draw_circuit_area_command_draws_a_circuit_area()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim circuitStep = ShowCircuitStep(form, host, 0)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        Call New DrawCircuitAreaCommand().Execute()
+                        For Each p In {New PointG(0, 0), New PointG(120, 0), New PointG(120, 120), New PointG(0, 120), New PointG(0, 0)}
+                            Click(circuitStep.CADTool.InputHandler, p.X, p.Y)
+                        Next
+                        Dim area = fp.Entities.OfType(Of CircuitArea)().Single()
+                        Assert.Equal(120 * 120, Math.Abs(area.Polygon.Area), 3)
+                        Assert.Same(area, CircuitEntry.FindCircuitArea(fp, New PointG(60, 60)))
+                    End Using
+                End Sub)
+        End Sub
+
+    End Class
+
+End Namespace
