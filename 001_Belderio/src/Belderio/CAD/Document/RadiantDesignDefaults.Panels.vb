@@ -157,8 +157,8 @@ Namespace Belderio.CAD.Document
         End Function
 
         ' A panel with the first structure of the kind the radiant data holds, the first tube type
-        ' its attachment method offers, the usual 12 in spacing and the project's heating
-        ' temperature drop.
+        ' its attachment method offers with that tube's residential target and warning circuit
+        ' lengths, the usual 12 in spacing and the project's heating temperature drop.
         Private Function NewDefaultPanel(ByVal filter As Func(Of Radiant.PanelStructureCollection, Radiant.PanelStructureCollection)) As Radiant.RadiantPanel
             Dim panel As New Radiant.RadiantPanel With {.DefaultSpacing = 12 * UnitLength.Inches, .Heating_DeltaT = Heating_DefaultDeltaT}
             Dim structures = filter(Radiant.GenericMaterials.LoopCADData.Instance.PanelStructures)
@@ -166,7 +166,13 @@ Namespace Belderio.CAD.Document
                 panel.PanelStructure = DirectCast(structures(0).Clone(), Radiant.RadiantPanelStructure)
                 panel.Name = panel.PanelStructure.Name
                 Dim methods = Radiant.GenericMaterials.LoopCADData.Instance.AttachmentMethods
-                If methods.Contains(panel.PanelStructure.AttachmentMethod) AndAlso methods(panel.PanelStructure.AttachmentMethod).DefaultTubeType IsNot Nothing Then panel.TubeTypeID = methods(panel.PanelStructure.AttachmentMethod).DefaultTubeType.ID
+                If methods.Contains(panel.PanelStructure.AttachmentMethod) AndAlso methods(panel.PanelStructure.AttachmentMethod).DefaultTubeType IsNot Nothing Then
+                    Dim tube = methods(panel.PanelStructure.AttachmentMethod).DefaultTubeType
+                    panel.TubeTypeID = tube.ID
+                    Dim limits = Radiant.GenericMaterials.LoopCADData.Instance.MaxRecommendedCircuitLength(panel.PanelStructure, tube, Radiant.ProjectCategoryEnum.Residential)
+                    panel.TargetLength = limits.TargetLength
+                    panel.CircuitWarningLimit = limits.MaxLength
+                End If
             End If
             Return panel
         End Function
