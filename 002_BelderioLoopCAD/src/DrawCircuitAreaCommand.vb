@@ -4,9 +4,9 @@ Imports Belderio.CAD.Application
 
 Public Class DrawCircuitAreaCommand : Inherits CommandBase
     Public Overrides Sub Execute()
-        ' Only hands a new circuit area drawing (the palette's Draw/Split Circuit Area) to the
-        ' main form, which then runs the drawing.
-        App.AW.MainForm.StartDrawingOperation(New SplitRoomIntoCircuitAreasOperation)
+        ' Only hands a new DrawCircuitAreaOperation to the main form, which then runs the
+        ' drawing.
+        App.AW.MainForm.StartDrawingOperation(New DrawCircuitAreaOperation)
 
     End Sub
 
