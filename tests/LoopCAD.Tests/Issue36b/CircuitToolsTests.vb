@@ -43,34 +43,44 @@ Namespace Issue36b
         End Sub
 
         ''' <summary>
-        ''' A manifold and an entry of two circuits on the room's wall; the entry selected, Connect
-        ''' To Manifold drawn below the room to the manifold: each of the room's circuits runs from
-        ''' the manifold back to it, is the manifold's, and Update gives it a flow.
+        ''' A second room beside the first (240..480), a manifold on their shared wall and an entry
+        ''' of two circuits in each room; each entry selected and Connect To Manifold drawn below the
+        ''' rooms to the manifold (the second ending beside the first one's leaders): each room's
+        ''' circuits run from the manifold back to it, are the manifold's, and Update gives them flows.
         ''' </summary>
         <Fact>
         Public Sub Connect_to_manifold_leaves_the_rooms_circuits_on_the_manifold()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
-                        Dim circuitStep = ShowCircuitStep(form, host, 0)
+                        Assert.True(form.NewDocument())
+                        Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
+                        host.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of Button)()).Single(Function(b) b.Text = "Draw Room").PerformClick()
+                        For Each corner In {New PointF(240, 0), New PointF(480, 0), New PointF(480, 120), New PointF(240, 120), New PointF(240, 0)}
+                            floorplanStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
+                        Next
+                        Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
+                        Assert.True(form.ShowView(circuitStep))
                         Dim fp = App.AW.CurrentDocument.CurrentFloorplan
-                        With fp.Rooms.Cast(Of Room)().Single().LayoutSettings
-                            .AutoCalculateNumCircuits = False
-                            .NumCircuits = 2
-                        End With
-                        PlaceWithPalette(circuitStep, "Manifold", 40)
-                        PlaceWithPalette(circuitStep, "Circuit Entry", 180)
+                        For Each room As Room In fp.Rooms
+                            room.LayoutSettings.AutoCalculateNumCircuits = False
+                            room.LayoutSettings.NumCircuits = 2
+                        Next
+                        PlaceWithPalette(circuitStep, "Manifold", 240)
                         Dim manifold = fp.Manifolds.Single()
-                        Dim entry = fp.Entities.OfType(Of CircuitEntry)().Single()
-                        Assert.Equal(2, entry.GeneratedCircuits.Count)
                         Dim input = circuitStep.CADTool.InputHandler
-                        Click(input, entry.Vector.GetMidPoint().X, entry.Vector.GetMidPoint().Y)
-                        PaletteButton(circuitStep, "Connect To Manifold").RaiseClick()
-                        For Each p In {New PointG(180, -40), New PointG(40, -40), manifold.Point}
-                            Click(input, p.X, p.Y)
+                        For Each x In {120, 360}
+                            PlaceWithPalette(circuitStep, "Circuit Entry", x)
+                            Dim mid = fp.Entities.OfType(Of CircuitEntry)().Select(Function(e) e.Vector.GetMidPoint()).Single(Function(p) Math.Abs(p.X - x) < 20)
+                            Click(input, mid.X, mid.Y)
+                            PaletteButton(circuitStep, "Connect To Manifold").RaiseClick()
+                            For Each p In {New PointG(x, -40 - x / 6), New PointG(240, -40 - x / 6), manifold.Point.OffsetPoint(1, 1)}
+                                Click(input, p.X, p.Y)
+                            Next
+                            Assert.Equal(If(x = 120, 2, 4), manifold.Circuits.Count)
                         Next
                         Dim circuits = fp.Circuits.Cast(Of Circuit)().ToList()
-                        Assert.Equal(2, circuits.Count)
+                        Assert.Equal(4, circuits.Count)
                         Assert.All(circuits, Sub(c)
                                                  Assert.Same(manifold, c.Manifold)
                                                  Assert.True(c.Polyline.StartPoint.IsEqualTo(manifold.Point) AndAlso c.Polyline.EndPoint.IsEqualTo(manifold.Point))

@@ -136,8 +136,8 @@ Namespace Belderio.CAD.Application.Snap
 
     ''' <summary>
     ''' Snaps points, vectors and polygons to the snap data, within the snap aperture (a number of
-    ''' screen pixels, in drawing units at the current zoom). Points come first, then middles,
-    ''' crossings, regions, the nearest point of a vector, guide lines and the grid.
+    ''' screen pixels, in drawing units at the current zoom). Regions come first, then points,
+    ''' middles, crossings, the nearest point of a vector, guide lines and the grid.
     ''' </summary>
     Public NotInheritable Class SnapCalculator
 
@@ -172,6 +172,17 @@ Namespace Belderio.CAD.Application.Snap
             Dim result As New SnapResult(raw)
             Dim snapVectors = Visible(data, data.SnapVectors)
 
+            ' Regions (a manifold's box) first: a click inside one means it, not a point or crossing of
+            ' the circuits near it.
+            For Each region In data.SnapItems
+                If region.Polygon.IsPointInside(raw) Then
+                    result.SnappedLocation = region.Polygon.Centroid
+                    result.SnapType = avSnapPointType.Region
+                    result.SnappedRegion = region
+                    Return result
+                End If
+            Next
+
             ' Points.
             Dim points As New List(Of PointG)(Visible(data, data.SnapPoints))
             If TryNearestPoint(points, raw, aperture, result, avSnapPointType.EndPoint) Then Return result
@@ -193,16 +204,6 @@ Namespace Belderio.CAD.Application.Snap
                 Next
             Next
             If TryNearestPoint(crossings, raw, aperture, result, avSnapPointType.IntersectionPoint) Then Return result
-
-            ' Regions.
-            For Each region In data.SnapItems
-                If region.Polygon.IsPointInside(raw) Then
-                    result.SnappedLocation = region.Polygon.Centroid
-                    result.SnapType = avSnapPointType.Region
-                    result.SnappedRegion = region
-                    Return result
-                End If
-            Next
 
             ' The nearest point of a vector, then of a guide or secondary vector.
             If TryNearestOnVectors(snapVectors, raw, aperture, result, avSnapPointType.NearestPoint) Then Return result
