@@ -20,7 +20,6 @@ Partial Public MustInherit Class LoopCADAddOnBase
         For Each source In {Belderio.HeatLoss.ManualJ.ClimateData.Source, Belderio.HeatLoss.CSA2012.CSA2012Data.Source, Belderio.HeatLoss.ASHRAE.ClimateData.Source}
             sites.ToolsMenu.AddCommand(New ShowLocationsDialogCommand(source))
         Next
-        sites.ToolsMenu.AddCommand(New OpenFromTemplateCommand)
         sites.ToolsMenu.AddCommand(New ShowCalculationMethodsDialogCommand)
         sites.ToolsMenu.AddCommand(New ReEnableAutoCalculationsCommand)
         sites.ToolsMenu.AddCommand(New BackupRecoverCommand)

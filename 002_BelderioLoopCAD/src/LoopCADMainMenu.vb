@@ -194,7 +194,8 @@ Partial Public Class LoopCADMainMenu
 #Region "Program status"
     ''' <summary>
     ''' The licence state as the licensing SDK reports it: licensed, trial, expired trial, or not
-    ''' licensed; the subscription panel shows only when the program is not licensed.
+    ''' licensed. The SDK reports no subscription, so the subscription panel (the designer's
+    ''' placeholder state, days and RENEW) stays hidden.
     ''' </summary>
     Private Sub ShowProgramStatus()
         Dim info = App.AW.Info
@@ -207,7 +208,7 @@ Partial Public Class LoopCADMainMenu
         Else
             lblProgramStatus.Text = "Not Licensed"
         End If
-        PanelSubsctiption.Visible = Not info.IsValid
+        PanelSubsctiption.Visible = False
         ' The designer hides the panel and its heading until the state is read.
         For Each part As Control In {programOptionsShadow, programOptionsHeading, PanelProgramStatusShadow, LicenseItemPanel}
             part.Visible = True

@@ -1260,6 +1260,8 @@ Namespace DevComponents.AdvTree
                 Dim cell = n.Cells(i)
                 Dim r As New Rectangle(cols(i).X + 2, e.Bounds.Y, cols(i).Width - 4, e.Bounds.Height)
                 If cell.HostedControl IsNot Nothing Then
+                    ' The cell places its control: a docked one would fill the tree instead.
+                    cell.HostedControl.Dock = DockStyle.None
                     If cell.HostedControl.Parent IsNot m_View Then m_View.Controls.Add(cell.HostedControl)
                     If cell.HostedControl.Bounds <> r Then cell.HostedControl.Bounds = r
                     cell.HostedControl.Visible = True

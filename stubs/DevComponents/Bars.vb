@@ -16,6 +16,7 @@ Namespace DevComponents.DotNetBar
         Private m_Strip As ToolStrip
         Private m_Initializing As Integer
         Private m_LayoutOrientation As eOrientation = eOrientation.Horizontal
+        Private m_EnabledChanging As Boolean
 #End Region
 
         ''' <summary>Raised when an item shown here is clicked; sender is the item.</summary>
@@ -80,8 +81,20 @@ Namespace DevComponents.DotNetBar
 
         ''' <summary>Shows the items again.</summary>
         Public Overrides Sub Refresh()
-            ItemsChanged()
+            If Not m_EnabledChanging Then ItemsChanged()
             MyBase.Refresh()
+        End Sub
+
+        ' Mono repaints a control whose Enabled changes through Refresh, also when a modal window
+        ' disables the form: that repaint leaves the items as they are, so a drop-down open under the
+        ' modal window is not disposed while Mono goes back to it when the window closes.
+        Protected Overrides Sub OnEnabledChanged(e As EventArgs)
+            m_EnabledChanging = True
+            Try
+                MyBase.OnEnabledChanged(e)
+            Finally
+                m_EnabledChanging = False
+            End Try
         End Sub
 
         ''' <summary>Whether the items are shown on a ToolStrip.</summary>

@@ -220,17 +220,21 @@ Namespace Belderio.CAD.Application
 #Region "Error list"
         Private m_ShowsPlan As Boolean = True
         Private m_Shows3D As Boolean = True
+        Private m_SplitWidth As Integer
 
         ''' <summary>
         ''' Shows the plan (the drawing with its tabs and scroll bars), the 3D view, or both side by
-        ''' side (as the viewport first shows): the 3D view fills the viewport when it shows alone.
+        ''' side (as the viewport first shows): the 3D view fills the viewport when it shows alone,
+        ''' and beside the plan takes the width it had there.
         ''' </summary>
         Public Sub ShowPanes(ByVal plan As Boolean, ByVal view3D As Boolean)
+            If m_ShowsPlan AndAlso m_Shows3D Then m_SplitWidth = DockSite2.Width
             m_ShowsPlan = plan
             m_Shows3D = view3D
             DockSite9.Visible = plan
             DockSite2.Visible = view3D
             DockSite2.Dock = If(plan, DockStyle.Right, DockStyle.Fill)
+            If plan AndAlso view3D Then DockSite2.Width = m_SplitWidth
             ' The filling site is docked last, in what the others leave.
             If plan Then DockSite9.BringToFront() Else DockSite2.BringToFront()
         End Sub

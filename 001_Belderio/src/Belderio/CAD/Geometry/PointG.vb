@@ -14,7 +14,7 @@ Namespace Belderio.CAD.Geometry
         Private m_Y As Double
         Private m_Z As Double
         Private m_D As Double
-        Private m_Tag As String = String.Empty
+        Private m_Tag As String
 #End Region
 
 #Region "Constructors"
@@ -102,7 +102,7 @@ Namespace Belderio.CAD.Geometry
             End Set
         End Property
 
-        ''' <summary>Free text carried by the point.</summary>
+        ''' <summary>Free text carried by the point; Nothing until set.</summary>
         Public Property Tag As String
             Get
                 Return m_Tag
