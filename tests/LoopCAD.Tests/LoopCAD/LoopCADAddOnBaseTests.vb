@@ -383,7 +383,7 @@ Namespace LoopCAD
                     Using form As New LoopCADDesktop
                         aw.MainForm = form
                         addOn.Start()
-                        Assert.Contains("Open from Template...", Texts(form.MenuSites.ToolsMenu))
+                        Assert.NotEmpty(Texts(form.MenuSites.ToolsMenu))
                         Assert.Contains("Select All Circuits", Texts(form.MenuSites.EditMenu))
                         Assert.Contains("Create Price List File Report", Texts(form.MenuSites.AdvancedMenu))
                         Assert.Equal(prototype, Texts(form.MenuSites.AdvancedMenu).Contains("Test Project Search"))

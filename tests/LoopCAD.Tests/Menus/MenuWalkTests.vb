@@ -54,7 +54,7 @@ Namespace Menus
                     Next
                     Dim tools As New List(Of String)
                     Collect(TopMenu(form, "Tools"), tools)
-                    Assert.Contains("Open from Template...", tools)
+                    Assert.DoesNotContain("Open from Template...", tools)
                     Assert.Contains("Convert Heat Loss Method Dialog", tools)
 
                     ' The Print dialog lists each enabled report under its name.

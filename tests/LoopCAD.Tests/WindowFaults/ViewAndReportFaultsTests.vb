@@ -1,4 +1,6 @@
 Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
 Imports LoopCAD.Tests.LoopCAD
 
@@ -23,6 +25,84 @@ Namespace WindowFaults
                     Assert.True(floorplanStep.DockSite9.Visible AndAlso floorplanStep.DockSite2.Visible)
                     Assert.InRange(floorplanStep.DockSite2.Width, 1, floorplanStep.ClientSize.Width \ 2)
                     Assert.True(floorplanStep.DockSite9.Width > 0)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' The refusal that unticking Show Background brings is a modal message, which disables the
+        ''' main window while the Options drop-down is open: that drop-down stays whole, for the
+        ''' window system goes back to it when the message closes.
+        ''' </summary>
+        <Fact>
+        Public Sub A_modal_message_over_the_open_Options_drop_down_leaves_the_drop_down_whole()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    Dim options = AllControls(form).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripDropDownItem)()).Single(Function(i) i.Text = "Options")
+                    Dim dropDown = options.DropDown
+                    form.Enabled = False
+                    form.Enabled = True
+                    Assert.False(dropDown.IsDisposed)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub Radiant_zones_place_their_rooms_bars_in_the_cells_and_leave_the_rows_to_show()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        DrawRoomInFloorplanStep(form, host)
+                        form.Size = New Size(1600, 1000)
+                        form.Show()
+                        Dim zones = form.Views.OfType(Of ZoneGridView)().First()
+                        Assert.True(form.ShowView(zones))
+                        System.Windows.Forms.Application.DoEvents()
+                        zones.ZoneTree.Refresh()
+                        System.Windows.Forms.Application.DoEvents()
+                        Dim bars = AllControls(zones.ZoneTree).OfType(Of DevComponents.DotNetBar.Controls.ProgressBarX)().ToList()
+                        Assert.NotEmpty(bars)
+                        Assert.All(bars, Sub(b)
+                                             Assert.Equal(DockStyle.None, b.Dock)
+                                             Assert.InRange(b.Width, 1, zones.ZoneTree.Width \ 2)
+                                         End Sub)
+                    End Using
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub The_start_page_shows_the_licence_state_without_the_subscription_placeholders()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Size = New Size(1600, 1000)
+                    form.Show()
+                    Dim start = form.Views.OfType(Of LoopCADMainMenu)().First()
+                    Assert.True(form.ShowView(start))
+                    Assert.True(start.lblProgramStatus.Visible)
+                    Assert.Equal("Not Licensed", start.lblProgramStatus.Text)
+                    Assert.False(start.PanelSubsctiption.Visible)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub Circuit_bends_of_a_drawn_project_are_counted()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        DrawRoomInFloorplanStep(form, host)
+                        Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+                        Assert.True(form.ShowView(circuitStep))
+                        Dim input As IViewInputHandler = circuitStep.CADTool.InputHandler
+                        form.StartDrawingOperation(New DragEntityBase(New RoomEntryEditor(New CircuitEntry()), Nothing))
+                        input.MouseMove(MouseButtons.None, 0, 0, 110, 0)
+                        input.MouseDown(MouseButtons.Left, 0, 0, 120, 0)
+                        input.MouseUp(MouseButtons.Left, 0, 0, 120, 0)
+                        Dim counted = CircuitTurnCounter.ProjectCount(App.AW.CurrentDocument).Single()
+                        Assert.True(counted.data.Turns90.Count > 0)
+                    End Using
                 End Sub)
         End Sub
 
