@@ -42,6 +42,7 @@ Namespace WindowFaults
                     Assert.True(form.ShowView(circuitStep))
                     Dim options = AllControls(form).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripDropDownItem)()).Single(Function(i) i.Text = "Options")
                     Dim dropDown = options.DropDown
+                    Assert.NotEqual(IntPtr.Zero, options.Owner.Parent.Handle)
                     form.Enabled = False
                     form.Enabled = True
                     Assert.False(dropDown.IsDisposed)
