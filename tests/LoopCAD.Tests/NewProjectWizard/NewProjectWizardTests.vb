@@ -17,7 +17,7 @@ Namespace NewProjectWizard
         ''' Runs File > New in form (shown) with the program started; once the wizard shows, walk
         ''' drives it. Returns File > New's answer.
         ''' </summary>
-        Private Shared Function FileNew(form As Desktop, walk As Action(Of Wizard)) As Boolean
+        Friend Shared Function FileNew(form As Desktop, walk As Action(Of Wizard)) As Boolean
             Dim answer As Boolean
             WhenShown(Of NewProjectDialog)(Sub() answer = form.NewDocument(), Sub(dialog) walk(dialog.Controls.OfType(Of Wizard)().Single()))
             Return answer
@@ -28,7 +28,7 @@ Namespace NewProjectWizard
         ''' Finish. Each page's inputs and the wizard's buttons must show whole in the wizard.
         ''' Returns the pages seen.
         ''' </summary>
-        Private Shared Function WalkToFinish(wizard As Wizard, Optional onPage As Action(Of WizardPage) = Nothing) As List(Of WizardPage)
+        Friend Shared Function WalkToFinish(wizard As Wizard, Optional onPage As Action(Of WizardPage) = Nothing) As List(Of WizardPage)
             Dim seen As New List(Of WizardPage)
             Do
                 Dim page = wizard.SelectedPage
@@ -52,7 +52,7 @@ Namespace NewProjectWizard
         End Sub
 
         ''' <summary>Clicks c as the mouse does.</summary>
-        Private Shared Sub Click(c As Control)
+        Friend Shared Sub Click(c As Control)
             GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
         End Sub
 

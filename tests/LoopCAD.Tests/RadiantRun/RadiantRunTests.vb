@@ -18,7 +18,7 @@ Namespace RadiantRun
         ''' Entry in each room beside it (each lays out its room's circuit), and, unless connect is
         ''' False, the manifold editor's Auto Connect joining them to the manifold.
         ''' </summary>
-        Private Shared Sub WithTwoRoomDesign(check As Action(Of LoopCADDesktop, CADDocument), Optional connect As Boolean = True)
+        Friend Shared Sub WithTwoRoomDesign(check As Action(Of LoopCADDesktop, CADDocument), Optional connect As Boolean = True)
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
@@ -84,7 +84,7 @@ Namespace RadiantRun
         End Sub
 
         ''' <summary>The text of the PDF that the Print dialog's Save as PDF writes for the report of that name (laid out as its Preview lays it out).</summary>
-        Private Shared Function SavedPdf(name As String) As String
+        Friend Shared Function SavedPdf(name As String) As String
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".pdf")
             Try
                 ReportOutput.ExportPdf(ReportOutput.Run(App.AW.PrintReports().EnabledReports().First(Function(r) r.Name = name)), file)
@@ -145,7 +145,7 @@ Namespace RadiantRun
         ''' snow melt location, so no outdoor design temperature), and the Snow Melt Areas step's
         ''' Rectangle clicked at the origin (a 120 by 120 area).
         ''' </summary>
-        Private Shared Sub WithSnowMeltArea(check As Action(Of LoopCADDesktop, CADDocument))
+        Friend Shared Sub WithSnowMeltArea(check As Action(Of LoopCADDesktop, CADDocument))
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Assert.True(form.NewDocument())

@@ -516,11 +516,12 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>
         ''' Brings the level's derived state up to date after edits: each room edge gets its wall,
-        ''' room labels not placed by the user go to their room's label point, and the circuits'
-        ''' split into rooms is marked out of date.
+        ''' each closed outline of snow melt edges its snow melt area, room labels not placed by the
+        ''' user go to their room's label point, and the circuits' split into rooms is marked out of date.
         ''' </summary>
         Public Sub Update()
             UpdateRoomWalls()
+            MakeSnowMeltAreasFromEdges()
             For Each r In Rooms
                 If r.Polygon IsNot Nothing AndAlso r.Polygon.Points.Count > 2 AndAlso Not r.Label.CustomLocation Then r.Label.Location = r.Polygon.LabelPoint
             Next

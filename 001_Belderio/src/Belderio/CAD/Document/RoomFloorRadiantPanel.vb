@@ -14,7 +14,7 @@ Namespace Belderio.CAD.Document
 
         Private ReadOnly m_Owner As Object
         Private m_RadiantPanel As New Radiant.RadiantPanel
-        <NonSerialized()> Private m_RadiantTubingAreas As RadiantTubingAreaCollection
+        Private m_RadiantTubingAreas As RadiantTubingAreaCollection
 
         ''' <summary>Makes the floor panel of the given area.</summary>
         Public Sub New(ByVal area As IRadiantArea)
@@ -110,7 +110,7 @@ Namespace Belderio.CAD.Document
                 m_CircuitSegments = value
             End Set
         End Property
-        <NonSerialized()> Private m_CircuitSegments As CircuitSegmentCollection
+        Private m_CircuitSegments As CircuitSegmentCollection
 #End Region
 
 #Region "Heating"

@@ -6,7 +6,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ' them: the area it covers, its spacing, the water temperatures it needs and its outputs.
     Partial Public Class Circuit
 
-        <NonSerialized()> Private m_TubingAreas As RadiantTubingAreaCollection
+        Private m_TubingAreas As RadiantTubingAreaCollection
 
 #Region "Tubing areas"
         ''' <summary>The circuit's tube in each area it heats, as the tubing area calculation last made them (not saved).</summary>

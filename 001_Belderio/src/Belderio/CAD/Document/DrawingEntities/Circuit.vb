@@ -50,7 +50,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 m_Segments = value
             End Set
         End Property
-        <NonSerialized()> Private m_Segments As CircuitSegmentCollection
+        Private m_Segments As CircuitSegmentCollection
 
         ''' <summary>The path of the tube, in world coordinates.</summary>
         Public Property Polyline As Polyline

@@ -358,12 +358,24 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_IsHeated As Boolean = True
         Private m_QuickDesignManifold As Manifold
         Private m_FloorRadiantPanel As RoomFloorRadiantPanel
+        Private m_UserUnitLoad As Measure(Of UnitPowerFlux)
 
         ''' <summary>Whether the user's unit load is used instead of the worked-out one.</summary>
         Public Property IsUserUnitLoad As Boolean
 
-        ''' <summary>The snow melting load per area the user set, or Nothing.</summary>
+        ''' <summary>
+        ''' The snow melting load per area the user set; while none is set, the project's snow melt
+        ''' unit load (its manual snow melt load), or Nothing off a project.
+        ''' </summary>
         Public Property UserUnitLoad As Measure(Of UnitPowerFlux)
+            Get
+                If m_UserUnitLoad Is Nothing AndAlso Document IsNot Nothing Then Return Document.RadiantDesignDefaults.SnowMeltManualHeatloss
+                Return m_UserUnitLoad
+            End Get
+            Set(value As Measure(Of UnitPowerFlux))
+                m_UserUnitLoad = value
+            End Set
+        End Property
 
         ''' <summary>The snow melting load per area worked out by the snow melt method.</summary>
         Public Property CalculatedUnitLoad As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
