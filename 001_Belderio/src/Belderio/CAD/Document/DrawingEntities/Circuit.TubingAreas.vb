@@ -9,7 +9,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_TubingAreas As RadiantTubingAreaCollection
 
 #Region "Tubing areas"
-        ''' <summary>The circuit's tube in each area it heats, as the tubing area calculation last made them (not saved).</summary>
+        ''' <summary>The circuit's tube in each area it heats, as the tubing area calculation last made them (saved with the project).</summary>
         Public ReadOnly Property TubingAreas As RadiantTubingAreaCollection
             Get
                 If m_TubingAreas Is Nothing Then m_TubingAreas = New RadiantTubingAreaCollection

@@ -41,7 +41,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Sub
 
 #Region "Path"
-        ''' <summary>The pieces of the path by the areas they lie in, as last worked out (not saved).</summary>
+        ''' <summary>The pieces of the path by the areas they lie in, as last worked out (saved with the project).</summary>
         Public Property Segments As CircuitSegmentCollection
             Get
                 Return m_Segments
