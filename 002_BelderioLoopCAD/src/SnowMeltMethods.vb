@@ -14,7 +14,6 @@ Public Class ManualSnowMeltMethod
     Implements ISnowMeltMethod, IProjectPropertyOperations, IProjectPropertyControlGroup, IRadiantSnowMeltMethod, ISnowMeltMethodController, SnowMeltLoadcalculations
 
 #Region "Fields"
-    Private m_DesignSettingsUI As IProjectPropertyUserControl
     Private ReadOnly m_SnowMeltCalcs As New SnowMeltWaterTempCalc
 #End Region
 
@@ -51,11 +50,10 @@ Public Class ManualSnowMeltMethod
         End Get
     End Property
 
-    ''' <summary>The page the project's manual unit load is entered on (made again once a closed wizard disposed it).</summary>
+    ''' <summary>The page the project's manual unit load is entered on (a page of its own for each asker: the wizard's and Project Settings' snow melt pages each keep theirs).</summary>
     Public ReadOnly Property DesignSettingsUI As IProjectPropertyUserControl Implements ISnowMeltMethod.DesignSettingsUI
         Get
-            If m_DesignSettingsUI Is Nothing OrElse DirectCast(m_DesignSettingsUI, Control).IsDisposed Then m_DesignSettingsUI = New SnowMeltMethodManual
-            Return m_DesignSettingsUI
+            Return New SnowMeltMethodManual
         End Get
     End Property
 
@@ -189,7 +187,6 @@ Public Class ASHRAESnowMeltMethod
     Implements ISnowMeltMethod, IProjectPropertyOperations, IProjectPropertyControlGroup, IRadiantSnowMeltMethod, ISnowMeltMethodController, SnowMeltLoadcalculations
 
 #Region "Fields"
-    Private m_DesignSettingsUI As IProjectPropertyUserControl
     Private ReadOnly m_SnowMeltCalcs As New SnowMeltWaterTempCalc
 #End Region
 
@@ -226,11 +223,10 @@ Public Class ASHRAESnowMeltMethod
         End Get
     End Property
 
-    ''' <summary>The page the project's location and design conditions are set on (made again once a closed wizard disposed it).</summary>
+    ''' <summary>The page the project's location and design conditions are set on (a page of its own for each asker: the wizard's and Project Settings' snow melt pages each keep theirs).</summary>
     Public ReadOnly Property DesignSettingsUI As IProjectPropertyUserControl Implements ISnowMeltMethod.DesignSettingsUI
         Get
-            If m_DesignSettingsUI Is Nothing OrElse DirectCast(m_DesignSettingsUI, Control).IsDisposed Then m_DesignSettingsUI = New SnowMeltMethodASHRAE
-            Return m_DesignSettingsUI
+            Return New SnowMeltMethodASHRAE
         End Get
     End Property
 
