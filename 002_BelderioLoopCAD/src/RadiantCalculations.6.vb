@@ -186,8 +186,8 @@ Partial Public Class RadiantCalculations
                     ' The Select has no Case Else, so any other mode leaves the circuit flow as it
                     ' was.
                     Select Case circuit.DeltaTMode
-                        Case CircuitDeltaTMode.ManifoldSupplySpread
-                            CalculateCircuitFlowRate(circuit)
+                        Case CircuitDeltaTMode.ManifoldSupplySpread, CircuitDeltaTMode.DefaultDeltaT
+                            CalculateCircuitFlowRate_SnowMelt(circuit)
                         Case CircuitDeltaTMode.ManualDeltaT
                             CalculateCircuitFlowRateDTMan(circuit)
                         Case CircuitDeltaTMode.ManualFlow

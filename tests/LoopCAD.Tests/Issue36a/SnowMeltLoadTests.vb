@@ -62,7 +62,7 @@ Namespace Issue36a
         ''' File > New through the wizard: Snow Melting, Manual Unit Load 150 Btu/h·ft². The Snow Melt
         ''' Areas step's Rectangle area (120 by 120 at the origin), a manifold and a Circuit Entry on its
         ''' lower edge, Auto Connect and Update: the area's load is the project's 150 Btu/h·ft² over its
-        ''' heated area, its circuits get flows, and the Snow Melt Design (Legacy) report shows the load.
+        ''' heated area, its circuits carry that load (their flows follow from it), and the Snow Melt Design (Legacy) report shows the load.
         ''' </summary>
         <Fact>
         Public Sub A_snow_melt_areas_load_and_flows_come_from_the_wizards_unit_load()
@@ -99,7 +99,10 @@ Namespace Issue36a
                     Dim area = doc.AllSnowMeltAreas.Single()
                     Assert.Equal(150.0, area.UnitLoad.ConvertTo(UnitPowerFlux.Btu_per_Hour_per_ft2), 6)
                     Assert.True(area.SnowMeltLoad.RawValue > 0)
-                    Assert.All(doc.CurrentFloorplan.Circuits, Sub(c) Assert.True(c.FlowRate.RawValue > 0))
+                    ' The circuits carry the area's load: their flows follow from it at the design drop.
+                    Dim carried = doc.CurrentFloorplan.Circuits.Sum(Function(c) c.TubingAreas.Heating_TotalActualPower.ConvertTo(UnitPower.Btu_per_Hour))
+                    Assert.Equal(area.SnowMeltLoad.ConvertTo(UnitPower.Btu_per_Hour), carried, 3)
+                    Assert.All(doc.CurrentFloorplan.Circuits, Sub(c) Assert.True(c.FlowRate.RawValue > 0 AndAlso c.Heating_ActualDeltaT.RawValue > 0))
                     Dim load = LoopCADAddOnBase.MeasureInputTemplates.HeatLossTemplate.ValueText(area.SnowMeltLoad)
                     Assert.Contains(load, RadiantRunTests.SavedPdf("Snow Melt Design(Legacy)"))
                 End Sub)
