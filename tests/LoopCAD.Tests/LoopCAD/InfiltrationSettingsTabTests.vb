@@ -23,6 +23,8 @@ Namespace LoopCAD
             Assert.Equal(7.5, doc.InfiltrationSettings.AIM2.ACH_50Pa.ConvertTo(Belderio.Units.UnitRate.PerHour), 6)
             doc.Undo()
             Assert.Equal(before, doc.InfiltrationSettings.AIM2.ACH_50Pa)
+            ' The workspace is left with no project, as the next test's program start expects.
+            aw.CurrentDocument = Nothing
         End Sub
 
     End Class
