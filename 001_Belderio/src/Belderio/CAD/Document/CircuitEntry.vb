@@ -172,22 +172,37 @@ Namespace Belderio.CAD.Document
         End Function
 
         ''' <summary>
-        ''' Takes the leaders off the entry's circuits: each loses its run to the manifold and its
-        ''' manifold. Returns the circuits so disconnected.
+        ''' Takes the leaders off the entry's circuits: each loses its manifold, and the runs of its
+        ''' path beyond its first and last entry point (to the manifold) are cut off as circuits of
+        ''' their own, each from its entry point on. Returns those leaders, in the order of their
+        ''' entry points (as laying the circuits out again reconnects them).
         ''' </summary>
         Public Function DisconnectLeaders() As CircuitsCollection
-            Dim result = GetAttachedCircuits()
-            For Each c In result
+            Dim entryPoints = GetEntryPoints()
+            Dim leaders As New List(Of Circuit)
+            For Each c In GetAttachedCircuits()
                 c.OpenForWrite()
                 c.LeaderLength = 0
                 c.DisconnectManifold()
+                Dim pts = c.Polyline.Points.ToList()
+                Dim atEntry = Enumerable.Range(0, pts.Count).Where(Function(i) entryPoints.Any(Function(e) e.IsEqualTo(pts(i)))).ToList()
+                If atEntry.Count = 0 Then Continue For
+                Dim first = atEntry.First(), last = atEntry.Last()
+                If first > 0 Then leaders.Add(New Circuit(pts.Take(first + 1).Reverse().Select(Function(p) p.Clone())) With {.Color = c.Color})
+                If last < pts.Count - 1 AndAlso last > first Then leaders.Add(New Circuit(pts.Skip(last).Select(Function(p) p.Clone())) With {.Color = c.Color})
+                c.Polyline = New Polyline(pts.Skip(first).Take(If(last > first, last - first + 1, pts.Count)))
             Next
-            Return result
+            For Each l In leaders
+                Floorplan.Entities.Add(l)
+            Next
+            Return New CircuitsCollection(leaders.OrderBy(Function(l) Enumerable.Range(0, entryPoints.Count).First(Function(i) entryPoints(i).IsEqualTo(l.Polyline.StartPoint))))
         End Function
 
-        ''' <summary>Takes the leaders off the entry's circuits (see <see cref="DisconnectLeaders"/>).</summary>
+        ''' <summary>Takes the leaders off the entry's circuits and deletes them (see <see cref="DisconnectLeaders"/>).</summary>
         Public Sub DeleteLeaders()
-            DisconnectLeaders()
+            For Each l In DisconnectLeaders()
+                l.Delete()
+            Next
         End Sub
 
         ''' <summary>

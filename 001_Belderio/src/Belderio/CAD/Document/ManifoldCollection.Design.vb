@@ -8,11 +8,14 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>
         ''' Connects to each manifold the circuits of its drawing that have no manifold and both
-        ''' ends on the manifold's point, numbering them after the manifold's circuits.
+        ''' ends on the manifold's point, numbering them after the manifold's circuits. Loose pieces
+        ''' that meet end to end from the manifold's point back to it (leaders and the circuit they
+        ''' lead to) are first joined into one circuit (see JoinPieces).
         ''' </summary>
         Public Sub CreateCircuits()
             For Each m In Me
                 If m.ParentDrawing Is Nothing OrElse m.Point Is Nothing Then Continue For
+                JoinPieces(m)
                 Dim number = m.Circuits.Select(Function(c) c.Number).DefaultIfEmpty(0).Max()
                 For Each c In m.ParentDrawing.Entities.OfType(Of Circuit)().ToList()
                     If c.Manifold IsNot Nothing OrElse c.Polyline Is Nothing OrElse c.Polyline.Points.Count < 2 Then Continue For
@@ -21,6 +24,35 @@ Namespace Belderio.CAD.Document
                     c.Manifold = m
                     number += 1
                     c.Number = number
+                Next
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' Joins the loose circuits of the manifold's drawing that run end to end from its point
+        ''' back to it into one: the longest piece takes the whole path and keeps its properties,
+        ''' the others are deleted. Pieces that do not get back to the manifold are left alone.
+        ''' </summary>
+        Private Shared Sub JoinPieces(ByVal m As Manifold)
+            Dim loose = m.ParentDrawing.Entities.OfType(Of Circuit)().Where(Function(c) c.Manifold Is Nothing AndAlso c.Polyline IsNot Nothing AndAlso c.Polyline.Points.Count > 1).ToList()
+            For Each start In loose.Where(Function(c) c.Polyline.StartPoint.IsEqualTo(m.Point) Xor c.Polyline.EndPoint.IsEqualTo(m.Point)).ToList()
+                If Not loose.Contains(start) Then Continue For
+                Dim chain As New List(Of Circuit) From {start}
+                Dim pts = If(start.Polyline.StartPoint.IsEqualTo(m.Point), start.Polyline, start.Polyline.ReversePoints()).Points.ToList()
+                Do
+                    Dim p = pts.Last()
+                    Dim nextPiece = loose.FirstOrDefault(Function(c) Not chain.Contains(c) AndAlso (c.Polyline.StartPoint.IsEqualTo(p) OrElse c.Polyline.EndPoint.IsEqualTo(p)))
+                    If nextPiece Is Nothing Then Exit Do
+                    chain.Add(nextPiece)
+                    pts.AddRange(If(nextPiece.Polyline.StartPoint.IsEqualTo(p), nextPiece.Polyline, nextPiece.Polyline.ReversePoints()).Points.Skip(1))
+                Loop Until pts.Last().IsEqualTo(m.Point)
+                If chain.Count < 2 OrElse Not pts.Last().IsEqualTo(m.Point) Then Continue For
+                Dim keep = chain.OrderByDescending(Function(c) c.Polyline.Length).First()
+                keep.OpenForWrite()
+                keep.Polyline = New Geometry.Polyline(pts.Select(Function(p) p.Clone()))
+                For Each c In chain
+                    loose.Remove(c)
+                    If c IsNot keep Then c.Delete()
                 Next
             Next
         End Sub
