@@ -42,6 +42,25 @@ Namespace Issue36b
             input.MouseUp(MouseButtons.Left, 0, 0, x, y)
         End Sub
 
+        ' File > New, two rooms drawn (0..240 and 240..480 by 0..120) of two circuits each, the
+        ' Circuits step shown and a manifold placed on their shared wall. Returns the step.
+        Private Shared Function ShowTwoRoomsWithManifold(form As Desktop, host As Form) As CircuitStep
+            Assert.True(form.NewDocument())
+            Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
+            host.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of Button)()).Single(Function(b) b.Text = "Draw Room").PerformClick()
+            For Each corner In {New PointF(240, 0), New PointF(480, 0), New PointF(480, 120), New PointF(240, 120), New PointF(240, 0)}
+                floorplanStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
+            Next
+            Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
+            Assert.True(form.ShowView(circuitStep))
+            For Each room As Room In App.AW.CurrentDocument.CurrentFloorplan.Rooms
+                room.LayoutSettings.AutoCalculateNumCircuits = False
+                room.LayoutSettings.NumCircuits = 2
+            Next
+            PlaceWithPalette(circuitStep, "Manifold", 240)
+            Return circuitStep
+        End Function
+
         ''' <summary>
         ''' A second room beside the first (240..480), a manifold on their shared wall and an entry
         ''' of two circuits in each room; each entry selected and Connect To Manifold drawn below the
@@ -53,20 +72,8 @@ Namespace Issue36b
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
-                        Assert.True(form.NewDocument())
-                        Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
-                        host.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of Button)()).Single(Function(b) b.Text = "Draw Room").PerformClick()
-                        For Each corner In {New PointF(240, 0), New PointF(480, 0), New PointF(480, 120), New PointF(240, 120), New PointF(240, 0)}
-                            floorplanStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, corner.X, corner.Y)
-                        Next
-                        Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
-                        Assert.True(form.ShowView(circuitStep))
+                        Dim circuitStep = ShowTwoRoomsWithManifold(form, host)
                         Dim fp = App.AW.CurrentDocument.CurrentFloorplan
-                        For Each room As Room In fp.Rooms
-                            room.LayoutSettings.AutoCalculateNumCircuits = False
-                            room.LayoutSettings.NumCircuits = 2
-                        Next
-                        PlaceWithPalette(circuitStep, "Manifold", 240)
                         Dim manifold = fp.Manifolds.Single()
                         Dim input = circuitStep.CADTool.InputHandler
                         For Each x In {120, 360}
@@ -91,21 +98,45 @@ Namespace Issue36b
                 End Sub)
         End Sub
 
-        ''' <summary>The room's layout set to Counterflow Spiral and the palette's Refresh: the room's circuits are laid out again.</summary>
+        ''' <summary>
+        ''' Two rooms sharing a wall, a manifold on it, an entry of two circuits in each room, the
+        ''' manifold's Auto Connect; then the first room's pattern set to Counterflow Spiral and the
+        ''' palette's Refresh: the room has new circuits, the manifold still has four circuits that
+        ''' run from it and back, no loose circuit is left and Update gives every circuit a flow.
+        ''' </summary>
         <Fact>
-        Public Sub Counterflow_spiral_lays_out_the_rooms_circuits()
+        Public Sub Counterflow_spiral_on_a_connected_room_keeps_its_circuits_on_the_manifold()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
-                        Dim circuitStep = ShowCircuitStep(form, host)
+                        Dim circuitStep = ShowTwoRoomsWithManifold(form, host)
                         Dim fp = App.AW.CurrentDocument.CurrentFloorplan
-                        Dim entry = fp.Entities.OfType(Of CircuitEntry)().Single()
+                        Dim input = circuitStep.CADTool.InputHandler
+                        PlaceWithPalette(circuitStep, "Circuit Entry", 120)
+                        PlaceWithPalette(circuitStep, "Circuit Entry", 360)
+                        Dim manifold = fp.Manifolds.Single()
+                        App.AW.MainForm.StartDrawingOperation(New ManifoldAutoConnectOperation(manifold))
+                        input.MouseUp(MouseButtons.Left, 0, 0, manifold.Point.X, manifold.Point.Y - 150)
+                        Assert.Equal(4, manifold.Circuits.Count)
+
+                        Dim entry = fp.Entities.OfType(Of CircuitEntry)().Single(Function(e) e.Vector.GetMidPoint().X < 240)
                         Dim before = entry.GeneratedCircuits.Cast(Of Circuit)().ToList()
+                        Dim mid = entry.Vector.GetMidPoint()
+                        Click(input, mid.X, mid.Y)
                         entry.Room.LayoutSettings.LayoutPatternID = LoopLayout.SpiralPattern.PatternID
                         PaletteButton(circuitStep, "Refresh").RaiseClick()
+
                         Dim after = entry.GeneratedCircuits.Cast(Of Circuit)().ToList()
-                        Assert.NotEmpty(after)
-                        Assert.DoesNotContain(before(0), after)
+                        Assert.Equal(2, after.Count)
+                        Assert.Empty(after.Intersect(before))
+                        Dim circuits = fp.Circuits.Cast(Of Circuit)().ToList()
+                        Assert.Equal(4, circuits.Count)
+                        Assert.All(circuits, Sub(c)
+                                                 Assert.Same(manifold, c.Manifold)
+                                                 Assert.True(c.Polyline.StartPoint.IsEqualTo(manifold.Point) AndAlso c.Polyline.EndPoint.IsEqualTo(manifold.Point))
+                                             End Sub)
+                        LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                        Assert.All(circuits, Sub(c) Assert.True(c.FlowRate.RawValue > 0))
                     End Using
                 End Sub)
         End Sub
