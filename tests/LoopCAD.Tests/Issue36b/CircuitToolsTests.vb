@@ -61,6 +61,19 @@ Namespace Issue36b
             Return circuitStep
         End Function
 
+        ' The floorplan holds four circuits, each the manifold's and running from it and back to
+        ' it, and a full calculation gives each a flow.
+        Private Shared Sub AssertFourCircuitsOnManifoldWithFlows(fp As FloorplanDrawing, manifold As Manifold)
+            Dim circuits = fp.Circuits.Cast(Of Circuit)().ToList()
+            Assert.Equal(4, circuits.Count)
+            Assert.All(circuits, Sub(c)
+                                     Assert.Same(manifold, c.Manifold)
+                                     Assert.True(c.Polyline.StartPoint.IsEqualTo(manifold.Point) AndAlso c.Polyline.EndPoint.IsEqualTo(manifold.Point))
+                                 End Sub)
+            LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+            Assert.All(circuits, Sub(c) Assert.True(c.FlowRate.RawValue > 0))
+        End Sub
+
         ''' <summary>
         ''' A second room beside the first (240..480), a manifold on their shared wall and an entry
         ''' of two circuits in each room; each entry selected and Connect To Manifold drawn below the
@@ -86,14 +99,7 @@ Namespace Issue36b
                             Next
                             Assert.Equal(If(x = 120, 2, 4), manifold.Circuits.Count)
                         Next
-                        Dim circuits = fp.Circuits.Cast(Of Circuit)().ToList()
-                        Assert.Equal(4, circuits.Count)
-                        Assert.All(circuits, Sub(c)
-                                                 Assert.Same(manifold, c.Manifold)
-                                                 Assert.True(c.Polyline.StartPoint.IsEqualTo(manifold.Point) AndAlso c.Polyline.EndPoint.IsEqualTo(manifold.Point))
-                                             End Sub)
-                        LoopCADAddOnBase.RadiantCalculations.FullCalculation()
-                        Assert.All(circuits, Sub(c) Assert.True(c.FlowRate.RawValue > 0))
+                        AssertFourCircuitsOnManifoldWithFlows(fp, manifold)
                     End Using
                 End Sub)
         End Sub
@@ -129,14 +135,7 @@ Namespace Issue36b
                         Dim after = entry.GeneratedCircuits.Cast(Of Circuit)().ToList()
                         Assert.Equal(2, after.Count)
                         Assert.Empty(after.Intersect(before))
-                        Dim circuits = fp.Circuits.Cast(Of Circuit)().ToList()
-                        Assert.Equal(4, circuits.Count)
-                        Assert.All(circuits, Sub(c)
-                                                 Assert.Same(manifold, c.Manifold)
-                                                 Assert.True(c.Polyline.StartPoint.IsEqualTo(manifold.Point) AndAlso c.Polyline.EndPoint.IsEqualTo(manifold.Point))
-                                             End Sub)
-                        LoopCADAddOnBase.RadiantCalculations.FullCalculation()
-                        Assert.All(circuits, Sub(c) Assert.True(c.FlowRate.RawValue > 0))
+                        AssertFourCircuitsOnManifoldWithFlows(fp, manifold)
                     End Using
                 End Sub)
         End Sub
