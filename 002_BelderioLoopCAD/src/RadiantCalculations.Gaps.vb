@@ -136,6 +136,7 @@ Partial Public Class RadiantCalculations
 
     ''' <summary>Sets up the water temperature supplies of all the project's manifolds.</summary>
     Protected Sub SetupRadiantHeatingWaterTempSupplies(ByVal proj As CADDocument)
+        m_DesignFlowCircuit = Nothing
         SetupRadiantHeatingWaterTempSupplies(proj, proj.RadiantHeatingSystem.Manifolds)
     End Sub
 
@@ -170,12 +171,25 @@ Partial Public Class RadiantCalculations
 
 #Region " Circuit delta T modes "
 
+    ' The circuit whose design flow AutoCalculateDefaultDeltaT worked out last (cleared as each
+    ' heating pass sets up its supplies).
+    Private m_DesignFlowCircuit As Circuit
+
     ''' <summary>
-    ''' Default delta T: the drop follows from the circuit's flow (the default flow when it has
-    ''' been raised to it); the outlet temperature and the areas' outputs are worked out at that flow.
+    ''' Default delta T: the flow that carries the areas' output at the circuit's design drop, the
+    ''' outlet lowered further where the supply is warmer than the circuit needs
+    ''' (CalculateCircuitFlowRate). Run again for the same circuit once its flow has been raised
+    ''' to the default flow, the drop, the outlet temperature and the areas' outputs follow from
+    ''' that flow.
     ''' </summary>
     Protected Overridable Sub AutoCalculateDefaultDeltaT(ByVal circuit As Circuit)
-        CalculateOutputAtFlowRate(circuit)
+        If circuit Is m_DesignFlowCircuit Then
+            m_DesignFlowCircuit = Nothing
+            CalculateOutputAtFlowRate(circuit)
+        Else
+            m_DesignFlowCircuit = circuit
+            CalculateCircuitFlowRate(circuit)
+        End If
     End Sub
 
     ''' <summary>

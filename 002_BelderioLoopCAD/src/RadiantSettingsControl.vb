@@ -375,7 +375,7 @@ Public Class RadiantSettingsControl
             For Each area As IRadiantArea In App.AW.CurrentDocument.AllRadiantAreas
                 ' This conversion to Room throws if an area is not a Room.
                 Dim areaRoom As Room = area
-                If areaRoom.StructureType = FloorplanStructureType.SuspendedPanel Then
+                If area.RadiantPanel.StructureType = FloorplanStructureType.SuspendedPanel Then
                     Return True
                 End If
             Next
@@ -400,7 +400,7 @@ Public Class RadiantSettingsControl
             For Each area As IRadiantArea In App.AW.CurrentDocument.AllRadiantAreas
 
                 Dim areaRoom As Room = area
-                If areaRoom.StructureType = FloorplanStructureType.GradeModularSlabPanel Or areaRoom.StructureType = FloorplanStructureType.GradeSlabPanel Then
+                If area.RadiantPanel.StructureType = FloorplanStructureType.GradeModularSlabPanel Or area.RadiantPanel.StructureType = FloorplanStructureType.GradeSlabPanel Then
                     Return True
                 End If
             Next

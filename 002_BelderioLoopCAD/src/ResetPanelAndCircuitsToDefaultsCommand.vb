@@ -31,11 +31,11 @@ Public Class ResetPanelAndCircuitsToDefaultsCommand
             Select Case App.AW.CurrentDocument.DocumentType()
                 Case Document.DocumentType.Floorplan
                     For Each fpd In App.AW.CurrentDocument.Floorplans
-                        ' Tube types are matched on the floorplan's structure type, and panels
+                        ' Tube types are matched on the floorplan's default panel, and panels
                         ' on each area's own panel structure type. The two checks are
                         ' independent, so a floorplan can have its tubes reset but not its
                         ' panels, or the reverse.
-                        If fpd.StructureType = _structuretype Then
+                        If fpd.DefaultRadiantPanel Is App.AW.CurrentDocument.RadiantDesignDefaults.GetDefaultPanel(_structuretype) Then
                             ' Update circuits with new tube types.
                             fpd.Circuits.ResetTubeTypes()
                         End If
@@ -99,7 +99,7 @@ Public Class ResetPanelAndCircuitsToDefaultsCommand
             Select Case App.AW.CurrentDocument.DocumentType
                 Case Document.DocumentType.Floorplan
                     For Each fpd In App.AW.CurrentDocument.Floorplans
-                        If fpd.StructureType = construnction Then
+                        If fpd.DefaultRadiantPanel Is panel Then
                             ' Two or more distinct tube types count as customized. A single
                             ' tube type is not flagged, even if it is not the default.
                             If fpd.Circuits.UniqueTubeTypes().Count > 1 Then Return True

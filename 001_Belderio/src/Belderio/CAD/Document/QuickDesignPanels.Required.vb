@@ -11,9 +11,16 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>
         ''' Puts the project's default panel for the area back: the snow melt panel for a snow melt
-        ''' area, else the default panel of the area's level.
+        ''' area, else the default panel of the area's level. A drawn area's panel also gets the
+        ''' default panel's circuit layout settings back.
         ''' </summary>
         Public Sub ResetPanelToDefault()
+            Dim drawn = TryCast(Me, RoomFloorRadiantPanel)
+            If Room Is Nothing AndAlso drawn IsNot Nothing Then
+                drawn.ResetToDefaults()
+                drawn.ResetCircuitLayoutSettingsToDefault()
+                Return
+            End If
             If Room Is Nothing OrElse Room.Document Is Nothing Then Return
             Dim defaults = Room.Document.RadiantDesignDefaults
             Dim panel = If(TypeOf Room Is QuickSnowMeltArea, defaults.DefaultSnowMeltPanel, defaults.GetDefaultPanel(Room.StructureType))

@@ -142,14 +142,14 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>
         ''' The default panel of a kind of level: the snow melt panel for a snow melt plan, the below
-        ''' grade panel for slab and basement levels, else the above grade panel.
+        ''' grade panel for slab and basement levels and slab panels, else the above grade panel.
         ''' </summary>
         Public Function GetDefaultPanel(ByVal structureType As FloorplanStructureType) As Radiant.RadiantPanel
             Select Case structureType
                 Case FloorplanStructureType.SnowMelt
                     Return DefaultSnowMeltPanel
                 Case FloorplanStructureType.SlabOnGrade, FloorplanStructureType.Basement, FloorplanStructureType.BasementSlab,
-                     FloorplanStructureType.Slab, FloorplanStructureType.PT
+                     FloorplanStructureType.Slab, FloorplanStructureType.PT, FloorplanStructureType.GradeModularSlabPanel
                     Return DefaultPanelBelowGrade
                 Case Else
                     Return DefaultPanelAboveGrade

@@ -32,12 +32,20 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>The kind of level the panel's area is on (from its floorplan).</summary>
+        ''' <summary>
+        ''' The kind of panel the area's level takes (as RadiantDesignDefaults.GetDefaultPanel groups
+        ''' the levels): GradeSlabPanel on slab and basement levels, SnowMelt on snow melt plans, else
+        ''' SuspendedPanel.
+        ''' </summary>
         Public ReadOnly Property StructureType As HeatLoss.FloorplanStructureType
             Get
                 Dim e = OwnerEntity
-                If e Is Nothing OrElse e.Floorplan Is Nothing Then Return HeatLoss.FloorplanStructureType.AboveGrade
-                Return e.Floorplan.StructureType
+                If e Is Nothing OrElse e.Floorplan Is Nothing OrElse e.Document Is Nothing Then Return HeatLoss.FloorplanStructureType.SuspendedPanel
+                Dim defaults = e.Document.RadiantDesignDefaults
+                Dim panel = e.Floorplan.DefaultRadiantPanel
+                If panel Is defaults.DefaultPanelBelowGrade Then Return HeatLoss.FloorplanStructureType.GradeSlabPanel
+                If panel Is defaults.DefaultSnowMeltPanel Then Return HeatLoss.FloorplanStructureType.SnowMelt
+                Return HeatLoss.FloorplanStructureType.SuspendedPanel
             End Get
         End Property
 

@@ -64,8 +64,22 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The tube actually used (its ID), as worked out.</summary>
-        Public Property ActualTubeTypeID As String = ""
+        ''' <summary>
+        ''' The tube actually used (its ID): the one set (quick design), else that of the first circuit
+        ''' through the panel's tubing areas, else the panel's.
+        ''' </summary>
+        Public Property ActualTubeTypeID As String
+            Get
+                If Not String.IsNullOrEmpty(m_ActualTubeTypeID) Then Return m_ActualTubeTypeID
+                Dim circuit = RadiantTubingAreas.Cast(Of RadiantTubingArea)().Select(Function(a) a.Circuit).FirstOrDefault(Function(c) c IsNot Nothing)
+                If circuit IsNot Nothing Then Return circuit.TubeTypeID
+                Return If(m_RadiantPanel Is Nothing, "", m_RadiantPanel.TubeTypeID)
+            End Get
+            Set(value As String)
+                m_ActualTubeTypeID = value
+            End Set
+        End Property
+        Private m_ActualTubeTypeID As String = ""
 
         ''' <summary>The area that exchanges heat, as worked out (Nothing until then).</summary>
         Public Property ActiveHeatTransferArea As Measure(Of UnitArea)

@@ -107,13 +107,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
         End Sub
 
         ''' <summary>
-        ''' Puts the circuit's design settings back to their defaults: the project's temperature
-        ''' drop (20 °F heating, 5 °F cooling when designed alone), the supply's fluid, no actuator
+        ''' Puts the circuit's design settings back to their defaults: the heating temperature drop
+        ''' of its manifold (see Heating_DesignDeltaT), 5 °F cooling, the supply's fluid, no actuator
         ''' or valve setting, and the tube of the floorplan's default radiant panel.
         ''' </summary>
         Public Sub ResetToDefaults()
             DeltaTMode = CircuitDeltaTMode.DefaultDeltaT
-            Heating_DesignDeltaT = 20 * UnitTemperatureDiff.Fahernheit
+            Heating_DesignDeltaT = Nothing
             Cooling_DesignDeltaT = 5 * UnitTemperatureDiff.Fahernheit
             Fluid = Nothing
             HasActuator = False

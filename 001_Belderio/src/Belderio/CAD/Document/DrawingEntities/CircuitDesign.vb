@@ -14,7 +14,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_Heating_Tout As Double
         Private m_Cooling_Tout As Double
         Private m_Heating_ActualDeltaT As Double
-        Private m_Heating_DesignDeltaT As Double = 20
+        Private m_Heating_DesignDeltaT As Double?
         Private m_Cooling_ActualDeltaT As Double
         Private m_Cooling_DesignDeltaT As Double = 5
         Private m_Headloss As Double
@@ -85,9 +85,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #End Region
 
 #Region "Design values"
-        ''' <summary>The tube the circuit is made of (its ID).</summary>
+        ''' <summary>The tube the circuit is made of (its ID): its own, else its floorplan's default radiant panel's.</summary>
         Public Property TubeTypeID As String
             Get
+                If String.IsNullOrEmpty(m_TubeTypeID) AndAlso Floorplan IsNot Nothing AndAlso Floorplan.DefaultRadiantPanel IsNot Nothing Then Return Floorplan.DefaultRadiantPanel.TubeTypeID
                 Return m_TubeTypeID
             End Get
             Set(value As String)
@@ -151,13 +152,21 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The temperature drop the circuit is designed for in heating.</summary>
+        ''' <summary>
+        ''' The temperature drop the circuit is designed for in heating: its own when set, else its
+        ''' manifold's (which follows its floorplan's default panel, then the project's), else its
+        ''' floorplan's default panel's, else the project's.
+        ''' </summary>
         Public Property Heating_DesignDeltaT As Measure(Of UnitTemperatureDiff)
             Get
-                Return m_Heating_DesignDeltaT * UnitTemperatureDiff.Fahernheit
+                If m_Heating_DesignDeltaT.HasValue Then Return m_Heating_DesignDeltaT.Value * UnitTemperatureDiff.Fahernheit
+                If m_Manifold IsNot Nothing Then Return m_Manifold.Heating_DesignDeltaT
+                If Floorplan IsNot Nothing AndAlso Floorplan.DefaultRadiantPanel IsNot Nothing AndAlso Floorplan.DefaultRadiantPanel.Heating_DeltaT IsNot Nothing Then Return Floorplan.DefaultRadiantPanel.Heating_DeltaT
+                If Document IsNot Nothing Then Return Document.RadiantDesignDefaults.Heating_DefaultDeltaT
+                Return 20 * UnitTemperatureDiff.Fahernheit
             End Get
             Set(value As Measure(Of UnitTemperatureDiff))
-                m_Heating_DesignDeltaT = value.ConvertTo(UnitTemperatureDiff.Fahernheit)
+                m_Heating_DesignDeltaT = If(value Is Nothing, New Double?(), value.ConvertTo(UnitTemperatureDiff.Fahernheit))
             End Set
         End Property
 
@@ -310,10 +319,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Private m_Heating_DesignDeltaT As Measure(Of UnitTemperatureDiff)
         Private m_Cooling_DesignDeltaT As Measure(Of UnitTemperatureDiff)
 
-        ''' <summary>The heating temperature drop the manifold's circuits are designed for: its own when set, else the project's (20 °F with no project).</summary>
+        ''' <summary>The heating temperature drop the manifold's circuits are designed for: its own when set, else its floorplan's default panel's, else the project's (20 °F with no project).</summary>
         Public Property Heating_DesignDeltaT As Measure(Of UnitTemperatureDiff)
             Get
                 If m_Heating_DesignDeltaT IsNot Nothing Then Return m_Heating_DesignDeltaT
+                If Floorplan IsNot Nothing AndAlso Floorplan.DefaultRadiantPanel IsNot Nothing AndAlso Floorplan.DefaultRadiantPanel.Heating_DeltaT IsNot Nothing Then Return Floorplan.DefaultRadiantPanel.Heating_DeltaT
                 If Document Is Nothing Then Return 20 * UnitTemperatureDiff.Fahernheit
                 Return Document.RadiantDesignDefaults.Heating_DefaultDeltaT
             End Get
