@@ -94,13 +94,13 @@ Namespace RadiantRun
             End Try
         End Function
 
-        ''' <summary>Update with a circuit entry's circuits joined to no manifold gives them the catalogue's tube and says so.</summary>
+        ''' <summary>Update with a circuit entry's circuits joined to no manifold leaves them the tube of the level's default panel, which needs no replacing.</summary>
         <Fact>
-        Public Sub Update_with_circuits_on_no_manifold_gives_them_a_tube_and_warns()
+        Public Sub Update_with_circuits_on_no_manifold_keeps_their_default_panels_tube()
             WithTwoRoomDesign(Sub(form, doc)
                                   UpdateCalculations()
-                                  Assert.All(doc.CurrentFloorplan.Circuits, Sub(c) Assert.Equal(LoopCADAddOnBase.RadiantProvider.SafeGetTubeType("").ID, c.TubeTypeID))
-                                  Assert.Contains(App.AW.DesignErrors, Function(e) e.Description.Contains("tubing that is not supported"))
+                                  Assert.All(doc.CurrentFloorplan.Circuits, Sub(c) Assert.Equal(doc.CurrentFloorplan.DefaultRadiantPanel.TubeTypeID, c.TubeTypeID))
+                                  Assert.DoesNotContain(App.AW.DesignErrors, Function(e) e.Description.Contains("tubing that is not supported"))
                               End Sub, connect:=False)
         End Sub
 
