@@ -28,7 +28,6 @@ Namespace Issue44
                     Assert.False(ResetPanelAndCircuitsToDefaultsCommand.DoCustomizationsExist(FloorplanStructureType.SuspendedPanel))
                     panel.PanelStructure = LoopCADAddOnBase.RadiantProvider.PanelStructures.FilterAboveGrade.Cast(Of RadiantPanelStructure)().First(Function(s) s.Name <> first.Name).Clone()
                     panel.TubeTypeID = "PEX_3_8"
-                    panel.DefaultSpacing = panel.GetResetSpacing()
                     Assert.True(ResetPanelAndCircuitsToDefaultsCommand.DoCustomizationsExist(FloorplanStructureType.SuspendedPanel))
                     Call New ResetPanelAndCircuitsToDefaultsCommand(FloorplanStructureType.SuspendedPanel).Execute()
                     Dim rooms = fp.Rooms.Cast(Of Room)().ToList()
@@ -40,7 +39,7 @@ Namespace Issue44
                     rooms(0).LayoutSettings.Spacing = 9 * UnitLength.Inches
                     Call New ResetPanelsCommand().Execute()
                     Assert.Equal({panel.PanelStructure.Name, "PEX_3_8"}, {rooms(0).FloorRadiantPanel.RadiantPanel.PanelStructure.Name, rooms(0).FloorRadiantPanel.RadiantPanel.TubeTypeID})
-                    Assert.Equal(panel.GetResetSpacing().ConvertTo(UnitLength.Inches), rooms(0).LayoutSettings.Spacing.ConvertTo(UnitLength.Inches), 6)
+                    Assert.Equal(panel.DefaultSpacing.ConvertTo(UnitLength.Inches), rooms(0).LayoutSettings.Spacing.ConvertTo(UnitLength.Inches), 6)
                 End Sub)
         End Sub
 

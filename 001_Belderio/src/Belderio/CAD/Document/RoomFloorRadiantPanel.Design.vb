@@ -375,13 +375,13 @@ Namespace Belderio.CAD.Document
         End Sub
 
         ''' <summary>
-        ''' Puts the area's circuit layout back to the panel's defaults: the panel's reset spacing
-        ''' and the number of circuits worked out again.
+        ''' Puts the area's circuit layout back to the panel's defaults: the panel's default spacing
+        ''' (its reset spacing when it has none) and the number of circuits worked out again.
         ''' </summary>
         Public Sub ResetCircuitLayoutSettingsToDefault()
             Dim a = TryCast(m_Owner, ICircuitLayoutArea)
             If a Is Nothing OrElse a.LayoutSettings Is Nothing Then Return
-            Dim spacing = m_RadiantPanel.GetResetSpacing()
+            Dim spacing = If(m_RadiantPanel.DefaultSpacing, m_RadiantPanel.GetResetSpacing())
             If spacing IsNot Nothing Then a.LayoutSettings.Spacing = spacing
             a.LayoutSettings.AutoCalculateNumCircuits = True
         End Sub
