@@ -131,6 +131,8 @@ Namespace DevComponents.DotNetBar
                 m_Strip.Dock = DockStyle.Fill
                 m_Strip.CanOverflow = True
                 m_Strip.BackColor = Color.Transparent
+                ' The items are drawn in the bar's font (a ToolStrip takes the larger menu font instead).
+                m_Strip.Font = Font
                 Controls.Add(m_Strip)
                 m_Strip.SendToBack()
             End If
@@ -188,6 +190,11 @@ Namespace DevComponents.DotNetBar
         Protected Overrides Sub OnPaintBackground(e As PaintEventArgs)
             MyBase.OnPaintBackground(e)
             BackgroundStyle.Paint(e.Graphics, ClientRectangle)
+        End Sub
+
+        Protected Overrides Sub OnFontChanged(e As EventArgs)
+            MyBase.OnFontChanged(e)
+            If m_Strip IsNot Nothing Then m_Strip.Font = Font
         End Sub
 
         Protected Overrides Sub OnResize(e As EventArgs)

@@ -267,6 +267,16 @@ Namespace DevComponents.DotNetBar.Controls
             End Set
         End Property
 
+        ''' <summary>The value, kept within Minimum..Maximum.</summary>
+        Public Shadows Property Value As Integer
+            Get
+                Return MyBase.Value
+            End Get
+            Set(v As Integer)
+                MyBase.Value = Math.Max(Minimum, Math.Min(Maximum, v))
+            End Set
+        End Property
+
         ''' <summary>Text of the bar.</summary>
         <Browsable(True), DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)>
         Public Overrides Property Text As String

@@ -192,6 +192,17 @@ Namespace DevComponents.Editors
             End Set
         End Property
 
+        ''' <summary>The text shown; text set in code is taken as the value, as a typed entry is.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+                If Not m_Updating Then Commit(True)
+            End Set
+        End Property
+
         ''' <summary>Smallest value, as a double.</summary>
         Protected MustOverride ReadOnly Property Low As Double
         ''' <summary>Largest value, as a double.</summary>
@@ -210,9 +221,9 @@ Namespace DevComponents.Editors
             End Get
         End Property
 
-        ''' <summary>Sets the value within MinValue..MaxValue; raises ValueChanged when it changes.</summary>
-        Protected Sub SetValue(v As Double)
-            v = Normalize(Math.Max(Low, Math.Min(High, v)))
+        ''' <summary>Sets the value, within MinValue..MaxValue unless inRange is False; raises ValueChanged when it changes.</summary>
+        Protected Sub SetValue(v As Double, Optional inRange As Boolean = True)
+            v = Normalize(If(inRange, Math.Max(Low, Math.Min(High, v)), v))
             Dim changed = v <> m_Value OrElse m_IsEmpty
             m_Value = v
             m_IsEmpty = False
@@ -238,8 +249,11 @@ Namespace DevComponents.Editors
             End Try
         End Sub
 
-        ''' <summary>Takes the typed text as the value; text that is not a number restores the value.</summary>
-        Private Sub Commit()
+        ''' <summary>
+        ''' Takes the typed text as the value; text that is not a number restores the value. Text set
+        ''' in code (fromCode) is the program's own value, taken as it stands.
+        ''' </summary>
+        Private Sub Commit(Optional fromCode As Boolean = False)
             Dim s = Text.Trim()
             If s = "" AndAlso AllowEmptyState Then
                 IsEmpty = True
@@ -248,7 +262,7 @@ Namespace DevComponents.Editors
             Dim d As Double
             Dim digits = New String(s.Where(Function(c) Char.IsDigit(c) OrElse c = "-"c OrElse c = "+"c OrElse c = "e"c OrElse c = "E"c OrElse CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator.Contains(c)).ToArray())
             If Double.TryParse(s, NumberStyles.Any, CultureInfo.CurrentCulture, d) OrElse Double.TryParse(digits, NumberStyles.Any, CultureInfo.CurrentCulture, d) Then
-                SetValue(d)
+                SetValue(d, Not fromCode)
             End If
             ShowValue()
         End Sub

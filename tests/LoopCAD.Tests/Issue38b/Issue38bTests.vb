@@ -91,6 +91,31 @@ Namespace Issue38b
         End Sub
 
         ''' <summary>
+        ''' A circuit renumbered 5: "abc" typed in the Properties bar's Number (filled by its text)
+        ''' and taken with Enter is refused, and the circuit keeps its own number.
+        ''' </summary>
+        <Fact>
+        Public Sub Text_typed_in_the_properties_bars_circuit_number_is_refused()
+            WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim circuitStep = ClickGeneratedCircuit(form, doc)
+                    Dim circuit = CType(App.AW.SelectedEntities(0), CircuitVector).Circuit
+                    WhenShown(Of EntityPropertiesDialog)(
+                        Sub() form.PropertiesMenuItem.RaiseClick(),
+                        Sub(dialog)
+                            AllControls(dialog).OfType(Of CircuitProperties)().Single().CircuitNameTextBox.Text = "5"
+                            dialog.DialogResult = DialogResult.OK
+                        End Sub)
+                    Dim box = BarControl(Of CircuitProperties)(circuitStep).CircuitNameTextBox
+                    box.SelectAll()
+                    box.Paste("abc")
+                    GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+                    Assert.Equal(5, circuit.Number)
+                    Assert.Equal("5", box.Text)
+                End Sub)
+        End Sub
+
+        ''' <summary>
         ''' A height typed in the Properties bar's Building Source control and taken (Enter) is
         ''' committed as Building Source, which Edit > Properties... then shows.
         ''' </summary>

@@ -9,6 +9,17 @@ Namespace WindowFaults
     <Collection("Workspace")>
     Public Class ViewAndReportFaultsTests
 
+        ' The Circuits step shown and a circuit entry placed on the drawn room's wall at 120, 0.
+        Private Shared Sub PlaceCircuitEntry(form As Desktop)
+            Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
+            Assert.True(form.ShowView(circuitStep))
+            Dim input As IViewInputHandler = circuitStep.CADTool.InputHandler
+            form.StartDrawingOperation(New DragEntityBase(New RoomEntryEditor(New CircuitEntry()), Nothing))
+            input.MouseMove(MouseButtons.None, 0, 0, 110, 0)
+            input.MouseDown(MouseButtons.Left, 0, 0, 120, 0)
+            input.MouseUp(MouseButtons.Left, 0, 0, 120, 0)
+        End Sub
+
         <Fact>
         Public Sub Split_view_after_the_3D_view_alone_and_the_plan_alone_shows_both_side_by_side()
             WithStartedProgram(Of MessageDesktop)(
@@ -25,6 +36,24 @@ Namespace WindowFaults
                     Assert.True(floorplanStep.DockSite9.Visible AndAlso floorplanStep.DockSite2.Visible)
                     Assert.InRange(floorplanStep.DockSite2.Width, 1, floorplanStep.ClientSize.Width \ 2)
                     Assert.True(floorplanStep.DockSite9.Width > 0)
+                End Sub)
+        End Sub
+
+        ''' <summary>With the 3D view alone, the view bar shows Plan View on itself, not behind its overflow.</summary>
+        <Fact>
+        Public Sub Plan_view_shows_in_the_view_bar_beside_the_3D_view_alone()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    form.Size = New Size(1600, 1000)
+                    form.Show()
+                    Assert.True(form.ShowView(form.Views.OfType(Of FloorplanStep)().First()))
+                    System.Windows.Forms.Application.DoEvents()
+                    form.View3DButton.RaiseClick()
+                    System.Windows.Forms.Application.DoEvents()
+                    Dim plan = form.ViewStylePanel.Controls.OfType(Of ToolStrip)().Single().Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = "Plan View")
+                    Assert.True(plan.Visible)
+                    Assert.Equal(ToolStripItemPlacement.Main, plan.Placement)
                 End Sub)
         End Sub
 
@@ -73,6 +102,31 @@ Namespace WindowFaults
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' A room whose circuits give less heat than it needs (here, on no manifold, none) is listed
+        ''' in Radiant Zones, its heating bar at the end of its range.
+        ''' </summary>
+        <Fact>
+        Public Sub Radiant_zones_list_an_under_heated_room_with_its_bar_in_range()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        DrawRoomInFloorplanStep(form, host)
+                        PlaceCircuitEntry(form)
+                        LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                        Dim room = App.AW.CurrentDocument.CurrentFloorplan.Rooms.Cast(Of Room)().Single()
+                        Dim zones = form.Views.OfType(Of ZoneGridView)().First()
+                        Assert.True(room.FloorRadiantPanel.HeatingDifferential.RawValue < 0)
+                        Assert.True(form.ShowView(zones))
+                        Dim row = zones.ZoneTree.Nodes(0).Nodes.Cast(Of DevComponents.AdvTree.Node)().Single()
+                        Assert.Same(room, row.Tag)
+                        Dim bar = Assert.IsType(Of DevComponents.DotNetBar.Controls.ProgressBarX)(row.Cells(3).HostedControl)
+                        Assert.Equal(bar.Maximum, bar.Value)
+                    End Using
+                End Sub)
+        End Sub
+
         <Fact>
         Public Sub The_start_page_shows_the_licence_state_without_the_subscription_placeholders()
             WithStartedProgram(Of NoSaveDesktop)(
@@ -94,13 +148,7 @@ Namespace WindowFaults
                     Using host As New Form
                         Assert.True(form.NewDocument())
                         DrawRoomInFloorplanStep(form, host)
-                        Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
-                        Assert.True(form.ShowView(circuitStep))
-                        Dim input As IViewInputHandler = circuitStep.CADTool.InputHandler
-                        form.StartDrawingOperation(New DragEntityBase(New RoomEntryEditor(New CircuitEntry()), Nothing))
-                        input.MouseMove(MouseButtons.None, 0, 0, 110, 0)
-                        input.MouseDown(MouseButtons.Left, 0, 0, 120, 0)
-                        input.MouseUp(MouseButtons.Left, 0, 0, 120, 0)
+                        PlaceCircuitEntry(form)
                         Dim counted = CircuitTurnCounter.ProjectCount(App.AW.CurrentDocument).Single()
                         Assert.True(counted.data.Turns90.Count > 0)
                     End Using
