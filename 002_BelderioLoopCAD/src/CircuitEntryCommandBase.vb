@@ -15,7 +15,7 @@ Public MustInherit Class CircuitEntryCommandBase
     End Sub
     ''' <summary>
     ''' With an entry, this holds only its room, or is empty if the entry has none. Without an
-    ''' entry, it holds every room in EditorFunctions.OrderRoomAreas order.
+    ''' entry, it holds the selected rooms in EditorFunctions.OrderRoomAreas order.
     ''' </summary>
     Protected Overridable Function GetSelectedAreas() As EntityCollection
         Dim RoomAreas As New EntityCollection

@@ -6,26 +6,29 @@ Partial Public Class EditorFunctions
 
 #Region "Rooms"
     ''' <summary>
-    ''' The rooms of the current floorplan in the order circuits are laid out in them: by the
-    ''' middle of each room, top row first (largest Y), left to right within a row. Rooms whose
-    ''' middles lie within a foot of each other in Y count as one row.
+    ''' The selected circuit layout areas (see <see cref="GetSelectedAreas"/>: selected rooms and
+    ''' areas and the rooms of selected circuit entries, else the one area or the one clicked) in
+    ''' the order circuits are laid out in them: by the middle of each area, top row first
+    ''' (largest Y), left to right within a row. Areas whose middles lie within a foot of each
+    ''' other in Y count as one row.
     ''' </summary>
     Friend Shared Function OrderRoomAreas() As Document.EntityCollection
         Dim result As New Document.EntityCollection
         If App.AW.CurrentDocument Is Nothing OrElse App.AW.CurrentDocument.CurrentFloorplan Is Nothing Then Return result
-        Dim rooms As New List(Of Document.DrawingEntities.Room)(App.AW.CurrentDocument.CurrentFloorplan.Rooms)
-        Dim middle = Function(r As Document.DrawingEntities.Room) As PointG
-                         If r.RoomBoundary Is Nothing OrElse r.RoomBoundary.Polygon Is Nothing OrElse r.RoomBoundary.Polygon.Points.Count = 0 Then Return New PointG(0, 0)
-                         Return r.RoomBoundary.Polygon.Centroid
+        Dim areas As New List(Of Document.DrawingEntities.CADEntity)(GetSelectedAreas())
+        Dim middle = Function(a As Document.DrawingEntities.CADEntity) As PointG
+                         Dim polygon = DirectCast(a, Document.ICircuitLayoutArea).Polygon
+                         If polygon Is Nothing OrElse polygon.Points.Count = 0 Then Return New PointG(0, 0)
+                         Return polygon.Centroid
                      End Function
         Const rowHeight As Double = 12.0
-        rooms.Sort(Function(a, b)
+        areas.Sort(Function(a, b)
                        Dim pa = middle(a), pb = middle(b)
                        If Math.Abs(pa.Y - pb.Y) > rowHeight Then Return pb.Y.CompareTo(pa.Y)
                        Return pa.X.CompareTo(pb.X)
                    End Function)
-        For Each r In rooms
-            result.Add(r)
+        For Each a In areas
+            result.Add(a)
         Next
         Return result
     End Function
