@@ -102,9 +102,10 @@ Namespace Belderio.CAD.Geometry
             End Set
         End Property
 
-        ''' <summary>Free text carried by the point; Nothing until set.</summary>
+        ''' <summary>Free text carried by the point; Nothing until set, and an empty text reads as unset.</summary>
         Public Property Tag As String
             Get
+                If m_Tag = String.Empty Then Return Nothing
                 Return m_Tag
             End Get
             Set(ByVal value As String)
