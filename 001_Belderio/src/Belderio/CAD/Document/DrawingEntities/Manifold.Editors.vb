@@ -5,10 +5,15 @@ Namespace Belderio.CAD.Document.DrawingEntities
     ' What the manifold editors do to a manifold: copy it, name it, connect the circuits drawn to it.
     Partial Public Class Manifold
 
-        ''' <summary>A copy of the manifold (same settings, own point, new ID), on no drawing.</summary>
+        ''' <summary>
+        ''' A copy of the manifold (same settings, own point, new ID), on no drawing, numbered and
+        ''' named one after the highest number of the manifolds of this one's document (this one
+        ''' included), as a placed manifold is.
+        ''' </summary>
         Public Function Copy() As Manifold
             Dim m = DirectCast(Clone(), Manifold)
             If m_Point IsNot Nothing Then m.m_Point = m_Point.Clone()
+            m.SetNumberAndName(HighestManifoldNumber(Nothing) + 1)
             Return m
         End Function
 
@@ -17,6 +22,11 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' (or of its drawing) and names it "Manifold" and that number.
         ''' </summary>
         Public Sub SetDefaultManifoldName()
+            SetNumberAndName(HighestManifoldNumber(Me) + 1)
+        End Sub
+
+        ''' <summary>The highest number of the manifolds of this one's document (or drawing) but except, or 0.</summary>
+        Private Function HighestManifoldNumber(ByVal except As Manifold) As Integer
             Dim others As IEnumerable(Of Manifold)
             If Document IsNot Nothing Then
                 others = Document.ManifoldsAll
@@ -25,9 +35,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Else
                 others = Enumerable.Empty(Of Manifold)()
             End If
-            Dim highest = others.Where(Function(m) m IsNot Me).Select(Function(m) m.Number).DefaultIfEmpty(0).Max()
-            Number = highest + 1
-            Name = "Manifold " & Number.ToString()
+            Return others.Where(Function(m) m IsNot except).Select(Function(m) m.Number).DefaultIfEmpty(0).Max()
+        End Function
+
+        Private Sub SetNumberAndName(ByVal value As Integer)
+            Number = value
+            Name = "Manifold " & value.ToString()
         End Sub
 
         ''' <summary>
