@@ -24,19 +24,19 @@ Namespace Issue36b
         End Function
 
         ' The palette button named clicked and the pointer clicked on the room's bottom wall at x.
-        Private Shared Sub PlaceWithPalette(circuitStep As CircuitStep, name As String, x As Double)
+        Friend Shared Sub PlaceWithPalette(circuitStep As CircuitStep, name As String, x As Double)
             PaletteButton(circuitStep, name).RaiseClick()
             Dim input = circuitStep.CADTool.InputHandler
             input.MouseMove(MouseButtons.None, 0, 0, x - 1, 1)
             Click(input, x, 0)
         End Sub
 
-        Private Shared Function PaletteButton(circuitStep As CircuitStep, name As String) As DevComponents.DotNetBar.ButtonItem
+        Friend Shared Function PaletteButton(circuitStep As CircuitStep, name As String) As DevComponents.DotNetBar.ButtonItem
             Dim palette As IToolPalette = circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single()
             Return palette.Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = name)
         End Function
 
-        Private Shared Sub Click(input As IViewInputHandler, x As Double, y As Double)
+        Friend Shared Sub Click(input As IViewInputHandler, x As Double, y As Double)
             input.MouseMove(MouseButtons.None, 0, 0, x, y)
             input.MouseDown(MouseButtons.Left, 0, 0, x, y)
             input.MouseUp(MouseButtons.Left, 0, 0, x, y)
@@ -44,7 +44,7 @@ Namespace Issue36b
 
         ' File > New, two rooms drawn (0..240 and 240..480 by 0..120) of two circuits each, the
         ' Circuits step shown and a manifold placed on their shared wall. Returns the step.
-        Private Shared Function ShowTwoRoomsWithManifold(form As Desktop, host As Form) As CircuitStep
+        Friend Shared Function ShowTwoRoomsWithManifold(form As Desktop, host As Form) As CircuitStep
             Assert.True(form.NewDocument())
             Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
             host.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of Button)()).Single(Function(b) b.Text = "Draw Room").PerformClick()
