@@ -17,7 +17,7 @@ Namespace Issue38b
 
         ' The program started on a new project with two rooms sharing a wall (0-240 and 240-400 by
         ' 0-120) drawn in its floor plan step.
-        Private Shared Sub WithTwoRooms(body As Action(Of Desktop, FloorplanStep, CADDocument))
+        Friend Shared Sub WithTwoRooms(body As Action(Of Desktop, FloorplanStep, CADDocument))
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
@@ -37,13 +37,13 @@ Namespace Issue38b
             Next
         End Sub
 
-        Private Shared Sub Click(view As DrawingViewBase, x As Double, y As Double, Optional button As MouseButtons = MouseButtons.Left)
+        Friend Shared Sub Click(view As DrawingViewBase, x As Double, y As Double, Optional button As MouseButtons = MouseButtons.Left)
             view.CADTool.InputHandler.MouseDown(button, 0, 0, x, y)
             view.CADTool.InputHandler.MouseUp(button, 0, 0, x, y)
         End Sub
 
         ' Places an entity through its editor at x, y as the palettes' buttons do.
-        Private Shared Sub Place(view As DrawingViewBase, editor As EntityEditor, x As Double, y As Double)
+        Friend Shared Sub Place(view As DrawingViewBase, editor As EntityEditor, x As Double, y As Double)
             view.StartDrawingOperation(New DragEntityBase(editor, Nothing))
             view.CADTool.InputHandler.MouseMove(MouseButtons.None, 0, 0, x, y)
             Click(view, x, y)
@@ -51,7 +51,7 @@ Namespace Issue38b
 
         ' The Circuits step shown with a manifold in the first room and a circuit entry laying out
         ' circuits in the second; a circuit's segment clicked. Returns the step.
-        Private Shared Function ClickGeneratedCircuit(form As Desktop, doc As CADDocument) As CircuitStep
+        Friend Shared Function ClickGeneratedCircuit(form As Desktop, doc As CADDocument) As CircuitStep
             Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
             Assert.True(form.ShowView(circuitStep))
             Place(circuitStep, New ManifoldEditor(New Manifold), 120, 100)
@@ -64,7 +64,7 @@ Namespace Issue38b
         End Function
 
         ' The one control the step's Properties bar shows, once the input that changed it is handled.
-        Private Shared Function BarControl(Of T As Control)(view As DrawingViewBase) As T
+        Friend Shared Function BarControl(Of T As Control)(view As DrawingViewBase) As T
             System.Windows.Forms.Application.DoEvents()
             Return Assert.IsType(Of T)(view.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
         End Function

@@ -103,7 +103,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Inherits CADEntity
 
 #Region "Fields"
-        Private m_Cells As TableCell(,) = New TableCell(-1, -1) {}
+        ' The project file's serializer takes no (,) array: the cells are saved row by row.
+        <NonSerialized()> Private m_Cells As TableCell(,) = New TableCell(-1, -1) {}
+        Private m_SavedCells As TableCell()()
+        Private m_SavedColumnCount As Integer
         Private m_RowObjectIDs As Guid() = New Guid() {}
         <NonSerialized()> Private m_RowSources As Object() = New Object() {}
         Private m_Style As New TableStyle
@@ -159,6 +162,24 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #End Region
 
 #Region "Methods"
+        <Runtime.Serialization.OnSerializing()>
+        Private Sub OnSerializing(ByVal context As Runtime.Serialization.StreamingContext)
+            m_SavedColumnCount = ColumnCount
+            m_SavedCells = Enumerable.Range(0, RowCount).Select(Function(r) Enumerable.Range(0, m_SavedColumnCount).Select(Function(c) m_Cells(r, c)).ToArray()).ToArray()
+        End Sub
+
+        <Runtime.Serialization.OnDeserialized()>
+        Private Sub OnDeserialized(ByVal context As Runtime.Serialization.StreamingContext)
+            Dim rows = If(m_SavedCells Is Nothing, 0, m_SavedCells.Length)
+            m_Cells = New TableCell(rows - 1, m_SavedColumnCount - 1) {}
+            For r = 0 To rows - 1
+                For c = 0 To m_SavedColumnCount - 1
+                    m_Cells(r, c) = m_SavedCells(r)(c)
+                Next
+            Next
+            m_SavedCells = Nothing
+        End Sub
+
         ''' <summary>Makes the table rows x columns of empty cells (what was in it is lost).</summary>
         Public Sub SetTableSize(ByVal rows As Integer, ByVal columns As Integer)
             m_Cells = New TableCell(rows - 1, columns - 1) {}
