@@ -77,10 +77,15 @@ Namespace Belderio.CAD.Application
             End Get
         End Property
 
-        ''' <summary>Puts the advanced commands on the menu, sets the layers and draws.</summary>
+        ''' <summary>
+        ''' Puts the advanced commands on the menu, sets the layers, starts the editor and the
+        ''' Properties bar of the selection (made in another step, or none in a project just made
+        ''' or opened) and draws.
+        ''' </summary>
         Public Overridable Sub ShowStep() Implements IViewInterface.ShowStep
             If App.AW.MainForm IsNot Nothing Then App.AW.MainForm.MenuSites.AdvancedMenu.AddCommands(m_AdvancedTools)
             SetLayerState()
+            Controller.FollowSelection(True)
             RefreshView()
         End Sub
 
