@@ -19,7 +19,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
                 Dim tag = If(r = 0, "th", "td")
                 sb.Append("<tr>")
                 For c = 0 To ColumnCount - 1
-                    Dim cell = m_Cells(r, c)
+                    Dim cell = m_Cells(r)(c)
                     sb.Append("<").Append(tag).Append(">")
                     sb.Append(WebUtility.HtmlEncode(If(cell Is Nothing, "", cell.Text)))
                     sb.Append("</").Append(tag).Append(">")

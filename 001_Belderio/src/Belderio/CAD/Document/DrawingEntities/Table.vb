@@ -103,10 +103,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Inherits CADEntity
 
 #Region "Fields"
-        ' The project file's serializer takes no (,) array: the cells are saved row by row.
-        <NonSerialized()> Private m_Cells As TableCell(,) = New TableCell(-1, -1) {}
-        Private m_SavedCells As TableCell()()
-        Private m_SavedColumnCount As Integer
+        ' The cells row by row (the project file's serializer takes no (,) array) and the number of columns.
+        Private m_Cells As TableCell()() = New TableCell()() {}
+        Private m_ColumnCount As Integer
         Private m_RowObjectIDs As Guid() = New Guid() {}
         <NonSerialized()> Private m_RowSources As Object() = New Object() {}
         Private m_Style As New TableStyle
@@ -132,21 +131,21 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The number of rows.</summary>
         Public ReadOnly Property RowCount As Integer
             Get
-                Return m_Cells.GetLength(0)
+                Return m_Cells.Length
             End Get
         End Property
 
         ''' <summary>The number of columns.</summary>
         Public ReadOnly Property ColumnCount As Integer
             Get
-                Return m_Cells.GetLength(1)
+                Return m_ColumnCount
             End Get
         End Property
 
         ''' <summary>The cell at the row and column (both from 0).</summary>
         Default Public ReadOnly Property Item(ByVal row As Integer, ByVal column As Integer) As TableCell
             Get
-                Return m_Cells(row, column)
+                Return m_Cells(row)(column)
             End Get
         End Property
 
@@ -162,30 +161,14 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #End Region
 
 #Region "Methods"
-        <Runtime.Serialization.OnSerializing()>
-        Private Sub OnSerializing(ByVal context As Runtime.Serialization.StreamingContext)
-            m_SavedColumnCount = ColumnCount
-            m_SavedCells = Enumerable.Range(0, RowCount).Select(Function(r) Enumerable.Range(0, m_SavedColumnCount).Select(Function(c) m_Cells(r, c)).ToArray()).ToArray()
-        End Sub
-
-        <Runtime.Serialization.OnDeserialized()>
-        Private Sub OnDeserialized(ByVal context As Runtime.Serialization.StreamingContext)
-            Dim rows = If(m_SavedCells Is Nothing, 0, m_SavedCells.Length)
-            m_Cells = New TableCell(rows - 1, m_SavedColumnCount - 1) {}
-            For r = 0 To rows - 1
-                For c = 0 To m_SavedColumnCount - 1
-                    m_Cells(r, c) = m_SavedCells(r)(c)
-                Next
-            Next
-            m_SavedCells = Nothing
-        End Sub
-
         ''' <summary>Makes the table rows x columns of empty cells (what was in it is lost).</summary>
         Public Sub SetTableSize(ByVal rows As Integer, ByVal columns As Integer)
-            m_Cells = New TableCell(rows - 1, columns - 1) {}
+            m_Cells = New TableCell(rows - 1)() {}
+            m_ColumnCount = columns
             For r = 0 To rows - 1
+                m_Cells(r) = New TableCell(columns - 1) {}
                 For c = 0 To columns - 1
-                    m_Cells(r, c) = New TableCell
+                    m_Cells(r)(c) = New TableCell
                 Next
             Next
             m_RowObjectIDs = New Guid(rows - 1) {}
@@ -194,7 +177,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         ''' <summary>The cell at the row and column (both from 0).</summary>
         Public Function Cell(ByVal row As Integer, ByVal column As Integer) As TableCell
-            Return m_Cells(row, column)
+            Return m_Cells(row)(column)
         End Function
 
         ''' <summary>Sets the ID of the object the row stands for.</summary>
@@ -219,7 +202,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>Sets the text size of the table's cells (their own styles and the default one).</summary>
         Public Sub SetFontSize(ByVal size As Single)
             m_Style.DefaultStyle.FontSize = size
-            For Each c As TableCell In m_Cells
+            For Each c As TableCell In m_Cells.SelectMany(Function(row) row)
                 If c IsNot Nothing Then c.TableCellStyle.FontSize = size
             Next
         End Sub
