@@ -103,7 +103,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
         Inherits CADEntity
 
 #Region "Fields"
-        Private m_Cells As TableCell(,) = New TableCell(-1, -1) {}
+        ' The cells row by row (the project file's serializer takes no (,) array) and the number of columns.
+        Private m_Cells As TableCell()() = New TableCell()() {}
+        Private m_ColumnCount As Integer
         Private m_RowObjectIDs As Guid() = New Guid() {}
         <NonSerialized()> Private m_RowSources As Object() = New Object() {}
         Private m_Style As New TableStyle
@@ -129,21 +131,21 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>The number of rows.</summary>
         Public ReadOnly Property RowCount As Integer
             Get
-                Return m_Cells.GetLength(0)
+                Return m_Cells.Length
             End Get
         End Property
 
         ''' <summary>The number of columns.</summary>
         Public ReadOnly Property ColumnCount As Integer
             Get
-                Return m_Cells.GetLength(1)
+                Return m_ColumnCount
             End Get
         End Property
 
         ''' <summary>The cell at the row and column (both from 0).</summary>
         Default Public ReadOnly Property Item(ByVal row As Integer, ByVal column As Integer) As TableCell
             Get
-                Return m_Cells(row, column)
+                Return m_Cells(row)(column)
             End Get
         End Property
 
@@ -161,10 +163,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #Region "Methods"
         ''' <summary>Makes the table rows x columns of empty cells (what was in it is lost).</summary>
         Public Sub SetTableSize(ByVal rows As Integer, ByVal columns As Integer)
-            m_Cells = New TableCell(rows - 1, columns - 1) {}
+            m_Cells = New TableCell(rows - 1)() {}
+            m_ColumnCount = columns
             For r = 0 To rows - 1
+                m_Cells(r) = New TableCell(columns - 1) {}
                 For c = 0 To columns - 1
-                    m_Cells(r, c) = New TableCell
+                    m_Cells(r)(c) = New TableCell
                 Next
             Next
             m_RowObjectIDs = New Guid(rows - 1) {}
@@ -173,7 +177,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
         ''' <summary>The cell at the row and column (both from 0).</summary>
         Public Function Cell(ByVal row As Integer, ByVal column As Integer) As TableCell
-            Return m_Cells(row, column)
+            Return m_Cells(row)(column)
         End Function
 
         ''' <summary>Sets the ID of the object the row stands for.</summary>
@@ -198,7 +202,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' <summary>Sets the text size of the table's cells (their own styles and the default one).</summary>
         Public Sub SetFontSize(ByVal size As Single)
             m_Style.DefaultStyle.FontSize = size
-            For Each c As TableCell In m_Cells
+            For Each c As TableCell In m_Cells.SelectMany(Function(row) row)
                 If c IsNot Nothing Then c.TableCellStyle.FontSize = size
             Next
         End Sub
