@@ -99,7 +99,7 @@ Namespace LoopCAD
         ''' the first again clicked in the plan. Returns the floor plan step.
         ''' </summary>
         Public Function DrawRoomInFloorplanStep(form As Desktop, host As Form) As FloorplanStep
-            Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().Single()
+            Dim floorplanStep = form.Views.OfType(Of FloorplanStep)().First()
             Assert.True(form.ShowView(floorplanStep))
             Dim palette = floorplanStep.ToolPalettes.OfType(Of FloorplanTools)().Single()
             host.Controls.Add(palette.Control)

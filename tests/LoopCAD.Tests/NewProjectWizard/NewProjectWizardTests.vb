@@ -76,7 +76,7 @@ Namespace NewProjectWizard
         End Function
 
         ''' <summary>On the Heating &amp; Cooling page, clicks the load calculation method methodID.</summary>
-        Private Shared Function ChooseMethod(methodID As String) As Action(Of WizardPage)
+        Friend Shared Function ChooseMethod(methodID As String) As Action(Of WizardPage)
             Return Sub(page)
                        If page.PageTitle <> "Heating && Cooling" Then Return
                        Click(AllControls(page).OfType(Of Controls.CheckBoxX)().Single(Function(b) Object.Equals(b.Tag, methodID)))

@@ -25,6 +25,12 @@ Namespace Belderio.CAD.Document
         ISO13070
         ''' <summary>The basement and slab tables of the earlier CSA F280-M90.</summary>
         CSALegacy
+        ''' <summary>The below-grade and slab heat transfer of Manual J.</summary>
+        ManualJ
+        ''' <summary>The foundation losses of a commercial building.</summary>
+        Commercial
+        ''' <summary>The European ground heat transfer model.</summary>
+        DeBeerMacroEU
         ''' <summary>The CSA F280-12 foundations (the names the callers give <see cref="CSA"/>).</summary>
         CSA2012 = CSA
         CSA_F280_12 = CSA
@@ -33,17 +39,11 @@ Namespace Belderio.CAD.Document
         Legacy = CSALegacy
         ''' <summary>Basement and slab tables mapped onto CSA F280-12 foundations, worked out by <see cref="CSA"/>.</summary>
         MappedBasement = CSA
+        ''' <summary>The foundation losses of a residential building, worked out by <see cref="CSA"/> (the model new projects take).</summary>
+        Residential = CSA
         ''' <summary>The standard method of the basement and slab tables with a soil factor (the names the callers give <see cref="Early1980s"/>).</summary>
         Standard = Early1980s
         StandardMethod = Early1980s
-        ''' <summary>The below-grade and slab heat transfer of Manual J.</summary>
-        ManualJ
-        ''' <summary>The foundation losses of a residential building.</summary>
-        Residential
-        ''' <summary>The foundation losses of a commercial building.</summary>
-        Commercial
-        ''' <summary>The European ground heat transfer model.</summary>
-        DeBeerMacroEU
     End Enum
 
     ''' <summary>
