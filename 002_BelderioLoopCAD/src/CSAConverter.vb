@@ -121,7 +121,8 @@ Public Class CSAConverter
                     ccadroom.InfiltrationHeatloss.Clear()
                 Else
                     ccadroom.ConductiveHeatloss = csaroom.HeatLoss.TotalConductiveLessRadiantBackloss
-                    ccadroom.FloorLoss = csaroom.Floors.NonRadiant.TotalHeatLoss + csaroom.HeatLoss.Foundation
+                    ' The foundation holds the basement walls too, which are the room's below-grade wall loss.
+                    ccadroom.FloorLoss = csaroom.Floors.NonRadiant.TotalHeatLoss + csaroom.HeatLoss.Foundation - If(csaroom.BasementFloor Is Nothing, UnitPower.Zero, csaroom.BasementFloor.WallLoss)
                     ccadroom.FloorRadiantPanel.Heating_BacklossExterior = csaroom.HeatLoss.FloorRadiantPanelLossExternal
                     ccadroom.FloorRadiantPanel.Heating_BacklossInteriors = csaroom.HeatLoss.FloorRadiantPanelLossInternal
                     ccadroom.CeilingLoss = csaroom.Ceilings.TotalHeatLoss

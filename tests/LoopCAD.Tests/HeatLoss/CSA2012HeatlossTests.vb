@@ -131,9 +131,10 @@ Namespace HeatLoss
 
             ' Below grade: 1.005 × (10 × 2) × (21 - 10) = 221.1 W; above grade: 10 × 0.5 × 50 / (0.26286 + 0.03) = 853.7 W.
             Assert.Equal(221.1 + 853.7, W(rm.BasementFloor.WallLoss), 0)
-            Assert.Equal(W(rm.BasementFloor.WallLoss), W(rm.HeatLoss.BasementWalls), 6)
             ' Floor width 4 × 40 / 10 = 16 m, R = 0.1/1.4 + 0.16: U = 2·1.4/(16π) · ln((8 + 1 + 0.10298)/(1 + 0.10298)) = 0.1175; × 40 × 11.
             Assert.Equal(51.7, W(rm.BasementFloor.NonHeatedFloorLoss), 1)
+            ' The foundation is the basement's walls and floor.
+            Assert.Equal(W(rm.BasementFloor.WallLoss) + W(rm.BasementFloor.NonHeatedFloorLoss), W(rm.HeatLoss.Foundation), 6)
 
             ' A shallow water table wets the soil under the floor (k = 2.2): the floor loses more.
             Dim before = W(rm.BasementFloor.NonHeatedFloorLoss)

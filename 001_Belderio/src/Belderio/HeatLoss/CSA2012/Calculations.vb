@@ -329,9 +329,9 @@ Namespace Belderio.HeatLoss.CSA2012
 #Region "Floors"
         ''' <summary>
         ''' Computes the room's floors over spaces below, its slab and its basement, and puts them
-        ''' in the room's result: floors with no tubing under ExposedFloors, foundation floors under
-        ''' Foundation, basement walls under BasementWalls, and the radiant back losses out of the
-        ''' house and into rooms below.
+        ''' in the room's result: floors with no tubing under ExposedFloors, foundation floors and
+        ''' basement walls under Foundation, and the radiant back losses out of the house and into
+        ''' rooms below.
         ''' </summary>
         Public Shared Sub CalculateFloorLoss(rm As Room, building As CSABuilding)
             Dim ti = RoomTemp(rm, building)
@@ -364,8 +364,7 @@ Namespace Belderio.HeatLoss.CSA2012
 
             With rm.HeatLoss
                 .ExposedFloors = SI.Power(exposedW)
-                .Foundation = SI.Power(SI.W(rm.SlabFloor.NonHeatedLoss) + SI.W(rm.BasementFloor.NonHeatedFloorLoss))
-                .BasementWalls = rm.BasementFloor.WallLoss
+                .Foundation = SI.Power(SI.W(rm.SlabFloor.NonHeatedLoss) + SI.W(rm.BasementFloor.NonHeatedFloorLoss) + SI.W(rm.BasementFloor.WallLoss))
                 .FloorRadiantPanelLossInternal = SI.Power(radiantInternalW)
                 .FloorRadiantPanelLossExternal = SI.Power(radiantExternalW + SI.W(rm.SlabFloor.HeatedPanelBackLoss) + SI.W(rm.BasementFloor.HeatedFloorBackloss))
             End With

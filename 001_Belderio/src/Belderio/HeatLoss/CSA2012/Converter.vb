@@ -181,7 +181,6 @@ Namespace Belderio.HeatLoss.CSA2012
                     r.AddItem("Skylights", .Skylights)
                     r.AddItem("Floors", .ExposedFloors)
                     r.AddItem("Foundation", .Foundation)
-                    r.AddItem("Basement walls", .BasementWalls)
                     r.AddItem("Air leakage", .Infiltration)
                     r.AddItem("Ventilation", .Ventilation)
                     r.AddItem("Ducts", .DuctLoad)

@@ -152,7 +152,6 @@ Namespace Belderio.HeatLoss.CSA2012
         Private m_Ceiling As Measure(Of UnitPower) = UnitPower.Zero
         Private m_ExposedFloors As Measure(Of UnitPower) = UnitPower.Zero
         Private m_Foundation As Measure(Of UnitPower) = UnitPower.Zero
-        Private m_BasementWalls As Measure(Of UnitPower) = UnitPower.Zero
         Private m_Infiltration As Measure(Of UnitPower) = UnitPower.Zero
         Private m_Ventilation As Measure(Of UnitPower) = UnitPower.Zero
         Private m_InternalLoad As Measure(Of UnitPower) = UnitPower.Zero
@@ -228,7 +227,7 @@ Namespace Belderio.HeatLoss.CSA2012
             End Set
         End Property
 
-        ''' <summary>Slab and basement floors, parts with no tubing.</summary>
+        ''' <summary>Slab and basement floors, parts with no tubing, and basement walls.</summary>
         Public Property Foundation As Measure(Of UnitPower)
             Get
                 Return m_Foundation
@@ -238,15 +237,6 @@ Namespace Belderio.HeatLoss.CSA2012
             End Set
         End Property
 
-        ''' <summary>Basement walls.</summary>
-        Public Property BasementWalls As Measure(Of UnitPower)
-            Get
-                Return m_BasementWalls
-            End Get
-            Set(value As Measure(Of UnitPower))
-                m_BasementWalls = value
-            End Set
-        End Property
 
         ''' <summary>Air leakage.</summary>
         Public Property Infiltration As Measure(Of UnitPower)
@@ -374,7 +364,7 @@ Namespace Belderio.HeatLoss.CSA2012
         Public ReadOnly Property TotalConductiveLessRadiantBackloss As Measure(Of UnitPower)
             Get
                 If m_ManualLoad IsNot Nothing Then Return m_ManualLoad
-                Return Sum(m_AboveGradeWalls, m_Windows, m_Doors, m_Skylights, m_Ceiling, m_ExposedFloors, m_Foundation, m_BasementWalls)
+                Return Sum(m_AboveGradeWalls, m_Windows, m_Doors, m_Skylights, m_Ceiling, m_ExposedFloors, m_Foundation)
             End Get
         End Property
 
@@ -417,7 +407,6 @@ Namespace Belderio.HeatLoss.CSA2012
             m_Ceiling = Sum(m_Ceiling, other.m_Ceiling)
             m_ExposedFloors = Sum(m_ExposedFloors, other.m_ExposedFloors)
             m_Foundation = Sum(m_Foundation, other.m_Foundation)
-            m_BasementWalls = Sum(m_BasementWalls, other.m_BasementWalls)
             m_Infiltration = Sum(m_Infiltration, other.m_Infiltration)
             m_Ventilation = Sum(m_Ventilation, other.m_Ventilation)
             m_InternalLoad = Sum(m_InternalLoad, other.m_InternalLoad)

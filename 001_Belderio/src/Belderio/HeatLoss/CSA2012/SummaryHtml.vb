@@ -28,7 +28,6 @@ Namespace Belderio.HeatLoss.CSA2012
             row("Ceilings", l.Ceiling, g.Ceiling, "")
             row("Exposed floors", l.ExposedFloors, g.ExposedFloors, "")
             row("Foundation", l.Foundation, g.Foundation, "")
-            row("Basement walls", l.BasementWalls, g.BasementWalls, "")
             row("Infiltration", l.Infiltration, g.Infiltration, "")
             row("Ventilation", l.Ventilation, g.Ventilation, "")
             row("Internal", l.InternalLoad, g.InternalLoad, "")

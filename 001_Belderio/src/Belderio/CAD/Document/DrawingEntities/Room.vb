@@ -626,13 +626,12 @@ Namespace Belderio.CAD.Document.DrawingEntities
             hs.InteriorArea = InteriorArea
             hs.Volume = Volume
             hs.RoomTemperature = HeatingDesignTemperature
-            hs.WallLoss = AboveGradeWallLoss
+            hs.WallLoss = AboveGradeWallLoss + BelowGradeWallLoss
             hs.DoorLoss = DoorLoss
             hs.WindowLoss = WindowLoss
             hs.SkylightLoss = SkylightLoss
             hs.FloorLoss = FloorLoss
             hs.CeilingLoss = CeilingLoss
-            hs.BelowGradeWallLoss = BelowGradeWallLoss
             If InfiltrationHeatloss IsNot Nothing AndAlso InfiltrationHeatloss.SensibleHeatloss IsNot Nothing Then hs.InfiltrationLoss = InfiltrationHeatloss.SensibleHeatloss
             Dim rest = ConductiveHeatloss - hs.TotalConductiveHeatloss
             If rest > UnitPower.Zero Then hs.AdditionalLoss = rest
