@@ -466,9 +466,9 @@ Namespace PropertyControls.BindingWrapperClasses
         ''' <summary>
         ''' HTML for the summary pane. While any property that affects the summary has an unapplied
         ''' edit, only a prompt to apply is returned, because the load calculation reads the
-        ''' document, not the pending values. Otherwise every read runs a full load calculation of
-        ''' the current document, so each SummaryHTML notification costs one whole-building
-        ''' calculation.
+        ''' document, not the pending values. Otherwise, in a Manual J project, every read runs a full
+        ''' load calculation of the current document, so each SummaryHTML notification costs one
+        ''' whole-building calculation; under other methods the pane is empty.
         ''' </summary>
         Public ReadOnly Property SummaryHTML As String
             Get
@@ -494,7 +494,9 @@ Namespace PropertyControls.BindingWrapperClasses
                     End If
 
 
-                    If bHasExposedWalls Then
+                    ' The tables are Manual J's: under another method the Manual J calculation
+                    ' would write its location, temperatures and loads into the project.
+                    If bHasExposedWalls AndAlso App.AW.CurrentDocument.DesignSettings.HeatlossMethodID = ManualJHeatloss.MethodID Then
 
                         Dim jbuilding As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
 
