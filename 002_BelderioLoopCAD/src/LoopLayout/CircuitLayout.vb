@@ -99,8 +99,9 @@ Namespace LoopLayout
                 m_Origin = New PointG(box.Min(Function(p) p.X), box.Min(Function(p) p.Y))
             End If
             Dim nx = -uy, ny = ux
-            Dim probe = New PointG(m_Origin.X + nx, m_Origin.Y + ny)
-            If Not region.OuterPolygon.IsPointInside(probe) AndAlso region.OuterPolygon.IsPointInside(New PointG(m_Origin.X - nx, m_Origin.Y - ny)) Then
+            ' t runs into the area: toward the side of the entry's line its outline lies on (the
+            ' outline is brought in from the walls, so it does not reach the entry).
+            If region.OuterPolygon.Points.Sum(Function(p) (p.X - m_Origin.X) * nx + (p.Y - m_Origin.Y) * ny) < 0 Then
                 nx = -nx : ny = -ny
             End If
             Dim turns = If(settings Is Nothing, 0, ((settings.RotationCount Mod 4) + 4) Mod 4)

@@ -50,14 +50,15 @@ Namespace Issue38b
         End Sub
 
         ' The Circuits step shown with a manifold in the first room and a circuit entry laying out
-        ' circuits in the second; a circuit's segment clicked. Returns the step.
+        ' circuits in the second; a circuit's segment clicked, one away from the walls. Returns the
+        ' step.
         Private Shared Function ClickGeneratedCircuit(form As Desktop, doc As CADDocument) As CircuitStep
             Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
             Assert.True(form.ShowView(circuitStep))
             Place(circuitStep, New ManifoldEditor(New Manifold), 120, 100)
             Place(circuitStep, New RoomEntryEditor(New CircuitEntry), 300, 120)
             Click(circuitStep, 600, 600)
-            Dim segment = doc.CurrentFloorplan.Circuits.Cast(Of Circuit)().SelectMany(Function(c) c.Polyline.SequentialVectorization.Cast(Of Vector)()).First(Function(v) v.Length > 10 AndAlso v.GetMidPoint().X > 250)
+            Dim segment = doc.CurrentFloorplan.Circuits.Cast(Of Circuit)().SelectMany(Function(c) c.Polyline.SequentialVectorization.Cast(Of Vector)()).First(Function(v) v.Length > 10 AndAlso v.GetMidPoint().X > 250 AndAlso Math.Abs(v.GetMidPoint().Y - 60) < 50)
             Click(circuitStep, segment.GetMidPoint().X, segment.GetMidPoint().Y)
             Assert.IsType(Of CircuitVector)(Assert.Single(App.AW.SelectedEntities))
             Return circuitStep

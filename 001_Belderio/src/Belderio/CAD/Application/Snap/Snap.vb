@@ -277,12 +277,15 @@ Namespace Belderio.CAD.Application.Snap
         End Function
 
         ''' <summary>
-        ''' Snaps a moved vector onto the nearest target vector parallel to it: the result moves
-        ''' dragPoint by the perpendicular distance between the two lines, and its SnappedVector is the
-        ''' moved vector laid on the target's line. With no parallel target, dragPoint and the vector
-        ''' are returned unsnapped.
+        ''' Snaps a moved vector onto the nearest target vector: the target whose nearest point lies
+        ''' nearest the vector's middle (a target parallel to the vector first where two lie as near).
+        ''' The result moves dragPoint by the offset from the middle to that point, and its
+        ''' SnappedVector is the moved vector laid on the target there, turned to run the target's
+        ''' way. With parallelOnly, only targets parallel to the vector are taken and the vector keeps
+        ''' its direction, moved across onto the target's line. With no target, dragPoint and the
+        ''' vector are returned unsnapped.
         ''' </summary>
-        Public Shared Function SnapVectorOnToVectors(ByVal vector As Vector, ByVal dragPoint As PointG, ByVal targets As VectorCollection) As SnapResult
+        Public Shared Function SnapVectorOnToVectors(ByVal vector As Vector, ByVal dragPoint As PointG, ByVal targets As VectorCollection, Optional ByVal parallelOnly As Boolean = False) As SnapResult
             Dim result As New SnapResult(dragPoint)
             If vector Is Nothing Then Return result
             ' Unsnapped, the vector stays where it is.
@@ -290,16 +293,16 @@ Namespace Belderio.CAD.Application.Snap
             If vector.IsZeroLength OrElse targets Is Nothing Then Return result
             Dim bestDistance As Double = Double.MaxValue
             Dim mid = vector.GetMidPoint()
-            For Each target As Vector In targets
-                If target.IsZeroLength OrElse Not vector.IsParallelToVector(target) Then Continue For
-                Dim foot = ProjectOnLine(target, mid)
+            For Each target As Vector In targets.Cast(Of Vector)().OrderBy(Function(t) If(vector.IsParallelToVector(t), 0, 1))
+                If target.IsZeroLength OrElse (parallelOnly AndAlso Not vector.IsParallelToVector(target)) Then Continue For
+                Dim foot = If(parallelOnly, ProjectOnLine(target, mid), target.ClosestPointOnVector(mid))
                 Dim d = foot.DistancePointToPoint(mid)
                 If d < bestDistance Then
                     bestDistance = d
                     result.SnappedLocation = dragPoint.OffsetPoint(foot.X - mid.X, foot.Y - mid.Y)
-                    ' The moved vector, laid on the target's line.
                     Dim laid = vector.Clone()
                     laid.Translate(foot.X - mid.X, foot.Y - mid.Y)
+                    If Not parallelOnly Then laid = New Vector(foot.OffsetPolar(vector.Length / 2, target.AngleRadians + Math.PI), foot.OffsetPolar(vector.Length / 2, target.AngleRadians))
                     result.SnappedVector = laid
                     result.SnapType = avSnapPointType.NearestPoint
                 End If
@@ -312,7 +315,7 @@ Namespace Belderio.CAD.Application.Snap
         ''' drag point.
         ''' </summary>
         Public Shared Function SnapEdge(ByVal data As SnapData, ByVal movedEdge As Vector, ByVal dragPoint As PointG, ByVal originalEdge As Vector) As SnapResult
-            Dim onto = SnapVectorOnToVectors(movedEdge, dragPoint, Visible(data, data.SnapVectors).ToVectorCollection())
+            Dim onto = SnapVectorOnToVectors(movedEdge, dragPoint, Visible(data, data.SnapVectors).ToVectorCollection(), True)
             If onto.IsSnapped AndAlso onto.SnapOffset.Length < CurrentWorldSnapSize() Then Return onto
             Return SnapPoint(data, dragPoint)
         End Function
@@ -333,7 +336,7 @@ Namespace Belderio.CAD.Application.Snap
                 Dim aperture = CurrentWorldSnapSize()
                 Dim targets = Visible(data, data.SnapVectors).ToVectorCollection()
                 For Each edge As Vector In polygon.EdgeVectors
-                    Dim r = SnapVectorOnToVectors(edge, edge.GetMidPoint(), targets)
+                    Dim r = SnapVectorOnToVectors(edge, edge.GetMidPoint(), targets, True)
                     If r.IsSnapped AndAlso r.SnapOffset.Length < aperture AndAlso (offset Is Nothing OrElse r.SnapOffset.Length < offset.Length) Then
                         offset = r.SnapOffset
                         result.SnapType = r.SnapType
