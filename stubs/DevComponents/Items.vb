@@ -881,6 +881,16 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
+        ''' <summary>Text in the combo box: what is typed or picked there.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return m_Combo.Text
+            End Get
+            Set(value As String)
+                m_Combo.Text = If(value, "")
+            End Set
+        End Property
+
         ''' <summary>The WinForms combo box.</summary>
         Public ReadOnly Property ComboBoxEx As Controls.ComboBoxEx
             Get

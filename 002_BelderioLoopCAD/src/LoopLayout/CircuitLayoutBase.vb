@@ -47,12 +47,18 @@ Namespace LoopLayout
 #Region "Layout"
         ''' <summary>
         ''' The circuits of entry's room as polylines (supply point first, return point last), as
-        ''' many as settings ask for; none without a room outline or tube runs inside it.
+        ''' many as settings ask for; none without a room outline or tube runs inside it. Laid out
+        ''' with the entry's own settings, the entry line is first sized to hold the circuits' ends
+        ''' (see EntryPoints) from end to end, as CircuitEntry.GetEntryPoints takes them.
         ''' </summary>
         Public Function GenerateCircuitPolylines(entry As CircuitEntry, settings As CircuitLayoutSettings) As PolylineCollection
             If entry Is Nothing OrElse settings Is Nothing Then Return New PolylineCollection
             Dim region = CircuitLayout.GetLoopPolygon(entry.Room, entry)
             If region Is Nothing Then Return New PolylineCollection
+            If settings Is entry.LayoutSettings AndAlso entry.Vector IsNot Nothing AndAlso entry.Vector.Length > 0 Then
+                Dim ends = EntryPoints(entry, Nothing, Math.Max(1, settings.NumCircuits), settings)
+                entry.Vector = New Vector(ends.First(), ends.Last())
+            End If
             Return LayOut(region, entry, settings)
         End Function
 
@@ -196,21 +202,26 @@ Namespace LoopLayout
         End Function
 
         ''' <summary>
-        ''' The supply and return points of n circuits on the entry, 2n points evenly along it from end
-        ''' to end (as CircuitEntry.GetEntryPoints), in order across the entry; all at the frame's
+        ''' The supply and return points of n circuits on the entry, 2n points the settings' entry
+        ''' spacing apart about the middle of the entry line (evenly from end to end without a
+        ''' spacing), in order across the entry (along the line without a frame); all at the frame's
         ''' origin without an entry line.
         ''' </summary>
-        Friend Shared Function EntryPoints(entry As CircuitEntry, frame As LayoutFrame, n As Integer) As List(Of PointG)
+        Friend Shared Function EntryPoints(entry As CircuitEntry, frame As LayoutFrame, n As Integer, settings As CircuitLayoutSettings) As List(Of PointG)
             Dim result As New List(Of PointG)
             Dim v = entry.Vector
+            Dim spacing = If(settings Is Nothing, 0, settings.EntrySpacing.ConvertTo(UnitLength.Inches))
             For i = 0 To 2 * n - 1
                 If v Is Nothing Then
                     result.Add(frame.ToWorld(0, 0))
+                ElseIf spacing > 0 AndAlso v.Length > 0 Then
+                    result.Add(v.GetMidPoint().OffsetPolar((i - n + 0.5) * spacing, v.AngleRadians))
                 Else
                     Dim f = i / (2 * n - 1)
                     result.Add(New PointG(v.X1 + f * v.DeltaX, v.Y1 + f * v.DeltaY))
                 End If
             Next
+            If frame Is Nothing Then Return result
             Return result.OrderBy(Function(p) frame.S(p)).ToList()
         End Function
 #End Region

@@ -34,7 +34,7 @@ Namespace LoopLayout
             If runs.Count = 0 Then Return result
             Dim n = Math.Max(1, settings.NumCircuits)
             Dim bounds = StripBounds(runs, n)
-            Dim entries = EntryPoints(entry, frame, n)
+            Dim entries = EntryPoints(entry, frame, n, settings)
             For k = 0 To n - 1
                 Dim strip = If(settings.IsFillReversed, n - 1 - k, k)
                 Dim lines = RunsInStrip(runs, bounds(strip), bounds(strip + 1))
@@ -104,7 +104,7 @@ Namespace LoopLayout
             If runs.Count = 0 Then Return result
             Dim n = Math.Max(1, settings.NumCircuits)
             Dim bounds = StripBounds(runs, n)
-            Dim entries = EntryPoints(entry, frame, n)
+            Dim entries = EntryPoints(entry, frame, n, settings)
             Dim pts = region.OuterPolygon.Points
             Dim tMin = pts.Min(Function(p) frame.T(p)) - spacing, tMax = pts.Max(Function(p) frame.T(p)) + spacing
             For k = 0 To n - 1

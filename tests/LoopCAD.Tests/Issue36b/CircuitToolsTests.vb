@@ -14,7 +14,7 @@ Namespace Issue36b
         ' File > New, a room drawn (0..240 by 0..120), the Circuits step shown with its palette in
         ' host; a Circuit Entry placed with the palette at (180, 0) unless entryX is 0. Returns the
         ' step.
-        Private Shared Function ShowCircuitStep(form As Desktop, host As Form, Optional entryX As Double = 180) As CircuitStep
+        Friend Shared Function ShowCircuitStep(form As Desktop, host As Form, Optional entryX As Double = 180) As CircuitStep
             Assert.True(form.NewDocument())
             DrawRoomInFloorplanStep(form, host)
             Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
@@ -23,12 +23,13 @@ Namespace Issue36b
             Return circuitStep
         End Function
 
-        ' The palette button named clicked and the pointer clicked on the room's bottom wall at x.
-        Private Shared Sub PlaceWithPalette(circuitStep As CircuitStep, name As String, x As Double)
+        ' The palette button named clicked and the pointer clicked at x, y (on the room's bottom
+        ' wall unless y is given).
+        Friend Shared Sub PlaceWithPalette(circuitStep As CircuitStep, name As String, x As Double, Optional y As Double = 0)
             PaletteButton(circuitStep, name).RaiseClick()
             Dim input = circuitStep.CADTool.InputHandler
-            input.MouseMove(MouseButtons.None, 0, 0, x - 1, 1)
-            Click(input, x, 0)
+            input.MouseMove(MouseButtons.None, 0, 0, x - 1, y + 1)
+            Click(input, x, y)
         End Sub
 
         Private Shared Function PaletteButton(circuitStep As CircuitStep, name As String) As DevComponents.DotNetBar.ButtonItem

@@ -133,7 +133,8 @@ Namespace Belderio.CAD.Document
         ''' <summary>
         ''' The spacing of the tubes where they enter: the distance between neighbouring entry points
         ''' (see GetEntryPoints), where the circuits' ends lie, so that leaders drawn that far apart
-        ''' from an end of the line meet them.
+        ''' from an end of the line meet them. Laying the circuits out sizes the line to the layout
+        ''' settings' entry spacing.
         ''' </summary>
         Public ReadOnly Property EntrySpacing As Units.Measure(Of Units.UnitLength)
             Get
