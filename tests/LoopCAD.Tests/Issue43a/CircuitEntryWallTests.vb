@@ -57,8 +57,8 @@ Namespace Issue43a
 
         ''' <summary>
         ''' A room of two circuits and its entry's popup: Entry Spacing shows the entry's spacing
-        ''' (2 in); 12 picked from its list is one undo step, and the circuits then end on the entry
-        ''' 12 in apart.
+        ''' (2 in); 12 picked from its list is one undo step, the circuits then end on the entry 12 in
+        ''' apart and the popup shows the box with 12.
         ''' </summary>
         <Fact>
         Public Sub Entry_spacing_picked_in_the_popup_spaces_the_circuits_ends()
@@ -82,6 +82,11 @@ Namespace Issue43a
                         For i = 1 To ends.Count - 1
                             Assert.Equal(12.0, ends(i) - ends(i - 1), 3)
                         Next
+                        ' The popup again shows the box, with 12, beside the room's spacing (12 too).
+                        Dim again = New RoomEntryEditor(entry).PopupMenuItems()
+                        Dim shown = Assert.IsType(Of DevComponents.DotNetBar.ComboBoxItem)(again.OfType(Of RoomEntrySpacingMenu)().Single().Control)
+                        Assert.Equal("12", shown.ComboBoxEx.Text)
+                        Assert.Contains(shown, again.CreateItems())
                     End Using
                 End Sub)
         End Sub

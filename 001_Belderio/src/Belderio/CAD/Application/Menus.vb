@@ -177,9 +177,9 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>
         ''' The items to show: a separator starts a group on the item after it; separators at the
-        ''' start, at the end or after another separator show nothing. An entry showing the text of
-        ''' one before it (a command or sub menu the popup of another entity or step adds again) is
-        ''' left out, so each shows once.
+        ''' start, at the end or after another separator show nothing. A command or sub menu showing
+        ''' the text of one before it (the popup of another entity or step adds it again) is left
+        ''' out, so each shows once; a box's text is its value, and boxes all show.
         ''' </summary>
         Public Function CreateItems() As BaseItem()
             Dim result As New List(Of BaseItem)
@@ -191,7 +191,7 @@ Namespace Belderio.CAD.Application
                 End If
                 Dim item As BaseItem = entry.Control
                 If item Is Nothing Then Continue For
-                If Not String.IsNullOrEmpty(item.Text) AndAlso result.Any(Function(shown) shown.Text = item.Text) Then Continue For
+                If TypeOf item Is ButtonItem AndAlso Not String.IsNullOrEmpty(item.Text) AndAlso result.Any(Function(shown) shown.Text = item.Text) Then Continue For
                 item.BeginGroup = newGroup
                 newGroup = False
                 result.Add(item)
