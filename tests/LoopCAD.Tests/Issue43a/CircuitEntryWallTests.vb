@@ -13,10 +13,12 @@ Namespace Issue43a
     Public Class CircuitEntryWallTests
 
         ''' <summary>
-        ''' Four rooms (240 x 120 in) and a Circuit Entry placed with the palette on the first one's
-        ''' left wall, the second's right, the third's top and the fourth's bottom wall: each entry
-        ''' lies along its wall, and each of its circuits starts and ends on it and runs from it
-        ''' straight into the room (its first and last run near the wall), inside the room.
+        ''' Four rooms (240 x 120 in) drawn anticlockwise and four drawn clockwise, and a Circuit
+        ''' Entry placed with the palette on each four's first one's left wall, the second's right,
+        ''' the third's top and the fourth's bottom wall: each entry lies along its wall with the
+        ''' room on its left (its arrow, drawn on its right, points out of the room), and each of
+        ''' its circuits starts and ends on it and runs from it straight into the room (its first
+        ''' and last run near the wall), inside the room.
         ''' </summary>
         <Fact>
         Public Sub An_entry_on_any_wall_lies_along_it_and_lays_the_circuits_out_from_it()
@@ -25,9 +27,12 @@ Namespace Issue43a
                     Using host As New Form
                         Assert.True(form.NewDocument())
                         Dim floorplanStep = DrawRoomInFloorplanStep(form, host)
-                        For Each origin In {New PointF(300, 0), New PointF(0, 200), New PointF(300, 200)}
+                        ' The rooms above y = 400 are drawn the other way round (clockwise).
+                        For Each origin In {New PointF(300, 0), New PointF(0, 200), New PointF(300, 200), New PointF(0, 400), New PointF(300, 400), New PointF(0, 600), New PointF(300, 600)}
                             host.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of Button)()).Single(Function(b) b.Text = "Draw Room").PerformClick()
-                            For Each corner In {New PointF(0, 0), New PointF(240, 0), New PointF(240, 120), New PointF(0, 120), New PointF(0, 0)}
+                            Dim corners = {New PointF(0, 0), New PointF(240, 0), New PointF(240, 120), New PointF(0, 120), New PointF(0, 0)}
+                            If origin.Y >= 400 Then Array.Reverse(corners)
+                            For Each corner In corners
                                 floorplanStep.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, origin.X + corner.X, origin.Y + corner.Y)
                             Next
                         Next
@@ -35,7 +40,8 @@ Namespace Issue43a
                         Assert.True(form.ShowView(circuitStep))
                         Dim fp = App.AW.CurrentDocument.CurrentFloorplan
                         ' The point clicked on each wall, and whether the wall runs up and down.
-                        For Each wall In {(New PointG(0, 60), True), (New PointG(540, 60), True), (New PointG(120, 320), False), (New PointG(420, 200), False)}
+                        For Each wall In {(New PointG(0, 60), True), (New PointG(540, 60), True), (New PointG(120, 320), False), (New PointG(420, 200), False),
+                                          (New PointG(0, 460), True), (New PointG(540, 460), True), (New PointG(120, 720), False), (New PointG(420, 600), False)}
                             Dim at = wall.Item1, upright = wall.Item2
                             CircuitToolsTests.PlaceWithPalette(circuitStep, "Circuit Entry", at.X, at.Y)
                             Dim fromWall = Function(p As PointG) If(upright, Math.Abs(p.X - at.X), Math.Abs(p.Y - at.Y))
@@ -44,6 +50,7 @@ Namespace Issue43a
                             Dim circuits = entry.GeneratedCircuits.Cast(Of Circuit)().ToList()
                             Assert.NotEmpty(circuits)
                             Dim room = fp.Rooms.FindRoomAtPoint(entry.Vector.GetMidPoint())
+                            Assert.True(entry.Vector.IsLeftTurn(room.Polygon.Centroid), $"entry at {at.X},{at.Y} points into the room")
                             For Each c In circuits
                                 Dim pts = c.Polyline.Points
                                 Assert.True(fromWall(pts(0)) < 1 AndAlso fromWall(pts(pts.Count - 1)) < 1)

@@ -281,7 +281,9 @@ Namespace Belderio.CAD.Application.Snap
         ''' nearest the vector's middle (a target parallel to the vector first where two lie as near).
         ''' The result moves dragPoint by the offset from the middle to that point, and its
         ''' SnappedVector is the moved vector laid on the target there, turned to run the target's
-        ''' way. With parallelOnly, only targets parallel to the vector are taken and the vector keeps
+        ''' way, or where the target is an edge of a closed ring of targets, the way the ring runs
+        ''' anticlockwise (so a vector laid on any edge of a ring has the ring's inside on its left,
+        ''' however the ring was drawn). With parallelOnly, only targets parallel to the vector are taken and the vector keeps
         ''' its direction, moved across onto the target's line. With no target, dragPoint and the
         ''' vector are returned unsnapped.
         ''' </summary>
@@ -293,6 +295,7 @@ Namespace Belderio.CAD.Application.Snap
             If vector.IsZeroLength OrElse targets Is Nothing Then Return result
             Dim bestDistance As Double = Double.MaxValue
             Dim mid = vector.GetMidPoint()
+            Dim snappedTo As Vector = Nothing
             For Each target As Vector In targets.Cast(Of Vector)().OrderBy(Function(t) If(vector.IsParallelToVector(t), 0, 1))
                 If target.IsZeroLength OrElse (parallelOnly AndAlso Not vector.IsParallelToVector(target)) Then Continue For
                 Dim foot = If(parallelOnly, ProjectOnLine(target, mid), target.ClosestPointOnVector(mid))
@@ -305,9 +308,29 @@ Namespace Belderio.CAD.Application.Snap
                     If Not parallelOnly Then laid = New Vector(foot.OffsetPolar(vector.Length / 2, target.AngleRadians + Math.PI), foot.OffsetPolar(vector.Length / 2, target.AngleRadians))
                     result.SnappedVector = laid
                     result.SnapType = avSnapPointType.NearestPoint
+                    snappedTo = target
                 End If
             Next
+            If Not parallelOnly AndAlso snappedTo IsNot Nothing AndAlso RingAreaSigned(snappedTo, targets) < 0 Then result.SnappedVector = result.SnappedVector.ReverseVector()
             Return result
+        End Function
+
+        ''' <summary>
+        ''' Twice the signed area (positive anticlockwise) of the closed ring of targets that edge
+        ''' belongs to, walked on from it through the targets each starting where the one before
+        ''' ends; 0 where the walk does not come back round to edge.
+        ''' </summary>
+        Private Shared Function RingAreaSigned(ByVal edge As Vector, ByVal targets As VectorCollection) As Double
+            Dim sum As Double = 0
+            Dim current = edge
+            For i = 0 To targets.Count
+                sum += current.Point1.X * current.Point2.Y - current.Point2.X * current.Point1.Y
+                If current.Point2.IsEqualTo(edge.Point1) Then Return sum
+                Dim reached = current.Point2
+                current = targets.Cast(Of Vector)().FirstOrDefault(Function(t) Not t.IsZeroLength AndAlso t.Point1.IsEqualTo(reached))
+                If current Is Nothing Then Return 0
+            Next
+            Return 0
         End Function
 
         ''' <summary>
