@@ -77,10 +77,10 @@ Public Class ManualSnowMeltMethod
         project.RadiantDesignDefaults.IsSnowmeltManualLoad = True
     End Sub
 
-    ''' <summary>The method and the project's unit load.</summary>
+    ''' <summary>The method (the summary that shows it adds the colon to each name, and the unit load).</summary>
     Public Function ReportSummaryDefaults(project As CADDocument) As ReportItemCollection Implements ISnowMeltMethod.ReportSummaryDefaults
-        Dim items = ReportSummaryProjectWideSettings(project)
-        items.AddNew("Unit Load:", LoopCADAddOnBase.MeasureInputTemplates.SnowMeltUnitLoadTemplate.ValueUnitsText(Load(project.RadiantDesignDefaults)))
+        Dim items As New ReportItemCollection
+        items.AddNew("Load Calculation Method", Name)
         Return items
     End Function
 
@@ -268,14 +268,16 @@ Public Class ASHRAESnowMeltMethod
     End Sub
 
 #Region "Reports"
-    ''' <summary>The method, the location and conditions of the project and its default unit load.</summary>
+    ''' <summary>The method, the location and conditions of the project (the summary that shows them adds the colon to each name, and the unit load).</summary>
     Public Function ReportSummaryDefaults(project As CADDocument) As ReportItemCollection Implements ISnowMeltMethod.ReportSummaryDefaults
-        Dim items = ReportSummaryProjectWideSettings(project)
+        Dim items As New ReportItemCollection
+        For Each item As ReportItem In ReportSummaryProjectWideSettings(project)
+            items.AddNew(item.Name.TrimEnd(":"c), item.Value)
+        Next
         Dim s = project.RadiantDesignDefaults.SnowMeltSettings
-        items.AddNew("Snow Free Area Ratio:", Belderio.EnumHelper.EnumHelper.GetDescription(s.SnowFreeRatio))
-        items.AddNew("Frequency:", Belderio.EnumHelper.EnumHelper.GetDescription(s.Confidence))
-        items.AddNew("Wind Speed Multiplier:", s.WindSpeedMultiplier.ToString("0.##"))
-        items.AddNew("Unit Load:", LoopCADAddOnBase.MeasureInputTemplates.SnowMeltUnitLoadTemplate.ValueUnitsText(Load(project.RadiantDesignDefaults)))
+        items.AddNew("Snow Free Area Ratio", Belderio.EnumHelper.EnumHelper.GetDescription(s.SnowFreeRatio))
+        items.AddNew("Frequency", Belderio.EnumHelper.EnumHelper.GetDescription(s.Confidence))
+        items.AddNew("Wind Speed Multiplier", s.WindSpeedMultiplier.ToString("0.##"))
         Return items
     End Function
 

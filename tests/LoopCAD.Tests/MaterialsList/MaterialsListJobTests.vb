@@ -149,7 +149,33 @@ Namespace MaterialsList
         End Sub
 
         <Fact>
+        Public Sub Price_Multipliers_refuses_what_is_not_a_number_and_multiplies_each_priced_line()
+            WithRefreshedList(Of NoSaveDesktop)(
+                Sub(form, materialsStep)
+                    Dim told As String = Nothing
+                    Answer(Sub(d) SetField(d, "Multiplier", "abc"))
+                    Using closer As New Timer With {.Interval = 100}
+                        AddHandler closer.Tick, Sub()
+                                                    For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso Not TypeOf x Is MaterialsItemDialog).ToList()
+                                                        told = f.Text
+                                                        f.Close()
+                                                    Next
+                                                End Sub
+                        closer.Start()
+                        materialsStep.MultipliersButtonItem.RaiseClick()
+                    End Using
+                    Assert.Equal("Price Multipliers", told)
+                    Assert.Equal("Total Price: $100.00", materialsStep.lblTotalPrice.Text)
+                    Answer(Sub(d) SetField(d, "Multiplier", "1.1"))
+                    materialsStep.MultipliersButtonItem.RaiseClick()
+                    Assert.Equal("$110.00", Line(materialsStep, "PEX_1_2_C300").PriceTotalText)
+                    Assert.Equal("Total Price: $110.00", materialsStep.lblTotalPrice.Text)
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub Copy_to_clipboard_and_export_to_Excel_hold_the_list()
+
             ExportingDesktop.ExportFile = Path.Combine(Path.GetTempPath(), "w29-materials.xlsx")
             File.Delete(ExportingDesktop.ExportFile)
             WithRefreshedList(Of ExportingDesktop)(

@@ -206,7 +206,46 @@ Namespace NewProjectWizard
         End Sub
 
         <Fact>
+        Public Sub A_snow_melt_summary_shown_again_after_Back_shows_one_unit_load()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Dim names As String() = Nothing
+                    Assert.True(FileNew(form, Sub(w)
+                                                  Click(Find(Of Controls.CheckBoxX)(w.SelectedPage, "RadioButtonSnowMelting"))
+                                                  WalkToFinish(w, Sub(p)
+                                                                      If p.PageTitle <> "Summary" OrElse names IsNot Nothing Then Return
+                                                                      ClickButton(w, "< Back")
+                                                                      ClickButton(w, "Next >")
+                                                                      Dim load = Find(Of TableLayoutPanel)(w.SelectedPage, "TableLayoutPanelLoad")
+                                                                      names = load.Controls.Cast(Of Control)().Where(Function(c) load.GetColumn(c) = 0).Select(Function(c) c.Text).ToArray()
+                                                                  End Sub)
+                                              End Sub))
+                    Assert.Equal(1, names.Count(Function(n) n = "Unit Load:"))
+                    Assert.DoesNotContain(names, Function(n) n.Contains("::"))
+                    Assert.Equal(names.Distinct().Count(), names.Length)
+                End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub A_residential_project_made_after_a_commercial_one_has_its_own_Design_Settings_wording()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Dim includeText = Function() DirectCast(form.CurrentView, SettingsStep).Tabs.OfType(Of DesignSettingsControl)().Single().DesignSettings.RadioButtonIncludeCalculations.Text
+                    Assert.True(FileNew(form, Sub(w)
+                                                  Click(Find(Of Controls.CheckBoxX)(w.SelectedPage, "RadioButtonCommercial"))
+                                                  WalkToFinish(w)
+                                              End Sub))
+                    Assert.Equal("Include Hydronic System Calculations", includeText())
+                    Assert.True(FileNew(form, Sub(w) WalkToFinish(w)))
+                    Assert.Equal("Include Load and System Calculations", includeText())
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub Cancel_opens_no_project()
+
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     form.Show()

@@ -40,18 +40,29 @@ Namespace NewProject.Wizard
             AddStep(New ManualUnitLoadsControl, Function(p) Not IsSnowMelt(p) AndAlso Not p.DesignSettings.IsCommercialMode AndAlso Not HasCalculatedLoads(p))
             AddStep(New SnowMeltDesignControl, AddressOf IsSnowMelt)
             AddStep(New FloorplanSettingsControl, Function(p) Not IsSnowMelt(p))
-            AddStep(New ProjectSummary.ProjectSummaryControl, AllProjects)
-            m_Steps(m_Steps.Count - 1).IsLastStep = True
+            m_Steps.Add(MakeSummaryStep())
         End Sub
 
         ''' <summary>Adds the step of control, shown for the projects appliesTo holds for.</summary>
         Private Sub AddStep(control As IPropertyPageUserControl, appliesTo As Func(Of CADDocument, Boolean))
+            m_Steps.Add(MakeStep(control, appliesTo))
+        End Sub
+
+        Private Function MakeStep(control As IPropertyPageUserControl, appliesTo As Func(Of CADDocument, Boolean)) As WizardPropertyPage
             Dim page As New WizardPropertyPage(control, Function() appliesTo(m_Project))
             AddHandler page.SignalFinished, AddressOf Step_SignalFinished
             ' Finish on the step's page closes the wizard there: the step's values are taken as on Next.
             AddHandler page.WizardPage.FinishButtonClick, Sub() TakeProject(page.FinalizeProject())
-            m_Steps.Add(page)
-        End Sub
+            Return page
+        End Function
+
+        ' The last step, the summary: it adds its rows as it is shown, so each time it is reached it
+        ' is a new one (Back removes its page from the dialog).
+        Private Function MakeSummaryStep() As WizardPropertyPage
+            Dim page = MakeStep(New ProjectSummary.ProjectSummaryControl, AllProjects)
+            page.IsLastStep = True
+            Return page
+        End Function
 
 #Region "Which projects a step serves"
         Private Shared ReadOnly AllProjects As Func(Of CADDocument, Boolean) = Function(p) True
@@ -91,6 +102,7 @@ Namespace NewProject.Wizard
                 m_SignalWizardClose = True
                 Return Nothing
             End If
+            If m_Index = m_Steps.Count - 1 Then m_Steps(m_Index) = MakeSummaryStep()
             Dim nextStep = m_Steps(m_Index)
             ' A step that does not serve the project is passed over unshown (the snow melt step
             ' would make the floor plans snow melt ones).

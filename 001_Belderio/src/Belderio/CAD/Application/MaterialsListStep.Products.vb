@@ -78,8 +78,13 @@ Namespace Belderio.CAD.Application
             Dim current = Products.Where(Function(q) q.IsPriced).Select(Function(q) q.Multiplier).DefaultIfEmpty(1).First()
             Using dialog As New MaterialsItemDialog("Price Multipliers", {"Multiplier"}, {current.ToString()}, Nothing)
                 If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                Dim multiplier As Double
+                If Not dialog.TryDoubleValue(0, multiplier) Then
+                    MsgBox("Enter a number for the multiplier.", MsgBoxStyle.Exclamation, dialog.Text)
+                    Exit Sub
+                End If
                 For Each line In Products.Where(Function(q) q.IsPriced)
-                    line.Multiplier = dialog.DoubleValue(0)
+                    line.Multiplier = multiplier
                 Next
             End Using
             ShowMaterials()
@@ -194,8 +199,13 @@ Namespace Belderio.CAD.Application
         ''' <summary>The value of field i as a number (0 when it is none).</summary>
         Public Function DoubleValue(ByVal i As Integer) As Double
             Dim result As Double
-            Double.TryParse(Values(i), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, result)
+            TryDoubleValue(i, result)
             Return result
+        End Function
+
+        ''' <summary>Reads field i as a number into result; False when it holds none.</summary>
+        Public Function TryDoubleValue(ByVal i As Integer, ByRef result As Double) As Boolean
+            Return Double.TryParse(Values(i), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, result)
         End Function
 
         ''' <summary>The choice picked, or Nothing.</summary>

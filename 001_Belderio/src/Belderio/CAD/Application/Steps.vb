@@ -17,6 +17,7 @@ Namespace Belderio.CAD.Application
         Private m_RefreshPending As Boolean
         Private m_Applying As Boolean
         Private m_ReadStates As Belderio.Library.Storage()
+        Private m_TabsDocument As CAD.Document.CADDocument
 #End Region
 
         Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
@@ -35,10 +36,24 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>
         ''' Adds tab (a control) to the step. Whether it is enabled depends on the document, so
-        ''' its page is made when the step is shown.
+        ''' its page is made when the step is shown; each project shown gets a new tab of its kind.
         ''' </summary>
         Public Sub AddSettingTab(ByVal tab As ISettingsTab)
             m_Tabs.Add(tab)
+        End Sub
+
+        ' A tab is made for one project (it shows that project's kind and layout): another project
+        ' gets new tabs of the same kinds, in the same order.
+        Private Sub RenewTabs()
+            m_TabsDocument = App.AW.CurrentDocument
+            m_TabControl.Focus()
+            m_TabControl.TabPages.Clear()
+            For i = 0 To m_Tabs.Count - 1
+                Dim old = m_Tabs(i)
+                m_Tabs(i) = DirectCast(Activator.CreateInstance(old.GetType()), ISettingsTab)
+                Dim c = TryCast(old, Control)
+                If c IsNot Nothing Then c.Dispose()
+            Next
         End Sub
 
         ' A page for each tab that is enabled now, in order; the tab shown stays shown. The focus
@@ -197,6 +212,7 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>Makes a page for each enabled tab and reads the settings into it.</summary>
         Public Sub ShowStep() Implements IViewInterface.ShowStep
+            If m_TabsDocument IsNot App.AW.CurrentDocument Then RenewTabs()
             BuildPages()
             For Each settingsTab In EnabledTabs
                 settingsTab.ReadProperties()
