@@ -61,6 +61,7 @@ Namespace Belderio.CAD.Application
         Private Sub BuildPages()
             Dim shown = If(m_TabControl.SelectedTab Is Nothing, Nothing, m_TabControl.SelectedTab.Tag)
             m_TabControl.Focus()
+            ScrollTabsToTop()
             m_TabControl.TabPages.Clear()
             For Each settingsTab In EnabledTabs
                 Dim page As New TabPage(settingsTab.TabName) With {.ToolTipText = settingsTab.Description, .Tag = settingsTab}
@@ -71,6 +72,15 @@ Namespace Belderio.CAD.Application
                 End If
                 m_TabControl.TabPages.Add(page)
                 If settingsTab Is shown Then m_TabControl.SelectedTab = page
+            Next
+        End Sub
+
+        ' A tab scrolled down, taken out of its window and put back (a page made again, the step
+        ' left), shows its controls where they were scrolled to, its scroll bar back at the top
+        ' (Mono): the tabs go out at the top.
+        Private Sub ScrollTabsToTop()
+            For Each scrolled In m_Tabs.OfType(Of ScrollableControl)()
+                scrolled.AutoScrollPosition = Point.Empty
             Next
         End Sub
 
@@ -221,6 +231,7 @@ Namespace Belderio.CAD.Application
         End Sub
 
         Public Sub LeaveStep() Implements IViewInterface.LeaveStep
+            ScrollTabsToTop()
         End Sub
 
         ''' <summary>Empties every tab.</summary>
