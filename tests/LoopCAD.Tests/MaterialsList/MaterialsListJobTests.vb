@@ -175,7 +175,6 @@ Namespace MaterialsList
 
         <Fact>
         Public Sub Copy_to_clipboard_and_export_to_Excel_hold_the_list()
-
             ExportingDesktop.ExportFile = Path.Combine(Path.GetTempPath(), "w29-materials.xlsx")
             File.Delete(ExportingDesktop.ExportFile)
             WithRefreshedList(Of ExportingDesktop)(

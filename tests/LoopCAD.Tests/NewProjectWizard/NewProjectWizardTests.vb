@@ -245,7 +245,6 @@ Namespace NewProjectWizard
 
         <Fact>
         Public Sub Cancel_opens_no_project()
-
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     form.Show()

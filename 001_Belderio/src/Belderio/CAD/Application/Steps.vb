@@ -18,6 +18,7 @@ Namespace Belderio.CAD.Application
         Private m_Applying As Boolean
         Private m_ReadStates As Belderio.Library.Storage()
         Private m_TabsDocument As CAD.Document.CADDocument
+        Private ReadOnly m_TabMakers As New Dictionary(Of ISettingsTab, Func(Of ISettingsTab))
 #End Region
 
         Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
@@ -36,21 +37,31 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>
         ''' Adds tab (a control) to the step. Whether it is enabled depends on the document, so
-        ''' its page is made when the step is shown; each project shown gets a new tab of its kind.
+        ''' its page is made when the step is shown.
         ''' </summary>
         Public Sub AddSettingTab(ByVal tab As ISettingsTab)
             m_Tabs.Add(tab)
         End Sub
 
-        ' A tab is made for one project (it shows that project's kind and layout): another project
-        ' gets new tabs of the same kinds, in the same order.
+        ''' <summary>Adds the tab makeTab makes; each other project shown gets a new one, in its place.</summary>
+        Public Sub AddSettingTab(ByVal makeTab As Func(Of ISettingsTab))
+            Dim tab = makeTab()
+            m_TabMakers(tab) = makeTab
+            m_Tabs.Add(tab)
+        End Sub
+
+        ' A tab made for one project (it shows that project's kind and layout) is made again for
+        ' another; a tab added as it is stays.
         Private Sub RenewTabs()
             m_TabsDocument = App.AW.CurrentDocument
             m_TabControl.Focus()
             m_TabControl.TabPages.Clear()
             For i = 0 To m_Tabs.Count - 1
-                Dim old = m_Tabs(i)
-                m_Tabs(i) = DirectCast(Activator.CreateInstance(old.GetType()), ISettingsTab)
+                Dim old = m_Tabs(i), makeTab As Func(Of ISettingsTab) = Nothing
+                If Not m_TabMakers.TryGetValue(old, makeTab) Then Continue For
+                m_TabMakers.Remove(old)
+                m_Tabs(i) = makeTab()
+                m_TabMakers(m_Tabs(i)) = makeTab
                 Dim c = TryCast(old, Control)
                 If c IsNot Nothing Then c.Dispose()
             Next
