@@ -17,6 +17,8 @@ Namespace Belderio.CAD.Application
         Private m_RefreshPending As Boolean
         Private m_Applying As Boolean
         Private m_ReadStates As Belderio.Library.Storage()
+        Private m_TabsDocument As CAD.Document.CADDocument
+        Private ReadOnly m_TabMakers As New Dictionary(Of ISettingsTab, Func(Of ISettingsTab))
 #End Region
 
         Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
@@ -41,11 +43,36 @@ Namespace Belderio.CAD.Application
             m_Tabs.Add(tab)
         End Sub
 
+        ''' <summary>Adds the tab makeTab makes; each other project shown gets a new one, in its place.</summary>
+        Public Sub AddSettingTab(ByVal makeTab As Func(Of ISettingsTab))
+            Dim tab = makeTab()
+            m_TabMakers(tab) = makeTab
+            m_Tabs.Add(tab)
+        End Sub
+
+        ' A tab made for one project (it shows that project's kind and layout) is made again for
+        ' another; a tab added as it is stays.
+        Private Sub RenewTabs()
+            m_TabsDocument = App.AW.CurrentDocument
+            m_TabControl.Focus()
+            m_TabControl.TabPages.Clear()
+            For i = 0 To m_Tabs.Count - 1
+                Dim old = m_Tabs(i), makeTab As Func(Of ISettingsTab) = Nothing
+                If Not m_TabMakers.TryGetValue(old, makeTab) Then Continue For
+                m_TabMakers.Remove(old)
+                m_Tabs(i) = makeTab()
+                m_TabMakers(m_Tabs(i)) = makeTab
+                Dim c = TryCast(old, Control)
+                If c IsNot Nothing Then c.Dispose()
+            Next
+        End Sub
+
         ' A page for each tab that is enabled now, in order; the tab shown stays shown. The focus
         ' leaves the pages first: Mono's TabControl fails when the page holding it is removed.
         Private Sub BuildPages()
             Dim shown = If(m_TabControl.SelectedTab Is Nothing, Nothing, m_TabControl.SelectedTab.Tag)
             m_TabControl.Focus()
+            ScrollTabsToTop()
             m_TabControl.TabPages.Clear()
             For Each settingsTab In EnabledTabs
                 Dim page As New TabPage(settingsTab.TabName) With {.ToolTipText = settingsTab.Description, .Tag = settingsTab}
@@ -56,6 +83,15 @@ Namespace Belderio.CAD.Application
                 End If
                 m_TabControl.TabPages.Add(page)
                 If settingsTab Is shown Then m_TabControl.SelectedTab = page
+            Next
+        End Sub
+
+        ' A tab scrolled down, taken out of its window and put back (a page made again, the step
+        ' left), shows its controls where they were scrolled to, its scroll bar back at the top
+        ' (Mono): the tabs go out at the top.
+        Private Sub ScrollTabsToTop()
+            For Each scrolled In m_Tabs.OfType(Of ScrollableControl)()
+                scrolled.AutoScrollPosition = Point.Empty
             Next
         End Sub
 
@@ -197,6 +233,7 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>Makes a page for each enabled tab and reads the settings into it.</summary>
         Public Sub ShowStep() Implements IViewInterface.ShowStep
+            If m_TabsDocument IsNot App.AW.CurrentDocument Then RenewTabs()
             BuildPages()
             For Each settingsTab In EnabledTabs
                 settingsTab.ReadProperties()
@@ -205,6 +242,7 @@ Namespace Belderio.CAD.Application
         End Sub
 
         Public Sub LeaveStep() Implements IViewInterface.LeaveStep
+            ScrollTabsToTop()
         End Sub
 
         ''' <summary>Empties every tab.</summary>
