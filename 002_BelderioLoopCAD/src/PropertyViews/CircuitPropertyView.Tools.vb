@@ -15,7 +15,7 @@ Namespace PropertyViews
     Public ReadOnly Property MaxCircuitLength As Measure(Of UnitLength)
       Get
         Dim limit As Measure(Of UnitLength) = Nothing
-        For Each rm As Room In circuit.RoomsServed
+        For Each rm As Room In circuit.RoomsServed.OfType(Of Room)()
           If rm.FloorHeatingPanel Is Nothing OrElse rm.FloorHeatingPanel.RadiantPanel Is Nothing Then Continue For
           Dim l = rm.FloorHeatingPanel.RadiantPanel.CircuitWarningLimit
           If l IsNot Nothing AndAlso (limit Is Nothing OrElse l < limit) Then limit = l

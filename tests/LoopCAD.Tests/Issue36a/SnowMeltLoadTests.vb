@@ -19,7 +19,7 @@ Namespace Issue36a
         End Sub
 
         ''' <summary>In the Circuits step, places the palette's tool at each x on the line y = 0, as the user clicks there.</summary>
-        Private Shared Sub PlaceOnCircuitStep(form As LoopCADDesktop, ParamArray tools As Tuple(Of String, Single)())
+        Friend Shared Sub PlaceOnCircuitStep(form As LoopCADDesktop, ParamArray tools As Tuple(Of String, Single)())
             Dim circuitStep = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep))
             Assert.True(form.ShowView(circuitStep))
             Dim input = circuitStep.CADTool.InputHandler

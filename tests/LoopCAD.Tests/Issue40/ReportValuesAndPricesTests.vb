@@ -16,7 +16,7 @@ Namespace Issue40
         ''' The rows (texts left to right) of the report's pages that hold a run of text first; the
         ''' rows in order from the top.
         ''' </summary>
-        Private Shared Function RowsOf(reportName As String, first As String) As List(Of List(Of String))
+        Friend Shared Function RowsOf(reportName As String, first As String) As List(Of List(Of String))
             Dim pages = ReportOutput.Run(App.AW.PrintReports().EnabledReports().First(Function(r) r.Name = reportName)).Document.Pages
             Dim rows As New List(Of List(Of String))
             For i = 0 To pages.Count - 1

@@ -449,6 +449,13 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>The names of the areas, joined with commas.</summary>
+        Public ReadOnly Property Names As String
+            Get
+                Return String.Join(", ", Me.Select(Function(a) a.Name))
+            End Get
+        End Property
+
         ''' <summary>True when any area is heated or cooled by tubing.</summary>
         Public ReadOnly Property ConditionedRoomsAny As Boolean
             Get

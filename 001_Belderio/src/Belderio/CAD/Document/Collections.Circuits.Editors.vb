@@ -116,7 +116,7 @@ Namespace Belderio.CAD.Document
         ' drawn without walls the edges of its outline that no other room of the floorplan shares.
         Private Shared Function ExteriorWallVectors(ByVal c As Circuit) As VectorCollection
             Dim result As New VectorCollection
-            For Each r As Room In c.RoomsServed
+            For Each r As Room In c.RoomsServed.OfType(Of Room)()
                 Dim walls = r.ExteriorWalls
                 If walls.Count > 0 Then
                     For Each w In walls
@@ -140,7 +140,7 @@ Namespace Belderio.CAD.Document
             Get
                 Dim result As New Building.RoomCollection
                 For Each c As Circuit In Me
-                    For Each r In c.RoomsServed
+                    For Each r In c.RoomsServed.OfType(Of Room)()
                         If Not result.Contains(r) Then result.Add(r)
                     Next
                 Next

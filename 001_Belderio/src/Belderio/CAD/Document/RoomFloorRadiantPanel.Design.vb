@@ -207,16 +207,10 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>
-        ''' The supply water temperature the area needs: the one worked out when set, else the mean
-        ''' water temperature needed plus half the panel's design drop. Nothing until a mean is known.
-        ''' </summary>
+        ''' <summary>The supply water temperature the area needs (same as Heating_RequiredSupplyWaterTemp).</summary>
         Public Overrides ReadOnly Property RequiredSupplyWaterTemp As Measure(Of UnitTemperature)
             Get
-                If Heating_RequiredSupplyWaterTemp IsNot Nothing Then Return Heating_RequiredSupplyWaterTemp
-                If Heating_DesignRequiredWaterTemp Is Nothing Then Return Nothing
-                If m_RadiantPanel Is Nothing OrElse m_RadiantPanel.Heating_DeltaT Is Nothing Then Return Heating_DesignRequiredWaterTemp
-                Return Heating_DesignRequiredWaterTemp + m_RadiantPanel.Heating_DeltaT / 2
+                Return Heating_RequiredSupplyWaterTemp
             End Get
         End Property
 

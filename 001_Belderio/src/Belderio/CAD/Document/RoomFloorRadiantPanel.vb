@@ -127,9 +127,13 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
-        ''' <summary>The heat output given: the quick design's unit output x heated area.</summary>
+        ''' <summary>
+        ''' The heat output given: the tubing areas' output where circuits are laid in the panel, else
+        ''' the quick design's unit output x heated area.
+        ''' </summary>
         Public ReadOnly Property Heating_ActualOutput As Measure(Of UnitPower)
             Get
+                If RadiantTubingAreas.Count > 0 Then Return RadiantTubingAreas.Heating_TotalActualOutput
                 Return Heating_QDActualUnitOutput * HeatedArea
             End Get
         End Property
@@ -159,8 +163,22 @@ Namespace Belderio.CAD.Document
         ''' <summary>The supply water temperature the design needs.</summary>
         Public Property Heating_DesignRequiredWaterTemp As Measure(Of UnitTemperature)
 
-        ''' <summary>The supply water temperature the area needs.</summary>
+        ''' <summary>
+        ''' The supply water temperature the area needs: the one set, else the mean water temperature
+        ''' the design needs plus half the panel's design drop. Nothing until a mean is known.
+        ''' </summary>
         Public Property Heating_RequiredSupplyWaterTemp As Measure(Of UnitTemperature)
+            Get
+                If m_Heating_RequiredSupplyWaterTemp IsNot Nothing Then Return m_Heating_RequiredSupplyWaterTemp
+                If Heating_DesignRequiredWaterTemp Is Nothing Then Return Nothing
+                If m_RadiantPanel Is Nothing OrElse m_RadiantPanel.Heating_DeltaT Is Nothing Then Return Heating_DesignRequiredWaterTemp
+                Return Heating_DesignRequiredWaterTemp + m_RadiantPanel.Heating_DeltaT / 2
+            End Get
+            Set(value As Measure(Of UnitTemperature))
+                m_Heating_RequiredSupplyWaterTemp = value
+            End Set
+        End Property
+        Private m_Heating_RequiredSupplyWaterTemp As Measure(Of UnitTemperature)
 #End Region
 
 #Region "Cooling"

@@ -175,10 +175,18 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Get
         End Property
 
-        ''' <summary>The zone the circuit belongs to, or Nothing.</summary>
+        ''' <summary>
+        ''' The zone the circuit belongs to: the one given it (Circuit Properties), else the zone of the
+        ''' room it heats (its tubing areas' first room, else the first room its path runs through);
+        ''' Nothing when none.
+        ''' </summary>
         Public Property Zone As Zone
             Get
-                Return m_Zone
+                If m_Zone IsNot Nothing Then Return m_Zone
+                Dim heated = TubingAreas.Select(Function(a) a.Room).FirstOrDefault(Function(r) r IsNot Nothing AndAlso r.Zone IsNot Nothing)
+                If heated IsNot Nothing Then Return heated.Zone
+                Dim served = RoomsServed.OfType(Of Room)().FirstOrDefault(Function(r) r.Zone IsNot Nothing)
+                Return If(served Is Nothing, Nothing, served.Zone)
             End Get
             Set(value As Zone)
                 m_Zone = value
@@ -195,13 +203,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The rooms of the floorplan that the circuit's path runs through.</summary>
-        Public ReadOnly Property RoomsServed As RoomCollection
+        ''' <summary>The radiant areas of the floorplan (rooms, snow melt areas) that the circuit's path runs through.</summary>
+        Public ReadOnly Property RoomsServed As RadiantAreaCollection
             Get
-                Dim result As New RoomCollection
+                Dim result As New RadiantAreaCollection
                 If Floorplan Is Nothing Then Return result
-                For Each r As Room In Floorplan.Rooms
-                    If r.Polygon.AnyPointsInside(m_Polyline.Points) Then result.Add(r)
+                For Each a In Floorplan.RadiantAreas
+                    If a.Polygon IsNot Nothing AndAlso a.Polygon.AnyPointsInside(m_Polyline.Points) Then result.Add(a)
                 Next
                 Return result
             End Get

@@ -359,7 +359,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Get
                 Dim result As New Building.RoomCollection
                 For Each c In Circuits
-                    For Each r In c.RoomsServed
+                    For Each r In c.RoomsServed.OfType(Of Room)()
                         If Not result.Contains(r) Then result.Add(r)
                     Next
                 Next

@@ -479,9 +479,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
             m_Polygon = New Polygon()
         End Sub
 
-        ''' <summary>Makes a snow melt area with the given outline.</summary>
+        ''' <summary>Makes a snow melt area with the given outline, named as the snow melt spreadsheet names a new area.</summary>
         Public Sub New(ByVal polygon As Polygon)
             m_Polygon = polygon
+            m_Name = "New Snow Melt"
         End Sub
 
         ''' <summary>The area's outline, in world coordinates.</summary>

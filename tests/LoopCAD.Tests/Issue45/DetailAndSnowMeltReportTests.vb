@@ -1,0 +1,69 @@
+Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.Issue36a
+Imports LoopCAD.Tests.Issue40
+Imports LoopCAD.Tests.RadiantRun
+
+Namespace Issue45
+
+    ''' <summary>The calculated values of a design in the Heating System Detail and Snow Melt Design reports.</summary>
+    <Collection("Workspace")>
+    Public Class DetailAndSnowMeltReportTests
+
+        ''' <summary>The text right of a row's label.</summary>
+        Private Shared Function ValueAfter(row As List(Of String), label As String) As String
+            Return row(row.IndexOf(label) + 1)
+        End Function
+
+        ''' <summary>
+        ''' Update, then the Heating System Detail gives each room the supply water temperature its
+        ''' panel needs (mean water temperature plus half the panel's drop), its tubing's output and
+        ''' its radiant load into the room, and the zone row counts the zone's circuits with their flow.
+        ''' </summary>
+        <Fact>
+        Public Sub The_heating_system_detail_shows_room_and_zone_values()
+            RadiantRunTests.WithTwoRoomDesign(
+                Sub(form, doc)
+                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                    Dim templates = LoopCADAddOnBase.MeasureInputTemplates
+                    Dim room = doc.CurrentFloorplan.Rooms.Cast(Of Room)().First()
+                    Dim panel = room.FloorRadiantPanel
+                    Assert.True(panel.RadiantTubingAreas.Heating_TotalActualOutput.RawValue > 0)
+                    Dim labels = {"Required Water Temp:", "Est. Peak Output:", "Room Design Load:"}
+                    Dim expected = {templates.WaterTemperatureTemplate.ValueText(panel.Heating_DesignRequiredWaterTemp + panel.RadiantPanel.Heating_DeltaT / 2),
+                                    templates.HeatLossTemplate.ValueText(panel.RadiantTubingAreas.Heating_TotalActualOutput),
+                                    templates.HeatLossTemplate.ValueText(room.HeatLoss - room.SupplementalHeat)}
+                    For i = 0 To labels.Length - 1
+                        Assert.Equal(expected(i), ValueAfter(ReportValuesAndPricesTests.RowsOf("Heating System Detail", labels(i)).First(), labels(i)))
+                    Next
+                    Dim circuits = doc.CurrentFloorplan.Circuits
+                    Dim zoneRow = ReportValuesAndPricesTests.RowsOf("Heating System Detail", "Total").First()
+                    Assert.Equal({circuits.Count.ToString(), templates.CircuitFlowTemplate.ValueText(circuits.TotalFlow)}, zoneRow.Skip(3).Take(2))
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' A snow melt area (Rectangle) laid out by a Circuit Entry and joined to a manifold by Auto
+        ''' Connect: the Snow Melt Design report names the area its circuit serves.
+        ''' </summary>
+        <Fact>
+        Public Sub The_snow_melt_design_names_each_circuits_area()
+            RadiantRunTests.WithSnowMeltArea(
+                Sub(form, doc)
+                    SnowMeltLoadTests.PlaceOnCircuitStep(form, Tuple.Create("Manifold", 20.0F), Tuple.Create("Circuit Entry", 60.0F))
+                    App.AW.MainForm.StartDrawingOperation(New ManifoldAutoConnectOperation(doc.CurrentFloorplan.Manifolds.Single()))
+                    Dim input = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep)).CADTool.InputHandler
+                    input.MouseMove(MouseButtons.None, 0, 0, 60, 60)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 60, 60)
+                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                    Dim area = doc.AllSnowMeltAreas.Single()
+                    Assert.NotEmpty(area.Name)
+                    Dim circuit = doc.CurrentFloorplan.Circuits.Single()
+                    Assert.Equal(area.Name, ReportValuesAndPricesTests.RowsOf("Snow Melt Design", circuit.FullNumber).First()(1))
+                End Sub)
+        End Sub
+
+    End Class
+
+End Namespace
