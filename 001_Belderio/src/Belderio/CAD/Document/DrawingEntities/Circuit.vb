@@ -203,13 +203,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
             End Set
         End Property
 
-        ''' <summary>The radiant areas of the floorplan (rooms, snow melt areas) that the circuit's path runs through.</summary>
+        ''' <summary>The radiant areas of the floorplan (rooms, snow melt areas) that the circuit's path runs into (a point inside, not on an edge only).</summary>
         Public ReadOnly Property RoomsServed As RadiantAreaCollection
             Get
                 Dim result As New RadiantAreaCollection
                 If Floorplan Is Nothing Then Return result
                 For Each a In Floorplan.RadiantAreas
-                    If a.Polygon IsNot Nothing AndAlso a.Polygon.AnyPointsInside(m_Polyline.Points) Then result.Add(a)
+                    If a.Polygon IsNot Nothing AndAlso m_Polyline.Points.Any(Function(p) a.Polygon.IsPointInside(p, False)) Then result.Add(a)
                 Next
                 Return result
             End Get
