@@ -97,6 +97,25 @@ Namespace Issue37a
                 End Sub)
         End Sub
 
+        <Fact>
+        Public Sub Picking_cooling_and_heating_on_Design_Settings_leaves_its_top_in_view()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    form.Size = New Size(1000, 600)
+                    form.Show()
+                    Dim design = DirectCast(form.CurrentView, SettingsStep).Tabs.OfType(Of DesignSettingsControl)().Single()
+                    Dim cooling = design.HeatingSystemControl1.RadioButtonCoolingAndHeating
+                    ' Clicked with the mouse, the button takes the focus first.
+                    cooling.Focus()
+                    Click(cooling)
+                    Assert.True(cooling.Checked)
+                    Dim page = design.Parent
+                    Dim top = design.DesignSettings
+                    Assert.True(page.RectangleToScreen(page.ClientRectangle).Contains(top.RectangleToScreen(top.ClientRectangle).Location), "Calculation Options scrolled out of view")
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace

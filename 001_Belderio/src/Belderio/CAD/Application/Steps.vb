@@ -19,6 +19,7 @@ Namespace Belderio.CAD.Application
         Private m_ReadStates As Belderio.Library.Storage()
         Private m_TabsDocument As CAD.Document.CADDocument
         Private ReadOnly m_TabMakers As New Dictionary(Of ISettingsTab, Func(Of ISettingsTab))
+        Private ReadOnly m_PageScrolled As New HashSet(Of Control)
 #End Region
 
         Public Sub New(Optional ByVal id As String = "SETTINGS", Optional ByVal title As String = "Project Settings")
@@ -60,6 +61,7 @@ Namespace Belderio.CAD.Application
                 Dim old = m_Tabs(i), makeTab As Func(Of ISettingsTab) = Nothing
                 If Not m_TabMakers.TryGetValue(old, makeTab) Then Continue For
                 m_TabMakers.Remove(old)
+                m_PageScrolled.Remove(TryCast(old, Control))
                 m_Tabs(i) = makeTab()
                 m_TabMakers(m_Tabs(i)) = makeTab
                 Dim c = TryCast(old, Control)
@@ -72,13 +74,12 @@ Namespace Belderio.CAD.Application
         Private Sub BuildPages()
             Dim shown = If(m_TabControl.SelectedTab Is Nothing, Nothing, m_TabControl.SelectedTab.Tag)
             m_TabControl.Focus()
-            ScrollTabsToTop()
             m_TabControl.TabPages.Clear()
             For Each settingsTab In EnabledTabs
                 Dim page As New TabPage(settingsTab.TabName) With {.ToolTipText = settingsTab.Description, .Tag = settingsTab}
                 Dim c = TryCast(settingsTab, Control)
                 If c IsNot Nothing Then
-                    c.Dock = DockStyle.Fill
+                    PlaceTab(page, c)
                     page.Controls.Add(c)
                 End If
                 m_TabControl.TabPages.Add(page)
@@ -86,13 +87,27 @@ Namespace Belderio.CAD.Application
             Next
         End Sub
 
-        ' A tab scrolled down, taken out of its window and put back (a page made again, the step
-        ' left), shows its controls where they were scrolled to, its scroll bar back at the top
-        ' (Mono): the tabs go out at the top.
-        Private Sub ScrollTabsToTop()
-            For Each scrolled In m_Tabs.OfType(Of ScrollableControl)()
-                scrolled.AutoScrollPosition = Point.Empty
-            Next
+        ' A tab fills its page; one that scrolls its content is scrolled by its page instead, sized
+        ' to its content at the page's top. Under Mono a scrolling container brings its active
+        ' control into view at each layout by that control's place in its own parent: Design
+        ' Settings, its focus in the heating block (nested, taller than the page), went a block
+        ' further down at each change, past where its scroll bar could bring it back, and a tab
+        ' scrolled down and put back in a new page kept its controls where they were scrolled to.
+        ' A page (a panel) does not follow the focus, and each new one starts at the top.
+        Private Sub PlaceTab(ByVal page As TabPage, ByVal c As Control)
+            Dim scrolling = TryCast(c, UserControl)
+            If scrolling Is Nothing OrElse Not (scrolling.AutoScroll OrElse m_PageScrolled.Contains(c)) Then
+                c.Dock = DockStyle.Fill
+                Return
+            End If
+            m_PageScrolled.Add(c)
+            scrolling.AutoScroll = False
+            scrolling.AutoSizeMode = AutoSizeMode.GrowAndShrink
+            scrolling.AutoSize = True
+            c.Dock = DockStyle.None
+            c.Location = Point.Empty
+            page.AutoScroll = True
+            page.BackColor = c.BackColor
         End Sub
 
         ''' <summary>Brings forward the page of the tab whose ID is id; False when no page shows such a tab.</summary>
@@ -242,7 +257,6 @@ Namespace Belderio.CAD.Application
         End Sub
 
         Public Sub LeaveStep() Implements IViewInterface.LeaveStep
-            ScrollTabsToTop()
         End Sub
 
         ''' <summary>Empties every tab.</summary>
