@@ -44,6 +44,31 @@ Namespace Issue45
         End Sub
 
         ''' <summary>
+        ''' On a slab on grade, Update, then the Heating System Detail's Total Heating Load is the rooms'
+        ''' loads plus their panels' back losses, and its Component Losses leave out back loss and infiltration.
+        ''' </summary>
+        <Fact>
+        Public Sub The_heating_system_detail_total_holds_the_back_losses()
+            RadiantRunTests.WithTwoRoomDesign(
+                Sub(form, doc)
+                    doc.CurrentFloorplan.StructureType = Belderio.HeatLoss.FloorplanStructureType.SlabOnGrade
+                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                    Dim total = Belderio.Units.UnitPower.Zero, components = Belderio.Units.UnitPower.Zero, backloss = Belderio.Units.UnitPower.Zero
+                    For Each room In doc.CurrentFloorplan.Rooms.Cast(Of Room)()
+                        Dim s = room.GetHeatlossSummary()
+                        backloss += room.FloorRadiantPanel.Heating_TotalBackloss
+                        total += s.TotalHeatloss + room.FloorRadiantPanel.Heating_TotalBackloss
+                        components += s.TotalHeatloss - s.InfiltrationLoss
+                    Next
+                    Assert.True(backloss.RawValue > 0)
+                    Dim template = LoopCADAddOnBase.MeasureInputTemplates.HeatLossTemplate
+                    For Each row In {Tuple.Create("Total Heating Load:", total), Tuple.Create("Component Losses:", components)}
+                        Assert.Equal(template.ValueText(row.Item2), ValueAfter(ReportValuesAndPricesTests.RowsOf("Heating System Detail", row.Item1).First(), row.Item1))
+                    Next
+                End Sub)
+        End Sub
+
+        ''' <summary>
         ''' A snow melt area (Rectangle) laid out by a Circuit Entry and joined to a manifold by Auto
         ''' Connect: the Snow Melt Design report names the area its circuit serves.
         ''' </summary>

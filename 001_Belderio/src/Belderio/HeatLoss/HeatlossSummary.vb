@@ -315,10 +315,10 @@ Namespace Belderio.HeatLoss
             End Get
         End Property
 
-        ''' <summary>What the heating systems deliver: radiant, forced air, baseboard and other.</summary>
+        ''' <summary>What the heating systems deliver: radiant, forced air, baseboard and other, plus the radiant panels' back loss.</summary>
         Public ReadOnly Property TotalLoad As Measure(Of UnitPower)
             Get
-                Return Sum(m_RadiantHeatingLoad, m_ForcedAirLoad, m_BaseBoardLoad, m_OtherLoad)
+                Return Sum(m_RadiantHeatingLoad, m_ForcedAirLoad, m_BaseBoardLoad, m_OtherLoad, m_RadiantSystemLoss)
             End Get
         End Property
 
