@@ -70,6 +70,18 @@ Namespace Issue38b
             Return Assert.IsType(Of T)(view.PropertiesDockContainer.Controls.Cast(Of Control)().Single())
         End Function
 
+        ' The selected circuit renumbered with Edit > Properties... OK. Returns the circuit.
+        Friend Shared Function RenumberSelectedCircuit(form As Desktop, number As Integer) As Circuit
+            Dim circuit = CType(App.AW.SelectedEntities(0), CircuitVector).Circuit
+            WhenShown(Of EntityPropertiesDialog)(
+                Sub() form.PropertiesMenuItem.RaiseClick(),
+                Sub(dialog)
+                    AllControls(dialog).OfType(Of CircuitProperties)().Single().CircuitNameTextBox.Text = CStr(number)
+                    dialog.DialogResult = DialogResult.OK
+                End Sub)
+            Return circuit
+        End Function
+
         ''' <summary>
         ''' A clicked circuit (a segment, not itself drawn) is renumbered with Edit > Properties... OK:
         ''' the Properties bar shows the new number.
@@ -79,13 +91,7 @@ Namespace Issue38b
             WithTwoRooms(
                 Sub(form, floorplanStep, doc)
                     Dim circuitStep = ClickGeneratedCircuit(form, doc)
-                    Dim circuit = CType(App.AW.SelectedEntities(0), CircuitVector).Circuit
-                    WhenShown(Of EntityPropertiesDialog)(
-                        Sub() form.PropertiesMenuItem.RaiseClick(),
-                        Sub(dialog)
-                            AllControls(dialog).OfType(Of CircuitProperties)().Single().CircuitNameTextBox.Text = "5"
-                            dialog.DialogResult = DialogResult.OK
-                        End Sub)
+                    Dim circuit = RenumberSelectedCircuit(form, 5)
                     Assert.Equal(5, circuit.Number)
                     Assert.Equal("5", BarControl(Of CircuitProperties)(circuitStep).CircuitNameTextBox.Text)
                 End Sub)
@@ -100,13 +106,7 @@ Namespace Issue38b
             WithTwoRooms(
                 Sub(form, floorplanStep, doc)
                     Dim circuitStep = ClickGeneratedCircuit(form, doc)
-                    Dim circuit = CType(App.AW.SelectedEntities(0), CircuitVector).Circuit
-                    WhenShown(Of EntityPropertiesDialog)(
-                        Sub() form.PropertiesMenuItem.RaiseClick(),
-                        Sub(dialog)
-                            AllControls(dialog).OfType(Of CircuitProperties)().Single().CircuitNameTextBox.Text = "5"
-                            dialog.DialogResult = DialogResult.OK
-                        End Sub)
+                    Dim circuit = RenumberSelectedCircuit(form, 5)
                     Dim box = BarControl(Of CircuitProperties)(circuitStep).CircuitNameTextBox
                     box.SelectAll()
                     box.Paste("abc")

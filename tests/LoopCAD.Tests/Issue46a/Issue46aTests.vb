@@ -43,12 +43,7 @@ Namespace Issue46a
             WithTwoRooms(
                 Sub(form, floorplanStep, doc)
                     Dim circuitStep = ClickGeneratedCircuit(form, doc)
-                    WhenShown(Of EntityPropertiesDialog)(
-                        Sub() form.PropertiesMenuItem.RaiseClick(),
-                        Sub(dialog)
-                            AllControls(dialog).OfType(Of CircuitProperties)().Single().CircuitNameTextBox.Text = "15"
-                            dialog.DialogResult = DialogResult.OK
-                        End Sub)
+                    RenumberSelectedCircuit(form, 15)
                     System.Windows.Forms.Application.DoEvents()
                     Click(circuitStep, 600, 600)
                     Dim ductStep = form.Views.OfType(Of DuctStep)().First()
