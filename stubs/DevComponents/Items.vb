@@ -831,9 +831,8 @@ Namespace DevComponents.DotNetBar
         End Property
 
         Protected Overrides Function CreateView(inMenu As Boolean) As ToolStripItem
-            If m_TextBox.Parent IsNot Nothing Then m_TextBox.Parent.Controls.Remove(m_TextBox)
             m_TextBox.Width = TextBoxWidth
-            Return New ToolStripControlHost(m_TextBox)
+            Return ComboBoxItem.HostBox(m_TextBox, If(inMenu, Caption, ""))
         End Function
 
         Protected Overrides Sub ApplyTo(v As ToolStripItem)
@@ -951,8 +950,27 @@ Namespace DevComponents.DotNetBar
         End Property
 
         Protected Overrides Function CreateView(inMenu As Boolean) As ToolStripItem
-            If m_Combo.Parent IsNot Nothing Then m_Combo.Parent.Controls.Remove(m_Combo)
-            Return New ToolStripControlHost(m_Combo)
+            Return HostBox(m_Combo, If(inMenu, Caption, ""))
+        End Function
+
+        ''' <summary>Hosts a box, with a caption on its left where one is given (a box on a menu
+        ''' shows its caption).</summary>
+        Friend Shared Function HostBox(box As Control, caption As String) As ToolStripControlHost
+            If box.Parent IsNot Nothing Then box.Parent.Controls.Remove(box)
+            If String.IsNullOrEmpty(caption) Then Return New ToolStripControlHost(box)
+            Dim label As New Label With {.Text = caption, .TextAlign = ContentAlignment.MiddleLeft}
+            Dim row As New Panel
+            row.Controls.Add(label)
+            row.Controls.Add(box)
+            ' Sized again in the font of the menu that takes it.
+            Dim fit = Sub()
+                          label.Size = New Size(TextRenderer.MeasureText(caption, row.Font).Width + 2, box.Height)
+                          box.Location = New Point(label.Width, 0)
+                          row.Size = New Size(label.Width + box.Width, box.Height)
+                      End Sub
+            fit()
+            AddHandler row.FontChanged, Sub() fit()
+            Return New ToolStripControlHost(row)
         End Function
 
         Protected Overrides Sub ApplyTo(v As ToolStripItem)

@@ -65,7 +65,7 @@ Namespace Issue43a
         ''' <summary>
         ''' A room of two circuits and its entry's popup: Entry Spacing shows the entry's spacing
         ''' (2 in); 12 picked from its list is one undo step, the circuits then end on the entry 12 in
-        ''' apart and the popup shows the box with 12.
+        ''' apart and the popup shows the box, captioned Entry Spacing, with 12.
         ''' </summary>
         <Fact>
         Public Sub Entry_spacing_picked_in_the_popup_spaces_the_circuits_ends()
@@ -94,6 +94,13 @@ Namespace Issue43a
                         Dim shown = Assert.IsType(Of DevComponents.DotNetBar.ComboBoxItem)(again.OfType(Of RoomEntrySpacingMenu)().Single().Control)
                         Assert.Equal("12", shown.ComboBoxEx.Text)
                         Assert.Contains(shown, again.CreateItems())
+                        ' Popped up as a right-click shows it, the box has its caption beside it.
+                        App.AW.ShowPopup(again, New Point(10, 10))
+                        Try
+                            Assert.Contains("Entry Spacing(in):", shown.ComboBoxEx.Parent.Controls.OfType(Of Label)().Select(Function(l) l.Text))
+                        Finally
+                            App.AW.HidePopup()
+                        End Try
                     End Using
                 End Sub)
         End Sub
