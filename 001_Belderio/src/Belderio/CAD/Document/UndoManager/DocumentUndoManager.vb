@@ -79,6 +79,7 @@ Namespace Belderio.CAD.Document.UndoManager
         ' does not change the saved state; entities and other objects are kept by reference.
         Private Shared Function CopyValue(ByVal value As Object) As Object
             If value Is Nothing Then Return Nothing
+            If TypeOf value Is CircuitLayoutSettings Then Return DirectCast(value, CircuitLayoutSettings).Clone()
             If TypeOf value Is CAD.Geometry.PointG Then Return DirectCast(value, CAD.Geometry.PointG).Clone()
             If TypeOf value Is CAD.Geometry.Polygon Then Return DirectCast(value, CAD.Geometry.Polygon).Clone()
             If TypeOf value Is CAD.Geometry.Polyline Then Return DirectCast(value, CAD.Geometry.Polyline).Clone()
