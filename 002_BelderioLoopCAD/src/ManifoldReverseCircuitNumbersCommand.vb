@@ -24,11 +24,16 @@ Public Class ManifoldReverseCircuitNumbersCommand
         Dim circuits = m_Manifold.Circuits.OrderBy(Function(c) c.Number).ToList()
         Dim numbers = circuits.Select(Function(c) c.Number).ToList()
         App.AW.BeginTransaction("Reverse Circuit Numbers")
+        ' A circuit refuses a number another of its manifold has, so each first takes a free one
+        ' above the manifold's highest.
+        For i = 0 To circuits.Count - 1
+            circuits(i).OpenForWrite()
+            circuits(i).Number = numbers.Last() + 1 + i
+        Next
         For i = 0 To circuits.Count - 1
             Dim c = circuits(i)
             Dim newNumber = numbers(circuits.Count - 1 - i)
-            c.OpenForWrite()
-            If c.Name = "Circuit " & c.Number.ToString() Then c.Name = "Circuit " & newNumber.ToString()
+            If c.Name = "Circuit " & numbers(i).ToString() Then c.Name = "Circuit " & newNumber.ToString()
             c.Number = newNumber
         Next
         App.AW.CommitTransaction()

@@ -250,8 +250,9 @@ Namespace DevComponents.Editors
         End Sub
 
         ''' <summary>
-        ''' Takes the typed text as the value; text that is not a number restores the value. Text set
-        ''' in code (fromCode) is the program's own value, taken as it stands.
+        ''' Takes the typed text as the value; text that is not a number, or a number outside
+        ''' MinValue..MaxValue, restores the value. Text set in code (fromCode) is the program's own
+        ''' value, taken as it stands.
         ''' </summary>
         Private Sub Commit(Optional fromCode As Boolean = False)
             Dim s = Text.Trim()
@@ -262,7 +263,7 @@ Namespace DevComponents.Editors
             Dim d As Double
             Dim digits = New String(s.Where(Function(c) Char.IsDigit(c) OrElse c = "-"c OrElse c = "+"c OrElse c = "e"c OrElse c = "E"c OrElse CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator.Contains(c)).ToArray())
             If Double.TryParse(s, NumberStyles.Any, CultureInfo.CurrentCulture, d) OrElse Double.TryParse(digits, NumberStyles.Any, CultureInfo.CurrentCulture, d) Then
-                SetValue(d, Not fromCode)
+                If fromCode OrElse (d >= Low AndAlso d <= High) Then SetValue(d, Not fromCode)
             End If
             ShowValue()
         End Sub

@@ -43,7 +43,7 @@ Namespace Belderio.CAD.Document
                 If Not nextNumber.TryGetValue(key, n) Then n = startNumber
                 nextNumber(key) = n + 1
                 c.OpenForWrite()
-                c.Number = n
+                c.Renumber(n)
                 c.Name = prefix & separator & n.ToString()
             Next
         End Sub

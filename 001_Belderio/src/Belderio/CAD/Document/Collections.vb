@@ -267,7 +267,7 @@ Namespace Belderio.CAD.Document
                 n += 1
                 next1(key) = n
                 c.OpenForWrite()
-                c.Number = n
+                c.Renumber(n)
             Next
         End Sub
 

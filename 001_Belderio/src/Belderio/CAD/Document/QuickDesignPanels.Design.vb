@@ -67,7 +67,7 @@ Namespace Belderio.CAD.Document
         Public Sub RenumberCircuits(ByVal prefix As String, ByVal separator As String, ByVal start As Integer)
             Dim n = start
             For Each c In Me
-                c.Number = n
+                c.Renumber(n)
                 c.Name = prefix & separator & n.ToString
                 n += 1
             Next

@@ -157,15 +157,29 @@ Namespace Belderio.CAD.Document.DrawingEntities
             m_ManifoldID = Nothing
         End Sub
 
-        ''' <summary>The circuit's number at its manifold.</summary>
+        ''' <summary>
+        ''' The circuit's number at its manifold. A number another circuit of the manifold has is
+        ''' refused (ArgumentException), and the circuit keeps its own.
+        ''' </summary>
         Public Property Number As Integer
             Get
                 Return m_Number
             End Get
             Set(value As Integer)
+                If m_Manifold IsNot Nothing AndAlso m_Manifold.Circuits.Any(Function(c) c IsNot Me AndAlso c.Number = value) Then
+                    Throw New ArgumentException("Circuit " & m_Manifold.Name & "-" & value.ToString() & " already exists.", NameOf(value))
+                End If
                 m_Number = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' Sets the number as numbering a manifold's circuits anew does: they take their new numbers
+        ''' one by one, so a number may stand twice on the way.
+        ''' </summary>
+        Friend Sub Renumber(ByVal value As Integer)
+            m_Number = value
+        End Sub
 
         ''' <summary>The manifold's name and the circuit's number, as "M1-3"; the number alone with no manifold.</summary>
         Public ReadOnly Property FullNumber As String
