@@ -277,7 +277,7 @@ Namespace DevComponents.DotNetBar.Controls
             End Set
         End Property
 
-        ''' <summary>Text of the bar.</summary>
+        ''' <summary>Text of the bar, drawn over it when TextVisible.</summary>
         <Browsable(True), DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)>
         Public Overrides Property Text As String
             Get
@@ -285,8 +285,23 @@ Namespace DevComponents.DotNetBar.Controls
             End Get
             Set(value As String)
                 MyBase.Text = value
+                Invalidate()
             End Set
         End Property
+
+        ''' <summary>Draws a standard bar's chunk in ChunkColor, shaded to ChunkColor2, and its Text when TextVisible.</summary>
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            Dim inner = Rectangle.Inflate(ClientRectangle, -2, -2)
+            If ProgressType = eProgressItemType.Marquee OrElse inner.Width <= 0 OrElse inner.Height <= 0 Then Return
+            If Not ChunkColor.IsEmpty AndAlso Maximum > Minimum Then
+                Using back As New SolidBrush(BackColor), chunk As New Drawing2D.LinearGradientBrush(inner, ChunkColor, If(ChunkColor2.IsEmpty, ChunkColor, ChunkColor2), Drawing2D.LinearGradientMode.Vertical)
+                    e.Graphics.FillRectangle(back, inner)
+                    e.Graphics.FillRectangle(chunk, inner.X, inner.Y, inner.Width * (Value - Minimum) \ (Maximum - Minimum), inner.Height)
+                End Using
+            End If
+            If TextVisible Then TextRenderer.DrawText(e.Graphics, Text, Font, inner, SystemColors.ControlText, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.NoPrefix)
+        End Sub
     End Class
 
     ''' <summary>A slider on a track bar; ValueChanging can refuse a new value.</summary>

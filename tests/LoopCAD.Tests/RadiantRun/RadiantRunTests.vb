@@ -104,6 +104,22 @@ Namespace RadiantRun
                               End Sub, connect:=False)
         End Sub
 
+        ''' <summary>After Update with the circuits on no manifold, a room's Radiant Zones bar paints its chunk in the light blue of a room short of heat, and its text over it.</summary>
+        <Fact>
+        Public Sub Radiant_zones_bars_paint_their_colour_and_text()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  UpdateCalculations()
+                                  Dim zones = form.Views.OfType(Of ZoneGridView)().First()
+                                  Assert.True(form.ShowView(zones))
+                                  Dim bar As DevComponents.DotNetBar.Controls.ProgressBarX = zones.ZoneTree.Nodes(0).Nodes(0).Cells(3).HostedControl
+                                  Using image As New Bitmap(bar.Width, bar.Height)
+                                      bar.DrawToBitmap(image, New Rectangle(Point.Empty, bar.Size))
+                                      Assert.Equal(Color.LightBlue.ToArgb(), image.GetPixel(3, 3).ToArgb())
+                                      Assert.Contains(Enumerable.Range(2, bar.Width - 4), Function(x) image.GetPixel(x, bar.Height \ 2).GetBrightness() < 0.3)
+                                  End Using
+                              End Sub, connect:=False)
+        End Sub
+
         ''' <summary>File > Export > Excel on the drawn design writes a workbook whose Rooms sheet lists both rooms.</summary>
         <Fact>
         Public Sub Export_to_Excel_writes_a_workbook_with_the_rooms()
