@@ -68,6 +68,15 @@ Namespace Issue45
                 End Sub)
         End Sub
 
+        ''' <summary>On the Circuits step, a manifold and a Circuit Entry on the snow melt area's edge, its circuit joined to the manifold by Auto Connect.</summary>
+        Friend Shared Sub ConnectSnowMeltCircuit(form As LoopCADDesktop, doc As Belderio.CAD.Document.CADDocument)
+            SnowMeltLoadTests.PlaceOnCircuitStep(form, Tuple.Create("Manifold", 20.0F), Tuple.Create("Circuit Entry", 60.0F))
+            App.AW.MainForm.StartDrawingOperation(New ManifoldAutoConnectOperation(doc.CurrentFloorplan.Manifolds.Single()))
+            Dim input = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep)).CADTool.InputHandler
+            input.MouseMove(MouseButtons.None, 0, 0, 60, 60)
+            input.MouseUp(MouseButtons.Left, 0, 0, 60, 60)
+        End Sub
+
         ''' <summary>
         ''' A snow melt area (Rectangle) laid out by a Circuit Entry and joined to a manifold by Auto
         ''' Connect: the Snow Melt Design report names the area its circuit serves.
@@ -76,11 +85,7 @@ Namespace Issue45
         Public Sub The_snow_melt_design_names_each_circuits_area()
             RadiantRunTests.WithSnowMeltArea(
                 Sub(form, doc)
-                    SnowMeltLoadTests.PlaceOnCircuitStep(form, Tuple.Create("Manifold", 20.0F), Tuple.Create("Circuit Entry", 60.0F))
-                    App.AW.MainForm.StartDrawingOperation(New ManifoldAutoConnectOperation(doc.CurrentFloorplan.Manifolds.Single()))
-                    Dim input = form.Views.OfType(Of CircuitStep)().First(Function(v) v.GetType() Is GetType(CircuitStep)).CADTool.InputHandler
-                    input.MouseMove(MouseButtons.None, 0, 0, 60, 60)
-                    input.MouseUp(MouseButtons.Left, 0, 0, 60, 60)
+                    ConnectSnowMeltCircuit(form, doc)
                     LoopCADAddOnBase.RadiantCalculations.FullCalculation()
                     Dim area = doc.AllSnowMeltAreas.Single()
                     Assert.NotEmpty(area.Name)

@@ -170,12 +170,12 @@ Namespace Belderio.CAD.Document
             End Set
         End Property
 
-        ''' <summary>The fluid the supply delivers: its FluidOverride when one is set, else water unless set.</summary>
+        ''' <summary>The fluid the supply delivers: its FluidOverride when one is set, else the one set, else the project's default snow melt or heating fluid (water with no project).</summary>
         Public Property Fluid As Radiant.Fluid
             Get
                 If FluidOverride IsNot Nothing Then Return FluidOverride
-                If m_Fluid Is Nothing Then m_Fluid = Radiant.Fluid.Water
-                Return m_Fluid
+                If m_Fluid IsNot Nothing OrElse m_Document Is Nothing Then Return If(m_Fluid, Radiant.Fluid.Water)
+                Return If(IsSnowMelt, m_Document.RadiantDesignDefaults.DefaultSnowMeltFluid, m_Document.RadiantDesignDefaults.DefaultHeatingFluid)
             End Get
             Set(value As Radiant.Fluid)
                 m_Fluid = value
