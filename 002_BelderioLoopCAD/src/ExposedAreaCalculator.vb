@@ -33,9 +33,9 @@ Public Class ExposedAreaCalculator
         Dim pgo As Polygon = rm.RoomBoundary.GrossAreaPolygon.Clone()
         pgo.NormalizedCopy(0.001)
 
-        ' The comparison with rooms below is done only for basement-type rooms with a
-        ' floorplan below. All other rooms take the branch further down.
-        If Not rm.Floorplan.FloorplanBelow Is Nothing And rm.StructureType = FloorplanStructureType.Basement Then
+        ' The comparison with rooms below is done only for rooms of a floating level (a floor
+        ' over the floorplan below). All other rooms take the branch further down.
+        If Not rm.Floorplan.FloorplanBelow Is Nothing And rm.StructureType = FloorplanStructureType.Floating Then
 
             Dim fpBelow As FloorplanDrawing = rm.Floorplan.FloorplanBelow
             Dim allRoomsBelow As Building.RoomCollection = fpBelow.Rooms

@@ -53,11 +53,11 @@ Namespace Document
             main.Entities.Add(New RoomObject(Rect(12, 12, 24, 24)))
             Assert.Equal(76.0, room.FloorRadiantPanel.EstimatedHeatedArea.ConvertTo(UnitArea.Feet2), 4)
             Assert.Equal(76.0, main.ConvertAreaFromWorld(room.LoopArea.Area).ConvertTo(UnitArea.Feet2), 4)
-            ' Half of the room above lies over this one: half its 400 Btu/h of interior back loss comes down here.
+            ' Half of the room above lies over this one, the only room below it: its 400 Btu/h of interior back loss (that half's) all comes down here.
             Dim above As New Room("Bed", Rect(60, 0, 120, 96))
             upper.Entities.Add(above)
             above.FloorRadiantPanel.Heating_BacklossInteriors = 400 * UnitPower.Btu_per_Hour
-            Assert.Equal(200.0, room.FloorRadiantPanel.Heating_RecoveredBackloss.ConvertTo(UnitPower.Btu_per_Hour), 3)
+            Assert.Equal(400.0, room.FloorRadiantPanel.Heating_RecoveredBackloss.ConvertTo(UnitPower.Btu_per_Hour), 3)
             Assert.Equal(0.0, above.FloorRadiantPanel.Heating_RecoveredBackloss.ConvertTo(UnitPower.Btu_per_Hour), 6)
         End Sub
 

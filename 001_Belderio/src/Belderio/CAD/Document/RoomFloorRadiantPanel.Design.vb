@@ -287,8 +287,8 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>
         ''' The heat the area gets from the back losses of the radiant panels of the rooms right
-        ''' above it: each such panel's interior back loss times the share of its room that lies
-        ''' over this area.
+        ''' above it: each such panel's interior back loss (the loss of the part of its room over the
+        ''' rooms below) times the share of that part that lies over this area.
         ''' </summary>
         Public ReadOnly Property Heating_RecoveredBackloss As Measure(Of UnitPower)
             Get
@@ -326,7 +326,8 @@ Namespace Belderio.CAD.Document
                 If l Is Nothing OrElse r.Polygon Is Nothing OrElse r.Polygon.Area <= 0 Then Continue For
                 Dim overlap = r.Polygon.GetIntersectingRegion(outline).Area
                 If overlap <= 0 Then Continue For
-                watts += l.ConvertTo(UnitPower.Watts) * Math.Min(1.0, overlap / r.Polygon.Area)
+                Dim overRoomsBelow = e.Floorplan.Rooms.Cast(Of Room)().Sum(Function(b) r.Polygon.GetIntersectingRegion(b.Polygon).Area)
+                watts += l.ConvertTo(UnitPower.Watts) * overlap / Math.Max(overlap, overRoomsBelow)
             Next
             Return watts * UnitPower.Watts
         End Function
