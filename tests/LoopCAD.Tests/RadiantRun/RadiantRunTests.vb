@@ -108,17 +108,22 @@ Namespace RadiantRun
         <Fact>
         Public Sub Export_to_Excel_writes_a_workbook_with_the_rooms()
             WithTwoRoomDesign(Sub(form, doc)
-                                  Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".xlsx")
-                                  Try
-                                      Dim exporter As Exporters.IFileExporter = New ExcelExporterItem()
-                                      exporter.Export(doc, file)
-                                      Using workbook As New ClosedXML.Excel.XLWorkbook(file)
-                                          Assert.Equal(2, workbook.Worksheet("Rooms").CellsUsed().Count(Function(c) c.GetString() = doc.CurrentFloorplan.Rooms.First().Name))
-                                      End Using
-                                  Finally
-                                      IO.File.Delete(file)
-                                  End Try
+                                  WithExportedWorkbook(doc, Sub(workbook) Assert.Equal(2, workbook.Worksheet("Rooms").CellsUsed().Count(Function(c) c.GetString() = doc.CurrentFloorplan.Rooms.First().Name)))
                               End Sub)
+        End Sub
+
+        ''' <summary>File > Export > Excel of doc to a file, then check on the workbook read back.</summary>
+        Friend Shared Sub WithExportedWorkbook(doc As CADDocument, check As Action(Of ClosedXML.Excel.XLWorkbook))
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".xlsx")
+            Try
+                Dim exporter As Exporters.IFileExporter = New ExcelExporterItem()
+                exporter.Export(doc, file)
+                Using workbook As New ClosedXML.Excel.XLWorkbook(file)
+                    check(workbook)
+                End Using
+            Finally
+                IO.File.Delete(file)
+            End Try
         End Sub
 
         ''' <summary>A snow melt area placed as Custom Size places it takes the project's snow melt panel, and Update works it out.</summary>

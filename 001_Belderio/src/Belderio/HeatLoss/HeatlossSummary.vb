@@ -182,7 +182,7 @@ Namespace Belderio.HeatLoss
             End Set
         End Property
 
-        ''' <summary>Load met by radiant heating.</summary>
+        ''' <summary>Load met by radiant heating: the radiant load into the rooms plus the panels' back loss.</summary>
         Public Property RadiantHeatingLoad As Measure(Of UnitPower)
             Get
                 Return m_RadiantHeatingLoad
@@ -315,10 +315,10 @@ Namespace Belderio.HeatLoss
             End Get
         End Property
 
-        ''' <summary>What the heating systems deliver: radiant, forced air, baseboard and other, plus the radiant panels' back loss.</summary>
+        ''' <summary>What the heating systems deliver: radiant (with the panels' back loss), forced air, baseboard and other.</summary>
         Public ReadOnly Property TotalLoad As Measure(Of UnitPower)
             Get
-                Return Sum(m_RadiantHeatingLoad, m_ForcedAirLoad, m_BaseBoardLoad, m_OtherLoad, m_RadiantSystemLoss)
+                Return Sum(m_RadiantHeatingLoad, m_ForcedAirLoad, m_BaseBoardLoad, m_OtherLoad)
             End Get
         End Property
 

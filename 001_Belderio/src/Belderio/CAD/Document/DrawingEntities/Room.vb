@@ -617,8 +617,9 @@ Namespace Belderio.CAD.Document.DrawingEntities
         ''' The room's heat loss by part, as last worked out, and the load each heating system meets:
         ''' the part of the conductive loss not held by a surface (typed-in loads, the loss added by
         ''' the user) is the additional loss; a heated room's loss goes to its heating type, less the
-        ''' supplemental heat on a radiant room, which other heat meets; a radiant room's panel adds its
-        ''' back loss and the back loss it recovers from the panels above.
+        ''' supplemental heat on a radiant room, which other heat meets; a radiant room's radiant load
+        ''' is that load into the room plus its panel's back loss, and it holds the back loss it
+        ''' recovers from the panels above.
         ''' </summary>
         Public Function GetHeatlossSummary() As Global.Belderio.HeatLoss.HeatlossSummary
             Dim hs As New Global.Belderio.HeatLoss.HeatlossSummary
@@ -645,10 +646,10 @@ Namespace Belderio.CAD.Document.DrawingEntities
                         If supplemental > load Then supplemental = load
                         hs.SupplementalHeating = supplemental
                         hs.OtherLoad = supplemental
-                        hs.RadiantHeatingLoad = load - supplemental
-                        hs.RadiantHeatingLoadIntoRoom = hs.RadiantHeatingLoad
+                        hs.RadiantHeatingLoadIntoRoom = load - supplemental
                         hs.FloorPanelLoss = FloorRadiantPanel.Heating_TotalBackloss
                         hs.RadiantSystemLoss = hs.FloorPanelLoss
+                        hs.RadiantHeatingLoad = hs.RadiantHeatingLoadIntoRoom + hs.RadiantSystemLoss
                         hs.RecoveredPanelLoss = FloorRadiantPanel.Heating_RecoveredBackloss
                     Case Global.Belderio.HeatLoss.HeatingType.ForcedAir.ID
                         hs.ForcedAirLoad = load
