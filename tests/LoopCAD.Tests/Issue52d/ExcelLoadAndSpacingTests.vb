@@ -1,10 +1,12 @@
+Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.Issue38b
 Imports LoopCAD.Tests.Issue40
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue52d
 
-    ''' <summary>The Excel export's zone and room RH loads beside the Heating System Summary's.</summary>
+    ''' <summary>The Excel export's zone and room RH loads beside the Heating System Summary's, and a room's spacing before its circuits.</summary>
     <Collection("Workspace")>
     Public Class ExcelLoadAndSpacingTests
 
@@ -30,6 +32,21 @@ Namespace Issue52d
                             Next
                             Assert.Equal(printed, exported)
                         End Sub)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' Two rooms drawn on the new project's thin slab floor, no circuits: Building Data's Avg.
+        ''' Spacing is the default panel's Default Spacing (12 in), not its structure's (9 in).
+        ''' </summary>
+        <Fact>
+        Public Sub A_room_without_circuits_shows_the_default_panels_spacing()
+            Issue38bTests.WithTwoRooms(
+                Sub(form, floorplanStep, doc)
+                    Dim panel = doc.CurrentFloorplan.DefaultRadiantPanel
+                    Assert.NotEqual(panel.GetResetSpacing().RawValue, panel.DefaultSpacing.RawValue)
+                    Dim spacing = LoopCADAddOnBase.MeasureInputTemplates.GenericCircuitSpacingTemplate.ValueText(panel.DefaultSpacing)
+                    Assert.All(doc.CurrentFloorplan.Rooms.Cast(Of Room)(), Sub(r) Assert.Equal(spacing, New BuildingDataRoomView(r).AvgSpacing))
                 End Sub)
         End Sub
 

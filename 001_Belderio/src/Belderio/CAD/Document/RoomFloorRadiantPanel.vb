@@ -98,13 +98,14 @@ Namespace Belderio.CAD.Document
 
         ''' <summary>
         ''' The mean tube spacing: TubeSpacing_Average once worked out, else the tubing areas' mean,
-        ''' else (before circuits are laid) the spacing the panel lays them at.
+        ''' else (before circuits are laid) the spacing the panel lays them at: its default spacing
+        ''' (its reset spacing when it has none).
         ''' </summary>
         Public ReadOnly Property TubeSpacingAverage As Measure(Of UnitLength)
             Get
                 If TubeSpacing_Average IsNot Nothing Then Return TubeSpacing_Average
                 If RadiantTubingAreas.TubeSpacingAverage IsNot Nothing Then Return RadiantTubingAreas.TubeSpacingAverage
-                Return If(m_RadiantPanel Is Nothing, Nothing, m_RadiantPanel.GetResetSpacing())
+                Return If(m_RadiantPanel Is Nothing, Nothing, If(m_RadiantPanel.DefaultSpacing, m_RadiantPanel.GetResetSpacing()))
             End Get
         End Property
 
