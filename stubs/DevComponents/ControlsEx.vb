@@ -97,6 +97,12 @@ Namespace DevComponents.DotNetBar.Controls
             e.DrawFocusRectangle()
             MyBase.OnDrawItem(e)
         End Sub
+
+        ''' <summary>Raises the key events of the box for keys its inner text box takes with the focus (under Mono, a combo on a popup menu): they are the box's.</summary>
+        Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+            If Not Focused AndAlso ProcessKeyEventArgs(m) Then Return True
+            Return MyBase.ProcessKeyPreview(m)
+        End Function
     End Class
 
     ''' <summary>Arguments of CheckedChangedEx: the box changed, the box of its radio group checked before, and the cause; Cancel undoes the change.</summary>
