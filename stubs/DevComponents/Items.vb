@@ -766,6 +766,20 @@ Namespace DevComponents.DotNetBar
         Public Property DisplayOrder As Integer
     End Class
 
+    ''' <summary>A ToolStrip host of an item's control. Its finalizer leaves the control alone: Mono's disposes
+    ''' it there, off the UI thread, also at Exit; the control is its item's, disposed by its owner.</summary>
+    Friend Class ControlHost
+        Inherits ToolStripControlHost
+
+        Public Sub New(c As Control)
+            MyBase.New(c)
+        End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then MyBase.Dispose(disposing)
+        End Sub
+    End Class
+
     ''' <summary>Hosts a WinForms control among items.</summary>
     Public Class ControlContainerItem
         Inherits BaseItem
@@ -778,7 +792,7 @@ Namespace DevComponents.DotNetBar
         Protected Overrides Function CreateView(inMenu As Boolean) As ToolStripItem
             If Control Is Nothing Then Return New ToolStripLabel
             If Control.Parent IsNot Nothing Then Control.Parent.Controls.Remove(Control)
-            Return New ToolStripControlHost(Control)
+            Return New ControlHost(Control)
         End Function
 
         Protected Overrides Sub ApplyTo(v As ToolStripItem)
@@ -957,7 +971,7 @@ Namespace DevComponents.DotNetBar
         ''' shows its caption).</summary>
         Friend Shared Function HostBox(box As Control, caption As String) As ToolStripControlHost
             If box.Parent IsNot Nothing Then box.Parent.Controls.Remove(box)
-            If String.IsNullOrEmpty(caption) Then Return New ToolStripControlHost(box)
+            If String.IsNullOrEmpty(caption) Then Return New ControlHost(box)
             Dim label As New Label With {.Text = caption, .TextAlign = ContentAlignment.MiddleLeft}
             Dim row As New Panel
             row.Controls.Add(label)
@@ -970,7 +984,7 @@ Namespace DevComponents.DotNetBar
                       End Sub
             fit()
             AddHandler row.FontChanged, Sub() fit()
-            Return New ToolStripControlHost(row)
+            Return New ControlHost(row)
         End Function
 
         Protected Overrides Sub ApplyTo(v As ToolStripItem)

@@ -6,10 +6,11 @@ Imports Belderio.LoopCAD
 Imports Belderio.Units
 Imports LoopCAD.Tests.Issue36b
 Imports LoopCAD.Tests.LoopCAD
+Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue51c
 
-    ''' <summary>A spacing typed in the entry's popup (issue 51).</summary>
+    ''' <summary>A spacing typed in the entry's popup, and the control hosts of System Design's palette at Exit (issue 51).</summary>
     <Collection("Workspace")>
     Public Class PopupAndPaletteHostsTests
 
@@ -41,6 +42,34 @@ Namespace Issue51c
                         App.AW.CurrentDocument.UndoManager.Undo()
                         Assert.Equal(undoBefore, App.AW.CurrentDocument.UndoManager.UndoName)
                     End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' System Design shown three times (its Water Temperatures palette rebuilt each time, Update
+        ''' run between) in the window shown, then the palette's control hosts finalized as Mono
+        ''' finalizes every object at Exit: the node controls stay as they are (Mono's host disposed
+        ''' them there, off the UI thread, and a fault in that ended the program).
+        ''' </summary>
+        <Fact>
+        Public Sub System_Designs_palette_hosts_finalized_as_at_Exit_leave_their_controls_alone()
+            RadiantRunTests.WithTwoRoomDesign(
+                Sub(form, doc)
+                    Dim designStep = form.Views.OfType(Of RadiantDesignStep)().First(Function(v) v.GetType() Is GetType(RadiantDesignStep))
+                    form.Size = New Size(1600, 1000)
+                    form.Show()
+                    For i = 1 To 3
+                        Assert.True(form.ShowView(designStep))
+                        Call New UpdateRadiantCalculationsCommand().Execute()
+                        Assert.True(form.ShowView(form.Views.OfType(Of CircuitStep)().First()))
+                    Next
+                    Assert.True(form.ShowView(designStep))
+                    Dim hosts = AllControls(form).OfType(Of ToolStrip)().SelectMany(Function(s) s.Items.OfType(Of ToolStripControlHost)()).Where(Function(h) TypeOf h.Control Is WaterTempNodeControl).ToList()
+                    Assert.NotEmpty(hosts)
+                    For Each h In hosts
+                        GetType(Object).GetMethod("Finalize", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(h, Nothing)
+                    Next
+                    Assert.False(hosts.Any(Function(h) h.Control.IsDisposed), "a host's finalizer disposed its node control")
                 End Sub)
         End Sub
 
