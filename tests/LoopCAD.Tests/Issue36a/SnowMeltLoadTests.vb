@@ -14,7 +14,7 @@ Namespace Issue36a
     Public Class SnowMeltLoadTests
 
         ''' <summary>Clicks the palette button of that text.</summary>
-        Private Shared Sub ClickTool(palette As IToolPalette, text As String)
+        Friend Shared Sub ClickTool(palette As IToolPalette, text As String)
             palette.Control.Controls.OfType(Of ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of ButtonItem)()).Single(Function(b) b.Text = text).RaiseClick()
         End Sub
 

@@ -118,8 +118,10 @@ Namespace Belderio.Library
                             If c = 0 Then c = a.Index.CompareTo(b.Index)
                             Return c
                         End Function)
-            For i = 0 To sorted.Count - 1
-                target(i) = sorted(i).Item
+            ' Emptied and filled again, so that a keyed collection never holds an item twice.
+            target.Clear()
+            For Each s In sorted
+                target.Add(s.Item)
             Next
         End Sub
 
