@@ -14,8 +14,8 @@ Namespace PropertyControls
             Dim defaults = projectTemplate.RadiantDefaults
             Dim templates = LoopCADAddOnBase.MeasureInputTemplates
             Dim text As String = "<span width=""" & COL_WIDTH & """><font size=""-1"">"
-            If defaults.IsHeatingEnabled AndAlso defaults.Heating_DefaultDeltaT IsNot Nothing Then
-                text &= "Heating Design ΔT: " & templates.DesignDeltaTUnitTemplate.ValueUnitsText(defaults.Heating_DefaultDeltaT) & "<br />"
+            If defaults.IsHeatingEnabled AndAlso defaults.DefaultPanelAboveGrade.Heating_DeltaT IsNot Nothing Then
+                text &= "Heating Design ΔT: " & templates.DesignDeltaTUnitTemplate.ValueUnitsText(defaults.DefaultPanelAboveGrade.Heating_DeltaT) & "<br />"
             End If
             If defaults.IsCoolingEnabled AndAlso defaults.Cooling_DefaultDeltaT IsNot Nothing Then
                 text &= "Cooling Design ΔT: " & templates.DesignDeltaTUnitTemplate.ValueUnitsText(defaults.Cooling_DefaultDeltaT) & "<br />"
