@@ -177,6 +177,8 @@ Namespace DevComponents.DotNetBar
         ''' <summary>ToolStrip items that show this item now.</summary>
         Protected ReadOnly m_Views As New List(Of ToolStripItem)
         Private ReadOnly m_Separators As New List(Of ToolStripSeparator)
+        ''' <summary>The context menu Popup shows, while it is open.</summary>
+        Private m_Menu As PopupMenuStrip
 #End Region
 
         ''' <summary>Raised when the item is clicked.</summary>
@@ -382,6 +384,7 @@ Namespace DevComponents.DotNetBar
             For Each v In m_Views.OfType(Of ToolStripDropDownItem)()
                 v.HideDropDown()
             Next
+            If m_Menu IsNot Nothing Then m_Menu.Dismiss()
         End Sub
 
         ''' <summary>Shows the sub items as a context menu at a screen point.</summary>
@@ -392,9 +395,11 @@ Namespace DevComponents.DotNetBar
         ''' <summary>Shows the sub items as a context menu at a screen point.</summary>
         Public Overridable Sub Popup(p As Point)
             If Not OnPopupOpen() Then Return
-            Dim menu As New ContextMenuStrip
+            Dim menu As New PopupMenuStrip
+            m_Menu = menu
             FillDropDown(menu.Items)
             AddHandler menu.Closed, Sub(s, e)
+                                        If m_Menu Is menu Then m_Menu = Nothing
                                         OnPopupClose()
                                         Dim m = CType(s, ContextMenuStrip)
                                         m.BeginInvoke(New MethodInvoker(Sub()
@@ -764,6 +769,17 @@ Namespace DevComponents.DotNetBar
         Public Property Name As String = ""
         Public Property Text As String = ""
         Public Property DisplayOrder As Integer
+    End Class
+
+    ''' <summary>The context menu of BaseItem.Popup.</summary>
+    Friend Class PopupMenuStrip
+        Inherits ContextMenuStrip
+
+        ''' <summary>Closes the menu as Escape does. Mono's Close leaves the keyboard with the menu, whose
+        ''' message loop then hands the next key to it, disposed by then.</summary>
+        Friend Sub Dismiss()
+            If Not ProcessDialogKey(Keys.Escape) Then Close()
+        End Sub
     End Class
 
     ''' <summary>A ToolStrip host of an item's control. Its finalizer leaves the control alone: Mono's disposes

@@ -17,7 +17,8 @@ Namespace Issue51c
         ''' <summary>
         ''' The entry's popup popped up as a right-click shows it, 9 typed in its Circuit Spacing box
         ''' and Enter pressed where the keys go on a popup under Mono (the box's text part): the
-        ''' room's circuits are laid 9 in apart (12 gave 13.3 in on average), one undo step.
+        ''' room's circuits are laid 9 in apart (12 gave 13.3 in on average), one undo step, and the popup
+        ''' closes, letting go of the keyboard.
         ''' </summary>
         <Fact>
         Public Sub A_circuit_spacing_typed_and_entered_in_the_entry_popup_lays_the_circuits_at_it()
@@ -31,9 +32,16 @@ Namespace Issue51c
                         Dim undoBefore = App.AW.CurrentDocument.UndoManager.UndoName
                         App.AW.ShowPopup(items, New Point(10, 10))
                         Try
+                            Dim popup = combo.Parent
+                            Do Until TypeOf popup Is ToolStripDropDown
+                                popup = popup.Parent
+                            Loop
                             combo.Text = "9"
                             Dim box = DirectCast(GetType(ComboBox).GetField("textbox_ctrl", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(combo), Control)
                             GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {Message.Create(box.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)})
+                            ' The popup is closed, and has let go of the keyboard (keys for it once it is disposed stopped the program).
+                            Assert.False(popup.Visible, "the popup stayed open")
+                            Assert.Null(GetType(System.Windows.Forms.Application).GetProperty("KeyboardCapture", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing))
                         Finally
                             App.AW.HidePopup()
                         End Try
