@@ -120,6 +120,26 @@ Namespace RadiantRun
                               End Sub, connect:=False)
         End Sub
 
+        ''' <summary>A design saved and opened again is not worked out until Update: Radiant Zones shows "?" and an empty bar for each room, not the bars' red placeholder.</summary>
+        <Fact>
+        Public Sub Radiant_zones_of_an_opened_design_show_question_marks_until_update()
+            Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".htg")
+            Try
+                WithTwoRoomDesign(Sub(form, doc)
+                                      UpdateCalculations()
+                                      doc.Save(file)
+                                      Assert.True(form.CloseDocument())
+                                      Assert.True(form.OpenDocument(file))
+                                      Dim zones = form.Views.OfType(Of ZoneGridView)().First()
+                                      Assert.True(form.ShowView(zones))
+                                      Dim rows = zones.ZoneTree.Nodes(0).Nodes.Cast(Of DevComponents.AdvTree.Node)()
+                                      Assert.All(rows, Sub(n) Assert.Equal({"?", "?", "0"}, {n.Cells(1).Text, n.Cells(2).Text, CType(n.Cells(3).HostedControl, DevComponents.DotNetBar.Controls.ProgressBarX).Value.ToString()}))
+                                  End Sub)
+            Finally
+                IO.File.Delete(file)
+            End Try
+        End Sub
+
         ''' <summary>File > Export > Excel on the drawn design writes a workbook whose Rooms sheet lists both rooms.</summary>
         <Fact>
         Public Sub Export_to_Excel_writes_a_workbook_with_the_rooms()
