@@ -224,23 +224,24 @@ Public Class ZoneGridView
                                 n.Cells(4).Text = App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText(room.FloorRadiantPanel.Cooling_RequiredUnitOutput)
                                 n.Cells(5).Text = App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText(room.FloorRadiantPanel.Cooling_ActualUnitOutput)
                             End If
-                        Else
-                            n.Cells(1).Text = "?"
-                            n.Cells(2).Text = "?"
 
-                            Dim cell3 As DevComponents.DotNetBar.Controls.ProgressBarX = n.Cells(3).HostedControl
-                            cell3.Value = 0
-                            cell3.Text = ""
+                    Else
+                        n.Cells(1).Text = "?"
+                        n.Cells(2).Text = "?"
 
-                            If App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.HasAnyCoolingEnabled Then
-                                n.Cells(4).Text = "?"
-                                n.Cells(5).Text = "?"
+                        Dim cell3 As DevComponents.DotNetBar.Controls.ProgressBarX = n.Cells(3).HostedControl
+                        cell3.Value = 0
+                        cell3.Text = ""
 
-                                Dim cell6 As DevComponents.DotNetBar.Controls.ProgressBarX = n.Cells(6).HostedControl
-                                cell6.Value = 0
-                                cell6.Text = ""
-                            End If
+                        If App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.HasAnyCoolingEnabled Then
+                            n.Cells(4).Text = "?"
+                            n.Cells(5).Text = "?"
+
+                            Dim cell6 As DevComponents.DotNetBar.Controls.ProgressBarX = n.Cells(6).HostedControl
+                            cell6.Value = 0
+                            cell6.Text = ""
                         End If
+                    End If
                     End If
                 Next
             Next
