@@ -21,9 +21,13 @@ Namespace LoopCAD
         ''' project, its add-on and default units again (leaving the settings step applies them), and
         ''' no modal handler of window exceptions (the program's application object, made when the
         ''' add-on first reads its version, adds one, on which a later test's exception would wait).
-        ''' The window's views are closed with it, and the workspace's event handlers and reports are
-        ''' those from before: the started add-on's views would otherwise follow every later test's
-        ''' documents, and the suite slow down with each test.
+        ''' The window's views are closed with it, and the workspace's event handlers, reports and
+        ''' exporters are those from before: the started add-on's views would otherwise follow every
+        ''' later test's documents, and the Export menu, made again on each change, list an exporter
+        ''' for each earlier test, so that the suite slowed down with each test. The windows the run
+        ''' made and left (palettes never shown, the menus' drop-downs, which Mono does not dispose
+        ''' with their items, tool tips outside a components list) are disposed: each held the whole
+        ''' program, some 15 MB a test.
         ''' </summary>
         Public Sub WithStartedProgram(Of TForm As {LoopCADDesktop, New})(body As Action(Of TForm, LoopCADAddOn))
             Dim aw = ApplicationWorkspaceClass.Instance()
@@ -32,6 +36,9 @@ Namespace LoopCAD
             Dim threadException = GetType(System.Windows.Forms.Application).GetField("ThreadException", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
             Dim handlers = GetType(ApplicationWorkspaceClass).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) GetType([Delegate]).IsAssignableFrom(f.FieldType)).ToDictionary(Function(f) f, Function(f) f.GetValue(aw))
             Dim reports = aw.Reports.ToList()
+            Dim exporters = aw.FileExporters.ToList()
+            Dim windows = CType(GetType(NativeWindow).GetField("window_collection", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), IDictionary)
+            Dim windowsBefore = windows.Keys.Cast(Of IntPtr)().ToList()
             Dim addOn As New LoopCADAddOn
             Try
                 aw.LoadMainAddon(addOn)
@@ -55,6 +62,11 @@ Namespace LoopCAD
                 Next
                 aw.Reports.Clear()
                 reports.ForEach(AddressOf aw.Reports.Add)
+                aw.FileExporters.Clear()
+                exporters.ForEach(AddressOf aw.FileExporters.Add)
+                For Each handle In windows.Keys.Cast(Of IntPtr)().Except(windowsBefore).ToList()
+                    Control.FromHandle(handle)?.Dispose()
+                Next
                 If threadException IsNot Nothing Then threadException.SetValue(Nothing, Nothing)
                 aw.LoadMainAddon(If(previous, New Global.LoopCAD.Tests.Application.TestAddOn))
             End Try
