@@ -200,7 +200,6 @@ Namespace Belderio.HeatLoss.CSA2012
             rm.VentilationLoss = SI.Power(SI.W(building.VentilationHeating.TotalLoad) * volumeShare)
             result.Infiltration = rm.InfiltrationLoss
             result.Ventilation = rm.VentilationLoss
-            result.OtherLoad = If(rm.AdditionalHeatLoad, UnitPower.Zero)
 
             If rm.IsManual Then
                 result.ManualLoad = rm.ManualHeatLoss
@@ -212,6 +211,8 @@ Namespace Belderio.HeatLoss.CSA2012
                 ductFraction = If(SI.Rsi(rm.DuctInsulation) > 0, InsulatedDuctLossFraction, BareDuctLossFraction)
             End If
             result.DuctLoad = SI.Power(ductFraction * (SI.W(result.TotalConductiveLessRadiantBackloss) + SI.W(result.Infiltration) + SI.W(result.Ventilation)))
+            ' The added load joins the conductive loss after the ducts' share is taken.
+            result.OtherLoad = If(rm.AdditionalHeatLoad, UnitPower.Zero)
         End Sub
 
         Private Shared Function RoomTemp(rm As Room, building As CSABuilding) As Double

@@ -360,11 +360,11 @@ Namespace Belderio.HeatLoss.CSA2012
 
 #End Region
 
-        ''' <summary>Conduction out through the envelope, radiant back losses not included (the entered load where there is one).</summary>
+        ''' <summary>Conduction out through the envelope (the entered load where there is one) and the load added to the room (OtherLoad), radiant back losses not included: the room's conductive loss.</summary>
         Public ReadOnly Property TotalConductiveLessRadiantBackloss As Measure(Of UnitPower)
             Get
-                If m_ManualLoad IsNot Nothing Then Return m_ManualLoad
-                Return Sum(m_AboveGradeWalls, m_Windows, m_Doors, m_Skylights, m_Ceiling, m_ExposedFloors, m_Foundation)
+                If m_ManualLoad IsNot Nothing Then Return Sum(m_ManualLoad, m_OtherLoad)
+                Return Sum(m_AboveGradeWalls, m_Windows, m_Doors, m_Skylights, m_Ceiling, m_ExposedFloors, m_Foundation, m_OtherLoad)
             End Get
         End Property
 
@@ -378,7 +378,7 @@ Namespace Belderio.HeatLoss.CSA2012
         ''' <summary>What the room's heating (or cooling) must make up: conduction, air, ducts and added load, less (for cooling, plus) internal gains.</summary>
         Public ReadOnly Property TotalSensibleForRadiantDesign As Measure(Of UnitPower)
             Get
-                Return SI.Power(SI.W(TotalConductiveLessRadiantBackloss) + SI.W(Sum(m_Infiltration, m_Ventilation, m_DuctLoad, m_OtherLoad)) + If(m_IsGain, 1, -1) * SI.W(m_InternalLoad))
+                Return SI.Power(SI.W(TotalConductiveLessRadiantBackloss) + SI.W(Sum(m_Infiltration, m_Ventilation, m_DuctLoad)) + If(m_IsGain, 1, -1) * SI.W(m_InternalLoad))
             End Get
         End Property
 
@@ -417,7 +417,7 @@ Namespace Belderio.HeatLoss.CSA2012
             m_LatentGain = Sum(m_LatentGain, other.m_LatentGain)
             m_FloorArea = (SI.M2(m_FloorArea) + SI.M2(other.m_FloorArea)) * UnitArea.Meters2
             ' Where any room's load was entered by hand, the sum keeps the total conduction.
-            If anyManual Then m_ManualLoad = SI.Power(conduction)
+            If anyManual Then m_ManualLoad = SI.Power(conduction - SI.W(m_OtherLoad))
         End Sub
 
         Private Shared Function Sum(ParamArray parts As Measure(Of UnitPower)()) As Measure(Of UnitPower)
