@@ -207,8 +207,9 @@ Namespace Belderio.CAD.Document
         End Sub
 
         ''' <summary>
-        ''' Connects the entry's circuits to the manifold; each gets a leader as long as the straight
-        ''' run from the middle of the entry line to the manifold.
+        ''' Connects the entry's circuits not yet on the manifold to it as circuits not drawn to it
+        ''' (see Circuit.SetVirtualManifold, which numbers them after its circuits); each gets a leader
+        ''' as long as the straight run from the middle of the entry line to the manifold.
         ''' </summary>
         Public Sub ConnectToManifold(ByVal manifold As Manifold)
             Dim leader = 0.0
@@ -217,8 +218,8 @@ Namespace Belderio.CAD.Document
                 leader = mid.DistancePointToPoint(manifold.Point)
             End If
             For Each c In GetAttachedCircuits()
-                c.OpenForWrite()
-                c.Manifold = manifold
+                If c.Manifold Is manifold Then Continue For
+                c.SetVirtualManifold(manifold)
                 c.LeaderLength = leader
             Next
         End Sub

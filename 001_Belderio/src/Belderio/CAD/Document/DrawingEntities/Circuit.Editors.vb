@@ -99,9 +99,13 @@ Namespace Belderio.CAD.Document.DrawingEntities
 #End Region
 
 #Region "Manifold and defaults"
-        ''' <summary>Connects the circuit to a placeholder manifold (one laid out for a room entry, not placed by the user).</summary>
+        ''' <summary>
+        ''' Connects the circuit to a placeholder manifold (one laid out for a room entry, not placed by
+        ''' the user); a circuit new to the manifold is numbered after its circuits.
+        ''' </summary>
         Public Sub SetVirtualManifold(ByVal manifold As Manifold)
             OpenForWrite()
+            If manifold IsNot Nothing AndAlso manifold IsNot Me.Manifold Then Renumber(manifold.Circuits.Select(Function(c) c.Number).DefaultIfEmpty(0).Max() + 1)
             Me.Manifold = manifold
             IsVirtualManifold = manifold IsNot Nothing
         End Sub
