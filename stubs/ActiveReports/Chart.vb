@@ -477,7 +477,8 @@ Namespace DataDynamics.ActiveReports
                 Dim plot As RectangleF = RectangleF.Inflate(r, -0.08F * dpi, -0.08F * dpi)
                 Using f As New Font("Arial", 7 * dpi / 72, GraphicsUnit.Pixel)
                     If m_Series.Count > 0 AndAlso m_Series(0).Type = ChartType.Doughnut Then
-                        DrawDoughnut(g, plot, m_Series(0), f, entries)
+                        ' The pie and its labels keep left of a shown legend.
+                        DrawDoughnut(g, If(legend Is Nothing, plot, New RectangleF(plot.X, plot.Y, plot.Width - 1.2F * dpi, plot.Height)), m_Series(0), f, entries)
                     Else
                         DrawBars(g, plot, f, entries)
                     End If
@@ -498,8 +499,11 @@ Namespace DataDynamics.ActiveReports
 
         Private Shared Sub DrawDoughnut(ByVal g As Drawing.Graphics, ByVal plot As RectangleF, ByVal s As Series, ByVal f As Font, ByVal entries As List(Of KeyValuePair(Of String, Color)))
             Dim total As Double = s.Points.Where(Function(p) p IsNot Nothing).Sum(Function(p) Math.Max(0, p.YValues(0)))
-            Dim d As Single = Math.Min(plot.Width * 0.6F, plot.Height * 0.8F)
-            Dim pie As New RectangleF(plot.X + d * 0.15F, plot.Y + (plot.Height - d) / 2, d, d)
+            ' The labels lie 0.56 of the pie's width from its centre: the pie is sized so the widest and tallest fit beside it.
+            Dim labels As SizeF() = If(s.Marker IsNot Nothing AndAlso s.Marker.Label IsNot Nothing, s.Points.Where(Function(p) p IsNot Nothing).Select(Function(p) g.MeasureString(s.Marker.Label.Format.Replace("{Name}", CStr(p.XValue)).Replace("{Value}", p.YValues(0).ToString()), f)).ToArray(), {})
+            Dim lw As Single = If(labels.Length > 0, labels.Max(Function(z) z.Width), 0), lh As Single = If(labels.Length > 0, labels.Max(Function(z) z.Height), 0)
+            Dim d As Single = Math.Max(0, Math.Min(plot.Width - 2 * lw, plot.Height - lh) / 1.12F)
+            Dim pie As New RectangleF(plot.X + (plot.Width - d) / 2, plot.Y + (plot.Height - d) / 2, d, d)
             Dim start As Single = -90, i As Integer = 0
             For Each p As DataPoint In s.Points
                 If p Is Nothing Then Continue For

@@ -1,5 +1,6 @@
 ' Stand-in for DataDynamics.ActiveReports.Export.Pdf.PdfExport: writes a report's Document pages as a
-' PDF 1.4 file, text in the standard Helvetica fonts where it was laid, lines, fills and JPEG images.
+' PDF 1.4 file, text in the standard Helvetica fonts (Greek letters and math signs in the standard Symbol font)
+' where it was laid, lines, fills and JPEG images.
 Imports System.IO
 Imports System.Text
 Imports DataDynamics.ActiveReports.Document
@@ -48,10 +49,10 @@ Namespace DataDynamics.ActiveReports.Export.Pdf
                                write(n & " 0 obj" & vbLf)
                            End Sub
             write("%PDF-1.4" & vbLf & "%" & ChrW(226) & ChrW(227) & ChrW(207) & ChrW(211) & vbLf)
-            ' 1 catalog, 2 pages, 3-6 fonts, then per page: page, content; then images.
-            Dim fonts As String() = {"Helvetica", "Helvetica-Bold", "Helvetica-Oblique", "Helvetica-BoldOblique"}
+            ' 1 catalog, 2 pages, 3-7 fonts (7 Symbol, in its own encoding), then per page: page, content; then images.
+            Dim fonts As String() = {"Helvetica", "Helvetica-Bold", "Helvetica-Oblique", "Helvetica-BoldOblique", "Symbol"}
             Dim pages As PagesCollection = document.Pages
-            Dim firstPage As Integer = 7
+            Dim firstPage As Integer = 8
             Dim images As New List(Of ImageItem)
             For Each p As Page In pages
                 images.AddRange(p.Items.OfType(Of ImageItem)().Where(Function(i) i.Image IsNot Nothing))
@@ -61,8 +62,8 @@ Namespace DataDynamics.ActiveReports.Export.Pdf
             beginObj(1) : write("<< /Type /Catalog /Pages 2 0 R >>" & vbLf & "endobj" & vbLf)
             beginObj(2)
             write("<< /Type /Pages /Count " & pages.Count & " /Kids [" & String.Join(" ", Enumerable.Range(0, pages.Count).Select(Function(i) (firstPage + i * 2) & " 0 R")) & "] >>" & vbLf & "endobj" & vbLf)
-            For i As Integer = 0 To 3
-                beginObj(3 + i) : write("<< /Type /Font /Subtype /Type1 /BaseFont /" & fonts(i) & " /Encoding /WinAnsiEncoding >>" & vbLf & "endobj" & vbLf)
+            For i As Integer = 0 To 4
+                beginObj(3 + i) : write("<< /Type /Font /Subtype /Type1 /BaseFont /" & fonts(i) & If(i < 4, " /Encoding /WinAnsiEncoding", "") & " >>" & vbLf & "endobj" & vbLf)
             Next
             Dim imageIndex As Integer = 0
             For pi As Integer = 0 To pages.Count - 1
@@ -71,7 +72,7 @@ Namespace DataDynamics.ActiveReports.Export.Pdf
                 Dim xobjects As String = String.Join(" ", pageImages.Select(Function(img, k) "/Im" & (imageIndex + k) & " " & (firstImage + imageIndex + k) & " 0 R"))
                 Dim content As Byte() = enc.GetBytes(PageContent(page, imageIndex))
                 beginObj(firstPage + pi * 2)
-                write("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 " & Num(page.Width * 72) & " " & Num(page.Height * 72) & "] /Contents " & (firstPage + pi * 2 + 1) & " 0 R /Resources << /Font << /F0 3 0 R /F1 4 0 R /F2 5 0 R /F3 6 0 R >> /XObject << " & xobjects & " >> >> >>" & vbLf & "endobj" & vbLf)
+                write("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 " & Num(page.Width * 72) & " " & Num(page.Height * 72) & "] /Contents " & (firstPage + pi * 2 + 1) & " 0 R /Resources << /Font << /F0 3 0 R /F1 4 0 R /F2 5 0 R /F3 6 0 R /F4 7 0 R >> /XObject << " & xobjects & " >> >> >>" & vbLf & "endobj" & vbLf)
                 beginObj(firstPage + pi * 2 + 1)
                 write("<< /Length " & content.Length & " >>" & vbLf & "stream" & vbLf)
                 out.Write(content, 0, content.Length)
@@ -117,7 +118,7 @@ Namespace DataDynamics.ActiveReports.Export.Pdf
                     Dim rad As Double = t.Angle * Math.PI / 180
                     Dim bx As Single = CSng((t.X + t.Ascent * Math.Sin(rad)) * 72), by As Single = CSng(h - (t.Y + t.Ascent * Math.Cos(rad)) * 72)
                     sb.Append(Rgb(t.Color, "rg")).Append("BT /F").Append(font).Append(" ").Append(Num(t.Size)).Append(" Tf ")
-                    sb.Append(Num(Math.Cos(rad))).Append(" ").Append(Num(Math.Sin(rad))).Append(" ").Append(Num(-Math.Sin(rad))).Append(" ").Append(Num(Math.Cos(rad))).Append(" ").Append(Num(bx)).Append(" ").Append(Num(by)).Append(" Tm (").Append(Escape(t.Text)).Append(") Tj ET").Append(vbLf)
+                    sb.Append(Num(Math.Cos(rad))).Append(" ").Append(Num(Math.Sin(rad))).Append(" ").Append(Num(-Math.Sin(rad))).Append(" ").Append(Num(Math.Cos(rad))).Append(" ").Append(Num(bx)).Append(" ").Append(Num(by)).Append(" Tm (").Append(Escape(t.Text, font, Num(t.Size))).Append(") Tj ET").Append(vbLf)
                     If t.Underline Then sb.Append(Num(Math.Max(0.5, t.Size / 18))).Append(" w ").Append(Rgb(t.Color, "RG")).Append(Num(bx)).Append(" ").Append(Num(by - 1.5)).Append(" m ").Append(Num(bx + TextLayout.Measure(t.Text, t.Size, t.Bold) * 72)).Append(" ").Append(Num(by - 1.5)).Append(" l S").Append(vbLf)
                 ElseIf TypeOf item Is LineItem Then
                     Dim l As LineItem = CType(item, LineItem)
@@ -156,17 +157,48 @@ Namespace DataDynamics.ActiveReports.Export.Pdf
             Return Math.Round(v, 3).ToString("0.###", Globalization.CultureInfo.InvariantCulture)
         End Function
 
-        Private Shared Function Escape(ByVal s As String) As String
+        ''' <summary>
+        ''' The text of a string operand; runs the Symbol font holds and Windows-1252 lacks switch from the
+        ''' text's font to the Symbol font (F4) and back.
+        ''' </summary>
+        Private Shared Function Escape(ByVal s As String, ByVal font As Integer, ByVal size As String) As String
             Dim sb As New StringBuilder
+            Dim inSymbol As Boolean = False
             For Each ch As Char In s
+                Dim code As Integer = SymbolCode(ch)
+                If (code >= 0) <> inSymbol Then
+                    inSymbol = Not inSymbol
+                    sb.Append(") Tj /F").Append(If(inSymbol, 4, font)).Append(" ").Append(size).Append(" Tf (")
+                End If
                 Select Case ch
                     Case "("c, ")"c, "\"c : sb.Append("\"c).Append(ch)
                     Case Else
-                        ' Characters outside Windows-1252 print as '?'.
+                        If inSymbol Then
+                            sb.Append(If(code < 128, ChrW(code).ToString(), "\" & Convert.ToString(code, 8)))
+                            Continue For
+                        End If
+                        ' Characters outside Windows-1252 and Symbol print as '?'.
                         sb.Append(If(Encoding.GetEncoding(1252).GetString(Encoding.GetEncoding(1252).GetBytes(ch.ToString())), "?"))
                 End Select
             Next
             Return sb.ToString()
+        End Function
+
+        ''' <summary>
+        ''' The code in the Symbol font's own encoding of a character Windows-1252 lacks: Greek letters
+        ''' and a few math signs (minus, root, arrow, approximately, at least, at most, increment, sum,
+        ''' infinity, not equal); -1 for others.
+        ''' </summary>
+        Private Shared Function SymbolCode(ByVal ch As Char) As Integer
+            ' Greek capitals U+0391 to U+03A9 in Symbol's order; the small letters U+03B1 to U+03C9 the same, lower case, but final sigma.
+            Const Greek As String = "ABGDEZHQIKLMNXOPRVSTUFCYW"
+            Dim signs As Integer() = {&H2212, &H221A, &H2192, &H2248, &H2265, &H2264, &H2206, &H2211, &H221E, &H2260}
+            Dim codes As Integer() = {&H2D, &HD6, &HAE, &HBB, &HB3, &HA3, &H44, &HE5, &HA5, &HB9}
+            Dim c As Integer = AscW(ch)
+            If c >= &H391 AndAlso c <= &H3A9 AndAlso c <> &H3A2 Then Return AscW(Greek(c - &H391))
+            If c = &H3C2 Then Return AscW("V"c)
+            If c >= &H3B1 AndAlso c <= &H3C9 Then Return AscW(Char.ToLowerInvariant(Greek(c - &H3B1)))
+            Return If(Array.IndexOf(signs, c) >= 0, codes(Array.IndexOf(signs, c)), -1)
         End Function
 
     End Class

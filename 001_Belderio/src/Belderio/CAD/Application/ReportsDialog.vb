@@ -88,6 +88,12 @@ Namespace Belderio.CAD.Application
             AddHandler Me.FormClosed, Sub(s, e) m_LoadedOptions.ForEach(Sub(o) o.SaveSettings())
         End Sub
 
+        ''' <summary>Leaves the option panel shown to its report, which keeps it for later dialogs.</summary>
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            If disposing Then m_Options.Controls.Clear()
+            MyBase.Dispose(disposing)
+        End Sub
+
         ''' <summary>The report chosen, or Nothing.</summary>
         Public ReadOnly Property SelectedReport As IReport
             Get
