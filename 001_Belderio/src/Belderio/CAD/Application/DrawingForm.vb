@@ -184,6 +184,8 @@ Namespace Belderio.CAD.Application
                 WatchBarEdits(control)
             End If
             Me.PropertiesBar.Visible = control IsNot Nothing
+            ' Its dock site, beside the 3D view's, shows with either.
+            Me.DockSite2.Visible = m_Shows3D OrElse control IsNot Nothing
         End Sub
 
         ' A committed change (Edit > Properties..., an editor's) shows again in the Properties bar,
@@ -304,16 +306,18 @@ Namespace Belderio.CAD.Application
         ''' <summary>
         ''' Shows the plan (the drawing with its tabs and scroll bars), the 3D view, or both side by
         ''' side (as the viewport first shows): the 3D view fills the viewport when it shows alone,
-        ''' and beside the plan takes the width it had there.
+        ''' and beside the plan takes the width it had there. The Properties bar, in the 3D view's dock
+        ''' site, shows with each.
         ''' </summary>
         Public Sub ShowPanes(ByVal plan As Boolean, ByVal view3D As Boolean)
             If m_ShowsPlan AndAlso m_Shows3D Then m_SplitWidth = DockSite2.Width
             m_ShowsPlan = plan
             m_Shows3D = view3D
             DockSite9.Visible = plan
-            DockSite2.Visible = view3D
+            View3DBar.Visible = view3D
+            DockSite2.Visible = view3D OrElse m_BarControl IsNot Nothing
             DockSite2.Dock = If(plan, DockStyle.Right, DockStyle.Fill)
-            If plan AndAlso view3D Then DockSite2.Width = m_SplitWidth
+            If plan Then DockSite2.Width = m_SplitWidth
             ' The filling site is docked last, in what the others leave.
             If plan Then DockSite9.BringToFront() Else DockSite2.BringToFront()
         End Sub

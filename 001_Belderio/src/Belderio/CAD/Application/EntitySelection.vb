@@ -19,8 +19,8 @@ Namespace Belderio.CAD.Application
 #Region "Pick"
         ''' <summary>
         ''' The entity of drawing under point, as the views draw it: the one whose drawn lines pass
-        ''' nearest, within aperture; else the smallest outline holding the point (of equal ones the one drawn last, on top). A circuit is
-        ''' picked as its segment under the point. Nothing when none is.
+        ''' nearest, within aperture; else the smallest outline holding the point (of equal ones the one drawn last, on top), leaving
+        ''' out those on a disabled layer (Layer.Enabled). A circuit is picked as its segment under the point. Nothing when none is.
         ''' </summary>
         Public Shared Function PickEntity(ByVal drawing As CADDrawing, ByVal point As PointG, ByVal aperture As Double, ByVal views As IEnumerable(Of IRenderView)) As CADEntity
             If drawing Is Nothing OrElse point Is Nothing Then Return Nothing
@@ -29,6 +29,8 @@ Namespace Belderio.CAD.Application
             Dim bestDistance = aperture, bestArea = Double.MaxValue
             For Each entity As CADEntity In drawing.Entities
                 If viewList.Any(Function(v) Not CBool(v.IsEntityVisible(entity))) Then Continue For
+                Dim layerID = PickLayerID(entity)
+                If layerID IsNot Nothing AndAlso drawing.Layers.Any(Function(l) String.Equals(l.ID, layerID, StringComparison.OrdinalIgnoreCase) AndAlso Not l.Enabled) Then Continue For
                 Dim own As New EntityList2D
                 entity.DoRender2D(own, EntityRenderingContext.Normal)
                 For Each item In own
@@ -62,6 +64,16 @@ Namespace Belderio.CAD.Application
             If selection.Contains(entity) Then Return True
             Dim segment = TryCast(entity, CircuitVector)
             Return segment IsNot Nothing AndAlso selection.OfType(Of CircuitVector)().Any(Function(s) s.Circuit Is segment.Circuit AndAlso s.Vector.Point1 Is segment.Vector.Point1 AndAlso s.Vector.Point2 Is segment.Vector.Point2)
+        End Function
+
+        ' The layer that says whether entity can be picked: the radiant layer its drawing greys it on
+        ' while disabled (a manifold its own); Nothing for the others, picked as the views show them.
+        Private Shared Function PickLayerID(ByVal entity As CADEntity) As String
+            If TypeOf entity Is Circuit Then Return LayerIDs.RADIANT_CIRCUITS
+            If TypeOf entity Is CircuitEntry Then Return LayerIDs.RADIANT_CIRCUITENTRY
+            If TypeOf entity Is Manifold Then Return LayerIDs.RADIANT_MANIFOLDS
+            If TypeOf entity Is CircuitArea Then Return LayerIDs.RADIANT
+            Return Nothing
         End Function
 
         Private Shared Function DistanceToPoints(ByVal pts As PointF(), ByVal closed As Boolean, ByVal p As PointG) As Double
