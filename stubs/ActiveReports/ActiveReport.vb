@@ -388,13 +388,28 @@ Namespace DataDynamics.ActiveReports
                 Dim page As Document.Page = w.Page
                 If sec.BackColor.A > 0 Then page.Items.Add(New Document.RectItem With {.Bounds = New RectangleF(w.X, w.Y, PrintWidth, Math.Min(h, cut) - segTop), .Fill = sec.BackColor})
                 Dim inSeg = shown.Where(Function(c) c.Top >= segTop AndAlso (c.Top < cut OrElse cut = Single.MaxValue)).OrderBy(Function(c) c.Top).ToList()
+                ' A grown subreport pushes down what lies below its designed bottom: a control is placed its
+                ' designed distance below the lowest end of those above it; side by side they start alike.
+                Dim ends As New List(Of (Bottom As Single, Page As Document.Page, Y As Single))
+                Dim place = Function(top As Single) ends.Where(Function(e) e.Bottom <= top + 0.0001F).Select(Function(e) (e.Page, e.Y + top - e.Bottom)).Aggregate((page, origin + top), Function(a, b) If(w.IsBelow(b.Item1, b.Item2, a.Item1, a.Item2), b, a))
                 For Each c As ARControl In inSeg
-                    If Not TypeOf c Is SubReport Then c.Render(page, w.X + c.Left, origin + c.Top, heights(c))
-                Next
-                Dim endY As Single = origin + Math.Min(h, cut)
-                For Each sr As SubReport In inSeg.OfType(Of SubReport)()
+                    Dim at = place(c.Top)
+                    Dim sr As SubReport = TryCast(c, SubReport)
+                    If sr Is Nothing Then
+                        If at.Item1 IsNot page OrElse at.Item2 > origin + c.Top Then
+                            w.MoveTo(at.Item1, at.Item2)
+                            w.Fit(heights(c), False)
+                            at = (w.Page, w.Y)
+                            ends.Add((c.Top + c.Height, w.Page, w.Y + c.Height))
+                        End If
+                        c.Render(at.Item1, w.X + c.Left, at.Item2, heights(c))
+                        Continue For
+                    End If
                     If sr.Report Is Nothing Then Continue For
-                    If w.Page Is page Then w.Y = Math.Max(w.Y, origin + sr.Top)
+                    w.MoveTo(at.Item1, at.Item2)
+                    ' A section that cannot grow keeps its subreports on its page, cut at its bottom.
+                    Dim bottom As Single = w.Bottom, first As Integer = at.Item1.Items.Count
+                    If Not sec.CanGrow Then w.Bottom = Single.MaxValue
                     Dim x As Single = w.X
                     w.X = x + sr.Left
                     sr.Report.ParentReport = Me
@@ -404,16 +419,23 @@ Namespace DataDynamics.ActiveReports
                     Finally
                         sr.Report.m_Writer = Nothing
                         w.X = x
+                        w.Bottom = bottom
                         m_Writer = w
                     End Try
-                    If w.Page Is page Then
-                        If Not sr.CanShrink Then w.Y = Math.Max(w.Y, origin + sr.Top + sr.Height)
-                        endY = Math.Max(endY, w.Y)
-                    Else
-                        endY = w.Y
+                    If Not sec.CanGrow Then
+                        Dim limit As Single = origin + Math.Min(h, cut)
+                        Dim cutOff = at.Item1.Items.Skip(first).Where(Function(i) ItemTop(i) >= limit).ToList()
+                        at.Item1.Items.RemoveAll(Function(i) cutOff.Contains(i))
+                        w.Y = Math.Min(w.Y, limit)
                     End If
+                    ends.Add((sr.Top + sr.Height, w.Page, If(w.Page Is at.Item1 AndAlso Not sr.CanShrink, Math.Max(w.Y, at.Item2 + sr.Height), w.Y)))
                 Next
-                w.Y = endY
+                ' The section ends below its pushed bottom and the lowest subreport.
+                Dim last = place(Math.Min(h, cut))
+                For Each e In ends
+                    If w.IsBelow(e.Page, e.Y, last.Item1, last.Item2) Then last = (e.Page, e.Y)
+                Next
+                w.MoveTo(last.Item1, last.Item2)
                 If cut = Single.MaxValue Then Exit For
                 w.BreakPage()
                 w.Fit(0, False)
@@ -423,6 +445,14 @@ Namespace DataDynamics.ActiveReports
             If sec.NewPage = NewPage.After Then w.BreakPage()
         End Sub
 
+        ''' <summary>The top of an item on a page, in inches.</summary>
+        Private Shared Function ItemTop(ByVal i As Document.PageItem) As Single
+            If TypeOf i Is Document.TextItem Then Return CType(i, Document.TextItem).Y
+            If TypeOf i Is Document.LineItem Then Return Math.Min(CType(i, Document.LineItem).Y1, CType(i, Document.LineItem).Y2)
+            If TypeOf i Is Document.RectItem Then Return CType(i, Document.RectItem).Bounds.Top
+            Return CType(i, Document.ImageItem).Bounds.Top
+        End Function
+
         ''' <summary>
         ''' The page cursor of a run, shared by the report and its subreports.
         ''' </summary>
@@ -430,6 +460,7 @@ Namespace DataDynamics.ActiveReports
             Private m_Root As ActiveReport
             Private m_Pending As Boolean
             Private m_HasBody As Boolean
+            Private m_BodyTops As New Dictionary(Of Document.Page, Single)
 
             Public Sub New(ByVal root As ActiveReport)
                 m_Root = root
@@ -457,7 +488,20 @@ Namespace DataDynamics.ActiveReports
                 m_HasBody = False
                 If lead IsNot Nothing Then lead()
                 m_Root.PrintSection(Me, m_Root.Sections.OfType(Of PageHeader)().FirstOrDefault())
+                m_BodyTops(Page) = Y
             End Sub
+
+            ''' <summary>Goes on at y on page, a page of this run.</summary>
+            Public Sub MoveTo(ByVal page As Document.Page, ByVal y As Single)
+                Me.Page = page
+                Me.Y = y
+            End Sub
+
+            ''' <summary>Whether y on page a lies below y on page b (a later page is below).</summary>
+            Public Function IsBelow(ByVal a As Document.Page, ByVal ya As Single, ByVal b As Document.Page, ByVal yb As Single) As Boolean
+                Dim pages As IList = m_Root.Document.Pages
+                Return If(a Is b, ya > yb, pages.IndexOf(a) > pages.IndexOf(b))
+            End Function
 
             ''' <summary>Prints the page footer at the bottom of the page.</summary>
             Public Sub EndPage()
@@ -477,15 +521,21 @@ Namespace DataDynamics.ActiveReports
             End Sub
 
             ''' <summary>
-            ''' Moves to a new page when a break is pending or h inches do not fit; a page with nothing in
-            ''' its body yet is kept.
+            ''' Moves to the next page (a new one after the last) when a break is pending or h inches do not
+            ''' fit; a page with nothing in its body yet is kept.
             ''' </summary>
             Public Sub Fit(ByVal h As Single, ByVal pageBand As Boolean)
                 If pageBand Then Return
                 If (m_Pending OrElse Y + h > Bottom + 0.0001F) AndAlso m_HasBody Then
                     Dim saveX As Single = X
-                    EndPage()
-                    StartPage()
+                    Dim pages As IList = m_Root.Document.Pages
+                    Dim nextPage = If(pages.IndexOf(Page) < pages.Count - 1, CType(pages(pages.IndexOf(Page) + 1), Document.Page), Nothing)
+                    If nextPage IsNot Nothing Then
+                        MoveTo(nextPage, m_BodyTops(nextPage))
+                    Else
+                        EndPage()
+                        StartPage()
+                    End If
                     X = saveX
                 End If
                 m_Pending = False
