@@ -30,9 +30,10 @@ Partial Public Class MaterialsListCircuitSummaryView
         End Get
     End Property
 
-    ''' <summary>The circuit's tube.</summary>
+    ''' <summary>The name of the circuit's tube (the provider's text for its id, as CircuitSummaryReportItem prints it).</summary>
     Public ReadOnly Property TubingText As String
         Get
+            If LoopCADAddOnBase.RadiantProvider.TubeTypes.Contains(Tubing) Then Return LoopCADAddOnBase.RadiantProvider.TubeTypes.Item(Tubing).Text
             Return Tubing
         End Get
     End Property

@@ -66,6 +66,18 @@ Namespace Belderio.Reports
         End Function
 
         ''' <summary>
+        ''' The text a row prints in a column, without its markup; none in a value or units cell that
+        ''' runs across both columns (its text has the width of both).
+        ''' </summary>
+        Protected Overrides Function PrintedText(record As Object, column As TableColumn) As String
+            If Columns.Count <> 3 Then Return MyBase.PrintedText(record, column)
+            Dim spans As Boolean, bold As Boolean() = Nothing
+            Dim texts = RowLayout(CellText(record, Columns(0).DataField), CellText(record, Columns(1).DataField), CellText(record, Columns(2).DataField), spans, bold)
+            Dim index = Columns.IndexOf(column)
+            Return If(spans AndAlso index > 0, String.Empty, texts(index))
+        End Function
+
+        ''' <summary>
         ''' The text of a name cell without its markup, and whether it is bold.
         ''' </summary>
         Public Shared Function PlainText(text As String, ByRef bold As Boolean) As String

@@ -22,13 +22,13 @@ Namespace Belderio.Reports
         Public Class TableColumn
 
             Public Sub New(headerText As String, dataField As String, width As Single, alignment As TextAlignment)
-                Me.HeaderText = headerText
+                Me.HeaderText = headerText?.Replace("\n", vbCrLf)
                 Me.DataField = dataField
                 Me.Width = width
                 Me.Alignment = alignment
             End Sub
 
-            ''' <summary>The header text; a line break gives a two-line header.</summary>
+            ''' <summary>The header text; a line break (or a literal "\n" given to New) gives a two-line header.</summary>
             Public Property HeaderText As String
             ''' <summary>The field (property path) of the records shown in the column.</summary>
             Public Property DataField As String
@@ -208,6 +208,13 @@ Namespace Belderio.Reports
             Return value.ToString
         End Function
 
+        ''' <summary>
+        ''' The text a record prints in a column (what a derived table's rows print there).
+        ''' </summary>
+        Protected Overridable Function PrintedText(record As Object, column As TableColumn) As String
+            Return CellText(record, column.DataField)
+        End Function
+
 #End Region
 
 #Region "Layout"
@@ -219,18 +226,13 @@ Namespace Belderio.Reports
             Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
             Dim records = GetRecords()
             Dim widths As New List(Of Single)
-            Dim extra = 2 * HorizontalPadding + (CellLeftMargin + CellRightMargin) / 72.0F
+            Dim extra = (CellLeftMargin + CellRightMargin + 2 * CInt(HorizontalPadding * 72)) / 72.0F
             For Each column In shown
                 If column.Width > 0 Then
                     widths.Add(column.Width)
                     Continue For
                 End If
-                Dim widest As Single = 0
-                If ShowHeader Then widest = ReportLayout.TextWidth(column.HeaderText, m_DefaultHeaderFont)
-                For Each record In records
-                    widest = Math.Max(widest, ReportLayout.TextWidth(CellText(record, column.DataField), m_DefaultCellFont))
-                Next
-                Dim w = widest + extra
+                Dim w = TextWidth(column, records) + extra
                 Dim min = If(column.MinimumColumnWidth > 0, column.MinimumColumnWidth, MinimumColumnWidth)
                 w = Math.Max(w, min)
                 If column.MaximumColumnWidth > 0 Then w = Math.Min(w, column.MaximumColumnWidth)
@@ -250,6 +252,29 @@ Namespace Belderio.Reports
                 End If
             End If
             Return widths
+        End Function
+
+        ''' <summary>
+        ''' The width, in inches, that the widest text of the column (its header too when shown)
+        ''' takes, with a little extra, as ReportLayout.TextHeight allows, so that the printed
+        ''' (separately measured) text keeps to one line.
+        ''' </summary>
+        Private Function TextWidth(column As TableColumn, records As IList) As Single
+            Dim widest As Single = 0
+            If ShowHeader Then widest = ReportLayout.TextWidth(column.HeaderText, m_DefaultHeaderFont)
+            For Each record In records
+                widest = Math.Max(widest, ReportLayout.TextWidth(PrintedText(record, column), m_DefaultCellFont))
+            Next
+            Return widest * 1.1F + 0.02F
+        End Function
+
+        ''' <summary>
+        ''' The inner space of the cells of a column width inches wide whose text takes textWidth
+        ''' inches: the table's padding, or what the column can spare beside its text when that is less.
+        ''' </summary>
+        Private Function CellPadding(width As Single, textWidth As Single) As PaddingEx
+            Dim spare = CInt(Math.Max(0, Math.Floor((width - textWidth) * 72 / 2)))
+            Return New PaddingEx(Math.Min(spare, CellLeftMargin + CInt(HorizontalPadding * 72)), 0, Math.Min(spare, CellRightMargin + CInt(HorizontalPadding * 72)), 0)
         End Function
 
         Private Shared Function AlignStyle(alignment As TextAlignment) As String
@@ -280,7 +305,7 @@ Namespace Belderio.Reports
 
             Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
             Dim widths = ColumnWidths()
-            Dim padding As New PaddingEx(CellLeftMargin + CInt(HorizontalPadding * 72), 0, CellRightMargin + CInt(HorizontalPadding * 72), 0)
+            Dim textWidths = shown.Select(Function(c) TextWidth(c, GetRecords())).ToList
             Dim x As Single = 0
             Dim headerHeight As Single = 0
             For i = 0 To shown.Count - 1
@@ -289,12 +314,12 @@ Namespace Belderio.Reports
                 If ShowHeader Then
                     Dim lines = If(column.HeaderText, String.Empty).Replace(vbCrLf, vbLf).Split(ChrW(10)).Length
                     Dim label As New Label With {.Name = "Header" & i, .Text = column.HeaderText, .Left = x, .Top = 0, .Width = widths(i), .Height = RowHeight * lines,
-                        .Font = m_DefaultHeaderFont, .Style = style & " vertical-align: bottom;", .Padding = padding, .MultiLine = True}
+                        .Font = m_DefaultHeaderFont, .Style = style & " vertical-align: bottom;", .Padding = CellPadding(widths(i), textWidths(i)), .MultiLine = True}
                     header.Controls.Add(label)
                     headerHeight = Math.Max(headerHeight, label.Height)
                 End If
                 Dim box As New TextBox With {.Name = "Cell" & i, .DataField = column.DataField, .Left = x, .Top = 0, .Width = widths(i), .Height = RowHeight,
-                    .Font = m_DefaultCellFont, .Style = style, .Padding = padding, .CanGrow = True, .MultiLine = True}
+                    .Font = m_DefaultCellFont, .Style = style, .Padding = CellPadding(widths(i), textWidths(i)), .CanGrow = True, .MultiLine = True}
                 detail.Controls.Add(box)
                 x += widths(i)
             Next
@@ -341,7 +366,7 @@ Namespace Belderio.Reports
                     widths(i) *= width / total
                 Next
             End If
-            Dim padding As New PaddingEx(CellLeftMargin + CInt(HorizontalPadding * 72), 0, CellRightMargin + CInt(HorizontalPadding * 72), 0)
+            Dim textWidths = shown.Select(Function(c) TextWidth(c, GetRecords())).ToArray
             Dim top = y
 
             If ShowHeader AndAlso shown.Count > 0 Then
@@ -352,7 +377,7 @@ Namespace Belderio.Reports
                 Dim left = x
                 For i = 0 To shown.Count - 1
                     section.Controls.Add(New Label With {.Text = shown(i).HeaderText, .Left = left, .Top = top, .Width = widths(i), .Height = h,
-                        .Font = m_DefaultHeaderFont, .Style = AlignStyle(shown(i).Alignment) & " vertical-align: bottom;", .Padding = padding, .MultiLine = True})
+                        .Font = m_DefaultHeaderFont, .Style = AlignStyle(shown(i).Alignment) & " vertical-align: bottom;", .Padding = CellPadding(widths(i), textWidths(i)), .MultiLine = True})
                     left += widths(i)
                 Next
                 top += h
@@ -372,7 +397,7 @@ Namespace Belderio.Reports
                 For i = 0 To shown.Count - 1
                     If visible(i) Then
                         section.Controls.Add(New TextBox With {.Text = texts(i), .Left = left, .Top = top, .Width = cellWidths(i), .Height = h,
-                            .Font = fonts(i), .Style = AlignStyle(shown(i).Alignment), .Padding = padding, .CanGrow = True, .MultiLine = True})
+                            .Font = fonts(i), .Style = AlignStyle(shown(i).Alignment), .Padding = CellPadding(cellWidths(i), textWidths(i)), .CanGrow = True, .MultiLine = True})
                     End If
                     left += widths(i)
                 Next
