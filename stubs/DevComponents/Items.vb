@@ -780,6 +780,30 @@ Namespace DevComponents.DotNetBar
         Friend Sub Dismiss()
             If Not ProcessDialogKey(Keys.Escape) Then Close()
         End Sub
+
+        ''' <summary>The control that had the keyboard when the menu opened.</summary>
+        Private m_Focused As Control
+
+        ''' <summary>Notes the control that has the keyboard before the menu opens.</summary>
+        Protected Overrides Sub OnOpening(e As CancelEventArgs)
+            m_Focused = FocusedControl(System.Windows.Forms.Application.OpenForms.Cast(Of Control)())
+            MyBase.OnOpening(e)
+        End Sub
+
+        ''' <summary>Gives the keyboard back to the control that had it when the menu opened, as a popup does,
+        ''' when no window has it (a box of the menu took it): Mono leaves it with the box, disposed with the
+        ''' menu, so that no key reached the window.</summary>
+        Protected Overrides Sub OnClosed(e As ToolStripDropDownClosedEventArgs)
+            If m_Focused IsNot Nothing AndAlso Not m_Focused.IsDisposed AndAlso FocusedControl(System.Windows.Forms.Application.OpenForms.Cast(Of Control)()) Is Nothing Then m_Focused.Focus()
+            MyBase.OnClosed(e)
+        End Sub
+
+        ''' <summary>The control shown among controls, or inside one, that has the keyboard, or Nothing.</summary>
+        Private Shared Function FocusedControl(controls As IEnumerable(Of Control)) As Control
+            Dim c = controls.FirstOrDefault(Function(x) x.Visible AndAlso x.ContainsFocus)
+            If c Is Nothing OrElse c.Focused Then Return c
+            Return If(FocusedControl(c.Controls.Cast(Of Control)()), c)
+        End Function
     End Class
 
     ''' <summary>A ToolStrip host of an item's control. Its finalizer leaves the control alone: Mono's disposes

@@ -9,6 +9,8 @@ Namespace Belderio.UI
 #Region "Fields"
         Protected m_ProgressBar As ProgressBar
         Protected m_StatusLabel As Label
+        ''' <summary>The control that had the keyboard when the window was first shown.</summary>
+        Private m_Focused As Control
 #End Region
 
         Public Sub New()
@@ -43,6 +45,34 @@ Namespace Belderio.UI
                 Return m_StatusLabel.Text
             End Get
         End Property
+
+        ''' <summary>
+        ''' Notes the control that has the keyboard before the window first shows.
+        ''' </summary>
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            m_Focused = FocusedControl(Application.OpenForms.Cast(Of Control)())
+            MyBase.OnLoad(e)
+        End Sub
+
+        ''' <summary>
+        ''' Gives the keyboard back to the control that had it before the window showed, when this window
+        ''' or no window has it: Mono hands it to no window when the window that has it closes, so that
+        ''' no key reached the main window until a click.
+        ''' </summary>
+        Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+            MyBase.OnFormClosed(e)
+            Dim focused = FocusedControl(Application.OpenForms.Cast(Of Control)())
+            If m_Focused IsNot Nothing AndAlso Not m_Focused.IsDisposed AndAlso (focused Is Nothing OrElse focused.FindForm() Is Me) Then m_Focused.Focus()
+        End Sub
+
+        ''' <summary>
+        ''' The control shown among controls, or inside one, that has the keyboard, or Nothing.
+        ''' </summary>
+        Private Shared Function FocusedControl(controls As IEnumerable(Of Control)) As Control
+            Dim c = controls.FirstOrDefault(Function(x) x.Visible AndAlso x.ContainsFocus)
+            If c Is Nothing OrElse c.Focused Then Return c
+            Return If(FocusedControl(c.Controls.Cast(Of Control)()), c)
+        End Function
 
         ''' <summary>
         ''' Shows the percentage (kept within 0 to 100) and the text, from any thread.
