@@ -787,8 +787,19 @@ Namespace DevComponents.DotNetBar
     Friend Class ControlHost
         Inherits ToolStripControlHost
 
+        Private ReadOnly m_Size As Size
+
         Public Sub New(c As Control)
             MyBase.New(c)
+            m_Size = c.Size
+        End Sub
+
+        ''' <summary>Mono fits the control into the item, so a strip not laid out yet (a palette put on a new tab)
+        ''' shrinks it to nothing, its size from then on, and X leaves an empty window unmapped: the control
+        ''' takes back the size it was hosted with.</summary>
+        Protected Overrides Sub OnBoundsChanged()
+            MyBase.OnBoundsChanged()
+            If (Control.Width = 0 OrElse Control.Height = 0) AndAlso m_Size.Width > 0 AndAlso m_Size.Height > 0 Then Control.Size = m_Size
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)

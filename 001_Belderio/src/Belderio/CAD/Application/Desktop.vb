@@ -281,6 +281,12 @@ Namespace Belderio.CAD.Application
             Me.StepPictureBox.Image = view.Image
             Me.BelderioHelpProvider1.SetHelpKeyword(Me, App.AW.RootHelpTopic & view.HelpTopicID)
             view.ShowStep()
+            ' Enabled once the step is shown, as a palette may list what the step has just set up.
+            If view.ToolPalettes IsNot Nothing Then
+                For Each palette As IToolPalette In view.ToolPalettes
+                    palette.Enable()
+                Next
+            End If
             UpdateUI()
             Return True
         End Function
@@ -294,13 +300,17 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>
         ''' Shows palettes beside the view (docked left of it), one tab each, as wide as the widest
-        ''' palette's default width; no palettes hides the palette area.
+        ''' palette's default width; no palettes hides the palette area. The palettes shown before
+        ''' are disabled.
         ''' </summary>
         Private Sub ShowToolPalettes(ByVal palettes As ToolPaletteCollection)
             If m_PaletteHost Is Nothing Then
                 m_PaletteHost = New TabControl With {.Dock = DockStyle.Fill}
                 Me.DockSite1.Controls.Add(m_PaletteHost)
             End If
+            For Each page As TabPage In m_PaletteHost.TabPages
+                CType(page.Tag, IToolPalette).Disable()
+            Next
             m_PaletteHost.TabPages.Clear()
             If palettes IsNot Nothing Then
                 For Each palette As IToolPalette In palettes
