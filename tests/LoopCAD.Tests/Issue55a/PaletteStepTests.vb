@@ -52,7 +52,11 @@ Namespace Issue55a
                     Assert.True(form.ShowView(circuitStep))
                     form.Size = New Size(1600, 1000)
                     form.Show()
+                    ' Left with the keyboard in the box, as a click into it leaves it.
+                    System.Windows.Forms.Application.DoEvents()
+                    Assert.True(combo.Focus())
                     Assert.True(form.ShowView(form.Views.OfType(Of FloorplanStep)().First()))
+                    System.Windows.Forms.Application.DoEvents()
                     Assert.True(form.ShowView(circuitStep))
                     System.Windows.Forms.Application.DoEvents()
                     ' Its window is mapped on the screen (a visible control may be left unmapped under Mono).

@@ -311,6 +311,9 @@ Namespace Belderio.CAD.Application
             For Each page As TabPage In m_PaletteHost.TabPages
                 CType(page.Tag, IToolPalette).Disable()
             Next
+            ' Hidden while its pages change: with the keyboard in a palette's box Mono repaints the tabs as
+            ' the focus leaves their page, which fails once the pages are gone.
+            m_PaletteHost.Visible = False
             m_PaletteHost.TabPages.Clear()
             If palettes IsNot Nothing Then
                 For Each palette As IToolPalette In palettes
