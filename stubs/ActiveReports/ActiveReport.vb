@@ -521,12 +521,12 @@ Namespace DataDynamics.ActiveReports
             End Sub
 
             ''' <summary>
-            ''' Moves to the next page (a new one after the last) when a break is pending or h inches do not
-            ''' fit; a page with nothing in its body yet is kept.
+            ''' Moves to the next page (a new one after the last) when a break is pending or h inches (more than
+            ''' none: a section of no height prints nothing) do not fit; a page with nothing in its body yet is kept.
             ''' </summary>
             Public Sub Fit(ByVal h As Single, ByVal pageBand As Boolean)
                 If pageBand Then Return
-                If (m_Pending OrElse Y + h > Bottom + 0.0001F) AndAlso m_HasBody Then
+                If (m_Pending OrElse (h > 0 AndAlso Y + h > Bottom + 0.0001F)) AndAlso m_HasBody Then
                     Dim saveX As Single = X
                     Dim pages As IList = m_Root.Document.Pages
                     Dim nextPage = If(pages.IndexOf(Page) < pages.Count - 1, CType(pages(pages.IndexOf(Page) + 1), Document.Page), Nothing)

@@ -74,11 +74,6 @@ Namespace Belderio.Reports
 
 #End Region
 
-#Region "Constants"
-        ''' <summary>Height of one printed line of cell text, in inches, before it grows.</summary>
-        Private Const RowHeight As Single = 0.2F
-#End Region
-
 #Region "Fields"
         Private m_Columns As New TableColumnCollection
         Private m_DefaultCellFont As New Font("Arial", 8.0F, FontStyle.Regular)
@@ -277,6 +272,11 @@ Namespace Belderio.Reports
             Return New PaddingEx(Math.Min(spare, CellLeftMargin + CInt(HorizontalPadding * 72)), 0, Math.Min(spare, CellRightMargin + CInt(HorizontalPadding * 72)), 0)
         End Function
 
+        ''' <summary>Height of one printed line of text in the font, in inches, before it grows.</summary>
+        Private Shared Function RowHeight(font As Font) As Single
+            Return ReportLayout.TextHeight(String.Empty, font, 1.0F)
+        End Function
+
         Private Shared Function AlignStyle(alignment As TextAlignment) As String
             Select Case alignment
                 Case TextAlignment.Right : Return "text-align: right;"
@@ -313,24 +313,24 @@ Namespace Belderio.Reports
                 Dim style = AlignStyle(column.Alignment)
                 If ShowHeader Then
                     Dim lines = If(column.HeaderText, String.Empty).Replace(vbCrLf, vbLf).Split(ChrW(10)).Length
-                    Dim label As New Label With {.Name = "Header" & i, .Text = column.HeaderText, .Left = x, .Top = 0, .Width = widths(i), .Height = RowHeight * lines,
+                    Dim label As New Label With {.Name = "Header" & i, .Text = column.HeaderText, .Left = x, .Top = 0, .Width = widths(i), .Height = RowHeight(m_DefaultHeaderFont) * lines,
                         .Font = m_DefaultHeaderFont, .Style = style & " vertical-align: bottom;", .Padding = CellPadding(widths(i), textWidths(i)), .MultiLine = True}
                     header.Controls.Add(label)
                     headerHeight = Math.Max(headerHeight, label.Height)
                 End If
-                Dim box As New TextBox With {.Name = "Cell" & i, .DataField = column.DataField, .Left = x, .Top = 0, .Width = widths(i), .Height = RowHeight,
+                Dim box As New TextBox With {.Name = "Cell" & i, .DataField = column.DataField, .Left = x, .Top = 0, .Width = widths(i), .Height = RowHeight(m_DefaultCellFont),
                     .Font = m_DefaultCellFont, .Style = style, .Padding = CellPadding(widths(i), textWidths(i)), .CanGrow = True, .MultiLine = True}
                 detail.Controls.Add(box)
                 x += widths(i)
             Next
             header.Height = headerHeight
             header.Visible = ShowHeader AndAlso shown.Count > 0
-            detail.Height = RowHeight
+            detail.Height = RowHeight(m_DefaultCellFont)
 
             If ShowFooter AndAlso Not String.IsNullOrEmpty(Footnote) Then
-                footer.Controls.Add(New TextBox With {.Name = "Footnote", .Text = Footnote, .Left = 0, .Top = 0, .Width = Math.Max(x, 1.0F), .Height = RowHeight,
+                footer.Controls.Add(New TextBox With {.Name = "Footnote", .Text = Footnote, .Left = 0, .Top = 0, .Width = Math.Max(x, 1.0F), .Height = RowHeight(m_DefaultCellFont),
                     .Font = m_DefaultCellFont, .CanGrow = True, .MultiLine = True})
-                footer.Height = RowHeight
+                footer.Height = RowHeight(m_DefaultCellFont)
             Else
                 footer.Height = 0
                 footer.Visible = False
