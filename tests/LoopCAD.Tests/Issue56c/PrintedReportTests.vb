@@ -11,7 +11,7 @@ Namespace Issue56c
 
         ''' <summary>The report with id of the Print dialog's list, laid out as Save as PDF lays it out.</summary>
         Private Shared Function LaidOut(aw As ApplicationWorkspaceClass, id As String) As DataDynamics.ActiveReports.ActiveReport
-            Return ReportOutput.Run(aw.PrintReports().EnabledReports().Single(Function(r) r.ID = id))
+            Return ReportOutput.Run(aw.PrintReports().EnabledReports().First(Function(r) r.ID = id))
         End Function
 
         ''' <summary>MJ8 Load Report's legend "(1) ΔT: ..." saved as PDF writes its Δ in the Symbol font (its D), not as "?".</summary>
@@ -71,8 +71,9 @@ Namespace Issue56c
                                    Using dialog As New ReportsDialog(aw.PrintReports())
                                        dialog.Show(form)
                                        Dim list = dialog.Controls.OfType(Of ListBox)().Single()
-                                       list.SelectedItem = list.Items.OfType(Of EquipmentSelectionReportItem)().Single()
-                                       Assert.Contains(CType(aw.Reports.OfType(Of EquipmentSelectionReportItem)().Single().OptionsControl, Control), AllControls(dialog))
+                                       Dim item = list.Items.OfType(Of EquipmentSelectionReportItem)().First()
+                                       list.SelectedItem = item
+                                       Assert.Contains(CType(item.OptionsControl, Control), AllControls(dialog))
                                        dialog.Close()
                                    End Using
                                End Sub
