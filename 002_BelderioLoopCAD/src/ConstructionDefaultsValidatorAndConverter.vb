@@ -11,9 +11,9 @@ Public Interface ConstructionDefaultsValidatorAndConverter
 End Interface
 
 ''' <summary>
-''' The CSA F280 rules for default constructions: the default window and skylight must be glazing
-''' (a glazing construction with the same name, source and R value replaces any other kind, so
-''' the openings that fall back on them are glazing too), and in a project with cooling a default
+''' The CSA F280 rules for default constructions: the default window and skylight must be building
+''' glazing (a building glazing construction with the same name, source and R value replaces any
+''' other kind, so the openings that fall back on them are building glazing too), and in a project with cooling a default
 ''' door taken from the ASHRAE library becomes a CSA door with the same R value.
 ''' </summary>
 Public Class CsaConstructionDefaultsValidatorAndConverterImp
@@ -29,13 +29,14 @@ Public Class CsaConstructionDefaultsValidatorAndConverterImp
     End Sub
 
     ''' <summary>
-    ''' construction itself when it is glazing (or Nothing), else a glazing construction with its
-    ''' name, description, source and R value and no cooling data.
+    ''' construction itself when it is building glazing, as the CSA reports read it (or Nothing),
+    ''' else a building glazing construction with its name, description, source and R value, and
+    ''' the SHGC and cooling data of other glazing (a Manual J window's).
     ''' </summary>
     Friend Shared Function AsGlazing(construction As BuildingConstruction) As BuildingConstruction
-        If construction Is Nothing OrElse TypeOf construction Is IGlazingConstruction Then Return construction
-        Dim glazing As New BuildingGlazingConstruction(construction.Name, construction.Rv, 0)
-        glazing.HasCoolingData = False
+        If construction Is Nothing OrElse TypeOf construction Is BuildingGlazingConstruction Then Return construction
+        Dim glazing As New BuildingGlazingConstruction(construction.Name, construction.Rv, construction.SHGC)
+        glazing.HasCoolingData = TypeOf construction Is IGlazingConstruction AndAlso construction.HasCoolingData
         glazing.Description = construction.Description
         glazing.Source = construction.Source
         glazing.Code = construction.Code
