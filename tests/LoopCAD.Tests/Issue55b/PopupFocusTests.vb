@@ -13,9 +13,10 @@ Namespace Issue55b
     Public Class PopupFocusTests
 
         ''' <summary>
-        ''' A button of the shown palette has the keyboard, the entry's popup pops up, its Circuit
+        ''' The shown Circuits palette's spacing box has the keyboard (in host, a shown window; the Draw
+        ''' Floorplan palette left is disabled), the entry's popup pops up, its Circuit
         ''' Spacing box takes the keyboard (as a click into it does) and 9 and Enter are pressed there as
-        ''' Mono sends them: the popup closes and the button has the keyboard again, so that Ctrl+Z and
+        ''' Mono sends them: the popup closes and the palette's box has the keyboard again, so that Ctrl+Z and
         ''' Escape reach the program (they went to the popup's box, disposed with it, and after the
         ''' relaying's progress window to no window).
         ''' </summary>
@@ -24,8 +25,10 @@ Namespace Issue55b
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
-                        CircuitToolsTests.ShowCircuitStep(form, host)
-                        Dim palette = AllControls(host).OfType(Of Button)().First()
+                        Dim circuitStep = CircuitToolsTests.ShowCircuitStep(form, host)
+                        Dim tools As IToolPalette = circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single()
+                        host.Controls.Add(tools.Control)
+                        Dim palette = DirectCast(tools, CircuitDrawingTools).SpacingComboBox.ComboBoxEx
                         Assert.True(palette.Focus())
                         Dim entry = App.AW.CurrentDocument.CurrentFloorplan.Entities.OfType(Of CircuitEntry)().Single()
                         Dim items = New RoomEntryEditor(entry).PopupMenuItems()
