@@ -3,6 +3,7 @@ Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
 Imports LoopCAD.Tests.LoopCAD
+Imports LoopCAD.Tests.Issue38b.Issue38bTests
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue55d
@@ -10,11 +11,6 @@ Namespace Issue55d
     ''' <summary>Picking a room under its circuits in Draw Floorplan, and the Properties bar in Plan View, through the program's start.</summary>
     <Collection("Workspace")>
     Public Class Issue55dTests
-
-        Private Shared Sub Click(view As DrawingViewBase, x As Double, y As Double)
-            view.CADTool.InputHandler.MouseDown(MouseButtons.Left, 0, 0, x, y)
-            view.CADTool.InputHandler.MouseUp(MouseButtons.Left, 0, 0, x, y)
-        End Sub
 
         ''' <summary>
         ''' Draw Floorplan disables the radiant layers: a click on a circuit's tube inside its room
