@@ -13,7 +13,7 @@ Namespace Issue55c
         ''' <summary>
         ''' Two rooms, a manifold and an entry in each, none connected: each entry's popup, Select
         ''' Manifold > Manifold 1. The circuits are numbered after the manifold's highest (1, then 2)
-        ''' and Update keeps them on it with their loads.
+        ''' and Update keeps them on it with their loads, also after the first room's are laid out again.
         ''' </summary>
         <Fact>
         Public Sub Select_Manifold_from_an_entry_numbers_its_circuits_and_Update_keeps_them()
@@ -28,6 +28,12 @@ Namespace Issue55c
                     LoopCADAddOnBase.RadiantCalculations.FullCalculation()
                     Assert.Equal(2, manifold.Circuits.Count)
                     Assert.All(manifold.Circuits, Sub(c) Assert.True(c.FlowRate.RawValue > 0 AndAlso c.Heating_TotalRequiredPower.RawValue > 0, "a circuit without its flow or load"))
+                    ' Refresh Auto Circuits lays the first room's circuits out again: they stay on the manifold.
+                    Dim first = doc.CurrentFloorplan.Entities.OfType(Of CircuitEntry)().OrderBy(Function(e) e.Vector.X1).First()
+                    App.AW.BeginTransaction("Refresh Circuits")
+                    CircuitLayoutFunctions.GenerateCircuits(first.DisconnectLeaders(), first)
+                    App.AW.CommitTransaction()
+                    Assert.Equal(2, manifold.Circuits.Count)
                 End Sub, connect:=False)
         End Sub
 

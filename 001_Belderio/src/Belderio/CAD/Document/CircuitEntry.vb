@@ -209,9 +209,12 @@ Namespace Belderio.CAD.Document
         ''' <summary>
         ''' Connects the entry's circuits not yet on the manifold to it as circuits not drawn to it
         ''' (see Circuit.SetVirtualManifold, which numbers them after its circuits); each gets a leader
-        ''' as long as the straight run from the middle of the entry line to the manifold.
+        ''' as long as the straight run from the middle of the entry line to the manifold, and the
+        ''' entry keeps the manifold (VirtualManifoldID) for the circuits laid out again.
         ''' </summary>
         Public Sub ConnectToManifold(ByVal manifold As Manifold)
+            OpenForWrite()
+            VirtualManifoldID = If(manifold Is Nothing, Nothing, CType(manifold.ID, Guid?))
             Dim leader = 0.0
             If m_Vector IsNot Nothing AndAlso manifold IsNot Nothing Then
                 Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
