@@ -33,6 +33,7 @@ Namespace Issue55c
                     App.AW.BeginTransaction("Refresh Circuits")
                     CircuitLayoutFunctions.GenerateCircuits(first.DisconnectLeaders(), first)
                     App.AW.CommitTransaction()
+                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
                     Assert.Equal(2, manifold.Circuits.Count)
                 End Sub, connect:=False)
         End Sub
