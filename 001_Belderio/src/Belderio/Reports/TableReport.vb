@@ -305,7 +305,8 @@ Namespace Belderio.Reports
 
             Dim shown = m_Columns.Where(Function(c) c.Visible).ToList
             Dim widths = ColumnWidths()
-            Dim textWidths = shown.Select(Function(c) TextWidth(c, GetRecords())).ToList
+            Dim records = GetRecords()
+            Dim textWidths = shown.Select(Function(c) TextWidth(c, records)).ToList
             Dim x As Single = 0
             Dim headerHeight As Single = 0
             For i = 0 To shown.Count - 1
@@ -337,7 +338,7 @@ Namespace Belderio.Reports
             End If
 
             report.PrintWidth = x
-            report.DataSource = GetRecords()
+            report.DataSource = records
             Return report
         End Function
 
@@ -366,7 +367,8 @@ Namespace Belderio.Reports
                     widths(i) *= width / total
                 Next
             End If
-            Dim textWidths = shown.Select(Function(c) TextWidth(c, GetRecords())).ToArray
+            Dim records = GetRecords()
+            Dim textWidths = shown.Select(Function(c) TextWidth(c, records)).ToArray
             Dim top = y
 
             If ShowHeader AndAlso shown.Count > 0 Then
@@ -383,7 +385,7 @@ Namespace Belderio.Reports
                 top += h
             End If
 
-            For Each record In GetRecords()
+            For Each record In records
                 Dim texts = shown.Select(Function(c) CellText(record, c.DataField)).ToArray
                 Dim cellWidths = CType(widths.Clone, Single())
                 Dim fonts = shown.Select(Function(c) m_DefaultCellFont).ToArray
