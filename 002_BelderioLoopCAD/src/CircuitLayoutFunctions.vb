@@ -342,6 +342,7 @@ Public Class CircuitLayoutFunctions
                     For Each circuit In circuits
                         If Not circuit.IsManifoldConnected Then
                             circuit.SetVirtualManifold(manifold)
+                            circuit.LeaderLength = roomEntry.GetLeaderLength(manifold)
                         End If
                     Next
                 End If

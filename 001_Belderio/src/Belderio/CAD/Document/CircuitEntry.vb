@@ -215,17 +215,22 @@ Namespace Belderio.CAD.Document
         Public Sub ConnectToManifold(ByVal manifold As Manifold)
             OpenForWrite()
             VirtualManifoldID = If(manifold Is Nothing, Nothing, CType(manifold.ID, Guid?))
-            Dim leader = 0.0
-            If m_Vector IsNot Nothing AndAlso manifold IsNot Nothing Then
-                Dim mid As New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2)
-                leader = mid.DistancePointToPoint(manifold.Point)
-            End If
+            Dim leader = GetLeaderLength(manifold)
             For Each c In GetAttachedCircuits()
                 If c.Manifold Is manifold Then Continue For
                 c.SetVirtualManifold(manifold)
                 c.LeaderLength = leader
             Next
         End Sub
+
+        ''' <summary>
+        ''' The leader of the entry's circuits not drawn to the manifold: the straight run from the
+        ''' middle of the entry line to it (0 without either).
+        ''' </summary>
+        Public Function GetLeaderLength(ByVal manifold As Manifold) As Double
+            If m_Vector Is Nothing OrElse manifold Is Nothing Then Return 0
+            Return New PointG((m_Vector.X1 + m_Vector.X2) / 2, (m_Vector.Y1 + m_Vector.Y2) / 2).DistancePointToPoint(manifold.Point)
+        End Function
 
         ''' <summary>Deletes the circuits laid out from this entry.</summary>
         Public Sub ClearMyCircuits()
