@@ -343,10 +343,10 @@ Namespace Belderio.HeatLoss
             End Get
         End Property
 
-        ''' <summary>All component losses: conduction, outdoor air and the added load.</summary>
+        ''' <summary>All component losses: conduction and the radiant panel's loss through the floor (outdoor air and the added load stand beside them).</summary>
         Public ReadOnly Property TotalComponentLoad As Measure(Of UnitPower)
             Get
-                Return TotalHeatloss
+                Return Sum(TotalConductiveHeatloss, m_FloorPanelLoss)
             End Get
         End Property
 
