@@ -1,0 +1,42 @@
+Imports Belderio.CAD.Application
+Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.Issue38b.Issue38bTests
+Imports LoopCAD.Tests.RadiantRun
+
+Namespace Issue59c
+
+    ''' <summary>A fluid picked in the Properties bar for a manifold (issue 59).</summary>
+    <Collection("Workspace")>
+    Public Class BarFluidTests
+
+        ''' <summary>
+        ''' Two rooms on a manifold, worked out, the manifold clicked in System Design: another fluid
+        ''' picked in the bar's Fluid Type (its box is a drop-down list, whose text a pick leaves
+        ''' unchanged) and taken with Enter is one undo step, Manifold Properties, and the manifold's
+        ''' flow follows it.
+        ''' </summary>
+        <Fact>
+        Public Sub A_fluid_picked_in_the_properties_bar_applies()
+            RadiantRunTests.WithTwoRoomDesign(
+                Sub(form, doc)
+                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+                    Dim designStep = form.Views.OfType(Of RadiantDesignStep)().First(Function(v) v.GetType() Is GetType(RadiantDesignStep))
+                    Assert.True(form.ShowView(designStep))
+                    Dim manifold = doc.CurrentFloorplan.Manifolds.Single()
+                    ' Its box (x 234-246 about the shared wall at y 0), off its leaders and the wall.
+                    Click(designStep, 245, -5)
+                    Assert.Same(manifold, Assert.Single(App.AW.SelectedEntities))
+                    Dim flow = manifold.FlowRate
+                    Dim box = BarControl(Of ManifoldQuickDesignControl)(designStep).FluidTypeComboBox
+                    Dim glycol = box.Items.Cast(Of Belderio.Radiant.Fluid)().First(Function(f) Not f.IsEqualTo(manifold.Fluid))
+                    box.SelectedItem = glycol
+                    GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+                    Assert.Equal("Manifold Properties", doc.UndoManager.UndoName)
+                    Assert.True(glycol.IsEqualTo(manifold.Fluid))
+                    Assert.NotEqual(flow, manifold.FlowRate)
+                End Sub)
+        End Sub
+
+    End Class
+
+End Namespace
