@@ -116,7 +116,12 @@ Namespace Belderio.CAD.Application
             Else
                 Me.CADTool.Entities = Nothing
             End If
-            Me.Refresh()
+            MyBase.Refresh()
+        End Sub
+
+        ''' <summary>Builds the render list again through the active render views and redraws (RefreshView).</summary>
+        Public Overrides Sub Refresh()
+            RefreshView()
         End Sub
 
         Private Sub CADTool_BeforeRender(ByVal sender As Object, ByVal e As ViewRenderEventArgs) Handles CADTool.BeforeRender
