@@ -15,10 +15,14 @@ Public MustInherit Class TwoTabPropertyControl
     Friend WithEvents TabControl1 As TabControl
     Private ReadOnly m_FirstTab As TabPage
     Private ReadOnly m_SecondTab As TabPage
-    Private ReadOnly m_FirstGrid As New PropertyGrid With {.Dock = DockStyle.Fill}
-    Private ReadOnly m_SecondGrid As New PropertyGrid With {.Dock = DockStyle.Fill}
+    Private ReadOnly m_FirstGrid As New PropertyGrid With {.Dock = DockStyle.Fill, .Font = GridFont}
+    Private ReadOnly m_SecondGrid As New PropertyGrid With {.Dock = DockStyle.Fill, .Font = GridFont}
     Private ReadOnly m_Title As String
     Private m_Entities As New EntityCollection
+    ' Mono draws a grid's value in a box Font.Height - 1 px tall, Font.Height being the family's
+    ' line spacing. DejaVu Sans (the default) spends all of it on ascent + descent, so the box cuts
+    ' descenders at any size (a comma reads as a period); Nimbus Sans leaves a 0.2 em line gap for them.
+    Friend Shared ReadOnly GridFont As New Font("Nimbus Sans", Control.DefaultFont.Size)
 #End Region
 
     ''' <summary>Makes the control with its two tabs and the dialog caption title.</summary>

@@ -15,8 +15,8 @@ Namespace Dialogs.RadiantPanelCalculator
 #Region "Fields"
         Private m_Inputs As RadiantPanelCalculatorInputView
         Private ReadOnly m_Outputs As New RadiantPanelCalculatorOutputBinder
-        Private ReadOnly m_InputGrid As New PropertyGrid With {.Dock = DockStyle.Fill, .ToolbarVisible = False, .HelpVisible = False}
-        Private ReadOnly m_OutputGrid As New PropertyGrid With {.Dock = DockStyle.Fill, .ToolbarVisible = False, .HelpVisible = False}
+        Private ReadOnly m_InputGrid As New PropertyGrid With {.Dock = DockStyle.Fill, .ToolbarVisible = False, .HelpVisible = False, .Font = TwoTabPropertyControl.GridFont}
+        Private ReadOnly m_OutputGrid As New PropertyGrid With {.Dock = DockStyle.Fill, .ToolbarVisible = False, .HelpVisible = False, .Font = TwoTabPropertyControl.GridFont}
         Private ReadOnly m_Messages As New Label With {.Dock = DockStyle.Bottom, .Height = 48, .ForeColor = Color.DarkRed}
         Private WithEvents m_CalculateButton As New Button With {.Text = "Calculate", .Dock = DockStyle.Bottom, .Height = 28}
         Private WithEvents m_CloseButton As New Button With {.Text = "Close", .Dock = DockStyle.Bottom, .Height = 28, .DialogResult = DialogResult.Cancel}
