@@ -604,7 +604,7 @@ Public Class ReportFunctions
 
         ' create the component row based on the structure type
         Select Case roomForSummary.StructureType
-            Case Heatloss.FloorplanStructureType.AbovePartiallyEnclosedSpace
+            Case Heatloss.FloorplanStructureType.AbovePartiallyEnclosedSpace, Heatloss.FloorplanStructureType.Floating
                 ' Radiant floors take their code from the floor radiant panel structure; other
                 ' floors use FloorConstruction.
                 If roomForSummary.HeatingType = Belderio.HeatLoss.HeatingType.Radiant Then
@@ -616,7 +616,7 @@ Public Class ReportFunctions
 
                 End If
 
-            Case Heatloss.FloorplanStructureType.Slab
+            Case Heatloss.FloorplanStructureType.Slab, Heatloss.FloorplanStructureType.SlabOnGrade
                 ' The CSA foundation loss model reads CSASlabFoundation; any other model reads
                 ' Slab.
                 If roomForSummary.Document.DesignSettings.FoundationLossModel = FoundationLossModel.CSA Then
@@ -629,7 +629,7 @@ Public Class ReportFunctions
                     SummaryCollection.Add(cSummary)
                 End If
 
-            Case Heatloss.FloorplanStructureType.BelowPartiallyEnclosedSpace
+            Case Heatloss.FloorplanStructureType.BelowPartiallyEnclosedSpace, Heatloss.FloorplanStructureType.Basement
                 ' Basement rows combine the floor load with the below-grade loss of every exterior
                 ' wall, and the per-unit value is recomputed from that sum instead of using
                 ' TotalFloorLoadUnit.
@@ -723,19 +723,19 @@ Public Class ReportFunctions
 
                 ' add floor to the component collection
                 Select Case r.StructureType
-                    Case Heatloss.FloorplanStructureType.AbovePartiallyEnclosedSpace
+                    Case Heatloss.FloorplanStructureType.AbovePartiallyEnclosedSpace, Heatloss.FloorplanStructureType.Floating
                         If r.HeatingType = Belderio.HeatLoss.HeatingType.Radiant Then
                             constrCollection.Add(r.RadiantPanel.RadiantPanel.PanelStructure)
                         Else
                             constrCollection.Add(r.FloorConstruction)
                         End If
-                    Case Heatloss.FloorplanStructureType.Slab
+                    Case Heatloss.FloorplanStructureType.Slab, Heatloss.FloorplanStructureType.SlabOnGrade
                         If document.DesignSettings.FoundationLossModel = FoundationLossModel.CSA Then
                             constrCollection.Add(New Belderio.HeatLoss.CSASlabConstructionAdapter(r.CSASlabFoundation))
                         Else
                             constrCollection.Add(New Belderio.HeatLoss.SlabConstructionAdapter(r.Slab))
                         End If
-                    Case Heatloss.FloorplanStructureType.BelowPartiallyEnclosedSpace
+                    Case Heatloss.FloorplanStructureType.BelowPartiallyEnclosedSpace, Heatloss.FloorplanStructureType.Basement
                         If document.DesignSettings.FoundationLossModel = FoundationLossModel.CSA Then
                             constrCollection.Add(New Belderio.HeatLoss.CSABasementConstructionAdapter(r.CSABasementFoundation))
                         Else
