@@ -341,6 +341,7 @@ Partial Public Class RadiantCalculations
 
         End If
 
+        RaiseEvent ProjectUpdated(Me, EventArgs.Empty)
 
     End Sub
 

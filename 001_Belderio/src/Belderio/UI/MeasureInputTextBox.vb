@@ -230,7 +230,8 @@ Namespace Belderio.UI
 
         Private Sub m_TextBox_KeyDown(sender As Object, e As KeyEventArgs) Handles m_TextBox.KeyDown
             If e.KeyCode = Keys.Enter Then
-                CommitEntry()
+                ' An entry taken with Enter is validated, as one taken by leaving the box is.
+                If CommitEntry() Then OnValidated(EventArgs.Empty)
                 e.Handled = True
                 e.SuppressKeyPress = True
             ElseIf e.KeyCode = Keys.Escape Then
