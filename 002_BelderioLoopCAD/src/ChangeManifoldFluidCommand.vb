@@ -129,6 +129,7 @@ Public Class ChangeManifoldFluidCommand
                         Else
                             'water temp entire collection was in the selection, so 
                             'change the fluid property of the base water temp.
+                            w.OpenForWrite()
                             w.FluidOverride = _Fluid
                         End If
 
@@ -166,6 +167,7 @@ Public Class ChangeManifoldFluidCommand
                 cmd.Execute()
             End If
 
+            manifold.WaterTemperatureSupply.OpenForWrite()
             manifold.WaterTemperatureSupply.FluidOverride = _Fluid
 
         Else

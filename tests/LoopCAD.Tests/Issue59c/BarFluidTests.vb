@@ -13,7 +13,7 @@ Namespace Issue59c
         ''' Two rooms on a manifold, worked out, the manifold clicked in System Design: another fluid
         ''' picked in the bar's Fluid Type (its box is a drop-down list, whose text a pick leaves
         ''' unchanged) and taken with Enter is one undo step, Manifold Properties, and the manifold's
-        ''' flow follows it.
+        ''' flow follows it; Edit > Undo brings back the old fluid and flow, Redo the new ones.
         ''' </summary>
         <Fact>
         Public Sub A_fluid_picked_in_the_properties_bar_applies()
@@ -33,7 +33,14 @@ Namespace Issue59c
                     GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {New KeyEventArgs(Keys.Enter)})
                     Assert.Equal("Manifold Properties", doc.UndoManager.UndoName)
                     Assert.True(glycol.IsEqualTo(manifold.Fluid))
-                    Assert.NotEqual(flow, manifold.FlowRate)
+                    Dim glycolFlow = manifold.FlowRate
+                    Assert.NotEqual(flow, glycolFlow)
+                    Assert.True(form.Undo())
+                    Assert.False(glycol.IsEqualTo(manifold.Fluid))
+                    Assert.Equal(flow, manifold.FlowRate)
+                    Assert.True(form.Redo())
+                    Assert.True(glycol.IsEqualTo(manifold.Fluid))
+                    Assert.Equal(glycolFlow, manifold.FlowRate)
                 End Sub)
         End Sub
 
