@@ -44,7 +44,8 @@ Namespace Issue59b
 
         ''' <summary>
         ''' "abc" typed in the box and Enter: refused, the temperature kept; 100 and Enter: the
-        ''' supply, the slider and the header go to 100 °F, as a slider move takes them.
+        ''' supply, the slider and the header go to 100 °F, as a slider move takes them; then 112
+        ''' and Tab in the same box: 112 °F.
         ''' </summary>
         <Fact>
         Public Sub A_temperature_typed_in_the_box_and_entered_applies()
@@ -52,6 +53,7 @@ Namespace Issue59b
                 Sub(node, header)
                     Dim before = node.WaterTemp.Heating_Temperature
                     Dim box = node.WaterTempInputBox.Controls.OfType(Of TextBox)().Single()
+                    box.Focus()
                     For Each typed In {"abc", "100"}
                         box.Text = typed
                         GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {Message.Create(box.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)})
@@ -60,6 +62,10 @@ Namespace Issue59b
                     Assert.Equal(100.0, node.WaterTemp.Heating_Temperature.ConvertTo(UnitTemperature.Fahernheit), 6)
                     Assert.Equal(100, node.WaterTempSlider.Value)
                     Assert.Equal(node.WaterTemp.Name & " 100", header.Text)
+                    ' 112 and Tab in the box that kept the focus: applies as well.
+                    box.Text = "112"
+                    box.PreProcessMessage(Message.Create(box.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero))
+                    Assert.Equal(node.WaterTemp.Name & " 112", header.Text)
                 End Sub)
         End Sub
 

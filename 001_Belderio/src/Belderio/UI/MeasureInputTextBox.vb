@@ -244,6 +244,13 @@ Namespace Belderio.UI
             UpdateWatermark()
         End Sub
 
+        Private Sub m_TextBox_LostFocus(sender As Object, e As EventArgs) Handles m_TextBox.LostFocus
+            ' Mono moves the focus without Leave where a container lost track of its active control
+            ' (one that hosted the box again while it kept the focus): the entry is then taken and
+            ' validated here, as Enter does; after a Leave the text is the value's already.
+            If m_TextBox.Text <> ValueText AndAlso CommitEntry() Then OnValidated(EventArgs.Empty)
+        End Sub
+
         Private Sub m_TextBox_Enter(sender As Object, e As EventArgs) Handles m_TextBox.Enter
             m_Watermark.Visible = False
         End Sub
