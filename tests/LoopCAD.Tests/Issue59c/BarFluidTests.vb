@@ -12,8 +12,9 @@ Namespace Issue59c
         ''' <summary>
         ''' Two rooms on a manifold, worked out, the manifold clicked in System Design: another fluid
         ''' picked in the bar's Fluid Type (its box is a drop-down list, whose text a pick leaves
-        ''' unchanged) and taken with Enter is one undo step, Manifold Properties, and the manifold's
-        ''' flow follows it; Edit > Undo brings back the old fluid and flow, Redo the new ones.
+        ''' unchanged) and taken by leaving the box for Height Above Floor is one undo step, Manifold
+        ''' Properties, the box clicked still standing under the click, and the manifold's flow
+        ''' follows it; Edit > Undo brings back the old fluid and flow, Redo the new ones.
         ''' </summary>
         <Fact>
         Public Sub A_fluid_picked_in_the_properties_bar_applies()
@@ -27,10 +28,13 @@ Namespace Issue59c
                     Click(designStep, 245, -5)
                     Assert.Same(manifold, Assert.Single(App.AW.SelectedEntities))
                     Dim flow = manifold.FlowRate
-                    Dim box = BarControl(Of ManifoldQuickDesignControl)(designStep).FluidTypeComboBox
+                    Dim bar = BarControl(Of ManifoldQuickDesignControl)(designStep)
+                    Dim box = bar.FluidTypeComboBox
                     Dim glycol = box.Items.Cast(Of Belderio.Radiant.Fluid)().First(Function(f) Not f.IsEqualTo(manifold.Fluid))
                     box.SelectedItem = glycol
-                    GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+                    ' The focus leaving the box for the one clicked validates it, within that box's click.
+                    GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
+                    Assert.False(bar.HeightInputTextBox.IsDisposed)
                     Assert.Equal("Manifold Properties", doc.UndoManager.UndoName)
                     Assert.True(glycol.IsEqualTo(manifold.Fluid))
                     Dim glycolFlow = manifold.FlowRate

@@ -159,7 +159,17 @@ Namespace Belderio.CAD.Application
 
         ' The Properties bar shows the property control of the one entity selected, under the
         ' control's title; it hides for no selection, several, or an entity with no such control.
+        ' Under the bar's own commit its new control waits until the input is handled (a click into
+        ' another box of the bar): Workspace_DocumentTransactionComplete brings it.
         Private Sub Controller_SelectionFollowed(ByVal sender As Object, ByVal e As EventArgs)
+            If m_CommittingBar Then Exit Sub
+            ' The box of the bar the focus went to (a click or Tab took the entry) has it in the new control too.
+            Dim focusPath As New List(Of Integer)
+            Dim inFocus As Control = Me.PropertiesDockContainer
+            Do While inFocus IsNot Nothing AndAlso Not inFocus.Focused AndAlso inFocus.ContainsFocus
+                inFocus = inFocus.Controls.Cast(Of Control)().FirstOrDefault(Function(c) c.ContainsFocus)
+                If inFocus IsNot Nothing Then focusPath.Add(inFocus.Parent.Controls.IndexOf(inFocus))
+            Loop
             For Each old In Me.PropertiesDockContainer.Controls.Cast(Of Control)().ToList()
                 old.Dispose()
             Next
@@ -182,6 +192,11 @@ Namespace Belderio.CAD.Application
                 m_BarControl = shown
                 m_BarEntities = New EntityCollection From {CType(selection(0), CADEntity)}
                 WatchBarEdits(control)
+                inFocus = Me.PropertiesDockContainer
+                For Each index In focusPath
+                    If index < inFocus.Controls.Count Then inFocus = inFocus.Controls(index)
+                Next
+                If focusPath.Count > 0 Then inFocus.Focus()
             End If
             Me.PropertiesBar.Visible = control IsNot Nothing
             ' Its dock site, beside the 3D view's, shows with either.
