@@ -11,10 +11,11 @@ Namespace Issue59c
 
         ''' <summary>
         ''' Two rooms on a manifold, worked out, the manifold clicked in System Design: another fluid
-        ''' picked in the bar's Fluid Type (its box is a drop-down list, whose text a pick leaves
-        ''' unchanged) and taken by leaving the box for Height Above Floor is one undo step, Manifold
-        ''' Properties, the box clicked still standing under the click, and the manifold's flow
-        ''' follows it; Edit > Undo brings back the old fluid and flow, Redo the new ones.
+        ''' picked with the mouse in the bar's Fluid Type (its box is a drop-down list, whose text a
+        ''' pick leaves unchanged, and which Mono may make active without the focus, so that no Enter
+        ''' or leaving follows) is one undo step at once, Manifold Properties, the bar's boxes still
+        ''' standing while the list closes, and the manifold's flow follows it; Edit > Undo brings
+        ''' back the old fluid and flow, Redo the new ones.
         ''' </summary>
         <Fact>
         Public Sub A_fluid_picked_in_the_properties_bar_applies()
@@ -32,8 +33,8 @@ Namespace Issue59c
                     Dim box = bar.FluidTypeComboBox
                     Dim glycol = box.Items.Cast(Of Belderio.Radiant.Fluid)().First(Function(f) Not f.IsEqualTo(manifold.Fluid))
                     box.SelectedItem = glycol
-                    ' The focus leaving the box for the one clicked validates it, within that box's click.
-                    GetType(Control).GetMethod("OnValidated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
+                    ' Mono's drop-down list sets the item clicked, then raises the pick committed, then closes.
+                    GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
                     Assert.False(bar.HeightInputTextBox.IsDisposed)
                     Assert.Equal("Manifold Properties", doc.UndoManager.UndoName)
                     Assert.True(glycol.IsEqualTo(manifold.Fluid))

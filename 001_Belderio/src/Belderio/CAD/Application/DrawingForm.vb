@@ -232,8 +232,11 @@ Namespace Belderio.CAD.Application
                     Continue For
                 End If
                 If TypeOf c Is TextBoxBase OrElse TypeOf c Is ComboBox Then AddHandler c.TextChanged, AddressOf BarValue_Changed
-                ' A pick in a drop-down list leaves its text as it was under Mono: the pick is the edit.
+                ' A pick in a drop-down list leaves its text as it was under Mono: the pick is the edit,
+                ' and one picked with the mouse is the entry taken (a box made active by Mono without
+                ' the focus gets no Enter or leaving).
                 If TypeOf c Is ComboBox Then AddHandler DirectCast(c, ComboBox).SelectedIndexChanged, AddressOf BarValue_Changed
+                If TypeOf c Is ComboBox Then AddHandler DirectCast(c, ComboBox).SelectionChangeCommitted, AddressOf BarEntry_Taken
                 If TypeOf c Is CheckBox Then AddHandler DirectCast(c, CheckBox).CheckedChanged, AddressOf BarValue_Changed
                 If TypeOf c Is RadioButton Then AddHandler DirectCast(c, RadioButton).CheckedChanged, AddressOf BarValue_Changed
                 If TypeOf c Is NumericUpDown Then AddHandler DirectCast(c, NumericUpDown).ValueChanged, AddressOf BarValue_Changed
