@@ -216,7 +216,6 @@ Namespace Belderio.CAD.Application
         ' as it follows a committed change, unless the project's automatic calculations are off; the
         ' selection's editor and the Properties bar show the entities as they now are.
         Private Sub AfterDocumentChange()
-            App.AW.CurrentDocument.RadiantHeatingSystem.InvalidateCircuitSegments()
             If Not App.AW.CurrentDocument.DesignSettings.DisableAutoCalcs Then App.AW.UpdateDocumentDesign()
             CurrentDrawingViewport?.Controller.FollowSelection(True)
             If m_CurrentView IsNot Nothing Then m_CurrentView.RefreshView()

@@ -755,6 +755,8 @@ Namespace Belderio.CAD.Document
         Public Function Undo() As Boolean
             If Not m_UndoManager.Undo() Then Return False
             m_IsDirty = True
+            ' The entities brought back are split into rooms again, as after the edit (CADDrawing.Update).
+            RadiantHeatingSystem.InvalidateCircuitSegments()
             Return True
         End Function
 
@@ -762,6 +764,8 @@ Namespace Belderio.CAD.Document
         Public Function Redo() As Boolean
             If Not m_UndoManager.Redo() Then Return False
             m_IsDirty = True
+            ' The entities brought back are split into rooms again, as after the edit (CADDrawing.Update).
+            RadiantHeatingSystem.InvalidateCircuitSegments()
             Return True
         End Function
 
