@@ -303,7 +303,8 @@ Partial Public Class WaterTempPalette
             ' Invoke is synchronous. Any failure, including the handle being destroyed after the
             ' check, is swallowed so the calculation that raised ProjectUpdated is not
             ' interrupted.
-            If Me.IsHandleCreated Then Invoke(dr)
+            ' A hidden palette is skipped, as ShowStep rebuilds the tree when it shows it again.
+            If Me.IsHandleCreated AndAlso Visible Then Invoke(dr)
         Catch
 
         End Try

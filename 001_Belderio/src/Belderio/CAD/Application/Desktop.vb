@@ -457,10 +457,14 @@ Namespace Belderio.CAD.Application
 
         ''' <summary>
         ''' Shows control in the properties side bar (left of the view, below the palettes),
-        ''' replacing what it showed; Nothing empties and hides the side bar.
+        ''' replacing what it showed, which is hidden (its owner shows it again); Nothing empties
+        ''' and hides the side bar.
         ''' </summary>
         Public Sub ShowPropertiesSideBar(ByVal control As Control)
-            If m_PropertiesSideBar IsNot Nothing Then Me.DockSite1.Controls.Remove(m_PropertiesSideBar)
+            If m_PropertiesSideBar IsNot Nothing Then
+                If m_PropertiesSideBar IsNot control Then m_PropertiesSideBar.Visible = False
+                Me.DockSite1.Controls.Remove(m_PropertiesSideBar)
+            End If
             m_PropertiesSideBar = control
             If control IsNot Nothing Then
                 ' Its own width, before the side area's docking sets it.
