@@ -221,7 +221,7 @@ Namespace Belderio.CAD.Application
         End Sub
 
         ' A value typed or picked in the bar's control is committed as the Properties dialog's OK
-        ' commits it, once the entry is taken (Enter, or leaving the box): one undo step named by the
+        ' commits it, once the entry is taken (Enter, leaving the box, or a mouse pick in a list): one undo step named by the
         ' control's title. Property grids commit their own edits.
         Private Sub WatchBarEdits(ByVal parent As Control)
             For Each c As Control In parent.Controls
