@@ -7,11 +7,12 @@ Namespace HeatLoss
     ''' <summary>A room's Manual J heating and cooling loads computed from inputs whose answer is worked by hand.</summary>
     Public Class ManualJLoadTests
 
-        ''' <summary>0 °F / 95 °F outside, 70 °F / 75 °F inside: HTD 70, CTD 20. Sea level, average tightness, one storey.</summary>
+        ''' <summary>0 °F / 95 °F (75 °F wet bulb) outside, 70 °F / 75 °F at 50 % inside: HTD 70, CTD 20, about 33.6 grains. Sea level, average tightness, one storey.</summary>
         Private Shared Function House() As JBuilding
-            Dim b As New JBuilding With {.NumOccupants = 2, .CoolingGrainsDifference_Summer = 30}
+            Dim b As New JBuilding With {.NumOccupants = 2}
             b.LocationData.HeatingDryBulb = 0.0 * UnitTemperature.Fahernheit
             b.LocationData.CoolingDryBulb = 95.0 * UnitTemperature.Fahernheit
+            b.LocationData.WebBulb = 75.0 * UnitTemperature.Fahernheit
             b.LocationData.Elevation = 0.0 * UnitLength.Feet
             Return b
         End Function
@@ -64,13 +65,14 @@ Namespace HeatLoss
             Assert.Equal(3548.52, Btuh(w.TotalSensibleLoad), 0)
 
             ' Summer: conduction at CTD 20 plus 15 × 0.4 × 109 of sun on the south glass, 10 CFM of
-            ' air (1.1 × 10 × 20 sensible, 0.68 × 10 × 30 latent) and two people.
+            ' air (1.1 × 10 × 20 sensible, 0.68 × 10 × grains latent) and two people.
+            Dim g = b.CoolingGrainsDifference_Summer
             Assert.Equal(804.0, Btuh(r.Windows(0).Load.Summer.HeatGain), 3)
             Assert.Equal(190.77 + 804 + 84 + 157.89 + 220 + 460, Btuh(s.HeatGain), 0)
-            Assert.Equal(204.0 + 400.0, Btuh(s.TotalLatentLoad), 3)
-            Assert.Equal(204.0, Btuh(s.Infiltration_Latent), 3)
+            Assert.Equal(6.8 * g + 400.0, Btuh(s.TotalLatentLoad), 3)
+            Assert.Equal(6.8 * g, Btuh(s.Infiltration_Latent), 3)
             Assert.Equal(400.0, Btuh(s.Internal_Latent), 3)
-            Assert.Equal((1916.66 + 604) / 12000, s.TotalTons, 3)
+            Assert.Equal((1916.66 + 6.8 * g + 400) / 12000, s.TotalTons, 3)
 
             ' The house load is its one room's.
             Assert.Equal(Btuh(w.TotalSensibleLoad), Btuh(b.ZoneLoad().Winter.TotalSensibleLoad), 6)
@@ -150,12 +152,13 @@ Namespace HeatLoss
 
             ' 0.01 × 300 ft² + 7.5 × 2 occupants = 18 CFM.
             Assert.Equal(18.0, b.HeatingSystem.Ventilation.Rate.ConvertTo(UnitVolumetricFlowRate.CFM), 6)
-            ' Heating: 1.1 × 18 × 70 × (1 - 0.7); summer exhaust only: 1.1 × 18 × 20 sensible, 0.68 × 18 × 30 latent.
+            ' Heating: 1.1 × 18 × 70 × (1 - 0.7); summer exhaust only: 1.1 × 18 × 20 sensible, 0.68 × 18 × grains latent.
+            Dim g = b.CoolingGrainsDifference_Summer
             Assert.Equal(415.8, Btuh(b.HeatingSystem.Ventilation.Load.Sensible), 3)
             Assert.Equal(415.8, Btuh(r.ZoneLoad.Winter.Ventilation_Sensible), 3)
             Assert.Equal(396.0, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Sensible), 3)
-            Assert.Equal(367.2, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Latent), 3)
-            Assert.Equal(204.0 + 400.0 + 367.2, Btuh(r.ZoneLoad.Summer.TotalLatentLoad), 3)
+            Assert.Equal(12.24 * g, Btuh(b.CoolingSystem.Ventilation.LoadSummer.Latent), 3)
+            Assert.Equal(6.8 * g + 400.0 + 12.24 * g, Btuh(r.ZoneLoad.Summer.TotalLatentLoad), 3)
 
             ' A code asking 0.5 ACH of the 2400 ft³ (20 CFM) raises the default rate.
             b.CodeFreshAirRequirements.AirChanges = 0.5 * UnitRate.PerHour
@@ -208,8 +211,8 @@ Namespace HeatLoss
             Assert.Equal(2040.0, Btuh(b.InternalLoadsBlock.TotalSensible), 6)
             Assert.Equal(1530.0, Btuh(big.ZoneLoad.Summer.Internal), 6)
             Assert.Equal(510.0, Btuh(small.ZoneLoad.Summer.Internal), 6)
-            ' The small room has no envelope: its latent is its share of the block plus its air leakage (0.68 × 3.33 CFM × 30 gr).
-            Assert.Equal(155.0 + 0.68 * (0.25 * 800 / 60) * 30, Btuh(small.ZoneLoad.Summer.TotalLatentLoad), 3)
+            ' The small room has no envelope: its latent is its share of the block plus its air leakage (0.68 × 3.33 CFM × grains).
+            Assert.Equal(155.0 + 0.68 * (0.25 * 800 / 60) * b.CoolingGrainsDifference_Summer, Btuh(small.ZoneLoad.Summer.TotalLatentLoad), 3)
         End Sub
         <Fact>
         Public Sub ClearSkySunAndExposureDiversity()
@@ -324,15 +327,15 @@ Namespace HeatLoss
             Dim c = Worksheets.Worksheets.WorksheetC(b, season)
             Assert.Contains("<td class='right'>525</td><td class='right'>53.60</td><td class='right'>804</td>", c)
             Assert.DoesNotContain("Window N:", c)
-            ' Worksheet F: 204 Btu/h of infiltration and 400 of people make 604 latent.
+            ' Worksheet F: 228 Btu/h of infiltration (6.8 CFM·gr × 33.6 grains) and 400 of people make 628 latent.
             Dim f = Worksheets.Worksheets.WorksheetF(b, season)
-            Assert.Contains("<td>Total latent</td><td class='right'>604</td>", f)
+            Assert.Contains("<td>Total latent</td><td class='right'>628</td>", f)
             ' Worksheet E: 0.49 ACH winter (19.6 CFM, 1,509 Btu/h) and 10 CFM summer.
             Assert.Contains("<td>Heating</td><td class='right'>0.49</td><td class='right'>20</td><td class='right'>1,509</td>", Worksheets.Worksheets.WorksheetERev2(b, season))
-            ' Room loads and equipment: 3,549 Btu/h heating; 1,917 sensible + 604 latent = 0.21 ton.
-            Assert.Contains("<td class='right'>3,549</td><td class='right'>1,917</td><td class='right'>604</td>", Worksheets.Worksheets.RoomLoad(b, season))
+            ' Room loads and equipment: 3,549 Btu/h heating; 1,917 sensible + 628 latent = 0.21 ton.
+            Assert.Contains("<td class='right'>3,549</td><td class='right'>1,917</td><td class='right'>628</td>", Worksheets.Worksheets.RoomLoad(b, season))
             Dim e = Worksheets.Worksheets.EquipmentSelectionData(b, season)
-            Assert.Contains("<td>Total cooling load</td><td class='right'>2,521</td>", e)
+            Assert.Contains("<td>Total cooling load</td><td class='right'>2,545</td>", e)
             Assert.Contains("<td>Cooling (tons)</td><td class='right'>0.21</td>", e)
             ' One room holds all of the loads: 3,549 / 300 = 11.8 Btu/h·ft² and 100 %; its four constructions make the legend.
             Assert.Contains("<td class='right'>3,549</td><td class='right'>11.8</td><td class='right'>100.0</td>", Worksheets.MJComparativeAnalysis.BuildText(b, b.AllRooms, season))

@@ -1401,8 +1401,6 @@ Namespace Belderio.HeatLoss.ManualJ
         Private m_CoolingDesignTemp As Measure(Of UnitTemperature) = 75.0 * UnitTemperature.Fahernheit
         Private m_HeatingHumidity_Per As Double
         Private m_CoolingHumidity_Per As Double = 50
-        Private m_HeatingGrainsDifference_Winter As Double
-        Private m_CoolingGrainsDifference_Summer As Double
         Private m_NumOccupants As Integer
         Private m_AutoRotationForMaxSolarGain As Boolean
         Private m_Floorplans As JFloorplanCollection = New JFloorplanCollection
@@ -1511,24 +1509,18 @@ Namespace Belderio.HeatLoss.ManualJ
             End Set
         End Property
 
-        ''' <summary>Moisture added to winter outdoor air to reach the indoor humidity, grains per pound; 0 with no humidification.</summary>
-        Public Property HeatingGrainsDifference_Winter As Double
+        ''' <summary>Moisture added to winter outdoor air to reach the indoor humidity (the location's, at the indoor heating temperature and humidity), grains per pound; 0 with no humidification.</summary>
+        Public ReadOnly Property HeatingGrainsDifference_Winter As Double
             Get
-                Return m_HeatingGrainsDifference_Winter
+                Return If(m_HeatingSystem.IncludeHumidification, m_LocationData.GrainsDifference_Winter(m_HeatingDesignTemp, m_HeatingHumidity_Per), 0)
             End Get
-            Set(value As Double)
-                m_HeatingGrainsDifference_Winter = value
-            End Set
         End Property
 
-        ''' <summary>Moisture removed from summer outdoor air to reach the indoor humidity, grains per pound.</summary>
-        Public Property CoolingGrainsDifference_Summer As Double
+        ''' <summary>Moisture removed from summer outdoor air to reach the indoor humidity (the location's, at the indoor cooling temperature and humidity), grains per pound.</summary>
+        Public ReadOnly Property CoolingGrainsDifference_Summer As Double
             Get
-                Return m_CoolingGrainsDifference_Summer
+                Return m_LocationData.GrainsDifference_Summer(m_CoolingDesignTemp, m_CoolingHumidity_Per)
             End Get
-            Set(value As Double)
-                m_CoolingGrainsDifference_Summer = value
-            End Set
         End Property
 
         ''' <summary>Occupants; shared between cooled rooms by floor area where rooms give none.</summary>
