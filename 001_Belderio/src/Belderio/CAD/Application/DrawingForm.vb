@@ -148,6 +148,38 @@ Namespace Belderio.CAD.Application
             Me.CADTool.SetBounds(0, 0, Math.Max(0, Me.VScrollBar1.Left), Math.Max(0, Me.FloorplanTabStrip.Top))
         End Sub
 
+        ' The scroll bars run, in pixels of the drawing control, over the drawing's extents (as Zoom
+        ' Extents takes them) and the view, their thumbs being the view and an arrow a tenth of it (the
+        ' bars' default 10 to 1): each paint sets them, and a scroll pans the view as a middle button
+        ' drag does (the vertical bar downwards, the drawing's y up).
+        Private Sub CADTool_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles CADTool.Paint
+            Dim corner = Me.CADTool.ScreenToWorld(0, 0)
+            Dim far = Me.CADTool.ScreenToWorld(Me.CADTool.ClientSize.Width, Me.CADTool.ClientSize.Height)
+            Dim extents = RectangleF.FromLTRB(corner.X, far.Y, far.X, corner.Y)
+            For Each drawn In {Me.CADTool.Entities.BoundingRectangle, Me.CADTool.BackgroundExtents()}
+                If Not drawn.IsEmpty Then extents = RectangleF.Union(extents, drawn)
+            Next
+            Dim z = Me.CADTool.Zoom
+            SetScrollBar(Me.HScrollBar1, extents.Left * z, extents.Right * z, corner.X * z, Me.CADTool.ClientSize.Width)
+            SetScrollBar(Me.VScrollBar1, -extents.Bottom * z, -extents.Top * z, -corner.Y * z, Me.CADTool.ClientSize.Height)
+        End Sub
+
+        Private Shared Sub SetScrollBar(ByVal bar As ScrollBar, ByVal first As Double, ByVal last As Double, ByVal view As Double, ByVal length As Integer)
+            bar.Minimum = CInt(Math.Floor(first))
+            bar.Maximum = CInt(Math.Ceiling(last))
+            bar.LargeChange = Math.Max(1, length)
+            bar.SmallChange = Math.Max(1, length \ 10)
+            bar.Value = CInt(Math.Round(view))
+        End Sub
+
+        Private Sub HScrollBar1_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles HScrollBar1.Scroll
+            Me.CADTool.Pan(Me.CADTool.ScreenToWorld(0, 0).X * Me.CADTool.Zoom - e.NewValue, 0)
+        End Sub
+
+        Private Sub VScrollBar1_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles VScrollBar1.Scroll
+            Me.CADTool.Pan(0, -Me.CADTool.ScreenToWorld(0, 0).Y * Me.CADTool.Zoom - e.NewValue)
+        End Sub
+
         Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
             m_Controller.Pulse()
         End Sub
