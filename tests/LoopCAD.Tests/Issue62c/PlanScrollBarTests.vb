@@ -30,8 +30,8 @@ Namespace Issue62c
                         GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bar, {New ScrollEventArgs(ScrollEventType.ThumbTrack, If(toEnd, bar.Maximum - bar.LargeChange + 1, bar.Minimum))})
                     Next
                     Dim zoom = view.Zoom
-                    Assert.InRange(view.ScreenToWorld(view.ClientSize.Width, 0).X, 400, 400 + 2 / zoom)
-                    Assert.InRange(view.ScreenToWorld(0, 0).Y, 120, 120 + 2 / zoom)
+                    Assert.InRange(view.ScreenToWorld(view.ClientSize.Width, 0).X, 400 - 1 / zoom, 400 + 1 / zoom)
+                    Assert.InRange(view.ScreenToWorld(0, 0).Y, 120 - 1 / zoom, 120 + 1 / zoom)
                 End Sub)
         End Sub
 

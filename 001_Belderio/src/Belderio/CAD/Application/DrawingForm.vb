@@ -165,11 +165,12 @@ Namespace Belderio.CAD.Application
         End Sub
 
         Private Shared Sub SetScrollBar(ByVal bar As ScrollBar, ByVal first As Double, ByVal last As Double, ByVal view As Double, ByVal length As Integer)
-            bar.Minimum = CInt(Math.Floor(first))
-            bar.Maximum = CInt(Math.Ceiling(last))
-            bar.LargeChange = Math.Max(1, length)
-            bar.SmallChange = Math.Max(1, length \ 10)
-            bar.Value = CInt(Math.Round(view))
+            Dim at = CInt(Math.Round(view)), page = Math.Max(1, length)
+            bar.Minimum = at - CInt(Math.Round(view - first))
+            bar.Maximum = at + Math.Max(page, CInt(Math.Round(last - view))) - 1
+            bar.LargeChange = page
+            bar.SmallChange = Math.Max(1, page \ 10)
+            bar.Value = at
         End Sub
 
         Private Sub HScrollBar1_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles HScrollBar1.Scroll
