@@ -53,6 +53,9 @@ Public Class BuildingDataRoomView
         End Get
         Set(ByVal Value As String)
             Room.Name = Value
+            ' The design is brought up to date as after the other edits here, so that the Manual
+            ' J building the reports list rooms from takes the new name.
+            App.AW.UpdateDocumentDesign()
         End Set
     End Property
     Public ReadOnly Property Heating As String Implements IBuildingDataObjectView.Heating

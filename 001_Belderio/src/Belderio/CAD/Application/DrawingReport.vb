@@ -253,6 +253,14 @@ Namespace Belderio.CAD.Application
             DrawingPicture.Image = Nothing
             TitleBlockReport.Report = Nothing
             If drawing Is Nothing Then Exit Sub
+            ' The entities are labelled as the drawing view labels them before it draws, so that
+            ' names and loads changed since in another view (Building Data) are printed.
+            Dim drawingView = TryCast(App.AW.MainForm?.LastDrawingView, DrawingViewBase)
+            If drawingView IsNot Nothing Then
+                For Each entity As CADEntity In drawing.Entities
+                    drawingView.PreRenderEntity(entity)
+                Next
+            End If
             DrawingPicture.Image = RenderView(m_Current, DrawingRenderList.Build(drawing, ActiveRenderViews()), DrawingPicture.Size)
             If m_Options.TitleBlock Then
                 Dim args As New CreateTitleBlockEventAgs(drawing)
