@@ -58,6 +58,7 @@ Namespace Dialogs.RadiantPanelCalculator
         ''' <summary>Sets up fresh inputs (cooling offered when the add-on has radiant cooling) and clears the results.</summary>
         Public Overridable Sub Init()
             m_Inputs = New RadiantPanelCalculatorInputView(LoopCADAddOnBase.Instance.IsRadiantCoolingAvailable)
+            AddHandler m_Inputs.PropertyChanged, AddressOf m_Inputs_PropertyChanged
             m_Outputs.ClearValues()
             TypeDescriptor.AddProvider(New MeasureTextProvider(m_Inputs), m_Inputs)
             TypeDescriptor.AddProvider(New MeasureTextProvider(m_Outputs), m_Outputs)
@@ -86,6 +87,15 @@ Namespace Dialogs.RadiantPanelCalculator
 
         Private Sub m_CalculateButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles m_CalculateButton.Click
             Calculate()
+        End Sub
+
+        ' An input set can change others (Area, Spacing and NumberCircuits give CircuitLength, TotalFlow
+        ' gives CircuitFlow): all values are drawn again, so the grid shows the inputs Calculate takes.
+        ' Mono invalidates only a control's own children; the rows are drawn one level further in.
+        Private Sub m_Inputs_PropertyChanged(ByVal sender As Object, ByVal e As PropertyChangedEventArgs)
+            For Each part As Control In m_InputGrid.Controls
+                part.Invalidate(True)
+            Next
         End Sub
 
 #Region "Measures as text"
