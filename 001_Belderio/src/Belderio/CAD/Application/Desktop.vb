@@ -134,6 +134,7 @@ Namespace Belderio.CAD.Application
         Private m_PropertiesSideBarWidth As Integer
         Private m_PropertiesSideBarHeight As Integer
         Private m_PaletteHost As TabControl
+        Private ReadOnly m_PaletteWidths As New Dictionary(Of IToolPalette, Integer)
 #End Region
 
 #Region "Construction"
@@ -318,6 +319,8 @@ Namespace Belderio.CAD.Application
             If palettes IsNot Nothing Then
                 For Each palette As IToolPalette In palettes
                     Dim page As New TabPage(palette.Title) With {.Tag = palette}
+                    ' Its own width, before the side area's docking sets it (a palette gives its current width).
+                    If Not m_PaletteWidths.ContainsKey(palette) Then m_PaletteWidths(palette) = palette.DefaultWidth
                     If palette.Control IsNot Nothing Then
                         palette.Control.Dock = DockStyle.Fill
                         page.Controls.Add(palette.Control)
@@ -483,7 +486,7 @@ Namespace Belderio.CAD.Application
         Private Sub LayOutSideArea()
             Dim hasPalettes = m_PaletteHost IsNot Nothing AndAlso m_PaletteHost.Visible
             Dim width As Integer = 0
-            If hasPalettes Then width = m_PaletteHost.TabPages.Cast(Of TabPage)().Max(Function(p) CType(p.Tag, IToolPalette).DefaultWidth) + 8
+            If hasPalettes Then width = m_PaletteHost.TabPages.Cast(Of TabPage)().Max(Function(p) m_PaletteWidths(CType(p.Tag, IToolPalette))) + 8
             If m_PropertiesSideBar IsNot Nothing Then
                 m_PropertiesSideBar.Dock = If(hasPalettes, DockStyle.Bottom, DockStyle.Fill)
                 ' Below palettes it takes at most half the area's height, so the palettes stay usable.
