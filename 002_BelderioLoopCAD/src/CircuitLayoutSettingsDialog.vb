@@ -9,7 +9,7 @@ Public Class CircuitLayoutSettingsDialog
 
 #Region "Fields"
     Private m_NewSettings As CircuitLayoutSettings
-    Private ReadOnly m_Grid As New PropertyGrid
+    Private ReadOnly m_Grid As New PropertyGrid With {.Font = TwoTabPropertyControl.GridFont}
     Private ReadOnly m_OkButton As New Button
     Private ReadOnly m_CancelButton As New Button
 #End Region
@@ -51,7 +51,8 @@ Public Class CircuitLayoutSettingsDialog
         m_NewSettings = If(settings IsNot Nothing, settings.Clone(), New CircuitLayoutSettings)
         Dim named = TryCast(area, CADObjectBase)
         If named IsNot Nothing AndAlso Not String.IsNullOrEmpty(named.Name) Then Me.Text = "Circuit Settings - " & named.Name
-        m_Grid.SelectedObject = m_NewSettings
+        ' Lengths are shown and typed in the program's units, as in the radiant calculator.
+        m_Grid.SelectedObject = Dialogs.RadiantPanelCalculator.MeasureTextProvider.ShowAsText(m_NewSettings)
         Return MyBase.ShowDialog(owner)
     End Function
 

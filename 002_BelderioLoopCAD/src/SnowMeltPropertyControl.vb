@@ -3,7 +3,7 @@ Imports Belderio.CAD.Document.DrawingEntities
 
 ''' <summary>
 ''' Property control of snow melt areas on two tabs: the area's properties and, on
-''' CircuitSettingsTabPage, its radiant panel and circuit settings.
+''' CircuitSettingsTabPage, its radiant panel and circuit settings (in the program's units).
 ''' </summary>
 Public Class SnowMeltPropertyControl
     Inherits TwoTabPropertyControl
@@ -31,7 +31,7 @@ Public Class SnowMeltPropertyControl
     End Function
 
     Protected Overrides Function SecondObjects(ByVal entities As EntityCollection) As Object()
-        Return entities.OfType(Of SnowMeltArea)().Where(Function(a) a.FloorHeatingPanel IsNot Nothing).Select(Function(a) CObj(a.FloorHeatingPanel)).ToArray()
+        Return entities.OfType(Of SnowMeltArea)().Where(Function(a) a.FloorHeatingPanel IsNot Nothing).Select(Function(a) Dialogs.RadiantPanelCalculator.MeasureTextProvider.ShowAsText(New PropertyViews.SnowMeltPanelPropertyView(a))).ToArray()
     End Function
 
 End Class

@@ -21,6 +21,7 @@ Namespace Belderio.CAD.Document
 
 #Region "Properties"
         ''' <summary>The identity of this object; it stays the same through save and open.</summary>
+        <ComponentModel.Browsable(False)>
         Public Property ID As Guid
             Get
                 Return m_ID

@@ -41,6 +41,7 @@ Namespace Belderio.CAD.Document
 #End Region
 
         ''' <summary>Layout settings belong to an area, not to a document directly.</summary>
+        <ComponentModel.Browsable(False)>
         Public Overrides ReadOnly Property Document As CADDocument
             Get
                 Return Nothing
