@@ -8,7 +8,8 @@ Friend Module MeasureTextTemplates
 
     ''' <summary>
     ''' The template (a MeasureTemplate or MeasureInputTemplate of the kind) for a measure of
-    ''' measureType named name, spacings in the short length unit; Nothing for a kind without one.
+    ''' measureType named name, spacings, offsets and bands in the short length unit; Nothing for a kind
+    ''' without one.
     ''' </summary>
     Friend Function TemplateFor(ByVal measureType As Type, ByVal name As String) As Object
         Dim templates = CAD.Application.App.AW.MeasureDisplayTemplates
@@ -17,7 +18,7 @@ Friend Module MeasureTextTemplates
             Case GetType(Measure(Of UnitArea)) : Return templates.AreaTemplate
             Case GetType(Measure(Of UnitTemperature)) : Return templates.TemperatureTemplate
             Case GetType(Measure(Of UnitTemperatureDiff)) : Return templates.TemperatureDiffTemplate
-            Case GetType(Measure(Of UnitLength)) : Return If(name.Contains("Spacing"), templates.ShortLengthTemplate, templates.LongLengthTemplate)
+            Case GetType(Measure(Of UnitLength)) : Return If(name.Contains("Spacing") OrElse name.Contains("Offset") OrElse name.Contains("Band"), templates.ShortLengthTemplate, templates.LongLengthTemplate)
             Case GetType(Measure(Of UnitPower)) : Return templates.HeatlossTemplate
             Case GetType(Measure(Of UnitPowerFlux)) : Return templates.UnitHeatLossTemplate
             Case GetType(Measure(Of UnitPressure)) : Return templates.PressureTemplate
