@@ -7,7 +7,7 @@ Namespace PropertyViews
 
     ''' <summary>
     ''' Property-grid view of a snow melt area's radiant panel and circuit settings, as the user reads
-    ''' them: its structure, heated area, spacing, tubing, loads and temperatures. Values are measures;
+    ''' them: its structure, heated area, spacing, loads and water temperatures. Values are measures;
     ''' the snow melt property control shows them in the program's units.
     ''' </summary>
     Public Class SnowMeltPanelPropertyView
@@ -51,30 +51,6 @@ Namespace PropertyViews
             End Get
         End Property
 
-        <Category(PANELCATEGORY)>
-        <DisplayName("Circuit Length")>
-        Public ReadOnly Property CircuitLength As Measure(Of UnitLength)
-            Get
-                Return Panel.CircuitLength
-            End Get
-        End Property
-
-        <Category(PANELCATEGORY)>
-        <DisplayName("Tubing Length")>
-        Public ReadOnly Property TubingLength As Measure(Of UnitLength)
-            Get
-                Return Panel.TotalTubingLength
-            End Get
-        End Property
-
-        <Category(PANELCATEGORY)>
-        <DisplayName("Max. Head Loss")>
-        Public ReadOnly Property MaxHeadLoss As Measure(Of UnitPressure)
-            Get
-                Return Panel.MaxHeadLoss
-            End Get
-        End Property
-
         <Category(HEATINGCATEGORY)>
         <DisplayName("Required Unit Output")>
         Public ReadOnly Property RequiredUnitOutput As Measure(Of UnitPowerFlux)
@@ -96,14 +72,6 @@ Namespace PropertyViews
         Public ReadOnly Property BackLoss As Measure(Of UnitPower)
             Get
                 Return Panel.BackLoss
-            End Get
-        End Property
-
-        <Category(HEATINGCATEGORY)>
-        <DisplayName("Required Surface Temp.")>
-        Public ReadOnly Property RequiredSurfaceTemp As Measure(Of UnitTemperature)
-            Get
-                Return Panel.RequiredSurfaceTemp
             End Get
         End Property
 
