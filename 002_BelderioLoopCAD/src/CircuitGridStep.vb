@@ -126,13 +126,19 @@ Public Class CircuitGridStep
     End Sub
 
     ''' <summary>
-    ''' Returns True only when the existing tree still matches the document. Every manifold node
-    ''' must sit under the node of the supply it points to, and the only untagged children allowed
-    ''' are the "&lt;Drag" placeholders. An empty tree returns False, so RefreshView rebuilds it.
+    ''' Returns True only when the existing tree still matches the document. Its supply nodes must
+    ''' be the document's supplies in order, every manifold node must sit under the node of the
+    ''' supply it points to, and the only untagged children allowed are the "&lt;Drag" placeholders.
+    ''' An empty tree returns False, so RefreshView rebuilds it.
     ''' </summary>
     Private Function ReorderEnabled() As Boolean
 
         If (CircuitTree.Nodes.Count = 0) Then
+            Return False
+        End If
+
+        ' A supply added or taken away (Add Temperature, its Undo or Redo) needs a rebuild as well.
+        If Not CircuitTree.Nodes.Cast(Of DevComponents.AdvTree.Node)().Select(Function(n) n.Tag).SequenceEqual(AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies) Then
             Return False
         End If
 

@@ -22,6 +22,8 @@ Public Class MoveManifoldToNewWaterTempCommand
     Public Overrides Sub Execute()
         ' Checked again because Execute can be reached without a prior CanExecute.
         If CanExecute() Then
+            ' Run inside a caller's change (a fluid pick), the move is part of it and the caller commits.
+            Dim ownTransaction = Not App.AW.CurrentDocument.IsTransactionOpen
             App.AW.BeginTransaction("Edit Manifold")
             App.AW.CurrentDocument.RadiantHeatingSystem.OpenForWrite()
             Dim NewWT As WaterTemperatureSupply = New WaterTemperatureSupply
@@ -35,7 +37,7 @@ Public Class MoveManifoldToNewWaterTempCommand
             App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.IsLocked = True
             ' Recalculated before commit, so the new results belong to the same undo step.
             LoopCADAddOnBase.RadiantCalculations.FullCalculation()
-            App.AW.CommitTransaction()
+            If ownTransaction Then App.AW.CommitTransaction()
             App.AW.MainForm.CurrentView.RefreshView()
         End If
     End Sub

@@ -153,6 +153,16 @@ Namespace Belderio.CAD.Document
             DirectCast(Items, List(Of WaterTemperatureSupply)).Sort(Function(a, b) String.Compare(a.Name, b.Name, StringComparison.CurrentCultureIgnoreCase))
         End Sub
 
+        ''' <summary>A copy of the list (same document, supplies and lock), as an undo step keeps it.</summary>
+        Public Function Clone() As WaterTempSupplyCollection
+            Dim c As New WaterTempSupplyCollection(m_Document)
+            For Each w In Me
+                c.Items.Add(w)
+            Next
+            c.m_IsLocked = m_IsLocked
+            Return c
+        End Function
+
         ''' <summary>A new list (of no document) holding the same supplies.</summary>
         Public Function ShallowCopy() As List(Of WaterTemperatureSupply)
             Return Me.ToList()
