@@ -21,17 +21,14 @@ Namespace Issue62b
                     LoopCADAddOnBase.RadiantCalculations.FullCalculation()
                     Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
                     Assert.True(form.ShowView(gridStep))
-                    Dim supplies = doc.RadiantHeatingSystem.WaterTempSupplies
-                    Dim shown = Function() supplies.Count & " " & gridStep.CircuitTree.Nodes.Count
+                    Dim shown = Function() doc.RadiantHeatingSystem.WaterTempSupplies.Count & " " & gridStep.CircuitTree.Nodes.Count
                     Dim before = shown()
                     GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gridStep.AddTemperatureButton, {EventArgs.Empty})
                     Dim added = shown()
                     Assert.NotEqual(before, added)
                     Assert.True(form.Undo())
-                    supplies = doc.RadiantHeatingSystem.WaterTempSupplies
                     Assert.Equal(before, shown())
                     Assert.True(form.Redo())
-                    supplies = doc.RadiantHeatingSystem.WaterTempSupplies
                     Assert.Equal(added, shown())
                 End Sub)
         End Sub
