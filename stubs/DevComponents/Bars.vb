@@ -676,11 +676,12 @@ Namespace DevComponents.DotNetBar
         End Sub
     End Class
 
-    ''' <summary>A column of collapsible groups of items.</summary>
+    ''' <summary>A column of collapsible groups of items, with a scroll bar when they are taller than the bar.</summary>
     Public Class ExplorerBar
         Inherits ItemHostControl
 
         Public Sub New()
+            AutoScroll = True
             LayoutOrientation = eOrientation.Vertical
         End Sub
 

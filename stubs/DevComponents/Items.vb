@@ -815,6 +815,9 @@ Namespace DevComponents.DotNetBar
 
         Public Sub New(c As Control)
             MyBase.New(c)
+            ' A control that sizes itself to its content (a list grown by its items) is shown as tall as
+            ' that content, as a container sizes it: nothing else lays it out here.
+            If c.AutoSize Then c.Height = c.PreferredSize.Height
             m_Size = c.Size
         End Sub
 
