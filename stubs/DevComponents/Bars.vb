@@ -808,11 +808,15 @@ Namespace DevComponents.DotNetBar
             End Set
         End Property
 
+        ' The buttons are made anew (an overflow list open for a pick is closed first); the selected
+        ' tab's button never goes to the overflow list, so a strip too short for all shows it.
         Friend Sub TabsChanged()
+            m_Strip.OverflowButton.HideDropDown()
             m_Strip.Items.Clear()
             For Each t As TabItem In m_Tabs
                 Dim tab = t
-                Dim b As New ToolStripButton(t.Text) With {.Checked = t Is m_SelectedTab, .Visible = t.Visible, .Image = t.Image, .Tag = t}
+                Dim b As New ToolStripButton(t.Text) With {.Checked = t Is m_SelectedTab, .Visible = t.Visible, .Image = t.Image, .Tag = t,
+                    .Overflow = If(t Is m_SelectedTab, ToolStripItemOverflow.Never, ToolStripItemOverflow.AsNeeded)}
                 If t Is m_SelectedTab AndAlso SelectedTabFont IsNot Nothing Then b.Font = SelectedTabFont
                 AddHandler b.Click, Sub() SelectedTab = tab
                 m_Strip.Items.Add(b)

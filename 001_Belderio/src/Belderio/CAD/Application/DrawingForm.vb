@@ -143,11 +143,12 @@ Namespace Belderio.CAD.Application
         End Sub
 
         ' The drawing control fills the panel left of its vertical scroll bar and above the floor
-        ' plan tabs (both kept at the panel's edges by their anchors). In a narrow panel (the
-        ' Properties bar shown) the tabs take at most half the width, the horizontal bar the rest.
+        ' plan tabs (both kept at the panel's edges by their anchors). In a panel narrower than the
+        ' designer's (the Properties bar shown) the horizontal bar keeps the 72 px the designer leaves it and the
+        ' tabs (298 px there) the rest.
         Private Sub Panel1_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Panel1.Resize
             Me.CADTool.SetBounds(0, 0, Math.Max(0, Me.VScrollBar1.Left), Math.Max(0, Me.FloorplanTabStrip.Top))
-            Me.FloorplanTabStrip.Width = Math.Min(298, Me.CADTool.Width \ 2)
+            Me.FloorplanTabStrip.Width = Math.Max(0, Math.Min(298, Me.CADTool.Width - 72))
             Me.HScrollBar1.SetBounds(Me.FloorplanTabStrip.Right, Me.HScrollBar1.Top, Me.CADTool.Width - Me.FloorplanTabStrip.Right, Me.HScrollBar1.Height)
         End Sub
 
