@@ -139,10 +139,11 @@ Namespace DevComponents.DotNetBar
             m_Strip.ShowItemToolTips = ShowToolTips
             m_Strip.LayoutStyle = If(m_LayoutOrientation = eOrientation.Vertical, ToolStripLayoutStyle.VerticalStackWithOverflow, If(MultiLine, ToolStripLayoutStyle.Flow, ToolStripLayoutStyle.HorizontalStackWithOverflow))
             ' A column of items in a panel that scrolls shows every item on a strip as tall as they
-            ' need, and the panel scrolls it.
+            ' need, and no shorter than the panel, which scrolls it: a strip that shrank to fewer items
+            ' moved the controls anchored in it (a supply's panel came back narrower, shifted right).
             Dim scrolls = AutoScroll AndAlso m_LayoutOrientation = eOrientation.Vertical
             m_Strip.Dock = If(scrolls, DockStyle.Top, DockStyle.Fill)
-            m_Strip.AutoSize = scrolls
+            m_Strip.AutoSize = False
             m_Strip.CanOverflow = Not scrolls
             m_Strip.SuspendLayout()
             BaseItem.ReleaseViews(m_Strip.Items)
@@ -161,6 +162,7 @@ Namespace DevComponents.DotNetBar
                 Next
             Next
             m_Strip.ResumeLayout()
+            If scrolls Then m_Strip.Height = Math.Max(ClientSize.Height, m_Strip.PreferredSize.Height)
             OnItemsShown()
         End Sub
 
@@ -199,6 +201,7 @@ Namespace DevComponents.DotNetBar
 
         Protected Overrides Sub OnResize(e As EventArgs)
             MyBase.OnResize(e)
+            If m_Strip IsNot Nothing AndAlso AutoScroll AndAlso m_LayoutOrientation = eOrientation.Vertical Then m_Strip.Height = Math.Max(ClientSize.Height, m_Strip.PreferredSize.Height)
             If m_Strip IsNot Nothing AndAlso m_LayoutOrientation = eOrientation.Vertical Then
                 For Each v As ToolStripItem In m_Strip.Items
                     If Not v.AutoSize Then v.Width = Math.Max(20, Width - 4)
