@@ -162,8 +162,13 @@ Namespace DevComponents.DotNetBar
                 Next
             Next
             m_Strip.ResumeLayout()
-            If scrolls Then m_Strip.Height = Math.Max(ClientSize.Height, m_Strip.PreferredSize.Height)
+            If scrolls Then FitScrollingStrip()
             OnItemsShown()
+        End Sub
+
+        ' The strip of a scrolling column: as tall as its items, no shorter than the column.
+        Private Sub FitScrollingStrip()
+            m_Strip.Height = Math.Max(ClientSize.Height, m_Strip.PreferredSize.Height)
         End Sub
 
         ''' <summary>Called after the items were shown again.</summary>
@@ -201,7 +206,7 @@ Namespace DevComponents.DotNetBar
 
         Protected Overrides Sub OnResize(e As EventArgs)
             MyBase.OnResize(e)
-            If m_Strip IsNot Nothing AndAlso AutoScroll AndAlso m_LayoutOrientation = eOrientation.Vertical Then m_Strip.Height = Math.Max(ClientSize.Height, m_Strip.PreferredSize.Height)
+            If m_Strip IsNot Nothing AndAlso AutoScroll AndAlso m_LayoutOrientation = eOrientation.Vertical Then FitScrollingStrip()
             If m_Strip IsNot Nothing AndAlso m_LayoutOrientation = eOrientation.Vertical Then
                 For Each v As ToolStripItem In m_Strip.Items
                     If Not v.AutoSize Then v.Width = Math.Max(20, Width - 4)

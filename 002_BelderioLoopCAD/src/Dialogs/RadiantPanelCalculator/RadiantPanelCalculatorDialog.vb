@@ -60,10 +60,8 @@ Namespace Dialogs.RadiantPanelCalculator
             m_Inputs = New RadiantPanelCalculatorInputView(LoopCADAddOnBase.Instance.IsRadiantCoolingAvailable)
             AddHandler m_Inputs.PropertyChanged, AddressOf m_Inputs_PropertyChanged
             m_Outputs.ClearValues()
-            TypeDescriptor.AddProvider(New MeasureTextProvider(m_Inputs), m_Inputs)
-            TypeDescriptor.AddProvider(New MeasureTextProvider(m_Outputs), m_Outputs)
-            m_InputGrid.SelectedObject = m_Inputs
-            m_OutputGrid.SelectedObject = m_Outputs
+            m_InputGrid.SelectedObject = MeasureTextProvider.ShowAsText(m_Inputs)
+            m_OutputGrid.SelectedObject = MeasureTextProvider.ShowAsText(m_Outputs)
             m_Messages.Text = String.Empty
         End Sub
 
