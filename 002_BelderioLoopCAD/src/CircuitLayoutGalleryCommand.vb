@@ -38,12 +38,13 @@ Public Class CircuitLayoutGalleryCommand
 
         If m_CircuitEntry IsNot Nothing Then
 
-            Dim result As DialogResult = galleryForm.ShowDialog(m_CircuitEntry.LayoutSettings, m_CircuitEntry.Room)
+            Dim result As DialogResult = galleryForm.ShowDialog(m_CircuitEntry.LayoutSettings.Clone(), m_CircuitEntry.Room)
             ' Nothing changes unless the user confirms and a layout was selected.
             If result = DialogResult.OK AndAlso galleryForm.SelectedLayoutSettings IsNot Nothing Then
 
                 CAD.Application.App.AW.BeginTransaction("Edit Circuit Layout")
 
+                m_CircuitEntry.Room.OpenForWrite()
                 'Remove leader circuit extensions
                 Dim circuits As CAD.Document.CircuitsCollection = m_CircuitEntry.DisconnectLeaders()
 

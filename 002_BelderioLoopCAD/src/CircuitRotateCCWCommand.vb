@@ -31,6 +31,7 @@ Public Class CircuitRotateCCWCommand
                 ' Areas without a circuit entry are skipped silently, yet still share the one
                 ' transaction.
                 If area.CircuitEntry IsNot Nothing Then
+                    area.OpenForWrite()
                     area.LayoutSettings.RotateCCW()
                     Dim circuits As CircuitsCollection = area.CircuitEntry.DisconnectLeaders
                     ' Passes -1 where the clockwise command passes 1.

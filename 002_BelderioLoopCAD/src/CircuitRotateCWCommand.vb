@@ -31,6 +31,7 @@ Public Class CircuitRotateCWCommand
                 ' Areas without a circuit entry are skipped silently, yet still share the one
                 ' transaction.
                 If area.CircuitEntry IsNot Nothing Then
+                    area.OpenForWrite()
                     Dim circuits As CircuitsCollection = area.CircuitEntry.DisconnectLeaders
                     area.LayoutSettings.RotateCW()
                     ' Passes 1 where the counter-clockwise command passes -1.

@@ -32,6 +32,7 @@ Public Class CircuitsMirrorCommand
                 ' Areas without a circuit entry are skipped silently, yet still share the one
                 ' transaction.
                 If area.CircuitEntry IsNot Nothing Then
+                    area.OpenForWrite()
                     Dim circuits As CircuitsCollection = area.CircuitEntry.DisconnectLeaders
                     area.LayoutSettings.Mirror()
                     ' Unlike the rotate commands, no third argument is passed to

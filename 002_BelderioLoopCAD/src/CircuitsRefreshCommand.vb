@@ -22,6 +22,7 @@ Public Class CircuitsRefreshCommand
                 If entity.CircuitEntry IsNot Nothing Then
                     ' Leaders are disconnected first, and the circuits this returns are handed
                     ' to GenerateCircuits, so the existing circuits are regenerated in place.
+                    entity.OpenForWrite()
                     Dim circuits As CAD.Document.CircuitsCollection = entity.CircuitEntry.DisconnectLeaders()
                     Dim sw As Stopwatch = Stopwatch.StartNew
                     CircuitLayoutFunctions.GenerateCircuits(circuits, entity.CircuitEntry)
