@@ -98,6 +98,24 @@ Namespace Belderio.CAD.Document
             m_Circuit.Polyline.Points.Insert(Index + 2, p)
         End Sub
 
+        ''' <summary>
+        ''' Takes the segment off the plan as Insert Gap cuts a circuit: the path before it and the path
+        ''' after it become circuits with the circuit's properties (a part with no segment is left out),
+        ''' and the circuit is deleted.
+        ''' </summary>
+        Public Overrides Sub Delete()
+            Dim i = Index
+            If i < 0 Then Exit Sub
+            Dim pts = m_Circuit.Polyline.Points
+            For Each part In {pts.Take(i + 1), pts.Skip(i + 1)}
+                If part.Count() < 2 Then Continue For
+                Dim piece As New Circuit(part.Select(Function(p) p.Clone()))
+                m_Circuit.CopyPropertiesTo(piece)
+                m_Circuit.Floorplan.Entities.Add(piece)
+            Next
+            m_Circuit.Delete()
+        End Sub
+
         ''' <summary>Edits are recorded on the circuit the segment belongs to.</summary>
         Public Overrides Sub OpenForWrite()
             m_Circuit.OpenForWrite()
