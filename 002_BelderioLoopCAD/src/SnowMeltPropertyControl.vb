@@ -27,7 +27,7 @@ Public Class SnowMeltPropertyControl
     End Property
 
     Protected Overrides Function FirstObjects(ByVal entities As EntityCollection) As Object()
-        Return entities.OfType(Of SnowMeltArea)().Select(Function(a) CObj(New PropertyViews.SnowMeltPropertyView(a))).ToArray()
+        Return entities.OfType(Of SnowMeltArea)().Select(Function(a) CObj(New PropertyViews.SnowMeltPropertyView(a) With {.ShowsUnits = True})).ToArray()
     End Function
 
     Protected Overrides Function SecondObjects(ByVal entities As EntityCollection) As Object()

@@ -6,7 +6,8 @@ Namespace PropertyViews
 
     ''' <summary>
     ''' Property-grid and table view of one snow melt area. Values are display text in the unit of
-    ''' their template; the snow melt table puts each unit in its column heading.
+    ''' their template; the snow melt table puts each unit in its column heading, the property control
+    ''' shows it after each value.
     ''' </summary>
     Public Class SnowMeltPropertyView
         Inherits PropertyViewEntityBase
@@ -29,6 +30,15 @@ Namespace PropertyViews
             m_Entity = entity
             m_SnowMelt = DirectCast(entity, SnowMeltArea)
         End Sub
+
+        ''' <summary>True where the values are shown with their units (the area's property control).</summary>
+        <Browsable(False)>
+        Public Property ShowsUnits As Boolean
+
+        ' The measure in template's unit and format, followed by its symbol when ShowsUnits.
+        Private Function Shown(ByVal template As Object, ByVal measure As Object) As String
+            Return If(ShowsUnits, template.ValueUnitsText(measure), template.ValueText(measure))
+        End Function
 
         Public Overrides Function UndoText() As String
             Return "Edit Snow Melt Area"
@@ -55,7 +65,7 @@ Namespace PropertyViews
         <Category(GENERALCATEGORY)>
         Public ReadOnly Property Area As String
             Get
-                Return App.AW.MeasureDisplayTemplates.AreaTemplate.ValueText(m_SnowMelt.Area)
+                Return Shown(App.AW.MeasureDisplayTemplates.AreaTemplate, m_SnowMelt.Area)
             End Get
         End Property
 
@@ -77,7 +87,7 @@ Namespace PropertyViews
         <DisplayName("Unit Load")>
         Public Property UnitLoad As String
             Get
-                Return App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText(m_SnowMelt.UnitLoad)
+                Return Shown(App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate, m_SnowMelt.UnitLoad)
             End Get
             Set(value As String)
                 ' A text that is no unit load is refused before anything changes; the change is one undo step.
@@ -94,7 +104,7 @@ Namespace PropertyViews
         <DisplayName("Snow Melt Load")>
         Public ReadOnly Property SnowMeltLoad As String
             Get
-                Return App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueText(m_SnowMelt.SnowMeltLoad)
+                Return Shown(App.AW.MeasureDisplayTemplates.HeatlossTemplate, m_SnowMelt.SnowMeltLoad)
             End Get
         End Property
 
@@ -102,7 +112,7 @@ Namespace PropertyViews
         <DisplayName("Back Loss")>
         Public ReadOnly Property Backloss As String
             Get
-                Return App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueText(m_SnowMelt.Backloss)
+                Return Shown(App.AW.MeasureDisplayTemplates.HeatlossTemplate, m_SnowMelt.Backloss)
             End Get
         End Property
 
@@ -111,7 +121,7 @@ Namespace PropertyViews
         <DisplayName("Total Load")>
         Public ReadOnly Property TotalLoad As String
             Get
-                Return App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueText(m_SnowMelt.TotalLoad)
+                Return Shown(App.AW.MeasureDisplayTemplates.HeatlossTemplate, m_SnowMelt.TotalLoad)
             End Get
         End Property
 
@@ -120,7 +130,7 @@ Namespace PropertyViews
         Public ReadOnly Property AverageSpacing As String
             Get
                 If m_SnowMelt.AverageSpacing Is Nothing Then Return "-"
-                Return LoopCADAddOnBase.MeasureInputTemplates.GenericCircuitSpacingTemplate.ValueText(m_SnowMelt.AverageSpacing)
+                Return Shown(LoopCADAddOnBase.MeasureInputTemplates.GenericCircuitSpacingTemplate, m_SnowMelt.AverageSpacing)
             End Get
         End Property
 

@@ -395,6 +395,8 @@ Namespace Belderio.CAD.Application
             Me.Text = control.Title
             Dim c = TryCast(control, Control)
             If c IsNot Nothing Then
+                ' The dialog takes the control's own size above its buttons.
+                Me.ClientSize = c.Size + (Me.ClientSize - m_Host.Size)
                 c.Dock = DockStyle.Fill
                 m_Host.Controls.Add(c)
             End If

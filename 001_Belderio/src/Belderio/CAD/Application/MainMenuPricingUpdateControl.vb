@@ -25,11 +25,15 @@ Namespace Belderio.CAD.Application
             End Select
         End Function
 
+        ''' <summary>The date of the last price retrieval for the add-on's currency, in words (the materials list shows it too).</summary>
+        Public Shared Function PricingText() As String
+            Dim last = LastRetrieved(If(App.AW.MainAddOn?.Info.CurrencyID, ""))
+            Return If(last = Date.MinValue, "Prices have not been updated.", "Prices updated " & last.ToShortDateString() & ".")
+        End Function
+
         ''' <summary>Shows the date of the last price retrieval for the add-on's currency.</summary>
         Public Sub RefreshPricing()
-            Dim currency = If(App.AW.MainAddOn?.Info.CurrencyID, "")
-            Dim last = LastRetrieved(currency)
-            m_Label.Text = If(last = Date.MinValue, "Prices have not been updated.", "Prices updated " & last.ToShortDateString() & ".")
+            m_Label.Text = PricingText()
         End Sub
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)

@@ -35,6 +35,18 @@ Namespace Belderio.CAD.Application
             Me.lblProjectVal.Text = doc.Header.Name
             Me.lblNameVal.Text = If(doc.Quotation.User Is Nothing, "", doc.Quotation.User.FullName)
             Me.LabelCustomerVal.Text = If(doc.Quotation.Customer Is Nothing, "", doc.Quotation.Customer.FullName)
+            Me.PricingTextLabel.Text = MainMenuPricingUpdateControl.PricingText()
+            BindingSource1_CurrentChanged(Me, EventArgs.Empty)
+        End Sub
+
+        ''' <summary>Shows the current line's part number and description in the product details pane (empty for none).</summary>
+        Private Sub BindingSource1_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BindingSource1.CurrentChanged
+            Dim line = TryCast(Me.BindingSource1.Current, QuoteItem)
+            ' The part number keeps its right edge (the designer's label grows to the right).
+            Dim right = Me.CompPartnum.Right
+            Me.CompPartnum.Text = If(line Is Nothing, "", line.PartNumber)
+            Me.CompPartnum.Left = right - Me.CompPartnum.Width
+            Me.CompDescription.Text = If(line Is Nothing, "", line.Description)
         End Sub
 
         ''' <summary>The quote items shown, in grid order.</summary>
