@@ -144,8 +144,9 @@ Namespace Belderio.CAD.Application
                                         New MenuSite(Me.EditMenu.SubItems), New MenuSite(Me.AdvancedButton.SubItems),
                                         New MenuSite(Me.FileMenu.SubItems, Me.ExportButton), New MenuSite(Me.TestingMenu.SubItems))
             ' The designer's placeholder steps and recent file are replaced by the views the add-on
-            ' adds and the files of the settings.
+            ' adds and the files of the settings; its status text by the current editor's (none yet).
             Me.StepListPanel.Items.Clear()
+            Me.StatusLabel.Text = ""
             m_Workspace = App.AW
             RefreshRecentFiles()
         End Sub

@@ -118,9 +118,10 @@ Namespace Belderio.CAD.Application
             m_Operation = Nothing
         End Sub
 
-        ''' <summary>Makes editor the current one (Nothing for none).</summary>
+        ''' <summary>Makes editor the current one (Nothing for none); the status bar shows its text.</summary>
         Public Sub StartEntityEditor(ByVal editor As EntityEditor) Implements IOperationHost.StartEntityEditor
             m_Editor = editor
+            App.AW.UpdateStatusBarText(If(editor Is Nothing, "", editor.StatusBarText))
             m_EditedSelection = If(App.AW.CurrentDocument IsNot Nothing, App.AW.CurrentDocument.SelectedObjects.Cast(Of Object)().ToList(), New List(Of Object))
             m_Viewer.Invalidate()
         End Sub

@@ -82,9 +82,10 @@ Namespace Belderio.CAD.Document
             If m_ParentDrawing IsNot Nothing Then item.ParentDrawing = m_ParentDrawing
         End Sub
 
-        ''' <summary>Takes an item out without recording it (used by undo).</summary>
+        ''' <summary>Takes an item out without recording it (used by undo); like Remove, it leaves the item on no drawing.</summary>
         Friend Sub RestoreRemove(ByVal item As CADEntity)
             Me.Items.Remove(item)
+            If m_ParentDrawing IsNot Nothing AndAlso item.ParentDrawing Is m_ParentDrawing Then item.ParentDrawing = Nothing
         End Sub
 
         ''' <summary>Adds the entity unless it is already in the list.</summary>
