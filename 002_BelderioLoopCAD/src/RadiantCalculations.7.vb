@@ -98,6 +98,8 @@ Partial Public Class RadiantCalculations
             ' Circuit tube checks run only while circuit segments are marked valid.
             ' Quick-design panels below are checked either way.
             If App.AW.CurrentDocument.RadiantHeatingSystem.IsCircuitSegmentsValid Then
+                ' Run inside a caller's change (a fluid pick), the checks are part of it and the caller commits.
+                Dim ownTransaction = Not App.AW.CurrentDocument.IsTransactionOpen
                 App.AW.BeginTransaction("Validate Circuits")
                 Try
                     For Each circuit In App.AW.CurrentDocument.RadiantHeatingSystem.CircuitsConnected
@@ -114,7 +116,7 @@ Partial Public Class RadiantCalculations
                                         App.AW.BeginTransaction("Edit Circuit")
                                         circuit.OpenForWrite()
                                         circuit.TubeTypeID = newAttachmentMethod.DefaultTubeType.ID
-                                        App.AW.CurrentDocument.CommitTransactionNoEvents()
+                                        If ownTransaction Then App.AW.CurrentDocument.CommitTransactionNoEvents()
                                     End If
                                 End If
                             End If
@@ -125,10 +127,10 @@ Partial Public Class RadiantCalculations
                     Next
                 Catch
                 Finally
-                    ' Commits the outer "Validate Circuits" transaction even when the loop
+                    ' Commits its own "Validate Circuits" transaction even when the loop
                     ' throws. An exception ends the loop early, so later circuits keep their
                     ' ValidateFlag.
-                    App.AW.CurrentDocument.CommitTransactionNoEvents()
+                    If ownTransaction Then App.AW.CurrentDocument.CommitTransactionNoEvents()
                 End Try
             End If
 

@@ -1,4 +1,5 @@
 Imports Belderio.CAD.Application
+Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
 Imports LoopCAD.Tests.Issue38b.Issue38bTests
@@ -40,6 +41,23 @@ Namespace Issue62b
         ''' </summary>
         <Fact>
         Public Sub Undo_of_a_fluid_pick_that_moved_a_manifold_leaves_no_empty_supply()
+            WithManifoldOnSharedSupply(
+                Sub(form, doc, designStep, manifold)
+                    Dim flow = manifold.FlowRate
+                    PickFluid(designStep, LoopCADAddOnBase.Instance().FluidTypeList().First(Function(f) Not f.IsEqualTo(manifold.Fluid)))
+                    Assert.Equal(2, doc.RadiantHeatingSystem.WaterTempSupplies.Count)
+                    Assert.NotEqual(flow, manifold.FlowRate)
+                    Assert.True(form.Undo())
+                    Assert.Equal(1, doc.RadiantHeatingSystem.WaterTempSupplies.Count)
+                    Assert.Equal(flow, manifold.FlowRate)
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' The two rooms' manifold and a second one placed on its supply, worked out, the first
+        ''' selected in the System Design step.
+        ''' </summary>
+        Friend Shared Sub WithManifoldOnSharedSupply(check As Action(Of LoopCADDesktop, CADDocument, RadiantDesignStep, Manifold))
             RadiantRunTests.WithTwoRoomDesign(
                 Sub(form, doc)
                     Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
@@ -59,16 +77,15 @@ Namespace Issue62b
                     Dim manifold = doc.CurrentFloorplan.Manifolds.Cast(Of Manifold)().Single(Function(m) m.Circuits.Count = 2)
                     Click(designStep, 245, -5)
                     Assert.Same(manifold, Assert.Single(App.AW.SelectedEntities))
-                    Dim flow = manifold.FlowRate
-                    Dim box = BarControl(Of ManifoldQuickDesignControl)(designStep).FluidTypeComboBox
-                    box.SelectedItem = box.Items.Cast(Of Belderio.Radiant.Fluid)().First(Function(f) Not f.IsEqualTo(manifold.Fluid))
-                    GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
-                    Assert.Equal(2, doc.RadiantHeatingSystem.WaterTempSupplies.Count)
-                    Assert.NotEqual(flow, manifold.FlowRate)
-                    Assert.True(form.Undo())
-                    Assert.Equal(1, doc.RadiantHeatingSystem.WaterTempSupplies.Count)
-                    Assert.Equal(flow, manifold.FlowRate)
+                    check(form, doc, designStep, manifold)
                 End Sub)
+        End Sub
+
+        ''' <summary>Picks the fluid in the Properties bar's Fluid Type box, as a mouse pick in its list does.</summary>
+        Friend Shared Sub PickFluid(designStep As RadiantDesignStep, fluid As Belderio.Radiant.Fluid)
+            Dim box = BarControl(Of ManifoldQuickDesignControl)(designStep).FluidTypeComboBox
+            box.SelectedItem = box.Items.Cast(Of Belderio.Radiant.Fluid)().First(Function(f) f.IsEqualTo(fluid))
+            GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {EventArgs.Empty})
         End Sub
 
     End Class
