@@ -259,7 +259,10 @@ Public Class DrawingReportOptionControl
     End Sub
 
     Private Sub InitializeNorthIndicatorLocationCombo()
-        NorthIndicatorCombo.Items.Clear()
+        ' The report keeps this control for later Print dialogs, so a later Load finds the combo
+        ' still bound to the first list: unbinding empties it (Items.Clear left the binding, whose
+        ' position the DisplayMember below then selected in the emptied list).
+        NorthIndicatorCombo.DataSource = Nothing
         NorthIndicatorCombo.DisplayMember = "Name"
         With NorthIndicatorCombo
             .DataSource = EnumHelper.EnumHelper.EnumToList(GetType(NorthIndicatorLocation))
@@ -271,10 +274,12 @@ Public Class DrawingReportOptionControl
         NorthIndicatorCombo.SelectedIndex = _reportOptions.NorthIndicatorLocation
 
         ' The combo is disabled only when both the cooling-load setting and the north-arrow
-        ' setting are off. The stored location is still loaded and saved.
+        ' setting are off (each Load, as a later Print dialog shows the same control). The stored
+        ' location is still loaded and saved.
         If App.AW.CurrentDocument.DesignSettings.IncludeCoolingLoad = False AndAlso App.AW.Settings.ReportSettings.ShowNorthArrowOnDrawing = False Then
             NorthIndicatorCombo.Enabled = False
-
+        Else
+            NorthIndicatorCombo.Enabled = True
         End If
     End Sub
 

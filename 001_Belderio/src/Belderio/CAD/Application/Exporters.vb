@@ -63,6 +63,8 @@ Namespace Belderio.CAD.Application
         ''' <summary>Exports the current document with exporter to a file the user picks; False when cancelled.</summary>
         Public Function ExportDocument(ByVal exporter As Exporters.IFileExporter) As Boolean
             If App.AW.CurrentDocument Is Nothing OrElse Not exporter.IsAvailable Then Return False
+            ' The edits the step shown holds go into the document first, as File > Save takes them.
+            If m_CurrentView IsNot Nothing Then m_CurrentView.ValidateStep()
             Dim fileName = AskExportFileName(exporter)
             If String.IsNullOrEmpty(fileName) Then Return False
             exporter.Export(App.AW.CurrentDocument, fileName)

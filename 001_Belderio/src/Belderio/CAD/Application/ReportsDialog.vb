@@ -185,6 +185,8 @@ Namespace Belderio.CAD.Application
     Partial Public Class Desktop
         Private Sub Print_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PrintButton.Click, PrintToolBarButton.Click
             If App.AW.CurrentDocument Is Nothing Then Exit Sub
+            ' The edits the step shown holds go into the document first, as File > Save takes them.
+            If m_CurrentView IsNot Nothing Then m_CurrentView.ValidateStep()
             Using dialog As New ReportsDialog(App.AW.PrintReports())
                 dialog.ShowDialog(Me)
             End Using
