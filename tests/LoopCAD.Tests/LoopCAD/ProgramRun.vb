@@ -12,6 +12,54 @@ Namespace LoopCAD
         End Function
     End Class
 
+    ''' <summary>
+    ''' Ends, as its Cancel button (or Escape) does, a modal window seen open at two looks a minute
+    ''' apart while a test runs, and fails the test naming it: a message the program shows when a
+    ''' step ran long on a busy machine, an error dialog or a window no helper waits for would
+    ''' otherwise keep its modal loop, and the test, waiting without end.
+    ''' </summary>
+    <AttributeUsage(AttributeTargets.Assembly)>
+    Public NotInheritable Class EndStuckModalWindowsAttribute
+        Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+        Private m_Timer As Threading.Timer
+        Private m_Seen As New List(Of Form)
+        Private ReadOnly m_Ended As New List(Of String)
+
+        Public Overrides Sub Before(methodUnderTest As Reflection.MethodInfo)
+            m_Seen.Clear()
+            m_Ended.Clear()
+            m_Timer = New Threading.Timer(AddressOf Look, Nothing, 60000, 60000)
+        End Sub
+
+        Public Overrides Sub After(methodUnderTest As Reflection.MethodInfo)
+            m_Timer.Dispose()
+            SyncLock m_Ended
+                If m_Ended.Count > 0 Then Throw New TimeoutException("Modal window(s) open over a minute, ended: " & String.Join(", ", m_Ended))
+            End SyncLock
+        End Sub
+
+        ' On a timer thread: the window's own thread, in its modal loop, ends it. A window gone
+        ' meanwhile (or the forms list changed while read) needs nothing; the next look sees again.
+        Private Sub Look(state As Object)
+            Try
+                Dim shown = System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+                For Each window In shown.Intersect(m_Seen)
+                    SyncLock m_Ended
+                        m_Ended.Add(window.GetType().Name & " """ & window.Text & """")
+                    End SyncLock
+                    window.BeginInvoke(New Action(Sub()
+                                                      window.CancelButton?.PerformClick()
+                                                      If window.DialogResult = DialogResult.None Then window.Close()
+                                                  End Sub))
+                Next
+                m_Seen = shown
+            Catch
+            End Try
+        End Sub
+
+    End Class
+
     ''' <summary>The program as its start joins it, for the tests that walk it.</summary>
     Public Module ProgramRun
 

@@ -48,7 +48,7 @@ Namespace WebServices
                 Assert.Equal("http://127.0.0.1/news/1", articles(0).Url)
 
                 server.Kill()
-                server.WaitForExit()
+                Assert.True(server.WaitForExit(60000), "the stand-in server did not stop")
                 Assert.Throws(Of WebServiceException)(Sub() updates.AnyUpdates("LC2", "OEM", "USD", New Version(1, 0, 0, 0), "install", "code"))
                 Assert.StartsWith("Failed; ", App.AW.Settings.LastCheckForUpdateResult)
                 Assert.Throws(Of WebServiceException)(Sub() news.GetNewsFeedArticles("LC2", "OEM", "1.0"))
@@ -71,7 +71,7 @@ Namespace WebServices
 
         ''' <summary>
         ''' Starts the stand-in server the solution built beside the tests
-        ''' (stubs/WebServices/bin/CONFIGURATION/net48) and waits until it serves. The runner may run a
+        ''' (stubs/WebServices/bin/CONFIGURATION/net48) and waits until it serves, a minute at most. The runner may run a
         ''' shadow copy of the tests, so the tests' own folder is found from their code base.
         ''' </summary>
         Private Shared Function StartServer(port As Integer, dataFile As String) As Process
@@ -83,8 +83,9 @@ Namespace WebServices
             info.UseShellExecute = False
             info.RedirectStandardOutput = True
             Dim server = Process.Start(info)
-            Dim line = server.StandardOutput.ReadLine()
-            Assert.True(line IsNot Nothing AndAlso line.StartsWith("serving"), "the stand-in server did not start: " & exe)
+            Dim line = server.StandardOutput.ReadLineAsync()
+            If Not line.Wait(60000) Then server.Kill()
+            Assert.True(line.Result IsNot Nothing AndAlso line.Result.StartsWith("serving"), "the stand-in server did not start: " & exe)
             Return server
         End Function
 
