@@ -9,7 +9,7 @@ Namespace DevComponents.DotNetBar
     <ToolboxItem(False)>
     Public Class ItemHostControl
         Inherits Panel
-        Implements IItemHost, ISupportInitialize
+        Implements IItemHost, ISupportInitialize, IMessageFilter
 
 #Region "Fields"
         Private ReadOnly m_Items As SubItemsCollection
@@ -170,6 +170,25 @@ Namespace DevComponents.DotNetBar
         Private Sub FitScrollingStrip()
             m_Strip.Height = Math.Max(ClientSize.Height, m_Strip.PreferredSize.Height)
         End Sub
+
+        ' Mono gives the mouse wheel to the focused control: a scrolling column takes the wheel turned over it.
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            Application.AddMessageFilter(Me)
+        End Sub
+
+        Protected Overrides Sub OnHandleDestroyed(e As EventArgs)
+            Application.RemoveMessageFilter(Me)
+            MyBase.OnHandleDestroyed(e)
+        End Sub
+
+        Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            Const WM_MOUSEWHEEL = &H20A
+            If m.Msg <> WM_MOUSEWHEEL OrElse Not VerticalScroll.Visible OrElse FindForm() Is Nothing OrElse Not CanFocus OrElse Not RectangleToScreen(ClientRectangle).Contains(MousePosition) Then Return False
+            ' Lines a notch as the system scrolls them (the high word of WParam is the wheel's turn, 120 a notch).
+            AutoScrollPosition = New Point(-AutoScrollPosition.X, -AutoScrollPosition.Y - (CInt(m.WParam.ToInt64()) >> 16) * SystemInformation.MouseWheelScrollLines * Font.Height \ 120)
+            Return True
+        End Function
 
         ''' <summary>Called after the items were shown again.</summary>
         Protected Overridable Sub OnItemsShown()

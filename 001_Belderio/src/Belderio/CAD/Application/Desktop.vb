@@ -135,6 +135,7 @@ Namespace Belderio.CAD.Application
         Private m_PropertiesSideBarHeight As Integer
         Private m_PaletteHost As TabControl
         Private ReadOnly m_PaletteWidths As New Dictionary(Of IToolPalette, Integer)
+        Private ReadOnly m_PropertiesSideBarSizes As New Dictionary(Of Control, Size)
 #End Region
 
 #Region "Construction"
@@ -470,9 +471,10 @@ Namespace Belderio.CAD.Application
             End If
             m_PropertiesSideBar = control
             If control IsNot Nothing Then
-                ' Its own width, before the side area's docking sets it.
-                m_PropertiesSideBarWidth = control.Width
-                m_PropertiesSideBarHeight = control.Height
+                ' Its own size as it first came, before the side area's docking set it (shown again, it keeps that height).
+                If Not m_PropertiesSideBarSizes.ContainsKey(control) Then m_PropertiesSideBarSizes(control) = control.Size
+                m_PropertiesSideBarWidth = m_PropertiesSideBarSizes(control).Width
+                m_PropertiesSideBarHeight = m_PropertiesSideBarSizes(control).Height
                 Me.DockSite1.Controls.Add(control)
             End If
             LayOutSideArea()
@@ -484,7 +486,7 @@ Namespace Belderio.CAD.Application
         ''' when it holds neither.
         ''' </summary>
         Private Sub LayOutSideArea()
-            Dim hasPalettes = m_PaletteHost IsNot Nothing AndAlso m_PaletteHost.Visible
+            Dim hasPalettes = m_PaletteHost IsNot Nothing AndAlso m_PaletteHost.TabPages.Count > 0
             Dim width As Integer = 0
             If hasPalettes Then width = m_PaletteHost.TabPages.Cast(Of TabPage)().Max(Function(p) m_PaletteWidths(CType(p.Tag, IToolPalette))) + 8
             If m_PropertiesSideBar IsNot Nothing Then
@@ -504,6 +506,11 @@ Namespace Belderio.CAD.Application
                 Return m_PropertiesSideBar
             End Get
         End Property
+
+        ' A window resized while a step shows lays its side area out again, as showing the step does.
+        Private Sub DockSite1_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles DockSite1.Resize
+            LayOutSideArea()
+        End Sub
 
         Private Sub Desktop_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
             Splash.CloseAll()
