@@ -4,7 +4,7 @@ Imports LoopCAD.Tests.Issue38b.Issue38bTests
 
 Namespace Issue65e
 
-    ''' <summary>Undo of a selected room's drawing, the status bar's text and tooltips after a project closes (issue 65).</summary>
+    ''' <summary>Undo of a selected room's drawing and the status bar's text (issue 65).</summary>
     <Collection("Workspace")>
     Public Class Issue65eTests
 
