@@ -128,8 +128,9 @@ Public Class CircuitGridStep
     ''' <summary>
     ''' Returns True only when the existing tree still matches the document. Its supply nodes must
     ''' be the document's supplies in order, every manifold node must sit under the node of the
-    ''' supply it points to, and the only untagged children allowed are the "&lt;Drag" placeholders.
-    ''' An empty tree returns False, so RefreshView rebuilds it.
+    ''' supply it points to and (outside quick design) hold the manifold's circuits in order, and
+    ''' the only untagged children allowed are the "&lt;Drag" placeholders. An empty tree returns
+    ''' False, so RefreshView rebuilds it.
     ''' </summary>
     Private Function ReorderEnabled() As Boolean
 
@@ -148,6 +149,10 @@ Public Class CircuitGridStep
                 Dim man As Manifold = manifoldNode.Tag
                 If man IsNot Nothing Then
                     If man.WaterTemperatureSupply IsNot wt Then
+                        Return False
+                    End If
+                    ' Circuits taken out or brought back (Delete, Auto Connect, their Undo or Redo) need a rebuild too.
+                    If Not AW.CurrentDocument.RadiantQuickDesign AndAlso Not manifoldNode.Nodes.Cast(Of DevComponents.AdvTree.Node)().Select(Function(n) n.Tag).SequenceEqual(man.Circuits) Then
                         Return False
                     End If
                 Else
