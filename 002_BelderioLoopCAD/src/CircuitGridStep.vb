@@ -127,8 +127,9 @@ Public Class CircuitGridStep
 
     ''' <summary>
     ''' Returns True only when the existing tree still matches the document. Its supply nodes must
-    ''' be the document's supplies in order, every manifold node must sit under the node of the
-    ''' supply it points to and (outside quick design) hold the manifold's circuits in order, and
+    ''' be the document's supplies in order, each supply node must hold the manifolds the supply
+    ''' feeds (in any order, a drag keeps its place), every manifold node must sit under the node
+    ''' of the supply it points to and (outside quick design) hold the manifold's circuits in order, and
     ''' the only untagged children allowed are the "&lt;Drag" placeholders. An empty tree returns
     ''' False, so RefreshView rebuilds it.
     ''' </summary>
@@ -145,10 +146,14 @@ Public Class CircuitGridStep
 
         For Each wtnode As DevComponents.AdvTree.Node In CircuitTree.Nodes
             Dim wt As WaterTemperatureSupply = wtnode.Tag
+            ' A manifold placed or taken out (or its Undo or Redo) needs a rebuild too.
+            If wtnode.Nodes.Cast(Of DevComponents.AdvTree.Node)().Count(Function(n) n.Tag IsNot Nothing) <> wt.Manifolds.Count Then
+                Return False
+            End If
             For Each manifoldNode As DevComponents.AdvTree.Node In wtnode.Nodes
                 Dim man As Manifold = manifoldNode.Tag
                 If man IsNot Nothing Then
-                    If man.WaterTemperatureSupply IsNot wt Then
+                    If man.WaterTemperatureSupply IsNot wt OrElse Not wt.Manifolds.Contains(man) Then
                         Return False
                     End If
                     ' Circuits taken out or brought back (Delete, Auto Connect, their Undo or Redo) need a rebuild too.

@@ -38,6 +38,22 @@ Namespace Issue68a
                 End Sub)
         End Sub
 
+        ''' <summary>A second manifold placed in Circuits, then Manifolds/Circuits shown: Edit > Undo lists the manifolds left.</summary>
+        <Fact>
+        Public Sub Undo_of_a_manifold_placed_lists_the_manifolds_left()
+            RadiantRunTests.WithTwoRoomDesign(
+                Sub(form, doc)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Issue36b.CircuitToolsTests.PlaceWithPalette(circuitStep, "Manifold", 400)
+                    Assert.Equal(2, doc.CurrentFloorplan.Manifolds.Count)
+                    Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
+                    Assert.True(form.ShowView(gridStep))
+                    Assert.True(form.Undo())
+                    Dim rows = gridStep.CircuitTree.Nodes.Cast(Of DevComponents.AdvTree.Node)().SelectMany(Function(s) s.Nodes.Cast(Of DevComponents.AdvTree.Node)()).Select(Function(n) n.Tag).OfType(Of Manifold)()
+                    Assert.Equal(doc.CurrentFloorplan.Manifolds.Cast(Of Manifold)(), rows)
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
