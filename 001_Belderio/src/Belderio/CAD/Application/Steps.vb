@@ -132,6 +132,13 @@ Namespace Belderio.CAD.Application
         ''' returns True. The first tab that does not validate is brought forward.
         ''' </summary>
         Public Function ApplyChanges() As Boolean
+            ' The box with the focus, typed into and not left, is validated first as leaving it does
+            ' (Mono's ContainerControl.Validate, in the tabs' ValidateTab, does not); it keeps the focus.
+            Dim focused As Control = Me
+            Do While TypeOf focused Is ContainerControl AndAlso DirectCast(focused, ContainerControl).ActiveControl IsNot Nothing
+                focused = DirectCast(focused, ContainerControl).ActiveControl
+            Loop
+            If focused IsNot Me AndAlso m_TabControl.Focus() Then focused.Focus()
             ' A tab that commits its own change (some apply as they validate) refreshes the view;
             ' the tabs not yet checked or applied keep their values.
             m_Applying = True
