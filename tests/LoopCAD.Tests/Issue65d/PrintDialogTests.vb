@@ -39,16 +39,21 @@ Namespace Issue65d
         Public Sub File_Print_takes_the_shown_settings_tabs_edit_first()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
-                    Assert.True(form.NewDocument())
-                    form.Show()
-                    Dim page = DirectCast(form.CurrentView, SettingsStep).Tabs.OfType(Of DesignConditionsSettingsControl)().Single().DesignConditionsPage
-                    Dim tabs = AllControls(form.CurrentView.Control).OfType(Of TabControl)().First()
-                    tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) p.Text = "Design Conditions")
+                    Dim page = ShowDesignConditions(form)
                     page.TextBoxIndoorHumidityCooling.Value = 45
                     page.TextBoxIndoorHumidityCooling.DataBindings("Value").WriteValue()
                     WhenShown(Of ReportsDialog)(Sub() form.PrintButton.RaiseClick(), Sub(dialog) Assert.Equal(45.0, App.AW.CurrentDocument.DesignSettings.IndoorHumidityPercent_Cooling))
                 End Sub)
         End Sub
+
+        ' A new project's Project Settings shown on its Design Conditions tab; its page.
+        Friend Shared Function ShowDesignConditions(form As Desktop) As PropertyControls.DesignConditionsControl
+            Assert.True(form.NewDocument())
+            form.Show()
+            Dim tabs = AllControls(form.CurrentView.Control).OfType(Of TabControl)().First()
+            tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) p.Text = "Design Conditions")
+            Return DirectCast(form.CurrentView, SettingsStep).Tabs.OfType(Of DesignConditionsSettingsControl)().Single().DesignConditionsPage
+        End Function
 
     End Class
 

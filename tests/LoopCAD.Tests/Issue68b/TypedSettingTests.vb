@@ -16,12 +16,7 @@ Namespace Issue68b
         Public Sub File_Print_takes_the_value_typed_into_the_box_with_the_focus()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
-                    Assert.True(form.NewDocument())
-                    form.Show()
-                    Dim page = DirectCast(form.CurrentView, SettingsStep).Tabs.OfType(Of DesignConditionsSettingsControl)().Single().DesignConditionsPage
-                    Dim tabs = AllControls(form.CurrentView.Control).OfType(Of TabControl)().First()
-                    tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) p.Text = "Design Conditions")
-                    Dim box = page.TextBoxIndoorHumidityCooling
+                    Dim box = Issue65d.PrintDialogTests.ShowDesignConditions(form).TextBoxIndoorHumidityCooling
                     Assert.True(box.Focus())
                     box.Text = "45"
                     WhenShown(Of ReportsDialog)(Sub() form.PrintButton.RaiseClick(), Sub(dialog) Assert.Equal(45.0, App.AW.CurrentDocument.DesignSettings.IndoorHumidityPercent_Cooling))
