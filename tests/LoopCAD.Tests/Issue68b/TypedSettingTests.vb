@@ -23,6 +23,33 @@ Namespace Issue68b
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' Construction's Basement Floor Insulation typed as 7 + Enter and applied (as File > Print
+        ''' applies it), then typed back + Enter and applied again (File > Save): the project holds
+        ''' the value put back.
+        ''' </summary>
+        <Fact>
+        Public Sub A_value_put_back_after_an_earlier_apply_is_applied()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Issue65d.PrintDialogTests.ShowDesignConditions(form)
+                    Dim tabs = AllControls(form.CurrentView.Control).OfType(Of TabControl)().First()
+                    tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) TypeOf p.Tag Is ConstructionSettingsControl)
+                    Dim box = AllControls(tabs.SelectedTab).OfType(Of MJConstructionSettingsControl)().Single().BasementFloorInsulationMeasureInputTextBox
+                    Dim held = Function() App.AW.CurrentDocument.ConstructionDefaults.BasementInsulation.ToString()
+                    Dim read = held(), readText = box.Text
+                    Dim apply = Sub(typed As String)
+                                    box.Text = typed
+                                    Assert.True(box.CommitEntry())
+                                    Assert.True(form.CurrentView.ValidateStep())
+                                End Sub
+                    apply("7")
+                    Assert.NotEqual(read, held())
+                    apply(readText)
+                    Assert.Equal(read, held())
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace

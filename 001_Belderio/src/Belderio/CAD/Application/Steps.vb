@@ -16,7 +16,7 @@ Namespace Belderio.CAD.Application
         Private ReadOnly m_Title As String
         Private m_RefreshPending As Boolean
         Private m_Applying As Boolean
-        Private m_ReadStates As Belderio.Library.Storage()
+        Private m_ReadStates As Dictionary(Of ISettingsTab, Belderio.Library.Storage())
         Private m_TabsDocument As CAD.Document.CADDocument
         Private ReadOnly m_TabMakers As New Dictionary(Of ISettingsTab, Func(Of ISettingsTab))
         Private ReadOnly m_PageScrolled As New HashSet(Of Control)
@@ -144,7 +144,7 @@ Namespace Belderio.CAD.Application
             m_Applying = True
             Try
                 For Each settingsTab In EnabledTabs
-                    If Not KeepingChangesSinceRead(AddressOf settingsTab.ValidateTab) Then
+                    If Not KeepingChangesSinceRead(settingsTab, AddressOf settingsTab.ValidateTab) Then
                         For Each page As TabPage In m_TabControl.TabPages
                             If page.Tag Is settingsTab Then m_TabControl.SelectedTab = page
                         Next
@@ -154,10 +154,10 @@ Namespace Belderio.CAD.Application
                 Dim inDocument = App.AW.CurrentDocument IsNot Nothing
                 If inDocument Then App.AW.BeginTransaction("Project Settings")
                 For Each settingsTab In EnabledTabs
-                    KeepingChangesSinceRead(Function() As Boolean
-                                                settingsTab.ApplyProperties()
-                                                Return True
-                                            End Function)
+                    KeepingChangesSinceRead(settingsTab, Function() As Boolean
+                                                             settingsTab.ApplyProperties()
+                                                             Return True
+                                                         End Function, True)
                 Next
                 If inDocument Then App.AW.CommitTransaction()
                 Return True
@@ -174,19 +174,24 @@ Namespace Belderio.CAD.Application
         End Function
 
         ' Runs a tab's check or apply. A tab writes back its whole copy; a value it puts back as it
-        ' was read, that was changed since (by a tab applied before it, a conversion, or a slow
-        ' update switching the calculations off), is changed back, in an undo step of its own.
-        Private Function KeepingChangesSinceRead(ByVal tabAction As Func(Of Boolean)) As Boolean
+        ' was read (or as it last applied it), that was changed since (by a tab applied before it,
+        ' a conversion, or a slow update switching the calculations off), is changed back, in an
+        ' undo step of its own.
+        Private Function KeepingChangesSinceRead(ByVal settingsTab As ISettingsTab, ByVal tabAction As Func(Of Boolean), Optional ByVal applying As Boolean = False) As Boolean
             Dim objects = SettingsObjects()
-            If m_ReadStates Is Nothing OrElse m_ReadStates.Length <> objects.Length Then Return tabAction()
+            Dim readStates As Belderio.Library.Storage() = Nothing
+            If m_ReadStates Is Nothing OrElse Not m_ReadStates.TryGetValue(settingsTab, readStates) OrElse readStates.Length <> objects.Length Then Return tabAction()
             Dim before = objects.Select(Function(o) o.SaveState()).ToArray()
             Dim result = tabAction()
+            Dim written = objects.Select(Function(o) o.SaveState()).ToArray()
+            ' The copy holds what it applied: a value put back later is a change, not one as read.
+            If applying Then m_ReadStates(settingsTab) = written
             For i = 0 To objects.Length - 1
-                Dim after = objects(i).SaveState()
+                Dim after = written(i)
                 Dim kept As New Belderio.Library.Storage
                 For Each key In after.Keys
                     Dim value = after.ReadValue(key)
-                    If SameValue(value, m_ReadStates(i).ReadValue(key)) AndAlso Not SameValue(value, before(i).ReadValue(key)) Then kept.WriteValue(key, before(i).ReadValue(key))
+                    If SameValue(value, readStates(i).ReadValue(key)) AndAlso Not SameValue(value, before(i).ReadValue(key)) Then kept.WriteValue(key, before(i).ReadValue(key))
                 Next
                 If kept.Keys.Count = 0 Then Continue For
                 App.AW.BeginTransaction("Project Settings")
@@ -260,7 +265,8 @@ Namespace Belderio.CAD.Application
             For Each settingsTab In EnabledTabs
                 settingsTab.ReadProperties()
             Next
-            m_ReadStates = SettingsObjects().Select(Function(o) o.SaveState()).ToArray()
+            Dim read = SettingsObjects().Select(Function(o) o.SaveState()).ToArray()
+            m_ReadStates = m_Tabs.ToDictionary(Function(t) t, Function(t) read)
         End Sub
 
         Public Sub LeaveStep() Implements IViewInterface.LeaveStep
