@@ -146,14 +146,15 @@ Public Class CircuitGridStep
 
         For Each wtnode As DevComponents.AdvTree.Node In CircuitTree.Nodes
             Dim wt As WaterTemperatureSupply = wtnode.Tag
+            Dim manifolds = wt.Manifolds
             ' A manifold placed or taken out (or its Undo or Redo) needs a rebuild too.
-            If wtnode.Nodes.Cast(Of DevComponents.AdvTree.Node)().Count(Function(n) n.Tag IsNot Nothing) <> wt.Manifolds.Count Then
+            If wtnode.Nodes.Cast(Of DevComponents.AdvTree.Node)().Count(Function(n) n.Tag IsNot Nothing) <> manifolds.Count Then
                 Return False
             End If
             For Each manifoldNode As DevComponents.AdvTree.Node In wtnode.Nodes
                 Dim man As Manifold = manifoldNode.Tag
                 If man IsNot Nothing Then
-                    If man.WaterTemperatureSupply IsNot wt OrElse Not wt.Manifolds.Contains(man) Then
+                    If man.WaterTemperatureSupply IsNot wt OrElse Not manifolds.Contains(man) Then
                         Return False
                     End If
                     ' Circuits taken out or brought back (Delete, Auto Connect, their Undo or Redo) need a rebuild too.

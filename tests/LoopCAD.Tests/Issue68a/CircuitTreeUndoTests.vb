@@ -27,8 +27,7 @@ Namespace Issue68a
                     Click(circuitStep, segment.GetMidPoint().X, segment.GetMidPoint().Y)
                     Assert.IsType(Of CircuitVector)(Assert.Single(App.AW.SelectedEntities))
                     circuitStep.CADTool.InputHandler.KeyDown(Keys.Delete, 0)
-                    Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
-                    Assert.True(form.ShowView(gridStep))
+                    Dim gridStep = ShowManifoldsCircuits(form)
                     Dim rows = Function() gridStep.CircuitTree.Nodes(0).Nodes(0).Nodes.Cast(Of DevComponents.AdvTree.Node)().Select(Function(n) n.Tag)
                     Assert.Equal(manifold.Circuits, rows())
                     Assert.True(form.Undo())
@@ -46,13 +45,19 @@ Namespace Issue68a
                     Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
                     Issue36b.CircuitToolsTests.PlaceWithPalette(circuitStep, "Manifold", 400)
                     Assert.Equal(2, doc.CurrentFloorplan.Manifolds.Count)
-                    Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
-                    Assert.True(form.ShowView(gridStep))
+                    Dim gridStep = ShowManifoldsCircuits(form)
                     Assert.True(form.Undo())
                     Dim rows = gridStep.CircuitTree.Nodes.Cast(Of DevComponents.AdvTree.Node)().SelectMany(Function(s) s.Nodes.Cast(Of DevComponents.AdvTree.Node)()).Select(Function(n) n.Tag).OfType(Of Manifold)()
                     Assert.Equal(doc.CurrentFloorplan.Manifolds.Cast(Of Manifold)(), rows)
                 End Sub)
         End Sub
+
+        ' The Manifolds/Circuits step shown.
+        Private Shared Function ShowManifoldsCircuits(form As Desktop) As CircuitGridStep
+            Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
+            Assert.True(form.ShowView(gridStep))
+            Return gridStep
+        End Function
 
     End Class
 
