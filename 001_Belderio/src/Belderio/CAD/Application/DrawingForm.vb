@@ -373,8 +373,10 @@ Namespace Belderio.CAD.Application
             DockSite9.Visible = plan
             View3DBar.Visible = view3D
             DockSite2.Visible = view3D OrElse m_BarControl IsNot Nothing
-            DockSite2.Dock = If(plan, DockStyle.Right, DockStyle.Fill)
+            ' The width before the dock: under Mono a new dock puts back the site's set bounds without
+            ' its window, and the same width set then would not reach the window, whose size comes back.
             If plan Then DockSite2.Width = m_SplitWidth
+            DockSite2.Dock = If(plan, DockStyle.Right, DockStyle.Fill)
             ' The filling site is docked last, in what the others leave.
             If plan Then DockSite9.BringToFront() Else DockSite2.BringToFront()
         End Sub
