@@ -34,7 +34,7 @@ Namespace MaterialsList
         ''' two 1/2" circuits and one without circuits yet, shows the Materials List step and clicks Refresh Materials, then runs
         ''' check; the 300 ft 1/2" coil is priced 100 meanwhile.
         ''' </summary>
-        Private Shared Sub WithRefreshedList(Of TForm As {LoopCADDesktop, New})(check As Action(Of TForm, MaterialsListStep))
+        Friend Shared Sub WithRefreshedList(Of TForm As {LoopCADDesktop, New})(check As Action(Of TForm, MaterialsListStep))
             Dim coil = Catalog.Components("PEX_1_2_C300")
             Dim price = coil.PriceEach
             coil.PriceEach = 100
@@ -69,7 +69,7 @@ Namespace MaterialsList
         End Sub
 
         ''' <summary>Answers the next MaterialsItemDialog: fill sets it up, then it closes with OK.</summary>
-        Private Shared Sub Answer(fill As Action(Of MaterialsItemDialog))
+        Friend Shared Sub Answer(fill As Action(Of MaterialsItemDialog))
             Dim timer As New Timer With {.Interval = 50}
             AddHandler timer.Tick, Sub()
                                        Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of MaterialsItemDialog)().FirstOrDefault(Function(d) d.Visible)
@@ -81,7 +81,7 @@ Namespace MaterialsList
             timer.Start()
         End Sub
 
-        Private Shared Sub SetField(dialog As Form, field As String, value As String)
+        Friend Shared Sub SetField(dialog As Form, field As String, value As String)
             dialog.Controls.Find(field, True).Single().Text = value
         End Sub
 

@@ -72,6 +72,42 @@ Namespace Belderio.CAD.Application
             ShowMaterials()
         End Sub
 
+        ''' <summary>Changes the current line's quantity (and the part number, description and price of a line with no catalogue component) in the item dialog.</summary>
+        Private Sub EditLink_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles EditLink.LinkClicked
+            Dim line = CurrentItem
+            If line Is Nothing Then Exit Sub
+            Dim oneTime = line.Component Is Nothing
+            Dim fields = If(oneTime, {"Part Number", "Description", "Quantity", "Price"}, {"Quantity"})
+            Dim values = If(oneTime, {line.PartNumber, line.Description, line.RequiredIndividualQuantity.ToString(), line.BasePrice.ToString("0.00")}, {line.RequiredIndividualQuantity.ToString()})
+            Using dialog As New MaterialsItemDialog("Edit Product", fields, values, Nothing)
+                If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                Dim quantity As Integer
+                If Not Integer.TryParse(dialog.Values(Array.IndexOf(fields, "Quantity")), quantity) Then
+                    MsgBox("Enter a whole number for the quantity.", MsgBoxStyle.Exclamation, dialog.Text)
+                    Exit Sub
+                End If
+                line.RequiredIndividualQuantity = quantity
+                If oneTime Then
+                    line.PartNumber = dialog.Values(0)
+                    line.Description = dialog.Values(1)
+                    line.BasePrice = dialog.DoubleValue(3)
+                End If
+            End Using
+            ShowMaterials()
+        End Sub
+
+        ''' <summary>Opens the current line's product page, its component's first document; says so when it has none.</summary>
+        Private Sub DetailsLink_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles DetailsLink.LinkClicked
+            Dim line = CurrentItem
+            If line Is Nothing Then Exit Sub
+            Dim address = If(line.Component Is Nothing, Nothing, line.Component.Documents.Select(Function(d) d.URL).FirstOrDefault())
+            If String.IsNullOrEmpty(address) Then
+                MsgBox("No product page is known for " & line.PartNumber & ".", MsgBoxStyle.Information, "Product Details")
+            ElseIf Not Belderio.UI.ExternalURI.OpenURI(address) Then
+                MsgBox("The page " & address & " could not be opened.", MsgBoxStyle.Exclamation, "Product Details")
+            End If
+        End Sub
+
         ''' <summary>Asks a multiplier and applies it to every priced line.</summary>
         Private Sub MultipliersButtonItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MultipliersButtonItem.Click
             If Products Is Nothing Then Exit Sub
