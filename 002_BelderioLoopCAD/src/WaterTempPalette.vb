@@ -155,9 +155,10 @@ Partial Public Class WaterTempPalette
 
         Dim delList As New List(Of WaterTempGroup)
         ' In the invalid state the bar holds only the "refresh" group, so a count mismatch or an
-        ' invalid design forces a full rebuild. Otherwise each existing group is refreshed in
-        ' place.
-        If App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.Count <> Me.ExplorerBar1.Groups.Count Or Not App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid Then
+        ' invalid design forces a full rebuild, as does a group built for a supply with no circuits
+        ' (its node control holds no supply) once that supply feeds circuits again. Otherwise each
+        ' existing group is refreshed in place.
+        If App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.Count <> Me.ExplorerBar1.Groups.Count Or Not App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid OrElse m_WaterTemps.Any(Function(g) g.NodeControl.WaterTemp Is Nothing AndAlso CType(g.GroupItem.Tag, Document.WaterTemperatureSupply).Circuits.Count > 0) Then
             UpdateTree()
         Else
             For Each Temp In m_WaterTemps
