@@ -197,6 +197,7 @@ Friend Class FloorplanSettingsControl2
     ''' </summary>
     Public Sub ApplyChanges()
         If m_Floorplan Is Nothing OrElse Not m_IsChanged Then Return
+        m_Floorplan.OpenForWrite()
         If NameTextBox.Text.Trim() <> "" Then m_Floorplan.Name = NameTextBox.Text.Trim()
         Dim kind = TryCast(FloorplanTypeComboBox.SelectedItem, StructureTypeItem)
         If kind IsNot Nothing Then m_Floorplan.StructureType = kind.Kind

@@ -313,6 +313,12 @@ Namespace Belderio.CAD.Document
             End Get
         End Property
 
+        ''' <summary>Records the floorplan and its building settings in the document's open transaction. Call before changing them.</summary>
+        Public Overrides Sub OpenForWrite()
+            MyBase.OpenForWrite()
+            If Document IsNot Nothing Then Document.UndoManager.PushObjectToUndoStack(m_Settings)
+        End Sub
+
         ''' <summary>The heat loss of the floorplan's rooms added together, named after the floorplan.</summary>
         Public Function GetHeatlossSummary() As HeatLoss.HeatlossSummary
             Dim hs = Rooms.GetHeatlossSummary()
