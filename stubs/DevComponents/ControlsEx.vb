@@ -622,7 +622,7 @@ Namespace DevComponents.DotNetBar.Controls
         End Function
     End Class
 
-    ''' <summary>A combo box column; its editor uses DropDownStyle.</summary>
+    ''' <summary>A combo box column; its editor uses DropDownStyle and shows the cell's value.</summary>
     Public Class DataGridViewComboBoxExColumn
         Inherits DataGridViewComboBoxColumn
 
@@ -643,6 +643,7 @@ Namespace DevComponents.DotNetBar.Controls
             Dim combo = TryCast(e.Control, ComboBox)
             If combo Is Nothing OrElse m_Grid.CurrentCell Is Nothing OrElse m_Grid.CurrentCell.ColumnIndex <> Index Then Return
             combo.DropDownStyle = DropDownStyle
+            combo.SelectedItem = m_Grid.CurrentCell.Value
         End Sub
     End Class
 
