@@ -50,6 +50,8 @@ Namespace Belderio.CAD.Document
                     If room.Zone Is Nothing Then room.ZoneNumber = level.DefaultZoneNumber
                     If room.FloorRadiantPanel.PanelStructure Is Nothing Then room.FloorRadiantPanel.ResetToDefaults()
                 End If
+                ' A circuit added or taken out changes the level's split of circuits into pieces.
+                If level IsNot Nothing AndAlso TypeOf item Is Circuit Then level.Settings.InvalidateCircuitSegments()
                 Dim doc = Document
                 If doc IsNot Nothing Then doc.UndoManager.RecordAdded(Me, item)
             End If
@@ -60,6 +62,8 @@ Namespace Belderio.CAD.Document
             If m_ParentDrawing IsNot Nothing Then
                 Dim doc = Document
                 If doc IsNot Nothing Then doc.UndoManager.RecordRemoved(Me, item, index)
+                Dim level = TryCast(m_ParentDrawing, FloorplanDrawing)
+                If level IsNot Nothing AndAlso TypeOf item Is Circuit Then level.Settings.InvalidateCircuitSegments()
             End If
             MyBase.RemoveItem(index)
             If m_ParentDrawing IsNot Nothing AndAlso item.ParentDrawing Is m_ParentDrawing Then item.ParentDrawing = Nothing
