@@ -16,18 +16,7 @@ Namespace Issue71f
         Private Shared Function ClickOnLine(materialsStep As MaterialsListStep, partNumber As String, link As LinkLabel) As String
             Dim grid = materialsStep.MaterialsGridView
             grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, QuoteItem).PartNumber = partNumber).Cells(0)
-            Dim told As String = Nothing
-            Using closer As New Timer With {.Interval = 100}
-                AddHandler closer.Tick, Sub()
-                                            For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso Not TypeOf x Is MaterialsItemDialog).ToList()
-                                                told = f.Text
-                                                f.Close()
-                                            Next
-                                        End Sub
-                closer.Start()
-                GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
-            End Using
-            Return told
+            Return MaterialsListJobTests.MessageTitle(Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))}))
         End Function
 
         ''' <summary>The coil line (1 at $100) edited: "abc" is refused, 3 is applied and the total follows.</summary>

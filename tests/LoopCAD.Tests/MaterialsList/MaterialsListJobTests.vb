@@ -85,6 +85,22 @@ Namespace MaterialsList
             dialog.Controls.Find(field, True).Single().Text = value
         End Sub
 
+        ''' <summary>Runs the action and returns the title of the message it showed, closed meanwhile (Nothing for none).</summary>
+        Friend Shared Function MessageTitle(action As Action) As String
+            Dim told As String = Nothing
+            Using closer As New Timer With {.Interval = 100}
+                AddHandler closer.Tick, Sub()
+                                            For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso Not TypeOf x Is MaterialsItemDialog).ToList()
+                                                told = f.Text
+                                                f.Close()
+                                            Next
+                                        End Sub
+                closer.Start()
+                action()
+            End Using
+            Return told
+        End Function
+
         Private Shared Function Line(materialsStep As MaterialsListStep, partNumber As String) As QuoteItem
             Return materialsStep.ShownItems.Single(Function(q) q.PartNumber = partNumber)
         End Function
@@ -152,19 +168,8 @@ Namespace MaterialsList
         Public Sub Price_Multipliers_refuses_what_is_not_a_number_and_multiplies_each_priced_line()
             WithRefreshedList(Of NoSaveDesktop)(
                 Sub(form, materialsStep)
-                    Dim told As String = Nothing
                     Answer(Sub(d) SetField(d, "Multiplier", "abc"))
-                    Using closer As New Timer With {.Interval = 100}
-                        AddHandler closer.Tick, Sub()
-                                                    For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso Not TypeOf x Is MaterialsItemDialog).ToList()
-                                                        told = f.Text
-                                                        f.Close()
-                                                    Next
-                                                End Sub
-                        closer.Start()
-                        materialsStep.MultipliersButtonItem.RaiseClick()
-                    End Using
-                    Assert.Equal("Price Multipliers", told)
+                    Assert.Equal("Price Multipliers", MessageTitle(AddressOf materialsStep.MultipliersButtonItem.RaiseClick))
                     Assert.Equal("Total Price: $100.00", materialsStep.lblTotalPrice.Text)
                     Answer(Sub(d) SetField(d, "Multiplier", "1.1"))
                     materialsStep.MultipliersButtonItem.RaiseClick()
