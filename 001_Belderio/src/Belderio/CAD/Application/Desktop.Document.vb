@@ -120,8 +120,11 @@ Namespace Belderio.CAD.Application
         Public Function SaveDocument(ByVal saveAs As Boolean) As Boolean
             Dim doc = App.AW.CurrentDocument
             If doc Is Nothing Then Return False
-            ' The edits the step shown holds go into the document first (as leaving it does).
-            If m_CurrentView IsNot Nothing Then m_CurrentView.ValidateStep()
+            ' The edits the step shown holds go into the document first (as leaving it does); the
+            ' settings step, still shown, then reads the project again, as showing it does: its tabs
+            ' hold whole copies, and one applied again from its first read would put back what later
+            ' tabs, and the calculations, have changed since.
+            If m_CurrentView IsNot Nothing AndAlso m_CurrentView.ValidateStep() AndAlso TypeOf m_CurrentView Is SettingsStep Then m_CurrentView.RefreshView()
             Dim fileName = doc.Filename
             If saveAs OrElse String.IsNullOrEmpty(fileName) OrElse doc.IsReadOnly Then fileName = AskSaveFileName(doc)
             If String.IsNullOrEmpty(fileName) Then Return False
