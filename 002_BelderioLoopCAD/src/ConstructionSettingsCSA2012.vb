@@ -30,9 +30,12 @@ Public Class ConstructionSettingsCSA2012
             'Fields
             FoundationFieldsSettingsControl.ApplyChanges()
 
-            ' Comparing save states skips the transaction when nothing changed, so an unchanged
-            ' tab adds no undo entry.
-            If Not _constructionDefaults.SaveState.IsEqualTo(App.AW.CurrentDocument.ConstructionDefaults.SaveState) Then
+            ' Comparing the document's state with what writing the copy makes of it (a construction
+            ' picked of another kind is written into the document's own, which keeps its kind) skips
+            ' the transaction when nothing changes, so an unchanged tab adds no undo entry.
+            Dim written = App.AW.CurrentDocument.ConstructionDefaults.Clone
+            written.RestoreState(_constructionDefaults.SaveState)
+            If Not written.SaveState.IsEqualTo(App.AW.CurrentDocument.ConstructionDefaults.SaveState) Then
                 App.AW.BeginTransaction("Edit Construction Settings")
                 ' The document's defaults must be pushed before RestoreState overwrites them.
                 ' Otherwise undo would restore the new values instead of the previous ones.

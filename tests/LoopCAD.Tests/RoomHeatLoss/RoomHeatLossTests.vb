@@ -197,7 +197,7 @@ Namespace RoomHeatLoss
         End Sub
 
         ' A construction picker that gives the construction set, as the user's pick in the selection dialog.
-        Private Class PickedConstruction
+        Friend Class PickedConstruction
             Inherits Belderio.Heatloss.UI.HeatlossConstructionSelectionControls
             Public Property Pick As Belderio.HeatLoss.BuildingConstruction
             Public Overrides Function ShowSelectionDialog(owner As IWin32Window, current As Belderio.HeatLoss.BuildingConstruction, structureType As Belderio.HeatLoss.StructureConstructionTypes, settingsPath As String) As Belderio.HeatLoss.BuildingConstruction

@@ -75,11 +75,13 @@ Namespace Belderio.CAD.Document.UndoManager
             Return result
         End Function
 
-        ' Geometry, the supply list and other value-like objects are copied so that changing them in place later
-        ' does not change the saved state; entities and other objects are kept by reference.
+        ' Geometry, the supply list, constructions (a settings tab writes the defaults' in place) and
+        ' other value-like objects are copied so that changing them in place later does not change
+        ' the saved state; entities and other objects are kept by reference.
         Private Shared Function CopyValue(ByVal value As Object) As Object
             If value Is Nothing Then Return Nothing
             If TypeOf value Is CircuitLayoutSettings Then Return DirectCast(value, CircuitLayoutSettings).Clone()
+            If TypeOf value Is HeatLoss.BuildingConstruction Then Return DirectCast(value, HeatLoss.BuildingConstruction).Clone()
             If TypeOf value Is WaterTempSupplyCollection Then Return DirectCast(value, WaterTempSupplyCollection).Clone()
             If TypeOf value Is CAD.Geometry.PointG Then Return DirectCast(value, CAD.Geometry.PointG).Clone()
             If TypeOf value Is CAD.Geometry.Polygon Then Return DirectCast(value, CAD.Geometry.Polygon).Clone()
