@@ -16,27 +16,38 @@ Namespace Issue71b
         ''' </summary>
         <Fact>
         Public Sub A_wall_height_change_reaches_the_loads_as_one_undo_step()
+            WithRoomOnSettingsTab(Function(p) p.Text = "Floorplans",
+                Sub(form, load, page)
+                    Dim doc = App.AW.CurrentDocument
+                    Dim room = doc.CurrentFloorplan.Rooms.Single()
+                    Dim box = AllControls(page).OfType(Of FloorplanSettingsControl2)().Single().WallHeightInputBox
+                    box.Text = "9"
+                    Assert.True(box.CommitEntry())
+                    Assert.True(form.CurrentView.ValidateStep())
+                    Assert.Equal(9.0, doc.CurrentFloorplan.Settings.WallHeight.ConvertTo(UnitLength.Feet), 6)
+                    Assert.NotEqual(load, room.HeatLoss.ToString())
+                    Assert.True(form.Undo())
+                    Assert.Equal(8.0, doc.CurrentFloorplan.Settings.WallHeight.ConvertTo(UnitLength.Feet), 6)
+                    Assert.Equal(load, room.HeatLoss.ToString())
+                End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' File > New, a room drawn, then Project Settings shown on the tab whose page isTab takes:
+        ''' check gets the room's load before and the page.
+        ''' </summary>
+        Friend Shared Sub WithRoomOnSettingsTab(isTab As Func(Of TabPage, Boolean), check As Action(Of NoSaveDesktop, String, TabPage))
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
                     Using host As New Form
                         Assert.True(form.NewDocument())
                         form.Show()
                         DrawRoomInFloorplanStep(form, host)
-                        Dim doc = App.AW.CurrentDocument
-                        Dim room = doc.CurrentFloorplan.Rooms.Single()
-                        Dim load = room.HeatLoss.ToString()
+                        Dim load = App.AW.CurrentDocument.CurrentFloorplan.Rooms.Single().HeatLoss.ToString()
                         Assert.True(form.ShowView(form.Views.OfType(Of SettingsStep)().First()))
                         Dim tabs = AllControls(form.CurrentView.Control).OfType(Of TabControl)().First()
-                        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) p.Text = "Floorplans")
-                        Dim box = AllControls(tabs.SelectedTab).OfType(Of FloorplanSettingsControl2)().Single().WallHeightInputBox
-                        box.Text = "9"
-                        Assert.True(box.CommitEntry())
-                        Assert.True(form.CurrentView.ValidateStep())
-                        Assert.Equal(9.0, doc.CurrentFloorplan.Settings.WallHeight.ConvertTo(UnitLength.Feet), 6)
-                        Assert.NotEqual(load, room.HeatLoss.ToString())
-                        Assert.True(form.Undo())
-                        Assert.Equal(8.0, doc.CurrentFloorplan.Settings.WallHeight.ConvertTo(UnitLength.Feet), 6)
-                        Assert.Equal(load, room.HeatLoss.ToString())
+                        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(isTab)
+                        check(form, load, tabs.SelectedTab)
                     End Using
                 End Sub)
         End Sub

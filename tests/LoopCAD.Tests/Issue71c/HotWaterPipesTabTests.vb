@@ -16,21 +16,29 @@ Namespace Issue71c
         ''' </summary>
         <Fact>
         Public Sub Showing_the_tab_leaves_a_saved_rows_size_and_the_project_unchanged()
-            Dim saved = Path.Combine(Path.GetTempPath(), "Issue71c_" & Guid.NewGuid.ToString("N") & ".htg")
+            WithNewProjectAndFile(
+                Sub(form, saved)
+                    App.AW.CurrentDocument.DesignSettings.ManualJ.HotWaterPipes.Add(New JHotWaterPipe With {.PipeType = JHotWaterPipeType.ThreeQuarterInch, .Length = 25.0 * UnitLength.Feet})
+                    App.AW.CurrentDocument.Save(saved)
+                    Assert.True(form.OpenDocument(saved))
+                    form.Show()
+                    Dim settings = DirectCast(form.CurrentView, SettingsStep)
+                    Assert.True(settings.SelectTab("MJHOTWATERPIPES"))
+                    System.Windows.Forms.Application.DoEvents()
+                    Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
+                    Assert.Equal(JHotWaterPipeType.ThreeQuarterInch, App.AW.CurrentDocument.DesignSettings.ManualJ.HotWaterPipes(0).PipeType)
+                    Assert.False(App.AW.CurrentDocument.IsDirty)
+                End Sub)
+        End Sub
+
+        ''' <summary>File > New in the started program; check gets the form and a project file name, deleted afterwards.</summary>
+        Friend Shared Sub WithNewProjectAndFile(check As Action(Of NoSaveDesktop, String))
+            Dim saved = Path.Combine(Path.GetTempPath(), "Issue71_" & Guid.NewGuid.ToString("N") & ".htg")
             Try
                 WithStartedProgram(Of NoSaveDesktop)(
                     Sub(form, addOn)
                         Assert.True(form.NewDocument())
-                        App.AW.CurrentDocument.DesignSettings.ManualJ.HotWaterPipes.Add(New JHotWaterPipe With {.PipeType = JHotWaterPipeType.ThreeQuarterInch, .Length = 25.0 * UnitLength.Feet})
-                        App.AW.CurrentDocument.Save(saved)
-                        Assert.True(form.OpenDocument(saved))
-                        form.Show()
-                        Dim settings = DirectCast(form.CurrentView, SettingsStep)
-                        Assert.True(settings.SelectTab("MJHOTWATERPIPES"))
-                        System.Windows.Forms.Application.DoEvents()
-                        Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
-                        Assert.Equal(JHotWaterPipeType.ThreeQuarterInch, App.AW.CurrentDocument.DesignSettings.ManualJ.HotWaterPipes(0).PipeType)
-                        Assert.False(App.AW.CurrentDocument.IsDirty)
+                        check(form, saved)
                     End Sub)
             Finally
                 File.Delete(saved)

@@ -16,30 +16,21 @@ Namespace Issue71h
         ''' </summary>
         <Fact>
         Public Sub A_wall_construction_picked_alone_is_one_undo_step()
-            WithStartedProgram(Of NoSaveDesktop)(
-                Sub(form, addOn)
-                    Using host As New Form
-                        Assert.True(form.NewDocument())
-                        form.Show()
-                        DrawRoomInFloorplanStep(form, host)
-                        Dim doc = App.AW.CurrentDocument
-                        Dim room = doc.CurrentFloorplan.Rooms.Single()
-                        Dim load = room.HeatLoss.ToString()
-                        Assert.True(form.ShowView(form.Views.OfType(Of SettingsStep)().First()))
-                        Dim tabs = AllControls(form.CurrentView.Control).OfType(Of TabControl)().First()
-                        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) TypeOf p.Tag Is ConstructionSettingsControl)
-                        Dim walls = AllControls(tabs.SelectedTab).OfType(Of MJConstructionSettingsControl)().Single().WallConstructionInput
-                        Dim pick As New RoomHeatLoss.RoomHeatLossTests.PickedConstruction With {.Pick = New Belderio.HeatLoss.BuildingRv("2x6 wood frame, R-19 batt", 19.5 * UnitRValue.R)}
-                        Assert.True(walls.SelectConstruction(Nothing, App.AW.MeasureDisplayTemplates, pick, ""))
-                        Assert.True(form.CurrentView.ValidateStep())
-                        Dim changed = room.HeatLoss.ToString()
-                        Assert.NotEqual(load, changed)
-                        Assert.True(form.Undo())
-                        Assert.Equal(14.0, doc.ConstructionDefaults.Wall.Rv.ConvertTo(UnitRValue.R), 6)
-                        Assert.Equal(load, room.HeatLoss.ToString())
-                        Assert.True(form.Redo())
-                        Assert.Equal(changed, room.HeatLoss.ToString())
-                    End Using
+            Issue71b.WallHeightTests.WithRoomOnSettingsTab(Function(p) TypeOf p.Tag Is ConstructionSettingsControl,
+                Sub(form, load, page)
+                    Dim doc = App.AW.CurrentDocument
+                    Dim room = doc.CurrentFloorplan.Rooms.Single()
+                    Dim walls = AllControls(page).OfType(Of MJConstructionSettingsControl)().Single().WallConstructionInput
+                    Dim pick As New RoomHeatLoss.RoomHeatLossTests.PickedConstruction With {.Pick = New Belderio.HeatLoss.BuildingRv("2x6 wood frame, R-19 batt", 19.5 * UnitRValue.R)}
+                    Assert.True(walls.SelectConstruction(Nothing, App.AW.MeasureDisplayTemplates, pick, ""))
+                    Assert.True(form.CurrentView.ValidateStep())
+                    Dim changed = room.HeatLoss.ToString()
+                    Assert.NotEqual(load, changed)
+                    Assert.True(form.Undo())
+                    Assert.Equal(14.0, doc.ConstructionDefaults.Wall.Rv.ConvertTo(UnitRValue.R), 6)
+                    Assert.Equal(load, room.HeatLoss.ToString())
+                    Assert.True(form.Redo())
+                    Assert.Equal(changed, room.HeatLoss.ToString())
                 End Sub)
         End Sub
 

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports Belderio.CAD.Application
 Imports Belderio.LoopCAD
 Imports LoopCAD.Tests.LoopCAD
@@ -15,24 +14,18 @@ Namespace Issue71i
         ''' </summary>
         <Fact>
         Public Sub Leaving_the_step_after_a_save_keeps_the_project_as_saved()
-            Dim saved = Path.Combine(Path.GetTempPath(), "Issue71i_" & Guid.NewGuid.ToString("N") & ".htg")
-            Try
-                WithStartedProgram(Of NoSaveDesktop)(
-                    Sub(form, addOn)
-                        Assert.True(form.NewDocument())
-                        App.AW.CurrentDocument.Save(saved)
-                        form.Show()
-                        Dim settings = DirectCast(form.CurrentView, SettingsStep)
-                        Assert.True(settings.SelectTab("MJHOTWATERPIPES"))
-                        settings.Tabs.OfType(Of MJHotWaterPipesSettings)().Single().ButtonAddHotWaterPipe.PerformClick()
-                        Assert.True(form.SaveDocument(False))
-                        Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
-                        Assert.Equal(1, App.AW.CurrentDocument.DesignSettings.ManualJ.HotWaterPipes.Count)
-                        Assert.False(App.AW.CurrentDocument.IsDirty)
-                    End Sub)
-            Finally
-                File.Delete(saved)
-            End Try
+            Issue71c.HotWaterPipesTabTests.WithNewProjectAndFile(
+                Sub(form, saved)
+                    App.AW.CurrentDocument.Save(saved)
+                    form.Show()
+                    Dim settings = DirectCast(form.CurrentView, SettingsStep)
+                    Assert.True(settings.SelectTab("MJHOTWATERPIPES"))
+                    settings.Tabs.OfType(Of MJHotWaterPipesSettings)().Single().ButtonAddHotWaterPipe.PerformClick()
+                    Assert.True(form.SaveDocument(False))
+                    Assert.True(form.ShowView(form.Views.First(Function(v) v.Title = "Draw Floorplan")))
+                    Assert.Equal(1, App.AW.CurrentDocument.DesignSettings.ManualJ.HotWaterPipes.Count)
+                    Assert.False(App.AW.CurrentDocument.IsDirty)
+                End Sub)
         End Sub
 
     End Class
