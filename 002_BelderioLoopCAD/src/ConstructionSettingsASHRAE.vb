@@ -26,12 +26,9 @@ Public Class ConstructionSettingsASHRAE
             ' count toward it.
             Me.FoundationFieldsSettingsControl.ApplyChanges()
 
-            ' Only opens a transaction when writing the working copy changes the document (a
-            ' construction picked of another kind is written into the document's own, which keeps
-            ' its kind), so an unchanged tab adds no undo entry.
-            Dim written = App.AW.CurrentDocument.ConstructionDefaults.Clone
-            written.RestoreState(mConstructionDefaults.SaveState)
-            If Not written.SaveState.IsEqualTo(App.AW.CurrentDocument.ConstructionDefaults.SaveState) Then
+            ' Only opens a transaction when writing the working copy changes the document, so an
+            ' unchanged tab adds no undo entry.
+            If App.AW.CurrentDocument.ConstructionDefaults.IsChangedBy(mConstructionDefaults) Then
                 App.AW.BeginTransaction("Edit Construction Settings")
                 ' The document's defaults go on the undo stack before RestoreState overwrites
                 ' them. In the other order, undo would capture the new values.

@@ -30,12 +30,9 @@ Public Class ConstructionSettingsCSA2012
             'Fields
             FoundationFieldsSettingsControl.ApplyChanges()
 
-            ' Comparing the document's state with what writing the copy makes of it (a construction
-            ' picked of another kind is written into the document's own, which keeps its kind) skips
-            ' the transaction when nothing changes, so an unchanged tab adds no undo entry.
-            Dim written = App.AW.CurrentDocument.ConstructionDefaults.Clone
-            written.RestoreState(_constructionDefaults.SaveState)
-            If Not written.SaveState.IsEqualTo(App.AW.CurrentDocument.ConstructionDefaults.SaveState) Then
+            ' Skips the transaction when writing the copy changes nothing, so an unchanged tab adds
+            ' no undo entry.
+            If App.AW.CurrentDocument.ConstructionDefaults.IsChangedBy(_constructionDefaults) Then
                 App.AW.BeginTransaction("Edit Construction Settings")
                 ' The document's defaults must be pushed before RestoreState overwrites them.
                 ' Otherwise undo would restore the new values instead of the previous ones.

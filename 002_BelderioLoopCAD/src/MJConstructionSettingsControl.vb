@@ -19,13 +19,10 @@ Public Class MJConstructionSettingsControl
 
     Private _BuildingConstructionSettingsCopy As Belderio.CAD.Document.Building.ConstructionDefaults
     Public Sub ApplyProperties() Implements CAD.Application.ISettingsTab.ApplyProperties
-        ' Compares the defaults with what writing the copy would make of them, so a tab whose write
-        ' changes nothing opens no transaction and adds no undo entry (a construction picked of
-        ' another kind is written into the defaults' own, which keeps its kind). ReadProperties
-        ' must have run first, or _BuildingConstructionSettingsCopy is Nothing and this throws.
-        Dim written = CAD.Application.App.AW.CurrentDocument.ConstructionDefaults.Clone
-        written.RestoreState(_BuildingConstructionSettingsCopy.SaveState)
-        If written.SaveState.IsEqualTo(CAD.Application.App.AW.CurrentDocument.ConstructionDefaults.SaveState) = False Then
+        ' A tab whose write changes nothing opens no transaction and adds no undo entry.
+        ' ReadProperties must have run first, or _BuildingConstructionSettingsCopy is Nothing and
+        ' this line throws.
+        If CAD.Application.App.AW.CurrentDocument.ConstructionDefaults.IsChangedBy(_BuildingConstructionSettingsCopy) Then
             CAD.Application.App.AW.BeginTransaction("Edit Construction Settings")
             ' The push must come before RestoreState. Moved after it, the undo stack would be
             ' handed the defaults already holding the new values.

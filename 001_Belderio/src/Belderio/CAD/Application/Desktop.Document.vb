@@ -113,6 +113,13 @@ Namespace Belderio.CAD.Application
             Return NextView(m_Views.IndexOf(NextView(-1, 1)), 1)
         End Function
 
+        ' Applies the step shown as leaving it does. The settings step, still shown, then reads the
+        ' project again, as showing it does: its tabs hold whole copies, and one applied again from
+        ' its first read would put back what later tabs, and the calculations, have changed since.
+        Private Sub TakeStepEdits()
+            If m_CurrentView IsNot Nothing AndAlso m_CurrentView.ValidateStep() AndAlso TypeOf m_CurrentView Is SettingsStep Then m_CurrentView.RefreshView()
+        End Sub
+
         ''' <summary>
         ''' Saves the current document: to its file, or (with none, or saveAs) to a file the user
         ''' picks. False when cancelled.
@@ -120,11 +127,8 @@ Namespace Belderio.CAD.Application
         Public Function SaveDocument(ByVal saveAs As Boolean) As Boolean
             Dim doc = App.AW.CurrentDocument
             If doc Is Nothing Then Return False
-            ' The edits the step shown holds go into the document first (as leaving it does); the
-            ' settings step, still shown, then reads the project again, as showing it does: its tabs
-            ' hold whole copies, and one applied again from its first read would put back what later
-            ' tabs, and the calculations, have changed since.
-            If m_CurrentView IsNot Nothing AndAlso m_CurrentView.ValidateStep() AndAlso TypeOf m_CurrentView Is SettingsStep Then m_CurrentView.RefreshView()
+            ' The edits the step shown holds go into the document first (as leaving it does).
+            TakeStepEdits()
             Dim fileName = doc.Filename
             If saveAs OrElse String.IsNullOrEmpty(fileName) OrElse doc.IsReadOnly Then fileName = AskSaveFileName(doc)
             If String.IsNullOrEmpty(fileName) Then Return False

@@ -64,7 +64,7 @@ Namespace Belderio.CAD.Application
         Public Function ExportDocument(ByVal exporter As Exporters.IFileExporter) As Boolean
             If App.AW.CurrentDocument Is Nothing OrElse Not exporter.IsAvailable Then Return False
             ' The edits the step shown holds go into the document first, as File > Save takes them.
-            If m_CurrentView IsNot Nothing AndAlso m_CurrentView.ValidateStep() AndAlso TypeOf m_CurrentView Is SettingsStep Then m_CurrentView.RefreshView()
+            TakeStepEdits()
             Dim fileName = AskExportFileName(exporter)
             If String.IsNullOrEmpty(fileName) Then Return False
             exporter.Export(App.AW.CurrentDocument, fileName)

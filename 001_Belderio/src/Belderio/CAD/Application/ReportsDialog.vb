@@ -186,7 +186,7 @@ Namespace Belderio.CAD.Application
         Private Sub Print_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PrintButton.Click, PrintToolBarButton.Click
             If App.AW.CurrentDocument Is Nothing Then Exit Sub
             ' The edits the step shown holds go into the document first, as File > Save takes them.
-            If m_CurrentView IsNot Nothing AndAlso m_CurrentView.ValidateStep() AndAlso TypeOf m_CurrentView Is SettingsStep Then m_CurrentView.RefreshView()
+            TakeStepEdits()
             Using dialog As New ReportsDialog(App.AW.PrintReports())
                 dialog.ShowDialog(Me)
             End Using

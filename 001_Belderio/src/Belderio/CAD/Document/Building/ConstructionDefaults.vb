@@ -170,6 +170,16 @@ Namespace Belderio.CAD.Document.Building
             Return c
         End Function
 
+        ''' <summary>
+        ''' Whether writing the copy's state into these defaults (RestoreState) changes them; a
+        ''' construction of another kind is written into the defaults' own, which keeps its kind.
+        ''' </summary>
+        Public Function IsChangedBy(ByVal copy As ConstructionDefaults) As Boolean
+            Dim written = Clone()
+            written.RestoreState(copy.SaveState)
+            Return Not written.SaveState.IsEqualTo(SaveState)
+        End Function
+
     End Class
 
 End Namespace
