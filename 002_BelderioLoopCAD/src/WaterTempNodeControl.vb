@@ -468,7 +468,7 @@ Public Class WaterTempNodeControl
     Private Sub WaterTempInputBox_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles RCWaterTempInputTextBox.Validated, WaterTempInputBox.Validated
         If sender Is Me.WaterTempInputBox Then
             ' A typed temperature other than the slider's is the user's, as a slider move is.
-            If CInt(m_WaterTemp.Heating_Temperature.ConvertTo(UnitTemperature.Fahernheit)) <> WaterTempSlider.Value Then m_WaterTemp.IsUserHeatingTemp = True
+            If m_WaterTemp?.Heating_Temperature IsNot Nothing AndAlso CInt(m_WaterTemp.Heating_Temperature.ConvertTo(UnitTemperature.Fahernheit)) <> WaterTempSlider.Value Then m_WaterTemp.IsUserHeatingTemp = True
             RaiseEvent TemperatureUpdated()
             m_IsUpdating = True
             Try
