@@ -22,6 +22,9 @@ Public Class MJInternalLoadsSettings
             ' The mode and block values are written inside one transaction, so a single undo
             ' reverts both.
             App.AW.BeginTransaction("Update Interal Loads")
+            ' The mode and the block are recorded first (the block is written in place), so undo puts them back.
+            App.AW.CurrentDocument.UndoManager.PushObjectToUndoStack(App.AW.CurrentDocument.DesignSettings.ManualJ)
+            App.AW.CurrentDocument.UndoManager.PushObjectToUndoStack(App.AW.CurrentDocument.DesignSettings.ManualJ.InternalLoadsBlock)
             App.AW.CurrentDocument.DesignSettings.ManualJ.InternalLoadMode = internalLoadMode
             ' This copies the working state into the document's existing block object instead of
             ' replacing that object.
