@@ -172,11 +172,14 @@ Namespace Belderio.CAD.Document.Building
 
         ''' <summary>
         ''' Whether writing the copy's state into these defaults (RestoreState) changes them; a
-        ''' construction of another kind is written into the defaults' own, which keeps its kind.
+        ''' construction of another kind is written into the defaults' own, which keeps its kind,
+        ''' and a Manual J basement wall so written gets the construction number of its R value, as
+        ''' the Manual J check gives it after the write.
         ''' </summary>
         Public Function IsChangedBy(ByVal copy As ConstructionDefaults) As Boolean
             Dim written = Clone()
             written.RestoreState(copy.SaveState)
+            HeatLoss.ManualJ.ConstructionData.Assemblies.BasementWalls.BasementWalls.Validate(written.BasementWall)
             Return Not written.SaveState.IsEqualTo(SaveState)
         End Function
 
