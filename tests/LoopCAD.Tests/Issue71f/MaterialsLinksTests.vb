@@ -13,9 +13,14 @@ Namespace Issue71f
         ''' Selects the line with the part number, clicks the link as the user does and returns the
         ''' title of the message it showed, closed meanwhile (Nothing for none).
         ''' </summary>
-        Private Shared Function ClickOnLine(materialsStep As MaterialsListStep, partNumber As String, link As LinkLabel) As String
+        Friend Shared Function ClickOnLine(materialsStep As MaterialsListStep, partNumber As String, link As LinkLabel) As String
             Dim grid = materialsStep.MaterialsGridView
             grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, QuoteItem).PartNumber = partNumber).Cells(0)
+            Return ClickLink(link)
+        End Function
+
+        ''' <summary>Clicks the link as the user does and returns the title of the message it showed, closed meanwhile (Nothing for none).</summary>
+        Friend Shared Function ClickLink(link As LinkLabel) As String
             Return MaterialsListJobTests.MessageTitle(Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))}))
         End Function
 

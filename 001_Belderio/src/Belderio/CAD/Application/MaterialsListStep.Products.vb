@@ -32,16 +32,20 @@ Namespace Belderio.CAD.Application
             Using dialog As New MaterialsItemDialog("Add Product From Catalog", {"Quantity"}, {"1"}, components)
                 If dialog.ShowDialog(Me) <> DialogResult.OK OrElse dialog.SelectedChoice Is Nothing Then Exit Sub
                 Products.Add(CType(dialog.SelectedChoice, Component), dialog.IntegerValue(0), False)
+                App.AW.CurrentDocument.IsDirty = True
             End Using
             ShowMaterials()
         End Sub
 
         Private Sub AddOneTimeItemBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AddOneTimeItemBtn.Click
             If Products Is Nothing Then Exit Sub
-            Using dialog As New MaterialsItemDialog("One Time Item", {"Part Number", "Description", "Quantity", "Price"}, {"", "", "1", "0.00"}, Nothing)
-                If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            Dim fields = {"Part Number", "Description", "Quantity", "Price"}
+            Using dialog As New MaterialsItemDialog("One Time Item", fields, {"", "", "1", "0.00"}, Nothing)
+                Dim quantity As Integer, price As Double
+                If dialog.ShowDialog(Me) <> DialogResult.OK OrElse Not TryQuantityAndPrice(dialog, fields, quantity, price) Then Exit Sub
                 Products.Add(New QuoteItem(Guid.NewGuid().ToString()) With {.PartNumber = dialog.Values(0), .Description = dialog.Values(1),
-                             .RequiredIndividualQuantity = dialog.IntegerValue(2), .BasePrice = dialog.DoubleValue(3), .ProductGroupName = "One Time Items"})
+                             .RequiredIndividualQuantity = quantity, .BasePrice = price, .ProductGroupName = "One Time Items"})
+                App.AW.CurrentDocument.IsDirty = True
             End Using
             ShowMaterials()
         End Sub
@@ -54,6 +58,7 @@ Namespace Belderio.CAD.Application
             For Each line In lines.Where(Function(q) q IsNot Nothing AndAlso q.Component IsNot Nothing)
                 line.BasePrice = If(catalog IsNot Nothing AndAlso catalog.Components.Contains(line.SourceComponentID), catalog.Components(line.SourceComponentID), line.Component).DisplayPrice
             Next
+            App.AW.CurrentDocument.IsDirty = True
             ShowMaterials()
         End Sub
 
@@ -69,6 +74,7 @@ Namespace Belderio.CAD.Application
             Dim line = CurrentItem
             If line Is Nothing OrElse Products Is Nothing Then Exit Sub
             Products.Remove(line)
+            App.AW.CurrentDocument.IsDirty = True
             ShowMaterials()
         End Sub
 
@@ -80,21 +86,26 @@ Namespace Belderio.CAD.Application
             Dim fields = If(oneTime, {"Part Number", "Description", "Quantity", "Price"}, {"Quantity"})
             Dim values = If(oneTime, {line.PartNumber, line.Description, line.RequiredIndividualQuantity.ToString(), line.BasePrice.ToString("0.00")}, {line.RequiredIndividualQuantity.ToString()})
             Using dialog As New MaterialsItemDialog("Edit Product", fields, values, Nothing)
-                If dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
-                Dim quantity As Integer
-                If Not Integer.TryParse(dialog.Values(Array.IndexOf(fields, "Quantity")), quantity) Then
-                    MsgBox("Enter a whole number for the quantity.", MsgBoxStyle.Exclamation, dialog.Text)
-                    Exit Sub
-                End If
+                Dim quantity As Integer, price As Double
+                If dialog.ShowDialog(Me) <> DialogResult.OK OrElse Not TryQuantityAndPrice(dialog, fields, quantity, price) Then Exit Sub
                 line.RequiredIndividualQuantity = quantity
                 If oneTime Then
                     line.PartNumber = dialog.Values(0)
                     line.Description = dialog.Values(1)
-                    line.BasePrice = dialog.DoubleValue(3)
+                    line.BasePrice = price
                 End If
+                App.AW.CurrentDocument.IsDirty = True
             End Using
             ShowMaterials()
         End Sub
+
+        ''' <summary>Reads the dialog's quantity and (where it asks one) price; says so and returns False when one is not a number.</summary>
+        Private Shared Function TryQuantityAndPrice(ByVal dialog As MaterialsItemDialog, ByVal fields As String(), ByRef quantity As Integer, ByRef price As Double) As Boolean
+            Dim message = If(Not Integer.TryParse(dialog.Values(Array.IndexOf(fields, "Quantity")), quantity), "Enter a whole number for the quantity.",
+                             If(fields.Contains("Price") AndAlso Not dialog.TryDoubleValue(Array.IndexOf(fields, "Price"), price), "Enter a number for the price.", Nothing))
+            If message IsNot Nothing Then MsgBox(message, MsgBoxStyle.Exclamation, dialog.Text)
+            Return message Is Nothing
+        End Function
 
         ''' <summary>Opens the current line's product page, its component's first document; says so when it has none.</summary>
         Private Sub DetailsLink_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles DetailsLink.LinkClicked
@@ -122,6 +133,7 @@ Namespace Belderio.CAD.Application
                 For Each line In Products.Where(Function(q) q.IsPriced)
                     line.Multiplier = multiplier
                 Next
+                App.AW.CurrentDocument.IsDirty = True
             End Using
             ShowMaterials()
         End Sub
@@ -151,6 +163,11 @@ Namespace Belderio.CAD.Application
             view.BringToFront()
             Me.GridViewButtonItem.Checked = False
             Me.ImageViewButtonItem.Checked = True
+        End Sub
+
+        ''' <summary>Makes the picture clicked the current line, as a row clicked in the grid: the product pane, Edit and Details take it.</summary>
+        Private Sub ProductsAsyncListView_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ProductsAsyncListView.SelectedIndexChanged
+            If Me.ProductsAsyncListView.SelectedItems.Count > 0 Then Me.BindingSource1.Position = Me.BindingSource1.IndexOf(Me.ProductsAsyncListView.SelectedItems(0).Tag)
         End Sub
 
         ''' <summary>The list as text: a header line, then one tab-separated line per product and the total.</summary>
@@ -229,13 +246,6 @@ Namespace Belderio.CAD.Application
         Public Function IntegerValue(ByVal i As Integer) As Integer
             Dim result As Integer
             Integer.TryParse(Values(i), result)
-            Return result
-        End Function
-
-        ''' <summary>The value of field i as a number (0 when it is none).</summary>
-        Public Function DoubleValue(ByVal i As Integer) As Double
-            Dim result As Double
-            TryDoubleValue(i, result)
             Return result
         End Function
 
