@@ -156,9 +156,11 @@ Partial Public Class WaterTempPalette
         Dim delList As New List(Of WaterTempGroup)
         ' In the invalid state the bar holds only the "refresh" group, so a count mismatch or an
         ' invalid design forces a full rebuild, as does a group built for a supply with no circuits
-        ' (its node control holds no supply) once that supply feeds circuits again. Otherwise each
-        ' existing group is refreshed in place.
-        If App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.Count <> Me.ExplorerBar1.Groups.Count Or Not App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid OrElse m_WaterTemps.Any(Function(g) g.NodeControl.WaterTemp Is Nothing AndAlso CType(g.GroupItem.Tag, Document.WaterTemperatureSupply).Circuits.Count > 0) Then
+        ' (its node control holds no supply) once that supply feeds circuits again, and a group
+        ' whose list no longer holds its supply's manifolds and circuits: a list rebuilt in place
+        ' resizes its panel while shown, and Mono leaves that panel drawn over its header. Otherwise
+        ' each existing group is refreshed in place.
+        If App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.Count <> Me.ExplorerBar1.Groups.Count Or Not App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid OrElse m_WaterTemps.Any(Function(g) If(g.NodeControl.WaterTemp Is Nothing, CType(g.GroupItem.Tag, Document.WaterTemperatureSupply).Circuits.Count > 0, g.NodeControl.TreeView1.GetNodeCount(True) <> g.NodeControl.WaterTemp.Manifolds.Count + g.NodeControl.WaterTemp.Circuits.Count)) Then
             UpdateTree()
         Else
             For Each Temp In m_WaterTemps
