@@ -71,9 +71,14 @@ Namespace Belderio.CAD.Application
 
         ' A page for each tab that is enabled now, in order; the tab shown stays shown. The focus
         ' leaves the pages first: Mono's TabControl fails when the page holding it is removed.
+        ' None is selected while they are removed: Mono's TabControl selects, and shows, the page
+        ' left of a selected page removed, and a page taking the focus as it is first shown (Hot
+        ' Water Pipes' grid) gives it, at its own removal, to the TabControl, which then reads its
+        ' selected page past its pages.
         Private Sub BuildPages()
             Dim shown = If(m_TabControl.SelectedTab Is Nothing, Nothing, m_TabControl.SelectedTab.Tag)
             m_TabControl.Focus()
+            m_TabControl.SelectedIndex = -1
             m_TabControl.TabPages.Clear()
             For Each settingsTab In EnabledTabs
                 Dim page As New TabPage(settingsTab.TabName) With {.ToolTipText = settingsTab.Description, .Tag = settingsTab}
