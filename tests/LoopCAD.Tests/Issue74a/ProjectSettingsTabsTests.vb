@@ -12,10 +12,11 @@ Namespace Issue74a
 
         ''' <summary>
         ''' A project saved with two hot water pipes, opened, Radiant Settings (right of Hot Water
-        ''' Pipes, not yet shown) shown, then File > Save: the file is written and the tab stays shown.
+        ''' Pipes, not yet shown) shown, then File > Save: the file is written and the tab stays
+        ''' shown; the project then opens again.
         ''' </summary>
         <Fact>
-        Public Sub Save_with_a_tab_right_of_hot_water_pipes_shown_first_writes_the_project()
+        Public Sub Save_and_open_with_a_tab_right_of_hot_water_pipes_shown_first()
             Issue71c.HotWaterPipesTabTests.WithNewProjectAndFile(
                 Sub(form, saved)
                     Dim pipes = App.AW.CurrentDocument.DesignSettings.ManualJ.HotWaterPipes
@@ -30,6 +31,7 @@ Namespace Issue74a
                     Assert.True(form.SaveDocument(False))
                     Assert.True(File.GetLastWriteTimeUtc(saved).Year > 2000)
                     Assert.Equal("Radiant Settings", tabs.SelectedTab.Text)
+                    Assert.True(form.OpenDocument(saved))
                 End Sub)
         End Sub
 

@@ -52,10 +52,11 @@ Namespace Belderio.CAD.Application
         End Sub
 
         ' A tab made for one project (it shows that project's kind and layout) is made again for
-        ' another; a tab added as it is stays.
+        ' another; a tab added as it is stays. Its pages go as BuildPages's do.
         Private Sub RenewTabs()
             m_TabsDocument = App.AW.CurrentDocument
             m_TabControl.Focus()
+            m_TabControl.SelectedIndex = -1
             m_TabControl.TabPages.Clear()
             For i = 0 To m_Tabs.Count - 1
                 Dim old = m_Tabs(i), makeTab As Func(Of ISettingsTab) = Nothing
