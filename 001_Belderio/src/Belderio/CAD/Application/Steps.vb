@@ -52,10 +52,11 @@ Namespace Belderio.CAD.Application
         End Sub
 
         ' A tab made for one project (it shows that project's kind and layout) is made again for
-        ' another; a tab added as it is stays.
+        ' another; a tab added as it is stays. Its pages go as BuildPages's do.
         Private Sub RenewTabs()
             m_TabsDocument = App.AW.CurrentDocument
             m_TabControl.Focus()
+            m_TabControl.SelectedIndex = -1
             m_TabControl.TabPages.Clear()
             For i = 0 To m_Tabs.Count - 1
                 Dim old = m_Tabs(i), makeTab As Func(Of ISettingsTab) = Nothing
@@ -71,9 +72,14 @@ Namespace Belderio.CAD.Application
 
         ' A page for each tab that is enabled now, in order; the tab shown stays shown. The focus
         ' leaves the pages first: Mono's TabControl fails when the page holding it is removed.
+        ' None is selected while they are removed: Mono's TabControl selects, and shows, the page
+        ' left of a selected page removed, and a page taking the focus as it is first shown (Hot
+        ' Water Pipes' grid) gives it, at its own removal, to the TabControl, which then reads its
+        ' selected page past its pages.
         Private Sub BuildPages()
             Dim shown = If(m_TabControl.SelectedTab Is Nothing, Nothing, m_TabControl.SelectedTab.Tag)
             m_TabControl.Focus()
+            m_TabControl.SelectedIndex = -1
             m_TabControl.TabPages.Clear()
             For Each settingsTab In EnabledTabs
                 Dim page As New TabPage(settingsTab.TabName) With {.ToolTipText = settingsTab.Description, .Tag = settingsTab}
