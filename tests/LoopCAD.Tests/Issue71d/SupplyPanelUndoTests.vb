@@ -2,6 +2,7 @@ Imports System.Reflection
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
 Imports DevComponents.AdvTree
+Imports LoopCAD.Tests.LoopCAD
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue71d
@@ -19,26 +20,15 @@ Namespace Issue71d
         Public Sub Undo_and_Redo_of_a_manifold_move_list_it_under_its_supply()
             RadiantRunTests.WithTwoRoomDesign(
                 Sub(form, doc)
-                    form.Size = New Size(1600, 1000)
-                    form.Show()
-                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
-                    Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
-                    Assert.True(form.ShowView(gridStep))
-                    GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gridStep.AddTemperatureButton, {EventArgs.Empty})
                     Dim manifold = doc.CurrentFloorplan.Manifolds.Cast(Of Manifold)().Single()
                     Dim first = manifold.WaterTemperatureSupply
-                    ' The manifold's node dropped on the new supply's node, as the tree's drop moves it.
-                    Dim manNode = gridStep.CircuitTree.Nodes(0).Nodes.Cast(Of Node)().Single(Function(n) n.Tag Is manifold)
-                    Dim target = gridStep.CircuitTree.Nodes(1)
-                    manNode.Remove()
-                    target.Nodes.Add(manNode)
-                    GetType(CircuitGridStep).GetMethod("CircuitTree_AfterNodeDrop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gridStep, {gridStep.CircuitTree, New TreeDragDropEventArgs(eTreeAction.Mouse, {manNode}, gridStep.CircuitTree.Nodes(0), target, target.Nodes.Count)})
-                    Assert.Same(target.Tag, manifold.WaterTemperatureSupply)
-                    Assert.True(form.ShowView(form.Views.OfType(Of RadiantDesignStep)().First(Function(v) v.GetType() Is GetType(RadiantDesignStep))))
-                    Dim palette = Controls(form).OfType(Of WaterTempPalette)().First()
+                    DropOnNewSupply(form, AddTemperature(form), manifold)
+                    Dim target = manifold.WaterTemperatureSupply
+                    Assert.NotSame(first, target)
+                    Dim palette = AllControls(form).OfType(Of WaterTempPalette)().First()
                     ' The supplies whose panel lists the manifold.
                     Dim listing = Function() palette.ExplorerBar1.Groups.Cast(Of DevComponents.DotNetBar.ExplorerBarGroupItem)().Where(Function(g) CType(CType(g.SubItems(0), DevComponents.DotNetBar.ControlContainerItem).Control, WaterTempNodeControl).TreeView1.Nodes.Cast(Of TreeNode)().Any(Function(n) n.Tag Is manifold)).Select(Function(g) g.Tag).ToList()
-                    Assert.Equal({target.Tag}, listing())
+                    Assert.Equal({CObj(target)}, listing())
                     ' The first Undo takes back the Update that entering System Design ran.
                     Assert.True(form.Undo())
                     Assert.True(form.Undo())
@@ -46,13 +36,31 @@ Namespace Issue71d
                     Assert.Equal({CObj(first)}, listing())
                     Assert.True(form.Redo())
                     Windows.Forms.Application.DoEvents()
-                    Assert.Equal({target.Tag}, listing())
+                    Assert.Equal({CObj(target)}, listing())
                 End Sub)
         End Sub
 
-        Private Shared Function Controls(c As Control) As IEnumerable(Of Control)
-            Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
+        ''' <summary>The window shown, the design worked out, then Manifolds/Circuits' Add Temperature clicked; gives that step.</summary>
+        Friend Shared Function AddTemperature(form As LoopCADDesktop) As CircuitGridStep
+            form.Size = New Size(1600, 1000)
+            form.Show()
+            LoopCADAddOnBase.RadiantCalculations.FullCalculation()
+            Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
+            Assert.True(form.ShowView(gridStep))
+            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gridStep.AddTemperatureButton, {EventArgs.Empty})
+            Return gridStep
         End Function
+
+        ''' <summary>The manifold's node dropped on the new supply's node, as the tree's drop moves it; then System Design.</summary>
+        Friend Shared Sub DropOnNewSupply(form As LoopCADDesktop, gridStep As CircuitGridStep, manifold As Manifold)
+            Dim manNode = gridStep.CircuitTree.Nodes(0).Nodes.Cast(Of Node)().Single(Function(n) n.Tag Is manifold)
+            Dim target = gridStep.CircuitTree.Nodes(1)
+            manNode.Remove()
+            target.Nodes.Add(manNode)
+            GetType(CircuitGridStep).GetMethod("CircuitTree_AfterNodeDrop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gridStep, {gridStep.CircuitTree, New TreeDragDropEventArgs(eTreeAction.Mouse, {manNode}, gridStep.CircuitTree.Nodes(0), target, target.Nodes.Count)})
+            Assert.Same(target.Tag, manifold.WaterTemperatureSupply)
+            Assert.True(form.ShowView(form.Views.OfType(Of RadiantDesignStep)().First(Function(v) v.GetType() Is GetType(RadiantDesignStep))))
+        End Sub
 
     End Class
 

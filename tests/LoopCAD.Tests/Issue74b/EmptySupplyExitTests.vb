@@ -1,5 +1,5 @@
-Imports System.Reflection
 Imports Belderio.LoopCAD
+Imports LoopCAD.Tests.LoopCAD
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue74b
@@ -17,21 +17,12 @@ Namespace Issue74b
         Public Sub Closing_validation_passes_with_an_empty_supply_panel()
             RadiantRunTests.WithTwoRoomDesign(
                 Sub(form, doc)
-                    form.Size = New Size(1600, 1000)
-                    form.Show()
-                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
-                    Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
-                    Assert.True(form.ShowView(gridStep))
-                    GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gridStep.AddTemperatureButton, {EventArgs.Empty})
+                    Issue71d.SupplyPanelUndoTests.AddTemperature(form)
                     Assert.True(form.ShowView(form.Views.OfType(Of RadiantDesignStep)().First(Function(v) v.GetType() Is GetType(RadiantDesignStep))))
-                    Assert.Contains(Controls(form).OfType(Of WaterTempNodeControl)(), Function(n) n.WaterTemp Is Nothing)
+                    Assert.Contains(AllControls(form).OfType(Of WaterTempNodeControl)(), Function(n) n.WaterTemp Is Nothing)
                     Assert.True(form.ValidateChildren())
                 End Sub)
         End Sub
-
-        Private Shared Function Controls(c As Control) As IEnumerable(Of Control)
-            Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
-        End Function
 
     End Class
 

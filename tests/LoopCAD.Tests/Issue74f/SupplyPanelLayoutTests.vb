@@ -1,7 +1,5 @@
-Imports System.Reflection
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
-Imports DevComponents.AdvTree
 Imports LoopCAD.Tests.Issue36b.CircuitToolsTests
 Imports LoopCAD.Tests.LoopCAD
 Imports LoopCAD.Tests.RadiantRun
@@ -31,19 +29,7 @@ Namespace Issue74f
                         circuitStep.CADTool.InputHandler.MouseUp(MouseButtons.Left, 0, 0, pick.Manifold.Point.X - pick.Radius, pick.Manifold.Point.Y)
                     Next
                     Assert.Equal({1, 1}, {first.Circuits.Count, second.Circuits.Count})
-                    form.Size = New Size(1600, 1000)
-                    form.Show()
-                    LoopCADAddOnBase.RadiantCalculations.FullCalculation()
-                    Dim gridStep = form.Views.OfType(Of CircuitGridStep)().First(Function(v) v.GetType() Is GetType(CircuitGridStep))
-                    Assert.True(form.ShowView(gridStep))
-                    GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gridStep.AddTemperatureButton, {EventArgs.Empty})
-                    ' The second manifold's node dropped on the new supply's node, as the tree's drop moves it.
-                    Dim manNode = gridStep.CircuitTree.Nodes(0).Nodes.Cast(Of Node)().Single(Function(n) n.Tag Is second)
-                    Dim target = gridStep.CircuitTree.Nodes(1)
-                    manNode.Remove()
-                    target.Nodes.Add(manNode)
-                    GetType(CircuitGridStep).GetMethod("CircuitTree_AfterNodeDrop", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gridStep, {gridStep.CircuitTree, New TreeDragDropEventArgs(eTreeAction.Mouse, {manNode}, gridStep.CircuitTree.Nodes(0), target, target.Nodes.Count)})
-                    Assert.True(form.ShowView(form.Views.OfType(Of RadiantDesignStep)().First(Function(v) v.GetType() Is GetType(RadiantDesignStep))))
+                    Issue71d.SupplyPanelUndoTests.DropOnNewSupply(form, Issue71d.SupplyPanelUndoTests.AddTemperature(form), second)
                     Dim strip = AllControls(form).OfType(Of WaterTempPalette)().First().ExplorerBar1.Controls.OfType(Of ToolStrip)().Single()
                     ' Each panel within its item of the bar, once the window system's replies are in.
                     Dim laidOut = Sub()
