@@ -33,7 +33,7 @@ Namespace Issue74d
                 End Sub)
         End Sub
 
-        ''' <summary>In Image View the manifold's picture clicked is the line the product pane shows and Edit changes.</summary>
+        ''' <summary>In Image View the manifold's picture clicked is the line the product pane shows and Edit changes; the pictures follow the list.</summary>
         <Fact>
         Public Sub Image_View_pane_and_Edit_take_the_picture_clicked()
             MaterialsListJobTests.WithRefreshedList(Of NoSaveDesktop)(
@@ -44,6 +44,9 @@ Namespace Issue74d
                     MaterialsListJobTests.Answer(Sub(d) MaterialsListJobTests.SetField(d, "Quantity", "4"))
                     MaterialsLinksTests.ClickLink(materialsStep.EditLink)
                     Assert.Equal({"PEX_1_2_C300 1", "MANBRASS-2 4"}, materialsStep.ShownItems.Take(2).Select(Function(q) q.PartNumber & " " & q.Quantity))
+                    ' Delete in Image View: the pictures are the lines left.
+                    materialsStep.DeleteProductBtn.RaiseClick()
+                    Assert.Equal(materialsStep.ShownItems, materialsStep.ProductsAsyncListView.Items.Cast(Of ListViewItem).Select(Function(i) CType(i.Tag, QuoteItem)))
                 End Sub)
         End Sub
 

@@ -30,6 +30,8 @@ Namespace Belderio.CAD.Application
             Me.BindingSource1.DataSource = If(CType(products, Object), GetType(QuoteItem))
             Me.MaterialsGridView.DataSource = Me.BindingSource1
             Me.BindingSource1.ResetBindings(False)
+            ' Image View, when shown, pictures the lines as they are now.
+            If Me.ImageViewButtonItem.Checked Then ImageViewButtonItem_Click(Me, EventArgs.Empty)
             ' In the quotation's currency (the culture's "C2" has none under an invariant culture).
             Me.lblTotalPrice.Text = "Total Price: " & If(products, New QuoteItemCollection).PriceTotalText(doc.Quotation.Currency)
             Me.lblProjectVal.Text = doc.Header.Name
