@@ -60,6 +60,23 @@ Namespace LoopCAD
 
     End Class
 
+    ''' <summary>
+    ''' Before each test, finalizes what the earlier tests left while no window draws. The
+    ''' finalizer thread deletes a font or graphics nobody disposed in libgdiplus, whose cairo and
+    ''' fontconfig are not safe against a test drawing on its own thread at the same time: such a
+    ''' delete once corrupted the heap, and the abort's crash report then hung the run.
+    ''' </summary>
+    <AttributeUsage(AttributeTargets.Assembly)>
+    Public NotInheritable Class FinalizeBetweenTestsAttribute
+        Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+        Public Overrides Sub Before(methodUnderTest As Reflection.MethodInfo)
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+        End Sub
+
+    End Class
+
     ''' <summary>The program as its start joins it, for the tests that walk it.</summary>
     Public Module ProgramRun
 
