@@ -78,7 +78,7 @@ Namespace Belderio.CAD.Application
 
         'clear max extents
         CType(App.AW.CurrentDocument.CurrentFloorplan, CADDrawing).BackgroundSettings.MaxExtents = Nothing
-        Dim inf As DWGInfo = m_cadTool.SetBackgroundDrawing(filename)
+        Dim inf As DWGInfo = m_cadTool.SetBackgroundDrawing(newfile)
 
         ' Taken only after the drawing is loaded into the viewer, since the vectors come from it.
         CType(App.AW.CurrentDocument.CurrentFloorplan, CADDrawing).BackgroundSettings.Vectors = DWGSnapVectors()
