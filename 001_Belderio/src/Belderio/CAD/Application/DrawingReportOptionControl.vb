@@ -89,7 +89,7 @@ Public Class DrawingReportOptionControl
             End If
         Next
 
-        If defaultPrinter = String.Empty AndAlso Me.PrinterCombo.Items.Count > 0 Then
+        If Me.PrinterCombo.SelectedItem Is Nothing AndAlso Me.PrinterCombo.Items.Count > 0 Then
             reportOptionsValue.PrinterName = Me.PrinterCombo.Items((0))
         End If
     End Sub
@@ -247,6 +247,7 @@ Public Class DrawingReportOptionControl
             reportOptionsValue.LayerSettings = layers
             RaiseEvent ReportOptionsChanged()
         End If
+        layersDialog.Dispose()
     End Sub
 
     Public Sub SaveSettings(Optional ByVal saveProgramDefault As Boolean = False) Implements IReportOptionControl.SaveSettings
