@@ -188,6 +188,7 @@ Public Class ASHRAEHeatloss
                         If (rm.StructureType = FloorplanStructureType.SlabOnGrade Or rm.StructureType = FloorplanStructureType.Basement) AndAlso project.DesignSettings.DesignLocation.Permafrost Then
                             ' IN CSA 2012 WE CHECK PERMAFROST CONDITION - BuildingCSA - BUILDINGCSA_DOYouHave_POOR_DRAINAGE_Change
                             ClearRoomHeatLossConductivePortion(project)
+                            project.InfiltrationHeatLoss = New InfiltrationHeatLoss
                             Return
                         End If
 
