@@ -30,7 +30,7 @@ Public Class ActualSurfaceTempView
                 ' °F gives 200. Anything above 90 °F is negative and is clamped to 0 on the next
                 ' line.
                 Dim value = 0 + (90.0 - CDbl(ActualSurfaceTemp.ConvertTo(Belderio.Units.UnitTemperature.Fahernheit))) * 10
-                Dim r As Integer = Math.Max(0, value)
+                Dim r As Integer = Math.Min(255, Math.Max(0, value))
                 ' A room with no circuit segments is drawn white, whatever its temperature.
                 If currentRoom.RadiantPanel.CircuitSegments.Count > 0 Then
                     ' Blue and green both use r, so a lower r gives a deeper red: 90 °F is pure
@@ -41,7 +41,7 @@ Public Class ActualSurfaceTempView
                 End If
 
 
-                renderlist.Add(New CADFilledPolygon(currentRoom.RoomBoundary.Polygon.Points.ToPointF()) With {.FillColor = Color.Beige})
+                renderlist.Add(New CADFilledPolygon(currentRoom.RoomBoundary.Polygon.Points.ToPointF()))
 
                 ' The label is rebuilt from scratch on every render, so earlier appends do not
                 ' pile up.
