@@ -28,16 +28,17 @@ Public Class AddAirHandlerOperation : Inherits DragEntityBase
     Public Overrides Sub MouseUp(ByVal Button As System.Windows.Forms.MouseButtons, ByVal xScreen As Long,
         ByVal yScreen As Long, ByVal xWorld As Double, ByVal yWorld As Double)
 
-        Dim dialog As New AirHandlerInitializeDialog(Me.AirHandler)
-        ' The dialog values are copied in before the base MouseUp commits the placement. A
-        ' cancelled or invalid dialog cancels the whole operation.
-        If dialog.ShowDialog = DialogResult.OK AndAlso dialog.IsValid Then
-            Me.AirHandler.ESP = dialog.ESP
-            Me.AirHandler.BlowerCapacity = dialog.BlowerCapacity
-            MyBase.MouseUp(Button, xScreen, yScreen, xWorld, yWorld)
-        Else
-            Me.Cancel()
-        End If
+        Using dialog As New AirHandlerInitializeDialog(Me.AirHandler)
+            ' The dialog values are copied in before the base MouseUp commits the placement. A
+            ' cancelled or invalid dialog cancels the whole operation.
+            If dialog.ShowDialog = DialogResult.OK AndAlso dialog.IsValid Then
+                Me.AirHandler.ESP = dialog.ESP
+                Me.AirHandler.BlowerCapacity = dialog.BlowerCapacity
+                MyBase.MouseUp(Button, xScreen, yScreen, xWorld, yWorld)
+            Else
+                Me.Cancel()
+            End If
+        End Using
 
 
     End Sub
