@@ -27,17 +27,18 @@ Public Class AdvancedPanelSettingsDialog
     End Sub
 
     Private Sub SlabMaterial_ButtonCustomClick(sender As Object, e As System.EventArgs) Handles SlabMaterialTextBoxX.ButtonCustomClick
-        Dim MaterialDialog As New Belderio.Heatloss.UI.SlabMaterialSelectionDialog
-        MaterialDialog.Initialize(ASHRAE.BuildingMaterials.BuildingMaterialsCollections.ASHRAESlabUnitThicknessMaterials, LoopCADAddOnBase.MeasureInputTemplates.SlabThermalConductivityTemplate, mCurrentMaterial)
-        MaterialDialog.ShowDialog(Me)
-        ' Only an OK from the picker replaces the material; cancelling it keeps the previous
-        ' choice.
-        If MaterialDialog.DialogResult = DialogResult.OK Then
-            mCurrentMaterial = MaterialDialog.SelectedMaterial.Clone
-            Me.SlabMaterialTextBoxX.Text = mCurrentMaterial.Name
-            Me.ToolTip1.SetToolTip(SlabMaterialTextBoxX, mCurrentMaterial.Name)
+        Using MaterialDialog As New Belderio.Heatloss.UI.SlabMaterialSelectionDialog
+            MaterialDialog.Initialize(ASHRAE.BuildingMaterials.BuildingMaterialsCollections.ASHRAESlabUnitThicknessMaterials, LoopCADAddOnBase.MeasureInputTemplates.SlabThermalConductivityTemplate, mCurrentMaterial)
+            MaterialDialog.ShowDialog(Me)
+            ' Only an OK from the picker replaces the material; cancelling it keeps the previous
+            ' choice.
+            If MaterialDialog.DialogResult = DialogResult.OK Then
+                mCurrentMaterial = MaterialDialog.SelectedMaterial.Clone
+                Me.SlabMaterialTextBoxX.Text = mCurrentMaterial.Name
+                Me.ToolTip1.SetToolTip(SlabMaterialTextBoxX, mCurrentMaterial.Name)
 
-        End If
+            End If
+        End Using
     End Sub
 
     Private Sub CancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancelButton.Click
