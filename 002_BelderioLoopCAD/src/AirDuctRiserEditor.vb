@@ -185,7 +185,7 @@ Public Class AirDuctRiserEditor
     ''' <summary>
     ''' The second collection is searched first, and a riser there at the same point gives its up
     ''' size as this riser's down size. Only when none matches is the first collection searched for
-    ''' an up size. Returns True only for a match in the second collection.
+    ''' an up size. Returns True for a match in either collection.
     ''' </summary>
     Private Shared Function SetDuctRiserInfoAtExistingDuctAboveBelowFloor(ductRiser As DuctRiser, ductRiserCollectionBelowFloorplan As EntityCollection, ductRiserCollectionAboveFloorplan As EntityCollection) As Boolean
 
@@ -209,6 +209,7 @@ Public Class AirDuctRiserEditor
                 If ductR.Point.IsEqualTo(ductRiser.Point) Then
                     ductRiser.DuctSize_Up = ductR.DuctSize_Down
                     ductRiser.SystemType = ductR.SystemType
+                    yesDuctRiserBelowExists = True
                     Exit For
                 End If
             Next
