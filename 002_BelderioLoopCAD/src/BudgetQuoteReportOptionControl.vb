@@ -32,6 +32,7 @@ Public Class BudgetQuoteReportOptionControl
         ' settings store owned by this control.
         Dim dlg As New ProjQuoteSettingDialog(App.AW.CurrentDocument.Quotation.QuoteSettings)
         Dim res As DialogResult = dlg.ShowDialog
+        dlg.Dispose()
 
         If res = DialogResult.OK Then
             RaiseEvent ReportOptionsChanged()
