@@ -103,9 +103,7 @@ Public Class BuildingDataRoomView
                     LoopCADAddOnBase.RadiantProvider.GetFastenerList(Room.FloorRadiantPanel.RadiantPanel.PanelStructure)(
                         Room.FloorRadiantPanel.RadiantPanel.PanelStructure.FastenerTypeID).Text
             Else
-                Return _
-                    LoopCADAddOnBase.RadiantProvider.GetFastenerList(Room.FloorRadiantPanel.RadiantPanel.PanelStructure)(
-                        Room.FloorRadiantPanel.RadiantPanel.PanelStructure.FastenerTypeID).Text
+                Return EMPTY_STRING
             End If
         End Get
     End Property
