@@ -157,7 +157,8 @@ Public Class BuildingGridStep
         Dim result As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
 
         For Each room As Room In floorPlanDrawing.Rooms
-            result += room.ManualUnitCoolingLoss
+            result = Me.TotalManualHeatLoad(floorPlanDrawing) / floorPlanDrawing.GetHeatlossSummary.InteriorArea
+            Exit For
         Next
 
         Return result
@@ -222,8 +223,8 @@ Public Class BuildingGridStep
                 ' The floorplan row's cooling cells are sums over its rooms. A floorplan with no
                 ' rooms shows zero.
                 .Cells("ID_COOLINGLOAD").Value = Me.TotalManualHeatLoad(floorplanDrawing)
-                ' The rooms' unit cooling loads are added as they are: rooms at 10 and 15 per unit
-                ' area give 25.
+                ' The unit cooling load is the rooms' total cooling load over the floorplan's
+                ' interior area, so rooms are weighted by area.
                 .Cells("ID_COOLINGUNITLOAD").Value = Me.TotalFlowrate(floorplanDrawing)
 
                 .Tag = floorplanDrawing
@@ -818,7 +819,7 @@ Public Class BuildingGridStep
                     Case "ID_SUPPLEMENTAL"
                         If Not String.IsNullOrEmpty(CStr(cell.Value)) Then
                             Dim value As Measure(Of UnitPower) = App.AW.MeasureInputTemplates.HeatLossTemplate.Parse(CStr(cell.Value))
-                            If room.AdditionalLoss.ApproxEqualTo(value) = False Then
+                            If room.SupplementalHeat.ApproxEqualTo(value) = False Then
                                 App.AW.BeginTransaction("Edit Supplemental Heat")
                                 room.OpenForWrite()
 
@@ -919,7 +920,9 @@ Public Class BuildingGridStep
         ' afterwards, and it always includes headers.
         Me.DataGridViewX.ClearSelection()
         Me.DataGridViewX.SelectAll()
-        My.Computer.Clipboard.SetDataObject(Me.DataGridViewX.GetClipboardContent)
+        If Me.DataGridViewX.GetClipboardContent IsNot Nothing Then
+            My.Computer.Clipboard.SetDataObject(Me.DataGridViewX.GetClipboardContent)
+        End If
 
     End Sub
     Private Sub CopySelectedToClipboard()
