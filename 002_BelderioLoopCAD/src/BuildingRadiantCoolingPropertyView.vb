@@ -71,7 +71,7 @@ Public Class BuildingRadiantCoolingPropertyView
             Dim newValue = App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.Parse(value)
             If newValue IsNot Nothing Then
                 App.AW.BeginTransaction("Update Room Loads")
-                document.UndoManager.PushObjectToUndoStack(document.RadiantDesignDefaults)
+                document.DesignSettings.OpenForWrite()
                 document.DesignSettings.UnitLoadCooling = newValue
                 App.AW.CommitTransaction()
             End If
@@ -83,10 +83,13 @@ Public Class BuildingRadiantCoolingPropertyView
             Return document.DesignSettings.IndoorHumidityPercent_Cooling
         End Get
         Set(value As String)
-            App.AW.BeginTransaction("Update Default Indoor Humidity")
-            document.DesignSettings.OpenForWrite()
-            document.DesignSettings.IndoorHumidityPercent_Cooling = CDbl(value)
-            App.AW.CommitTransaction()
+            Dim newValue As Double
+            If Double.TryParse(value, newValue) Then
+                App.AW.BeginTransaction("Update Default Indoor Humidity")
+                document.DesignSettings.OpenForWrite()
+                document.DesignSettings.IndoorHumidityPercent_Cooling = newValue
+                App.AW.CommitTransaction()
+            End If
         End Set
     End Property
 
