@@ -37,7 +37,7 @@ Public Class CSA2012SlabWholeCommand
             End If
 
             For Each floorplan In App.AW.CurrentDocument.Floorplans
-                App.AW.CurrentDocument.CurrentFloorplan.Update()
+                floorplan.Update()
                 UpdateCircuitMaterialEntities(floorplan.Circuits)
                 SmoothBoques(floorplan.Circuits)
             Next
