@@ -11,12 +11,19 @@ Partial Public Class CSAConstructionLegendSubReport
     Private m_ProjectSummary As Belderio.CAD.Document.CADDocument
     Private m_count As Integer
 
+    ' Designer heights of the row controls, put back on rows that follow a collapsed row.
+    Private m_pictureHeight As Single
+    Private m_constructioncodeHeight As Single
+    Private m_descriptionHeight As Single
+    Private m_optionsHeight As Single
+
     Public Sub New(ByVal project As Belderio.CAD.Document.CADDocument)
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        SaveDesignHeights()
         m_ProjectSummary = project
         Me.DataSource = GetCSAConstructionLegendSummaryList(m_ProjectSummary)
 
@@ -28,8 +35,16 @@ Partial Public Class CSAConstructionLegendSubReport
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        SaveDesignHeights()
         Me.DataSource = GetCSAConstructionLegendSummaryList(foundations)
 
+    End Sub
+
+    Private Sub SaveDesignHeights()
+        m_pictureHeight = Me.picture.Height
+        m_constructioncodeHeight = Me.constructioncode.Height
+        m_descriptionHeight = Me.description.Height
+        m_optionsHeight = Me.options.Height
     End Sub
 
     ''' <summary>
@@ -77,6 +92,16 @@ Partial Public Class CSAConstructionLegendSubReport
             s = DirectCast((Me.DataSource.Item(m_count)), Belderio.LoopCAD.CSAConstructionCodeItem)
 
             With Me
+
+                .picture.Height = m_pictureHeight
+                .constructioncode.Height = m_constructioncodeHeight
+                .description.Height = m_descriptionHeight
+                .options.Height = m_optionsHeight
+
+                .picture.Visible = True
+                .constructioncode.Visible = True
+                .description.Visible = True
+                .options.Visible = True
 
                 .picture.Image = s.Picture
 
