@@ -251,7 +251,7 @@ Public Class CSAConverter
             Case Is < 10
                 csa.InfiltrationSettings.NumStories = AIM2Settings.NumberOfStories.BasementOnly
             Case 10
-                csa.InfiltrationSettings.NumStories = AIM2Settings.NumberOfStories.BasementOnly
+                csa.InfiltrationSettings.NumStories = AIM2Settings.NumberOfStories.OneStory
             Case 15
                 csa.InfiltrationSettings.NumStories = AIM2Settings.NumberOfStories.OneStory
             Case 20
