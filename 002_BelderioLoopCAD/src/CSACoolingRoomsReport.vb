@@ -22,11 +22,12 @@ Public Class CSACoolingRoomsReport
     End Sub
 
     Private Sub Detail1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail1.Format
-        ' If building the table fails, the error is swallowed and the subreport keeps its designer
-        ' value of Nothing.
+        ' If building the table fails, the error is raised so the report does not print without
+        ' the cooled rooms table.
         Try
             Me.CoolingRoomsSubReport.Report = BuildCoolingRoomsTable.GenerateReport
-        Catch
+        Catch ex As Exception
+            Throw New InvalidOperationException("The cooled rooms table could not be built.", ex)
         End Try
 
     End Sub
@@ -61,7 +62,7 @@ Public Class CSACoolingRoomsReport
             End With
             Return report
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
 
 
