@@ -24,20 +24,20 @@ Partial Public Class CSACoolingZonesReport
     End Sub
 
     ''' <summary>
-    ''' Runs on each format of Detail1. On failure the subreport keeps no report and only the title
-    ''' prints.
+    ''' Runs on each format of Detail1. On failure the error is passed on to the caller.
     ''' </summary>
     Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail1.Format
         Try
             Me.CoolingZonesSubReport.Report = FormatCoolingZonesList.GenerateReport
  
         Catch
+            Throw
         End Try
     End Sub
 
     ''' <summary>
-    ''' Same layout as the heating table, but it binds CoolingAirFlow. Any failure returns Nothing,
-    ''' and Detail_Format swallows the resulting error.
+    ''' Same layout as the heating table, but it binds CoolingAirFlow. Any failure is passed on
+    ''' to Detail_Format.
     ''' </summary>
     Private Function FormatCoolingZonesList() As Reports.TableReport
         Try
@@ -71,7 +71,7 @@ Partial Public Class CSACoolingZonesReport
 
             Return tb
         Catch
-            Return Nothing
+            Throw
         End Try
     End Function
 
