@@ -57,7 +57,7 @@ Public Class CSAFoundationsSubReport
 			Return foundationReportValue
 
 		Catch
-			Return Nothing
+			Throw
 		End Try
 
 	End Function
