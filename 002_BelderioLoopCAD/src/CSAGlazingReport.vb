@@ -71,7 +71,7 @@ Partial Public Class CSAGlazingReport
       End With
       Return tableReport1
     Catch
-      Return Nothing
+      Throw
     End Try
 
   End Function
