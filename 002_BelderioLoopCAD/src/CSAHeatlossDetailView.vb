@@ -27,7 +27,7 @@ Public Class CSAHeatlossDetailView
         csaheader.AddItem("Prov/State", caddocument.Header.BuildingInformation.ProvState)
         csaheader.AddItem("Postal", caddocument.Header.BuildingInformation.PostalCode)
         csaheader.AddItem("Site", caddocument.Header.BuildingInformation.Site)
-        csaheader.AddItem("Lot", caddocument.Header.BuildingInformation.Site)
+        csaheader.AddItem("Lot", caddocument.Header.BuildingInformation.Lot)
         csaheader.AddItem("Prepared By", caddocument.Header.PreparedBy)
         ' This is the day the report is rendered, not a date stored with the project.
         csaheader.AddItem("Date", Date.Today.ToShortDateString)
