@@ -43,6 +43,7 @@ Public Class CSAInfiltrationVentilationReport
                 ' zero. Only diameters above zero are appended. For example, flues 1 and 3 set and
                 ' 2 and 4 at zero give "<flue 1>, <flue 3>".
                 Dim sFlues As String = IIf(Me.csabuilding_0.InfiltrationSettings.Flue1Diameter > Units.UnitLength.Zero, LoopCADAddOnBase.MeasureInputTemplates.JoistSpacingInputTemplate.ValueUnitsText(Me.csabuilding_0.InfiltrationSettings.Flue1Diameter), "") & IIf(Me.csabuilding_0.InfiltrationSettings.Flue2Diameter > Units.UnitLength.Zero, ", " & LoopCADAddOnBase.MeasureInputTemplates.JoistSpacingInputTemplate.ValueUnitsText(Me.csabuilding_0.InfiltrationSettings.Flue2Diameter), "") & IIf(Me.csabuilding_0.InfiltrationSettings.Flue3Diameter > Units.UnitLength.Zero, ", " & LoopCADAddOnBase.MeasureInputTemplates.JoistSpacingInputTemplate.ValueUnitsText(Me.csabuilding_0.InfiltrationSettings.Flue3Diameter), "") & IIf(Me.csabuilding_0.InfiltrationSettings.Flue4Diameter > Units.UnitLength.Zero, ", " & LoopCADAddOnBase.MeasureInputTemplates.JoistSpacingInputTemplate.ValueUnitsText(Me.csabuilding_0.InfiltrationSettings.Flue4Diameter), "")
+                If sFlues.StartsWith(", ") Then sFlues = sFlues.Substring(2)
                 ' All four diameters at zero or below leave the string empty, which reads as no
                 ' flues.
                 If String.IsNullOrEmpty(sFlues) Then sFlues = "No flues"
