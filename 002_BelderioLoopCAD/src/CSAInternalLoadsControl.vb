@@ -215,7 +215,7 @@ Public Class CSAInternalLoadsControl
         _IsRoomOccupiedChecked = True
 
         'Update room status (checked/unchecked)
-        Dim roomView As RoomView = _floorplans.GetRoomView(CType(e.Cell.Tag, Guid))
+        Dim roomView As RoomView = _floorplans.GetRoomView(CType(e.Cell.Parent.Tag, Guid))
         ' This toggles rather than reading the node's check state, so it stays right only if each
         ' AfterCheck matches exactly one real check change.
         roomView.IsOccupiedAtPeakCooling = Not roomView.IsOccupiedAtPeakCooling
