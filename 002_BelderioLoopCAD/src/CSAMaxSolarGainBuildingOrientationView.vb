@@ -105,7 +105,7 @@ Public Class CSAMaxSolarGainBuildingOrientationView
                 End If
             End If
             t.Cell(r, 2).Text = csabuilding.LoadResult.HeatGain.TotalLoad.toStringWithUnits(MeasureInputTemplates.HeatLossTemplate)
-            If csabuilding.LoadResult.HeatGain.TotalSensible > maxload Then
+            If csabuilding.LoadResult.HeatGain.TotalLoad > maxload Then
                 maxload = csabuilding.LoadResult.HeatGain.TotalLoad
                 maxRow = r
             End If
