@@ -82,7 +82,7 @@ Public Class CSAOutdoorIndoorConditionsReport
             IndoorConSubReport.Report = HOReportIndoor.GenerateReport
 
         Catch ex As Exception
-
+            Throw
         End Try
 
 
