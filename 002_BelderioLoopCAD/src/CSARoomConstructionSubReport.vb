@@ -61,7 +61,7 @@ Public Class CSARoomConstructionSubReport
             End Select
           
         Catch
-
+            Throw
         End Try
 
     End Sub
@@ -96,6 +96,7 @@ Public Class CSARoomConstructionSubReport
             Return rpt
         Catch ex As Exception
 
+            Throw
         End Try
     End Function
     Private Function GetCSARoomConstructionTable(room As Room, dataSource As Collection(Of CSAConstructionSummary)) As Reports.TableReport
@@ -123,6 +124,7 @@ Public Class CSARoomConstructionSubReport
             Return rpt
         Catch ex As Exception
 
+            Throw
         End Try
     End Function
 
