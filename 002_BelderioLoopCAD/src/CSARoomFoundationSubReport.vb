@@ -44,7 +44,7 @@ Public Class CSARoomFoundationSubReport
                 Detail.Visible = False
             End If
         Catch
-
+            Throw
         End Try
         
     End Sub
@@ -72,7 +72,7 @@ Public Class CSARoomFoundationSubReport
             End With
             Return rpt
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
 
