@@ -393,7 +393,7 @@ Public Class CSAHeatingZoneSummary
     ''' </summary>
     ReadOnly Property RoomTemperature As String
         Get
-            Return _Zone.IndoorHeatingTempRange().RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomCoolingTemperatureInputTemplate)
+            Return _Zone.IndoorHeatingTempRange().RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)
         End Get
 
     End Property
