@@ -58,7 +58,7 @@ Public Class CSASummaryReport
 #Region " Project Characteristic "
         result = result.Replace("~AIRTIGHTNESS~", GetDescription(building.InfiltrationSettings.BuildingAirTightness))
         'resets the airtight assumed value
-        If building.InfiltrationSettings.BuildingAirTightness <> AIM2.AIM2Settings.AirTightness.Assumed Then
+        If building.InfiltrationSettings.BuildingAirTightness = AIM2.AIM2Settings.AirTightness.Assumed Then
             result = result.Replace("~AIRTIGHTASSUMED~", "Yes")
         Else
             result = result.Replace("~AIRTIGHTASSUMED~", "No")
