@@ -24,7 +24,9 @@ Public Class CSASummarySheetReportItem
             If App.AW.CurrentDocument IsNot Nothing Then
                 Dim _csaBuilding As CSABuilding = CSA2012Heatloss.GetCSAResults()
                 N.Building = _csaBuilding
+                Dim storedInfo As CSASummarySheetFieldInfo = Nothing
                 Try
+                    storedInfo = App.AW.CurrentDocument.DesignSettings.CSASettings.CSASummarySheetReportFieldInfo
                     ' Blanks are filled only when the stored field info exists and is flagged
                     ' IsDefault. Each field is filled only if it is null or empty, so values
                     ' the user typed are kept. The values are written into the document's
@@ -60,7 +62,7 @@ Public Class CSASummarySheetReportItem
                     End If
                     N.FieldInfo = App.AW.CurrentDocument.DesignSettings.CSASettings.CSASummarySheetReportFieldInfo
                 Catch
-                    N.FieldInfo = New CSASummarySheetFieldInfo()
+                    N.FieldInfo = If(storedInfo, New CSASummarySheetFieldInfo())
                 End Try
 
                 N.Project = App.AW.CurrentDocument
