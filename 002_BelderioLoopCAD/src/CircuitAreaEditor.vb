@@ -65,13 +65,16 @@ Public Class CircuitAreaEditor
         Dim edge1 = polygon0.EdgeVectors(0)
         Dim edge2 = polygon1.EdgeVectors(0)
         ' Matrix calls prepend by default, so points are first rotated about the old centroid,
-        ' then mirrored across the Y axis through the origin, then shifted by the centroid
+        ' then mirrored across the vertical line through the old centroid, then shifted by the centroid
         ' delta. The rotation is the angle change of edge 0, e.g. 0° to 90° gives 90°.
         ' Centroids moving from (0,0) to (10,5) give a shift of (10,5).
+        Dim center = polygon0.Centroid.ToPointF
         With newmatrix
             .Translate(delta.DeltaX, delta.DeltaY)
             If Me.MirrorX Then
+                .Translate(center.X, center.Y)
                 .Scale(-1, 1)
+                .Translate(-center.X, -center.Y)
             End If
             .RotateAt(edge2.AngleDegrees - edge1.AngleDegrees, polygon0.Centroid.ToPointF)
         End With
