@@ -60,7 +60,7 @@ Public Class CircuitColorMenu
             With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(8), ColorItem)
                 .Color = System.Drawing.Color.Magenta
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(8), ColorItem)
+            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(9), ColorItem)
                 .Color = System.Drawing.Color.DarkSlateBlue
             End With
         End If
