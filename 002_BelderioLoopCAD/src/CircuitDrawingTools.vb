@@ -49,7 +49,7 @@ Partial Public Class CircuitDrawingTools
             SpacingComboBox.Items.Add(value.Value)
             If CAD.Application.App.AW.CurrentDocument IsNot Nothing AndAlso
                 MeasureInputTemplates.GenericCircuitSpacingTemplate.ValueText(CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing) = value.Value Then
-                SpacingComboBox.SelectedItem = value
+                SpacingComboBox.SelectedItem = value.Value
             End If
 
 
