@@ -793,7 +793,7 @@ Public Class CircuitGridStep
 
         For Each circuitNode As DevComponents.AdvTree.Node In node.Nodes
 
-            Dim hasActuator As Boolean
+            Dim hasActuator As Boolean = False
             Try
                 If (mlman IsNot Nothing) AndAlso (mlman.Circuits.Count > idx) Then
                     Dim ct = mlman.Circuits(idx)
@@ -1394,13 +1394,13 @@ Public Class CircuitGridStep
                     Case RadiantDesignMode.Heating
                         If m_Manifold.Heating_HasCustomDesignDeltaT Then
                             hText = "(" & LoopCADAddOnBase.MeasureInputTemplates.DesignDeltaTUnitTemplate.ValueText(m_Manifold.Heating_MaxDeltaT) & ") "
+                            NumberText = LoopCADAddOnBase.MeasureInputTemplates.DesignDeltaTUnitTemplate.ValueText(m_Manifold.Heating_DesignDeltaT)
                             If m_Manifold.Document.RadiantDesignDefaults.IsCoolingEnabled Then
                                 If m_Manifold.Document.RadiantHeatingSystem.WaterTempSupplies.HasAnyCoolingEnabled Then
                                     cText = " (" & LoopCADAddOnBase.MeasureInputTemplates.DesignDeltaTUnitTemplate.ValueText(m_Manifold.Cooling_MaxDeltaT) & ")"
                                 Else
                                     cText = " (-)"
                                 End If
-                                NumberText = LoopCADAddOnBase.MeasureInputTemplates.DesignDeltaTUnitTemplate.ValueText(m_Manifold.Heating_DesignDeltaT)
                                 separatorText = NumberText & hText & "/" & cText
                             Else
                                 separatorText = NumberText & hText
