@@ -1000,7 +1000,7 @@ Public Class CircuitGridStepSS
     ''' <summary>
     ''' The dialog edits clones of the circuits. Only on OK are the CustomManifoldID values copied
     ''' back, matched by ID string; circuits missing from the live collection are skipped. Any
-    ''' exception ends the handler without a message.
+    ''' exception ends the handler and is reported in a message box.
     ''' </summary>
     Private Sub AssignManifoldsButton_Click(sender As Object, e As EventArgs) Handles AssignManifoldsButton.Click
         Try
@@ -1008,7 +1008,7 @@ Public Class CircuitGridStepSS
 
             'create a dialog where we will have all circuits in the document, circuits will be in a treeview structure grouped by water temps and
             'manifolds. Also radio button if the circuit should be assigned to existing manifold or manual manifold.
-            Dim manassignmentdlg As New SSModeCircuitAssignmentDialog
+            Using manassignmentdlg As New SSModeCircuitAssignmentDialog
 
             Dim iDs As New List(Of String)
 
@@ -1057,9 +1057,10 @@ Public Class CircuitGridStepSS
                 App.ApplicationWorkspace.CurrentDocument.Quotation.IsDirty = True
                 LoopCADAddOnBase.RadiantCalculations.FullCalculation()
             End If
+            End Using
 
-        Catch
-
+        Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show("Manifold assignments could not be applied: " & ex.Message, "Assign Manifolds", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
         End Try
     End Sub
 
