@@ -41,6 +41,7 @@ Public Class CircuitInsertGapOperation
         Dim newCircuit, newCircuit2 As Circuit
         newCircuit = Nothing
         newCircuit2 = Nothing
+        Dim gapMade As Boolean = False
 
         For Each cir As Circuit In App.AW.CurrentDocument.CurrentFloorplan.Circuits
 
@@ -57,6 +58,7 @@ Public Class CircuitInsertGapOperation
                         ' Pieces are made only when both gap ends lie on this one segment, so
                         ' no gap spans a vertex.
                         If tVector2.IsPointOnVector(newGapVector.Point1) AndAlso tVector2.IsPointOnVector(newGapVector.Point2) Then
+                            gapMade = True
                             Dim polyL As CAD.Geometry.PolylineCollection
                             ' polyL(0) is the part before the gap's start.
                             polyL = cir.Polyline.SplitPolyline(newGapVector.Point1)
@@ -94,8 +96,10 @@ Public Class CircuitInsertGapOperation
                     cir.Floorplan.Entities.Add(newCircuit2)
                 End If
 
-                ' The original is deleted whether or not any pieces were made.
-                cir.Delete()
+                ' The original is deleted only when the gap fitted on one segment.
+                If gapMade Then
+                    cir.Delete()
+                End If
 
                 Exit For
 
