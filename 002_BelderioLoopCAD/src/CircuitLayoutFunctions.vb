@@ -19,9 +19,9 @@ Public Class CircuitLayoutFunctions
     ''' abort ends in the Catch or a faulted task, which the waiter turns into Nothing.
     ''' </summary>
     Private Shared Function GenerateCircuitsThreadedCancelable(circuitEntry As CircuitEntry, autoRotate As Integer, cancellationToken As CancellationToken) As PolylineCollection
+        Dim timer As New Timers.Timer()
         Try
             'Make timer
-            Dim timer As New Timers.Timer()
             timer.Interval = 3000
             ' Captured here because inside the Elapsed handler Thread.CurrentThread would be the
             ' timer's pool thread, not the one running the generation.
@@ -45,12 +45,15 @@ Public Class CircuitLayoutFunctions
             Return polylines
         Catch
             Return Nothing
+        Finally
+            timer.Stop()
+            timer.Dispose()
         End Try
     End Function
 
     ''' <summary>
-    ''' On cancel, returns at once if the task is still running, instead of waiting for the abort to
-    ''' land.
+    ''' On cancel, waits for a still-running task to end once the abort lands, up to about 3
+    ''' seconds.
     ''' </summary>
     Private Shared Function GetCircuitGenerationThreadResult(GenerationThread As Task(Of PolylineCollection), cancellationTokenSource As CancellationTokenSource) As PolylineCollection
         If GenerationThread.IsCompleted Then
@@ -61,6 +64,7 @@ Public Class CircuitLayoutFunctions
             End Try
         Else
             cancellationTokenSource.Cancel()
+            Task.WaitAny(GenerationThread)
             Return Nothing
         End If
     End Function
@@ -250,10 +254,10 @@ Public Class CircuitLayoutFunctions
                     ' the existing entry vector.
                     If roomEntry.LayoutSettings.AngularDirection = CircuitAngularDirection.Clockwise Then
                         loopVector = New Vector(poly.Item(0).StartPoint.Clone, poly.Item(poly.Count - 1).EndPoint.Clone)
-                        loopVector.SetLengthFromEndPoint(loopVector.Point1, roomEntry.Vector.Length)
+                        If roomEntry.Vector IsNot Nothing Then loopVector.SetLengthFromEndPoint(loopVector.Point1, roomEntry.Vector.Length)
                     Else
                         loopVector = New Vector(poly.Item(poly.Count - 1).EndPoint.Clone, poly.Item(0).StartPoint.Clone)
-                        loopVector.SetLengthFromEndPoint(loopVector.Point2, roomEntry.Vector.Length)
+                        If roomEntry.Vector IsNot Nothing Then loopVector.SetLengthFromEndPoint(loopVector.Point2, roomEntry.Vector.Length)
                     End If
 
                     If roomEntry.Vector IsNot Nothing Then
