@@ -63,6 +63,8 @@ Public Class CircuitLayoutGalleryCommand
             MsgBox("You must select a room with a circuit entry to use this command.", MsgBoxStyle.OkOnly, "Circuit Gallery")
         End If
 
+        galleryForm.Dispose()
+
     End Sub
 
     Public Overrides ReadOnly Property LargeImage() As Image
