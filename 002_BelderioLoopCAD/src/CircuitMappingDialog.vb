@@ -477,8 +477,14 @@ Public Class CircuitMappingDialog
                                 ' coil; if the icon cannot be made, the button shows none.
                                 Try
 
-                                    Dim icon As System.Drawing.Icon = System.Drawing.Icon.FromHandle(ToolIcons._error.GetHicon)
-                                    itemButton.Icon = icon
+                                    Dim hIcon As IntPtr = ToolIcons._error.GetHicon
+                                    Try
+                                        Dim icon As System.Drawing.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
+                                        itemButton.Icon = icon
+                                    Finally
+                                        ' Mono outside Windows has no user32 to release the handle with.
+                                        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
+                                    End Try
 
 
                                 Catch
@@ -536,6 +542,8 @@ Public Class CircuitMappingDialog
         Me.TubeTypeItemPanel.Refresh()
 
     End Sub
+
+    Private Declare Auto Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
     Private Sub CreatePanelItemsAndSelectFirst()
 
@@ -975,6 +983,8 @@ Public Class CircuitMappingDialog
 
         End If
 
+        dlg.Dispose()
+
     End Sub
 
     Private Sub Calculate_Button_Click(sender As Object, e As EventArgs) Handles Calculate_Button.Click
@@ -996,8 +1006,8 @@ Public Class CircuitMappingDialog
 
 #Region "Progress Display"
     ''' <summary>
-    ''' Locks out OK, the grid, Calculate and Edit Mapping while the worker runs, so coil choices
-    ''' and the result object are not changed under it.
+    ''' Locks out OK, the grid, the Calculate buttons, the mapping options and Edit Mapping while
+    ''' the worker runs, so coil choices and the result object are not changed under it.
     ''' </summary>
     Private Sub ShowProgressDisplayCalculating()
 
@@ -1008,6 +1018,9 @@ Public Class CircuitMappingDialog
         Me.Calculate_Button_Results.Enabled = False
         Me.Calculate_Button_Results.Visible = False
         Me.EditMappingButton.Enabled = False
+        Me.Calculate_ButtonSettings.Enabled = False
+        Me.MapFPIndividuallyCheckBoxX.Enabled = False
+        Me.SafetyPercentDoubleInput.Enabled = False
         m_calculated = False
 
     End Sub
@@ -1021,6 +1034,9 @@ Public Class CircuitMappingDialog
         Me.Calculate_Button_Results.Enabled = True
         Me.Calculate_Button_Results.Visible = True
         Me.EditMappingButton.Enabled = True
+        Me.Calculate_ButtonSettings.Enabled = True
+        Me.MapFPIndividuallyCheckBoxX.Enabled = True
+        Me.SafetyPercentDoubleInput.Enabled = True
 
 
     End Sub
