@@ -55,7 +55,7 @@ Public Class CircuitMappingDialogCommand
 
     Public Sub Execute() Implements ICommand.Execute
 
-        Dim coilMappingForm As New CircuitMappingDialog
+        Using coilMappingForm As New CircuitMappingDialog
 
         ' An invalid design is updated first so the materials list reflects the current circuits.
         If Not App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid Then
@@ -107,6 +107,7 @@ Public Class CircuitMappingDialogCommand
 
         End If
 
+        End Using
 
     End Sub
 
