@@ -301,7 +301,7 @@ Friend Class CircuitProperties
     ''' <summary>
     ''' Adds a copy of palette row 1 at index 2, then recolours row 1. Each insert raises
     ''' SubItems.Count by one, so this runs at most 4 minus the starting count times. Row 1 must
-    ''' hold at least nine ColorItems (indexes 0 to 8).
+    ''' hold at least ten ColorItems (indexes 0 to 9).
     ''' </summary>
     Private Sub ColorPickerButton1_PopupOpen(sender As Object, e As PopupOpenEventArgs) Handles ColorPickerButton1.PopupOpen
         If ColorPickerButton1.SubItems.Count < 4 Then
@@ -325,7 +325,7 @@ Friend Class CircuitProperties
             ci.Color = Color.DarkRed
             ci = CType(ColorPickerButton1.SubItems(1).SubItems(8), ColorItem)
             ci.Color = Color.Magenta
-            ci = CType(ColorPickerButton1.SubItems(1).SubItems(8), ColorItem)
+            ci = CType(ColorPickerButton1.SubItems(1).SubItems(9), ColorItem)
             ci.Color = Color.DarkSlateBlue
         End If
 
