@@ -45,8 +45,8 @@ Public Class CircuitRefilletAllCommand
             Next
 
             App.AW.CurrentView.RefreshView()
-        Catch
-
+        Catch ex As Exception
+            MsgBox("Refillet stopped before all circuits were processed: " & ex.Message, MsgBoxStyle.Exclamation, "Refillet All Circuits")
         End Try
 
         App.AW.CommitTransaction()
