@@ -202,7 +202,7 @@ Public Class CircuitStepEntityView
                         txt = txt & vbCrLf & "Design:" & UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(currentroom.UnitLoad)
                         ' Backloss and total are shown per heated area, and only when backloss is
                         ' set and the area is above zero.
-                        If currentroom.Backloss IsNot Nothing And currentroom.Area > UnitArea.Zero Then
+                        If currentroom.Backloss IsNot Nothing And currentroom.HeatedArea > UnitArea.Zero Then
                             txt = txt & vbCrLf & "Backloss:" & UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(currentroom.Backloss / currentroom.HeatedArea)
                             txt = txt & vbCrLf & "Total:" & UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(currentroom.TotalLoad / currentroom.HeatedArea)
                         End If
@@ -229,6 +229,7 @@ Public Class CircuitStepEntityView
                 txt = txt & vbCrLf
                 txt = txt & "Flow: " & MeasureInputTemplates.CircuitFlowTemplate.ValueUnitsText(src.TotalFlow)
             End If
+            CType(src.Label, LeaderEntity).Text = txt
         End If
     End Sub
 
