@@ -64,11 +64,11 @@ Public Class CircuitTurnCountView
             CircuitTurnData = CircuitTurnCounter.CountTurns(room)
             ' Each room's own counts, as text from the count data's ToString, are centred on
             ' the room's label point.
-            renderlist.Add(New CADText(room.Polygon.LabelPoint.ToPointF, CircuitTurnData.ToString, 6, System.Drawing.ContentAlignment.MiddleCenter, "AIRAL", System.Drawing.FontStyle.Regular))
+            renderlist.Add(New CADText(room.Polygon.LabelPoint.ToPointF, CircuitTurnData.ToString, 6, System.Drawing.ContentAlignment.MiddleCenter, "Arial", System.Drawing.FontStyle.Regular))
         Next
 
         ' The project-wide report is anchored top-left at the drawing origin.
-        renderlist.Add(New CADText(New System.Drawing.PointF(0, 0), CircuitTurnCounter.ProjectReport(drawing.Document), 6, System.Drawing.ContentAlignment.TopLeft, "AIRAL", System.Drawing.FontStyle.Regular))
+        renderlist.Add(New CADText(New System.Drawing.PointF(0, 0), CircuitTurnCounter.ProjectReport(drawing.Document), 6, System.Drawing.ContentAlignment.TopLeft, "Arial", System.Drawing.FontStyle.Regular))
 
     End Sub
 
