@@ -67,7 +67,9 @@ Public Class CircuitVectorEditor
     Public Sub New(ByVal entity As CircuitVector, ByVal radiantArea As IRadiantArea)
         circuitVector = entity
         NewVector = circuitVector.Vector.Clone
+        originalVector = NewVector.Clone
         Me.radiantArea = radiantArea
+        circuitVectorCollection = GetAllSelectedCircuitVectors()
         CalculateSnapData()
     End Sub
 
@@ -265,6 +267,7 @@ Public Class CircuitVectorEditor
 
         End With
 
+        pn.Dispose()
         MyBase.Render(renderer)
 
     End Sub
