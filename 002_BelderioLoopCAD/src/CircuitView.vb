@@ -52,6 +52,7 @@ Public Class CircuitView
     _showSpacing.UpdateObjects()
     DisplayDesignSpacing1.UpdateObjects()
     DisplayDesignSpacing2.UpdateObjects()
+    If _circ IsNot Nothing Then _circ.Name = Name
 
   End Sub
 
