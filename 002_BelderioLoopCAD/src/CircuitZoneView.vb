@@ -89,10 +89,12 @@ Public Class CircuitZoneView
             Dim cadroom As Room = CType(entity, Room)
 
             Dim cadZone As Zone = cadroom.Zone
-            Dim clr As New HLSColor(cadZone.Color)
-            clr.LightenColor(0.2)
             renderlist.Add(New CADPenStyle(Color.Black, 1))
-            renderlist.Add(New CADBrushStyle(clr.Color))
+            If cadZone IsNot Nothing Then
+                Dim clr As New HLSColor(cadZone.Color)
+                clr.LightenColor(0.2)
+                renderlist.Add(New CADBrushStyle(clr.Color))
+            End If
             Dim fPoly As New CADFilledPolygon(cadroom.RoomBoundary.Polygon.Points.ToPointF)
             fPoly.FillColor = Color.Beige
             renderlist.Add(fPoly)
