@@ -846,10 +846,12 @@ Public Class CoilMappingEditor
 
                 ' Move all circuits associated with this coil back to unassigned node.
                 For Each CircuitNode In selectedNode.Nodes
-                    prevNodes.Add(CircuitNode)
+                    If Not prevNodes.Contains(CircuitNode) Then
+                        prevNodes.Add(CircuitNode)
 
-                    materialCoil.Parts.Remove(CircuitNode.Tag)
-                    workingMapping.UnassignedParts.Add(CircuitNode.Tag)
+                        materialCoil.Parts.Remove(CircuitNode.Tag)
+                        workingMapping.UnassignedParts.Add(CircuitNode.Tag)
+                    End If
                 Next
 
                 ' Parts whose source is neither a known circuit nor a manifold have no node and
@@ -860,7 +862,7 @@ Public Class CoilMappingEditor
                     workingMapping.StockItems.Remove(selectedNode.Tag)
                 End If
 
-            ElseIf TypeOf selectedNode.Tag Is PartItem Then
+            ElseIf TypeOf selectedNode.Tag Is PartItem AndAlso Not prevNodes.Contains(selectedNode) Then
 
                 materialCoil = DirectCast(selectedNode.Parent.Tag, StockItem)
                 prevNodes.Add(selectedNode)
@@ -980,8 +982,11 @@ Public Class CoilMappingEditor
 
                     oldStockItem.Parts.Remove(movedNode.Tag)
                     workingMapping.UnassignedParts.Add(movedNode.Tag)
+                    ApplyStockItemNodeStyle(oldStockItemNode)
                 End If
             Next
+
+            UpdateUnassignedLabel()
 
         Else
 
