@@ -65,13 +65,16 @@ Partial Public Class CoilMappingReport
 
         Else
             ' Remove supply/return stock summary
+            Dim shrinkHeader As Boolean = Me.Label1.Visible
             Me.Label1.Height = 0
             Me.Label1.Visible = False
             Me.SupplyReturnSummarySR.Height = 0
             Me.SupplyReturnSummarySR.Visible = False
             ' The header is 0.9895 high with the supply/return label at 0.53. Removing 0.5 leaves
             ' 0.4895, which still holds the main stock subreport ending at 0.28 + 0.167 = 0.447.
-            Me.StockSummary.Height -= 0.5 'This should equal the heights of the two labels plus padding
+            If shrinkHeader Then
+                Me.StockSummary.Height -= 0.5 'This should equal the heights of the two labels plus padding
+            End If
 
         End If
 
@@ -143,13 +146,13 @@ Partial Public Class CoilMappingReport
         If _document.Quotation.StockMappingResult.MappingErrors.Count > 0 Then
 
             Try
-                If Detail1.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - 2 Then
-                    Me.Detail1.NewPage = DataDynamics.ActiveReports.NewPage.Before
+                If CircuitCutScheduleFooter.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - 2 Then
+                    Me.CircuitCutScheduleFooter.NewPage = DataDynamics.ActiveReports.NewPage.Before
                 Else
-                    Me.Detail1.NewPage = DataDynamics.ActiveReports.NewPage.None
+                    Me.CircuitCutScheduleFooter.NewPage = DataDynamics.ActiveReports.NewPage.None
                 End If
             Catch
-                Me.Detail1.NewPage = DataDynamics.ActiveReports.NewPage.None
+                Me.CircuitCutScheduleFooter.NewPage = DataDynamics.ActiveReports.NewPage.None
             End Try
 
             ' Display non - expandable subreport
