@@ -38,7 +38,7 @@ Public Class CoilMappingReportItem
         Get
             ' The design is recalculated before the quotation checks, so the mapping check below
             ' runs against current circuit data rather than a stale design.
-            If (App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid = False) Then
+            If App.AW.CurrentDocument IsNot Nothing AndAlso (App.AW.CurrentDocument.RadiantHeatingSystem.IsRadiantDesignValid = False) Then
                 LoopCADAddOnBase.RadiantCalculations.FullCalculation()
             End If
             If App.ApplicationWorkspace.CurrentDocument IsNot Nothing Then
