@@ -118,7 +118,7 @@ Public Class CoilViewTest
         Dim circuits = Document.CurrentFloorplan.Circuits
         If Not Document.Quotation.StockMappingResult Is Nothing Then
             Dim _selectedCircuits As New CircuitsCollection
-            For Each stock In App.AW.CurrentDocument.Quotation.StockMappingResult.StockItems
+            For Each stock In Document.Quotation.StockMappingResult.StockItems
 
                 ' This is declared without an initializer inside the loop, so VB keeps its
                 ' value between iterations. The colour advances once per stock item, including
