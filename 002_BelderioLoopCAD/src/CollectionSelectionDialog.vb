@@ -143,7 +143,7 @@ Public Class CollectionSelectionDialog(Of T)
             If Not Me._extraInfoDirections1 Is Nothing Then
                 Me.LabelExtraInfo1.Text = Me._extraInfoDirections1.Invoke(value)
             Else
-                Me.LabelExtraInfo1.Text = value.ToString
+                Me.LabelExtraInfo1.Text = Convert.ToString(value)
             End If
             Me.LabelExtraInfo1Display.Visible = True
             Me.LabelExtraInfo1Display.Text = Me._extraInfo1Label
@@ -160,7 +160,7 @@ Public Class CollectionSelectionDialog(Of T)
             If Not Me._extraInfoDirections2 Is Nothing Then
                 Me.LabelExtraInfo2.Text = Me._extraInfoDirections2.Invoke(value)
             Else
-                Me.LabelExtraInfo2.Text = value.ToString
+                Me.LabelExtraInfo2.Text = Convert.ToString(value)
             End If
             Me.LabelExtraInfo2Display.Visible = True
             Me.LabelExtraInfo2Display.Text = Me._extraInfo2Label
