@@ -35,8 +35,6 @@ Public Class ConstructionRenderer
 
     Dim m_textures As New Entities3D.TextureCollection()
 
-    Dim HTPModel As EntityList3D = CType(ObjImporter.LoadFromStream(New IO.MemoryStream(My.Resources.HeatTransferPlateModel)), EntityList3D)
-
 
     Public Sub New()
         GenerateColors()
@@ -121,6 +119,8 @@ Public Class ConstructionRenderer
         dTubeRadius = tubeRadius.ConvertTo(UnitLength.Inches) / 2
 
         layerCount = 1
+        entities = New EntityList3D
+        HTPentities = New EntityList3D
         assemblyHeight = 0.0#
         assemblyHeight = 0.0#
 
@@ -173,7 +173,7 @@ Public Class ConstructionRenderer
             Else
                 ' Alpha 0 means no colour was set, so a palette colour is used.
                 If buildingLayer.Color.A = 0 Then
-                    box.Color = colors(layerCount)
+                    box.Color = colors(((layerCount - 1) Mod 20) + 1)
                 Else
                     box.Color = buildingLayer.Color
                 End If
@@ -338,9 +338,9 @@ Public Class ConstructionRenderer
             htpLength = Math.Min(tubingLayer.HeatTransferPlate.Length.ConvertTo(UnitLength.Inches), dBuildLength)
             Dim htpWidth As Double = tubingLayer.HeatTransferPlate.Width.ConvertTo(UnitLength.Inches)
             htpSpacing = 0.5
-            ' CShort rounds. With a 64-inch run and 24-inch plates, 64 / 24.25 = 2.64 gives 3
-            ' plates.
-            htpNumber = CShort(Math.Max((buildWidth / (htpLength + 0.25F)), 1))
+            ' The count is rounded down. With a 64-inch run and 24-inch plates, 64 / 24.25 = 2.64
+            ' gives 2 plates.
+            htpNumber = CShort(Math.Max(Math.Floor(buildWidth / (htpLength + 0.25F)), 1))
         End If
 
 
@@ -432,7 +432,7 @@ Public Class ConstructionRenderer
             If model Is Nothing Then
                 ' Falls back to the plate model loaded from resources when the add-on supplies
                 ' none.
-                model = HTPModel
+                model = CType(ObjImporter.LoadFromStream(New IO.MemoryStream(My.Resources.HeatTransferPlateModel)), EntityList3D)
             End If
         End If
         ' The order of these transforms matters: rotate about X, mirror if flipped, rotate about
