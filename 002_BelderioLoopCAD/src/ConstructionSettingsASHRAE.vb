@@ -153,6 +153,7 @@ Public Class ConstructionSettingsASHRAE
     Private Sub HandleSaveAsDefault(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles SaveAsDefaultLabel.LinkClicked
         ' Stores a clone so later edits on this tab do not change the saved settings before the
         ' next save.
+        Me.FoundationFieldsSettingsControl.ApplyChanges()
         LoopCADAddOnBase.Settings.ConstructionDefaults = mConstructionDefaults.Clone
         LoopCADAddOnBase.Settings.Save()
     End Sub
