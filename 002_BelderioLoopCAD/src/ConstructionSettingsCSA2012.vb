@@ -230,8 +230,9 @@ Public Class ConstructionSettingsCSA2012
             cmd.Execute()
             ApplyProperties()
             App.AW.CommitTransaction()
-        Catch
-
+        Catch ex As Exception
+            App.AW.CancelTransaction()
+            MessageBox.Show(ex.Message, "Resetting Doors", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -300,8 +301,9 @@ Public Class ConstructionSettingsCSA2012
             cmd.Execute()
             ApplyProperties()
             App.AW.CommitTransaction()
-        Catch
-
+        Catch ex As Exception
+            App.AW.CancelTransaction()
+            MessageBox.Show(ex.Message, "Resetting Basement Settings", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub FoundationFieldsSettingsControl_ResetSlabSettingsLinkClicked(linkLabelLinkClickedEventArgs As LinkLabelLinkClickedEventArgs) Handles FoundationFieldsSettingsControl.ResetSlabSettingsLinkClicked
@@ -311,8 +313,9 @@ Public Class ConstructionSettingsCSA2012
             cmd.Execute()
             ApplyProperties()
             App.AW.CommitTransaction()
-        Catch
-
+        Catch ex As Exception
+            App.AW.CancelTransaction()
+            MessageBox.Show(ex.Message, "Resetting Slab Settings", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
