@@ -5,10 +5,10 @@ Public Class ConstructionSettingsControl
     Implements ISettingsTab
 
     ''' <summary>
-    ''' This needs a panel set by ReadProperties, or the call fails.
+    ''' This does nothing unless ReadProperties has set a panel.
     ''' </summary>
     Public Sub ApplyProperties() Implements ISettingsTab.ApplyProperties
-        _constructionTab.ApplyProperties()
+        If _constructionTab IsNot Nothing Then _constructionTab.ApplyProperties()
     End Sub
 
     Private ReadOnly Property ID As String Implements ISettingsTab.ID
@@ -70,7 +70,8 @@ Public Class ConstructionSettingsControl
     End Property
 
     Public Function ValidateTab() As Boolean Implements ISettingsTab.ValidateTab
-        ' This needs a panel set by ReadProperties, as ApplyProperties does.
+        ' An empty tab, with no panel set by ReadProperties, has nothing to validate.
+        If _constructionTab Is Nothing Then Return True
         Return _constructionTab.ValidateTab
     End Function
 
