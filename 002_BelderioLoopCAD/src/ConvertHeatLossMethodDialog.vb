@@ -43,6 +43,11 @@ Public Class ConvertHeatLossMethodDialog
             End Select
         End If
 
+        If method Is Nothing Then
+            DialogResult = Windows.Forms.DialogResult.Cancel
+            Return Windows.Forms.DialogResult.Cancel
+        End If
+
         Dim msg As String = "Updating to the new " & method.Name & " load calculation method is a process that cannot be reversed, and it is recommended that you keep a backup copy of the original file. You can do this " _
             & "by using the ""File | Save as"" function to save the file under a new name after this update process has been completed." _
             & vbNewLine & vbNewLine _
