@@ -269,6 +269,7 @@ Public Class CoolingCalculations
                         ' the panel's actual output.
                         If room.Document.RadiantQuickDesign Then
                             room.Cooling_Supplemental = room.ManualCoolingLossTotal - room.FloorRadiantPanel.Cooling_ActualOutput
+                            If room.Cooling_Supplemental < UnitPower.Zero Then room.Cooling_Supplemental = UnitPower.Zero
                         Else
                             room.Cooling_Supplemental = room.ManualCoolingLossTotal
                             room.FloorRadiantPanel.Cooling_AverageSurfaceTemp = room.CoolingDesignTemperature
@@ -489,9 +490,8 @@ Public Class CoolingCalculations
             If tempArea.CircuitSegments.Count > 0 And tempArea.Area.RawValue > 0 And tempArea.Room.IsRadiantCooling Then
                 Dim calc As New Radiant.ISO11855.FloorCalculations
                 Dim tubetype As TubeType = LoopCADAddOnBase.RadiantProvider.SafeGetTubeType(tempArea.Circuit.TubeTypeID)
-                ' KH here uses the room's average tube spacing, not the area's own spacing as in
-                ' the other methods.
-                Dim tubeSpacing = tempArea.Room.FloorRadiantPanel.TubeSpacingAverage
+                ' KH here uses the area's own spacing, as in the other methods.
+                Dim tubeSpacing = tempArea.Spacing
                 Dim tempArea_Kh As Double = calc.KH_Cooling(tempArea.RadiantArea.RadiantPanel.RadiantPanel.PanelStructure, tubetype, tubeSpacing, tempArea.Room.FloorCovering.Rv).ConvertTo(UnitUValue.W_per_m2_K)
                 ' Spreads the circuit's room output over its areas. The per-m² value is scaled by
                 ' the area's KH against the circuit average and by its room's (Troom - Tsupply)
