@@ -53,7 +53,7 @@ Public Class CoolingSurfaceTemperatureView
                 renderlist.Add(New CADPenStyle(Color.Black, 1))
                 renderlist.Add(New CADBrushStyle(Color.FromArgb(255, vv, vv, 255)))
                 Dim pf = New CADFilledPolygon(r.RoomBoundary.Polygon.Points.ToPointF)
-                pf.FillColor = System.Drawing.Color.Beige
+                pf.FillColor = Color.FromArgb(255, vv, vv, 255)
                 renderlist.Add(pf)
                 r.Label.Text = r.Name & vbCrLf & "Unit Load: " & LoopCADAddOnBase.MeasureInputTemplates.UnitLoadTemplate.ValueUnitsText(r.FloorRadiantPanel.Cooling_ActualUnitOutput) & vbCrLf & "Surface Temp: " & LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate.ValueUnitsText(r.FloorRadiantPanel.Cooling_AverageSurfaceTemp)
                 If r.SupplementalHeat > Units.UnitPower.Zero Then
@@ -74,7 +74,7 @@ Public Class CoolingSurfaceTemperatureView
     Public Sub AfterRenderDrawing(drawing As CAD.Document.CADDrawing, renderlist As Rendering.EntityList2D) Implements IRenderView.AfterRenderDrawing
         Dim fpd = CType(drawing, Document.FloorplanDrawing)
         For Each room In fpd.Rooms
-            If room.IsRadiantCooling Then
+            If room.IsRadiantCooling AndAlso room.FloorRadiantPanel IsNot Nothing Then
                 Dim pt As PointG = room.Polygon.LabelPoint
                 Dim sb As String = LoopCADAddOnBase.MeasureInputTemplates.SurfaceTemperatureTemplateSmall.ValueUnitsText(room.FloorRadiantPanel.Cooling_AverageSurfaceTemp)
                 renderlist.Add(New CADBrushStyle(Color.Black))
@@ -118,8 +118,8 @@ Public Class CoolingSurfaceTemperatureView
                 ' strings, not derived from MinTemp and MaxTemp, so changing those constants
                 ' means updating these texts too.
                 If Not LoopCADAddOnBase.UnitTemplates.TemperatureTemplate.Unit.Equals(Units.UnitTemperature.Fahernheit) Then
-                    pdr.DrawString("25 °C", fnt, Color.Black, 25, 40)
-                    pdr.DrawString("5 °C", fnt, Color.Black, 25, 170)
+                    pdr.DrawString("24 °C", fnt, Color.Black, 25, 40)
+                    pdr.DrawString("7 °C", fnt, Color.Black, 25, 170)
                 Else
                     pdr.DrawString("75 °F", fnt, Color.Black, 25, 40)
                     pdr.DrawString("45 °F", fnt, Color.Black, 25, 170)
