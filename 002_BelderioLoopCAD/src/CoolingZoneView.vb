@@ -99,7 +99,7 @@ Public Class CoolingZoneView
                 Dim col As Color = _dictionary.Item(zone)
                 renderlist.Add(New CADBrushStyle(col))
                 Dim filledpolygon As New CADFilledPolygon(room.RoomBoundary.Polygon.Points.ToPointF)
-                filledpolygon.FillColor = Color.Beige
+                filledpolygon.FillColor = col
                 renderlist.Add(filledpolygon)
 
                 ' The label is rewritten on every render so it shows the room's current zone.
@@ -132,7 +132,7 @@ Public Class CoolingZoneView
     Public Sub AfterPaint(renderer As CAD.ViewRenderer) Implements IRenderView.AfterPaint
         ' The legend uses 20 px per row plus 15 px above and below. For example, 3 zones give
         ' a height of 60 + 30 = 90.
-        Dim height As Integer = App.AW.CurrentDocument.Zones.Count * 20 + 15 + 15
+        Dim height As Integer = _dictionary.Count * 20 + 15 + 15
         Dim f = HighDPITools.DPIRatio(App.AW.MainForm)
         Using rr = renderer.GetScreenRenderer()
 
