@@ -96,7 +96,7 @@ Public Class CircuitTurnCounter
   End Sub
   Public Shared Function ProjectCount(doc As CADDocument) As List(Of (panel As String, data As CircuitTurnCountData))
     Dim result As New List(Of (panel As String, data As CircuitTurnCountData))
-    Dim ps As IList(Of RadiantPanelStructure) = GetPanelStructures()
+    Dim ps As IList(Of RadiantPanelStructure) = GetPanelStructures(doc)
 
     For Each p As RadiantPanelStructure In ps
       Dim pCount As New CircuitTurnCountData
@@ -127,7 +127,7 @@ Public Class CircuitTurnCounter
     Dim sb As New Text.StringBuilder
     sb.AppendLine("Circuit Turns")
 
-    Dim ps As IList(Of RadiantPanelStructure) = GetPanelStructures()
+    Dim ps As IList(Of RadiantPanelStructure) = GetPanelStructures(doc)
 
     For Each p As RadiantPanelStructure In ps
       Dim pCount As New CircuitTurnCountData
@@ -153,7 +153,7 @@ Public Class CircuitTurnCounter
     Return sb.ToString()
   End Function
   Public Shared Function TableReport(doc As CADDocument) As Table
-    Dim report As List(Of (panel As String, data As CircuitTurnCountData)) = CircuitTurnCounter.ProjectCount(App.AW.CurrentDocument)
+    Dim report As List(Of (panel As String, data As CircuitTurnCountData)) = CircuitTurnCounter.ProjectCount(doc)
     Dim result As New Table
     ' One header row plus one row per panel that has turns.
     result.SetTableSize(report.Count + 1, 5)
@@ -183,9 +183,9 @@ Public Class CircuitTurnCounter
   ''' Panel structures are de-duplicated by name. The first instance found is kept, in the order of
   ''' first appearance.
   ''' </summary>
-  Private Shared Function GetPanelStructures() As IList(Of RadiantPanelStructure)
+  Private Shared Function GetPanelStructures(doc As CADDocument) As IList(Of RadiantPanelStructure)
     Dim result As New List(Of RadiantPanelStructure)
-    For Each fp As FloorplanDrawing In App.AW.CurrentDocument.Floorplans
+    For Each fp As FloorplanDrawing In doc.Floorplans
       For Each ra As IRadiantArea In fp.RadiantAreas
         If ra.RadiantPanel.RadiantPanel.PanelStructure Is Nothing Then Continue For
         Dim ps = ra.RadiantPanel.RadiantPanel.PanelStructure
@@ -283,7 +283,7 @@ Public Class CircuitTurnCounter
                   ' This rejects cases where the incoming and outgoing legs point the same way
                   ' (difference of 0.1 rad or less), such as a sideways jog rather than a
                   ' reversal.
-                  If Math.Abs(pv.AngleRadians - nv.AngleRadians) > 0.1 Then
+                  If Math.Abs(Math.IEEERemainder(pv.AngleRadians - nv.AngleRadians, 2 * Math.PI)) > 0.1 Then
                     If pv.Length > minimumFilletLength And nv.Length > minimumFilletLength Then
                       filletDone = True
                       result.Turns180.Add(vector.GetMidPoint)
