@@ -32,10 +32,11 @@ Public Class CustomCircuitLabel
             tbl.SetTableSize(split.Length - 1, 2) 'size row 2
             Dim rowIndex = 0
 
-            For Each sFirstLine As String In split
+            For Each sFirstLine As String In split.Skip(1)
                 tbl.Cell(rowIndex, 0).Text = sFirstLine
 
                 tbl.Cell(rowIndex, 1).Text = sFirstLine
+                rowIndex += 1
             Next
 
             Return
