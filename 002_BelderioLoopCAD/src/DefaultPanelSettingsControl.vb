@@ -249,7 +249,7 @@ Public Class DefaultPanelSettingsControl
     ''' </summary>
     ''' <remarks></remarks>
     <System.ComponentModel.Category("Show / Hide Rows")>
-    <System.ComponentModel.DefaultValue(True)>
+    <System.ComponentModel.DefaultValue(False)>
           Public Property ShowPanelInsulationRow() As Boolean
         Get
             Return _ShowInsulationRow
@@ -342,7 +342,7 @@ Public Class DefaultPanelSettingsControl
         End Get
         Set(ByVal value As Boolean)
             _showPanelScreenshotBorder = value
-            Me.PictureBox1.Visible = _showPanelScreenshotBorder
+            Me.PictureBox1.BorderStyle = If(_showPanelScreenshotBorder, BorderStyle.FixedSingle, BorderStyle.None)
         End Set
     End Property
 
