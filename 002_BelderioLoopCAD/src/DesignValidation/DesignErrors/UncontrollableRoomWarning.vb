@@ -23,7 +23,7 @@ Namespace DesignValidation.DesignErrors
             Dim haltRoom As Room = GetHighestTempReqRoom(roomInError.Zone)
             ' When no radiant room with a floor panel is found, a generic hint is used instead.
             If haltRoom IsNot Nothing Then
-                Me.ToolTipText &= $"4.  Check the floor coverage and temperature requirements in '{vbCrLf}{haltRoom.Name}' which has the highest water temperature requirements on this zone."
+                Me.ToolTipText &= $"4.  Check the floor coverage and temperature requirements in '{haltRoom.Name}' which has the highest water temperature requirements on this zone."
             Else
                 Me.ToolTipText &= $"4.  Increase floor coverage of other rooms in this zone."
             End If
