@@ -20,7 +20,7 @@ Namespace DesignValidation.DesignRules
             'Mixed cooling and heating
             'First check is if there is at least one "cooling only" room and at the same time at least one room that has both cooling and heating
             'OR
-            'there is at least one "heating only" room
+            'there is at least one "heating only" room and at least one "cooling only" room
 
             Dim HasBothRoomType As Boolean = False
             Dim HasHeatingOnly As Boolean = False
@@ -43,7 +43,7 @@ Namespace DesignValidation.DesignRules
             Next
             ' An empty circuit, or one whose rooms are neither radiant heating nor cooling, sets
             ' no flag and never raises an error.
-            If ((HasBothRoomType And (HasCoolingOnly Or HasHeatingOnly)) Or (HasHeatingOnly And Not HasCoolingOnly)) Then
+            If ((HasBothRoomType And (HasCoolingOnly Or HasHeatingOnly)) Or (HasHeatingOnly And HasCoolingOnly)) Then
                 Dim cpError As New MixedCircuitError(Me, circuit)
                 errors.Add(cpError)
             End If
