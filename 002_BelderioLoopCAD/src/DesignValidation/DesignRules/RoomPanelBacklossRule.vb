@@ -19,7 +19,7 @@ Namespace DesignValidation.DesignRules
             'Room has radiant heating
             If room.HeatingType Is HeatingType.Radiant Then
                 'Water Panel
-                If Not room.FloorRadiantPanel.Heating_RequiredUnitPanelOutput Is Nothing And Not room.FloorRadiantPanel.Heating_TotalBackloss Is Nothing Then
+                If Not room.FloorRadiantPanel.Heating_RequiredPanelOutput Is Nothing And Not room.FloorRadiantPanel.Heating_RequiredUnitPanelOutput Is Nothing And Not room.FloorRadiantPanel.Heating_TotalBackloss Is Nothing Then
                     'Once have load see if it is 0, if so won't bother
                     If (Not room.FloorRadiantPanel.Heating_RequiredPanelOutput.ApproxEqualTo(UnitPower.Zero, 0.00001) And Not room.FloorRadiantPanel.Heating_TotalBackloss.ApproxEqualTo(UnitPower.Zero, 0.00001)) Then
                         ' Both thresholds must be exceeded before backloss is compared. A room
