@@ -22,7 +22,7 @@ Namespace DesignValidation.DesignRules
                         ' The surface test uses the room being validated. For example, actual 80
                         ' °F minus 1 K (1.8 °F) gives 78.2, which is below a target of 79.5, so it
                         ' flags.
-                        If r.Status = ResultHeatingTempRooms.RoomStatus.ToChange AndAlso LCRoom.FloorRadiantPanel.Heating_ActualSurfaceTemp - 1 * Units.UnitTemperatureDiff.Kelvin < LCRoom.FloorRadiantPanel.Heating_TargetSurfaceTemp Then
+                        If r.room Is LCRoom AndAlso r.Status = ResultHeatingTempRooms.RoomStatus.ToChange AndAlso LCRoom.FloorRadiantPanel.Heating_ActualSurfaceTemp - 1 * Units.UnitTemperatureDiff.Kelvin < LCRoom.FloorRadiantPanel.Heating_TargetSurfaceTemp Then
                             ' The warning is raised against r.room, one for each matching entry.
                             de = New DesignErrors.UncontrollableRoomWarning(Me, r.room)
                             ec.Add(de)
