@@ -177,7 +177,7 @@ Namespace DesignValidation
                 For Each floor As FloorplanDrawing In document.Floorplans
                     For Each rm As Room In floor.Rooms
                         If rm.IsHeated And Not rm.IsManualHeatloss Then
-                            If rm.StructureType = HeatLoss.FloorplanStructureType.ElevatedFloor Then
+                            If rm.StructureType = HeatLoss.FloorplanStructureType.Basement Then
                                 ' Under 0.6 m below grade is invalid only for basement tables "8A"
                                 ' and "8E". Other tables pass at any depth.
                                 If rm.AverageDepthBelowGrade < (0.6 * Units.UnitLength.Meters) Then
