@@ -62,7 +62,11 @@ Public Class DiagnosticsStep
 
             ' Catalogue tables are appended only when component data is available; otherwise the
             ' report holds just the materials list.
-            If App.AW.AvailableComponentDatas.Count > 0 Then rg.Tables.Add(CreateComponentTable)
+            If App.AW.AvailableComponentDatas.Count > 0 Then
+                For Each tbl In CreateComponentTable()
+                    rg.Tables.Add(tbl)
+                Next
+            End If
 
             rept += Units.HTMLReportRenderer.Render(rg)
 
@@ -141,7 +145,7 @@ Public Class DiagnosticsStep
     Private Function ImageToBase64(ByVal image As System.Drawing.Image) As String
         Dim result As String
         Using ms As New System.IO.MemoryStream
-            image.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+            image.Save(ms, System.Drawing.Imaging.ImageFormat.Png)
             ' The bytes are copied out before the stream is disposed.
             Dim imageBytes As Byte() = ms.ToArray()
             result = System.Convert.ToBase64String(imageBytes)
