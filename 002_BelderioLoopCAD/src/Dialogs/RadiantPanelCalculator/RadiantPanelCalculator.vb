@@ -106,15 +106,17 @@ Namespace Dialogs.RadiantPanelCalculator
 
                     Case RadiantPanelCalculationMode.SpecifyCoolingDeltaT
 
-                        If inputs.IsSelectedPanelCooling Then
+                        If inputs.IncludeCooling AndAlso inputs.IsSelectedPanelCooling Then
                             ' The outlet is fixed from the wanted ΔT, and the solver then finds
                             ' the flow that produces it.
                             paramsCooling.Tout = paramsCooling.Tin + inputs.CoolingDeltaT
                             paramsCooling.DeltaT = inputs.CoolingDeltaT
                             PanelCoolingCalculator.SolveFlow_Tout(paramsCooling)
+                        Else
+                            paramsCooling = Nothing
                         End If
 
-                        If inputs.IncludeHeating Then
+                        If inputs.IncludeHeating AndAlso paramsCooling IsNot Nothing Then
                             ' Heating is solved with the flow found for cooling.
                             paramsHeating.Flow = paramsCooling.Flow
                             PanelHeatingCalculator.SolveTout_Q(paramsHeating)
