@@ -212,7 +212,7 @@ Namespace Dialogs.RadiantPanelCalculator
 
             RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("CalculationModes"))
 
-            If Not (modes.Contains(SelectedCalculationMode)) Then SelectedCalculationMode = GetDefaultCalculationMode()
+            If Not (modes.Contains(New KeyValuePair(Of [Enum], String)(SelectedCalculationMode, EnumHelper.EnumHelper.GetDescription(SelectedCalculationMode)))) Then SelectedCalculationMode = GetDefaultCalculationMode()
         End Sub
 
         Private Function GetDefaultCalculationMode() As RadiantPanelCalculationMode
@@ -221,8 +221,8 @@ Namespace Dialogs.RadiantPanelCalculator
             ' Turning off the side whose delta T mode is selected moves to the other side's delta
             ' T mode. If no rule matches, the result is the enum's zero value.
             If (Not IncludeCooling And Not IncludeHeating) Then default_calculation_mode = RadiantPanelCalculationMode.SpecifyFlow
-            If (d_calcmode_nullable = RadiantPanelCalculationMode.SpecifyCoolingDeltaT And Not IncludeCooling) Then default_calculation_mode = RadiantPanelCalculationMode.SpecifyHeatingDeltaT
-            If (d_calcmode_nullable = RadiantPanelCalculationMode.SpecifyHeatingDeltaT And Not IncludeHeating) Then default_calculation_mode = RadiantPanelCalculationMode.SpecifyCoolingDeltaT
+            If (d_calcmode_nullable = RadiantPanelCalculationMode.SpecifyCoolingDeltaT And Not IncludeCooling And IncludeHeating) Then default_calculation_mode = RadiantPanelCalculationMode.SpecifyHeatingDeltaT
+            If (d_calcmode_nullable = RadiantPanelCalculationMode.SpecifyHeatingDeltaT And Not IncludeHeating And IncludeCooling) Then default_calculation_mode = RadiantPanelCalculationMode.SpecifyCoolingDeltaT
             Return default_calculation_mode
         End Function
 
@@ -367,7 +367,7 @@ Namespace Dialogs.RadiantPanelCalculator
             Set(ByVal value As Measure(Of UnitVolumetricFlowRate))
                 d_flowtotal = value
                 CalculateCircuitMeasures()
-                RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("CircuitFlow"))
+                RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TotalFlow"))
             End Set
         End Property
 
