@@ -90,7 +90,7 @@ Namespace Dialogs.RadiantPanelCalculator
                 Case RadiantPanelCalculationMode.SpecifyFlow
                     _CircuitFlow = inputs.CircuitFlow
                 Case RadiantPanelCalculationMode.SpecifyCoolingDeltaT
-                    _CircuitFlow = CoolingResults.Flow
+                    If CoolingResults IsNot Nothing Then _CircuitFlow = CoolingResults.Flow
                 Case RadiantPanelCalculationMode.SpecifyHeatingDeltaT
                     _CircuitFlow = HeatingResults.Flow
             End Select
@@ -102,11 +102,11 @@ Namespace Dialogs.RadiantPanelCalculator
                 ' 0.5 gpm per circuit with 6 circuits gives 3 gpm. In SpecifyFlow mode the total
                 ' is taken from the inputs as entered.
                 Case RadiantPanelCalculationMode.SpecifyCoolingDeltaT, RadiantPanelCalculationMode.SpecifyHeatingDeltaT
-                    _TotalFlow = _CircuitFlow * inputs.NumberCircuits
+                    If _CircuitFlow IsNot Nothing Then _TotalFlow = _CircuitFlow * inputs.NumberCircuits
             End Select
 
             'HEADLOSS**********************************************************************
-            If (CoolingResults IsNot Nothing Or HeatingResults IsNot Nothing) Then
+            If (CoolingResults IsNot Nothing Or HeatingResults IsNot Nothing) AndAlso CircuitFlow IsNot Nothing Then
                 ' This must follow the flow selection above, because it reads CircuitFlow. The
                 ' fluid is water, with properties taken at a fixed 40 °F.
                 Dim hl As Measure(Of UnitPressure) = LoopCADAddOnBase.RadiantCalculations.PexPipeHeadloss(inputs.SelectedTubeType, inputs.CircuitLength, CircuitFlow, 40 * UnitTemperature.Fahernheit, Fluid.Water)
