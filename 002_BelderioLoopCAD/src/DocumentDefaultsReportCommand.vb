@@ -36,9 +36,10 @@ Public Class DocumentDefaultsReportCommand
     End Property
 
     Public Sub Execute() Implements ICommand.Execute
-        Dim f As New DocumentDefaultsReportForm
-        ' ShowDialog blocks until the form closes.
-        f.ShowDialog()
+        Using f As New DocumentDefaultsReportForm
+            ' ShowDialog blocks until the form closes.
+            f.ShowDialog()
+        End Using
     End Sub
 
     Public Function CanExecute() As Boolean Implements ICommand.CanExecute
