@@ -88,7 +88,7 @@ Public Class DrawCircuitGroupAutoStartCommand : Inherits PickSinglePointOperatio
                 prevPoint = CollinearPoint
             Next
 
-            For Each CollinearPoint As PointG In CollinearArrangement
+            For Each CollinearPoint As PointG In LengthSortedCollinearVectors
                 DragObjectCollection.Add(New DragCircle(CollinearPoint, 3.0, Color.Green, 2))
             Next
 
