@@ -442,9 +442,9 @@ Inherits DrawCircuitOperation
       For i As Integer = 0 To _count - 1 Step 1
 
          ' "/" is floating-point division here, so the offsets sit symmetrically around the picked
-         ' path. 4 circuits give -3, -1, 1, 3 and 3 circuits give -2, 0, 2, so only odd counts put
-         ' a circuit on the path itself.
-         Dim loop_polyline = New CAD.Geometry.Polyline(polyline.MiterPolylinePoints2((-(_count - 1) / 2 + i) * 2, CAD.Geometry.Vector.avVectorSide.TurnRightSide))
+         ' path, SpacingEach apart. 4 circuits at 6 give -9, -3, 3, 9 and 3 circuits give -6, 0, 6,
+         ' so only odd counts put a circuit on the path itself.
+         Dim loop_polyline = New CAD.Geometry.Polyline(polyline.MiterPolylinePoints2((-(_count - 1) / 2 + i) * SpacingEach, CAD.Geometry.Vector.avVectorSide.TurnRightSide))
 
          loops.Add(loop_polyline)
 
@@ -511,7 +511,7 @@ Inherits DrawCircuitOperation
             Dim points As CAD.Geometry.PointCollection
 
             ' Reads the second-to-last path point, so it needs at least two points. Any failure is
-            ' swallowed by GeneratePolylines.
+            ' passed on by GeneratePolylines.
             If entry.Vector.IsLeftTurn(polyline.Points.Item(polyline.Points.Count - 2)) Then
                points = PointsAlongVectorOld(entry.Vector.ReverseVector, _count, segmentSpacing)
             Else
@@ -534,8 +534,7 @@ Inherits DrawCircuitOperation
       Try
          ' Order matters, because each step overwrites end points set by the one before. At the
          ' last point the entry spacing runs after the manifold snap and wins. At the first point
-         ' the manifold snap runs last and wins. Any failure returns the collection as far as it
-         ' got, possibly empty.
+         ' the manifold snap runs last and wins. Any failure is passed on to the caller.
          rps = CreateLineGroups(polyline)
          SnapLastPointsToStart(polyline, rps)
          AdjustLastPointsAtEntries(polyline, rps)
@@ -543,6 +542,7 @@ Inherits DrawCircuitOperation
          SnapFirstPointsToStart(polyline, rps)
 
       Catch
+         Throw
       End Try
 
       Return rps
@@ -739,7 +739,7 @@ Inherits DrawCircuitOperation
             snapData.SnapPoints.Add(FirstPoint.Point1.OffsetPolar(segmentSpacing, FirstPoint.AngleRadians + Math.PI / 2))
             snapData.SnapPoints.Add(FirstPoint.Point1.OffsetPolar(segmentSpacing, FirstPoint.AngleRadians - Math.PI / 2))
             snapData.SnapPoints.Add(LastPoint.Point2.OffsetPolar(segmentSpacing, LastPoint.AngleRadians + Math.PI / 2))
-            snapData.SnapPoints.Add(LastPoint.Point2.OffsetPolar(segmentSpacing, LastPoint.AngleRadians + Math.PI / 2))
+            snapData.SnapPoints.Add(LastPoint.Point2.OffsetPolar(segmentSpacing, LastPoint.AngleRadians - Math.PI / 2))
 
          End If
 
