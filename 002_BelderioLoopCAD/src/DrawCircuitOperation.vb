@@ -822,7 +822,7 @@ Friend Class DrawCircuitOperation
                             If Not (s Is Nothing) Then
                                 ptgTarget = s.SnappedLocation
                             Else
-                                ptgTarget = ptgRaw
+                                ptgTarget = Me.m_ptgBegin
                             End If
                             Me.m_DragEntities = Me.GetVectorToPoint(ptgTarget, Me.m_ptgBegin)
                         End If
