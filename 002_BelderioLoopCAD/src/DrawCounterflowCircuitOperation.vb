@@ -38,8 +38,7 @@ Friend Class DrawCounterflowCircuitOperation
 
     Protected Overrides Function GeneratePolylines(ByVal sourcePolyline As Polyline) As PolylineCollection
         Dim result As New PolylineCollection
-        ' Any exception is swallowed. The result is then whatever it holds, and empty if
-        ' vmethod_6 fails.
+        ' Any exception is passed on to the caller.
         Try
 
             result = CreateLineGroups(sourcePolyline)
@@ -48,6 +47,7 @@ Friend Class DrawCounterflowCircuitOperation
 
 
         Catch ex As System.Exception
+            Throw
         End Try
         Return result
     End Function
