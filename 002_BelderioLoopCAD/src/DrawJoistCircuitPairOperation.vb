@@ -122,6 +122,7 @@ Friend Class DrawJoistCircuitPairOperation
             App.ApplicationWorkspace.CommitTransaction()
         Catch
             App.ApplicationWorkspace.CancelTransaction()
+            Throw
         End Try
 
         MyBase.RaiseEventDone()
