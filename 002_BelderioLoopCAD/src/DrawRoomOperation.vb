@@ -23,7 +23,7 @@ Friend Class DrawRoomOperation
         Dim p = DefinedPolygon
         ' Only a polygon with positive area and at least three points becomes a room. Anything
         ' else ends the tool without opening a transaction.
-        If p IsNot Nothing AndAlso p.Area > 0 And p.Points.Count > 2 Then
+        If p IsNot Nothing AndAlso p.Area > 0 AndAlso p.Points.Count > 2 Then
             App.AW.BeginTransaction("Draw Room Object")
             ' Collinear points are dropped before the edges are taken, so each straight run of
             ' the outline becomes one boundary edge.
