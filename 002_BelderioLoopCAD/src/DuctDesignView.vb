@@ -119,17 +119,13 @@ Public Class DuctDesignView
 
                         Return
                     Case LabelDetail.Custom
-                        ' Writes this fixed template into the document settings on every call
-                        ' in Custom mode, replacing any stored template.
-                        c.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = "Loop [NAME], [LENGTH]" & vbCrLf & "[TOTALLOAD], [VELOCITY], [SPACINGRANGE]"
+                        ' An empty template gets the standard custom template; a stored one is kept.
                         If c.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = String.Empty Then
-                            ' An empty template would fall back to the default label below.
-                            GoTo Def
+                            c.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = "Loop [NAME], [LENGTH]" & vbCrLf & "[TOTALLOAD], [VELOCITY], [SPACINGRANGE]"
                         End If
                         CustomCircuitLabel.SetupLabel(c, c.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel)
                         Return
                     Case Else
-Def:
                         If c.DisplayDesignSpacing1 IsNot Nothing And c.ShowSpacing Then
                             t += MeasureInputTemplates.GenericCircuitSpacingTemplate.ValueText(c.DisplayDesignSpacing1)
                             ' The second spacing is added only when it differs. Spacings 9 and
