@@ -59,12 +59,21 @@ Public Class DuctLoadsReport
                 ' GetSubReport reads m_RowCounter, so the counter must be advanced only after the
                 ' subreport is built; each Detail row consumes one floor in data source order.
                 DuctLoadsSubReport.Report = Me.GetSubReport.GenerateReport()
-                m_RowCounter += 1
             End If
         Catch
             ' Any failure while formatting leaves the header without a forced page break and does
             ' not stop the report.
             ReportHeader1.NewPage = NewPage.None
+            If Not m_NoDucts Then
+                If m_RowCounter < m_FloorsWithDucts.Count Then
+                    GroupLabel.Text = m_FloorsWithDucts.Item(m_RowCounter).Name
+                End If
+                DuctLoadsSubReport.Report = Nothing
+            End If
+        Finally
+            If Not m_NoDucts Then
+                m_RowCounter += 1
+            End If
         End Try
     End Sub
     Private Function GetSubReport() As TableReport
