@@ -107,7 +107,7 @@ Public Class DuctSystemDisplayControl
 
         ' The scenario row is shown only when the secondary floorplan entry actually holds a
         ' floorplan.
-        Dim showScenarioRow = ductSystemController.SecondaryFloorplan.Floorplan IsNot Nothing
+        Dim showScenarioRow = ductSystemController.SecondaryFloorplan IsNot Nothing AndAlso ductSystemController.SecondaryFloorplan.Floorplan IsNot Nothing
         ScenarioLabel.Visible = showScenarioRow
         ScenarioLabelValue.Visible = showScenarioRow
 
