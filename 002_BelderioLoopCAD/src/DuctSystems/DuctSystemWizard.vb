@@ -250,7 +250,7 @@ Partial Friend Class DuctSystemWizard
     Private Sub RemoveDataBindingsForDetailsTab()
         Me.AutomaticCalculateDuctSizesCheckBox.DataBindings.Clear()
         Me.txtDuctSystemSupplyArea.DataBindings.Clear()
-        Me.labelX2.DataBindings.Clear()
+        Me.txtDuctSystemReturnArea.DataBindings.Clear()
         Me.cmbductLeakage.DataBindings.Clear()
         Me.cmbDuctInsulation.DataBindings.Clear()
         Me.cmbVentConfiguration.DataBindings.Clear()
