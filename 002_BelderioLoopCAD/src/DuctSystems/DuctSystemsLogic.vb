@@ -73,9 +73,9 @@ Namespace DuctSystems
         ''' </summary>
         Private Sub UpdateCrawlspaceWarning()
             'get crawlspace on grade selection
-            Dim anyCrawlspaceOnGradeSelected As Boolean = Me.PrimaryAreaTextBox.Value > 0 Or Me.SecondaryAreaTextBox.Value > 0
+            Dim anyCrawlspaceOnGradeSelected As Boolean = Me.OpenCrawlspaceOnGradePrimaryAreaTextBox.Value > 0 Or Me.OpenCrawlspaceOnGradeSecondaryAreaTextBox.Value > 0
             Dim encapsulatedAtticEnabled As Boolean = Me.ActiveDuctSystem.EncapsulatedAttic
-            ' Shown only when the primary or secondary area is above zero and the attic is not
+            ' Shown only when the primary or secondary crawlspace on grade area is above zero and the attic is not
             ' encapsulated.
             Me.CrawlspaceWarningReadOut.Visible = anyCrawlspaceOnGradeSelected And Not (encapsulatedAtticEnabled)
         End Sub
