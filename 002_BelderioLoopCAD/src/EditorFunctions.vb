@@ -1,6 +1,7 @@
 Imports Belderio.CAD
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Geometry
+Imports System.Collections.Generic
 
 Public Class EditorFunctions
 
@@ -174,13 +175,19 @@ Public Class EditorFunctions
         Next
 
         'Delete very short disconnected circuits
+        Dim shortCircuits As New List(Of Document.DrawingEntities.Circuit)
         For Each circuit As Document.DrawingEntities.Circuit In disconnectedCircuits
             ' Raw polyline length in drawing units. The check in
             ' DeleteUnconnectedCircuitsUnderLengthThreshold instead converts one foot through
             ' Units.
             If circuit.Polyline.Length < 0.1 Then
                 circuit.Delete()
+                shortCircuits.Add(circuit)
             End If
+        Next
+        For Each circuit As Document.DrawingEntities.Circuit In shortCircuits
+            disconnectedCircuits.Remove(circuit)
+            circuitsCollection.Remove(circuit)
         Next
 
         'If there are no circuits, just create an empty manifold collection
