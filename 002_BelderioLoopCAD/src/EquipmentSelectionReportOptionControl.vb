@@ -22,11 +22,12 @@ Public Class EquipmentSelectionReportOptionControl
     ''' only on OK; a cancelled dialog changes nothing.
     ''' </summary>
     Public Sub ShowDialog()
-        Dim EquipmentSelectionReportFieldDialog As New Belderio.CAD.Application.EquipmentSelectionReportFieldDialog
+        Using EquipmentSelectionReportFieldDialog As New Belderio.CAD.Application.EquipmentSelectionReportFieldDialog
 
-        If EquipmentSelectionReportFieldDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            RaiseEvent ReportOptionsChanged()
-        End If
+            If EquipmentSelectionReportFieldDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+                RaiseEvent ReportOptionsChanged()
+            End If
+        End Using
     End Sub
 
     Private Sub btnEditEquipment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditEquipment.Click
