@@ -869,7 +869,7 @@ Public Class ExcelExporterClosedXML
             ' by one.
             If App.AW.MainAddOn.Info.OEMID <> String.Empty Then
                 xlsheet.Cell(csvitemcount, valueitemCount).Value = "OEM"
-                xlsheet.Cell(csvitemcount, valueitemCount + 1).Value = App.AW.MainAddOn.Info.SubTitle
+                xlsheet.Cell(csvitemcount, valueitemCount + 1).Value = App.AW.MainAddOn.Info.OEMID
                 csvitemcount += 1
             End If
 
@@ -2088,7 +2088,8 @@ ConvertToDouble(view.TotalFluidVolText), ConvertToDouble(view.TotalGlycolVolText
                 ws.Column(2).Style.Alignment.WrapText = True
             End If
         Catch ex As Exception
-
+            itemsFailedExport = True
+            listOfFailedItems.Add("Errors & Warnings")
         End Try
     End Sub
 
