@@ -26,6 +26,7 @@ Public Class ExportPriceListCommand
         If dlg.ShowDialog() = DialogResult.OK Then
 
         End If
+        dlg.Dispose()
     End Sub
 
 
