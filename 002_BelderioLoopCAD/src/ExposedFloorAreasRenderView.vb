@@ -77,6 +77,7 @@ Public Class ExposedFloorAreasRenderView
                 If room.IsCooled Or room.IsHeated Then
                     ' Each red outer polygon must come before its white holes, since a brush
                     ' style applies to the polygons added after it.
+                    If room.ExposedFloorAreas IsNot Nothing Then
                     For Each ExposedFloorArea In room.ExposedFloorAreas
                         entityList2D.Add(New CADBrushStyle(Color.Red))
                         filledpolygon = New CADFilledPolygon(ExposedFloorArea.OuterPolygon.Points.ToPointF)
@@ -87,6 +88,7 @@ Public Class ExposedFloorAreasRenderView
                             entityList2D.Add(filledpolygon)
                         Next
                     Next
+                    End If
                     ' Partitions are added last, so they draw over the exposed floor areas.
                     For Each interiorfloorpartition In room.InteriorFloorPartitions
                         entityList2D.Add(New CADBrushStyle(Color.LightSalmon))
