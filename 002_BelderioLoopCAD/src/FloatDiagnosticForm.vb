@@ -31,4 +31,9 @@ Public Class FloatDiagnosticForm
 
     End Sub
 
+    Private Sub FloatDiagnosticForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        m_AW = Nothing
+        m_Doc = Nothing
+    End Sub
+
 End Class
