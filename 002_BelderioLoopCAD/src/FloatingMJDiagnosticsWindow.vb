@@ -17,6 +17,11 @@ Public Class FloatingMJDiagnosticsWindow
 
 	End Sub
 
+	Private Sub FloatingMJDiagnosticsWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+		m_AW = Nothing
+		m_Doc = Nothing
+	End Sub
+
 #Region "Events"
 
 	Private WithEvents m_AW As ApplicationWorkspaceClass
