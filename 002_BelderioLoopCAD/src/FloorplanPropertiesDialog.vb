@@ -46,6 +46,9 @@ Public Class FloorplanPropertiesDialog
         Dim drawFloorPlane As FloorplanDrawing = _drawing
         Dim heatlossSummary = drawFloorPlane.GetHeatlossSummary
 
+        For i As Integer = HeatlossTabPage.Controls.Count - 1 To 0 Step -1
+            HeatlossTabPage.Controls(i).Dispose()
+        Next
         HeatlossTabPage.Controls.Clear()
         If Not LoopCADAddOnBase.Instance().IsManualJ Then
             Dim isSurfaceInputMethod As Boolean
@@ -273,10 +276,8 @@ Public Class FloorplanPropertiesDialog
 
                     'Cooling Loads
                     _RoomLoad += loadRoom.ManualCoolingLossTotal
-                    _RoomLoadUnit += loadRoom.ManualUnitCoolingLoss
 
                     _PanelOutput += loadRoom.FloorRadiantPanel.Cooling_ActualOutput
-                    _PanelOutputUnit += loadRoom.FloorRadiantPanel.Cooling_ActualUnitOutput
 
                     _Supplemental += loadRoom.Cooling_Supplemental
 
@@ -286,20 +287,25 @@ Public Class FloorplanPropertiesDialog
                 End If
             Next
 
-            _SupplementalUnit = Supplemental / AreaInt
+            Dim hasArea As Boolean = Not AreaInt.Equals(0 * UnitArea.Feet2)
 
-            _PanelBacklossUnit = PanelBackloss / AreaInt
+            If hasArea Then _RoomLoadUnit = RoomLoad / AreaInt
+            If hasArea Then _PanelOutputUnit = PanelOutput / AreaInt
+
+            If hasArea Then _SupplementalUnit = Supplemental / AreaInt
+
+            If hasArea Then _PanelBacklossUnit = PanelBackloss / AreaInt
 
             'Recovered cooling unit output
-            _RecoveredPanelLossUnit = RecoveredPanelLoss / AreaInt
+            If hasArea Then _RecoveredPanelLossUnit = RecoveredPanelLoss / AreaInt
 
             'Total cooling output
             _TotalRadiantCoolingLoad = PanelOutput + PanelBackloss
-            _TotalRadiantCoolingLoadUnit = TotalRadiantCoolingLoad / AreaInt
+            If hasArea Then _TotalRadiantCoolingLoadUnit = TotalRadiantCoolingLoad / AreaInt
 
             'Net Cooling Load
             _NetRadiantCoolingLoad = PanelOutput + PanelBackloss + RecoveredPanelLoss
-            _NetRadiantCoolingLoadUnit = NetRadiantCoolingLoad / AreaInt
+            If hasArea Then _NetRadiantCoolingLoadUnit = NetRadiantCoolingLoad / AreaInt
 
 
         End Sub
