@@ -174,7 +174,7 @@ Public Class GControl2
         Dim messageToUserText As String = "Are you sure you want to remove '" & ductLoadDisplayControlClickEventArgs.DuctSystem.Name & "' from the project?"
 
         ' Only OK removes the system; Cancel leaves both the project and the display unchanged.
-        If MsgBox(messageToUserText, MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "Confirm Duct System Removal") = MsgBoxResult.Ok Then
+        If MsgBox(messageToUserText, MsgBoxStyle.OkCancel + MsgBoxStyle.Question, "Confirm Duct System Removal") = MsgBoxResult.Ok Then
 
             DeleteDuctSystem(ductLoadDisplayControlClickEventArgs.DuctSystem)
 
@@ -243,6 +243,8 @@ Public Class GControl2
             If ductSystemDisplay.DuctSystem Is mjductSystem Then
 
                 AllDuctSystemsTableLayoutPanel.Controls.Remove(ductSystemDisplay)
+
+                ductSystemDisplay.Dispose()
 
                 Exit For
 
