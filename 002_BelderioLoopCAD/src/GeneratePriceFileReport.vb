@@ -52,7 +52,7 @@ Public Class GeneratePriceFileReport
                     sb.Append(pr.MinSellingQuantity)
                     sb.Append(vbCrLf)
                 Next
-                Dim sfd As New SaveFileDialog
+                Using sfd As New SaveFileDialog
                 sfd.CreatePrompt = False
                 sfd.OverwritePrompt = True
                 sfd.DefaultExt = "txt"
@@ -62,6 +62,7 @@ Public Class GeneratePriceFileReport
                 If dr = DialogResult.OK Then
                     Me.SaveToFile(sfd.FileName, sb.ToString)
                 End If
+                End Using
 
             End If
         End Using
