@@ -31,9 +31,9 @@ Public Class HeatCADEntityView
         If TypeOf entity Is Room Then
             Dim room = CType(entity, Room)
             Dim strLabel = String.Empty
-            ' Room labels follow the current document's label detail. The other entity types
-            ' read the setting from their own document.
-            Select Case App.AW.CurrentDocument.RadiantDesignDefaults.LabelSettings.LabelDetail
+            ' Room labels follow their own document's label detail, as do the other entity
+            ' types.
+            Select Case room.Document.RadiantDesignDefaults.LabelSettings.LabelDetail
                 Case LabelDetail.Standard
                     strLabel = room.Name
                     If ((Not room.Document.DesignSettings.DrawingOnly)) Then
@@ -90,7 +90,9 @@ Public Class HeatCADEntityView
                     Exit Sub
 
                 Case LabelDetail.Custom
-                    circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = "Loop [NAME], [LENGTH]" & CrLf & "[TOTALLOAD], [VELOCITY], [SPACINGRANGE]"
+                    If circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = String.Empty Then
+                        circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = "Loop [NAME], [LENGTH]" & CrLf & "[TOTALLOAD], [VELOCITY], [SPACINGRANGE]"
+                    End If
                     If circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel <> String.Empty Then
                         CustomCircuitLabel.SetupLabel(circuit, circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel)
                         ' Custom labels also skip the text and table assignments below.
