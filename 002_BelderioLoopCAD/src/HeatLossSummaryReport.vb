@@ -134,7 +134,7 @@ Partial Public Class HeatLossSummaryReport
             .HorizontalPadding = 0.0!
             .VariableWidthColumn = .Columns(0)
             .MinimumColumnWidth = 0.1!
-            .Columns("Room").MaximumColumnWidth = 0.2!
+            .Columns("Room").MaximumColumnWidth = Single.MaxValue
 
             .DefaultHeaderFont = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Bold)
             .DefaultCellFont = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular)
