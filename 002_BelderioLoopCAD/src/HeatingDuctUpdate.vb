@@ -240,6 +240,7 @@ Public Class HeatingDuctUpdate
                     islast = True
                 Else
                     pt2 = duct.Path.EndPoint
+                    islast = False
                 End If
                 ' The walk goes on from the far end of each duct until it reaches a point inside
                 ' an air handler.
@@ -462,7 +463,7 @@ Public Class HeatingDuctUpdate
         If cadDuct.PipesAtEnd.Count = 0 AndAlso cadDuct.AirTerminal IsNot Nothing Then
             ductmodel.AirTerminal = New Duct.AirTerminal(cadDuct.AirTerminal.ID.ToString)
             ductmodel.AirTerminal.HeatingLoad = cadDuct.AirTerminal.HeatingLoad
-            Dim grill = DirectCast(cadDuct.AirTerminal, SupplyAirGrill)
+            Dim grill = TryCast(cadDuct.AirTerminal, SupplyAirGrill)
             If grill IsNot Nothing AndAlso grill.ReturnAirGrill IsNot Nothing Then
                 ductmodel.AirTerminal.AssociatedReturnID = grill.ReturnAirGrill.ID.ToString
             End If
