@@ -186,7 +186,7 @@ Public Class HeatingSystemSummaryReport
         ' Gathers the distinct constructions of heated rooms, matched by Name. The first structure
         ' seen with a given name is kept. With no heated rooms the list is empty and no detail
         ' content is produced.
-        For Each fp As FloorplanDrawing In AW.CurrentDocument.Floorplans
+        For Each fp As FloorplanDrawing In Project.Floorplans
             For Each rm As Room In fp.Rooms
                 If rm.IsHeated Then
                     Dim rpc As RadiantPanelStructure = rm.FloorRadiantPanel.RadiantPanel.PanelStructure
