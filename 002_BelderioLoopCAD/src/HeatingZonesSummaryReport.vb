@@ -10,11 +10,11 @@ Public Class HeatingZonesSummaryReport
 
     Private Sub Detail1_Format(sender As Object, e As System.EventArgs) Handles Detail1.Format
         Try
-            ' A Nothing from MakeReport makes this call throw; the empty Catch then leaves Report
+            ' An error from MakeReport or GenerateReport is logged by the Catch and leaves Report
             ' as Nothing, so no table is attached.
             HeatingZonesSubReport.Report = MakeReport().GenerateReport()
         Catch ex As Exception
-
+            System.Diagnostics.Trace.TraceError("Heating zones summary table could not be built: " & ex.ToString())
         End Try
     End Sub
 
@@ -39,7 +39,7 @@ Public Class HeatingZonesSummaryReport
             End With
             Return report
         Catch
-            Return Nothing
+            Throw
         End Try
     End Function
 
