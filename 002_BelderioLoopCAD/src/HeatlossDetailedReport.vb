@@ -103,7 +103,7 @@ Partial Public Class HeatlossDetailedReport
         Dim count As Integer = 0
         If Project.DocumentType = DocumentType.TempDocument Then
             For Each floorplan In Project.Floorplans
-                count &= floorplan.QuickDesignAreas.Count
+                count += floorplan.QuickDesignAreas.Count
             Next
         End If
         Return count
@@ -212,10 +212,8 @@ Partial Public Class HeatlossDetailedReport
             If Project.DesignSettings.FoundationLossModel = FoundationLossModel.CSA_Option_2 Then
                 .DataSource = tempConstructionLegend.ExcludeCSAFoundations
             Else
-                .DataSource = ReportFunctions.GetConstructionLegendSummaryList(Project)
+                .DataSource = tempConstructionLegend
             End If
-
-            .DataSource = tempConstructionLegend
 
 
             'can be whatever I want just like I make a layout
