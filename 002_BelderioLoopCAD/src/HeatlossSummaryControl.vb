@@ -62,6 +62,8 @@ Public Class HeatlossSummaryControl
                 ' area.
                 If owner.summaryData.UnitLoadArea < 1 * UnitArea.Feet2 Then
                     Return 0 * UnitPowerFlux.Btu_per_Hour_per_ft2
+                ElseIf owner.additionalLossValue.HasMultipleValues Then
+                    Return Nothing
                 Else
                     Return owner.additionalLossValue.Value / owner.summaryData.UnitLoadArea
                 End If
@@ -128,7 +130,11 @@ Public Class HeatlossSummaryControl
                         Return Nothing
                     Else
                         If owner.manualLossEnabledValue.Value Then
-                            Return owner.manualLossFluxValue.Value
+                            If owner.manualLossFluxValue.HasMultipleValues Then
+                                Return Nothing
+                            Else
+                                Return owner.manualLossFluxValue.Value
+                            End If
                         Else
                             Return 0 * UnitPowerFlux.Btu_per_Hour_per_ft2
                         End If
