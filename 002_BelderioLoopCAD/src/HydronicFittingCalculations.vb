@@ -115,7 +115,7 @@ Public Class HydronicFittingCalculations
                 ElseIf _plumbingData.TubeTypes.TubeFamilies.Contains(p.TubeFamilyID) = False Then
                     p.TubeFamilyID = _plumbingData.TubeTypes.TubeFamilies(0).ID
                     t = LoopCADAddOnBase.RadiantCalculations.AutoSizeSupplyReturnTubing(Nothing, doc.RadiantDesignDefaults.AutoPipeSizingSettings, p.TubeFamilyID, p.FlowRate)
-                    p.TubeTypeID = t.ID
+                    p.TubeTypeID = If(t IsNot Nothing, t.ID, "OTHERS")
                 Else
                     p.TubeTypeID = "OTHERS"
                     p.SuppliedByOthers = True
@@ -123,7 +123,7 @@ Public Class HydronicFittingCalculations
             End If
             ' An empty tube type takes the first tube type the catalog returns for the pipe's
             ' family.
-            If p.TubeTypeID = String.Empty Then p.TubeTypeID = _plumbingData.TubeTypes.Query(p.TubeFamilyID)(0).ID
+            If p.TubeTypeID = String.Empty AndAlso _plumbingData.TubeTypes.TubeFamilies.Contains(p.TubeFamilyID) Then p.TubeTypeID = _plumbingData.TubeTypes.Query(p.TubeFamilyID)(0).ID
             ' A tube type that is neither "OTHERS", empty, nor in the catalog leaves
             ' SuppliedByOthers unchanged.
             If p.TubeTypeID = "OTHERS" Or p.TubeTypeID = String.Empty Then
@@ -262,7 +262,7 @@ Public Class HydronicFittingCalculations
                     vb = vc1
                     tta = ttvb
                     vc = vb1
-                ElseIf dotc >= dota And dotc >= dotb And dotc > 0.6 And (dotb < 0.4 Or dotb < 0.4) Then
+                ElseIf dotc >= dota And dotc >= dotb And dotc > 0.6 And (dota < 0.4 Or dotb < 0.4) Then
                     'The 2/3 is the run
                     '
                     ttb = ttvb
@@ -372,7 +372,7 @@ Public Class HydronicFittingCalculations
                 ' degrees of collinear in either direction.
                 Dim Dot As Double = uvecta.dotproduct(uvectorb)
                 '
-                If Math.Abs(Dot - 0.707) < delta Then
+                If Math.Abs(Math.Abs(Dot) - 0.707) < delta Then
                     'An elbow is required
                     fittings = _plumbingData.SelectElbow(selectedFamilyID, String.Empty, ttva, ttvb, 45)
                     ' If the catalog has no 45 elbow, the node falls through to the coupling and
