@@ -97,7 +97,10 @@ Public Class LayoutGalleryForm
             If layoutSettings.LayoutPatternID = pattern.ID Then CircuitLayoutPatternCombo.SelectedItem = pattern
         Next
         ' A saved pattern ID that is not in the list falls back to the first pattern.
-        If CircuitLayoutPatternCombo.SelectedItem Is Nothing And patterns.Count > 0 Then CircuitLayoutPatternCombo.SelectedItem = patterns(0)
+        If CircuitLayoutPatternCombo.SelectedItem Is Nothing And patterns.Count > 0 Then
+            CircuitLayoutPatternCombo.SelectedItem = patterns(0)
+            circuitLayoutSettings.LayoutPatternID = patterns(0).ID
+        End If
         ' Stays disabled until RunWorkerCompleted, because changing the pattern calls
         ' RunWorkerAsync, which throws while the worker is busy.
         CircuitLayoutPatternCombo.Enabled = False
@@ -141,16 +144,21 @@ Public Class LayoutGalleryForm
     ''' <remarks></remarks>
     Private Sub GenerateThumbnailImages()
         Dim circuitlayoutbaseSettings As CircuitLayoutSettings = circuitLayoutSettings.Clone
+        ' The slot count is read once, so a resize during the search cannot outgrow the buttons.
+        Dim PicCount As Integer = Me.PicCount
         Dim buttonRotateCW As New DevComponents.DotNetBar.ButtonItem()
         If layoutResults.Count > 0 Then
             ' A follow-up search continues from the last variant found, so it explores further
             ' rotations instead of repeating the first set. The pattern ID is reset to the one now
             ' chosen in the combo.
-            circuitlayoutbaseSettings = layoutResults(layoutResults.Count - 1).LayoutSettings
+            circuitlayoutbaseSettings = layoutResults(layoutResults.Count - 1).LayoutSettings.Clone
             circuitlayoutbaseSettings.LayoutPatternID = circuitLayoutSettings.LayoutPatternID
         End If
 
         ' Must run after the last result's settings have been read above.
+        For Each oldResult As LayoutResult In layoutResults
+            If oldResult.Picture IsNot Nothing Then oldResult.Picture.Dispose()
+        Next
         layoutResults.Clear()
 
         ' Each pass can add up to three results, or four for the fill pattern. Every step stops
@@ -170,8 +178,8 @@ Public Class LayoutGalleryForm
                     ' here.
                     If layoutResults.Exists(result) = False And result.Circuits.Count > 0 Then
                         layoutResults.Add(result)
-                        ' The ProgressChanged handler picks the button from layoutResults.Count -
-                        ' 1.
+                        ' The ProgressChanged handler picks the button from the result's index in
+                        ' layoutResults.
                         BackgroundWorker.ReportProgress(0, result)
                     Else
                         result.Picture.Dispose()
@@ -212,8 +220,8 @@ Public Class LayoutGalleryForm
 
                 If resultMirror IsNot Nothing Then
                     If layoutResults.Exists(resultMirror) = False And resultMirror.Circuits.Count > 0 Then
-                        BackgroundWorker.ReportProgress(0, resultMirror)
                         layoutResults.Add(resultMirror)
+                        BackgroundWorker.ReportProgress(0, resultMirror)
                     Else
                         resultMirror.Picture.Dispose()
                     End If
@@ -233,8 +241,8 @@ Public Class LayoutGalleryForm
 
                     If resultMirror IsNot Nothing Then
                         If layoutResults.Exists(resultMirror) = False And resultMirror.Circuits.Count > 0 Then
-                            BackgroundWorker.ReportProgress(0, resultMirror)
                             layoutResults.Add(resultMirror)
+                            BackgroundWorker.ReportProgress(0, resultMirror)
                         Else
                             resultMirror.Picture.Dispose()
                         End If
@@ -412,13 +420,13 @@ Public Class LayoutGalleryForm
         Try
             If e.UserState IsNot Nothing Then
                 If TypeOf (e.UserState) Is LayoutResult Then
-                    ' Keeps the index below within the PicCount buttons created by
+                    Dim result As LayoutResult = e.UserState
+                    Dim index As Integer = layoutResults.IndexOf(result)
+                    ' Keeps the index below within the buttons created by
                     ' SetLayoutsLength.
-                    If PicCount >= layoutResults.Count Then
+                    If index >= 0 And index < CircuitLayoutsPanel.Items.Count Then
 
-                        Dim result As LayoutResult = e.UserState
-
-                        Dim buttonItem1 As DevComponents.DotNetBar.ButtonItem = CircuitLayoutsPanel.Items(layoutResults.Count - 1)
+                        Dim buttonItem1 As DevComponents.DotNetBar.ButtonItem = CircuitLayoutsPanel.Items(index)
                         buttonItem1.Image = result.Picture
                         buttonItem1.ImagePaddingHorizontal = 10
                         buttonItem1.ImagePaddingVertical = 10
@@ -457,7 +465,12 @@ Public Class LayoutGalleryForm
     Private Sub BackgroundWorker_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker.RunWorkerCompleted
         SearchingLabel.Visible = True
         ' DotNetBar markup turns the label into a link handled by SearchingLabel_MarkupLinkClick.
-        SearchingLabel.Text = "<a>Search for more...</a>"
+        If e.Error IsNot Nothing Then
+            My.Application.Log.WriteException(e.Error, TraceEventType.Warning, "Layout Gallery Search" & vbCrLf & e.Error.ToString)
+            SearchingLabel.Text = "No layouts could be generated."
+        Else
+            SearchingLabel.Text = "<a>Search for more...</a>"
+        End If
         ProgressBarX1.Visible = False
         CircuitLayoutPatternCombo.Enabled = True
     End Sub
