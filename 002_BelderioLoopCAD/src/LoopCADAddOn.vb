@@ -146,8 +146,8 @@ Public Class TestKHValuesCommand
         Clipboard.SetText(myResult)
 
         ' MsgBox takes the prompt first and the title third, so here the table text is passed
-        ' as the title.
-        MsgBox("result", MsgBoxStyle.OkCancel, myResult)
+        ' as the prompt.
+        MsgBox(myResult, MsgBoxStyle.OkCancel, "result")
     End Sub
 
     ''' <summary>
