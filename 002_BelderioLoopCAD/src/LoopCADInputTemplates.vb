@@ -432,7 +432,7 @@ Public Class LoopCADInputTemplates
             If UnitSystem = UnitSystem.Imperial Then
                 templ = New MeasureInputTemplate(Of UnitLength)(UnitLength.Inches, "0")
                 templ.Min = 0 * UnitLength.Inches
-                templ.Max = 200 * UnitLength.Feet
+                templ.Max = 200 * UnitLength.Inches
             Else
                 templ = New MeasureInputTemplate(Of UnitLength)(UnitLength.Meters, "0.0")
                 templ.Min = 0 * UnitLength.Inches
