@@ -176,7 +176,9 @@ Public Class LoopCADMainMenu_CalculationMethods
                 .Image = img
             }
         ' Padding only accepts integers
-        labelItem.PaddingLeft = labelItem.PaddingBottom = labelItem.PaddingTop = 23
+        labelItem.PaddingLeft = 23
+        labelItem.PaddingBottom = 23
+        labelItem.PaddingTop = 23
 
         ' notice link
         Dim standardUpgradeLinkLabel As New LabelItem With
