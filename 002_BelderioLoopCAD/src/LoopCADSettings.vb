@@ -85,7 +85,7 @@ Public Class LoopCADSettings
             ' A missing key keeps the current unit options instead of resetting them.
             If .ContainsKey("UnitOptions") Then _unitOptions = .ReadToObject("UnitOptions", New LoopCADUnitOptions)
 
-            _warningLevel = .ReadDouble("SupplementalWarningLimit", 0.05)
+            _warningLevel = .ReadDouble("SupplementalWarningLimit", 5)
 
             ' A missing key resets the materials to a new instance and drops the current ones.
             If .ContainsKey("DefaultMaterialsSettings") Then
