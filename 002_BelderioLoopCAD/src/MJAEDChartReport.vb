@@ -35,7 +35,7 @@ Public Class MJAEDChartReport
 		CreateAEDChart(AEDChartControl, _zoneLoad, 8)
 	End Sub
 	''' <summary>
-	''' Any exception is swallowed by the empty Catch, so a failure part-way leaves the chart with
+	''' Any exception is caught and written to the trace log, so a failure part-way leaves the chart with
 	''' whatever titles, axes and series were set before it, and the report still renders.
 	''' </summary>
 	Public Sub CreateAEDChart(chartcontrol As DataDynamics.ActiveReports.ChartControl, zoneload As HeatLoss.ManualJ.JZoneLoad, fontsize As Single)
@@ -150,6 +150,7 @@ Public Class MJAEDChartReport
 			End If
 
 		Catch ex As Exception
+			System.Diagnostics.Trace.TraceError("AED chart could not be built: " & ex.ToString())
 		End Try
 
 	End Sub
