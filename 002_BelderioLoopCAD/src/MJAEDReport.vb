@@ -66,7 +66,7 @@ Public Class MJAEDReport
                               ""
                               ),
                          IIf(
-                             Not String.IsNullOrEmpty(_JBuilding.AllRooms.IndoorCoolingTempRange.RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)),
+                             Not String.IsNullOrEmpty(_JBuilding.AllRooms.IndoorCoolingTempRange.RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomCoolingTemperatureInputTemplate)),
                              _JBuilding.AllRooms.IndoorCoolingTempRange.RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomCoolingTemperatureInputTemplate) & " " & App.AW.MeasureDisplayTemplates.TemperatureTemplate.UnitsText,
                              ""
                              )
