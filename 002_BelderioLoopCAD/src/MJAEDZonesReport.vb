@@ -10,6 +10,10 @@ Partial Public Class MJAEDZonesReport
 
         InitializeReport()
 
+        detailHeight = Detail1.Height
+        leftReportHeight = AEDZoneReportLeft.Height
+        rightReportHeight = AEDZoneReportRight.Height
+
         zoneBuilding = building
         currentZoneIndex = 0
 
@@ -26,6 +30,10 @@ Partial Public Class MJAEDZonesReport
     Private Const verticalSpaceBetweenZoneReport As Double = 2
 
     Private heatindZoneCollection As JZoneCollection
+
+    Private detailHeight As Single
+    Private leftReportHeight As Single
+    Private rightReportHeight As Single
 
     Private Sub Detail1_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail1.Format
 
@@ -75,7 +83,8 @@ Partial Public Class MJAEDZonesReport
             End If
 
         Catch ex As System.Exception
-            'Do nothing
+            'Record the failure so that missing zone charts can be traced
+            System.Diagnostics.Trace.TraceError(ex.ToString())
         End Try
 
     End Sub
@@ -84,6 +93,12 @@ Partial Public Class MJAEDZonesReport
 
         ' Reset so that a repeated run starts again from the first zone.
         currentZoneIndex = 0
+        Detail1.Height = detailHeight
+        Detail1.Visible = True
+        AEDZoneReportLeft.Height = leftReportHeight
+        AEDZoneReportLeft.Visible = True
+        AEDZoneReportRight.Height = rightReportHeight
+        AEDZoneReportRight.Visible = True
 
     End Sub
 
