@@ -149,7 +149,7 @@ Public Class MJConstructionSettingsControl
     End Sub
 
     Private Sub SlabTypeTextBox_ButtonCustomClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SlabTypeTextBox.ButtonCustomClick
-        Dim f As New MJSlabOnGradeDialog()
+        Using f As New MJSlabOnGradeDialog()
         ' The dialog gets the current config and insulation. The working copy changes only on OK;
         ' Cancel leaves it as it was.
         Dim result As DialogResult = f.ShowDialog(Me, _BuildingConstructionSettingsCopy.JSlabInsulationConfig, _BuildingConstructionSettingsCopy.SlabInsulation,
@@ -165,6 +165,7 @@ Public Class MJConstructionSettingsControl
             ' visibility.
             SetSlabConfigUI()
         End If
+        End Using
     End Sub
 
     ''' <summary>
