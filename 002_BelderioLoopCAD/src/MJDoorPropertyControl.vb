@@ -337,7 +337,11 @@ Public Class MJDoorPropertyControl
     ''' The factor is written on leaving the field, not on each keystroke.
     ''' </summary>
     Private Sub ExternalShadeFactor_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExternalShadeFactor.Validated
-        pExternalSunScreen.Value = ExternalShadeFactor.Value
+        If ExternalShadeFactor.Text <> String.Empty Then
+            pExternalSunScreen.Value = ExternalShadeFactor.Value
+        Else
+            pExternalSunScreen.ClearIsChangedFlag()
+        End If
         SetShadingUIState()
     End Sub
 End Class
