@@ -53,8 +53,8 @@ Public Class MJDuctLoadsReport
 
     ''' <summary>
     ''' Runs once per duct system. headerIndex must match the record being printed, so it advances
-    ''' only after this row's tables are built. Any exception is swallowed, so a failing row keeps
-    ''' its default label and tables.
+    ''' once this row is formatted, whether or not its tables were built. Any exception is swallowed,
+    ''' and a failing row shows no tables.
     ''' </summary>
     Private Sub Detail1_Format(sender As Object, e As EventArgs) Handles Detail1.Format
         Try
@@ -62,9 +62,12 @@ Public Class MJDuctLoadsReport
 
             Init_Infiltration()
 
-            headerIndex += 1
         Catch ex As Exception
-            'do nothing
+            Me.LeftDuctLoadsSubReport.Report = Nothing
+            Me.MiddleDuctLoadsSubReport.Report = Nothing
+            Me.RightDuctLoadsSubReport.Report = Nothing
+        Finally
+            headerIndex += 1
         End Try
     End Sub
 
