@@ -145,7 +145,7 @@ Public Class MJFormJ1Report
         GroupHeader1.Visible = False
         ' The warnings footer and its subreport appear only when the building has at least one
         ' flag. Otherwise the height is set to zero as well as hidden, so no blank band is left.
-        If JBuilding_0.Flags.Count > 0 Then
+        If JBuilding_0 IsNot Nothing AndAlso JBuilding_0.Flags.Count > 0 Then
             GroupFooter1.Visible = True
             WarningsSubReport.Report = New WarningsFooterPortrait(JBuilding_0)
         Else
