@@ -50,6 +50,7 @@ Public Class MJFormJRoomReport1
 			Me.FormJ1TableImage.SizeMode = DataDynamics.ActiveReports.SizeModes.Zoom
 			Me.FormJ1TableImage.Image = capture.Create(table, New Size(980, 850))
 		Catch ex As System.Exception
+			System.Diagnostics.Trace.WriteLine("MJFormJRoomReport1.ShowTable: " & ex.ToString())
 		End Try
 	End Sub
 
