@@ -77,7 +77,7 @@ Public Class MJGlazingReport
             End With
             Return GlazingTable
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
 
