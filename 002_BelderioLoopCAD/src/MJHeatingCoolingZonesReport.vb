@@ -43,6 +43,7 @@ Public Class MJHeatingCoolingZonesReport
             End If
 
         Catch
+            Throw
         End Try
     End Sub
 End Class
