@@ -288,6 +288,7 @@ Public Class MJHotWaterPipesSettings
         ' Position is -1 when the list is empty, so this guard stops a remove with no current row.
         If m_BindingSource.Position >= 0 AndAlso m_BindingSource.Position < m_BindingSource.Count Then
             m_BindingSource.RemoveCurrent()
+            UpdateCalculatedValues()
         End If
     End Sub
 
