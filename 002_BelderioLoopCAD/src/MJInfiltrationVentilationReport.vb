@@ -69,7 +69,9 @@ Public Class MJInfiltrationVentilationReport
                 .ReportItems.AddNew("Type:", EnumHelper.EnumHelper.GetDescription(jbuilding.HeatingSystem.Ventilation.VentilationType), "<SPAN>")
                 ' ACH is the outdoor air rate divided by the above-grade heated volume, expressed
                 ' per hour. For example, 9000 ft³/h over 15000 ft³ gives 0.60.
-                .ReportItems.AddNew("ACH:", (jbuilding.HeatingSystem.Ventilation.TotalOutdoorAirRate / jbuilding.AllRooms.HeatedRooms.TotalVolumeAboveGrade).ToString(Units.UnitRate.PerHour, "0.00"), "<SPAN>")
+                If jbuilding.AllRooms.HeatedRooms.Count > 0 AndAlso jbuilding.AllRooms.HeatedRooms.TotalVolumeAboveGrade.Value <> 0 Then
+                    .ReportItems.AddNew("ACH:", (jbuilding.HeatingSystem.Ventilation.TotalOutdoorAirRate / jbuilding.AllRooms.HeatedRooms.TotalVolumeAboveGrade).ToString(Units.UnitRate.PerHour, "0.00"), "<SPAN>")
+                End If
                 ' The exhaust and HRV types list the outside air and other exhaust rates. ERV
                 ' lists only outside air and sensible efficiency.
                 Select Case jbuilding.HeatingSystem.Ventilation.VentilationType
@@ -95,9 +97,9 @@ Public Class MJInfiltrationVentilationReport
                 .ReportItems.AddBlankRow()
                 .ReportItems.AddNew("<SPAN>", "<b>Cooling</b>", "<SPAN>")
                 .ReportItems.AddNew("Type:", EnumHelper.EnumHelper.GetDescription(jbuilding.CoolingSystem.Ventilation.VentilationType), "<SPAN>")
-                ' The cooling ACH row is skipped when no rooms are cooled, so there is no volume
-                ' to divide by.
-                If jbuilding.AllRooms.CooledRooms.Count > 0 Then
+                ' The cooling ACH row is skipped when no rooms are cooled or none is above grade,
+                ' so there is no volume to divide by.
+                If jbuilding.AllRooms.CooledRooms.Count > 0 AndAlso jbuilding.AllRooms.CooledRooms.TotalVolumeAboveGrade.Value <> 0 Then
                     .ReportItems.AddNew("ACH:", (jbuilding.CoolingSystem.Ventilation.TotalOutdoorAirRate / jbuilding.AllRooms.CooledRooms().TotalVolumeAboveGrade()).ToString(Units.UnitRate.PerHour, "0.00"), "<SPAN>")
                 End If
                 ' Same layout as heating, plus exit grains for HRV and a SensAndLat case that also
