@@ -65,6 +65,7 @@ Public Class MJInternalLoadsControl
             RoomLoads.Loads.Add(dialog.SelectedItem)
             UpdateList()
         End If
+        dialog.Dispose()
     End Sub
 
     Public Function ConvertLoadToString(value As Measure(Of UnitPower)) As String
