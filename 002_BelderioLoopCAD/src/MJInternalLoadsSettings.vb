@@ -151,6 +151,7 @@ Public Class MJInternalLoadsSettings
                     RoomGridView.Refresh()
 
                 End If
+                dlg.Dispose()
             End If
         End If
     End Sub
@@ -220,6 +221,7 @@ Public Class MJInternalLoadsSettings
         Dim dlg As New MJInternalLoadsDetailsPopup
 
         dlg.ShowDialog()
+        dlg.Dispose()
     End Sub
 
     Public Sub Clear() Implements ISettingsTab.Clear
