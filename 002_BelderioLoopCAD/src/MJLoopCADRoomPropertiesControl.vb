@@ -477,6 +477,7 @@ Public Class MJLoopCADRoomPropertiesControl
             Dim selectedRoom_ As Room = Me.m_entities(0)
             Dim skylight_ As New Skylight
             selectedRoom_.Skylights.Remove(e.SkylightBinder.Skylight)
+            Me.m_RadiantProperties.OnSkylightsChanged()
         End If
     End Sub
 
