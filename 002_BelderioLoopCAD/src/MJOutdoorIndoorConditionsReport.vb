@@ -61,7 +61,7 @@ Partial Public Class MJOutdoorIndoorConditionsReport
             .ReportItems.AddNew("Room Temp:",
                                 IIf(Not String.IsNullOrEmpty(_jbuilding.AllRooms.IndoorHeatingTempRange.RangeText(MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)),
                                     _jbuilding.AllRooms.IndoorHeatingTempRange.RangeText(MeasureInputTemplates.RoomHeatingTemperatureInputTemplate) & " " & AW.MeasureDisplayTemplates.TemperatureTemplate.UnitsText, ""),
-                                IIf(Not String.IsNullOrEmpty(_jbuilding.AllRooms.IndoorCoolingTempRange.RangeText(MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)),
+                                IIf(Not String.IsNullOrEmpty(_jbuilding.AllRooms.IndoorCoolingTempRange.RangeText(MeasureInputTemplates.RoomCoolingTemperatureInputTemplate)),
                                     _jbuilding.AllRooms.IndoorCoolingTempRange.RangeText(MeasureInputTemplates.RoomCoolingTemperatureInputTemplate) & " " & AW.MeasureDisplayTemplates.TemperatureTemplate.UnitsText, ""))
             .ReportItems.AddNew("Design Temp Diff:", AW.MeasureDisplayTemplates.TemperatureDiffTemplate.ValueUnitsText(_jbuilding.HTD), AW.MeasureDisplayTemplates.TemperatureDiffTemplate.ValueUnitsText(_jbuilding.CTD))
             .ReportItems.AddNew("Humidity:", _jbuilding.HeatingHumidity_Per, _jbuilding.CoolingHumidity_Per)
