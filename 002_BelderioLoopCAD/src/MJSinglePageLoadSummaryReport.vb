@@ -109,6 +109,7 @@ Partial Public Class MJSinglePageLoadSummaryReport
             lbltotalsensible.Visible = False
             lbltotallatent.Visible = False
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
