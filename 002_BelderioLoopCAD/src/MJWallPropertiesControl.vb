@@ -329,7 +329,7 @@ Class MJWallPropertiesControl
         ' The type must match MouseEventArgs exactly, so a click that arrives with plain EventArgs
         ' does not open the dialog.
         If e.GetType().Equals(GetType(MouseEventArgs)) Then
-            Dim d As New UnconditionedSpaceAmbientDialog(True, True, App.AW.CurrentDocument.DesignSettings.DesignLocation)
+            Using d As New UnconditionedSpaceAmbientDialog(True, True, App.AW.CurrentDocument.DesignSettings.DesignLocation)
 
             If d.ShowDialog() = DialogResult.OK Then
 
@@ -339,6 +339,7 @@ Class MJWallPropertiesControl
                 SummerTempValueChanged(d.CoolingAmbientTemperature)
 
             End If
+            End Using
 
         End If
     End Sub
