@@ -96,14 +96,14 @@ Public Class MJWorksheetReport
 
         'insert warnings section
         If _JBuilding.Flags.Count > 0 Then
-            ' Hiding the footer also hides the chart subreport it contains, so the chart only
-            ' prints when the building has flags.
+            ' The footer stays visible so the chart subreport it contains prints whether or not
+            ' the building has flags.
             GroupFooter1.Visible = True
             WarningsSubReport.Report = New WarningsFooterPortrait(_JBuilding)
 
         Else
-            GroupFooter1.Height = 0.0
-            GroupFooter1.Visible = False
+            WarningsSubReport.Height = 0.0
+            WarningsSubReport.Visible = False
         End If
 
     End Sub
