@@ -315,13 +315,13 @@ Public Class MaterialsListCircuitSummaryView
                         If m_coolingDesignTempDrop IsNot Nothing Then
                             coolData = " / " + LoopCADAddOnBase.MeasureInputTemplates.DesignDeltaTUnitTemplate.ValueText(m_coolingDesignTempDrop)
                         Else
-                            coolData = "-"
+                            coolData = " / -"
                         End If
                     Else
                         If m_coolingMaxDeltaT IsNot Nothing Then
                             coolData = " / " + LoopCADAddOnBase.MeasureInputTemplates.DesignDeltaTUnitTemplate.ValueText(m_coolingMaxDeltaT)
                         Else
-                            coolData = "-"
+                            coolData = " / -"
                         End If
                     End If
                 Else
