@@ -317,11 +317,11 @@ Public Class MLManifoldSummaryView
                     Return "-"
                 Else
                     ' With any variable delta-T circuits, a differing max drop is shown in
-                    ' brackets after the min, e.g. "10 (15)". An equal, empty or "-" max is shown
-                    ' alone.
+                    ' brackets after the min, e.g. "10 (15)". With an equal, empty or "-" max the
+                    ' min is shown alone.
                     If anyVariableModes Then
                         If HeatingMinDesignTempDropText = HeatingMaxTempDropText Or HeatingMaxTempDropText = String.Empty Or HeatingMaxTempDropText = "-" Then
-                            Return HeatingMaxTempDropText
+                            Return HeatingMinDesignTempDropText
                         Else
                             Return HeatingMinDesignTempDropText & " (" & HeatingMaxTempDropText & ")"
                         End If
@@ -595,13 +595,13 @@ Public Class MLManifoldSummaryView
             Dim y As String = manifold2.Name
             ' Every digit in the name is joined into one number, so "Floor 2 M3" gives 23; a name
             ' with no digits gives Val("") = 0 and falls through to the plain text comparison.
-            Dim i As Integer = CInt(Val(Regex.Replace(x, "\D", "")))
-            Dim j As Integer = CInt(Val(Regex.Replace(y, "\D", "")))
+            Dim i As Double = Val(Regex.Replace(x, "\D", ""))
+            Dim j As Double = Val(Regex.Replace(y, "\D", ""))
             Dim result As Integer
-            ' The numeric difference is weighted by 10 so it outweighs the String.Compare term
-            ' whenever that term is between -9 and 9. For example, "M2" against "M10" gives (2 -
-            ' 10) * 10 = -80, plus a positive text result, so M2 still sorts first.
-            result = (i - j) * 10
+            ' The numeric comparison is weighted by 10 so it outweighs the String.Compare term
+            ' whenever that term is between -9 and 9. For example, "M2" against "M10" gives -1 *
+            ' 10 = -10, plus a positive text result, so M2 still sorts first.
+            result = i.CompareTo(j) * 10
             result = result + String.Compare(x, y)
             Return result 'compare...
 
@@ -617,10 +617,10 @@ Public Class MLManifoldSummaryView
 
             ' Same ordering rule as CompareManifoldsForSort, but on the manifold objects
             ' themselves; change both together so lists sort alike.
-            Dim i As Integer = CInt(Val(Regex.Replace(x, "\D", ""))) 'break up the alpha numeric
-            Dim j As Integer = CInt(Val(Regex.Replace(y, "\D", "")))
+            Dim i As Double = Val(Regex.Replace(x, "\D", "")) 'break up the alpha numeric
+            Dim j As Double = Val(Regex.Replace(y, "\D", ""))
             Dim result As Integer
-            result = (i - j) * 10
+            result = i.CompareTo(j) * 10
             result = result + String.Compare(x, y)
             Return result 'compare...
         Catch ex As Exception
