@@ -14,7 +14,7 @@ Public Class MLQuoteProjectSummaryReport
 
         ' Add any initialization after the InitializeComponent() call.
         _mlProject = project
-        _radiantMaterialList = Materials.MaterialsProjectCreator.CreateMaterialsProject(CAD.Application.App.AW.CurrentDocument, LoopCADAddOnBase.RadiantProvider)
+        _radiantMaterialList = Materials.MaterialsProjectCreator.CreateMaterialsProject(project, LoopCADAddOnBase.RadiantProvider)
         ' A one-element data source makes Detail1 format exactly once, so the tables are built a
         ' single time.
         DataSource = {""}
