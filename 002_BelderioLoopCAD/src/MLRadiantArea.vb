@@ -448,9 +448,12 @@ Public Class MLSnowmeltAreaSummary
             DownwardLoss = .Heating_Backloss
             ' Per-area values divide by the total area, not the heated area. Example: 30000 Btu/h
             ' over 600 ft² gives 50 Btu/h·ft².
-            DesignLoadPerSquareFoot = .Heating_RequiredPanelOutput / .RoomArea
-            DownwardLossPerSquareFoot = .Heating_Backloss / .RoomArea
-            TotalHeatLoadPerSquareFoot = .Heating_TotalRadiantLoad / .RoomArea
+            ' A zero total area leaves the per-area values unassigned.
+            If .RoomArea > Belderio.Units.UnitArea.Zero Then
+                DesignLoadPerSquareFoot = .Heating_RequiredPanelOutput / .RoomArea
+                DownwardLossPerSquareFoot = .Heating_Backloss / .RoomArea
+                TotalHeatLoadPerSquareFoot = .Heating_TotalRadiantLoad / .RoomArea
+            End If
         End With
     End Sub
 
