@@ -38,7 +38,7 @@ Public Class ManagementReportRecordRetriever
 
     ''' <summary>
     ''' Throws ArgumentException for an invalid request and returns Nothing if cancelled. Files that
-    ''' fail are either added as error records or skipped without a record.
+    ''' fail are added as error records.
     ''' </summary>
     Public Function GetReportRecords(ByVal reportRequest As ManagementReportRequest) As List(Of IManagementReportProjectRecord)
 
@@ -139,7 +139,7 @@ Public Class ManagementReportRecordRetriever
 
     ''' <summary>
     ''' Filters run again for each file here, so a file's date is read (and its project loaded) a
-    ''' second time. An exception from the filters or from recording skips the file with no record.
+    ''' second time. An exception from the filters or from recording adds an error record for the file.
     ''' </summary>
     Private Sub _GetEachRecord()
         For Each filepath As String In m_ReportRequest.ProjectFilenames
@@ -164,6 +164,7 @@ Public Class ManagementReportRecordRetriever
                 End If
 
             Catch ex As Exception
+                ThrowException(filepath, ex)
             End Try
 
         Next
