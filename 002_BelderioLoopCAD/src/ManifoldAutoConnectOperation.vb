@@ -44,8 +44,9 @@ Public Class ManifoldAutoConnectOperation
             Me.Connect(pickCircle)
 
             App.ApplicationWorkspace.CommitTransaction()
-        Catch
+        Catch ex As Exception
             App.ApplicationWorkspace.CancelTransaction()
+            MessageBox.Show(ex.Message, Me.OperationText, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             MyBase.RaiseEventDone()
         End Try
