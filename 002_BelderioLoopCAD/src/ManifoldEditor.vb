@@ -152,7 +152,7 @@ Public Class ManifoldEditor
   End Function
 
   Public Overrides Function GetGripPointSnap(ByVal gripPoint As GripPoint, ByVal startPoint As PointG, ByVal newPoint As PointG) As CAD.Application.Snap.SnapResult
-    Return GetTranslateSnap((gripPoint.X - newPoint.X), (gripPoint.Y - newPoint.Y), (gripPoint.Y - newPoint.Y), newPoint)
+    Return GetTranslateSnap((newPoint.X - gripPoint.X), (newPoint.Y - gripPoint.Y), 0, newPoint)
   End Function
 
 
