@@ -25,6 +25,8 @@ Public Class ManifoldGridView
     Private m_DrawingOnlyStatus As Boolean
 
     Private m_ShowSnowMelt As Boolean
+    Private m_CoolingEnabled As Boolean
+    Private m_SupplyReturnEnabled As Boolean
     ''' <summary>
     ''' Used in both ΔT column headers.
     ''' </summary>
@@ -53,11 +55,13 @@ Public Class ManifoldGridView
         Me.FooterLabel.Text = CStr(GetInfoTipText())
         Dim sa As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleCenter
 
-        ' These four values are cached so ShowStep can tell when the columns must be rebuilt.
+        ' These values are cached so ShowStep can tell when the columns must be rebuilt.
         m_DisplayUnitSystem = App.AW.CurrentDocument.DesignUnits.UnitSystem
         m_ManifoldMethodID = App.AW.CurrentDocument.DesignSettings.HeatlossMethodID
         m_DrawingOnlyStatus = App.AW.CurrentDocument.DesignSettings.DrawingOnly
         m_ShowSnowMelt = App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject
+        m_CoolingEnabled = App.AW.CurrentDocument.RadiantDesignDefaults.IsCoolingEnabled
+        m_SupplyReturnEnabled = LoopCADAddOnBase.Instance.IsSupplyReturnEnabled
 
         ' Clearing first avoids duplicate columns on a rebuild. With auto-generation off, only the
         ' columns below are shown, each bound by DataPropertyName.
@@ -368,14 +372,16 @@ Public Class ManifoldGridView
         Next
     End Sub
     Public Sub ShowStep() Implements IViewInterface.ShowStep
-        ' Columns are rebuilt only when there are none yet or when one of the four settings cached
+        ' Columns are rebuilt only when there are none yet or when one of the settings cached
         ' by InitGridColumns has changed since they were built. Otherwise the existing columns and
         ' their handlers are reused.
         If Me.Grid.Columns.Count = 0 _
             Or Me.m_DisplayUnitSystem <> App.AW.CurrentDocument.DesignUnits.UnitSystem _
             Or Me.m_ManifoldMethodID <> App.AW.CurrentDocument.DesignSettings.HeatlossMethodID _
             Or Me.m_DrawingOnlyStatus <> App.AW.CurrentDocument.DesignSettings.DrawingOnly _
-            Or Me.m_ShowSnowMelt <> App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject Then
+            Or Me.m_ShowSnowMelt <> App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject _
+            Or Me.m_CoolingEnabled <> App.AW.CurrentDocument.RadiantDesignDefaults.IsCoolingEnabled _
+            Or Me.m_SupplyReturnEnabled <> LoopCADAddOnBase.Instance.IsSupplyReturnEnabled Then
             InitGridColumns()
         End If
 
@@ -504,14 +510,14 @@ Public Class ManifoldGridView
                 End If
             ElseIf col Is Me.m_SR_LengthCol Then
                 Dim mgr As ManifoldGridViewRow = DirectCast(Me.Grid.CurrentRow.DataBoundItem, ManifoldGridViewRow)
-                If mgr.SR_IsPipeNetworkSR Then
+                If mgr IsNot Nothing AndAlso mgr.SR_IsPipeNetworkSR Then
                     cell.ReadOnly = True
                 End If
             ElseIf col Is Me.m_SR_TubeTypeCol Then
                 Dim mgr As ManifoldGridViewRow = DirectCast(Me.Grid.CurrentRow.DataBoundItem, ManifoldGridViewRow)
                 ' Multiplying by UnitLength.Feet gives a zero length in units so it can be
                 ' compared with SR_Length.
-                If mgr.SR_Length > 0.0 * UnitLength.Feet Then
+                If mgr IsNot Nothing AndAlso mgr.SR_Length > 0.0 * UnitLength.Feet Then
                     cell.ReadOnly = False
                 Else
                     cell.ReadOnly = True
