@@ -426,10 +426,12 @@ Public Class ManifoldQuickDesignControl
         ' With mixed design modes the link is hidden, so this handler does nothing then.
         If Not _CoolDesignModeProperty.HasMultipleValues Then
 
+            Dim designDeltaTProperty = If(_CoolDesignModeProperty.Value = RadiantDesignMode.Cooling, _CoolingDesignDeltaTProperty, _HeatingDesignDeltaTProperty)
+
             If _DefaultHeatingDesignDeltaTProperty.Value IsNot Nothing Then
-                _HeatingDesignDeltaTProperty.Value = _DefaultHeatingDesignDeltaTProperty.Value
+                designDeltaTProperty.Value = _DefaultHeatingDesignDeltaTProperty.Value
             Else
-                _HeatingDesignDeltaTProperty.Value = Nothing
+                designDeltaTProperty.Value = Nothing
             End If
 
             ' The reset itself is deferred to DoUpdate. Committing a new ΔT selection afterwards
