@@ -7,6 +7,7 @@ Public Class FlexDuctDefaultsControl
     Private flexDuctSagCompressionSchemeList_0 As FlexDuctSagCompressionSchemeList = FlexDuctSagCompressionLists.GetFlexDuctUncompressedValues()
     Private flexDuctSagCompressionSchemeList_1 As FlexDuctSagCompressionSchemeList = FlexDuctSagCompressionLists.GetFlexDuctCompressedValues()
     Private flexDuctSettings_0 As FlexDuctSettings
+    Private isInitializing As Boolean
 
     Sub New()
         InitializeComponent()
@@ -18,12 +19,17 @@ Public Class FlexDuctDefaultsControl
     End Sub
 
     Sub Initialize(ByVal isolatedDefaults As FlexDuctSettings)
-        ' Assigned first because setting the check box below can raise CheckedChanged, whose
-        ' handler writes to these settings.
+        ' Assigned first. Setting the check box below can raise CheckedChanged, whose handler
+        ' is skipped while initializing so that the saved scheme is kept.
         flexDuctSettings_0 = isolatedDefaults
 
         ' Treated as compressed when the saved scheme is found in the compressed list.
-        Me.IsCompressedCheckBoxX1.Checked = Me.flexDuctSagCompressionSchemeList_1.GetByEnum(isolatedDefaults.SagCompressionScheme) IsNot Nothing
+        isInitializing = True
+        Try
+            Me.IsCompressedCheckBoxX1.Checked = Me.flexDuctSagCompressionSchemeList_1.GetByEnum(isolatedDefaults.SagCompressionScheme) IsNot Nothing
+        Finally
+            isInitializing = False
+        End Try
         SetFlexDuctSagCompressionSourceList()
 
         Me.FlexDuctCompressionIntegerInput.DataBindings.Clear()
@@ -52,6 +58,7 @@ Public Class FlexDuctDefaultsControl
 
 
     Private Sub IsCompressedCheckBoxX1_CheckedChanged(ByVal sender As DevComponents.DotNetBar.Controls.CheckBoxX, ByVal e As System.EventArgs) Handles IsCompressedCheckBoxX1.CheckedChanged
+        If isInitializing Then Return
 
         SetFlexDuctSagCompressionSourceList()
         Me.SetCompressionInputVisibility()
