@@ -53,13 +53,15 @@ Public Class ManualJCoolingLoadRenderView
                 If currentRoom.IsCooled Then
                     ' Total-percent zones show the cooling load. Other zones show the peak load,
                     ' marked as peak.
-                    If zoneLoad.LoadMethod = JLoadMethod.TotalPercent Then
+                    If zoneLoad IsNot Nothing Then
+                        If zoneLoad.LoadMethod = JLoadMethod.TotalPercent Then
 
-                        sb.AppendLine("Cooling: " & propertyView.CoolingLoad & " " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.UnitsText & "(" & zoneLoad.Rooms.EstimatedCoolingCFM.toStringWithUnits(LoopCADAddOnBase.MeasureInputTemplates.VentilationTemplate) & ")")
-                    Else
-                        sb.AppendLine("Cooling: " & propertyView.CoolingLoadPeak & " " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.UnitsText & " - Peak (" & zoneLoad.Rooms.EstimatedCoolingCFM.toStringWithUnits(LoopCADAddOnBase.MeasureInputTemplates.VentilationTemplate) & ")")
+                            sb.AppendLine("Cooling: " & propertyView.CoolingLoad & " " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.UnitsText & "(" & zoneLoad.Rooms.EstimatedCoolingCFM.toStringWithUnits(LoopCADAddOnBase.MeasureInputTemplates.VentilationTemplate) & ")")
+                        Else
+                            sb.AppendLine("Cooling: " & propertyView.CoolingLoadPeak & " " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.UnitsText & " - Peak (" & zoneLoad.Rooms.EstimatedCoolingCFM.toStringWithUnits(LoopCADAddOnBase.MeasureInputTemplates.VentilationTemplate) & ")")
 
 
+                        End If
                     End If
 
                     If zoneLoad IsNot Nothing Then
