@@ -45,6 +45,7 @@ Public Class ManualJHeatloss
         ' and ValidateProject treat Nothing as having no building.
         project.JBuilding = Nothing
 
+        InitExposedAreasAndStructureType(project)
         ManualJLoadCalculation.CalculateLoad(project)
     End Sub
     Public ReadOnly Property Description As String Implements IHeatlossMethod.Description
