@@ -23,8 +23,8 @@ Public Class MapManifoldsToIndividualWaterTempsCommand
         App.AW.BeginTransaction("Edit Water Temperatures")
         ' Existing supplies are cleared first, so the result has one supply per manifold. For
         ' example, floorplans with 3 and 2 manifolds end with 5 supplies.
-        App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.Clear()
         App.AW.CurrentDocument.RadiantHeatingSystem.OpenForWrite()
+        App.AW.CurrentDocument.RadiantHeatingSystem.WaterTempSupplies.Clear()
         For Each Floorplan In App.AW.CurrentDocument.Floorplans
             For Each Manifold In Floorplan.Manifolds
                 Dim newSupply = New WaterTemperatureSupply
