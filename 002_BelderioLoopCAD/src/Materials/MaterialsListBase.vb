@@ -205,6 +205,7 @@ Public MustInherit Class MaterialsListBase
         End Try
 
         '2nd calculate the cutting solution if no custom solution found
+        Dim coilSelectionError As MaterialsError = Nothing
         If materialsCalcResult.CoilMappingSolution.StockItems.Count = 0 Then
             ' Stock is mapped only when the mapping holds no stock items, so any existing or
             ' custom mapping with at least one item is kept as is.
@@ -215,12 +216,14 @@ Public MustInherit Class MaterialsListBase
             Catch ex As Exception
                 Dim errorText As String = $"An error occurred during the circuit mapping and coil selection could not be completed.  Please verify your materials list."
                 ' Mapping failures go to the mapping's own error list, not to MaterialsListErrors.
-                materialsCalcResult.CoilMappingSolution.MappingErrors.Add(New MaterialsError(errorText, ErrorSeverity.Error))
+                coilSelectionError = New MaterialsError(errorText, ErrorSeverity.Error)
+                materialsCalcResult.CoilMappingSolution.MappingErrors.Add(coilSelectionError)
             End Try
         End If
 
         'add all of the items to the materials list
         AddTubeCoilsForMappingSolution(materialsCalcResult, document)
+        If coilSelectionError IsNot Nothing Then materialsCalcResult.CoilMappingSolution.MappingErrors.Add(coilSelectionError)
 
         Try
             'add the user supplied circuit tubing
