@@ -206,9 +206,9 @@ Namespace Materials
             p.Settings.DefaultHeatingFluid = document.RadiantDesignDefaults.DefaultHeatingFluid
             p.Settings.DefaultSnowMeltFluid = document.RadiantDesignDefaults.DefaultSnowMeltFluid
             p.Settings.OEMProjectSettings = document.RadiantDesignDefaults.OEMProjectSettings
-            p.Settings.WaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultSnowMeltWaterTempControlSchemeSettings
+            p.Settings.WaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultWaterTempControlSchemeSettings
             ' Default watertemperature option for snowmelt
-            p.Settings.SMWaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultWaterTempControlSchemeSettings
+            p.Settings.SMWaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultSnowMeltWaterTempControlSchemeSettings
             p.Settings.ManifoldSettings = document.RadiantDesignDefaults.DefaultManifoldSettings
             p.Settings.SMManifoldSettings = document.RadiantDesignDefaults.DefaultSnowMeltManifoldSettings
             p.Settings.SupplyReturnSettings = New MLSRProjectSettings
@@ -585,9 +585,9 @@ Namespace Materials
                 p.Settings.DefaultHeatingFluid = document.RadiantDesignDefaults.DefaultHeatingFluid
                 p.Settings.DefaultSnowMeltFluid = document.RadiantDesignDefaults.DefaultSnowMeltFluid
                 p.Settings.OEMProjectSettings = document.RadiantDesignDefaults.OEMProjectSettings
-                p.Settings.WaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultSnowMeltWaterTempControlSchemeSettings
+                p.Settings.WaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultWaterTempControlSchemeSettings
                 ' Default watertemperature option for snowmelt
-                p.Settings.SMWaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultWaterTempControlSchemeSettings
+                p.Settings.SMWaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultSnowMeltWaterTempControlSchemeSettings
                 p.Settings.ManifoldSettings = document.RadiantDesignDefaults.DefaultManifoldSettings
                 p.Settings.SMManifoldSettings = document.RadiantDesignDefaults.DefaultSnowMeltManifoldSettings
                 p.Settings.SupplyReturnSettings = New MLSRProjectSettings
@@ -988,7 +988,7 @@ Namespace Materials
                 Next
 
                 'Labels for Circuits
-                Select Case App.AW.CurrentDocument.RadiantDesignDefaults.LabelSettings.CircuitNumberScheme
+                Select Case document.RadiantDesignDefaults.LabelSettings.CircuitNumberScheme
 
                     ' The counter resets per water temperature, not per manifold, so numbers
                     ' continue across that supply's manifolds. Three circuits on manifold 1 then
@@ -1079,9 +1079,9 @@ Namespace Materials
             p.Settings.DefaultHeatingFluid = document.RadiantDesignDefaults.DefaultHeatingFluid
             p.Settings.DefaultSnowMeltFluid = document.RadiantDesignDefaults.DefaultSnowMeltFluid
             p.Settings.OEMProjectSettings = document.RadiantDesignDefaults.OEMProjectSettings
-            p.Settings.WaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultSnowMeltWaterTempControlSchemeSettings
+            p.Settings.WaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultWaterTempControlSchemeSettings
             ' Default watertemperature option for snowmelt
-            p.Settings.SMWaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultWaterTempControlSchemeSettings
+            p.Settings.SMWaterTempControlSchemeSettings = document.RadiantDesignDefaults.DefaultSnowMeltWaterTempControlSchemeSettings
             p.Settings.ManifoldSettings = document.RadiantDesignDefaults.DefaultManifoldSettings
             p.Settings.SMManifoldSettings = document.RadiantDesignDefaults.DefaultSnowMeltManifoldSettings
             p.Settings.SupplyReturnSettings = New MLSRProjectSettings
