@@ -141,6 +141,7 @@ Namespace Materials
                     Try
                         ' Pipes without a tube type get no in-line fittings.
                         If pipe.TubeType IsNot Nothing Then
+                            addedInlineValve = pipe.TubeType
                             For Each inlineFitting As MLInlineFitting In pipe.InlineFittings
                                 Select Case inlineFitting.FittingType
                                     Case "BALLVAVLE"
@@ -251,9 +252,9 @@ Namespace Materials
                                                 ByVal reason As String)
 
 
-            fixtureMaterials.Add(pipeFitting.Component, fittingQuantity * quantityMultipier, False, location, reason)
+            fixtureMaterials.Add(pipeFitting.Component, fittingQuantity * quantityMultipier, False, reason, location)
             For Each accessory As Component In pipeFitting.AdditionalComponents
-                fixtureMaterials.Add(accessory, fittingQuantity * quantityMultipier, False, location, reason)
+                fixtureMaterials.Add(accessory, fittingQuantity * quantityMultipier, False, reason, location)
             Next
         End Sub
 
@@ -265,7 +266,7 @@ Namespace Materials
                                                     ByVal location As String, _
                                                     ByVal reason As String)
 
-            fixtureMaterials.Add(pipeFitting.Component, fittingQuantity * quantityMultipier, False, location, reason)
+            fixtureMaterials.Add(pipeFitting.Component, fittingQuantity * quantityMultipier, False, reason, location)
 
             Dim tempQuant As Integer
             ' For a dual fitting, the sleeve quantity ignores fittingQuantity. It is 2 with two
@@ -284,7 +285,7 @@ Namespace Materials
 
             SelectSleevesForPipeFitting(pipeFitting, tempQuant * quantityMultipier, fixtureMaterials, materialsErrors, location, reason)
             For Each accessory As Component In pipeFitting.AdditionalComponents
-                fixtureMaterials.Add(accessory, fittingQuantity * quantityMultipier, False, location, reason)
+                fixtureMaterials.Add(accessory, fittingQuantity * quantityMultipier, False, reason, location)
             Next
 
         End Sub
