@@ -24,6 +24,7 @@ Public Class MaterialsList
         Dim manifoldConfigDataList As New Library.DataItemCollection
         Dim manifolds As EntityCollection = document.Floorplans.Entities.FilterByType(GetType(DrawingEntities.Manifold))
         For Each manifold As DrawingEntities.Manifold In manifolds
+            manifoldConfigDataList = New Library.DataItemCollection
             Dim manifoldComponents As Radiant.GenericMaterials.Radiant.Components.GenericManifoldComponentCollection = data.Manifolds.Query(manifold.ManifoldSettings.TypeID)
             ' The port count is passed as text. When no component matches, nothing is added for
             ' this manifold, not even its circulator.
