@@ -31,7 +31,6 @@ Namespace My
                 Dim SD = My.Application.Culture.DateTimeFormat
                 Dim culture As String = My.Settings.AppCulture
                 If (culture IsNot String.Empty) Then
-                    culture = "en-US"
                     My.Application.ChangeCulture(culture)
                 End If
                 Try
@@ -51,7 +50,7 @@ Namespace My
                     ' exception falls back to the built-in add-on.
                     If File.Exists(My.Application.Info.DirectoryPath & "\config.txt") Then
                         Dim AddonFile As String
-                        AddonFile = File.ReadAllText(My.Application.Info.DirectoryPath & "\config.txt")
+                        AddonFile = File.ReadAllText(My.Application.Info.DirectoryPath & "\config.txt").Trim()
                         If AddonFile <> String.Empty Then
                             MainAddonFileName = AddonFile
                             AddonFile = My.Application.Info.DirectoryPath & "\" & AddonFile
