@@ -2,6 +2,7 @@ Imports DevComponents.DotNetBar
 Imports Belderio.CAD.Document
 Imports Belderio.CAD.Application
 Imports Belderio.Library
+Imports System.Globalization
 
 ''' <summary>
 ''' Text box that overrides the circuit count for a single layout area.
@@ -36,8 +37,8 @@ Public Class NumCircuitsMenu
     ''' </summary>
     Private Sub TextBoxItem_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles m_TextBox.KeyDown
         If (e.KeyCode = Keys.Return) Then
-            If IsNumeric(Me.m_TextBox.TextBox.Text) Then
-                Dim numCircuits As Integer = Integer.Parse(Me.m_TextBox.TextBox.Text)
+            Dim numCircuits As Integer
+            If Integer.TryParse(Me.m_TextBox.TextBox.Text, NumberStyles.Float, CultureInfo.CurrentCulture, numCircuits) Then
                 ' The popup is hidden before any circuits are regenerated.
                 App.AW.HidePopup()
                 If numCircuits > 0 Then
