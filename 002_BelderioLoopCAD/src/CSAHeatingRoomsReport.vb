@@ -83,15 +83,14 @@ Public Class CSAHeatingRoomsReport
 #End Region
 
     ''' <summary>
-    ''' If GetTable fails it returns Nothing, the call on it then throws here, and the sub-report
-    ''' stays empty.
+    ''' If GetTable fails, the error is passed on to the caller.
     ''' </summary>
     Private Sub Detail1_Format(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Detail1.Format
         Try
             Me.HeatingRoomsSubReport.Report = GetTable.GenerateReport
 
         Catch
-
+            Throw
         End Try
 
     End Sub
@@ -136,7 +135,7 @@ Public Class CSAHeatingRoomsReport
             Return table
 
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
 
