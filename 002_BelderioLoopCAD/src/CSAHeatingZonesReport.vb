@@ -21,20 +21,20 @@ Partial Public Class CSAHeatingZonesReport
   End Sub
 
   ''' <summary>
-  ''' Runs each time Detail1 formats. If the table cannot be built, FormatHeatingZonesList returns
-  ''' Nothing and GenerateReport then throws. The empty catch leaves the subreport unset, so only
-  ''' the title prints.
+  ''' Runs each time Detail1 formats. If the table cannot be built, the error is passed on to the
+  ''' caller.
   ''' </summary>
   Private Sub Detail_Format(ByVal sender As Object, ByVal e As System.EventArgs) Handles Detail1.Format
       Try
           HeatingZonesSubReport.Report = FormatHeatingZonesList.GenerateReport
 
       Catch
+          Throw
       End Try
   End Sub
 
   ''' <summary>
-  ''' Any failure here returns Nothing instead of throwing.
+  ''' Any failure here is passed on to Detail_Format.
   ''' </summary>
   Private Function FormatHeatingZonesList() As Reports.TableReport
       Try
@@ -69,7 +69,7 @@ Partial Public Class CSAHeatingZonesReport
 
           Return tb
       Catch
-          Return Nothing
+          Throw
       End Try
   End Function
 
