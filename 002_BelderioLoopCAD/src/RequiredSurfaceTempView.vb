@@ -35,7 +35,6 @@ Public Class RequiredSurfaceTempView
                 renderlist.Add(New CADPenStyle(Color.Black, 1))
                 renderlist.Add(New CADBrushStyle(Color.FromArgb(255, 255, redShade, redShade)))
                 Dim cad As New CADFilledPolygon(Room.RoomBoundary.Polygon.Points.ToPointF())
-                cad.FillColor = Color.Beige
                 renderlist.Add(cad)
 
                 ' The label text is rebuilt from scratch on every render, so the supplemental
