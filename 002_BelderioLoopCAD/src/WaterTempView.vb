@@ -47,16 +47,15 @@ Public Class WaterTempView
                         ' room is left undrawn.
                         If temp > 0 * unittemperature.Kelvin Then
 
-                            ' k = 2*(180 − T°F), floored at 0. For example, 180 °F gives 0 (full
-                            ' red), 150 °F gives 60, and 70 °F gives 220. Anything hotter than 180
-                            ' °F stays full red.
-                            Dim k As Integer = Math.Max(0, 0 + 2 * (180 - temp.ConvertTo(UnitTemperature.Fahernheit)))
+                            ' k = 2*(180 − T°F), kept within 0 to 255. For example, 180 °F gives 0
+                            ' (full red), 150 °F gives 60, and 70 °F gives 220. Anything hotter than
+                            ' 180 °F stays full red, and 52.5 °F or colder is white.
+                            Dim k As Integer = Math.Min(255, Math.Max(0, 0 + 2 * (180 - temp.ConvertTo(UnitTemperature.Fahernheit))))
 
                             renderlist.Add(New CAD.Rendering.Entities2D.CADPenStyle(Drawing.Color.Black, 1))
                             renderlist.Add(New CAD.Rendering.Entities2D.CADBrushStyle(Color.FromArgb(255, 255, k, k)))
 
                             Dim pg As New CAD.Rendering.Entities2D.CADFilledPolygon(r.RoomBoundary.Polygon.Points.ToPointF)
-                            pg.FillColor = Drawing.Color.Beige
                             renderlist.Add(pg)
 
                             r.Label.Text = r.Name & vbCrLf & "Unit Load: " & LoopCADAddOnBase.MeasureInputTemplates.UnitLoadTemplate.ValueUnitsText(r.HeatingUnitLoad) & vbCrLf & "Est Avg Water Temp: " & LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate.ValueUnitsText(r.FloorRadiantPanel.Heating_DesignRequiredWaterTemp)
