@@ -19,9 +19,7 @@ Public Class ZoneView
             renderlist.Add(New CAD.Rendering.Entities2D.CADPenStyle(Color.Black, 1))
             renderlist.Add(New CAD.Rendering.Entities2D.CADBrushStyle(z.Color))
 
-            Dim d As New CAD.Rendering.Entities2D.CADFilledPolygon(r.RoomBoundary.Polygon.Points.ToPointF()) With {
-            .FillColor = Color.Beige
-            }
+            Dim d As New CAD.Rendering.Entities2D.CADFilledPolygon(r.RoomBoundary.Polygon.Points.ToPointF())
 
             renderlist.Add(d)
 
