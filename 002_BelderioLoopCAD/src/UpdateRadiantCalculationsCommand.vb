@@ -36,7 +36,7 @@ Public Class UpdateRadiantCalculationsCommand
             ' prototype mode.
             Dim watch = Stopwatch.StartNew
             For Each floorplan In App.AW.CurrentDocument.Floorplans
-                App.AW.CurrentDocument.CurrentFloorplan.Update()
+                floorplan.Update()
                 UpdateCircuitMaterialEntities(floorplan.Circuits)
                 SmoothBoques(floorplan.Circuits)
                 LoopCADAddOnBase.Instance.BeforeFullProjectUpdate()
