@@ -33,7 +33,7 @@ Public Class TestCSA2012SlabRoom
 			End If
 
 			For Each level In App.AW.CurrentDocument.Floorplans
-				App.AW.CurrentDocument.CurrentFloorplan.Update()
+				level.Update()
 				Dim circuits = level.Circuits
 				' Null loops are pruned before line pumps are linked on each level's circuits.
 				EditorFunctions.PruneNullLoops(circuits)
