@@ -37,6 +37,36 @@ Namespace Issue74c
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' File > New, a cooled room drawn, the project switched to CSA F280-12 with cooling,
+        ''' Project Settings > Internal Loads: the room ticked as occupied at peak cooling and applied
+        ''' marks the room so.
+        ''' </summary>
+        <Fact>
+        Public Sub A_room_ticked_on_the_CSA_internal_loads_is_occupied_at_peak_cooling()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        form.Show()
+                        DrawRoomInFloorplanStep(form, host)
+                        Dim doc = App.AW.CurrentDocument
+                        Dim room = doc.CurrentFloorplan.Rooms.Single()
+                        room.IsCooled = True
+                        doc.DesignSettings.HeatlossMethodID = CSA2012Heatloss.MethodID
+                        doc.DesignSettings.IncludeCoolingLoad = True
+                        Dim occupied = room.IsOccupiedAtPeakCooling
+                        Assert.True(form.ShowView(form.Views.OfType(Of SettingsStep)().First()))
+                        Dim tabs = AllControls(form.CurrentView.Control).OfType(Of TabControl)().First()
+                        tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) TypeOf p.Tag Is CSAInternalLoadsControl)
+                        Dim tree = AllControls(DirectCast(tabs.SelectedTab.Tag, Control)).OfType(Of TreeView)().Single()
+                        tree.Nodes(0).Nodes(0).Checked = Not occupied
+                        Assert.True(form.CurrentView.ValidateStep())
+                        Assert.Equal(Not occupied, room.IsOccupiedAtPeakCooling)
+                    End Using
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
