@@ -30,7 +30,7 @@ Public Class HeatingKitView
             If manifold.Point Is Nothing Then Continue For
             Dim text = manifold.FullName & vbCrLf & manifold.NumberOfCircuits & " circuits" & vbCrLf &
                 App.AW.MeasureDisplayTemplates.LongLengthTemplate.ValueUnitsText(manifold.TotalLengthOfCircuits) & " tubing"
-            renderlist.Add(New CADText(manifold.Point.ToPointF, text, 6, System.Drawing.ContentAlignment.TopCenter, "AIRAL", System.Drawing.FontStyle.Regular))
+            renderlist.Add(New CADText(manifold.Point.ToPointF, text, 6, System.Drawing.ContentAlignment.TopCenter, "Arial", System.Drawing.FontStyle.Regular))
         Next
     End Sub
 
