@@ -43,7 +43,7 @@ Public Class CircuitJoistPenetrationView
                 renderlist.Add(New Belderio.CAD.Rendering.Entities2D.CADCircle(pt.ToPointF, 2))
             Next
             ' A room with no crossings still gets a label, showing "0".
-            renderlist.Add(New Belderio.CAD.Rendering.Entities2D.CADText(room.Polygon.LabelPoint.ToPointF, penetrations.Count.ToString, 6, System.Drawing.ContentAlignment.MiddleCenter, "AIRAL", System.Drawing.FontStyle.Regular))
+            renderlist.Add(New Belderio.CAD.Rendering.Entities2D.CADText(room.Polygon.LabelPoint.ToPointF, penetrations.Count.ToString, 6, System.Drawing.ContentAlignment.MiddleCenter, "Arial", System.Drawing.FontStyle.Regular))
         Next
     End Sub
 
