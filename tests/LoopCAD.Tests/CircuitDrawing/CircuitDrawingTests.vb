@@ -193,6 +193,44 @@ Namespace CircuitDrawing
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' Insert Gap picked too near a bend for the gap to fit on the segment leaves the circuit in
+        ''' the drawing.
+        ''' </summary>
+        <Fact>
+        Public Sub Insert_gap_that_does_not_fit_on_its_segment_keeps_the_circuit()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim input = ShowCircuitStep(form, host)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        Dim circuit As New Circuit({New PointG(300, 200), New PointG(400, 200), New PointG(400, 300)})
+                        fp.Entities.Add(circuit)
+                        form.StartDrawingOperation(New CircuitInsertGapOperation())
+                        Click(input, 399, 200)
+                        Assert.Contains(circuit, fp.Circuits.Cast(Of Circuit)())
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>The Radiant Zones - Circuits view draws a room whose zone was deleted.</summary>
+        <Fact>
+        Public Sub The_zones_view_draws_a_room_whose_zone_was_deleted()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        ShowCircuitStep(form, host)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        Dim room = fp.Rooms.Cast(Of Room)().Single()
+                        App.AW.CurrentDocument.Zones.Remove(room.Zone)
+                        App.AW.CurrentDocument.Zones.ValidateZones()
+                        Assert.Null(room.Zone)
+                        Dim list = DrawingRenderList.Build(fp, {New CircuitZoneView()})
+                        Assert.Contains(list, Function(e) TypeOf e Is CADFilledPolygon AndAlso CType(e, CADFilledPolygon).FillColor = Color.Beige)
+                    End Using
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
