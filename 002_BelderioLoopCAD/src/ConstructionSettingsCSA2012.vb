@@ -162,6 +162,7 @@ Public Class ConstructionSettingsCSA2012
 
     Private Sub SaveAsDefaultLabel_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles SaveAsDefaultLabel.LinkClicked
         ' A clone is stored, so later edits in this tab do not change the saved user defaults.
+        FoundationFieldsSettingsControl.ApplyChanges()
         LoopCADAddOnBase.Settings.ConstructionDefaults = CType(_constructionDefaults.Clone(), ConstructionDefaults)
         LoopCADAddOnBase.Settings.Save()
     End Sub
