@@ -101,8 +101,10 @@ Public Class CircuitStepEntityView
                     Exit Sub
 
                 Case LabelDetail.Custom
-                    'Add custom label setting to drawing settings.
-                    circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = "Loop [NAME], [LENGTH]" & vbCrLf & "[TOTALLOAD], [VELOCITY], [SPACINGRANGE]"
+                    'Add custom label setting to drawing settings, unless one is stored.
+                    If circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = String.Empty Then
+                        circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = "Loop [NAME], [LENGTH]" & vbCrLf & "[TOTALLOAD], [VELOCITY], [SPACINGRANGE]"
+                    End If
 
                     ' A non-empty template is handed to CustomCircuitLabel, which writes the label
                     ' itself, so the rest is skipped.
