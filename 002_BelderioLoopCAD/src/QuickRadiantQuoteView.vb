@@ -421,7 +421,9 @@ Public Class QuickRadiantQuoteView
                     circuit.Label.Text = txt
                 Case LabelDetail.CustomLabel
                     'insert custom label here
-                    circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = "Loop [NAME], [LENGTH]" & vbNewLine & "[TOTALLOAD], [VELOCITY], [SPACINGRANGE]"
+                    If circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = String.Empty Then
+                        circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel = "Loop [NAME], [LENGTH]" & vbNewLine & "[TOTALLOAD], [VELOCITY], [SPACINGRANGE]"
+                    End If
                     If circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel <> String.Empty Then
                         CustomCircuitLabel.SetupLabel(circuit, circuit.Document.RadiantDesignDefaults.LabelSettings.CustomCircuitLabel)
 
