@@ -107,6 +107,26 @@ Namespace CircuitDrawing
                 End Sub)
         End Sub
 
+        ''' <summary>A group of two circuits drawn along a path lies one circuit spacing apart.</summary>
+        <Fact>
+        Public Sub A_circuit_group_is_drawn_one_spacing_apart()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim input = ShowCircuitStep(form, host)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        Dim spacing = fp.ConvertToWorld(App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing)
+                        form.StartDrawingOperation(New DrawCircuitGroupOperation(2))
+                        Click(input, 60, 60)
+                        Click(input, 180, 60)
+                        input.KeyDown(Keys.Enter, 0)
+                        Dim circuits = fp.Circuits.Cast(Of Circuit)().ToList()
+                        Assert.Equal(2, circuits.Count)
+                        Assert.Equal(spacing, circuits(0).Polyline.StartPoint.DistancePointToPoint(circuits(1).Polyline.StartPoint), 6)
+                    End Using
+                End Sub)
+        End Sub
+
         ''' <summary>
         ''' Circuit areas, reserves and entries are drawn; Fill Rooms and Fillet Circuits change the
         ''' drawing.
