@@ -39,7 +39,7 @@ Public Class CircuitStepEntityView
             Dim txt As String = String.Empty
 
             ' Custom leaves txt empty, so the room label is blanked. Basic shows only the name.
-            Select Case App.AW.CurrentDocument.RadiantDesignDefaults.LabelSettings.LabelDetail
+            Select Case currentroom.Document.RadiantDesignDefaults.LabelSettings.LabelDetail
                 Case LabelDetail.Custom
 
 
