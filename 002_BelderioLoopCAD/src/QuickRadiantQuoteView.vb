@@ -321,7 +321,7 @@ Public Class QuickRadiantQuoteView
             Dim rpv As New RoomPropertyView(room)
             Dim txt = String.Empty
             'basically at this point we deal with lable text settings.
-            Select Case AW.CurrentDocument.RadiantDesignDefaults.LabelSettings.LabelDetail
+            Select Case room.Document.RadiantDesignDefaults.LabelSettings.LabelDetail
                 Case LabelDetail.FullDetail
                     txt = room.Name
                     ' Full detail for radiant rooms when cooling is enabled. The Else branch
