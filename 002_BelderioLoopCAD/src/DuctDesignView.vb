@@ -65,7 +65,7 @@ Public Class DuctDesignView
                 Dim rp As New PropertyViews.RoomPropertyView(room)
                 Dim t As String = String.Empty
                 ' Custom detail leaves t empty, so the room label text is cleared.
-                Select Case App.AW.CurrentDocument.RadiantDesignDefaults.LabelSettings.LabelDetail
+                Select Case room.Document.RadiantDesignDefaults.LabelSettings.LabelDetail
                     Case LabelDetail.Full
                         t = room.Name
                         If room.IsHeated Then
