@@ -1079,7 +1079,7 @@ Public Class ExcelExporterClosedXML
                     xlsheet.Cell(csvitemcount, valueitemCount + 2).Value = LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate.Unit.UnitSymbol
                     csvitemcount += 1
                     xlsheet.Cell(csvitemcount, valueitemCount).Value = "Cooling Room Temp"
-                    xlsheet.Cell(csvitemcount, valueitemCount + 1).Value = IIf(Not String.IsNullOrEmpty(building.AllRooms.IndoorCoolingTempRange.RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)), building.AllRooms.IndoorCoolingTempRange.RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomCoolingTemperatureInputTemplate), "")
+                    xlsheet.Cell(csvitemcount, valueitemCount + 1).Value = IIf(Not String.IsNullOrEmpty(building.AllRooms.IndoorCoolingTempRange.RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomCoolingTemperatureInputTemplate)), building.AllRooms.IndoorCoolingTempRange.RangeText(LoopCADAddOnBase.MeasureInputTemplates.RoomCoolingTemperatureInputTemplate), "")
                     xlsheet.Cell(csvitemcount, valueitemCount + 2).Value = LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate.Unit.UnitSymbol
                     csvitemcount += 1
                     xlsheet.Cell(csvitemcount, valueitemCount).Value = "Heating Design Temp Diff"
