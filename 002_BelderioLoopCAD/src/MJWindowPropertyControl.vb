@@ -365,7 +365,11 @@ Public Class MJWindowPropertyControl
     ''' The factor is written on Validated, after the input loses focus, not on every keystroke.
     ''' </summary>
     Private Sub ExternalShadeFactor_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExternalShadeFactor.Validated
-        ExternalSunScreenFactorProp.Value = ExternalShadeFactor.Value
+        If ExternalShadeFactor.Text <> String.Empty Then
+            ExternalSunScreenFactorProp.Value = ExternalShadeFactor.Value
+        Else
+            ExternalSunScreenFactorProp.ClearIsChangedFlag()
+        End If
         UpdateCoverageControlsState()
     End Sub
 
