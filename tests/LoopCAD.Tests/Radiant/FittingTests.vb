@@ -1,3 +1,6 @@
+Imports Belderio.CAD.Document
+Imports Belderio.CAD.Document.DrawingEntities
+Imports Belderio.CAD.Geometry
 Imports Belderio.Radiant
 Imports Belderio.Radiant.Fittings
 Imports Belderio.Radiant.GenericMaterials
@@ -62,6 +65,21 @@ Namespace Radiant
             Assert.Empty(p.SelectElbow(String.Empty, String.Empty, pex1, pex1, 45))
             Assert.Empty(p.SelectCoupler(String.Empty, String.Empty, pex1, cu1))
             Assert.Equal(2, p.SelectCoupler(String.Empty, String.Empty, pex1, data.SafeGetSRTubeType("PEX_3_4")).Count)
+        End Sub
+
+        <Fact>
+        Public Sub ADrawnFortyFiveDegreeBendInCopperTakesAFortyFiveElbow()
+            ' Two 1" copper pipes meet at (100,0): the second turns 45° off the first's line.
+            Dim doc As New CADDocument
+            Dim fp = doc.Floorplans.CreateFloorplan("Main")
+            Dim bend As New PipeNetworkNodeEntity(New PointG(100, 0))
+            For Each pts In {({New PointG(0, 0), New PointG(100, 0)}), ({New PointG(100, 0), New PointG(200, 100)})}
+                fp.Entities.Add(New Pipe(New Polyline(pts)) With {.Domain = ConnectorSystemDomain.SupplyReturn, .AutoSize = False, .TubeTypeID = "CUL_1"})
+            Next
+            fp.Entities.Add(bend)
+            Call New Global.Belderio.LoopCAD.HydronicFittingCalculations(LoopCADData.Instance.SupplyReturnPlumbingData, ConnectorSystemDomain.SupplyReturn).RefreshPipesAndFittings(doc)
+            Assert.EndsWith(" 45 Elbow", bend.Text)
+            Assert.Equal(45.0, CType(bend.Data, Fitting).Angle)
         End Sub
 
         <Fact>
