@@ -54,6 +54,17 @@ Namespace ReportRun
             WithNewProject(Sub(aw) AllLayOut(aw), drawRoom:=True)
         End Sub
 
+        ''' <summary>A new project has no heated volume: the MJ8 Load Report prints its ventilation tables with no air change rate of 0 / 0.</summary>
+        <Fact>
+        Public Sub The_MJ8_Load_Report_of_a_project_without_heated_rooms_prints_no_invalid_air_change_rate()
+            WithNewProject(Sub(aw)
+                               Dim pages = ReportOutput.Run(aw.PrintReports().EnabledReports().First(Function(r) r.Name = "MJ8 Load Report")).Document.Pages
+                               Dim texts = pages.Cast(Of DataDynamics.ActiveReports.Document.Page)().SelectMany(Function(p) p.Items.OfType(Of DataDynamics.ActiveReports.Document.TextItem)().Select(Function(i) i.Text)).ToList()
+                               Assert.Contains("Num Occupants:", texts)
+                               Assert.DoesNotContain(texts, Function(s) s.Contains("NaN") OrElse s.Contains("∞") OrElse s.Contains("Infinity"))
+                           End Sub)
+        End Sub
+
         <Fact>
         Public Sub The_CSA_reports_are_offered_for_a_CSA_project_only_and_lay_out()
             WithNewProject(Sub(aw)
