@@ -96,7 +96,7 @@ Public Class CircuitZoneView
                 renderlist.Add(New CADBrushStyle(clr.Color))
             End If
             Dim fPoly As New CADFilledPolygon(cadroom.RoomBoundary.Polygon.Points.ToPointF)
-            fPoly.FillColor = Color.Beige
+            If cadZone Is Nothing Then fPoly.FillColor = Color.Beige
             renderlist.Add(fPoly)
 
             Dim ShowErrorMessageForHeating As Boolean = False
