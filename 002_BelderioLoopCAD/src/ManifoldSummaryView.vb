@@ -36,24 +36,24 @@ Public Class ManifoldSummaryView : Inherits ManifoldSummary
 
     ''' <summary>
     ''' Orders manifolds by the number formed from all digits in the name, then by String.Compare of
-    ''' the full names. Example: "M2" against "M10" gives (2 - 10) * 10 = -80 plus the name
+    ''' the full names. Example: "M2" against "M10" gives -1 * 10 = -10 plus the name
     ''' comparison, so M2 sorts first although "M10" comes first as text. A name with no digits
     ''' counts as 0.
     ''' </summary>
     Public Shared Function CompareManifoldsForSort(ByVal manifold1 As ManifoldSummaryView, ByVal manifold2 As ManifoldSummaryView) As Integer
 
         ' Any exception makes the pair compare as equal instead of failing the sort, for example a
-        ' Nothing name or a digit string too large for an Integer.
+        ' Nothing name.
         Try
 
             Dim name1 As String = manifold1.Name
             Dim name2 As String = manifold2.Name
-            Dim n1 As Integer = Val(Regex.Replace(name1, "\D", ""))
-            Dim n2 As Integer = Val(Regex.Replace(name2, "\D", ""))
+            Dim n1 As Double = Val(Regex.Replace(name1, "\D", ""))
+            Dim n2 As Double = Val(Regex.Replace(name2, "\D", ""))
             ' The factor of 10 lets the number decide the sign as long as the name comparison
             ' stays below 10 in magnitude. Equal numbers leave the result to the name comparison
             ' alone.
-            Dim rval As Integer = (n1 - n2) * 10
+            Dim rval As Integer = n1.CompareTo(n2) * 10
             rval += String.Compare(name1, name2)
 
             CompareManifoldsForSort = rval
@@ -74,9 +74,9 @@ Public Class ManifoldSummaryView : Inherits ManifoldSummary
 
             Dim name1 As String = man1.Name
             Dim name2 As String = man2.Name
-            Dim n1 As Integer = Val(Regex.Replace(name1, "\D", ""))
-            Dim n2 As Integer = Val(Regex.Replace(name2, "\D", ""))
-            Dim rval As Integer = (n1 - n2) * 10
+            Dim n1 As Double = Val(Regex.Replace(name1, "\D", ""))
+            Dim n2 As Double = Val(Regex.Replace(name2, "\D", ""))
+            Dim rval As Integer = n1.CompareTo(n2) * 10
             rval += String.Compare(name1, name2)
 
             CompareManifoldForSort2 = rval
