@@ -118,6 +118,20 @@ Namespace MaterialsList
                 End Sub)
         End Sub
 
+        ''' <summary>M0 gets a circuit of its own: each manifold's line still counts its own circuits alone.</summary>
+        <Fact>
+        Public Sub Each_manifold_is_listed_with_its_own_circuits_alone()
+            WithRefreshedList(Of NoSaveDesktop)(
+                Sub(form, materialsStep)
+                    Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                    App.AW.BeginTransaction("Add Circuit")
+                    fp.Entities.Add(New Circuit({New PointG(230, 10), New PointG(200, 120), New PointG(230, 10)}) With {.Manifold = fp.Manifolds.Single(Function(m) m.Name = "M0"), .TubeTypeID = "PEX_1_2"})
+                    App.AW.CommitTransaction()
+                    materialsStep.RefreshMaterialsButtonItem.RaiseClick()
+                    Assert.Equal({"[1 - 1/2", "[2 - 1/2"}, Line(materialsStep, "MANBRASS-2").SelectionInfos.Select(Function(i) i.Reason.Split(""""c)(0)))
+                End Sub)
+        End Sub
+
         <Fact>
         Public Sub Products_are_added_repriced_deleted_multiplied_and_shown_as_grid_or_images_and_the_total_follows()
             WithRefreshedList(Of NoSaveDesktop)(
