@@ -45,6 +45,27 @@ Namespace Issue51a
                 End Sub)
         End Sub
 
+        ''' <summary>A room of four circuits: a count written with a decimal point, 3.0, entered in the popup lays three.</summary>
+        <Fact>
+        Public Sub A_whole_count_written_with_a_decimal_point_lays_that_many_circuits()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim circuitStep = CircuitToolsTests.ShowCircuitStep(form, host, 0)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        Dim room = fp.Rooms.Cast(Of Room)().Single()
+                        room.LayoutSettings.AutoCalculateNumCircuits = False
+                        room.LayoutSettings.NumCircuits = 4
+                        CircuitToolsTests.PlaceWithPalette(circuitStep, "Circuit Entry", 180)
+                        Dim entry = fp.Entities.OfType(Of CircuitEntry)().Single()
+                        Dim box = Assert.IsType(Of DevComponents.DotNetBar.TextBoxItem)(New RoomEntryEditor(entry).PopupMenuItems().OfType(Of NumCircuitsMenu)().Single().Control).TextBox
+                        box.Text = "3.0"
+                        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Return)})
+                        Assert.Equal(3, fp.Circuits.Count)
+                    End Using
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
