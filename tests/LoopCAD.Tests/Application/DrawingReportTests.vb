@@ -81,7 +81,7 @@ Namespace Application
             ' The hidden room is left out of the render list; the drawing hooks wrap the rooms.
             Dim fill As New RoomFillView
             Dim list = DrawingRenderList.Build(plan, {fill})
-            Assert.Equal({"before drawing", "room Kitchen", "after drawing 6"}, fill.Calls)
+            Assert.Equal({"before drawing", "room Kitchen", "after drawing 7"}, fill.Calls)
             ' Fitted to the page, the kitchen fills the picture's middle; outside it stays white.
             Using bmp = report.RenderView(New DrawingReportView("all", plan, RectangleF.Empty), list, New SizeF(2, 2))
                 Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(bmp.Width \ 2, bmp.Height \ 2).ToArgb())
@@ -111,11 +111,11 @@ Namespace Application
             doc.CurrentFloorplan.Entities.Add(New Room("Kitchen", Square(0, 0, 100)))
             Using stepView As New PlanStep
                 stepView.RefreshView()
-                ' With no view the room draws its own fill, outline and name.
-                Assert.Equal(3, stepView.CADTool.Entities.Count)
+                ' With no view the room draws its own fill, outline, the label's black brush and name.
+                Assert.Equal(4, stepView.CADTool.Entities.Count)
                 stepView.ActiveRenderingViews.Add(New RoomFillView)
                 stepView.RefreshView()
-                Assert.Equal(6, stepView.CADTool.Entities.Count)
+                Assert.Equal(7, stepView.CADTool.Entities.Count)
                 aw.CloseDocument()
                 stepView.RefreshView()
                 Assert.Equal(0, stepView.CADTool.Entities.Count)
@@ -137,7 +137,7 @@ Namespace Application
                 aw.BeginTransaction("Draw Room")
                 doc.CurrentFloorplan.Entities.Add(New Room("Kitchen", Square(0, 0, 100)))
                 aw.CommitTransaction()
-                Assert.Equal(6, plan.CADTool.Entities.Count)
+                Assert.Equal(7, plan.CADTool.Entities.Count)
             End Using
             aw.CloseDocument()
         End Sub

@@ -27,7 +27,7 @@ Namespace Rendering
             fp.Entities.Add(New Circuit({New PointG(10, 10), New PointG(110, 10)}))
             Dim list As New EntityList2D
             fp.Render2D(list, {New RoomsOnlyView()}, EntityRenderingContext.Normal)
-            Assert.Equal({GetType(CADPenStyle), GetType(CADPolygon), GetType(CADText)}, list.Select(Function(e) e.GetType()).ToArray())
+            Assert.Equal({GetType(CADPenStyle), GetType(CADPolygon), GetType(CADBrushStyle), GetType(CADText)}, list.Select(Function(e) e.GetType()).ToArray())
             Assert.Equal({New PointF(0, 0), New PointF(120, 0), New PointF(120, 96), New PointF(0, 96)}, list(1).Points)
             ' Without views the circuit's path is drawn too.
             Assert.Contains(fp.CachedList2D, Function(e) e.GetType() Is GetType(CADPolyline))

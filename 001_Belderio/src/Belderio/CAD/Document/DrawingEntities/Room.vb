@@ -735,6 +735,8 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Dim p = If(Label.Location, polygon.LabelPoint)
             Dim r = polygon.BoundingRectangle
             Dim h = CSng(Math.Max(Math.Min(Math.Abs(r.Width), Math.Abs(r.Height)) / 10, 0.01))
+            ' Text takes the brush's colour: the label is black, not the fill a view set for the room.
+            renderList.Add(New CADBrushStyle(Color.Black))
             renderList.Add(New CADText(New PointF(CSng(p.X), CSng(p.Y)), text, h))
         End Sub
 #End Region
