@@ -26,8 +26,8 @@ Public Class CSACoolingRoomsReport
         ' the cooled rooms table.
         Try
             Me.CoolingRoomsSubReport.Report = BuildCoolingRoomsTable.GenerateReport
-        Catch ex As Exception
-            Throw New InvalidOperationException("The cooled rooms table could not be built.", ex)
+        Catch
+            Throw
         End Try
 
     End Sub
