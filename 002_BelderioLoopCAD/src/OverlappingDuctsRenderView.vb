@@ -86,7 +86,7 @@ Public Class OverlappingDuctsRenderView
                             ' Both segments were rotated by the same angle, so Y offsets under 1
                             ' mean the parallel segments lie on about the same line. Zeroing Y
                             ' then reduces the overlap test to their extents along X.
-                            If (Math.Abs(vector.Y1 - vector2.Y2) < 1) And (Math.Abs(vector.Y2 - vector2.Y2) < 1) Then
+                            If (Math.Abs(vector.Y1 - vector2.Y1) < 1) And (Math.Abs(vector.Y2 - vector2.Y2) < 1) Then
                                 vector.Y1 = 0
                                 vector.Y2 = 0
                                 vector2.Y1 = 0
