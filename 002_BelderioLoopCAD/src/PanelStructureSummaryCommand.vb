@@ -87,6 +87,7 @@ Public Class PanelStructureSummaryCommand
         ob.DocumentText = sb.ToString
         ' ShowDialog blocks until the user closes the summary window.
         ofrm.ShowDialog()
+        ofrm.Dispose()
 
 
     End Sub
