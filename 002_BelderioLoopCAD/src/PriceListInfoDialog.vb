@@ -62,21 +62,30 @@ Public Class PriceListInfoDialog
             MsgBox("The Country code is nothing,  Make sure price code is set for OEMS that require one.", MsgBoxStyle.OkOnly, "Price Code Not Set")
             Return False
         End If
-        ' Version parsing throws on text that isn't two to four numeric parts, such as "1" or
-        ' "1.2.a", and the exception leaves this method. Header fields are written as each check
-        ' passes, so a later failure leaves earlier ones already changed.
+        ' Versions must be two to four numeric parts; text such as "1" or "1.2.a" is rejected.
+        ' Both versions are checked before any header field is written.
+        Dim minVersion As System.Version = Nothing
+        Dim listVersion As System.Version = Nothing
         If Not String.IsNullOrWhiteSpace(MinSotwareVersionTextBoxX.Text) Then
-            priceListHeader.SoftwareMin = New System.Version(MinSotwareVersionTextBoxX.Text)
+            If Not System.Version.TryParse(MinSotwareVersionTextBoxX.Text, minVersion) Then
+                MsgBox("Enter a valid min software version", MsgBoxStyle.OkOnly, "Min Software Version")
+                Return False
+            End If
         Else
             MsgBox("Enter the min software version", MsgBoxStyle.OkOnly, "Min Software Version")
             Return False
         End If
         If Not String.IsNullOrWhiteSpace(PriceListVersionTextBoxX.Text) Then
-            priceListHeader.VersionNumber = New System.Version(PriceListVersionTextBoxX.Text)
+            If Not System.Version.TryParse(PriceListVersionTextBoxX.Text, listVersion) Then
+                MsgBox("Enter a valid price list version", MsgBoxStyle.OkOnly, "Price List Version")
+                Return False
+            End If
         Else
             MsgBox("Enter the price list version", MsgBoxStyle.OkOnly, "Price List Version")
             Return False
         End If
+        priceListHeader.SoftwareMin = minVersion
+        priceListHeader.VersionNumber = listVersion
 
         priceListHeader.Comments = CommentsTextBoxX.Text
 
