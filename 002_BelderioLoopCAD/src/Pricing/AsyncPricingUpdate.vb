@@ -28,8 +28,8 @@ Public Class AsyncPricingUpdate
         ' Any failure during the check is swallowed, so automatic retrieval never interrupts the
         ' user.
         Try
+            If _provider IsNot Nothing AndAlso _provider.AlreadyGettingNewerPricing = True Then Exit Sub
             AsyncPricingUpdate._provider = New PricingProvider
-            If _provider.AlreadyGettingNewerPricing = True Then Exit Sub
             _filter = PricingFileFunctions.GetPriceListFilter()
             ' Without a currency there is no price list to ask for.
             If String.IsNullOrEmpty(_filter.Currency) Then Exit Sub
