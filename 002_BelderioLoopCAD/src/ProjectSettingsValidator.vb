@@ -800,7 +800,7 @@ Public MustInherit Class ProjectSettingsValidator
                     mDoc.RadiantDesignDefaults.CoilMappingSettings.PreferedCoilIDs.Remove(coilID)
                 Next
             Catch
-                mDoc.RadiantDesignDefaults.CoilMappingSettings.NotAllowedCoilIDs.Clear()
+                mDoc.RadiantDesignDefaults.CoilMappingSettings.PreferedCoilIDs.Clear()
                 inPanelDefaultsReplaced = True
                 errorKey = "An error occurred validating the 'Preferred Coils' coil mapping settings and the 'Preferred Coils' coils have been."
                 If Not m_ErrorsList.Contains(errorKey) Then
@@ -1100,7 +1100,7 @@ Public MustInherit Class ProjectSettingsValidator
                     ' again from its family.
                     pp.AutoSize = True
                     pp.TubeTypeID = String.Empty
-                    If mProvider.SupplyReturnPlumbingData.TubeTypes.TubeFamilies.Contains(pp.TubeFamilyID) Then
+                    If Not mProvider.SupplyReturnPlumbingData.TubeTypes.TubeFamilies.Contains(pp.TubeFamilyID) Then
                         pp.TubeFamilyID = mProvider.SupplyReturnPlumbingData.TubeTypes.TubeFamilies(0).ID
                         errorKey = "This project contains tubing that is not supported in " & Provider.ProviderName & " and has been replaced with " & mProvider.SupplyReturnPlumbingData.TubeTypes.TubeFamilies(0).Name & " tubing.  The pipe has been set to auto-size."
                     Else
