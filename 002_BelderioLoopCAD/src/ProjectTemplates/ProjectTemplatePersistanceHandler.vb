@@ -187,6 +187,7 @@ Namespace ProjectTemplates
             If Not File.Exists(template.LoadedLocationPath) Then Throw New FileNotFoundException(template.LoadedLocationPath)
 
             File.Delete(template.LoadedLocationPath)
+            Return True
         End Function
 
 #End Region
