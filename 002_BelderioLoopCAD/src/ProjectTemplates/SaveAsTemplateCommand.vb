@@ -22,8 +22,9 @@ Namespace ProjectTemplates
             App.ApplicationWorkspace.ValidateAndCommitSettingStep()
 
             'Create a ProjectTemplateSaveForm for the current document
-            Dim dlg = New ProjectTemplateSaveForm(App.AW.CurrentDocument)
-            dlg.ShowDialog()
+            Using dlg = New ProjectTemplateSaveForm(App.AW.CurrentDocument)
+                dlg.ShowDialog()
+            End Using
         End Sub
         ''' <summary>
         ''' Disabled when there is no open document, when the document uses a legacy heat loss
