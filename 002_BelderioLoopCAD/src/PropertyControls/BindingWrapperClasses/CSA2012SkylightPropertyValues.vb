@@ -81,11 +81,21 @@ Class CSA2012SkylightPropertyValues
         SkylightAffectingHL.Clear()
 
         For Each rp In m_skylightTabs
-            SkylightAllProps.Add(rp.AllProperties)
-            SkylightAffectingHL.Add(rp.PropertiesAffectingHL)
+            addSkylightValues(SkylightAllProps, rp)
+            addSkylightValues(SkylightAffectingHL, rp)
         Next
 
 
+    End Sub
+
+    Private Shared Sub addSkylightValues(ByVal coll As PropertyValueCollection, ByVal tab As SkylightTabProperties)
+        coll.Add(tab.Length)
+        coll.Add(tab.Width)
+        coll.Add(tab.Tilt)
+        coll.Add(tab.Exposure)
+        coll.Add(tab.SkylightConstruction)
+        coll.Add(tab.InternalShading)
+        coll.Add(tab.InternalShadingCoverage)
     End Sub
 
     ''' <summary>
