@@ -105,7 +105,7 @@ Namespace PropertyControls.BindingWrapperClasses
             RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TempWaterReq"))
             RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TempSurfaceActual"))
             RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TempSurfaceMax"))
-            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TempWaterReq"))
+            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TempSurfaceReq"))
         End Sub
 
 
@@ -1090,6 +1090,8 @@ Namespace PropertyControls.BindingWrapperClasses
                     RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("CircuitLayoutDescription"))
                     RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TempWaterReq"))
                     RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("ActualSpacing"))
+                    RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TotalActualPanelOutput"))
+                    RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("TotalActualPanelOutputUnit"))
                 End If
 
             End If
