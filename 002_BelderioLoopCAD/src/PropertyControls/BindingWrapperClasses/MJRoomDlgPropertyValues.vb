@@ -328,14 +328,14 @@ Namespace PropertyControls.BindingWrapperClasses
         Public Function IsBacklossesVisible() As Boolean
 
             For Each RoomTabProperties As RoomTabProperties In Me.AllTabs
-                ' AreBackLossTogetherAffectAnyOtherTab reads the shared cooling aggregate, so this
-                ' reports a cooling edit on any tab.
+                ' AreBackLossTogetherAffectAnyOtherTab reads the shared back-loss aggregate, so this
+                ' reports a back-loss edit on any tab.
                 If RoomTabProperties.AreBackLossTogetherAffectAnyOtherTab = True Then
                     Return True
                 End If
             Next
 
-            ' This adds two cases to the cooling check above: heat-loss edits on any tab, and a
+            ' This adds two cases to the back-loss check above: heat-loss edits on any tab, and a
             ' skylight tab removed while others remain.
             If Me.m_SkylightTabs.IsSkylightUnHeatedTempVisible Then
                 Return True
@@ -611,10 +611,10 @@ Namespace PropertyControls.BindingWrapperClasses
             End Function
 
             ''' <summary>
-            ''' Reads the cooling set, not the back-loss set.
+            ''' Reads the back-loss set.
             ''' </summary>
             Public Function AreBackLossTogetherAffectAnyOtherTab() As Boolean
-                Return Me.m_PropertiesAffectingCooling.HasAnyValueChanged
+                Return Me.m_PropertiesAffectingBackLoss.HasAnyValueChanged
             End Function
 
             ''' <summary>
