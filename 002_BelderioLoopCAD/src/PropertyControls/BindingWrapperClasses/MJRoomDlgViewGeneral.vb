@@ -456,7 +456,7 @@ Friend Class MJRoomDlgViewGeneral
 
     Public Property UnCooledTemp() As Belderio.Units.Measure(Of UnitTemperature)
         Get
-            If m_PropertyValues.GeneralTab.CoolingTempProperty.HasMultipleValues Then Return Nothing
+            If m_PropertyValues.GeneralTab.UnCooledTempProperty.HasMultipleValues Then Return Nothing
             Return m_PropertyValues.GeneralTab.UnCooledTempProperty.Value
         End Get
         Set(ByVal value As Belderio.Units.Measure(Of UnitTemperature))
@@ -523,7 +523,7 @@ Friend Class MJRoomDlgViewGeneral
 
 
         RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsHeatingTempEnabled"))
-        RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsUnHeatedTempVisible"))
+        RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsUnHeatedTempEnabled"))
 
         RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsHeatingZoneVisible"))
         RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsSecondaryHeatingVisible"))
