@@ -226,6 +226,7 @@ Namespace PropertyControls.BindingWrapperClasses
                 WallsTabProperties.BasementHeightAboveGradeProperty.Value = Value
                 bIsHeightInvalid = False
                 UpdateBasementHeightAboveGrade()
+                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("DepthBelowGrade"))
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("TotalBelowGradeArea"))
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("TotalGrossArea")) 'For bug 4740
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("TotalExposedLength")) 'For bug 4740
@@ -270,6 +271,8 @@ Namespace PropertyControls.BindingWrapperClasses
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("TotalExposedLength")) 'For bug 4740
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsBasementAboveGradeEnabled")) 'For bug 4740
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("TotalWallHeight"))
+                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("BasementHeightAboveGrade"))
+                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("DepthBelowGrade"))
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("AreDesignTempOverridesVisible"))
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsDesignTempOverrideOptionEnabled"))
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsDesignTempOverrideOptionVisible"))
@@ -303,6 +306,8 @@ Namespace PropertyControls.BindingWrapperClasses
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsTotalAreaBGVisible"))
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsBasementConstructionVisible"))
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsBasementFieldVisible"))
+                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsTotalLengthVisible"))
+                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IsTotalGrossAreaVisible"))
 
             End Set
 
@@ -355,10 +360,11 @@ Namespace PropertyControls.BindingWrapperClasses
         ''' <summary>
         ''' Mirror of UpdateBasementHeightAboveGrade with depth as the edited value. Full height
         ''' sets above grade to total minus depth. Partial trims above grade only when the sum
-        ''' exceeds the total. If total or above grade is missing, above grade is flagged invalid.
+        ''' exceeds the total. If total or above grade is missing, or full height is mixed, above
+        ''' grade is flagged invalid.
         ''' </summary>
         Private Sub UpdateDepthBelowGrade()
-            If WallsTabProperties.TotalWallHeightProperty.Value IsNot Nothing And WallsTabProperties.BasementHeightAboveGradeProperty.Value IsNot Nothing Then
+            If WallsTabProperties.TotalWallHeightProperty.Value IsNot Nothing And WallsTabProperties.BasementHeightAboveGradeProperty.Value IsNot Nothing And Not WallsTabProperties.FullHeightBasementProperty.HasMultipleValues Then
 
                 If WallsTabProperties.FullHeightBasementProperty.Value Then
                     WallsTabProperties.BasementHeightAboveGradeProperty.Value = WallsTabProperties.TotalWallHeightProperty.Value - WallsTabProperties.DepthBelowGradeProperty.Value
