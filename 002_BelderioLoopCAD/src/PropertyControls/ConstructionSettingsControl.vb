@@ -123,8 +123,10 @@ Public Class ConstructionSettingsControl
         Me.SLabInsualtionMeasureInputTextBox.BindValue(cg, "SlabInsulation", App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero)
         ' Only the displayed description text is checked for the "22A" prefix, not the config ID.
         Dim is22A = Me.SlabTypeTextBox.Text.StartsWith("22A") And mProject.DesignSettings.HeatlossMethodID = ManualJHeatloss.MethodID
-        Me.SLabInsualtionMeasureInputTextBox.Visible = is22A
         EnableDisableManualJFoundationsSettings(mProject.DesignSettings.HeatlossMethodID = Belderio.HeatLoss.ManualJ.ManualJ.MethodID)
+        If is22A Then
+            Me.SLabInsualtionMeasureInputTextBox.Visible = False
+        End If
     End Sub
 
     ''' <summary>
@@ -173,7 +175,7 @@ Public Class ConstructionSettingsControl
 
     Private Sub SlabTypeTextBox_ButtonCustomClick(sender As Object, e As EventArgs) Handles SlabTypeTextBox.ButtonCustomClick
         If mProject.DesignSettings.HeatlossMethodID <> Belderio.HeatLoss.ManualJ.ManualJ.MethodID Then
-            Dim slabDialog = New CSABasementSelectionDialog()
+            Using slabDialog = New CSABasementSelectionDialog()
             ' Methods other than Manual J store the slab choice in CSASlab, while Manual J stores
             ' it in JSlabInsulationConfig and SlabInsulation.
             Dim result = slabDialog.ShowDialogSlabOnGrade(Me, mProject.ConstructionDefaults.CSASlab.SlabTable, mProject.ConstructionDefaults.CSASlab.Insulation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero)
@@ -185,8 +187,9 @@ Public Class ConstructionSettingsControl
                 ' refreshed to show it.
                 Me.SLabInsualtionMeasureInputTextBox.Rebind()
             End If
+            End Using
         Else
-            Dim mjSlabOnGradeDialog As New MJSlabOnGradeDialog()
+            Using mjSlabOnGradeDialog As New MJSlabOnGradeDialog()
             Dim result = mjSlabOnGradeDialog.ShowDialog(Me, mProject.ConstructionDefaults.JSlabInsulationConfig, mProject.ConstructionDefaults.SlabInsulation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero, False)
             If result = DialogResult.OK Then
                 mProject.ConstructionDefaults.JSlabInsulationConfig = mjSlabOnGradeDialog.SelectedConfigID
@@ -202,6 +205,7 @@ Public Class ConstructionSettingsControl
                     Me.SLabInsualtionMeasureInputTextBox.Visible = True
                 End If
             End If
+            End Using
         End If
     End Sub
 
