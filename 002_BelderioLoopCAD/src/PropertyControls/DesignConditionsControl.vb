@@ -172,9 +172,9 @@ Public Class DesignConditionsControl
         If ComboBoxSoilConductivity.Enabled Then SetupSoilTypeComboBox(designDefaults)
         If ComboBoxWaterTable.Enabled Then SetupWaterTableComboBox(designDefaults)
         If TextBoxRoomTempAboveGradeHeating.Enabled Then TextBoxRoomTempAboveGradeHeating.BindValue(designDefaults, "RoomTempAboveGrade", App.AW.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)
-        If TextBoxRoomTempAboveGradeCooling.Enabled Then TextBoxRoomTempAboveGradeCooling.BindValue(designDefaults, "RoomCoolingTempAboveGrade", App.AW.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)
+        If TextBoxRoomTempAboveGradeCooling.Enabled Then TextBoxRoomTempAboveGradeCooling.BindValue(designDefaults, "RoomCoolingTempAboveGrade", LoopCADAddOnBase.MeasureInputTemplates.RoomCoolingTemperatureInputTemplate)
         If TextBoxRoomTempBasementHeating.Enabled Then TextBoxRoomTempBasementHeating.BindValue(designDefaults, "RoomTempBasement", App.AW.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)
-        If TextBoxRoomTempBasementCooling.Enabled Then TextBoxRoomTempBasementCooling.BindValue(designDefaults, "RoomCoolingTempBasement", App.AW.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)
+        If TextBoxRoomTempBasementCooling.Enabled Then TextBoxRoomTempBasementCooling.BindValue(designDefaults, "RoomCoolingTempBasement", LoopCADAddOnBase.MeasureInputTemplates.RoomCoolingTemperatureInputTemplate)
 
         If idesignConditionsDisplayConfiguration.IndoorHumidityHeating Then
             ' Clear first because ReadProperties can run Initialize again on the same control.
@@ -346,6 +346,7 @@ Public Class DesignConditionsControl
     Private Sub SetupDesignTempDiff()
 
         Dim JOutDoorDesignTemp As Belderio.HeatLoss.DesignLocation = designDefaults.DesignLocation
+        If JOutDoorDesignTemp Is Nothing Then Return
         Dim JDeltaTHeating As Measure(Of UnitTemperatureDiff) = designDefaults.RoomTempAboveGrade - JOutDoorDesignTemp.OutdoorHeatingDesignTemp
         Dim JDeltaTCooling As Measure(Of UnitTemperatureDiff) = JOutDoorDesignTemp.OutdoorCoolingDesignTemp - designDefaults.RoomCoolingTempAboveGrade
 
@@ -355,6 +356,7 @@ Public Class DesignConditionsControl
     End Sub
 
     Private Sub SetupMoistureDiff(designLocation As Belderio.HeatLoss.DesignLocation)
+        If designLocation Is Nothing Then Return
 
         ' The location fields are copied into a JLocation, which provides the grains-difference
         ' calculations.
