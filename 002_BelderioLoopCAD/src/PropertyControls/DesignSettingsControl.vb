@@ -264,10 +264,10 @@ Public Class DesignSettingsControl
         RadioButtonFullDesign.CheckedChangedEx, RadioButtonQuickDesign.CheckedChangedEx
 
         sender.TabStop = False
-        ' The conversion commands run in wizard mode, on a mouse click, or when the sender becomes
-        ' unchecked. Checking a button from code outside the wizard skips them. sender is typed
-        ' Object, so TabStop and checked are resolved at run time.
-        If _IsWizard Or e.EventSource = eEventSource.Mouse Or sender.checked = False Then
+        ' The conversion commands run outside the wizard, on a mouse click that checks the sender.
+        ' Checking a button from code skips them; in the wizard the choice is picked up later by
+        ' FinalizeProject. sender is typed Object, so TabStop and checked are resolved at run time.
+        If Not _IsWizard And e.EventSource = eEventSource.Mouse And sender.checked = True Then
             If sender.Equals(RadioButtonFullDesign) Then
                 Dim convertToFullProjectCommand As New ConvertToFullProjectCommand
                 convertToFullProjectCommand.Execute()
