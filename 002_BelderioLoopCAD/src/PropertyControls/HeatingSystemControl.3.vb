@@ -482,15 +482,17 @@ Partial Public Class HeatingSystemControl
         Else
             If ConvertHeatLossMethod.ConverterAvailable(targetDocument, hlm.ID) Then
                 If Not suppressPrompt Then
+                    Dim priorState = targetDocument.DesignSettings.SaveState()
+                    ApplySettingsToDocument(targetDocument, False)
                     Dim heatlosconvertform As New ConvertHeatLossMethodDialog
                     Dim diaresult As DialogResult = heatlosconvertform.ShowDialog(targetDocument)
                     If diaresult = DialogResult.Cancel Then
+                        targetDocument.DesignSettings.RestoreState(priorState)
                         ' heating mode kan niet veranderd worden... (radioknop opnieuw op huidige mode zetten
                         SelectHeatlossMethodButton(targetDocument.DesignSettings.HeatlossMethodID)
                         DisclaimerLink.Visible = Not LoopCADAddOnBase.SafeGetHeatlossMethod(targetDocument.DesignSettings.HeatlossMethodID).IsManual
                         Exit Sub
                     Else
-                        ApplySettingsToDocument(targetDocument, False)
                         hlm.ValidateSettings(targetDocument)
                     End If
                 Else
