@@ -96,7 +96,7 @@ Partial Class MJFloorRoomsDlgContro
 
 
         ' Floor construction stuff
-        Me.FloorStructurePanel.DataBindings.Clear()
+        Me.FloorConstructionBuildingConstructionInputTextBox.DataBindings.Clear()
 
         Me.FloorConstructionBuildingConstructionInputTextBox.BindValue(m_FloorBinder, "FloorConstruction", App.AW.MeasureInputTemplates.InsulationInputTemplate)
         Me.FloorConstructionBuildingConstructionInputTextBox.StructureType = HeatLoss.StructureConstructionTypes.FloorConstruction
@@ -251,6 +251,7 @@ Partial Class MJFloorRoomsDlgContro
             UpdateSummerTemp(dlg.CoolingAmbientTemperature)
             UpdateWinterTemp(dlg.HeatingAmbientTemperature)
         End If
+        dlg.Dispose()
 
     End Sub
 
