@@ -161,22 +161,24 @@ Friend Class MJGeneralRoomsDlgControl
 
         ' The heating part of the dialog is always shown. The cooling part is shown and applied
         ' only when the uncooled temperature row is visible.
-        Dim dlg As New UnconditionedSpaceAmbientDialog(True, m_Binder.IsUnCooledTempVisible, App.AW.CurrentDocument.DesignSettings.DesignLocation)
+        Using dlg As New UnconditionedSpaceAmbientDialog(True, m_Binder.IsUnCooledTempVisible, App.AW.CurrentDocument.DesignSettings.DesignLocation)
         Dim result = dlg.ShowDialog()
         If result = System.Windows.Forms.DialogResult.OK Then
             HeatingCustomizeLinkLabel_Click(dlg.HeatingAmbientTemperature)
             If m_Binder.IsUnCooledTempVisible Then CoolingCustomizeLinkLabel_Click(dlg.CoolingAmbientTemperature)
         End If
+        End Using
     End Sub
     Private Sub CoolingCustomizeLinkLabel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles CoolingCustomizeLinkLabel.LinkClicked
         ' This mirrors the heating handler: cooling is always shown, and heating is applied only
         ' when the unheated row is visible.
-        Dim dlg As New UnconditionedSpaceAmbientDialog(m_Binder.IsUnHeatedTempVisible, True, App.AW.CurrentDocument.DesignSettings.DesignLocation)
+        Using dlg As New UnconditionedSpaceAmbientDialog(m_Binder.IsUnHeatedTempVisible, True, App.AW.CurrentDocument.DesignSettings.DesignLocation)
         Dim result = dlg.ShowDialog()
         If result = DialogResult.OK Then
             CoolingCustomizeLinkLabel_Click(dlg.CoolingAmbientTemperature)
             If m_Binder.IsUnHeatedTempVisible Then HeatingCustomizeLinkLabel_Click(dlg.HeatingAmbientTemperature)
         End If
+        End Using
     End Sub
     Private Sub HeatingCustomizeLinkLabel_Click(temp As Measure(Of UnitTemperature))
         ' The binder is set first, and then the text box is set directly so the new value shows
