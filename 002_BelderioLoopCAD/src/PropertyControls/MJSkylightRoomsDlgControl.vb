@@ -14,7 +14,12 @@ Friend Class MJSkylightRoomsDlgControl
     Public Sub FillControls(ByVal rpvalues As MJRoomDlgPropertyValues, ByVal roomId As String)
         _roomId = roomId
         'clear out any controls that were already there
+        Dim oldControls(FlowLayoutPanel1.Controls.Count - 1) As Control
+        FlowLayoutPanel1.Controls.CopyTo(oldControls, 0)
         FlowLayoutPanel1.Controls.Clear()
+        For Each oldControl As Control In oldControls
+            oldControl.Dispose()
+        Next
         ' The panel is cleared and rebuilt here, so calling this again does not duplicate entries.
         ' Tab order follows the list: entry i gets TabIndex i + 1.
         For i = 0 To rpvalues.SkylightTabs.Count - 1
@@ -93,7 +98,8 @@ Friend Class MJSkylightRoomsDlgControl
 
     Private Sub TabControl_DeleteSkylight(sender As Object, e As EventArgsClasses.MJDeleteSkylightEventArgs) Handles MjSkylightPropertiesControl1.DeleteSkylight
 
-        If FlowLayoutPanel1.Contains(sender) Then FlowLayoutPanel1.Controls.Remove(sender)
+        Dim removed As Boolean = FlowLayoutPanel1.Contains(sender)
+        If removed Then FlowLayoutPanel1.Controls.Remove(sender)
 
         ' After a removal, the remaining last entry must hide its separator.
         If FlowLayoutPanel1.Controls.Count > 0 Then
@@ -120,6 +126,7 @@ Friend Class MJSkylightRoomsDlgControl
         End If
 
         RaiseEvent SkylightDeleted(Me, e)
+        If removed Then CType(sender, Control).Dispose()
     End Sub
 
 End Class
