@@ -95,7 +95,7 @@ Public Class ProjectTemplateSelectionControl
 
         If applicationResult.AppliedOverrides.Count > 0 Then
 
-            Dim displayForm = New ProjectTemplateOverrideDisplayForm(applicationResult.AppliedOverrides)
+            Using displayForm = New ProjectTemplateOverrideDisplayForm(applicationResult.AppliedOverrides)
 
             ' The template file is rewritten when the form asks not to be shown, or when the user
             ' confirms with OK. Cancelling keeps the file as it was, but the project still gets
@@ -103,6 +103,7 @@ Public Class ProjectTemplateSelectionControl
             If displayForm.ShowDialogToUser = False OrElse displayForm.ShowDialog() = DialogResult.OK Then
                 UpdateTemplate(selectedTemplate, applicationResult)
             End If
+            End Using
 
         End If
 
