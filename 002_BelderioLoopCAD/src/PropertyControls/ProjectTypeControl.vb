@@ -50,7 +50,7 @@ Namespace PropertyControls
             If radiantExpected = Me.RadioButtonRadiantHeating.Checked Then
                 ' Keeping the same type returns the current document unchanged, so edits already
                 ' made survive.
-                If Me.originalProjectType <> Belderio.CAD.Document.RadiantProjectType.Residential Then
+                If Me.document.RadiantHeatingSystem.ProjectType <> Belderio.CAD.Document.RadiantProjectType.Residential OrElse Me.document.DocumentType = CAD.Document.DocumentType.Materials Then
                     Me.document = Me.CreateProjectDocument(Me.document, Belderio.CAD.Document.RadiantProjectType.Residential)
                 End If
             ElseIf expected = Me.RadioButtonCommercial.Checked Then
