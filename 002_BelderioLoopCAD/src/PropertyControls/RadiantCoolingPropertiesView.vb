@@ -55,7 +55,7 @@ Namespace PropertyControls
         ''' </summary>
         Private Sub VerifyTempRanges()
             NotifyPropertyChanged("MinimumSupplyWaterTemperatureMinimumValue")
-            If (MinimumSupplyWaterTemperature < MinimumSupplyWaterTemperatureMinimumValue) Then
+            If (radiantDesignDefaults.MinCoolingSupplyWaterTemp < MinimumSupplyWaterTemperatureMinimumValue) Then
                 MinimumSupplyWaterTemperature = MinimumSupplyWaterTemperatureMinimumValue
                 NotifyPropertyChanged("MinimumSupplyWaterTemperature")
             End If
