@@ -110,6 +110,7 @@ Public Class SnowMeltDesignControl
 
         For Each checkBoxControl As Control In controlsToDelete
             PanelContainer.Controls.Remove(checkBoxControl)
+            checkBoxControl.Dispose()
         Next
     End Sub
 
@@ -151,7 +152,7 @@ Public Class SnowMeltDesignControl
 
     Private Function GetMethodLocationPoint(ByVal itemHeight As Integer, ByVal loadCalcMethodIndex As Integer) As Point
 
-        Dim x = LabelLoadCalculationSettings.Location.X + panelStartOffsetX
+        Dim x = LabelLoadCalculationMethod.Location.X + panelStartOffsetX
         Dim y = LabelLoadCalculationMethod.Location.Y + panelStartOffsetY + offsetY
 
         Dim locX = lblLoadCalc.Location.X + x
