@@ -160,11 +160,12 @@ Partial Public Class SnowMeltMethodASHRAE
   End Sub
 
   Private Sub TextBoxSnowMeltLocation_ButtonCustomClick(sender As Object, e As EventArgs) Handles TextBoxSnowMeltLocation.ButtonCustomClick
-    Dim SnowMeltLocationForm = ShowSnowMeltLocationForm()
-    ' Cancelling the dialog keeps the previous location.
-    If SnowMeltLocationForm.DialogResult = Windows.Forms.DialogResult.OK Then
-      UpdateSnowMeltLocation(SnowMeltLocationForm.SelectedLocation)
-    End If
+    Using SnowMeltLocationForm = ShowSnowMeltLocationForm()
+      ' Cancelling the dialog keeps the previous location.
+      If SnowMeltLocationForm.DialogResult = Windows.Forms.DialogResult.OK Then
+        UpdateSnowMeltLocation(SnowMeltLocationForm.SelectedLocation)
+      End If
+    End Using
   End Sub
 
   Private Function ShowSnowMeltLocationForm() As SnowMeltSelectionDialog
