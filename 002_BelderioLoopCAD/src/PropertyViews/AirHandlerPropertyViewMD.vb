@@ -95,9 +95,10 @@ Public Class AirHandlerPropertyViewMD
     End Property
 
     ''' <summary>
-    ''' ESP, ASP, TEL and FrictionRate have no Category attribute, so the drawing-only filter on
-    ''' "Design" does not hide them.
+    ''' ESP, ASP, TEL and FrictionRate are in the "Design" category, so the drawing-only filter
+    ''' hides them.
     ''' </summary>
+    <System.ComponentModel.Category(DESIGN)>
     Public Property ESP As String
         Get
             Return LoopCADAddOnBase.MeasureInputTemplates.StaticPressureTemplate.ValueText(airHandler.ESP)
@@ -108,6 +109,7 @@ Public Class AirHandlerPropertyViewMD
     End Property
 
 
+    <System.ComponentModel.Category(DESIGN)>
     Public ReadOnly Property ASP As String
         Get
             Return LoopCADAddOnBase.MeasureInputTemplates.StaticPressureTemplate.ValueText(airHandler.ASP)
@@ -116,6 +118,7 @@ Public Class AirHandlerPropertyViewMD
 
 
 
+    <System.ComponentModel.Category(DESIGN)>
     Public ReadOnly Property TEL As String
         Get
             ' A handler with no TEL value shows "n/a".
@@ -127,6 +130,7 @@ Public Class AirHandlerPropertyViewMD
         End Get
     End Property
 
+    <System.ComponentModel.Category(DESIGN)>
     Public ReadOnly Property FrictionRate As String
         Get
             ' Always shown in IWC_per_100ft with two decimals, whatever the display templates say.
