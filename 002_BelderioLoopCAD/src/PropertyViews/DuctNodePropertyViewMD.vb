@@ -101,7 +101,7 @@ Public Class DuctNodeEditor
         ' Without the Windows Forms editor service, the value is returned unchanged.
         If Not edSvc Is Nothing Then
             ' display the custom form and get the returned data
-            Dim dlg = New Belderio.Duct.UI.ManualD.Fittings.DuctFittingSelectionDialog()
+            Using dlg = New Belderio.Duct.UI.ManualD.Fittings.DuctFittingSelectionDialog()
             ' Blank or whitespace IDs open the dialog with nothing preselected.
             If Not String.IsNullOrWhiteSpace(currentFittingNumber) Then
                 dlg.Initialize(currentFittingNumber)
@@ -111,6 +111,7 @@ Public Class DuctNodeEditor
             If dlg.ShowDialog() = DialogResult.OK Then
                 Return dlg.SelectedDuctFitting.FittingNumber
             End If
+            End Using
 
         End If
 
