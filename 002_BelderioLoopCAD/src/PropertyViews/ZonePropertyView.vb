@@ -80,17 +80,17 @@ Namespace PropertyViews
             Dim count As Integer = 0
             For Each room As CAD.Document.DrawingEntities.Room In zone.Rooms
                 If room.IsHeated Or room.IsRadiantCooling Then
-                    If roomstring <> String.Empty Then
-                        roomstring = roomstring & ", "
-                        ' Count holds the number of rooms already handled, so the break comes
-                        ' after the 4th, 8th and later rooms, never before the first.
-                        If count Mod 4 = 0 Then
-                            roomstring = roomstring & vbCrLf
-                        End If
-                    End If
                     ' A room appears once even if the zone yields it twice, but count still
                     ' advances for the repeat.
                     If Not roomlist.Contains(room) Then
+                        If roomstring <> String.Empty Then
+                            roomstring = roomstring & ", "
+                            ' Count holds the number of rooms already handled, so the break comes
+                            ' after the 4th, 8th and later rooms, never before the first.
+                            If count Mod 4 = 0 Then
+                                roomstring = roomstring & vbCrLf
+                            End If
+                        End If
                         roomstring = roomstring & room.Name
                         roomlist.Add(room)
                     End If
