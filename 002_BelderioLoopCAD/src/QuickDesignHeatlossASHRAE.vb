@@ -102,9 +102,9 @@ Public Class QuickDesignHeatlossASHRAE
                     End If
                 End If
 
-                ' This block needs both the room's floor heating and the project-level manual flag
-                ' to be off. The room-level manual flag is checked separately above.
-                If room.IsFloorHeated And Not room.Document.DesignSettings.IsManualHeatloss Then
+                ' This block needs the project-level manual flag to be off. The room-level manual
+                ' flag is checked separately above.
+                If Not room.Document.DesignSettings.IsManualHeatloss Then
                     Select Case room.StructureType
                         Case FloorplanStructureType.Crawlspace
                             ' Reset first so a space-below type with no matching case leaves zero
