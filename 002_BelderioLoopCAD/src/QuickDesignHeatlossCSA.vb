@@ -30,7 +30,7 @@ Public Class QuickDesignHeatlossCSA
                 ' Each room's share is its conductive loss over the house conductive loss. For
                 ' example, 2,000 W out of 10,000 W gives 0.2, so the room gets 20% of the
                 ' total.
-                Dim areaHeatlossFraction = (area.GetHeatlossSummary.TotalConductiveHeatloss / totalConductiveHeatLoss).DimensionlessValue
+                Dim areaHeatlossFraction = If(totalConductiveHeatLoss = UnitPower.Zero, 0.0, (area.GetHeatlossSummary.TotalConductiveHeatloss / totalConductiveHeatLoss).DimensionlessValue)
 
                 If area.InfiltrationHeatloss Is Nothing Then area.InfiltrationHeatloss = New InfiltrationHeatLoss
                 ' Manual-loss rooms keep their own values and are not added to the project
