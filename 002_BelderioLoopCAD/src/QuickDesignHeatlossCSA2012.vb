@@ -437,7 +437,7 @@ Public Class QuickDesignHeatlossCSA2012
                 slabfloor.ExposedLength = quickDesignArea.ExposedWallLength
                 slabfloor.IsRadiantHeated = quickDesignArea.IsFloorHeated
                 slabfloor.SlabSettings = quickDesignArea.Constructions.CSASlabFoundation
-                slabfloor.HeatedPortion = (quickDesignArea.Area / quickDesignArea.FloorHeatingPanel.TubingArea).DimensionlessValue
+                slabfloor.HeatedPortion = (quickDesignArea.FloorHeatingPanel.TubingArea / quickDesignArea.Area).DimensionlessValue
                 slabfloor.SlabTemperature = FloorHeatingDesignTemperature
                  
                 slabfloor.SurfaceTemperature = quickDesignArea.FloorHeatingPanel.RequiredSurfaceTemp
@@ -451,7 +451,7 @@ Public Class QuickDesignHeatlossCSA2012
                 floor.ExposedLength = quickDesignArea.ExposedWallLength
                 floor.IsRadiantHeated = quickDesignArea.IsFloorHeated
                 floor.Settings = quickDesignArea.Constructions.CSABasementFoundation
-                floor.HeatedPortion = (quickDesignArea.Area / quickDesignArea.FloorHeatingPanel.TubingArea).DimensionlessValue
+                floor.HeatedPortion = (quickDesignArea.FloorHeatingPanel.TubingArea / quickDesignArea.Area).DimensionlessValue
 
                 floor.SlabTemperature = FloorHeatingDesignTemperature
                 floor.SurfaceTemperature = quickDesignArea.FloorHeatingPanel.RequiredSurfaceTemp
