@@ -864,9 +864,8 @@ Public Class QuickDesignRadiantCalcs
 				Select Case room.BacklossMode
 
 					Case BackLossMode.Auto
-						' The outdoor design temperature is read from the application's current
-						' document, not from proj.
-						Dim TempOD As Measure(Of UnitTemperature) = Belderio.CAD.Application.App.AW.CurrentDocument.RadiantDesignDefaults.SnowMeltSettings.OutdoorDesignTemp
+						' The outdoor design temperature is read from proj.
+						Dim TempOD As Measure(Of UnitTemperature) = proj.RadiantDesignDefaults.SnowMeltSettings.OutdoorDesignTemp
 
 						'calculate the snow melt backloss based on the rule of the surface temp , outdoor temp and rvbellow tubing
 						room.FloorHeatingPanel.BackLoss = BelderioSnowMeltLossCalculations.GetHeatLossSnowMelt(room.FloorHeatingPanel.RadiantPanel.PanelStructure.RvBelowTubingLayer, TempOD, avgTempWaterSnowMelt, room.Area) '*** Fix to use cumulative RV below tubing		
@@ -1079,7 +1078,7 @@ Public Class QuickDesignRadiantCalcs
 			' supply return
 			' should be the highest required water temperature for manifold and not necessarily the manifold water temperature
 			If LoopCADAddOnBase.Instance.IsProjectSupplyReturnEnabled(proj) Then
-				LoopCADAddOnBase.RadiantCalculations.CalculateManifoldSupplyReturn(manXX.Settings, proj.RadiantDesignDefaults.AutoPipeSizingSettings, manXX.SupplyReturnInfo, srDefaults, manXX.Flow, manifoldFluid, manXX.AverageTemperature, proj.RadiantDesignDefaults.OEMProjectSettings)
+				LoopCADAddOnBase.RadiantCalculations.CalculateManifoldSupplyReturn(settings, proj.RadiantDesignDefaults.AutoPipeSizingSettings, manXX.SupplyReturnInfo, srDefaults, manXX.Flow, manifoldFluid, manXX.AverageTemperature, proj.RadiantDesignDefaults.OEMProjectSettings)
 			Else
 				' clear supply return, set as auto-sized to ensure that when feature enabled supply return length is updated and set as auto-sized (legacy revisions)
 
