@@ -996,7 +996,7 @@ Public Class QuickDesignRadiantObjectView
 				' Recursion Issue when auto manual heatloss is on
 
 				If Not value.ApproxEqualTo(ManualCoolingLoss, 0.0000001, UnitPower.Btu_per_Hour) Then
-					Dim a As Measure(Of UnitPower) = Nothing
+					Dim a As Measure(Of UnitPower) = value
 
 					App.AW.BeginTransaction("Edit Manual Cooling Loss")
 					Room.OpenForWrite()
