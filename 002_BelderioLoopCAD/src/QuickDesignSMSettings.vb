@@ -184,9 +184,9 @@ Public Class QuickDesignSMSettings
         Me.ManifoldComboBoxEx.DisplayMember = "Name"
         Me.ManifoldComboBoxEx.ValueMember = "ID"
 
-        ' The manifold binding is added only when the area already has a manifold and the list is
-        ' not empty. Otherwise a selection in this combo is not written to the area.
-        If Not (Me.PropertyValue_Manifold.Value Is Nothing) And ManifoldList.Count > 0 Then
+        ' The manifold binding is added only when the list is not empty. Otherwise a selection in
+        ' this combo is not written to the area.
+        If ManifoldList.Count > 0 Then
             Me.ManifoldComboBoxEx.DataBindings.Add(New Binding("SelectedItem", Me.PropertyValue_Manifold, "Value"))
         End If
         Me.TubeTypeComboBoxEx.DataBindings.Clear()
