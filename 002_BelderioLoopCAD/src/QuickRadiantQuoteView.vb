@@ -487,7 +487,7 @@ Public Class QuickRadiantQuoteView
                     End If
                     txt = mfold.Name & vbNewLine & "(" & temps & ")"
                 Else
-                    mfold.Label.Text = mfold.Name
+                    txt = mfold.Name
                 End If
             Else
                 txt = mfold.Name
