@@ -379,7 +379,7 @@ Public Class RadiantAreaView
                 Me.SourceObject.FloorHeatingPanel.LeaderLength = m
                 Me.SourceObject.FloorHeatingPanel.Circuits.SetLeaderLength(m)
             Else
-                ErrorMessage()
+                MsgBox("The leader length entered could not be read.  This value cannot be updated.", MsgBoxStyle.Exclamation, "Leader Length")
             End If
 
         End Set
