@@ -32,7 +32,10 @@ Public Class QuoteReportOptionControl
                 ItemPricingCheckBox.Checked = True
         End Select
 
+        RemoveHandler chkboxShowMultiplier.CheckedChanged, AddressOf chkboxShowMultiplier_CheckedChanged
         chkboxShowMultiplier.Checked = reportItem.QuoteShowPriceMultiplier
+        AddHandler chkboxShowMultiplier.CheckedChanged, AddressOf chkboxShowMultiplier_CheckedChanged
+        handleQuotationMultiplierColumn(ItemPricingCheckBox.Checked)
 
     End Sub
 
@@ -50,11 +53,12 @@ Public Class QuoteReportOptionControl
     Private Sub EditQuoteSettingBtn_Click(sender As Object, e As EventArgs) Handles EditQuoteSettingBtn.Click
         ' The dialog edits the current document's quote settings directly. Only OK raises
         ' ReportOptionsChanged; Cancel raises nothing.
-        Dim dialog As New ProjQuoteSettingDialog(App.AW.CurrentDocument.Quotation.QuoteSettings)
-        Dim res As DialogResult = dialog.ShowDialog()
-        If res = DialogResult.OK Then
-            RaiseEvent ReportOptionsChanged()
-        End If
+        Using dialog As New ProjQuoteSettingDialog(App.AW.CurrentDocument.Quotation.QuoteSettings)
+            Dim res As DialogResult = dialog.ShowDialog()
+            If res = DialogResult.OK Then
+                RaiseEvent ReportOptionsChanged()
+            End If
+        End Using
     End Sub
 
     Private Sub handleSettingsChanged()
