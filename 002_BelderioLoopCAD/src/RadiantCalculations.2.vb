@@ -160,6 +160,7 @@ Partial Public Class RadiantCalculations
                                 qdp.TotalFlowRate = mparam.Flow * qdp.NumCircuits
                                 qdp.Heating_ActualDeltaT = mparam.DeltaT
                                 r.FloorRadiantPanel.Heating_QDActualUnitOutput = mparam.Qroom_unit
+                                r.FloorRadiantPanel.Heating_ActualSurfaceTemp = mparam.SurfaceTemperature
                                 circuitFlow = mparam.Flow
                         End Select
 
@@ -229,6 +230,7 @@ Partial Public Class RadiantCalculations
 
                     ' Head loss uses the circuit flow from whichever branch ran above, evaluated
                     ' at the manifold's head-loss temperature.
+                    If r.IsRadiantHeating And r.QuickDesignManifold.WaterTemperatureSupply.PrimaryDesignMode <> RadiantDesignMode.FixedCircuitDeltaT Then circuitFlow = qdp.TotalFlowRate / qdp.NumCircuits
                     qdp.MaxCircuitHeadloss = LoopCADAddOnBase.RadiantCalculations.PipeHeadloss(tube, qdp.CircuitLength, circuitFlow, r.QuickDesignManifold.HeadLossCalculationTemp, fluid)
 
                     ' Heating without fixed circuit delta T keeps the existing per-circuit flow
