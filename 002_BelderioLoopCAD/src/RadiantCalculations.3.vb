@@ -374,7 +374,7 @@ Partial Public Class RadiantCalculations
                 If rr.FloorRadiantPanel.CircuitSegments.Count > 0 Then
                     Dim actualRadiantOutPut = rr.FloorRadiantPanel.RadiantTubingAreas.Heating_TotalActualOutput
                     If rr.FloorRadiantPanel.RadiantTubingAreas.Heating_TotalRequiredOutput < actualRadiantOutPut Then
-                        actualRadiantOutPut = rr.FloorRadiantPanel.RadiantTubingAreas.Heating_TotalActualOutput
+                        actualRadiantOutPut = rr.FloorRadiantPanel.RadiantTubingAreas.Heating_TotalRequiredOutput
                     End If
                     Dim unitOutputActual = rr.FloorRadiantPanel.RadiantTubingAreas.Heating_UnitOutput
                     ' Supplemental heat is whatever heat loss the actual radiant output leaves
