@@ -127,9 +127,9 @@ Partial Public Class RadiantCalculations
                 'all manifolds will use supply1
                 Dim wts = rhs.WaterTempSupplies(0)
                 For Each manifold In manifolds
-                    ' With one supply, manifolds that already have a supply keep it. Only
-                    ' unassigned ones get supply 0.
-                    If manifold.WaterTemperatureSupply Is Nothing Then manifold.WaterTemperatureSupply = wts
+                    ' With one supply, every manifold uses supply 0, including any that held a
+                    ' supply no longer in the list.
+                    If manifold.WaterTemperatureSupply IsNot wts Then manifold.WaterTemperatureSupply = wts
                 Next
             End If
         Else
