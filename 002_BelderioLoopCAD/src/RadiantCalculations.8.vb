@@ -380,11 +380,13 @@ Partial Public Class RadiantCalculations
                     End If
                     
                     ' Calculate the sizeing for that supply return
-                    CalculateManifoldSupplyReturn(floorManifold.ManifoldSettings, _
-                                                  project.RadiantDesignDefaults.AutoPipeSizingSettings, floorManifold.SupplyReturnInfo, srdefaults, _
-                                                  floorManifold.FlowRate, floorManifold.WaterTemperatureSupply.Fluid, _
-                                                  floorManifold.Heating_EstimatedAverageTemperature, _
-                                                  project.RadiantDesignDefaults.OEMProjectSettings)
+                    If (floorManifold.WaterTemperatureSupply IsNot Nothing) Then
+                        CalculateManifoldSupplyReturn(floorManifold.ManifoldSettings, _
+                                                      project.RadiantDesignDefaults.AutoPipeSizingSettings, floorManifold.SupplyReturnInfo, srdefaults, _
+                                                      floorManifold.FlowRate, floorManifold.WaterTemperatureSupply.Fluid, _
+                                                      floorManifold.Heating_EstimatedAverageTemperature, _
+                                                      project.RadiantDesignDefaults.OEMProjectSettings)
+                    End If
                     
                     ' At this point the supply return sizeing is known
                     ' 3. Do pressure drop... just display the pressure drop, no need for an algorithm
@@ -442,8 +444,6 @@ Partial Public Class RadiantCalculations
                                             End If
                                         
                                             fittingsHeadloss = fittingsHeadloss + hl
-                                        
-                                            srPressureDropFittings = srPressureDropFittings + hl
                                         
                                         ElseIf (fittingData.CalculationMode = Belderio.Radiant.SupplyReturn.ConnectionHeadlossData.HeadLossCalculationMode.HeadLossCalc_OEM) Then
                                         
