@@ -19,6 +19,7 @@ Public Class RadiantHeatingCalculatorCommand
         calculator = New RadiantHeatingCalculationDialog
         calculator.Init()
         calculator.ShowDialog()
+        calculator.Dispose()
 
     End Sub
 
