@@ -219,14 +219,15 @@ Public Class RadiantModelConverter
                                                              ByVal doc As CADDocument,
                                                              ByVal provider As IProviderData) As RadiantModel.RadiantModelHVACSystem
 
+        Dim d_water As New Dictionary(Of String, RadiantModel.RadiantWaterSupply)
+
         For Each floorplan As FloorplanDrawing In doc.Floorplans
 
             Dim circuitCount As Integer = 0
             Dim radiantmodelfloorplan = radiantModelHVACSystem.Floorplans.AddNew(floorplan.Name, floorplan)
-            ' These caches are created anew for each floorplan. A manifold or water supply used on
-            ' several floorplans therefore gets one model object per floorplan.
+            ' The manifold cache is created anew for each floorplan. A manifold used on several
+            ' floorplans therefore gets one model object per floorplan; water supplies are shared.
             Dim d_manifolds As New Dictionary(Of String, RadiantModel.RadiantManifold)
-            Dim d_water As New Dictionary(Of String, RadiantModel.RadiantWaterSupply)
 
 
             For Each entity In floorplan.Entities.EntitiesByInterface(GetType(IRadiantArea))
@@ -301,6 +302,7 @@ Public Class RadiantModelConverter
                                 radiantMan.SourceObject = manifold
                                 radiantMan.HasWaterTempControl = manifold.HasWaterTempControl
                                 radiantMan.ManifoldSettings = manifold.ManifoldSettings.Clone()
+                                radiantMan.WaterTemperatureSupply = watersupply
 
                                 d_manifolds.Add(manifold.ID.ToString, radiantMan)
                                 ' A manifold is added to its water supply and the system list only
@@ -387,13 +389,13 @@ Public Class RadiantModelConverter
                                                               ByVal provider As IProviderData) As RadiantModel.RadiantModelHVACSystem
 
         Dim panelCollection = QuickDesignRadiantCalcs.GetAllPanels(doc)
+        Dim d_water As New Dictionary(Of String, RadiantModel.RadiantWaterSupply)
 
         For Each floorplan As FloorplanDrawing In doc.Floorplans
 
             Dim circuitCount As Integer = 0
             Dim radiantmodelfloorplan = radiantModelHVACSystem.Floorplans.AddNew(floorplan.Name, floorplan)
             Dim d_manifolds As New Dictionary(Of String, RadiantModel.RadiantManifold)
-            Dim d_water As New Dictionary(Of String, RadiantModel.RadiantWaterSupply)
 
             For Each radiantArea In floorplan.QuickDesignAreas
 
