@@ -671,9 +671,9 @@ Public Class RadiantModelHeatingCalculations
             Else
                 Dim curWaterTemperature As RadiantWaterSupply = radiantModelHVACSystem.WaterSupplyTemperatures.Item(0)
                 For Each manifold In allmanifolds
-                    ' With one level only unassigned manifolds are set, and existing assignments
-                    ' are kept.
-                    If manifold.WaterTemperatureSupply Is Nothing Then
+                    ' With one level only that supply remains, so every manifold not already on it
+                    ' is set to it.
+                    If manifold.WaterTemperatureSupply IsNot curWaterTemperature Then
                         manifold.WaterTemperatureSupply = curWaterTemperature
                     End If
                 Next
