@@ -488,7 +488,7 @@ Public Class RadiantPanelReport
                             End If
 
                             If ra.LayoutSettings.IsOuterBandSpacingEnabled Then
-                                s = LoopCADAddOnBase.MeasureInputTemplates.GenericCircuitSpacingTemplate.ValueUnitsText(ra.LayoutSettings.Spacing)
+                                s = LoopCADAddOnBase.MeasureInputTemplates.GenericCircuitSpacingTemplate.ValueUnitsText(ra.LayoutSettings.OuterBandSpacing)
                                 If Not spacings.Contains(s) Then
                                     spacings.Add(s)
                                 End If
