@@ -617,7 +617,8 @@ Public Class RadiantSpreadsheetView
           ' Bold marks a room whose heat loss was entered by hand while the project computes heat
           ' loss.
           If rowData.SourceObject.IsManualHeatloss = True And Not App.AW.CurrentDocument.DesignSettings.IsManualHeatloss Then
-            e.CellStyle.Font = New System.Drawing.Font(e.CellStyle.Font, FontStyle.Bold)
+            If m_BoldFont Is Nothing Then m_BoldFont = New System.Drawing.Font(e.CellStyle.Font, FontStyle.Bold)
+            e.CellStyle.Font = m_BoldFont
           End If
         Case "BACKLOSS"
           If Not App.AW.CurrentDocument.DesignSettings.IsManualHeatloss Then
@@ -1076,6 +1077,7 @@ Public Class RadiantSpreadsheetView
   Private Sub m_CircuitEditorCol_Click(sender As Object, e As EventArgs) Handles m_CircuitEditorCol.Click
     Dim form As New SSModeLoopEditor
     Dim area As RadiantAreaView = CType(Me.Grid.CurrentRow.DataBoundItem, RadiantAreaView)
+    If area Is Nothing Then Exit Sub
     Dim editorInput As New SSModeLoopEditor.InputData
     With editorInput
       .AreaName = area.Name
@@ -1179,7 +1181,7 @@ Public Class RadiantSpreadsheetView
     If currentAreaView IsNot Nothing Then
       If currentAreaView.SourceObject.FloorHeatingPanel.Circuits.IsCircuitsCustomized Then
         Dim prompt As String = "The circuits in the selected room have been custom edited.  If you continue the custom edits will be lost." & vbCrLf & vbCrLf & "Do you want to continue?"
-        If MsgBox(prompt, MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.Critical, "Reset Panel") = MsgBoxResult.Yes Then
+        If MsgBox(prompt, MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Reset Panel") = MsgBoxResult.Yes Then
           ' Circuits are reset before the tubing area, in both branches.
           currentAreaView.SourceObject.FloorHeatingPanel.ResetCircuitsToDefaults()
           currentAreaView.SourceObject.FloorHeatingPanel.ResetTubingArea()
@@ -1217,6 +1219,7 @@ Public Class RadiantSpreadsheetView
   Private WithEvents m_NumCircuitsCol As DevComponents.DotNetBar.Controls.DataGridViewIntegerInputColumn
   Private WithEvents m_Items As QuickDesignAreaCollectionCombined
   Private WithEvents m_PanelTypeColumn As DataGridViewReadonlyTextWithButtonColumn
+  Private m_BoldFont As System.Drawing.Font
 
 #End Region
 
