@@ -303,7 +303,7 @@ Public Class ReportFunctions
         Dim SummaryCollection As New ObjectModel.Collection(Of HeatingSystemSummaryView)
         Dim RoomList As New List(Of HeatingSystemSummaryView)
 
-        For Each fp In App.AW.CurrentDocument.Floorplans
+        For Each fp In document.Floorplans
             For Each room In fp.Rooms
                 If room.IsHeated Then
                     If room.FloorRadiantPanel.RadiantPanel.PanelStructure.Name = PanelStructure Then
@@ -331,7 +331,7 @@ Public Class ReportFunctions
 
         Dim SummaryCollection As New ObjectModel.Collection(Of HeatingSystemSummaryView)
 
-        For Each fp In App.AW.CurrentDocument.Floorplans
+        For Each fp In document.Floorplans
             If fp.Name = Floorplan Then
                 For Each room In fp.Rooms
                     If room.IsHeated Then
@@ -583,8 +583,10 @@ Public Class ReportFunctions
 
             ' add the cold partition openings
             For Each WallOpening In Wall.WallOpenings
-                Dim ocSummary As New RoomComponentSummary(WallOpening.Name, WallOpening.Height, WallOpening.Width, WallOpening.Construction.Rv, ConstructionCodeCollection(WallOpening.Construction).ConstructionCode, WallOpening.Area, WallOpening.Heatloss, WallOpening.Heatloss / heatlossSummaryOfCurrentLevel.UnitLoadArea)
-                SummaryCollection.Add(ocSummary)
+                If Not WallOpening.Heatloss Is Nothing Then
+                    Dim ocSummary As New RoomComponentSummary(WallOpening.Name, WallOpening.Height, WallOpening.Width, WallOpening.Construction.Rv, ConstructionCodeCollection(WallOpening.Construction).ConstructionCode, WallOpening.Area, WallOpening.Heatloss, WallOpening.Heatloss / heatlossSummaryOfCurrentLevel.UnitLoadArea)
+                    SummaryCollection.Add(ocSummary)
+                End If
             Next
         Next
 
@@ -960,7 +962,7 @@ Public Class ReportFunctions
         With tr
             .DataSource = GetWaterTempSuppySummary(proj)
             .AddColumn("Name", "Name", DataDynamics.ActiveReports.TextAlignment.Left)
-            If Not Belderio.CAD.Application.App.AW.CurrentDocument.DesignSettings.DrawingOnly Then
+            If Not proj.DesignSettings.DrawingOnly Then
                 .AddColumn("Temp", "Temperature", DataDynamics.ActiveReports.TextAlignment.Center)
                 .AddColumn("Total Flow", "TotalFlow", DataDynamics.ActiveReports.TextAlignment.Center)
                 ' The superscript in this header pairs with the "(1)" footnote set below.
