@@ -78,6 +78,7 @@ Public Class ResetSupplyReturnCommand
             If App.AW.CurrentDocument.DocumentType = Document.DocumentType.Design Then
                 For Each fdr In App.AW.CurrentDocument.Floorplans
                     For Each manifold In fdr.Manifolds
+                        tubeType = Nothing
                         If manifold.SupplyReturnInfo.TubeTypeID <> String.Empty Then
                             ' tubeType is dereferenced without a Nothing check, so every stored
                             ' TubeTypeID must resolve in SupplyReturnTubeTypesAll.
@@ -110,7 +111,7 @@ Public Class ResetSupplyReturnCommand
                                     If manifold.SupplyReturnInfo.FittingSelectionInfo.IsUSerSelection Then
                                         Return True
                                     Else
-                                        Return False
+                                        Continue For
                                     End If
                                 End If
                             End If
@@ -119,6 +120,7 @@ Public Class ResetSupplyReturnCommand
                 Next
             Else If App.AW.CurrentDocument.DocumentType = Document.DocumentType.QuickDesign Then
                 For Each manifold In App.AW.CurrentDocument.QuickDesignSettings.Manifolds
+                    tubeType = Nothing
                     If manifold.SupplyReturnInfo.TubeTypeID <> String.Empty Then
                         tubeType = LoopCADAddOnBase.RadiantProvider.SupplyReturnTubeTypesAll.Item(manifold.SupplyReturnInfo.TubeTypeID)
 
@@ -143,7 +145,7 @@ Public Class ResetSupplyReturnCommand
                                 If manifold.SupplyReturnInfo.FittingSelectionInfo.IsUSerSelection Then
                                     Return True
                                 Else
-                                    Return False
+                                    Continue For
                                 End If
                             End If
                         End If
