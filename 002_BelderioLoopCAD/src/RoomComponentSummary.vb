@@ -10,7 +10,7 @@ Public Class RoomComponentSummary
     End Sub
     Sub New(name As String, widthHeight As Units.Measure(Of Units.UnitLength), length As Units.Measure(Of Units.UnitLength), rValue As Units.Measure(Of Units.UnitRValue), constructionCode As String, area As Units.Measure(Of Units.UnitArea), heatloss As Units.Measure(Of Units.UnitPower), unitHeatloss As Units.Measure(Of Units.UnitPowerFlux))
         _init(name, widthHeight, length, constructionCode, area, heatloss, unitHeatloss)
-        If RV IsNot Nothing Then Me.RV = LoopCADAddOnBase.MeasureInputTemplates.InsulationInputTemplate.ValueText(rValue)
+        If rValue IsNot Nothing Then Me.RV = LoopCADAddOnBase.MeasureInputTemplates.InsulationInputTemplate.ValueText(rValue)
     End Sub
     ''' <summary>
     ''' Takes the R-value already formatted and stores it as given. Nothing or an empty string reads
