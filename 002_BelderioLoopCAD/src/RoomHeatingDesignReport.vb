@@ -7,8 +7,10 @@ Imports DataDynamics.ActiveReports
 Public Class RoomHeatingDesignReport
     Private ReadOnly _project As CADDocument
     Private _currentFloorplanIndex As Integer
+    Private _detailHeight As Single
     Public Sub New(ByVal project As CADDocument)
         Me.InitializeComponent()
+        _detailHeight = FloorplanHeatingDetail.Height
         _project = project
         DataSource = project.Floorplans
     End Sub
@@ -23,6 +25,7 @@ Public Class RoomHeatingDesignReport
         ' collection.
         Dim currentFloorplan As FloorplanDrawing = _project.Floorplans.Item(_currentFloorplanIndex)
         If currentFloorplan.Rooms.Count > 0 Then
+            FloorplanHeatingDetail.Height = _detailHeight
             FloorplanHeatingDetail.Visible = True
             FloorplanLabel.Text = currentFloorplan.Name
             FloorplanSubReport.Report = New FloorplanHeatingSummaryReport(currentFloorplan)
