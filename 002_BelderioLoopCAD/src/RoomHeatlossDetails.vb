@@ -24,6 +24,11 @@ Public Class RoomHeatlossDetails
     'this variable is used to loop through the elements of a collection
     Private pageCount As Integer
 
+    ' Designed heights of the shared section and subreports, kept so each row starts from them.
+    Private _sectionHeight As Single
+    Private _roomDetailsHeight As Single
+    Private _heatingSystemHeight As Single
+
 #End Region
 
 #Region " Constructor "
@@ -32,6 +37,10 @@ Public Class RoomHeatlossDetails
     Public Sub New(ByVal floorplanForReport As FloorplanDrawing)
 
         InitializeComponent()
+
+        _sectionHeight = Me.RoomHeatlossDetailsInformation.Height
+        _roomDetailsHeight = Me.RoomDetailsSubReport.Height
+        _heatingSystemHeight = Me.RoomHeatingSystemSubReport.Height
 
         If floorplanForReport.Document.DocumentType = DocumentType.QuickDesign Then
             ' Quick design areas come from a list already sorted by name. Rooms are sorted in
@@ -63,7 +72,10 @@ Public Class RoomHeatlossDetails
     Private Sub RoomHeatlossDetailsInformation_Format(sender As Object, e As EventArgs) Handles RoomHeatlossDetailsInformation.Format
 
         ' The section and its subreports are shared by every row. A previous unheated room may
-        ' have hidden them, so they are made visible again for each row.
+        ' have hidden them, so their heights and visibility are restored for each row.
+        Me.RoomHeatlossDetailsInformation.Height = _sectionHeight
+        Me.RoomDetailsSubReport.Height = _roomDetailsHeight
+        Me.RoomHeatingSystemSubReport.Height = _heatingSystemHeight
         Me.RoomHeatlossDetailsInformation.Visible = True
         Me.RoomHeatingSystemSubReport.Visible = True
         Me.RoomDetailsSubReport.Visible = True
