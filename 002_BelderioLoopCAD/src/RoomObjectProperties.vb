@@ -127,7 +127,7 @@ Public Class RoomObjectProperties
 
         ' A single name cannot apply to several objects, so the box is disabled for a multiple
         ' selection.
-        If _roomObjectCollection.Count > 1 Then RoomObjectNameTextBox.Enabled = False
+        RoomObjectNameTextBox.Enabled = _roomObjectCollection.Count <= 1
 
     End Sub
     ''' <summary>
