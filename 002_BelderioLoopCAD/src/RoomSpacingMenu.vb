@@ -50,11 +50,12 @@ Public Class RoomSpacingMenu
                     .Caption = "Circuit Spacing(" & Me.m_Template.Unit.Symbol & "):"
                     .AlwaysShowCaption = True
                     Dim match As Boolean = False
+                    Dim currentText As String = Me.m_Template.ValueText(Me.m_Settings.Spacing)
                     For Each val As MeasureInputValueItem In Me.m_Template.ValueList
-                        If val.Value = m_SpacingCombo.Text Then match = True
+                        If val.Value = currentText Then match = True
                         .Items.Add(val.Value)
                     Next
-                    If match = False AndAlso Not m_SpacingCombo.Text = String.Empty Then .Items.Add(.Text)
+                    If match = False AndAlso Not currentText = String.Empty Then .Items.Add(currentText)
 
                     .ComboBoxEx.Text = Me.m_Template.ValueText(Me.m_Settings.Spacing)
                     ' Sized to the item count so every value shows without scrolling.
