@@ -28,6 +28,9 @@ Public Class RoomSummaryReport
             ' Note: do not reference any managed objects here, since they
             ' may have already been (or will be) disposed.
         End If
+        If disposing Then
+            cellFont.Dispose()
+        End If
         MyBase.Dispose(disposing)
     End Sub
 
@@ -171,9 +174,9 @@ Public Class RoomSummaryReport
             .ReportItems.AddNew("Heated by:", summary.HeatingType, "")
             .ReportItems.AddNew("Room Temperature:", summary.RoomTemperature, LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate)
             If App.AW.UnitSettings.UnitSystem = UnitSystem.US Then
-                .ReportItems.AddNew("Floor Covering (RSI):", room.FloorCovering.Text(App.AW.MeasureInputTemplates.InsulationInputTemplate), "")
-            Else
                 .ReportItems.AddNew("Floor Covering (Rv):", room.FloorCovering.Text(App.AW.MeasureInputTemplates.InsulationInputTemplate), "")
+            Else
+                .ReportItems.AddNew("Floor Covering (RSI):", room.FloorCovering.Text(App.AW.MeasureInputTemplates.InsulationInputTemplate), "")
             End If
             .ReportItems.AddBlankRow()
         End With
