@@ -181,7 +181,7 @@ Public Class SRPipeEditor
         ' can run.
         If App.AW.CurrentDocument.SelectedObjects.FilterByType(GetType(CAD.Document.DrawingEntities.Pipe)).Count = 1 Then
 
-            Dim joinCommand As New JoinAllPipeSegments(CType(App.AW.CurrentDocument.SelectedObjects(0), CAD.Document.DrawingEntities.Pipe))
+            Dim joinCommand As New JoinAllPipeSegments(CType(App.AW.CurrentDocument.SelectedObjects.FilterByType(GetType(CAD.Document.DrawingEntities.Pipe))(0), CAD.Document.DrawingEntities.Pipe))
             If joinCommand.CanExecute Then
                 com.Add(joinCommand)
             End If
