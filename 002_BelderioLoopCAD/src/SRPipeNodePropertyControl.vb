@@ -63,6 +63,9 @@ Public Class SRPipeNodePropertyControl : Implements IEntityPropertyControl
         ' Only a selection of exactly one entity is handled. Zero or several entities show the
         ' message instead.
         If entityCollection.Count = 1 Then
+            fitting_ = Nothing
+            QuoteItemCollection_ = New QuoteItemCollection
+
             If TypeOf entityCollection(0) Is PathNetworkNode Then
                 Dim existingPipeNode As PathNetworkNode = entityCollection(0)
 
