@@ -35,6 +35,7 @@ Public Class SRTubingDropDownControl
         TubeTypeComboBoxEx.DisplayMember = "Text"
         TubeTypeComboBoxEx.SelectedItem = tempType
         TubeFamilyComboBoxEx.Enabled = True
+        AutoSizeCheckBoxX.Enabled = True
 
         ' Drawing-only documents hide auto sizing and always allow a manual size.
         If App.AW.CurrentDocument.DesignSettings.DrawingOnly Then
