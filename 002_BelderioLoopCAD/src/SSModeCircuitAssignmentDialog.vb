@@ -40,9 +40,9 @@ Public Class SSModeCircuitAssignmentDialog
         ' its own assignment dialog.
         Dim distinctSortedManifolds As New List(Of String)
         currentProject = project
+        'Initialize quick circuits
+        quickCircuits = allQuickCircuits
         If manifoldList.Count > 0 Then
-            'Initialize quick circuits
-            quickCircuits = allQuickCircuits
             'make a fresh copy of the manifold list
             'so the one we passed to this form is not re-ordered. 
             'It is maintained outside this form, in the calling method, and is used in QD assignment dialog.
