@@ -533,7 +533,7 @@ Public Class SSModeLoopEditor
             _outputData.MultiSpacingSettings = New MultipleSpacingSettings(_inputData.PanelSpacing)
         End If
 
-        Dim editSpacingDialog As New MultiTubeSpacingDialog(_inputData.PanelArea, _inputData.PanelSpacing, _outputData.MultiSpacingSettings, _inputData.SpacingInputTemplate)
+        Using editSpacingDialog As New MultiTubeSpacingDialog(_inputData.PanelArea, _inputData.PanelSpacing, _outputData.MultiSpacingSettings, _inputData.SpacingInputTemplate)
 
         editSpacingDialog.Text = "Edit Multiple Spacing"
         editSpacingDialog.NumCircuits = Me.NumberOfCircuitsIntegerInput.Value
@@ -571,6 +571,7 @@ Public Class SSModeLoopEditor
         Else
             MsgBox("There are no circuits defined.  Please create at least one circuit.", MsgBoxStyle.Exclamation, "No Circuits!")
         End If
+        End Using
 
     End Sub
 
