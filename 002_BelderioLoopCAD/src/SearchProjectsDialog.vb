@@ -129,7 +129,9 @@ Public Class SearchProjectsDialog
 
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        BackgroundWorker1.RunWorkerAsync()
+        If Not BackgroundWorker1.IsBusy Then
+            BackgroundWorker1.RunWorkerAsync()
+        End If
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
@@ -142,7 +144,7 @@ Public Class SearchProjectsDialog
         sw.Start()
         AsyncProcessFie(files)
         sw.Stop()
-        MsgBox(sw.Elapsed.Seconds)
+        MsgBox(sw.Elapsed.TotalSeconds)
         MsgBox(files.Count)
     End Sub
 
