@@ -15,8 +15,9 @@ Public Class ShowCalculationMethodsDialogCommand
     End Function
 
     Public Sub Execute() Implements ICommand.Execute
-        Dim dlg As New LoopCADMainMenu_CalculationMethodsDialog
-        dlg.ShowDialog()
+        Using dlg As New LoopCADMainMenu_CalculationMethodsDialog
+            dlg.ShowDialog()
+        End Using
     End Sub
 
     Private ReadOnly Property ICommand_LargeImage As System.Drawing.Image Implements ICommand.LargeImage
