@@ -13,7 +13,7 @@ Public Class ShowHeadlossDialogCommand
     End Function
 
     Public Sub Execute() Implements ICommand.Execute
-        Dim dlg As New HeadlossCalculatorDialog
+        Using dlg As New HeadlossCalculatorDialog
         ' A new collection is assigned first, so the provider's tube types added below have a
         ' target.
         dlg.Tubetypes = New TubeTypeCollection
@@ -25,6 +25,7 @@ Public Class ShowHeadlossDialogCommand
         dlg.ReynoldsFunction = AddressOf LoopCADAddOnBase.RadiantCalculations.ReynoldsNumber
         dlg.Logo = Nothing
         dlg.ShowDialog()
+        End Using
     End Sub
 
     Private ReadOnly Property ICommand_LargeImage As System.Drawing.Image Implements ICommand.LargeImage
