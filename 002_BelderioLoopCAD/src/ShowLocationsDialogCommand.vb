@@ -90,6 +90,7 @@ Public Class ShowLocationsDialogCommand
                     desLoc = curatedList.FindEquivalentLocation(desLoc)
                     dlg.ShowDialog(App.AW.MainForm, desLoc, curatedList, App.AW.UnitSettings.UnitSystem, True)
             End Select
+            dlg.Dispose()
         End If
     End Sub
 
