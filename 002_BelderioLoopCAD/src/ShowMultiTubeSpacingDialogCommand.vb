@@ -15,8 +15,9 @@ Public Class ShowMultiTubeSpacingDialogCommand
     Public Sub Execute() Implements ICommand.Execute
         ' Starts from a 100 ft² area and a 12 in spacing. The last two arguments are passed as
         ' Nothing.
-        Dim dlg As New MultiTubeSpacingDialog(100 * UnitArea.Feet2, 12 * UnitLength.Inches, Nothing, Nothing)
-        dlg.ShowDialog()
+        Using dlg As New MultiTubeSpacingDialog(100 * UnitArea.Feet2, 12 * UnitLength.Inches, Nothing, Nothing)
+            dlg.ShowDialog()
+        End Using
     End Sub
 
     Private ReadOnly Property ICommand_LargeImage As System.Drawing.Image Implements ICommand.LargeImage
