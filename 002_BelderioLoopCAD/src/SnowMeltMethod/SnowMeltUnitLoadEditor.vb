@@ -21,14 +21,15 @@ Public Class SnowMeltUnitLoadEditor
     End Sub
 
     Private Sub ShowUI()
-        Dim dialog As SnowMeltUnitLoadPropertiesDialog = GetDialog()
-        dialog.ShowDialog()
-        ' Any result other than OK, including closing from the title bar, restores the area.
-        If dialog.DialogResult <> DialogResult.OK Then
-            RestoreBeforeEditSnapshot()
-        Else
-            dialog.CommitChangesToSnowMelt()
-        End If
+        Using dialog As SnowMeltUnitLoadPropertiesDialog = GetDialog()
+            dialog.ShowDialog()
+            ' Any result other than OK, including closing from the title bar, restores the area.
+            If dialog.DialogResult <> DialogResult.OK Then
+                RestoreBeforeEditSnapshot()
+            Else
+                dialog.CommitChangesToSnowMelt()
+            End If
+        End Using
     End Sub
 
     Private Function GetDialog() As SnowMeltUnitLoadPropertiesDialog
