@@ -49,7 +49,7 @@ Public Class SnowMeltUnitLoadPropertiesDialog
 
     Private Sub PositionDialogCommands()
         PanelDialogCommands.Width = PanelStaticFields.Width
-        PanelDialogCommands.Location = New Point(PanelStaticFields.Location.X + PanelStaticFields.Height, PanelStaticFields.Location.Y)
+        PanelDialogCommands.Location = New Point(PanelStaticFields.Location.X, PanelStaticFields.Location.Y + PanelStaticFields.Height)
     End Sub
 
     Private Sub RefreshReadOnlyFields()
