@@ -60,7 +60,7 @@ Public Class SnowMeltSettingsControl
                 isRadiantDesignDefaultsChange = True
 
                 App.AW.BeginTransaction("Edit Snow Melt Settings")
-                App.AW.CurrentDocument.UndoManager.PushObjectToUndoStack(CType(radiantDesignDefaults, IUndoSupport))
+                App.AW.CurrentDocument.UndoManager.PushObjectToUndoStack(CType(App.AW.CurrentDocument.RadiantDesignDefaults, IUndoSupport))
                 ' The document keeps its own instance and reloads from the working copy's XML, so
                 ' later edits to the working copy don't reach it.
                 App.AW.CurrentDocument.RadiantDesignDefaults.Load(CType(radiantDesignDefaults, CADObjectBase).Save)
