@@ -120,8 +120,8 @@ Public Class SnowMeltSpreadsheetView
     End Sub
 
     ''' <summary>
-    ''' Clears and rebuilds every column. The unit system, drawing-only flag and snow melt method in
-    ''' use are stored so ShowStep can tell when a rebuild is needed. Column 0 must stay the Name
+    ''' Clears and rebuilds every column. The unit system, drawing-only flag, snow melt method and
+    ''' manual load setting in use are stored so ShowStep can tell when a rebuild is needed. Column 0 must stay the Name
     ''' column: CellFormatting flags row errors only while formatting column 0, AddRoom starts
     ''' editing in Cells(0), and Delete lists names from Cells(0).Value.
     ''' </summary>
@@ -142,6 +142,7 @@ Public Class SnowMeltSpreadsheetView
         _forceGridSetupIsSIUnits = App.AW.CurrentDocument.DesignUnits.UnitSystem
         _forceGridSetupIsDrawingOnly = App.AW.CurrentDocument.DesignSettings.DrawingOnly
         _forceGridSetupIsSnowMeltMethodID = App.AW.CurrentDocument.RadiantDesignDefaults.SnowMeltMethodID
+        _forceGridSetupIsSnowmeltManualLoad = App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowmeltManualLoad
 
         ' Without this, binding would add a column for each public property of the row objects.
         grid.AutoGenerateColumns = False
@@ -472,11 +473,12 @@ Public Class SnowMeltSpreadsheetView
         End If
 
         ' Any setting that changes the column layout must be recorded in SetupGrid and compared
-        ' here, or the previous layout stays in place. Or does not short-circuit, so all four
+        ' here, or the previous layout stays in place. Or does not short-circuit, so all five
         ' comparisons run even when the grid has no columns yet.
         If grid.Columns.Count = 0 Or
             _forceGridSetupIsSIUnits <> App.AW.CurrentDocument.DesignUnits.UnitSystem Or
         _forceGridSetupIsDrawingOnly <> App.AW.CurrentDocument.DesignSettings.DrawingOnly Or
+        _forceGridSetupIsSnowmeltManualLoad <> App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowmeltManualLoad Or
         App.AW.CurrentDocument.RadiantDesignDefaults.SnowMeltMethodID <> _forceGridSetupIsSnowMeltMethodID _
             Then
             SetupGrid()
@@ -486,7 +488,7 @@ Public Class SnowMeltSpreadsheetView
         Dim loadIsReadOnly As Boolean = Not newValue
 
         ' Load is editable only when the project uses manual snow melt load. This is set on every
-        ' show because that setting is not part of the rebuild check. The lookup needs the column
+        ' show. The lookup needs the column
         ' named "Load" from SetupGrid.
         grid.Columns.Item("Load").ReadOnly = loadIsReadOnly
 
@@ -889,7 +891,7 @@ Public Class SnowMeltSpreadsheetView
     Private Sub CircuitEditorColumn_ButtonCustomClick(sender As Object, e As EventArgs) Handles m_CircuitEditorCol.Click
 
 
-        Dim circuitEditor As New SSModeLoopEditor()
+        Using circuitEditor As New SSModeLoopEditor()
 
 
         Dim areaView As SnowMeltAreaView = DirectCast(Grid.CurrentRow.DataBoundItem, SnowMeltAreaView)
@@ -947,6 +949,7 @@ Public Class SnowMeltSpreadsheetView
         End If
 
 
+        End Using
     End Sub
     ''' <summary>
     ''' The dialog works on clones of every circuit in the document. On OK, only CustomManifoldID is
@@ -956,7 +959,7 @@ Public Class SnowMeltSpreadsheetView
     Private Sub CircuitAssignmentLabelX_Click(sender As System.Object, e As System.EventArgs) Handles CircuitAssignmentLabelX.Click
 
         Try
-            Dim CircuitAssignmentDlg As New SSModeCircuitAssignmentDialog()
+            Using CircuitAssignmentDlg As New SSModeCircuitAssignmentDialog()
             Dim newManifoldIDs As New List(Of String) 'This list will contain the list of manifold ids found in the drawing
             Dim oldCircuits As New Document.QuickCircuitsCollection  'This will contain the original circuits in the drawing
             Dim selectedAreaManifoldID As String = String.Empty  'this will hold the manifold id of the selected row
@@ -994,6 +997,7 @@ Public Class SnowMeltSpreadsheetView
                 UpdateCalcs(resetMaterials:=True)
                 Me.Grid.Refresh()
             End If
+            End Using
         Catch
 
         End Try
@@ -1047,11 +1051,12 @@ Public Class SnowMeltSpreadsheetView
     Private m_RequiredAvgTempColumn As Belderio.UI.MeasureDataViewColumn
 
     ''' <summary>
-    ''' These three fields record the settings used at the last SetupGrid; ShowStep compares them to
+    ''' These four fields record the settings used at the last SetupGrid; ShowStep compares them to
     ''' the document to decide on a rebuild.
     ''' </summary>
     Private _forceGridSetupIsSIUnits As UnitSystem
     Private _forceGridSetupIsDrawingOnly As Boolean
     Private _forceGridSetupIsSnowMeltMethodID As String
+    Private _forceGridSetupIsSnowmeltManualLoad As Boolean
 
 End Class
