@@ -118,12 +118,13 @@ Public Class SplitAreaRequiredDialog
         acceptInfo.Text = message
         acceptInfo.DialogColor = CType(8, eTaskDialogBackgroundColor)
 
+        RemoveHandler TaskDialog.MarkupLinkClick, AddressOf Req_MarkupLinkClick
         AddHandler TaskDialog.MarkupLinkClick, AddressOf Req_MarkupLinkClick
 
 
         Return acceptInfo
     End Function
-    Private Shared Sub Req_MarkupLinkClick(labelX As LabelX, markupLinkClickEventArgs As MarkupLinkClickEventArgs)
+    Private Shared Sub Req_MarkupLinkClick(sender As Object, markupLinkClickEventArgs As MarkupLinkClickEventArgs)
         ' The case name must match the anchor name "Split Room help" used in the warning messages.
         Select Case markupLinkClickEventArgs.Name
             Case "Split Room help"
