@@ -80,7 +80,7 @@ Public Class SupplementalHeatView
     Public Sub AfterRenderDrawing(drawing As CADDrawing, renderlist As EntityList2D) Implements IRenderView.AfterRenderDrawing
         Dim doc As FloorplanDrawing = DirectCast(drawing, FloorplanDrawing)
         For Each currentRoom In doc.Rooms()
-            If currentRoom.IsRadiantCooling = True Then
+            If currentRoom.HeatingType = HeatingType.Radiant Then
                 Dim pnt As PointG = currentRoom.Polygon.LabelPoint
                 ' Shows supplemental heat per unit of interior area at each room's label
                 ' point, at text size 25.
