@@ -54,7 +54,7 @@ Public Class SupplyGrillAutoLayout
             Exit Sub
         End If
 
-        SetupRoomReturnGrills(grill.Room)
+        SetupReturnGrill(grill)
     End Sub
 
     Private Shared Sub SetupRoomReturnGrills(room As Room)
@@ -330,8 +330,9 @@ Public Class SupplyGrillAutoLayout
             Dim eligibleWalls As List(Of Global.Belderio.CAD.Document.DrawingEntities.Wall) = sortedWalls
 
             For Each wall In mustBeExteriorWalls
-                eligibleWalls.Remove(wall)
-                eligibleWalls.Add(wall)
+                If eligibleWalls.Remove(wall) Then
+                    eligibleWalls.Add(wall)
+                End If
             Next
 
             If eligibleWalls.Count = 0 Then
