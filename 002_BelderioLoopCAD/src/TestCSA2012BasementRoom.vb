@@ -11,7 +11,7 @@ Imports Belderio.Units
 Public Class TestCSA2012BasementRoom
 	Inherits CommandBase
 	Public Overrides Sub Execute()
-		' Any exception is swallowed, so a failed calculation shows no message at all.
+		' Any exception is reported in a message box, so a failed calculation is not silent.
 		Try
 			Dim building = App.AW.CurrentDocument.Cached_CSABuilding
 			Dim designTemperatureAir = building.DesignLocation.MeanSoilTemp
@@ -33,7 +33,8 @@ Public Class TestCSA2012BasementRoom
 			Next
 
 			MsgBox("Heat Load: " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueUnitsText(totalHeatLoad), MsgBoxStyle.OkOnly, "Basement-Room")
-		Catch
+		Catch ex As Exception
+			MsgBox("Heat Load calculation failed: " & ex.Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "Basement-Room")
 		Finally
 
 		End Try
