@@ -29,7 +29,7 @@ Public Class TestCSA2012BasementWhole
 			Dim perlen = 0 * UnitLength.Meters
 
 			' Only the first floorplan is used, and the foundation settings come from its first
-			' room. An empty list throws here, and the empty Catch hides that.
+			' room. An empty list throws here, and the Catch reports that.
 			Dim test = building.Floorplans(0)
 			Dim r As Belderio.CAD.Document.DrawingEntities.Room = test.Rooms(0).SourceObject
 			Dim flr = r.Floorplan
@@ -74,7 +74,8 @@ Public Class TestCSA2012BasementWhole
 			' perimeter.
 			totalHeatLoad = CSABasementCalculation.CalculateFoundationHeating(designLocation, settings, designLocation.MeanSoilTemp, soilK, waterTableDepth, area, perimeter, perimeter, exposedDepth, totallen, windowArea, doorArea, floorTemp, roomTemp).HeatLoad
 			MsgBox("Heat Load: " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueUnitsText(totalHeatLoad), MsgBoxStyle.OkOnly, "Basement-Whole")
-		Catch
+		Catch ex As Exception
+			MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Basement-Whole")
 		Finally
 
 		End Try
