@@ -27,10 +27,18 @@ Public Class TestCircuitImportCommand
             filepath = dlg.FileName
         End Using
 
-        db.ReadDwgFile(filepath, FileShare.Read, True, String.Empty)
+        If String.IsNullOrEmpty(filepath) Then
+            db.Dispose()
+            Return
+        End If
 
-        Dim polys As VectorCollection
-        polys = ReadEntities(db, "Model")
+        Dim polys As VectorCollection = Nothing
+        Try
+            db.ReadDwgFile(filepath, FileShare.Read, True, String.Empty)
+            polys = ReadEntities(db, "Model")
+        Finally
+            db.Dispose()
+        End Try
 
         App.AW.BeginTransaction("Import Circuits")
 
