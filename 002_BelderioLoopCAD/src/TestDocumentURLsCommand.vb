@@ -55,6 +55,9 @@ Public Class TestDocumentURLsCommand
             Dim response As HttpWebResponse = TryCast(request.GetResponse, HttpWebResponse)
             response.Close()
             Return (response.StatusCode = HttpStatusCode.OK)
+        Catch ex As WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
+            Return False
         Catch ex As Exception
             Return False
         End Try
