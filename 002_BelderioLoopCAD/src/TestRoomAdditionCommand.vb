@@ -62,8 +62,8 @@ Public Class TestRoomAdditionCommand
             poly.Points.AddNew(120, 120, "")
             poly.Points.AddNew(120, 0, "")
             For Each v As Vector In poly.EdgeVectors
-                ' An in-floor tubing panel gets snow-melt edges instead of walls.
-                If fp.DefaultRadiantPanel.PanelStructure.PanelType = RadiantPanelStructure.RadiantPanelType.InFloorTubing Then
+                ' A snow-melt panel gets snow-melt edges instead of walls.
+                If fp.Settings.StructureType = FloorplanStructureType.Snowmelt Then
                     Dim [edge] As New EdgeBase(v)
                     fp.AddSnowMeltEdge([edge])
                 Else
