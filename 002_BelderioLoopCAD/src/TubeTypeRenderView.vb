@@ -156,7 +156,7 @@ Public Class TubeTypeRenderView
         Array.Resize(colors, 255)
         ' Rnd() returns values in [0,1), so each colour component stays within 0–255. Entries from
         ' this index up are random, so they differ each time the view is constructed.
-        For c As Integer = lastfixedindex To 254
+        For c As Integer = lastfixedindex + 1 To 254
             colors(c) = Color.FromArgb(Rnd() * 255, Rnd() * 255, Rnd() * 255)
         Next
     End Sub
