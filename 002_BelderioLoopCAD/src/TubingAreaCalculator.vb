@@ -365,8 +365,8 @@ Friend Class TubingAreaCalculator
 				gridPoint = New PointG(bounds.LeftX + i * gridPointSize, bounds.BottomY + j * gridPointSize)
 				bKeeper = False
 				If Polygon.FastIsXYInside(gridPoint.X, gridPoint.Y, vectors) Then
-					iCount += 1
 					If Not coveredAreas.FastIsPointInside(gridPoint) Then
+						iCount += 1
 						'Look for closest vector
 						Dim lowestDistance As Double = Double.PositiveInfinity
 						' The Double index is rounded to the nearest whole number (ties to even),
@@ -402,9 +402,9 @@ Friend Class TubingAreaCalculator
 				End If
 			Next
 		Next
-		' This is the uncovered, unmasked share of all inside points, times the cropped area.
-		' iCount also counts covered points. For example, 30 of 200 points over 14400 gives 2160.
-		Dim area As Double = unmaskedPoints.Count / iCount * tmpArea
+		' This is the unmasked share of the uncovered inside points, times the cropped area.
+		' For example, 30 of 200 points over 14400 gives 2160.
+		Dim area As Double = If(iCount > 0, unmaskedPoints.Count / iCount * tmpArea, 0.0)
 		room.FloorRadiantPanel.CachedUnheatedGridPoints = unmaskedPoints
 		room.FloorRadiantPanel.CachedHeatedGridPoints = maskedPoints
 		Return area
@@ -414,6 +414,9 @@ Friend Class TubingAreaCalculator
 		' This is half the diagonal of a sample cell, the radius of the circle around the cell's
 		' square. For 48 it is about 33.9, and for 240 about 169.7.
 		Dim searchDistance As Double = Math.Sqrt(2 * ((sampleSize / 2) ^ 2))
+		' Pairs are kept out to twice this radius, so a fine point anywhere in the cell still
+		' finds every tube within its own search radius, up to the cell radius.
+		Dim pairDistance As Double = 2 * searchDistance
 		Dim bounds As RectangleG = room.RoomBoundary.Polygon.BoundingRectangle
 		Dim vectors As VectorCollection = room.RoomBoundary.Polygon.EdgeVectors
 		Dim coveredAreas As PolygonCollection = room.FloorRadiantPanel.GetCoveredAreas
@@ -441,11 +444,11 @@ Friend Class TubingAreaCalculator
 							If IsWithinVectorBounds(gridPoint.X, vector.X1, vector.X2, lowestDistance) AndAlso
 					   IsWithinVectorBounds(gridPoint.Y, vector.Y1, vector.Y2, lowestDistance) Then
 								Dim distance As Double = vector.DistanceToXYLine(gridPoint.X, gridPoint.Y)
-								If distance < searchDistance Then
+								If distance < pairDistance Then
 									distance = vector.DistanceToPoint(gridPoint)
 									' lowestDistance is never lowered in this method. The bounds
 									' test therefore always passes, and every vector within
-									' searchDistance of the cell point is kept, not only the
+									' pairDistance of the cell point is kept, not only the
 									' nearest one.
 									If distance < lowestDistance Then
 										filteredVectorSegmentPairs.Add(New VectorSegmentPair(vector, circuitSegment))
