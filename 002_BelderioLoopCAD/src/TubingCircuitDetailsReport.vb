@@ -137,7 +137,9 @@ Partial Public Class TubingCircuitDetailsReport
             .MinimumColumnWidth = 0.1
 
         End With
-        tableReport.Footnote = "(1) Head loss for circuit tubing only"
+        If ShowCalculations Then
+            tableReport.Footnote = "(1) Head loss for circuit tubing only"
+        End If
         Return tableReport
     End Function
 
