@@ -492,7 +492,7 @@ Public Class WaterTempNodeControl
 
                 RCWaterTempSlider.Value = CInt(m_WaterTemp.Cooling_Temperature.ConvertTo(UnitTemperature.Fahernheit))
                 Me.RCWaterTempSlider.Refresh()
-                m_StartHeatingTransaction = True
+                m_StartCoolingTransaction = True
                 App.AW.DetailedValidateDocument()
             Catch
             Finally
