@@ -30,7 +30,7 @@ Public Class WaterTemperatureGrouping
 
             ' For example, with temperatures 120, 150, 170 and 180, a spread of 20 and three
             ' levels, the result is 180, 150, 120.
-            Dim maxTempBounder As Measure(Of UnitTemperatureDiff) = tmpMaxTemp - defaultTempSpread
+            Dim maxTempBounder As Measure(Of UnitTemperature) = tmpMaxTemp - defaultTempSpread
 
             While tmpTemps.Count <> 0
                 ' The list is sorted ascending, so removing from the end drops the hottest
