@@ -16,9 +16,15 @@ Public Class BelderioOnlineNewsFeedConnection
     Public Function GetNewsFeed(application As String, oem As String, version As String) As BelderioNewsFeedService.OnlineNewsFeedArticle() Implements INewsFeedConnection.GetNewsFeed
 
         Dim client As New BelderioNewsFeedService.BelderioNewsFeedServiceClient(Binding(), GetEndpointAddress())
-        client.Endpoint.Contract = ContractDescription()
-        Dim result As BelderioNewsFeedService.OnlineNewsFeedArticle() = client.GetNewsFeedWithExtra(application, oem, version, App.AW.Info.InstallID)
-        client.Close()
+        Dim result As BelderioNewsFeedService.OnlineNewsFeedArticle()
+        Try
+            client.Endpoint.Contract = ContractDescription()
+            result = client.GetNewsFeedWithExtra(application, oem, version, App.AW.Info.InstallID)
+            client.Close()
+        Catch
+            client.Abort()
+            Throw
+        End Try
 
         Return result
 
