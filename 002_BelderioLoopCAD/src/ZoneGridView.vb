@@ -275,12 +275,12 @@ Public Class ZoneGridView
         columnheader4.Width.Relative = 10
         columnheader4.Width.Absolute = 0
 
-        Dim columnheader5 = New ColumnHeader("Cooling Req'd Load (" & LoopCADAddOnBase.UnitTemplates.TemperatureTemplate.Unit.UnitSymbol & ")")
+        Dim columnheader5 = New ColumnHeader("Cooling Req'd Load (" & LoopCADAddOnBase.MeasureInputTemplates.UnitLoadTemplate.Unit.UnitSymbol & ")")
         columnheader5.Width.Relative = 10
         columnheader5.Width.Absolute = 0
 
 
-        Dim columnheader6 = New ColumnHeader("Cooling Peak Output (" & LoopCADAddOnBase.UnitTemplates.TemperatureDiffTemplate.Unit.UnitSymbol & ")")
+        Dim columnheader6 = New ColumnHeader("Cooling Peak Output (" & LoopCADAddOnBase.MeasureInputTemplates.UnitLoadTemplate.Unit.UnitSymbol & ")")
         columnheader6.Width.Relative = 10
         columnheader6.Width.Absolute = 0
 
