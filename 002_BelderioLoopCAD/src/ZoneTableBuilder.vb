@@ -64,7 +64,7 @@ Public Class ZoneTableBuilder
                     Not GetPropertyBrowsable(propinfo) OrElse
                     (App.AW.CurrentDocument.DesignSettings.DrawingOnly And categoryname <> "Zone") OrElse
                     (Not App.AW.CurrentDocument.RadiantDesignDefaults.IsCoolingEnabled And categoryname = "Radiant Cooling") OrElse
-                    (Not App.AW.CurrentDocument.RadiantDesignDefaults.IsHeatingEnabled And categoryname = "Heating")
+                    (Not App.AW.CurrentDocument.RadiantDesignDefaults.IsHeatingEnabled And categoryname = "Radiant Heating")
                 If bShouldNotAdd Then
                     Continue For
                 End If
