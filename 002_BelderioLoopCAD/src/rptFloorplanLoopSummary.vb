@@ -100,6 +100,8 @@ Public Class rptFloorplanLoopSummary
 
             fldTotal.Text = txt
 
+        ElseIf _floorplan.Circuits.UnConnectedCircuits.Count > 0 Then
+            fldTotal.Text = "Warning: Some circuits not connected to a manifold!"
         Else
             fldTotal.Text = "No Circuits"
         End If
