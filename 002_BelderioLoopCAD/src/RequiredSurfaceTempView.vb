@@ -93,8 +93,8 @@ Public Class RequiredSurfaceTempView
                     vr.DrawString("90 °F", fnt, Color.Black, 25, 40)
                     vr.DrawString("70 °F", fnt, Color.Black, 25, 170)
                 Else
-                    vr.DrawString("20 °C", fnt, Color.Black, 25, 40)
-                    vr.DrawString("30 °C", fnt, Color.Black, 25, 170)
+                    vr.DrawString("30 °C", fnt, Color.Black, 25, 40)
+                    vr.DrawString("20 °C", fnt, Color.Black, 25, 170)
                 End If
             End Using
         End Using
