@@ -61,12 +61,13 @@ Public Class TestCSA2012SlabRoom
 			Next
 
 			MsgBox("Heat Load: " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueUnitsText(totalHeatLoad), MsgBoxStyle.OkOnly, "Slab-Room")
-		Catch
+		Catch ex As Exception
+			MsgBox(ex.Message, MsgBoxStyle.Critical, "Slab-Room")
 		Finally
-			' Runs even after a swallowed exception, so the progress window is always hidden and
+			' Runs even after an exception, so the progress window is always closed and
 			' ProgressForm is always cleared.
 			If progress IsNot Nothing Then
-				progress.Hide()
+				progress.Close()
 			End If
 			App.AW.ProgressForm = Nothing
 		End Try
