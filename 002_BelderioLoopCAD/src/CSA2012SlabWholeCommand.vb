@@ -11,7 +11,7 @@ Public Class CSA2012SlabWholeCommand
     Inherits CommandBase
 
     ''' <summary>
-    ''' Any failure ends the command without a message. Finally still hides the progress window and
+    ''' Any failure is shown in a message. Finally still closes the progress window and
     ''' clears the shared progress form.
     ''' </summary>
     Public Overrides Sub Execute()
@@ -81,10 +81,11 @@ Public Class CSA2012SlabWholeCommand
             totalHeatLoss = CSA2012.Basements.CSASlabCalculation.CalculateSlabHeating(designLocation, hcSlab, designLocation.MeanSoilTemp, soilKValue,
                 waterTableDepth, totalArea, totalExposedLength, totalExposedLength, averageSlabTemp, averageSpaceTemp).HeatLoad
             MsgBox("Heat Load: " + App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueUnitsText(totalHeatLoss), MsgBoxStyle.OkOnly, "Slab-Whole")
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Slab-Whole")
         Finally
             If progressWindow IsNot Nothing Then
-                progressWindow.Hide()
+                progressWindow.Close()
             End If
             App.AW.ProgressForm = Nothing
         End Try
