@@ -9,6 +9,7 @@ Public Class UpdateRadiantCalculationsCommand
     ''' </summary>
     Public Overrides Sub Execute()
         Dim progressWindow As UI.ProgressWindow = Nothing
+        Dim transactionOpen As Boolean = False
 
         Try
             App.AW.CurrentDocument.UndoManager.SuspendTransactionEvents = True
@@ -32,6 +33,7 @@ Public Class UpdateRadiantCalculationsCommand
 
             ' Opened before the loop so changes to all floorplans fall into a single transaction.
             App.AW.BeginTransaction("Update")
+            transactionOpen = True
             ' Times the rebuild, the calculation and the validation. The result is shown only in
             ' prototype mode.
             Dim watch = Stopwatch.StartNew
@@ -49,6 +51,7 @@ Public Class UpdateRadiantCalculationsCommand
             Else
                 App.AW.CurrentDocument.StopTransaction()
             End If
+            transactionOpen = False
 
             LoopCADAddOnBase.RadiantCalculations.FullCalculation()
             App.AW.DetailedValidateDocument()
@@ -61,9 +64,13 @@ Public Class UpdateRadiantCalculationsCommand
             ' Reached only when every step above succeeded.
             App.AW.CurrentDocument.InvalidateSave()
 
-        Catch
+        Catch ex As Exception
+            If transactionOpen Then
+                App.AW.CurrentDocument.StopTransaction()
+            End If
             ' Any failure marks the radiant design invalid after a partial run.
             App.AW.CurrentDocument.RadiantHeatingSystem.InvalidateRadiantDesign()
+            App.AW.UpdateStatusBarText("Update failed: " & ex.Message)
         Finally
             App.AW.CurrentDocument.UndoManager.SuspendTransactionEvents = False
             If progressWindow IsNot Nothing Then
