@@ -27,8 +27,9 @@ Public Class ShowWaterTempPropertiesCommand
             ' Snapshot taken before the dialog, so an unchanged supply skips the lock and the full
             ' update.
             Dim watersupplystorage As Library.Storage = _waterSupply.Save
-            Dim watersupplytempdialog As New WaterSupplyTempPropertiesDialog
-            watersupplytempdialog.ShowDialog(_waterSupply)
+            Using watersupplytempdialog As New WaterSupplyTempPropertiesDialog
+                watersupplytempdialog.ShowDialog(_waterSupply)
+            End Using
 
             If Not watersupplystorage.IsEqualTo(_waterSupply.Save) Then
                 'If this change is made on device with locked supplies
