@@ -186,6 +186,25 @@ Namespace SettingsState
         End Sub
 
         <Fact>
+        Public Sub A_snow_melt_fluid_applied_on_its_tab_is_put_back_by_Undo()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    aw.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject = True
+                    Dim snowMelt = DirectCast(form.CurrentView, SettingsStep).Tabs.OfType(Of SnowMeltSettingsControl)().Single()
+                    snowMelt.ReadProperties()
+                    Dim before = aw.CurrentDocument.RadiantDesignDefaults.DefaultSnowMeltFluid
+                    Dim other = snowMelt.FluidTypeComboBox.Items.OfType(Of Belderio.Radiant.Fluid)().First(Function(f) Not f.IsEqualTo(before))
+                    snowMelt.FluidTypeComboBox.SelectedItem = other
+                    snowMelt.ApplyProperties()
+                    Assert.True(other.IsEqualTo(aw.CurrentDocument.RadiantDesignDefaults.DefaultSnowMeltFluid))
+                    Assert.True(form.Undo())
+                    Assert.True(before.IsEqualTo(aw.CurrentDocument.RadiantDesignDefaults.DefaultSnowMeltFluid))
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub Unit_Options_apply_shows_the_project_in_the_units_chosen_and_the_steps_keep_following_Next()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
