@@ -109,6 +109,24 @@ Namespace Steps
             End Using
         End Sub
 
+        <Fact>
+        Public Sub The_snow_melt_grid_drops_the_unit_load_button_once_its_loads_are_entered_by_hand()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Dim aw = ApplicationWorkspaceClass.Instance()
+                    Assert.True(form.NewDocument())
+                    aw.CurrentDocument.RadiantDesignDefaults.IsSnowMeltProject = True
+                    Using view As New SnowMeltSpreadsheetView
+                        Dim button = Function() DirectCast(view.Grid.Columns("UnitLoad"), DevComponents.DotNetBar.Controls.DataGridViewTextBoxDropDownColumn).ButtonCustom.Visible
+                        view.ShowStep()
+                        Assert.True(button())
+                        aw.CurrentDocument.RadiantDesignDefaults.IsSnowmeltManualLoad = True
+                        view.ShowStep()
+                        Assert.False(button())
+                    End Using
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
