@@ -1113,6 +1113,7 @@ Public Class RadiantSpreadsheetView
       UpdateCalcs(True)
       Me.Grid.Refresh()
     End If
+    form.Dispose()
   End Sub
 
 #End Region
@@ -1159,6 +1160,7 @@ Public Class RadiantSpreadsheetView
         UpdateCalcs(True)
         Me.Grid.Refresh()
       End If
+      form.Dispose()
     Catch
     End Try
 
