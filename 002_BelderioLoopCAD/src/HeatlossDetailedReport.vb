@@ -12,11 +12,15 @@ Partial Public Class HeatlossDetailedReport
     Inherits CAD.Application.MasterReportLandscape
 
     Private LevelIndex As Integer
+    Private _subReportHeight As Single
+    Private _levelLabelHeight As Single
 
     Public Sub New(project As CADDocument)
         MyBase.New(project)
 
         InitializeComponent()
+        _subReportHeight = HeatLossDetailRoomSubReport.Height
+        _levelLabelHeight = LevelLabel.Height
         ReportTitle = "Heat Loss Detail"
         ReportSubTitle = "ASHRAE Load Calculation"
         ' Each floorplan is one detail record, so the detail section formats once per level and
@@ -53,6 +57,8 @@ Partial Public Class HeatlossDetailedReport
     ''' </summary>
     Private Sub HeatLossDetails_Format(sender As Object, e As EventArgs) Handles HeatLossDetails.Format
 
+        HeatLossDetailRoomSubReport.Height = _subReportHeight
+        LevelLabel.Height = _levelLabelHeight
         ' Rooms take precedence; quick design areas are only used for a temporary document that
         ' has no rooms anywhere.
         If Project.AllRooms.Count > 0 Then
