@@ -13,10 +13,12 @@ Public Class MLRadiantCoolingSummaryReport
     Dim _materialsListFloorplanCollection As MLFloorplanCollection
     Dim _currentMLFloorplanIndex As Integer
     Dim _mlProject As MaterialsListProject
+    Dim _detailHeight As Single
     Public Sub New(project As CADDocument, mlProj As MaterialsListProject)
         MyBase.New(project)
         _mlProject = mlProj
         InitializeComponent()
+        _detailHeight = CoolingSystemSummaryReportRoomCoolingDetails.Height
         Me.ReportTitle = "Radiant Cooling Design Report"
         Me.ReportSubTitle = ""
         _materialsListFloorplanCollection = _mlProject.Floorplans
@@ -75,6 +77,7 @@ Public Class MLRadiantCoolingSummaryReport
             FloorplanLabel.Text = mlfloorplan.Name
             If mlfloorplan.RadiantAreas.Count > 0 Then
 
+                CoolingSystemSummaryReportRoomCoolingDetails.Height = _detailHeight
                 CoolingSystemSummaryReportRoomCoolingDetails.Visible = True
                 Dim RadiantReport As TableReport = New TableReport()
                 RadiantReport = GetFloorplanRadiantCoolingRoomSummaryReport(mlfloorplan)
