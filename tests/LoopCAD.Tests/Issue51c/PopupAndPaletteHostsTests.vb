@@ -54,6 +54,25 @@ Namespace Issue51c
         End Sub
 
         ''' <summary>
+        ''' The room's circuit spacing set to 5 in, a value not in the template's list: the entry
+        ''' popup's Circuit Spacing box shows it, and its drop-down lists it too.
+        ''' </summary>
+        <Fact>
+        Public Sub The_entry_popup_lists_a_spacing_not_in_the_templates_list()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        CircuitToolsTests.ShowCircuitStep(form, host)
+                        Dim entry = App.AW.CurrentDocument.CurrentFloorplan.Entities.OfType(Of CircuitEntry)().Single()
+                        entry.Room.LayoutSettings.Spacing = 5 * UnitLength.Inches
+                        Dim combo = DirectCast(New RoomEntryEditor(entry).PopupMenuItems().OfType(Of RoomSpacingMenu)().Single().Control, DevComponents.DotNetBar.ComboBoxItem)
+                        Assert.Equal("5", combo.ComboBoxEx.Text)
+                        Assert.Contains("5", combo.Items.Cast(Of Object)().Select(Function(i) i.ToString()))
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>
         ''' System Design shown three times (its Water Temperatures palette rebuilt each time, Update
         ''' run between) in the window shown, then the palette's control hosts finalized as Mono
         ''' finalizes every object at Exit: the node controls stay as they are (Mono's host disposed
