@@ -57,6 +57,27 @@ Namespace Radiant
             Assert.Equal(7.0, circuit.Heating.DeltaT_Actual.ConvertTo(UnitTemperatureDiff.Kelvin), 6)
         End Sub
 
+        ''' <summary>
+        ''' A spreadsheet project whose two floorplans each hold a radiant area on manifold 1, fed by
+        ''' one water temperature: the model holds that supply once, feeding both floorplans' manifolds.
+        ''' </summary>
+        <Fact>
+        Public Sub OneWaterTemperatureOnTwoFloorplansIsOneSupply()
+            Dim doc As New Belderio.CAD.Document.CADDocument With {.DocumentType = Belderio.CAD.Document.DocumentType.Spreadsheet}
+            doc.DesignSettings.DesignLocation = New Belderio.HeatLoss.DesignLocation
+            Dim water As New Belderio.CAD.Document.QuickDesignWaterTemp(doc) With {.Temperature = 110 * UnitTemperature.Fahernheit}
+            doc.QuickDesignSettings.WaterTemps.Add(water)
+            doc.QuickDesignSettings.Manifolds.Add(New Belderio.CAD.Document.QuickDesignManifold(doc) With {.ManifoldID = "1", .WaterTempID = water.WaterTempID})
+            Dim zone As New Belderio.CAD.Document.Zone("Zone 1")
+            For Each name In {"Main", "Basement"}
+                Dim area As New Belderio.CAD.Document.QuickDesignArea With {.IsHeated = True, .HeatingType = Belderio.HeatLoss.HeatingType.Radiant, .Zone = zone}
+                doc.Floorplans.CreateFloorplan(name).Entities.Add(area)
+                area.FloorHeatingPanel.ManifoldID = "1"
+            Next
+            Dim sys = Belderio.LoopCAD.RadiantModelConverter.ConvertToRadiantModel(doc, Nothing)
+            Assert.Equal(2, Assert.Single(sys.WaterSupplyTemperatures).Manifolds.Count)
+        End Sub
+
     End Class
 
 End Namespace
