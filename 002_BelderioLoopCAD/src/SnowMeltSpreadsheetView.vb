@@ -630,7 +630,8 @@ Public Class SnowMeltSpreadsheetView
                     ' Bold marks an area with its own manual heat loss while the project is not on
                     ' manual load.
                     If view.SourceObject.IsManualHeatloss And Not App.AW.CurrentDocument.RadiantDesignDefaults.IsSnowmeltManualLoad Then
-                        e.CellStyle.Font = New System.Drawing.Font(e.CellStyle.Font, Drawing.FontStyle.Bold)
+                        If m_BoldFont Is Nothing Then m_BoldFont = New System.Drawing.Font(e.CellStyle.Font, Drawing.FontStyle.Bold)
+                        e.CellStyle.Font = m_BoldFont
                     End If
 
                 Case "SPACINGTEXT"
@@ -1049,6 +1050,7 @@ Public Class SnowMeltSpreadsheetView
     Private WithEvents m_CircuitEditorCol As DevComponents.DotNetBar.Controls.DataGridViewButtonXColumn
     Private m_RequiredSupplyTempColumn As Belderio.UI.MeasureDataViewColumn
     Private m_RequiredAvgTempColumn As Belderio.UI.MeasureDataViewColumn
+    Private m_BoldFont As System.Drawing.Font
 
     ''' <summary>
     ''' These four fields record the settings used at the last SetupGrid; ShowStep compares them to
