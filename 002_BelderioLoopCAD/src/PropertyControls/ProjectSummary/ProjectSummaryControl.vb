@@ -166,6 +166,7 @@ Public Class ProjectSummaryControl
         ' The dialog is modal and works on the same document this page holds.
         Dim projectTemplateSaveForm As New ProjectTemplateSaveForm(_Document)
         projectTemplateSaveForm.ShowDialog()
+        projectTemplateSaveForm.Dispose()
     End Sub
 End Class
 End Namespace
