@@ -211,6 +211,7 @@ Partial Public Class QuickDesignAreaForm
 
             Me.UpdateWallInsulationInputVisiblity()
         End If
+        settingsdialog.Dispose()
 
     End Sub
 
@@ -228,6 +229,7 @@ Partial Public Class QuickDesignAreaForm
             Me.SlabTypeTextBox.Text = s.Description
             SLabInsualtionMeasureInputTextBox.Rebind()
         End If
+        settingsdialog.Dispose()
 
     End Sub
 
