@@ -257,6 +257,31 @@ Namespace NewProjectWizard
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' A Manual J project on a slab whose configuration is 22A (no edge insulation, as a template
+        ''' may give it) shows the slab type on Construction Settings but no slab insulation input.
+        ''' </summary>
+        <Fact>
+        Public Sub A_Manual_J_22A_slab_shows_no_slab_insulation_input()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Dim seen = False
+                    Assert.True(FileNew(form, Sub(w) WalkToFinish(w,
+                        Sub(page)
+                            If page.PageTitle = "Radiant Panels" Then
+                                App.AW.CurrentDocument.Floorplans.CreateFloorplan("Slab", FloorplanStructureType.Slab)
+                                App.AW.CurrentDocument.ConstructionDefaults.JSlabInsulationConfig = "22A"
+                            End If
+                            If page.PageTitle <> "Construction Settings" Then Return
+                            Assert.True(Find(Of Control)(page, "SlabTypeTextBox").Visible)
+                            Assert.False(Find(Of Control)(page, "SLabInsualtionMeasureInputTextBox").Visible)
+                            seen = True
+                        End Sub)))
+                    Assert.True(seen)
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
