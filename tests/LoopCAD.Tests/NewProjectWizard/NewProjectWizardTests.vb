@@ -160,6 +160,24 @@ Namespace NewProjectWizard
         End Sub
 
         <Fact>
+        Public Sub Radiant_Heating_chosen_after_Back_from_Snow_Melting_gives_a_heating_project()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    form.Show()
+                    Assert.True(FileNew(form, Sub(w)
+                                                  Click(Find(Of Controls.CheckBoxX)(w.SelectedPage, "RadioButtonSnowMelting"))
+                                                  ClickButton(w, "Next >")
+                                                  ClickButton(w, "< Back")
+                                                  Click(Find(Of Controls.CheckBoxX)(w.SelectedPage, "RadioButtonRadiantHeating"))
+                                                  WalkToFinish(w)
+                                              End Sub))
+                    Dim doc = App.AW.CurrentDocument
+                    Assert.False(doc.RadiantDesignDefaults.IsSnowMeltProject)
+                    Assert.DoesNotContain(doc.Floorplans.Cast(Of FloorplanDrawing)(), Function(f) f.StructureType = FloorplanStructureType.SnowMeltFloorplan)
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub An_ASHRAE_project_finishes()
             AssertResidentialProjectWith(Belderio.HeatLoss.CSA.ASHRAEHeatloss.MethodID)
         End Sub
