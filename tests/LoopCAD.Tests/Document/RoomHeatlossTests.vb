@@ -68,6 +68,18 @@ Namespace Document
         End Sub
 
         <Fact>
+        Public Sub QuickBasementAreaIsHeatedOnlyWhereItIsTubed()
+            Dim doc As New CADDocument
+            Dim fp = doc.Floorplans.CreateFloorplan("Lower", FloorplanStructureType.Basement)
+            Dim area As New QuickDesignArea With {.Area = 400 * UnitArea.Feet2, .Height = 8 * UnitLength.Feet, .ExposedWallLength = 40 * UnitLength.Feet}
+            area.SetFloorplan(fp)
+            area.FloorHeatingPanel.TubingArea = 300 * UnitArea.Feet2
+
+            ' 300 of 400 ft2 tubed: three quarters of the floor is heated.
+            Assert.Equal(0.75, Belderio.LoopCAD.QuickDesignHeatlossCSA2012.ConvertRoomCSA(area).BasementFloor.HeatedPortion, 6)
+        End Sub
+
+        <Fact>
         Public Sub RoomTakesTheDocumentDefaultsAndItsExposedAreasInRealUnits()
             Dim doc As New CADDocument
             Dim fp = doc.Floorplans.CreateFloorplan("Main")
