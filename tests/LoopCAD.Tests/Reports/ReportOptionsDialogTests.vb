@@ -29,6 +29,28 @@ Namespace Reports
             End Try
         End Sub
 
+        <Fact>
+        Public Sub The_quotation_options_stored_as_totals_only_open_without_the_multiplier_box()
+            Dim aw = ApplicationWorkspaceClass.Instance()
+            Dim doc As New CADDocument
+            aw.CurrentDocument = doc
+            Try
+                doc.Floorplans.CreateFloorplan("Main")
+                doc.GenericStorage("ReportSettings.ID_Quotation", "QuotePriceDisplayOption") = QuotationReportItem.QuoteDisplayOptionEnum.ShowOnlyTotalPrices
+                Dim report As IReport = New QuotationReportItem(Belderio.Quotation.QuoteItem.QuoteMode.Detailed)
+                Dim panel = DirectCast(report.OptionsControl, QuoteReportOptionControl)
+                panel.LoadSettings()
+                Using host As New Form
+                    host.Controls.Add(panel)
+                    host.Show()
+                    Assert.True(panel.TotalPricingCheckBox.Checked)
+                    Assert.False(panel.chkboxShowMultiplier.Visible)
+                End Using
+            Finally
+                aw.CurrentDocument = Nothing
+            End Try
+        End Sub
+
     End Class
 
 End Namespace
