@@ -17,9 +17,15 @@ Public Class CheckForUpdateConnection
     Public Function CheckForUpdate(application As String, oem As String, currency As String, version As System.Version, installationID As String, activationID As String) As LoopCADCheckForUpdate.LoopCADCheckForUpdateResult Implements ICheckForUpdateConnection.CheckForUpdate
 
         Dim client As New LoopCADCheckForUpdate.LoopCADCheckForUpdateClient(Binding(), GetEndpointAddress())
-        client.Endpoint.Contract = ContractDescription()
-        Dim result As LoopCADCheckForUpdate.LoopCADCheckForUpdateResult = client.AnyUpdatesForInstalledVersionTrackingData(application, oem, currency, version, App.AW.Info.InstallID, App.AW.Info.ActivationCode)
-        client.Close()
+        Dim result As LoopCADCheckForUpdate.LoopCADCheckForUpdateResult
+        Try
+            client.Endpoint.Contract = ContractDescription()
+            result = client.AnyUpdatesForInstalledVersionTrackingData(application, oem, currency, version, App.AW.Info.InstallID, App.AW.Info.ActivationCode)
+            client.Close()
+        Catch
+            client.Abort()
+            Throw
+        End Try
 
         Return result
 
