@@ -357,6 +357,27 @@ Namespace RadiantRun
                 End Sub)
         End Sub
 
+        ''' <summary>After Update, the Supplemental Heating view writes its supplemental heat at the label of each radiant-heated room.</summary>
+        <Fact>
+        Public Sub The_supplemental_heating_view_labels_each_radiant_heated_room()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  UpdateCalculations()
+                                  Dim list As New Belderio.CAD.Rendering.EntityList2D
+                                  Call New SupplementalHeatView().AfterRenderDrawing(doc.CurrentFloorplan, list)
+                                  Assert.Equal(2, list.OfType(Of Belderio.CAD.Rendering.Entities2D.CADText)().Count())
+                              End Sub)
+        End Sub
+
+        ''' <summary>With the circuits on no manifold, the drawing title block's circuit summary warns of them rather than saying there are none.</summary>
+        <Fact>
+        Public Sub The_title_block_warns_of_circuits_on_no_manifold()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  Dim report As New rptFloorplanLoopSummary(doc.CurrentFloorplan)
+                                  report.Run()
+                                  Assert.Equal("Warning: Some circuits not connected to a manifold!", report.fldTotal.Text)
+                              End Sub, connect:=False)
+        End Sub
+
     End Class
 
 End Namespace
