@@ -977,7 +977,7 @@ Public Class ReportFunctions
 
             .MinimumColumnWidth = 0.1
             .AutoSizeWidth = width
-            .Footnote = "(1) Head loss includes manifolds, circuits, and supply/return piping if specified, may also contain control valve losses."
+            If Not proj.DesignSettings.DrawingOnly Then .Footnote = "(1) Head loss includes manifolds, circuits, and supply/return piping if specified, may also contain control valve losses."
             Return .GenerateReport()
         End With
     End Function
