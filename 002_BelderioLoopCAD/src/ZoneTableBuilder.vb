@@ -197,11 +197,11 @@ Public Class ZoneTableBuilder
         Dim roomnames As String = ""
         Dim count As Integer = 0
         For Each room As Room In zone.Rooms
-            If roomnames <> String.Empty Then
-                roomnames &= ", "
-                If count Mod 4 = 0 Then roomnames &= vbCrLf
-            End If
             If Not rooms.Contains(room) Then
+                If roomnames <> String.Empty Then
+                    roomnames &= ", "
+                    If count Mod 4 = 0 Then roomnames &= vbCrLf
+                End If
                 roomnames = roomnames & room.Name
                 rooms.Add(room)
             End If
