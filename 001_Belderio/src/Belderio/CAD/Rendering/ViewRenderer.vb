@@ -184,13 +184,13 @@ Namespace Belderio.CAD
 
         ''' <summary>
         ''' Fills the rectangle from left, top to right, bottom with a gradient from color1 at
-        ''' the top to color2 at the bottom.
+        ''' the bottom to color2 at the top.
         ''' </summary>
         Public Sub FillGradiantRectangle(ByVal color1 As Color, ByVal color2 As Color, ByVal left As Single, ByVal top As Single, ByVal right As Single, ByVal bottom As Single)
             Dim pts As PointF() = m_engine.ToDevice(New PointF() {New PointF(left, top), New PointF(right, bottom)})
             Dim r As RectangleF = RectangleF.FromLTRB(Math.Min(pts(0).X, pts(1).X), Math.Min(pts(0).Y, pts(1).Y), Math.Max(pts(0).X, pts(1).X), Math.Max(pts(0).Y, pts(1).Y))
             If r.Width <= 0 Or r.Height <= 0 Then Return
-            Using b As New LinearGradientBrush(New PointF(r.X, pts(0).Y), New PointF(r.X, pts(1).Y), color1, color2)
+            Using b As New LinearGradientBrush(New PointF(r.X, pts(1).Y), New PointF(r.X, pts(0).Y), color1, color2)
                 m_engine.Graphics.FillRectangle(b, r)
             End Using
         End Sub
