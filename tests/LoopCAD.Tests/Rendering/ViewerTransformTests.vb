@@ -178,6 +178,16 @@ Namespace Rendering
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ALegendGradientRunsFromItsFirstColourAtTheBottomToItsSecondAtTheTop()
+            ' The temperature legends label their top with the hot value and fill hot rooms red.
+            Using bmp As New Bitmap(200, 200), g As Graphics = Graphics.FromImage(bmp), vr As New Belderio.CAD.ViewRenderer(g, New Matrix, New Rectangle(0, 0, 200, 200))
+                vr.FillGradiantRectangle(Color.FromArgb(255, 255, 200, 200), Color.FromArgb(255, 255, 0, 0), 80, 40, 100, 190)
+                Assert.True(bmp.GetPixel(90, 45).G < 40)
+                Assert.True(bmp.GetPixel(90, 185).G > 160)
+            End Using
+        End Sub
+
     End Class
 
 End Namespace
