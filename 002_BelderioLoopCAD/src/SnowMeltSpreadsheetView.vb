@@ -121,9 +121,9 @@ Public Class SnowMeltSpreadsheetView
 
     ''' <summary>
     ''' Clears and rebuilds every column. The unit system, drawing-only flag, snow melt method and
-    ''' manual load setting in use are stored so ShowStep can tell when a rebuild is needed. Column 0 must stay the Name
-    ''' column: CellFormatting flags row errors only while formatting column 0, AddRoom starts
-    ''' editing in Cells(0), and Delete lists names from Cells(0).Value.
+    ''' manual load setting in use are stored so ShowStep can tell when a rebuild is needed.
+    ''' Column 0 must stay the Name column: CellFormatting flags row errors only while formatting
+    ''' column 0, AddRoom starts editing in Cells(0), and Delete lists names from Cells(0).Value.
     ''' </summary>
     Private Sub SetupGrid()
 
@@ -488,8 +488,7 @@ Public Class SnowMeltSpreadsheetView
         Dim loadIsReadOnly As Boolean = Not newValue
 
         ' Load is editable only when the project uses manual snow melt load. This is set on every
-        ' show. The lookup needs the column
-        ' named "Load" from SetupGrid.
+        ' show. The lookup needs the column named "Load" from SetupGrid.
         grid.Columns.Item("Load").ReadOnly = loadIsReadOnly
 
         ' Scrolling only positions the view, so any exception it raises is ignored.

@@ -36,8 +36,6 @@ Public Class StraightenCircuitsCommand : Inherits CommandBase
 
                     circuit.Regen()
                 Next
-            Catch
-                Throw
             Finally
                 ' Changes made before an exception are still committed, and the circuits after it
                 ' are left unchanged.

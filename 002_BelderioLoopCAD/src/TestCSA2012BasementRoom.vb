@@ -34,7 +34,7 @@ Public Class TestCSA2012BasementRoom
 
 			MsgBox("Heat Load: " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueUnitsText(totalHeatLoad), MsgBoxStyle.OkOnly, "Basement-Room")
 		Catch ex As Exception
-			MsgBox("Heat Load calculation failed: " & ex.Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Critical, "Basement-Room")
+			MsgBox(ex.Message, MsgBoxStyle.Critical, "Basement-Room")
 		Finally
 
 		End Try

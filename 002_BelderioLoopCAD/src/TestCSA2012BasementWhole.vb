@@ -75,7 +75,7 @@ Public Class TestCSA2012BasementWhole
 			totalHeatLoad = CSABasementCalculation.CalculateFoundationHeating(designLocation, settings, designLocation.MeanSoilTemp, soilK, waterTableDepth, area, perimeter, perimeter, exposedDepth, totallen, windowArea, doorArea, floorTemp, roomTemp).HeatLoad
 			MsgBox("Heat Load: " & App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueUnitsText(totalHeatLoad), MsgBoxStyle.OkOnly, "Basement-Whole")
 		Catch ex As Exception
-			MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Basement-Whole")
+			MsgBox(ex.Message, MsgBoxStyle.Critical, "Basement-Whole")
 		Finally
 
 		End Try

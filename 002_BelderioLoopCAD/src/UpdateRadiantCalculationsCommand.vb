@@ -9,7 +9,6 @@ Public Class UpdateRadiantCalculationsCommand
     ''' </summary>
     Public Overrides Sub Execute()
         Dim progressWindow As UI.ProgressWindow = Nothing
-        Dim transactionOpen As Boolean = False
 
         Try
             App.AW.CurrentDocument.UndoManager.SuspendTransactionEvents = True
@@ -33,7 +32,6 @@ Public Class UpdateRadiantCalculationsCommand
 
             ' Opened before the loop so changes to all floorplans fall into a single transaction.
             App.AW.BeginTransaction("Update")
-            transactionOpen = True
             ' Times the rebuild, the calculation and the validation. The result is shown only in
             ' prototype mode.
             Dim watch = Stopwatch.StartNew
@@ -51,7 +49,6 @@ Public Class UpdateRadiantCalculationsCommand
             Else
                 App.AW.CurrentDocument.StopTransaction()
             End If
-            transactionOpen = False
 
             LoopCADAddOnBase.RadiantCalculations.FullCalculation()
             App.AW.DetailedValidateDocument()
@@ -65,7 +62,7 @@ Public Class UpdateRadiantCalculationsCommand
             App.AW.CurrentDocument.InvalidateSave()
 
         Catch ex As Exception
-            If transactionOpen Then
+            If App.AW.CurrentDocument.IsTransactionOpen Then
                 App.AW.CurrentDocument.StopTransaction()
             End If
             ' Any failure marks the radiant design invalid after a partial run.
