@@ -1,7 +1,7 @@
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Geometry
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue38b.Issue38bTests
+Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 Imports LoopCAD.Tests.RadiantRun.RadiantRunTests
 
 Namespace Issue51b

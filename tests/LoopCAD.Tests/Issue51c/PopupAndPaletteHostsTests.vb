@@ -4,7 +4,7 @@ Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
 Imports Belderio.Units
-Imports LoopCAD.Tests.Issue36b
+Imports LoopCAD.Tests.CircuitTools
 Imports LoopCAD.Tests.LoopCAD
 Imports LoopCAD.Tests.RadiantRun
 

@@ -1,6 +1,6 @@
 Imports Belderio.CAD.Application
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue40
+Imports LoopCAD.Tests.ReportValuesAndPrices
 Imports LoopCAD.Tests.LoopCAD
 Imports LoopCAD.Tests.NewProjectWizard
 

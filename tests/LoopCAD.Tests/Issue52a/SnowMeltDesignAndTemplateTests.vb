@@ -4,8 +4,8 @@ Imports Belderio.LoopCAD
 Imports Belderio.LoopCAD.ProjectTemplates
 Imports Belderio.Units
 Imports DevComponents.DotNetBar
-Imports LoopCAD.Tests.Issue36a
-Imports LoopCAD.Tests.Issue40
+Imports LoopCAD.Tests.DesignLoadsAndFlows
+Imports LoopCAD.Tests.ReportValuesAndPrices
 Imports LoopCAD.Tests.LoopCAD
 Imports LoopCAD.Tests.NewProjectWizard
 Imports LoopCAD.Tests.RadiantRun

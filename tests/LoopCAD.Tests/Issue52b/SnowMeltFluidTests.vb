@@ -1,7 +1,7 @@
 Imports Belderio.LoopCAD
 Imports Belderio.Units
-Imports LoopCAD.Tests.Issue40
-Imports LoopCAD.Tests.Issue45
+Imports LoopCAD.Tests.ReportValuesAndPrices
+Imports LoopCAD.Tests.DetailAndSnowMeltReports
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue52b

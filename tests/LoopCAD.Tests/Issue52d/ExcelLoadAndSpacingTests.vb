@@ -1,7 +1,7 @@
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue38b
-Imports LoopCAD.Tests.Issue40
+Imports LoopCAD.Tests.PropertiesBar
+Imports LoopCAD.Tests.ReportValuesAndPrices
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue52d
@@ -41,7 +41,7 @@ Namespace Issue52d
         ''' </summary>
         <Fact>
         Public Sub A_room_without_circuits_shows_the_default_panels_spacing()
-            Issue38bTests.WithTwoRooms(
+            PropertiesBarTests.WithTwoRooms(
                 Sub(form, floorplanStep, doc)
                     Dim panel = doc.CurrentFloorplan.DefaultRadiantPanel
                     Assert.NotEqual(panel.GetResetSpacing().RawValue, panel.DefaultSpacing.RawValue)

@@ -3,7 +3,7 @@ Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
 Imports LoopCAD.Tests.LoopCAD
-Imports LoopCAD.Tests.Issue38b.Issue38bTests
+Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue55d

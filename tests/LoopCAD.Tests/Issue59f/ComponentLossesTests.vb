@@ -1,7 +1,7 @@
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.HeatLoss
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue40
+Imports LoopCAD.Tests.ReportValuesAndPrices
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue59f

@@ -2,7 +2,7 @@ Imports Belderio.HeatLoss.ManualJ
 Imports Belderio.LoopCAD
 Imports Belderio.LoopCAD.PropertyControls
 Imports Belderio.Units
-Imports LoopCAD.Tests.Issue40
+Imports LoopCAD.Tests.ReportValuesAndPrices
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue62a

@@ -2,7 +2,7 @@ Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue38b.Issue38bTests
+Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue62b

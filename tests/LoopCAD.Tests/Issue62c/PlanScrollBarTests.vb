@@ -1,5 +1,5 @@
 Imports Belderio.CAD.Application
-Imports LoopCAD.Tests.Issue38b.Issue38bTests
+Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 
 Namespace Issue62c
 

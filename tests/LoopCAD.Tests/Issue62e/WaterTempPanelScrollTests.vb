@@ -1,7 +1,7 @@
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue36b
+Imports LoopCAD.Tests.CircuitTools
 Imports LoopCAD.Tests.LoopCAD
 
 Namespace Issue62e

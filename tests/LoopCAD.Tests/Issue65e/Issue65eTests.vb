@@ -1,6 +1,6 @@
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document.DrawingEntities
-Imports LoopCAD.Tests.Issue38b.Issue38bTests
+Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 
 Namespace Issue65e
 

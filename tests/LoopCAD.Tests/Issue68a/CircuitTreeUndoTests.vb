@@ -3,7 +3,7 @@ Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.CAD.Geometry
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue38b.Issue38bTests
+Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue68a
@@ -43,7 +43,7 @@ Namespace Issue68a
             RadiantRunTests.WithTwoRoomDesign(
                 Sub(form, doc)
                     Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
-                    Issue36b.CircuitToolsTests.PlaceWithPalette(circuitStep, "Manifold", 400)
+                    CircuitTools.CircuitToolsTests.PlaceWithPalette(circuitStep, "Manifold", 400)
                     Assert.Equal(2, doc.CurrentFloorplan.Manifolds.Count)
                     Dim gridStep = ShowManifoldsCircuits(form)
                     Assert.True(form.Undo())

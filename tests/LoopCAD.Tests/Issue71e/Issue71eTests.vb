@@ -1,6 +1,6 @@
 Imports Belderio.CAD.Application
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue38b.Issue38bTests
+Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 Imports LoopCAD.Tests.RadiantRun
 
 Namespace Issue71e

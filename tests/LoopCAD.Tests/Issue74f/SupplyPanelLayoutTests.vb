@@ -1,6 +1,6 @@
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue36b.CircuitToolsTests
+Imports LoopCAD.Tests.CircuitTools.CircuitToolsTests
 Imports LoopCAD.Tests.LoopCAD
 Imports LoopCAD.Tests.RadiantRun
 

@@ -5,7 +5,7 @@ Imports Belderio.LoopCAD
 Imports Belderio.Units
 Imports LoopCAD.Tests.LoopCAD
 
-Namespace Issue38a
+Namespace Openings
 
     <Collection("Workspace")>
     Public Class OpeningTests

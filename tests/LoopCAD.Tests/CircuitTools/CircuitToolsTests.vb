@@ -5,7 +5,7 @@ Imports Belderio.CAD.Geometry
 Imports Belderio.LoopCAD
 Imports LoopCAD.Tests.LoopCAD
 
-Namespace Issue36b
+Namespace CircuitTools
 
     ''' <summary>The Circuits step's Connect To Manifold, Counterflow Spiral and Draw Circuit Area on a project made as the program makes it (issue 36).</summary>
     <Collection("Workspace")>

@@ -5,7 +5,7 @@ Imports Belderio.LoopCAD
 Imports Belderio.Units
 Imports LoopCAD.Tests.RadiantRun
 
-Namespace Issue36a
+Namespace DesignLoadsAndFlows
 
     ''' <summary>A worked-out radiant design saved, opened again and updated, as the program runs it.</summary>
     <Collection("Workspace")>

@@ -1,11 +1,11 @@
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue36a
-Imports LoopCAD.Tests.Issue40
+Imports LoopCAD.Tests.DesignLoadsAndFlows
+Imports LoopCAD.Tests.ReportValuesAndPrices
 Imports LoopCAD.Tests.RadiantRun
 
-Namespace Issue45
+Namespace DetailAndSnowMeltReports
 
     ''' <summary>The calculated values of a design in the Heating System Detail and Snow Melt Design reports.</summary>
     <Collection("Workspace")>

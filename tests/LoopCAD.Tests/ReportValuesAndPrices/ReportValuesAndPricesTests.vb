@@ -6,7 +6,7 @@ Imports Belderio.Quotation.Extensions.Pricing
 Imports Belderio.Radiant.GenericMaterials
 Imports LoopCAD.Tests.RadiantRun
 
-Namespace Issue40
+Namespace ReportValuesAndPrices
 
     ''' <summary>Values of the calculated two-room design in its reports, and its materials list priced after a price file import.</summary>
     <Collection("Workspace")>

@@ -4,7 +4,7 @@ Imports Belderio.Units
 
 Imports LoopCAD.Tests.LoopCAD
 
-Namespace Issue37a
+Namespace ProjectSettingsKept
 
     ''' <summary>What is set on Project Settings, and what is set while it shows, is the project's after the step is left.</summary>
     <Collection("Workspace")>

@@ -5,7 +5,7 @@ Imports Belderio.Radiant
 Imports Belderio.Units
 Imports LoopCAD.Tests.RadiantRun
 
-Namespace Issue44
+Namespace DefaultPanels
 
     ''' <summary>The project's default panels, tubing and design ΔT reaching the drawn rooms and circuits.</summary>
     <Collection("Workspace")>

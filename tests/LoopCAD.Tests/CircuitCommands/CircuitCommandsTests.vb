@@ -3,10 +3,10 @@ Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.CAD.Geometry
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue36b.CircuitToolsTests
+Imports LoopCAD.Tests.CircuitTools.CircuitToolsTests
 Imports LoopCAD.Tests.LoopCAD
 
-Namespace Issue43b
+Namespace CircuitCommands
 
     ''' <summary>
     ''' The Circuits palette's Circuit Settings on the selected entry's room, Count Circuit Bends after
@@ -14,7 +14,7 @@ Namespace Issue43b
     ''' it and an entry of two circuits in each, from the program's start (issue 43).
     ''' </summary>
     <Collection("Workspace")>
-    Public Class Issue43bTests
+    Public Class CircuitCommandsTests
 
         ' The two rooms with their manifold and entries; body gets the step, the floorplan and the
         ' manifold.

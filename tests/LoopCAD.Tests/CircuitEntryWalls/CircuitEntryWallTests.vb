@@ -3,10 +3,10 @@ Imports Belderio.CAD.Document
 Imports Belderio.CAD.Document.DrawingEntities
 Imports Belderio.CAD.Geometry
 Imports Belderio.LoopCAD
-Imports LoopCAD.Tests.Issue36b
+Imports LoopCAD.Tests.CircuitTools
 Imports LoopCAD.Tests.LoopCAD
 
-Namespace Issue43a
+Namespace CircuitEntryWalls
 
     ''' <summary>Circuit entries placed on any wall of a room, and the entry's Entry Spacing (issue 43).</summary>
     <Collection("Workspace")>

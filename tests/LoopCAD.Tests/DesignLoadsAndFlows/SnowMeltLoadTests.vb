@@ -7,7 +7,7 @@ Imports LoopCAD.Tests.LoopCAD
 Imports LoopCAD.Tests.NewProjectWizard
 Imports LoopCAD.Tests.RadiantRun
 
-Namespace Issue36a
+Namespace DesignLoadsAndFlows
 
     ''' <summary>Snow melt areas drawn and designed as the program runs them.</summary>
     <Collection("Workspace")>

@@ -5,7 +5,7 @@ Imports Belderio.CAD.Geometry
 Imports Belderio.LoopCAD
 Imports LoopCAD.Tests.LoopCAD
 
-Namespace Issue38b
+Namespace PropertiesBar
 
     ''' <summary>
     ''' The Properties bar following circuits and committing what is typed in it, the grill and snow
@@ -13,7 +13,7 @@ Namespace Issue38b
     ''' command once, through the program's start.
     ''' </summary>
     <Collection("Workspace")>
-    Public Class Issue38bTests
+    Public Class PropertiesBarTests
 
         ' The program started on a new project with two rooms sharing a wall (0-240 and 240-400 by
         ' 0-120) drawn in its floor plan step.
