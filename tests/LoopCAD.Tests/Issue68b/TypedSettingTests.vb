@@ -16,7 +16,7 @@ Namespace Issue68b
         Public Sub File_Print_takes_the_value_typed_into_the_box_with_the_focus()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
-                    Dim box = Issue65d.PrintDialogTests.ShowDesignConditions(form).TextBoxIndoorHumidityCooling
+                    Dim box = FilePrint.PrintDialogTests.ShowDesignConditions(form).TextBoxIndoorHumidityCooling
                     Assert.True(box.Focus())
                     box.Text = "45"
                     WhenShown(Of ReportsDialog)(Sub() form.PrintButton.RaiseClick(), Sub(dialog) Assert.Equal(45.0, App.AW.CurrentDocument.DesignSettings.IndoorHumidityPercent_Cooling))
@@ -32,7 +32,7 @@ Namespace Issue68b
         Public Sub A_value_put_back_after_an_earlier_apply_is_applied()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
-                    Issue65d.PrintDialogTests.ShowDesignConditions(form)
+                    FilePrint.PrintDialogTests.ShowDesignConditions(form)
                     Dim tabs = AllControls(form.CurrentView.Control).OfType(Of TabControl)().First()
                     tabs.SelectedTab = tabs.TabPages.Cast(Of TabPage)().Single(Function(p) TypeOf p.Tag Is ConstructionSettingsControl)
                     Dim box = AllControls(tabs.SelectedTab).OfType(Of MJConstructionSettingsControl)().Single().BasementFloorInsulationMeasureInputTextBox
