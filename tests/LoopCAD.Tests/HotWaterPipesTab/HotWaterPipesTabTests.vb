@@ -33,7 +33,7 @@ Namespace HotWaterPipesTab
 
         ''' <summary>File > New in the started program; check gets the form and a project file name, deleted afterwards.</summary>
         Friend Shared Sub WithNewProjectAndFile(check As Action(Of NoSaveDesktop, String))
-            Dim saved = Path.Combine(Path.GetTempPath(), "Issue71_" & Guid.NewGuid.ToString("N") & ".htg")
+            Dim saved = Path.Combine(Path.GetTempPath(), "NewProject_" & Guid.NewGuid.ToString("N") & ".htg")
             Try
                 WithStartedProgram(Of NoSaveDesktop)(
                     Sub(form, addOn)
