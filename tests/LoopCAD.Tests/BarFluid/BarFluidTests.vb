@@ -5,7 +5,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace BarFluid
 
-    ''' <summary>A fluid picked in the Properties bar for a manifold (issue 59).</summary>
+    ''' <summary>A fluid picked in the Properties bar for a manifold.</summary>
     <Collection("Workspace")>
     Public Class BarFluidTests
 

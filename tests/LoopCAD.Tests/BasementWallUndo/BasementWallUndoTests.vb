@@ -5,7 +5,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace BasementWallUndo
 
-    ''' <summary>A Basement Walls construction changed alone on Project Settings (issue 74, part e).</summary>
+    ''' <summary>A Basement Walls construction changed alone on Project Settings.</summary>
     <Collection("Workspace")>
     Public Class BasementWallUndoTests
 

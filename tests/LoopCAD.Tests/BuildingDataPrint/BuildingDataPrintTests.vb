@@ -5,7 +5,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace BuildingDataPrint
 
-    ''' <summary>Printouts right after an edit in Data Views > Building Data (issue 62).</summary>
+    ''' <summary>Printouts right after an edit in Data Views > Building Data.</summary>
     <Collection("Workspace")>
     Public Class BuildingDataPrintTests
 

@@ -3,7 +3,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace CalculatorInputGrid
 
-    ''' <summary>The Radiant Heating Calculator's input grid shows the inputs it calculates with (issue 62).</summary>
+    ''' <summary>The Radiant Heating Calculator's input grid shows the inputs it calculates with.</summary>
     <Collection("Workspace")>
     Public Class CalculatorInputGridTests
 

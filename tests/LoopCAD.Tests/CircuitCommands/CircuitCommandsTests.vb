@@ -11,7 +11,7 @@ Namespace CircuitCommands
     ''' <summary>
     ''' The Circuits palette's Circuit Settings on the selected entry's room, Count Circuit Bends after
     ''' Connect To Manifold and Split Manifold's names, on two rooms sharing a wall with a manifold on
-    ''' it and an entry of two circuits in each, from the program's start (issue 43).
+    ''' it and an entry of two circuits in each, from the program's start.
     ''' </summary>
     <Collection("Workspace")>
     Public Class CircuitCommandsTests

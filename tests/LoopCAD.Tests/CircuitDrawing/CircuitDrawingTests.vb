@@ -9,7 +9,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace CircuitDrawing
 
-    ''' <summary>The Circuits step's palette on a project made as the program makes it (issue 24).</summary>
+    ''' <summary>The Circuits step's palette on a project made as the program makes it.</summary>
     <Collection("Workspace")>
     Public Class CircuitDrawingTests
 

@@ -8,7 +8,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace CircuitEntryWalls
 
-    ''' <summary>Circuit entries placed on any wall of a room, and the entry's Entry Spacing (issue 43).</summary>
+    ''' <summary>Circuit entries placed on any wall of a room, and the entry's Entry Spacing.</summary>
     <Collection("Workspace")>
     Public Class CircuitEntryWallTests
 

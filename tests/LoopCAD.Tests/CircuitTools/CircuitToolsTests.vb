@@ -7,7 +7,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace CircuitTools
 
-    ''' <summary>The Circuits step's Connect To Manifold, Counterflow Spiral and Draw Circuit Area on a project made as the program makes it (issue 36).</summary>
+    ''' <summary>The Circuits step's Connect To Manifold, Counterflow Spiral and Draw Circuit Area on a project made as the program makes it.</summary>
     <Collection("Workspace")>
     Public Class CircuitToolsTests
 

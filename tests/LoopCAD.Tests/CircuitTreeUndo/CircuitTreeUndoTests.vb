@@ -8,7 +8,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace CircuitTreeUndo
 
-    ''' <summary>Undo and Redo while Manifolds/Circuits is shown, of a change that took circuits out (issue 68).</summary>
+    ''' <summary>Undo and Redo while Manifolds/Circuits is shown, of a change that took circuits out.</summary>
     <Collection("Workspace")>
     Public Class CircuitTreeUndoTests
 

@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace CommandSites
 
-    ''' <summary>The program's commands where the started program puts them (issue 27's sites).</summary>
+    ''' <summary>The program's commands where the started program puts them.</summary>
     <Collection("Workspace")>
     Public Class CommandSiteTests
 

@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace ComponentLosses
 
-    ''' <summary>The Heat Loss Detail's component losses of an ASHRAE project (issue 59).</summary>
+    ''' <summary>The Heat Loss Detail's component losses of an ASHRAE project.</summary>
     <Collection("Workspace")>
     Public Class ComponentLossesTests
 

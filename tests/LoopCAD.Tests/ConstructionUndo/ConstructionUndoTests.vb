@@ -5,7 +5,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace ConstructionUndo
 
-    ''' <summary>A Construction value changed alone on Project Settings (issue 71, part h).</summary>
+    ''' <summary>A Construction value changed alone on Project Settings.</summary>
     <Collection("Workspace")>
     Public Class ConstructionUndoTests
 

@@ -7,7 +7,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace CutCircuitUpdate
 
-    ''' <summary>The automatic update after a circuit is cut (issue 71).</summary>
+    ''' <summary>The automatic update after a circuit is cut.</summary>
     <Collection("Workspace")>
     Public Class CutCircuitUpdateTests
 

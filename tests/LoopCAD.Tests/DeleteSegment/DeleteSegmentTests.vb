@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 
 Namespace DeleteSegment
 
-    ''' <summary>Deleting a clicked circuit segment in the Circuits step (issue 65).</summary>
+    ''' <summary>Deleting a clicked circuit segment in the Circuits step.</summary>
     <Collection("Workspace")>
     Public Class DeleteSegmentTests
 

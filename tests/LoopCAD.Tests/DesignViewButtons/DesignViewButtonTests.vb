@@ -5,7 +5,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace DesignViewButtons
 
-    ''' <summary>System Design's view buttons (issue 59).</summary>
+    ''' <summary>System Design's view buttons.</summary>
     <Collection("Workspace")>
     Public Class DesignViewButtonTests
 

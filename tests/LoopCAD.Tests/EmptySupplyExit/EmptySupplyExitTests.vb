@@ -4,7 +4,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace EmptySupplyExit
 
-    ''' <summary>Exit from System Design with a supply that feeds no circuit (issue 74).</summary>
+    ''' <summary>Exit from System Design with a supply that feeds no circuit.</summary>
     <Collection("Workspace")>
     Public Class EmptySupplyExitTests
 

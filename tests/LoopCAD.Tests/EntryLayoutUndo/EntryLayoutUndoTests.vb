@@ -5,7 +5,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace EntryLayoutUndo
 
-    ''' <summary>Mirror and Rotate on a room's circuit entry, undone (issue 65).</summary>
+    ''' <summary>Mirror and Rotate on a room's circuit entry, undone.</summary>
     <Collection("Workspace")>
     Public Class EntryLayoutUndoTests
 

@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace EntrySelectManifold
 
-    ''' <summary>An entry's circuits given a manifold with its popup's Select Manifold (issue 55).</summary>
+    ''' <summary>An entry's circuits given a manifold with its popup's Select Manifold.</summary>
     <Collection("Workspace")>
     Public Class EntrySelectManifoldTests
 
@@ -37,7 +37,7 @@ Namespace EntrySelectManifold
                     App.AW.CommitTransaction()
                     LoopCADAddOnBase.RadiantCalculations.FullCalculation()
                     Assert.Equal(2, manifold.Circuits.Count)
-                    ' ... with their leaders (issue 59).
+                    ' ... with their leaders.
                     Assert.Equal({leader}, first.GetAttachedCircuits().Select(Function(c) c.LeaderLength))
                 End Sub, connect:=False)
         End Sub

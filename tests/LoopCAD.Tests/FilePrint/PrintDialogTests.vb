@@ -4,7 +4,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace FilePrint
 
-    ''' <summary>File > Print as the program opens it (issue 65, part d).</summary>
+    ''' <summary>File > Print as the program opens it.</summary>
     <Collection("Workspace")>
     Public Class PrintDialogTests
 

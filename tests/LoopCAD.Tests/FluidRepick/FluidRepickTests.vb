@@ -3,7 +3,7 @@ Imports LoopCAD.Tests.SupplyUndo.SupplyUndoTests
 
 Namespace FluidRepick
 
-    ''' <summary>A fluid picked again after Edit > Undo of the same pick (issue 65).</summary>
+    ''' <summary>A fluid picked again after Edit > Undo of the same pick.</summary>
     <Collection("Workspace")>
     Public Class FluidRepickTests
 

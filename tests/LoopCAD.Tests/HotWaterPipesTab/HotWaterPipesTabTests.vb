@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace HotWaterPipesTab
 
-    ''' <summary>Project Settings' Hot Water Pipes tab shown for an opened project (issue 71, part c).</summary>
+    ''' <summary>Project Settings' Hot Water Pipes tab shown for an opened project.</summary>
     <Collection("Workspace")>
     Public Class HotWaterPipesTabTests
 

@@ -4,7 +4,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace InternalLoadsUndo
 
-    ''' <summary>An Internal Loads change on Project Settings (issue 74, part c).</summary>
+    ''' <summary>An Internal Loads change on Project Settings.</summary>
     <Collection("Workspace")>
     Public Class InternalLoadsUndoTests
 

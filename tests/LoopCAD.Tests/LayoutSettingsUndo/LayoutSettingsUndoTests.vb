@@ -7,7 +7,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace LayoutSettingsUndo
 
-    ''' <summary>A room's layout setting changed in its entry's popup, undone and redone (issue 51).</summary>
+    ''' <summary>A room's layout setting changed in its entry's popup, undone and redone.</summary>
     <Collection("Workspace")>
     Public Class LayoutSettingsUndoTests
 

@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.MaterialsList
 
 Namespace MaterialsEdits
 
-    ''' <summary>The Materials List's edits kept at Exit, its Image View pick and its refusals (issue 74, part d).</summary>
+    ''' <summary>The Materials List's edits kept at Exit, its Image View pick and its refusals.</summary>
     <Collection("Workspace")>
     Public Class MaterialsEditsTests
 

@@ -5,7 +5,7 @@ Imports LoopCAD.Tests.MaterialsList
 
 Namespace MaterialsLinks
 
-    ''' <summary>The Materials List's Edit and Details links under the product pane (issue 71, part f).</summary>
+    ''' <summary>The Materials List's Edit and Details links under the product pane.</summary>
     <Collection("Workspace")>
     Public Class MaterialsLinksTests
 

@@ -7,7 +7,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace MoistureGrains
 
-    ''' <summary>The Manual J moisture difference of a drawn project, as the program prints and uses it (issue 62).</summary>
+    ''' <summary>The Manual J moisture difference of a drawn project, as the program prints and uses it.</summary>
     <Collection("Workspace")>
     Public Class MoistureGrainsTests
 

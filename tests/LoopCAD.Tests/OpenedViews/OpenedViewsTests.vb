@@ -28,7 +28,7 @@ Namespace OpenedViews
     End Class
 
     ''' <summary>
-    ''' The views, tabs, dialogs and Help items of issue 28, each reached from a started program as
+    ''' Views, tabs, dialogs and Help items, each reached from a started program as
     ''' the user reaches it.
     ''' </summary>
     <Collection("Workspace")>

@@ -7,7 +7,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace PaletteSteps
 
-    ''' <summary>The steps' palettes as the main window shows them (issue 55).</summary>
+    ''' <summary>The steps' palettes as the main window shows them.</summary>
     <Collection("Workspace")>
     Public Class PaletteStepTests
 

@@ -3,7 +3,7 @@ Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 
 Namespace PlanScrollBars
 
-    ''' <summary>The plan's scroll bars (issue 62).</summary>
+    ''' <summary>The plan's scroll bars.</summary>
     <Collection("Workspace")>
     Public Class PlanScrollBarTests
 

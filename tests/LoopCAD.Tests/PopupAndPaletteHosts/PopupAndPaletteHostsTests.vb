@@ -10,7 +10,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace PopupAndPaletteHosts
 
-    ''' <summary>A spacing typed in the entry's popup, and the control hosts of System Design's palette at Exit (issue 51).</summary>
+    ''' <summary>A spacing typed in the entry's popup, and the control hosts of System Design's palette at Exit.</summary>
     <Collection("Workspace")>
     Public Class PopupAndPaletteHostsTests
 

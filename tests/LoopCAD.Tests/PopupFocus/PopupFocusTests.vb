@@ -8,7 +8,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace PopupFocus
 
-    ''' <summary>The keys after a value entered in the entry's popup (issue 55).</summary>
+    ''' <summary>The keys after a value entered in the entry's popup.</summary>
     <Collection("Workspace")>
     Public Class PopupFocusTests
 

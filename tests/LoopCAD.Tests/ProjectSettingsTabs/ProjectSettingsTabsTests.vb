@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace ProjectSettingsTabs
 
-    ''' <summary>Project Settings' pages built again on an opened project (issue 74, part a).</summary>
+    ''' <summary>Project Settings' pages built again on an opened project.</summary>
     <Collection("Workspace")>
     Public Class ProjectSettingsTabsTests
 

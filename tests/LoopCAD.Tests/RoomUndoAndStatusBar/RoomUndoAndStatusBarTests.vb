@@ -4,7 +4,7 @@ Imports LoopCAD.Tests.PropertiesBar.PropertiesBarTests
 
 Namespace RoomUndoAndStatusBar
 
-    ''' <summary>Undo of a selected room's drawing and the status bar's text (issue 65).</summary>
+    ''' <summary>Undo of a selected room's drawing and the status bar's text.</summary>
     <Collection("Workspace")>
     Public Class RoomUndoAndStatusBarTests
 

@@ -8,7 +8,7 @@ Namespace RoomWalk
     Public Class RoomWalkTests
 
         ''' <summary>
-        ''' The walk of issue 16: in a new project's floor plan step the palette's Draw Room tool,
+        ''' In a new project's floor plan step the palette's Draw Room tool,
         ''' fed four corners and the first one again as the drawing control gives them, makes a
         ''' room that the building data grid lists, every cell of it readable.
         ''' </summary>

@@ -4,7 +4,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace SaveOnSettingsStep
 
-    ''' <summary>A new project saved while Project Settings is shown (issue 71, part i).</summary>
+    ''' <summary>A new project saved while Project Settings is shown.</summary>
     <Collection("Workspace")>
     Public Class SaveOnSettingsStepTests
 

@@ -3,7 +3,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace SideAreaWidth
 
-    ''' <summary>System Design's side area keeps its width over visits (issue 62).</summary>
+    ''' <summary>System Design's side area keeps its width over visits.</summary>
     <Collection("Workspace")>
     Public Class SideAreaWidthTests
 

@@ -3,7 +3,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace SideColumnResize
 
-    ''' <summary>System Design's side column when the window is resized there (issue 65).</summary>
+    ''' <summary>System Design's side column when the window is resized there.</summary>
     <Collection("Workspace")>
     Public Class SideColumnResizeTests
 

@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace SupplyPanelLayout
 
-    ''' <summary>System Design's supply panels laid out after Undo and Redo of a manifold moved between supplies (issue 74).</summary>
+    ''' <summary>System Design's supply panels laid out after Undo and Redo of a manifold moved between supplies.</summary>
     <Collection("Workspace")>
     Public Class SupplyPanelLayoutTests
 

@@ -7,7 +7,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace SupplyPanelUndo
 
-    ''' <summary>System Design's supply panel after Undo and Redo of a manifold moved between supplies (issue 71).</summary>
+    ''' <summary>System Design's supply panel after Undo and Redo of a manifold moved between supplies.</summary>
     <Collection("Workspace")>
     Public Class SupplyPanelUndoTests
 

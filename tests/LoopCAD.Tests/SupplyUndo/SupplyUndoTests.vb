@@ -7,7 +7,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace SupplyUndo
 
-    ''' <summary>Undo and Redo of a change that adds a water temperature supply (issue 62).</summary>
+    ''' <summary>Undo and Redo of a change that adds a water temperature supply.</summary>
     <Collection("Workspace")>
     Public Class SupplyUndoTests
 

@@ -4,7 +4,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace TypedSettings
 
-    ''' <summary>A value typed into a Project Settings box and not left, then File > Print (issue 68, part b).</summary>
+    ''' <summary>A value typed into a Project Settings box and not left, then File > Print.</summary>
     <Collection("Workspace")>
     Public Class TypedSettingTests
 

@@ -4,7 +4,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace UndoMoveRoom
 
-    ''' <summary>Move Room undone and redone on a room with circuits (issue 59).</summary>
+    ''' <summary>Move Room undone and redone on a room with circuits.</summary>
     <Collection("Workspace")>
     Public Class UndoMoveRoomTests
 

@@ -5,7 +5,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace WallHeights
 
-    ''' <summary>A Wall Height change on Project Settings' Floorplans tab (issue 71, part b).</summary>
+    ''' <summary>A Wall Height change on Project Settings' Floorplans tab.</summary>
     <Collection("Workspace")>
     Public Class WallHeightTests
 

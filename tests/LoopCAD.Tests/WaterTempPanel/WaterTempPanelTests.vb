@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.RadiantRun
 
 Namespace WaterTempPanel
 
-    ''' <summary>System Design's Water Temperature panel follows its slider and its box (issue 59).</summary>
+    ''' <summary>System Design's Water Temperature panel follows its slider and its box.</summary>
     <Collection("Workspace")>
     Public Class WaterTempPanelTests
 

@@ -6,7 +6,7 @@ Imports LoopCAD.Tests.LoopCAD
 
 Namespace WaterTempPanelScroll
 
-    ''' <summary>System Design's Water Temperature panel reaches every circuit of its supply (issue 62).</summary>
+    ''' <summary>System Design's Water Temperature panel reaches every circuit of its supply.</summary>
     <Collection("Workspace")>
     Public Class WaterTempPanelScrollTests
 
