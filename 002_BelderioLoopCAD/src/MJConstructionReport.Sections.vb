@@ -1,4 +1,4 @@
-' The sections and subreport MJConstructionReport's designer (MJLoadSummaryReport.2.Designer.vb)
+' The sections and subreport MJConstructionReport's designer (MJConstructionReport.Designer.vb)
 ' lays out but does not declare.
 Partial Public Class MJConstructionReport
     Private WithEvents Detail1 As DataDynamics.ActiveReports.Detail
