@@ -616,7 +616,7 @@ Public Class CSAConverter
                         For Each cwall As DrawingEntities.Wall In ccadroom.BoundingWalls
                             If Not cwall.ExcludeFromHeatloss Then
 
-                                'Issue 1c.  Heatloss should include all exposed walls and cold/hot partitions.
+                                'Heatloss should include all exposed walls and cold/hot partitions.
                                 If cwall.IsExposed Or cwall.IsColdPartition Or cwall.IsHotPartition Then
                                     Dim csawall As New AboveGradeWall
                                     csawall.SourceObject = cwall
@@ -645,7 +645,7 @@ Public Class CSAConverter
 
                                                 csawall.Construction = cwall.AboveGradeConstruction
 
-                                                'Issue 10) Overrides Heating Design Temperature on CSA Room Interior Partitions
+                                                'Overrides Heating Design Temperature on CSA Room Interior Partitions
                                                 If cwall.IsHotOrColdPartition Then
                                                     If cwall.LeftRoom IsNot Nothing And cwall.RightRoom IsNot Nothing Then
                                                         csawall.PartitionName = cwall.LeftRoom.Name & "-" & cwall.RightRoom.Name
