@@ -217,7 +217,7 @@ Namespace Belderio.CAD.Application
             ' A control that can't be filled from the entity (Edit > Properties... shows why) leaves
             ' the bar hidden rather than stopping the click that selected it.
             Try
-                If selection.Count = 1 Then shown = App.AW.GetEntityPropertiesControl(CType(selection(0), CADEntity))
+                If selection.Count = 1 Then shown = App.AW.GetEntityPropertiesControl(selection(0))
             Catch ex As Exception
                 shown = Nothing
             End Try
@@ -227,7 +227,7 @@ Namespace Belderio.CAD.Application
                 Me.PropertiesDockContainer.Controls.Add(control)
                 Me.PropertiesBar.Text = shown.Title
                 m_BarControl = shown
-                m_BarEntities = New EntityCollection From {CType(selection(0), CADEntity)}
+                m_BarEntities = New EntityCollection From {selection(0)}
                 WatchBarEdits(control)
                 inFocus = Me.PropertiesDockContainer
                 For Each index In focusPath
@@ -248,7 +248,7 @@ Namespace Belderio.CAD.Application
         Private Sub Workspace_DocumentTransactionComplete(ByVal sender As Object, ByVal e As EventArgs)
             Dim selection = App.AW.SelectedEntities
             If selection.Count <> 1 Then Exit Sub
-            Dim entity = CType(selection(0), CADEntity)
+            Dim entity = selection(0)
             If If(entity.ParentEntity, entity).ParentDrawing Is Nothing Then Exit Sub
             If Me.IsHandleCreated Then
                 Me.BeginInvoke(New Action(Sub() If Not Me.IsDisposed Then Controller_SelectionFollowed(Me, EventArgs.Empty)))

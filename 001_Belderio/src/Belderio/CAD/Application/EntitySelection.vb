@@ -113,7 +113,7 @@ Namespace Belderio.CAD.Application
                 If group IsNot Nothing Then Return CType(Activator.CreateInstance(group, New Object() {selection.Clone()}), EntityEditor)
                 Return New CompositeEntityEditor(selection.Clone())
             End If
-            Dim entity = CType(selection(0), CADEntity)
+            Dim entity = selection(0)
             Dim entityType = entity.GetType()
             Dim best As ConstructorInfo = Nothing, bestDepth = Integer.MaxValue
             For Each t In editorTypes
