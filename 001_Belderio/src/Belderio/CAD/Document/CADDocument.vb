@@ -817,8 +817,7 @@ Namespace Belderio.CAD.Document
                 Next
                 w.WriteEndElement()
                 w.WriteStartElement(BodyElement)
-                Dim serializer = MakeSerializer()
-                serializer.WriteObject(w, Me)
+                MakeSerializer().WriteObject(w, Me)
                 w.WriteEndElement()
                 w.WriteEndElement()
             End Using

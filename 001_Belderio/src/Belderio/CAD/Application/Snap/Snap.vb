@@ -160,8 +160,7 @@ Namespace Belderio.CAD.Application.Snap
             If Not result.IsSnapped AndAlso data.PreviousPoint IsNot Nothing Then result = SnapToAngle(data.PreviousPoint, raw, aperture, result)
             If data.ConstraintVector IsNot Nothing AndAlso Not data.ConstraintVector.IsZeroLength Then
                 ' The point is kept on the constraint line: the snapped spot is moved onto it.
-                Dim onLine = ProjectOnLine(data.ConstraintVector, result.SnappedLocation)
-                result.SnappedLocation = onLine
+                result.SnappedLocation = ProjectOnLine(data.ConstraintVector, result.SnappedLocation)
                 If result.SnapType = avSnapPointType.None Then result.SnapType = avSnapPointType.ApparentPoint
                 result.SnappedVector = data.ConstraintVector
             End If
