@@ -249,7 +249,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
             Dim penColor = LayerColor(LayerIDs.RADIANT_CIRCUITS, m_Color)
             renderList.Add(New CADPenStyle(penColor))
             If doc IsNot Nothing AndAlso doc.RenderingSettings.FilletCircuits Then
-                m_Polyline.Fillet(If(DisplayDesignSpacing1 Is Nothing OrElse Floorplan Is Nothing, 6.0, Floorplan.ConvertToWorld(DisplayDesignSpacing1) / 2))
+                m_Polyline.Fillet(If(DisplayDesignSpacing1 Is Nothing OrElse Floorplan Is Nothing, CAD.Geometry.Polyline.DefaultFilletRadius, Floorplan.ConvertToWorld(DisplayDesignSpacing1) / 2))
                 For Each v As Vector In m_Polyline.FilletVectors
                     renderList.Add(New CADLine(v))
                 Next
