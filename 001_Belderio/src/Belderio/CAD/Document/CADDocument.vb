@@ -922,10 +922,10 @@ Namespace Belderio.CAD.Document
             Dim result As New NameValueCollection(StringComparer.OrdinalIgnoreCase)
             Using r = XmlReader.Create(filename)
                 If Not r.ReadToFollowing(HeaderElement) Then Return result
-                Using sub1 = r.ReadSubtree()
-                    While sub1.ReadToFollowing("Value")
-                        Dim name = sub1.GetAttribute("Name")
-                        result(name) = sub1.ReadElementContentAsString()
+                Using header = r.ReadSubtree()
+                    While header.ReadToFollowing("Value")
+                        Dim name = header.GetAttribute("Name")
+                        result(name) = header.ReadElementContentAsString()
                     End While
                 End Using
             End Using
