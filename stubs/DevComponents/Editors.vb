@@ -149,7 +149,7 @@ Namespace DevComponents.Editors
             End Get
             Set(value As eHorizontalAlignment)
                 m_HorizontalAlignment = value
-                TextAlign = CType(If(value = eHorizontalAlignment.Left, HorizontalAlignment.Left, If(value = eHorizontalAlignment.Center, HorizontalAlignment.Center, HorizontalAlignment.Right)), HorizontalAlignment)
+                TextAlign = If(value = eHorizontalAlignment.Left, HorizontalAlignment.Left, If(value = eHorizontalAlignment.Center, HorizontalAlignment.Center, HorizontalAlignment.Right))
             End Set
         End Property
 
