@@ -64,7 +64,7 @@ Namespace Belderio.Duct.ManualD
         ''' </summary>
         Public Shared Function FrictionFactor(ByVal reynolds As Double, ByVal relativeRoughness As Double) As Double
             If reynolds <= 0 Then Return 0
-            If reynolds < 2300 Then Return 64.0 / reynolds
+            If reynolds < Radiant.Headloss.LaminarReynoldsNumber Then Return 64.0 / reynolds
             Dim x = 1 / Math.Sqrt(0.02)
             For i = 1 To 50
                 Dim nx = -2 * Math.Log10(relativeRoughness / 3.7 + 2.51 * x / reynolds)
