@@ -45,7 +45,7 @@ Namespace Belderio.Radiant.GenericMaterials
         ''' A catalogue read from data of the LoopCADData form.
         ''' </summary>
         Public Sub New(ByVal data As XElement)
-            m_ProviderName = CStr(data.@name)
+            m_ProviderName = data.@name
             Load(data)
         End Sub
 
