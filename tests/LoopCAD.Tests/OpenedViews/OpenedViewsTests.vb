@@ -132,7 +132,7 @@ Namespace OpenedViews
                         Assert.Equal(before, App.AW.Settings.ActivationCode)
                         Assert.StartsWith("The activation was refused", form.Messages.Single())
 
-                        My.Application.Log.WriteEntry("issue 28 log line")
+                        My.Application.Log.WriteEntry("diagnostics test log line")
                         My.Application.Log.DefaultFileLogWriter.Flush()
                         form.ReportFile = file
                         form.DiagnosticsButton.RaiseClick()
