@@ -165,11 +165,6 @@ Partial Public MustInherit Class LoopCADAddOnBase
         Return SafeGetHeatlossMethod(document)
     End Function
 
-    ''' <summary>The heat loss method of document; as SafeGetHeatlossMethod.</summary>
-    Public Shared Function smethod_0(document As CADDocument) As IHeatlossMethod
-        Return SafeGetHeatlossMethod(document)
-    End Function
-
     ''' <summary>The heat loss method of document (for its settings tabs); as SafeGetHeatlossMethod.</summary>
     Public Shared Function GetInstance(document As CADDocument) As IHeatlossMethod
         Return SafeGetHeatlossMethod(document)

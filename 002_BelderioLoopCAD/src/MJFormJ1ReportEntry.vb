@@ -40,8 +40,8 @@ Public Class MJFormJ1ReportEntry
 						' The disclaimer is built in a fixed order: the document's text, then the
 						' add-on's report text, then the bundled resource text. Every part but the
 						' last ends with a blank line, and empty parts are skipped.
-						If LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
-							result.Disclaimer = LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer + ControlChars.CrLf + ControlChars.CrLf
+						If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
+							result.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer + ControlChars.CrLf + ControlChars.CrLf
 						End If
 						If LoopCADAddOnBase.Instance.ReportDisclaimer <> String.Empty Then
 							result.Disclaimer = result.Disclaimer + LoopCADAddOnBase.Instance.ReportDisclaimer + ControlChars.CrLf + ControlChars.CrLf
@@ -61,10 +61,10 @@ Public Class MJFormJ1ReportEntry
 
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
 						Dim jbuilding3 As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
-						buildingReport.JBuilding_0 = jbuilding3
+						buildingReport.Building = jbuilding3
 						buildingReport.Project = App.AW.CurrentDocument
-						If LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
-							buildingReport.Disclaimer = LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer + ControlChars.CrLf + ControlChars.CrLf
+						If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
+							buildingReport.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer + ControlChars.CrLf + ControlChars.CrLf
 						End If
 						If LoopCADAddOnBase.Instance.ReportDisclaimer <> String.Empty Then
 							buildingReport.Disclaimer = buildingReport.Disclaimer + LoopCADAddOnBase.Instance.ReportDisclaimer + ControlChars.CrLf + ControlChars.CrLf
@@ -91,10 +91,10 @@ Public Class MJFormJ1ReportEntry
 
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
 						Dim jbuilding As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
-						formJ1Report.JBuilding_0 = jbuilding
+						formJ1Report.Building = jbuilding
 						formJ1Report.Project = App.AW.CurrentDocument
-						If LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
-							formJ1Report.Disclaimer = LoopCADAddOnBase.smethod_0(App.AW.CurrentDocument).Disclaimer + ControlChars.CrLf + ControlChars.CrLf
+						If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
+							formJ1Report.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer + ControlChars.CrLf + ControlChars.CrLf
 						End If
 						If LoopCADAddOnBase.Instance.ReportDisclaimer <> String.Empty Then
 							formJ1Report.Disclaimer = formJ1Report.Disclaimer + LoopCADAddOnBase.Instance.ReportDisclaimer + ControlChars.CrLf + ControlChars.CrLf
