@@ -22,7 +22,7 @@ Public Class MJFormJ1Report
 
 #Region "Public Properties"
 
-    Public Property JBuilding_0 As HeatLoss.ManualJ.JBuilding
+    Public Property Building As HeatLoss.ManualJ.JBuilding
 
 #End Region 'Public Properties
 
@@ -118,7 +118,7 @@ Public Class MJFormJ1Report
 #Region "Private Methods"
 
     Private Sub Detail1_Format(sender As Object, e As EventArgs) Handles Detail1.Format
-        If JBuilding_0 IsNot Nothing Then
+        If Building IsNot Nothing Then
             Try
                 ' Breaks early once the detail starts within _pageMargin of the page bottom. For
                 ' example, a page height of 100 gives a break point of 92.
@@ -134,7 +134,7 @@ Public Class MJFormJ1Report
 
             ' The component subreport is only attached when a building is set. Otherwise it stays
             ' empty.
-            FormJ1SubReport.Report = New MJFormJRoomReport1(JBuilding_0)
+            FormJ1SubReport.Report = New MJFormJRoomReport1(Building)
         End If
     End Sub
 
@@ -145,9 +145,9 @@ Public Class MJFormJ1Report
         GroupHeader1.Visible = False
         ' The warnings footer and its subreport appear only when the building has at least one
         ' flag. Otherwise the height is set to zero as well as hidden, so no blank band is left.
-        If JBuilding_0 IsNot Nothing AndAlso JBuilding_0.Flags.Count > 0 Then
+        If Building IsNot Nothing AndAlso Building.Flags.Count > 0 Then
             GroupFooter1.Visible = True
-            WarningsSubReport.Report = New WarningsFooterPortrait(JBuilding_0)
+            WarningsSubReport.Report = New WarningsFooterPortrait(Building)
         Else
             GroupFooter1.Height = 0
             GroupFooter1.Visible = False

@@ -11,7 +11,7 @@ Partial Public Class MJSinglePageLoadSummaryReport
     Inherits Belderio.CAD.Application.MasterReportPortrait
 
     ''' <summary>
-    ''' This leaves the building unset, so assign JBuilding_0 before the report runs, because both
+    ''' This leaves the building unset, so assign Building before the report runs, because both
     ''' Format handlers read it.
     ''' </summary>
     Sub New()
@@ -31,7 +31,7 @@ Partial Public Class MJSinglePageLoadSummaryReport
     End Sub
 
     Private m_JBuilding As Belderio.HeatLoss.ManualJ.JBuilding
-    Public Property JBuilding_0() As Belderio.HeatLoss.ManualJ.JBuilding
+    Public Property Building() As Belderio.HeatLoss.ManualJ.JBuilding
         Get
             Return m_JBuilding
         End Get

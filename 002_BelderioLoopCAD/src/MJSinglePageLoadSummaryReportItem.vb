@@ -19,7 +19,7 @@ Public Class MJSinglePageLoadSummaryReportItem
                 If LoopCADAddOnBase.Instance.IsManualJ Then
                     ' Loads are recalculated each time the report is built.
                     Dim JBuilding As JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
-                    rpt.JBuilding_0 = JBuilding
+                    rpt.Building = JBuilding
                     rpt.Project = App.AW.CurrentDocument
                     If LoopCADAddOnBase.GetDocumentSettings(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
                         ' Disclaimers stack in a fixed order: project, user, commercial-mode note,

@@ -30,7 +30,7 @@ Public Class MJWorksheetReport
         Me.DataSource = _itemsAffected
     End Sub
 
-    Public Property JBuilding_0() As Belderio.HeatLoss.ManualJ.JBuilding
+    Public Property Building() As Belderio.HeatLoss.ManualJ.JBuilding
         Get
             Return _JBuilding
         End Get
@@ -64,7 +64,7 @@ Public Class MJWorksheetReport
     End Sub
 
     ''' <summary>
-    ''' JBuilding_0 must be set before the report runs; this handler reads it without a null check.
+    ''' Building must be set before the report runs; this handler reads it without a null check.
     ''' </summary>
     Private Sub GroupFooter1_Format(ByVal sender As Object, ByVal e As EventArgs) Handles GroupFooter1.Format
         'initialize group header
@@ -72,11 +72,11 @@ Public Class MJWorksheetReport
         GroupHeader1.Visible = False
 
         'insert the chart for loads over time if we have loads to chart
-        If JBuilding_0.ZoneLoad.Winter.TotalSensibleLoad > Units.UnitPower.Zero Or _
-            JBuilding_0.ZoneLoad.PeakCoolingSeasonLoad.TotalSensibleLoad > Units.UnitPower.Zero Or _
-            JBuilding_0.ZoneLoad.PeakCoolingSeasonLoad.TotalLatentLoad > Units.UnitPower.Zero Then
-            If JBuilding_0.AllRooms.CooledRooms.Count > 0 Then
-                Dim aedChart As New MJAEDChartReport(JBuilding_0.ZoneLoad)
+        If Building.ZoneLoad.Winter.TotalSensibleLoad > Units.UnitPower.Zero Or _
+            Building.ZoneLoad.PeakCoolingSeasonLoad.TotalSensibleLoad > Units.UnitPower.Zero Or _
+            Building.ZoneLoad.PeakCoolingSeasonLoad.TotalLatentLoad > Units.UnitPower.Zero Then
+            If Building.AllRooms.CooledRooms.Count > 0 Then
+                Dim aedChart As New MJAEDChartReport(Building.ZoneLoad)
                 aedChart.Size = New System.Drawing.Size(7, 4)
                 aedChart.ShowLegend = True
                 aedChart.ShowTitle = False

@@ -75,7 +75,7 @@ Public Class MJWorksheetReportItem
                 stringCollection.Add(Worksheets.GenerateHTML("<p>" & Worksheets.MJSummaryTable(MJWorksheetsbuilding.ZoneLoad(), MJBtu, MJArea) & "</p>"))
                 stringCollection.Add(Worksheets.GenerateHTML("<p>" & ConstructionLegendFunctions.ConstructionLegend(MJWorksheetsbuilding, MJUVALUE) & "</p>"))
                 MJReport = New MJWorksheetReport(stringCollection)
-                MJReport.JBuilding_0 = Me.Building
+                MJReport.Building = Me.Building
                 MJReport.Project = App.AW.CurrentDocument
                 ' The disclaimer is built in this order: document text, add-in report text,
                 ' commercial message, built-in resource. Empty parts are skipped, and each of the
