@@ -15,12 +15,8 @@ Partial Public Class HeatingSystemControl
     Inherits System.Windows.Forms.UserControl
 
 #Region " Variables "
-    Private caddocument_0 As CADDocument
-    Private applicationConfiguration_0 As ApplicationConfiguration
-    Private designDefaults_0 As CAD.Document.DesignDefaults
-    Private radiantDesignDefaults_0 As RadiantDesignDefaults
-    Private bool_0 As Boolean
-    Private string_0 As String
+    Private m_SimpleMode As Boolean
+    Private m_DisclaimerText As String
 
     Public Delegate Sub ApplyAllChangesEventHandler()
 
@@ -47,12 +43,12 @@ Partial Public Class HeatingSystemControl
 
     ''' <summary>
     ''' The location is chosen in this order: an equivalent of the current location (skipped when
-    ''' bool_0 is set), then the first "Chicago" match, then the method's first location. Lookup
+    ''' m_SimpleMode is set), then the first "Chicago" match, then the method's first location. Lookup
     ''' exceptions are swallowed so the next fallback still runs.
     ''' </summary>
     Private Sub SetAdditionalOptionDefaults(selectedLocation As IHeatlossMethod, ByRef designDefaults As CAD.Document.DesignDefaults)
         Dim newDesignLocation As HeatLoss.DesignLocation = Nothing
-        If Not bool_0 Then
+        If Not m_SimpleMode Then
             Try
                 newDesignLocation = selectedLocation.DesignLocations.FindEquivalentLocation(designDefaults.DesignLocation)
             Catch
@@ -90,7 +86,7 @@ Partial Public Class HeatingSystemControl
 
             ' OnPropertyChanged writes the enum key to ManualJ as soon as the selection changes,
             ' with no wait for validation.
-            .DataBindings.Add("SelectedValue", designDefaults_0.ManualJ, "CoolingSystemType", True, DataSourceUpdateMode.OnPropertyChanged)
+            .DataBindings.Add("SelectedValue", m_DesignDefaults.ManualJ, "CoolingSystemType", True, DataSourceUpdateMode.OnPropertyChanged)
 
         End With
     End Sub
@@ -112,21 +108,21 @@ Partial Public Class HeatingSystemControl
     ''' target method.
     ''' </summary>
     Private Sub HandleUpdateCalculationsPanel()
-        Me.UpdateCalculationsPanel.Visible = ConvertHeatLossMethod.ConverterAvailable(caddocument_0)
+        Me.UpdateCalculationsPanel.Visible = ConvertHeatLossMethod.ConverterAvailable(m_Document)
         If Me.UpdateCalculationsPanel.Visible Then
-            Dim methodID As String = ConvertHeatLossMethod.ConverterName(caddocument_0)
+            Dim methodID As String = ConvertHeatLossMethod.ConverterName(m_Document)
             If methodID = CSA2012Heatloss.MethodID Then
-                UpdateCalcsLabelX2.Text = "Your current project is using out dated load calculations.  You can update to the new " & ConvertHeatLossMethod.ConverterName(caddocument_0) & " now by clicking the 'Update' button."
+                UpdateCalcsLabelX2.Text = "Your current project is using out dated load calculations.  You can update to the new " & ConvertHeatLossMethod.ConverterName(m_Document) & " now by clicking the 'Update' button."
             ElseIf methodID = ASHRAEHeatloss.MethodID Then
                 ' For ASHRAE, foundation losses are mentioned only when the project uses the
                 ' commercial foundation model.
-                If caddocument_0.DesignSettings.FoundationLossModel = FoundationLossModel.Commercial Then
-                    UpdateCalcsLabelX2.Text = "Your current project is using out dated load calculations.  You can update to the new " & ConvertHeatLossMethod.ConverterName(caddocument_0) & " foundation losses and climate data now by clicking the 'Update' button."
+                If m_Document.DesignSettings.FoundationLossModel = FoundationLossModel.Commercial Then
+                    UpdateCalcsLabelX2.Text = "Your current project is using out dated load calculations.  You can update to the new " & ConvertHeatLossMethod.ConverterName(m_Document) & " foundation losses and climate data now by clicking the 'Update' button."
                 Else
-                    UpdateCalcsLabelX2.Text = "Your current project is using out dated climate data.  You can update to the new " & ConvertHeatLossMethod.ConverterName(caddocument_0) & " climate data now by clicking the 'Update' button."
+                    UpdateCalcsLabelX2.Text = "Your current project is using out dated climate data.  You can update to the new " & ConvertHeatLossMethod.ConverterName(m_Document) & " climate data now by clicking the 'Update' button."
                 End If
             ElseIf methodID = ManualJHeatloss.MethodID Then
-                UpdateCalcsLabelX2.Text = "Your current project is using out dated climate data.  You can update to the new " & ConvertHeatLossMethod.ConverterName(caddocument_0) & " climate data now by clicking the 'Update' button."
+                UpdateCalcsLabelX2.Text = "Your current project is using out dated climate data.  You can update to the new " & ConvertHeatLossMethod.ConverterName(m_Document) & " climate data now by clicking the 'Update' button."
             Else
                 UpdateCalcsLabelX2.Text = "Your current project is using out dated load calculations.  You can update to the latest method by clicking the 'Update' button."
             End If
@@ -150,7 +146,7 @@ Partial Public Class HeatingSystemControl
                 ' primary selection change.
                 .DataBindings.Clear()
                 .DisplayMember = "Name"
-                .DataBindings.Add("SelectedItem", Me.designDefaults_0, "SecondaryHeatingType", True, DataSourceUpdateMode.OnPropertyChanged)
+                .DataBindings.Add("SelectedItem", Me.m_DesignDefaults, "SecondaryHeatingType", True, DataSourceUpdateMode.OnPropertyChanged)
             End With
         Else
             With SecondaryHeatingTypeCombo
@@ -172,7 +168,7 @@ Partial Public Class HeatingSystemControl
     ''' The picture and the disclaimer link share this handler and show the same text.
     ''' </summary>
     Private Sub PictureBoxHeatlossMethod_Click(sender As Object, e As System.EventArgs) Handles PictureBoxHeatlossMethod.Click, DisclaimerLink.Click
-        MsgBox(string_0, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Disclaimer")
+        MsgBox(m_DisclaimerText, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Disclaimer")
     End Sub
 #End Region
 
@@ -207,18 +203,18 @@ Partial Public Class HeatingSystemControl
 
     Private Sub WinterHumidCheckBoxX_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles WinterHumidCheckBoxX.CheckedChanged
         Dim cbx As DevComponents.DotNetBar.Controls.CheckBoxX = CType(sender, DevComponents.DotNetBar.Controls.CheckBoxX)
-        Me.designDefaults_0.ManualJ.IncludeHumidification = cbx.Checked
+        Me.m_DesignDefaults.ManualJ.IncludeHumidification = cbx.Checked
     End Sub
 
     Private Sub BlowerLoadCheckBoxX_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles BlowerLoadCheckBoxX.CheckedChanged
         Dim cbx As DevComponents.DotNetBar.Controls.CheckBoxX = CType(sender, DevComponents.DotNetBar.Controls.CheckBoxX)
-        Me.designDefaults_0.ManualJ.IncludeBlowerLoad = cbx.Checked
+        Me.m_DesignDefaults.ManualJ.IncludeBlowerLoad = cbx.Checked
         BlowerLoadMeasureInputTextBox.Visible = cbx.Checked
     End Sub
 
     Private Sub AtmosphericCombustCheckBoxX_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles AtmosphericCombustCheckBoxX.CheckedChanged
         Dim cbx As DevComponents.DotNetBar.Controls.CheckBoxX = CType(sender, DevComponents.DotNetBar.Controls.CheckBoxX)
-        Me.designDefaults_0.ManualJ.AtmosphericCombustion = cbx.Checked
+        Me.m_DesignDefaults.ManualJ.AtmosphericCombustion = cbx.Checked
         AtmosphericCombustMeasureInputTextBox.Visible = cbx.Checked
         AtmosphericCombustLabelX.Visible = cbx.Checked
     End Sub
@@ -231,7 +227,7 @@ Partial Public Class HeatingSystemControl
         RaiseEvent ApplyAllChanges()
 
         Dim upgrade As New ConvertHeatLossMethodDialog
-        upgrade.ShowDialog(caddocument_0)
+        upgrade.ShowDialog(m_Document)
         ' Re-evaluated after the dialog, because the converter may no longer be available.
         HandleUpdateCalculationsPanel()
     End Sub
@@ -257,7 +253,7 @@ Partial Public Class HeatingSystemControl
     Private Sub SpecifyBlowerCFMCheckBoxX_CheckedChangedEx(sender As Object, e As DevComponents.DotNetBar.Controls.CheckBoxXChangeEventArgs) Handles SpecifyBlowerCFMCheckBoxX.CheckedChangedEx
         ' Unchecking is ignored. The sizing mode changes only when the other option is checked.
         If e.NewChecked.Checked Then
-            designDefaults_0.AirHandlerDefaultSettings.SizingMode = AirHandlerSizingMode.CFM
+            m_DesignDefaults.AirHandlerDefaultSettings.SizingMode = AirHandlerSizingMode.CFM
             UpdateHeatingCoolingControls()
 
         End If
@@ -265,7 +261,7 @@ Partial Public Class HeatingSystemControl
     End Sub
     Private Sub SpecifyEquipmentDeltaTCheckBoxX_CheckedChangedEx(sender As Object, e As DevComponents.DotNetBar.Controls.CheckBoxXChangeEventArgs) Handles SpecifyEquipmentDeltaTCheckBoxX.CheckedChangedEx
         If e.NewChecked.Checked Then
-            designDefaults_0.AirHandlerDefaultSettings.SizingMode = AirHandlerSizingMode.DeltaT
+            m_DesignDefaults.AirHandlerDefaultSettings.SizingMode = AirHandlerSizingMode.DeltaT
             UpdateHeatingCoolingControls()
         End If
 
@@ -273,12 +269,12 @@ Partial Public Class HeatingSystemControl
 
     Private Sub CalculateAirFlowCheckBoxX_CheckedChangedEx(sender As Object, e As DevComponents.DotNetBar.Controls.CheckBoxXChangeEventArgs) Handles CalculateAirFlowCheckBoxX.CheckedChangedEx
         ' Unlike the sizing options, both states are written through.
-        designDefaults_0.CSAAirFlowCalculationsEnabled = e.NewChecked.Checked
+        m_DesignDefaults.CSAAirFlowCalculationsEnabled = e.NewChecked.Checked
         UpdateHeatLossVentillation()
     End Sub
 
     Private Sub AutomaticCoolingDeltaTCheckBoxX_CheckedChangedEx(sender As Object, e As DevComponents.DotNetBar.Controls.CheckBoxXChangeEventArgs) Handles AutomaticCoolingDeltaTCheckBoxX.CheckedChangedEx
-        designDefaults_0.ManualJ.AutomaticCoolingDeltaTEnabled = e.NewChecked.Checked
+        m_DesignDefaults.ManualJ.AutomaticCoolingDeltaTEnabled = e.NewChecked.Checked
         UpdateHeatingCoolingControls()
     End Sub
 
@@ -292,14 +288,14 @@ Partial Public Class HeatingSystemControl
     ''' </summary>
     Private Sub RadiantSystemSettingsControl_SignalHeatingCoolingChanged(ByVal sender As Object, ByVal e As System.EventArgs, ByVal useRadiant As Boolean, ByVal includeCooling As Boolean) Handles RadiantSystemSettingsControl.SignalHeatingCoolingChanged
 
-        If includeCooling And Me.designDefaults_0.IncludeCoolingLoad Then
-            Me.designDefaults_0.HeatlossMethodID = Heatloss.Manual.Manual.MethodID
+        If includeCooling And Me.m_DesignDefaults.IncludeCoolingLoad Then
+            Me.m_DesignDefaults.HeatlossMethodID = Heatloss.Manual.Manual.MethodID
         End If
 
         If Not includeCooling And Not useRadiant Then
-            Me.designDefaults_0.HeatingType = HeatingType.Other
+            Me.m_DesignDefaults.HeatingType = HeatingType.Other
         ElseIf useRadiant Then
-            Me.designDefaults_0.HeatingType = HeatingType.Radiant
+            Me.m_DesignDefaults.HeatingType = HeatingType.Radiant
         End If
 
         Me.EnableManualInput(includeCooling, LoopCADAddOnBase.Instance.IsManualBacklossEnabled, False)
@@ -311,10 +307,10 @@ Partial Public Class HeatingSystemControl
     End Sub
 
     Private Sub HandleSensibleCoolingLoad(Optional ByVal visible As Boolean = True)
-        Dim currentMethod As IHeatlossMethod = LoopCADAddOnBase.SafeGetHeatlossMethod(designDefaults_0.HeatlossMethodID)
+        Dim currentMethod As IHeatlossMethod = LoopCADAddOnBase.SafeGetHeatlossMethod(m_DesignDefaults.HeatlossMethodID)
         ' Shown only for a manual method in commercial mode, with radiant cooling both available
         ' and enabled.
-        Dim visibleOK As Boolean = currentMethod.IsManual AndAlso designDefaults_0.IsCommercialMode AndAlso applicationConfiguration_0.IsRadiantCoolingAvailable AndAlso radiantDesignDefaults_0.IsCoolingEnabled
+        Dim visibleOK As Boolean = currentMethod.IsManual AndAlso m_DesignDefaults.IsCommercialMode AndAlso m_Configuration.IsRadiantCoolingAvailable AndAlso m_RadiantDesignDefaults.IsCoolingEnabled
         ' Passing False always hides the fields, whatever the conditions.
         If Not visible Then
             visibleOK = False
@@ -326,7 +322,7 @@ Partial Public Class HeatingSystemControl
 
     Private Function IsRadiantCoolingApplicable() As Boolean
         ' And, not AndAlso, so every operand is evaluated. Duct documents never qualify.
-        Return caddocument_0.DesignSettings.IsCommercialMode And applicationConfiguration_0.IsRadiantCoolingAvailable And Not (caddocument_0.DocumentType = DocumentType.Duct)
+        Return m_Document.DesignSettings.IsCommercialMode And m_Configuration.IsRadiantCoolingAvailable And Not (m_Document.DocumentType = DocumentType.Duct)
     End Function
 #End Region
 

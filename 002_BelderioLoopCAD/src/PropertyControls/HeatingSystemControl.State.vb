@@ -5,8 +5,8 @@ Imports Belderio.LoopCAD.Configuration
 Imports Belderio.Radiant
 
 ' The heating system page's state and steps as its parts name them. The parts of the page refer to
-' the same project, settings and flags under different names (m_Document, _Document, Document and
-' caddocument_0, ...): each name here reads the one value and writes every field that holds it, and
+' the same project, settings and flags under different names (m_Document, _Document and
+' Document, ...): each name here reads the one value and writes every field that holds it, and
 ' each step named by one part is the step another part implements.
 Namespace PropertyControls
 
@@ -24,7 +24,6 @@ Namespace PropertyControls
             End Get
             Set(value As CADDocument)
                 m_Document = value
-                caddocument_0 = value
             End Set
         End Property
 
@@ -44,7 +43,6 @@ Namespace PropertyControls
             End Get
             Set(value As ApplicationConfiguration)
                 m_Configuration = value
-                applicationConfiguration_0 = value
             End Set
         End Property
 
@@ -55,7 +53,6 @@ Namespace PropertyControls
             End Get
             Set(value As Global.Belderio.CAD.Document.DesignSettings)
                 m_DesignDefaults = value
-                designDefaults_0 = value
             End Set
         End Property
 
@@ -94,7 +91,6 @@ Namespace PropertyControls
             End Get
             Set(value As RadiantDesignDefaults)
                 m_RadiantDesignDefaults = value
-                radiantDesignDefaults_0 = value
             End Set
         End Property
 
@@ -114,10 +110,10 @@ Namespace PropertyControls
         ''' </summary>
         Private Property _SimpleMode As Boolean
             Get
-                Return bool_0
+                Return m_SimpleMode
             End Get
             Set(value As Boolean)
-                bool_0 = value
+                m_SimpleMode = value
             End Set
         End Property
 
@@ -149,10 +145,10 @@ Namespace PropertyControls
         ''' <summary>The disclaimer of the chosen method, shown when its logo is clicked.</summary>
         Private Property DisclaimerText As String
             Get
-                Return string_0
+                Return m_DisclaimerText
             End Get
             Set(value As String)
-                string_0 = value
+                m_DisclaimerText = value
             End Set
         End Property
 
