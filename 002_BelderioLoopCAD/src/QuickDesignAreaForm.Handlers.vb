@@ -9,11 +9,11 @@ Imports Belderio.UI
 Partial Public Class QuickDesignAreaForm
     Inherits System.Windows.Forms.Form
 
-    Private quickDesignArea_0 As Belderio.CAD.Document.QuickDesignArea
+    Private m_EditedArea As Belderio.CAD.Document.QuickDesignArea
     'Reference to the panel structure
-    Private radiantPanelStructure_0 As Belderio.Radiant.RadiantPanelStructure
-    Private measure_0 As Belderio.Units.Measure(Of Belderio.Units.UnitRValue)
-    Private measure_1 As Belderio.Units.Measure(Of Belderio.Units.UnitRValue)
+    Private m_EditedPanelStructure As Belderio.Radiant.RadiantPanelStructure
+    Private m_BasementWallInsulation As Belderio.Units.Measure(Of Belderio.Units.UnitRValue)
+    Private m_SlabInsulation As Belderio.Units.Measure(Of Belderio.Units.UnitRValue)
 
 #Region "Foundation and Exposed space settings"
 
@@ -22,7 +22,7 @@ Partial Public Class QuickDesignAreaForm
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub UpdateLinearInputTemplates_AutoCalculationOff()
-        Dim constructions As Belderio.CAD.Document.Building.ConstructionDefaults = Me.quickDesignArea_0.Constructions
+        Dim constructions As Belderio.CAD.Document.Building.ConstructionDefaults = Me.m_EditedArea.Constructions
 
         '-----------------------------
         'CSA Basement
@@ -51,10 +51,10 @@ Partial Public Class QuickDesignAreaForm
     Private Sub UpdateLinearInputTemplates_AutoCalculationOn()
         ' For structure types other than CSA basement or slab, the settings control is not
         ' initialized.
-        If Me.quickDesignArea_0.StructureType = FloorplanStructureType.CSABasement Then
-            CsABasementSettingsControl.Initialize(quickDesignArea_0.Constructions.CSABasementFoundation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero, App.AW.MeasureInputTemplates.ExposedLengthInputTemplate)
-        ElseIf Me.quickDesignArea_0.StructureType = FloorplanStructureType.CsaSlab Then
-            CsABasementSettingsControl.Initialize(quickDesignArea_0.Constructions.CSASlabFoundation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero, App.AW.MeasureInputTemplates.ExposedLengthInputTemplate)
+        If Me.m_EditedArea.StructureType = FloorplanStructureType.CSABasement Then
+            CsABasementSettingsControl.Initialize(m_EditedArea.Constructions.CSABasementFoundation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero, App.AW.MeasureInputTemplates.ExposedLengthInputTemplate)
+        ElseIf Me.m_EditedArea.StructureType = FloorplanStructureType.CsaSlab Then
+            CsABasementSettingsControl.Initialize(m_EditedArea.Constructions.CSASlabFoundation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero, App.AW.MeasureInputTemplates.ExposedLengthInputTemplate)
         End If
     End Sub
 
@@ -62,7 +62,7 @@ Partial Public Class QuickDesignAreaForm
     ''' Updates the visibility of the exposed wall insulation input box and label base on if the user wants wall insulation.
     ''' </summary>
     Private Sub UpdateWallInsulationInputVisiblity()
-        If Me.quickDesignArea_0.Constructions.CSABasement.HasWallInsulation Then
+        If Me.m_EditedArea.Constructions.CSABasement.HasWallInsulation Then
             BasementWallInsulationMeasureInputTextBox.Visible = True
             BasementWallInsulationLabelX.Visible = True
         Else
@@ -80,10 +80,10 @@ Partial Public Class QuickDesignAreaForm
     ''' <remarks></remarks>
     Public Property BasementWallInsulation As Belderio.Units.Measure(Of Belderio.Units.UnitRValue)
         Get
-            Return measure_0
+            Return m_BasementWallInsulation
         End Get
         Set(value As Belderio.Units.Measure(Of Belderio.Units.UnitRValue))
-            measure_0 = value
+            m_BasementWallInsulation = value
         End Set
     End Property
     ''' <summary>
@@ -92,10 +92,10 @@ Partial Public Class QuickDesignAreaForm
     ''' <remarks></remarks>
     Public Property SlabInsulation As Belderio.Units.Measure(Of Belderio.Units.UnitRValue)
         Get
-            Return measure_1
+            Return m_SlabInsulation
         End Get
         Set(value As Belderio.Units.Measure(Of Belderio.Units.UnitRValue))
-            measure_1 = value
+            m_SlabInsulation = value
         End Set
     End Property
 
@@ -113,53 +113,53 @@ Partial Public Class QuickDesignAreaForm
     Private Sub On_FoundationSettingsChanged(ByVal e As Belderio.Heatloss.UI.CSA2012.CSA2012FoundationSettingsControl.FoundationSettingsChnagedEventArgs) Handles CsABasementSettingsControl.FoundationSettingsChanged
         ' The changed settings go to whichever foundation matches the area's structure type; other
         ' types ignore the event.
-        If Me.quickDesignArea_0.StructureType = FloorplanStructureType.CSABasement Then
-            Me.quickDesignArea_0.Constructions.CSABasementFoundation = e.NewFoundationSettings
-        ElseIf Me.quickDesignArea_0.StructureType = FloorplanStructureType.CsaSlab Then
-            Me.quickDesignArea_0.Constructions.CSASlabFoundation = e.NewFoundationSettings
+        If Me.m_EditedArea.StructureType = FloorplanStructureType.CSABasement Then
+            Me.m_EditedArea.Constructions.CSABasementFoundation = e.NewFoundationSettings
+        ElseIf Me.m_EditedArea.StructureType = FloorplanStructureType.CsaSlab Then
+            Me.m_EditedArea.Constructions.CSASlabFoundation = e.NewFoundationSettings
         End If
     End Sub
 
     'Shows the reset link only while the settings have not been applied to all areas
     Private Sub On_IsResetLinkVisible(ByVal e As Belderio.Heatloss.UI.CSA2012.CSA2012FoundationSettingsControl.ResetLinkVisibleEventArgs) Handles CsABasementSettingsControl.IsResetLinkVisible
-        e.Visible = Not bool_0
+        e.Visible = Not m_IsApplied
     End Sub
 
     ''' <summary>
     ''' Makes the current foundation settings the document default and clears the custom settings of all areas with the same structure type.
     ''' </summary>
     Private Sub On_ResetSettingsLinkClicked(ByVal e As LinkLabelLinkClickedEventArgs) Handles CsABasementSettingsControl.ResetSettingsLinkClicked
-        Select Case Me.quickDesignArea_0.StructureType
+        Select Case Me.m_EditedArea.StructureType
             Case FloorplanStructureType.CSABasement
                 ' The document default gets a clone, so it does not share the instance that this
                 ' area and the matching areas drop in the lines below. The clone has to be taken
                 ' before the next line sets this area's copy to Nothing. Calling Clone on Nothing
                 ' would throw, so this branch needs the area to hold custom basement settings when
                 ' the link is clicked.
-                Me.quickDesignArea_0.Document.ConstructionDefaults.CSABasementFoundation = Me.quickDesignArea_0.Constructions.CSABasementFoundation.Clone()
-                Me.quickDesignArea_0.Constructions.CSABasementFoundation = Nothing
+                Me.m_EditedArea.Document.ConstructionDefaults.CSABasementFoundation = Me.m_EditedArea.Constructions.CSABasementFoundation.Clone()
+                Me.m_EditedArea.Constructions.CSABasementFoundation = Nothing
 
-                For Each floorplan As FloorplanDrawing In Me.quickDesignArea_0.Document.Floorplans
+                For Each floorplan As FloorplanDrawing In Me.m_EditedArea.Document.Floorplans
                     For Each area As QuickDesignArea In floorplan.QuickDesignAreas
                         ' The loop also reaches the current area, which was already cleared above;
                         ' clearing it twice does no harm.
-                        If area.StructureType = Me.quickDesignArea_0.StructureType Then area.Constructions.CSABasementFoundation = Nothing
+                        If area.StructureType = Me.m_EditedArea.StructureType Then area.Constructions.CSABasementFoundation = Nothing
                     Next
                 Next
             Case FloorplanStructureType.CsaSlab
                 ' As in the basement case, this clone must come before the area's slab settings
                 ' are cleared, and it needs those settings to be set.
-                Me.quickDesignArea_0.Document.ConstructionDefaults.CSASlabFoundation = Me.quickDesignArea_0.Constructions.CSASlabFoundation.Clone()
-                Me.quickDesignArea_0.Constructions.CSASlabFoundation = Nothing
+                Me.m_EditedArea.Document.ConstructionDefaults.CSASlabFoundation = Me.m_EditedArea.Constructions.CSASlabFoundation.Clone()
+                Me.m_EditedArea.Constructions.CSASlabFoundation = Nothing
 
-                For Each floorplan As FloorplanDrawing In Me.quickDesignArea_0.Document.Floorplans
+                For Each floorplan As FloorplanDrawing In Me.m_EditedArea.Document.Floorplans
                     For Each area As QuickDesignArea In floorplan.QuickDesignAreas
-                        If area.StructureType = Me.quickDesignArea_0.StructureType Then area.Constructions.CSASlabFoundation = Nothing
+                        If area.StructureType = Me.m_EditedArea.StructureType Then area.Constructions.CSASlabFoundation = Nothing
                     Next
                 Next
         End Select
 
-        bool_0 = True
+        m_IsApplied = True
     End Sub
 
 #End Region
@@ -189,21 +189,21 @@ Partial Public Class QuickDesignAreaForm
 
     Private Sub rbCSABasement_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim settingsdialog As New CSABasementSelectionDialog
-        Dim result As Windows.Forms.DialogResult = settingsdialog.ShowDialogSlabBelowGrade(Me, Me.quickDesignArea_0.Constructions.CSABasement.BasementTable, Me.quickDesignArea_0.Constructions.CSABasement.FloorInsulation, Me.quickDesignArea_0.Constructions.CSABasement.WallInsulation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero)
+        Dim result As Windows.Forms.DialogResult = settingsdialog.ShowDialogSlabBelowGrade(Me, Me.m_EditedArea.Constructions.CSABasement.BasementTable, Me.m_EditedArea.Constructions.CSABasement.FloorInsulation, Me.m_EditedArea.Constructions.CSABasement.WallInsulation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero)
 
         If result = Windows.Forms.DialogResult.OK Then
             ' Edits go into a clone, and the area's basement is replaced only after the dialog
             ' returns OK, so cancelling leaves the area unchanged.
-            Dim newbasement = DirectCast(Me.quickDesignArea_0.Constructions.CSABasement.Clone, Belderio.HeatLoss.CSA.CSABasement)
+            Dim newbasement = DirectCast(Me.m_EditedArea.Constructions.CSABasement.Clone, Belderio.HeatLoss.CSA.CSABasement)
 
             newbasement.BasementTable = settingsdialog.SelectedSlabBelowGradeTable
 
             newbasement.WallInsulation = settingsdialog.SelectedWallInsulation
-            ' The bound wall-insulation box reads measure_0 through BasementWallInsulation, so
+            ' The bound wall-insulation box reads m_BasementWallInsulation through BasementWallInsulation, so
             ' this field must be updated before the Rebind calls below.
-            measure_0 = settingsdialog.SelectedWallInsulation
+            m_BasementWallInsulation = settingsdialog.SelectedWallInsulation
 
-            Me.quickDesignArea_0.Constructions.CSABasement = newbasement
+            Me.m_EditedArea.Constructions.CSABasement = newbasement
 
             Me.BasementTypeTextBox.Text = newbasement.Description
             BasementFloorInsulationMeasureInputTextBox.Rebind()
@@ -217,15 +217,15 @@ Partial Public Class QuickDesignAreaForm
 
     Private Sub rbCSASlab_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim settingsdialog As New CSABasementSelectionDialog
-        Dim result As Windows.Forms.DialogResult = settingsdialog.ShowDialogSlabOnGrade(Me, Me.quickDesignArea_0.Constructions.CSASlab.SlabTable, Me.quickDesignArea_0.Constructions.CSASlab.Insulation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero)
+        Dim result As Windows.Forms.DialogResult = settingsdialog.ShowDialogSlabOnGrade(Me, Me.m_EditedArea.Constructions.CSASlab.SlabTable, Me.m_EditedArea.Constructions.CSASlab.Insulation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero)
 
         If result = Windows.Forms.DialogResult.OK Then
-            Dim s = DirectCast(Me.quickDesignArea_0.Constructions.CSASlab.Clone, Belderio.HeatLoss.CSA.CSASlab)
+            Dim s = DirectCast(Me.m_EditedArea.Constructions.CSASlab.Clone, Belderio.HeatLoss.CSA.CSASlab)
             s.SlabTable = settingsdialog.SelectedSlabOnGradeTable
             s.Insulation = settingsdialog.SelectedFloorInsulation
-            ' The Rebind below reads measure_1 through SlabInsulation, so it must be set first.
-            measure_1 = settingsdialog.SelectedFloorInsulation
-            Me.quickDesignArea_0.Constructions.CSASlab = s
+            ' The Rebind below reads m_SlabInsulation through SlabInsulation, so it must be set first.
+            m_SlabInsulation = settingsdialog.SelectedFloorInsulation
+            Me.m_EditedArea.Constructions.CSASlab = s
             Me.SlabTypeTextBox.Text = s.Description
             SLabInsualtionMeasureInputTextBox.Rebind()
         End If
@@ -236,12 +236,12 @@ Partial Public Class QuickDesignAreaForm
     Private Sub SpaceAboveCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' This is an exact text match against the combo item. It must stay in step with the same
         ' literal in UpdateCeilingAreaInputEnabled. A Nothing selection would throw here.
-        quickDesignArea_0.SpaceAboveHeated = (SpaceAboveCombo.SelectedItem.ToString = "Heated")
+        m_EditedArea.SpaceAboveHeated = (SpaceAboveCombo.SelectedItem.ToString = "Heated")
     End Sub
 
     Private Sub SpaceBelowCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The selected item object itself is stored, not its text.
-        quickDesignArea_0.ExposedSpaceBelow = SpaceBelowCombo.SelectedItem
+        m_EditedArea.ExposedSpaceBelow = SpaceBelowCombo.SelectedItem
     End Sub
 
     'The ceiling area can only be entered when the space above is not heated
@@ -270,7 +270,7 @@ Partial Public Class QuickDesignAreaForm
         If LoopCADAddOnBase.Instance.IsSpreadsheetHeatlossEnabled Then
             ' This runs only when spreadsheet heat loss is enabled. The document design is updated
             ' before the preview, so the preview shows the recalculated values.
-            quickDesignArea_0.IsManualHeatloss = False
+            m_EditedArea.IsManualHeatloss = False
 
             App.AW.UpdateDocumentDesign()
             Me.UpdatePreview()
@@ -289,7 +289,7 @@ Partial Public Class QuickDesignAreaForm
     Private Sub OnClick_ResetExposedCeilingAreaButton(sender As Object, e As EventArgs) Handles ExposedCeilingAreaResetButton.Click
         ' Setting this to Nothing removes the user's override. The button is then hidden and the
         ' preview is redrawn with the reset value.
-        Me.quickDesignArea_0.NetCeilingArea = Nothing
+        Me.m_EditedArea.NetCeilingArea = Nothing
         Me.CeilingAreaInputBox.Refresh()
 
         Me.ExposedCeilingAreaResetButton.Visible = False
@@ -302,7 +302,7 @@ Partial Public Class QuickDesignAreaForm
     ''' </summary>
     Private Sub UpdateResetButtonVisibility()
         ' The reset button is shown only while BaseCeilingAreaValue holds a value.
-        If Me.quickDesignArea_0.BaseCeilingAreaValue Is Nothing Then
+        If Me.m_EditedArea.BaseCeilingAreaValue Is Nothing Then
             Me.ExposedCeilingAreaResetButton.Visible = False
         Else
             Me.ExposedCeilingAreaResetButton.Visible = True
@@ -322,7 +322,7 @@ Partial Public Class QuickDesignAreaForm
     ''' This flag is shared by the reset link and the apply-to-all link. Once either handler sets it
     ''' to True, both links report themselves hidden the next time their visibility is checked.
     ''' </summary>
-    Private bool_0 As Boolean
+    Private m_IsApplied As Boolean
 
     Private Sub IgnoreEvent(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
@@ -337,21 +337,21 @@ Partial Public Class QuickDesignAreaForm
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub SuspendedPanelApplyAllLinkLabel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles SuspendedPanelApplyAllLinkLabel.LinkClicked
-        For Each floorplan As FloorplanDrawing In Me.quickDesignArea_0.Document.Floorplans
+        For Each floorplan As FloorplanDrawing In Me.m_EditedArea.Document.Floorplans
             For Each area As QuickDesignArea In floorplan.QuickDesignAreas
                 ' This skips the current area and any area whose panel has no primary insulation
                 ' layer. Only the Rv value is copied, so each area keeps its own layer object.
-                ' radiantPanelStructure_0 must already be set when the link is clicked.
-                If area.StructureType = Me.quickDesignArea_0.StructureType AndAlso Not area Is Me.quickDesignArea_0 AndAlso Not area.FloorHeatingPanel.RadiantPanel.PanelStructure.PrimaryInsulationLayer Is Nothing Then
-                    area.FloorHeatingPanel.RadiantPanel.PanelStructure.PrimaryInsulationLayer.Rv = Me.radiantPanelStructure_0.PrimaryInsulationLayer.Rv
+                ' m_EditedPanelStructure must already be set when the link is clicked.
+                If area.StructureType = Me.m_EditedArea.StructureType AndAlso Not area Is Me.m_EditedArea AndAlso Not area.FloorHeatingPanel.RadiantPanel.PanelStructure.PrimaryInsulationLayer Is Nothing Then
+                    area.FloorHeatingPanel.RadiantPanel.PanelStructure.PrimaryInsulationLayer.Rv = Me.m_EditedPanelStructure.PrimaryInsulationLayer.Rv
                 End If
             Next
         Next
 
         ' Setting the shared flag also hides the reset link the next time it checks its
         ' visibility.
-        bool_0 = True
-        SuspendedPanelApplyAllLinkLabel.Visible = Not bool_0
+        m_IsApplied = True
+        SuspendedPanelApplyAllLinkLabel.Visible = Not m_IsApplied
     End Sub
 
 #End Region

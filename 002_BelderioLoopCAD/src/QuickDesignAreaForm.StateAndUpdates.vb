@@ -6,16 +6,17 @@ Imports Belderio.Units
 Partial Public Class QuickDesignAreaForm
 
 #Region " Form state "
-    ' The form's parts name the same state differently (isApplied and bool_0, the insulation being
-    ' edited and measure_0 / measure_1); these properties keep one value behind both names.
+    ' The form's parts name the same state differently (isApplied and m_IsApplied, the insulation
+    ' being edited and m_BasementWallInsulation / m_SlabInsulation); these properties keep one
+    ' value behind both names.
 
     ''' <summary>True once the foundation or panel settings were applied to every matching area.</summary>
     Private Property isApplied As Boolean
         Get
-            Return bool_0
+            Return m_IsApplied
         End Get
         Set(value As Boolean)
-            bool_0 = value
+            m_IsApplied = value
         End Set
     End Property
 
@@ -46,8 +47,8 @@ Partial Public Class QuickDesignAreaForm
     ''' space above and below choices (each handler attached once).
     ''' </summary>
     Private Sub listenCSAUpdates()
-        quickDesignArea_0 = quickDesignArea
-        radiantPanelStructure_0 = radiantPanelStructure
+        m_EditedArea = quickDesignArea
+        m_EditedPanelStructure = radiantPanelStructure
         RemoveHandler SpaceAboveCombo.SelectedIndexChanged, AddressOf SpaceAboveCombo_SelectedIndexChanged
         RemoveHandler SpaceAboveCombo.SelectedIndexChanged, AddressOf UpdateCeilingAreaInputEnabled
         RemoveHandler SpaceBelowCombo.SelectedIndexChanged, AddressOf SpaceBelowCombo_SelectedIndexChanged
