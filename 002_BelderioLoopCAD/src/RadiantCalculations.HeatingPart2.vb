@@ -12,12 +12,12 @@ Partial Public Class RadiantCalculations
     ''' This is one of the two bounds for the clamp on required unit output in auto-supplemental
     ''' rooms.
     ''' </summary>
-    Private measure_0 As Measure(Of UnitPowerFlux)
+    Private m_MinimumUnitOutput As Measure(Of UnitPowerFlux)
 
     ''' <summary>
     ''' This is the other bound for that clamp.
     ''' </summary>
-    Private measure_1 As Measure(Of UnitPowerFlux)
+    Private m_MaximumUnitOutput As Measure(Of UnitPowerFlux)
 
 #End Region
 
@@ -60,9 +60,9 @@ Partial Public Class RadiantCalculations
                         Else
                             unitOutputRequired = UnitPowerFlux.Zero
                         End If
-                        ' The output is clamped to the range between measure_0 and measure_1
+                        ' The output is clamped to the range between m_MinimumUnitOutput and m_MaximumUnitOutput
                         ' before the surface temperature is derived from it.
-                        unitOutputRequired = Measure(Of UnitPowerFlux).Clamp(unitOutputRequired, measure_0, measure_1) ' This is needed as the outputwith require extermely low floor temp
+                        unitOutputRequired = Measure(Of UnitPowerFlux).Clamp(unitOutputRequired, m_MinimumUnitOutput, m_MaximumUnitOutput) ' This is needed as the outputwith require extermely low floor temp
                         tsRequired = CalculateRadiantPanelSurfaceTemperature(unitOutputRequired, rr.HeatingDesignTemperature)
                         rr.FloorRadiantPanel.Heating_RequiredSurfaceTemp = tsRequired
                         If tsRequired > rr.FloorRadiantPanel.Heating_TargetSurfaceTemp Then

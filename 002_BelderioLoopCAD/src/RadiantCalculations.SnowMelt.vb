@@ -279,33 +279,33 @@ Partial Public Class RadiantCalculations
     ''' </summary>
     Public Function FindControlIssues() As RoomCollection
         Dim List As New RoomCollection
-        Dim list2 As New RoomCollection
+        Dim tubedRooms As New RoomCollection
         Dim minTank As Measure(Of UnitPowerFlux) = Nothing
         'first take all floor panels of heated rooms
         For Each fp As FloorplanDrawing In Application.App.AW.CurrentDocument.Floorplans
             For Each room_loopVariable As Room In fp.Rooms()
                 Dim room As Room = room_loopVariable
                 If room.FloorRadiantPanel.RadiantTubingAreas.Count > 0 Then
-                    list2.Add(room)
+                    tubedRooms.Add(room)
                 End If
             Next
         Next
 
         For Each z As Zone In Application.App.AW.CurrentDocument.Zones
             minTank = Nothing
-            Dim list3 As New RoomCollection
-            list3.Clear()
-            For Each room_loopVariable As Room In list2
+            Dim zoneRooms As New RoomCollection
+            zoneRooms.Clear()
+            For Each room_loopVariable As Room In tubedRooms
                 Dim room As Room = room_loopVariable
                 ' Rooms are grouped by zone ID, and each room is checked against its own zone
                 ' only.
                 If room.Zone.ID = z.ID Then
-                    list3.Add(room)
+                    zoneRooms.Add(room)
                 End If
             Next
 
             'find the smallest differential and then show the rooms that are exceeding that differential by more than 1 
-            For Each room_loopVariable As Room In list3
+            For Each room_loopVariable As Room In zoneRooms
                 Dim room As Room = room_loopVariable
                 Dim unitLoad = room.FloorRadiantPanel.HeatingDifferential
                 ' Zero and negative differentials never set the minimum.
@@ -320,7 +320,7 @@ Partial Public Class RadiantCalculations
             ' A zone with no positive differential adds no rooms.
             If minTank IsNot Nothing AndAlso minTank > 0 * UnitPowerFlux.Btu_per_Hour_per_ft2 Then
                 'gather all rooms that have a load that exceeds the minimum by more than 1 btu/h/ft2
-                For Each room_loopVariable As Room In list3
+                For Each room_loopVariable As Room In zoneRooms
                     Dim room As Room = room_loopVariable
                     Dim unitLoad = room.FloorRadiantPanel.HeatingDifferential
                     If unitLoad - minTank > (1 * UnitPowerFlux.Btu_per_Hour_per_ft2) Then
@@ -336,31 +336,31 @@ Partial Public Class RadiantCalculations
     ''' </summary>
     Public Function FindControlIssues_Cooling() As RoomCollection
         Dim List As New RoomCollection
-        Dim list2 As New RoomCollection
+        Dim tubedRooms As New RoomCollection
         Dim minTank As Measure(Of UnitPowerFlux) = Nothing
         'first take all floor panels of heated rooms
         For Each fp As FloorplanDrawing In Application.App.AW.CurrentDocument.Floorplans
             For Each room_loopVariable As Room In fp.Rooms()
                 Dim room As Room = room_loopVariable
                 If room.FloorRadiantPanel.RadiantTubingAreas.Count > 0 Then
-                    list2.Add(room)
+                    tubedRooms.Add(room)
                 End If
             Next
         Next
 
         For Each z As Zone In Application.App.AW.CurrentDocument.Zones
             minTank = Nothing
-            Dim list3 As New RoomCollection
-            list3.Clear()
-            For Each room_loopVariable As Room In list2
+            Dim zoneRooms As New RoomCollection
+            zoneRooms.Clear()
+            For Each room_loopVariable As Room In tubedRooms
                 Dim room As Room = room_loopVariable
                 If room.Zone.ID = z.ID Then
-                    list3.Add(room)
+                    zoneRooms.Add(room)
                 End If
             Next
 
             'find the smallest differential and then show the rooms that are exceeding that differential by more than 1 
-            For Each room_loopVariable As Room In list3
+            For Each room_loopVariable As Room In zoneRooms
                 Dim room As Room = room_loopVariable
                 Dim unitLoad = room.FloorRadiantPanel.CoolingDifferential
                 If minTank IsNot Nothing Then
@@ -373,7 +373,7 @@ Partial Public Class RadiantCalculations
             Next
             If minTank IsNot Nothing AndAlso minTank > 0 * UnitPowerFlux.Btu_per_Hour_per_ft2 Then
                 'gather all rooms that have a load that exceeds the minimum by more than 1 btu/h/ft2
-                For Each room_loopVariable As Room In list3
+                For Each room_loopVariable As Room In zoneRooms
                     Dim room As Room = room_loopVariable
                     Dim unitLoad = room.FloorRadiantPanel.CoolingDifferential
                     If unitLoad - minTank > (1 * UnitPowerFlux.Btu_per_Hour_per_ft2) Then

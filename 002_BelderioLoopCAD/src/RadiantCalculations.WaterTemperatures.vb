@@ -142,9 +142,9 @@ Partial Public Class RadiantCalculations
 	''' <summary>
 	''' Posts the process materials project.
 	''' </summary>
-	''' <param name="materialsListProject_0">The materials list project 0.</param>
+	''' <param name="materialsProject">The materials list project.</param>
 	''' <param name="document">The document.</param>
-	Public Overridable Sub PostProcessMaterialsProject(ByVal materialsListProject_0 As Belderio.Radiant.GenericMaterials.MLFramework.MaterialsListProject, ByVal document As Belderio.CAD.Document.CADDocument)
+	Public Overridable Sub PostProcessMaterialsProject(ByVal materialsProject As Belderio.Radiant.GenericMaterials.MLFramework.MaterialsListProject, ByVal document As Belderio.CAD.Document.CADDocument)
 	End Sub
 
 	''' <summary>
