@@ -18,14 +18,14 @@ Inherits DataDynamics.ActiveReports.ActiveReport
   Private Sub Detail1_Format(sender As Object, e As EventArgs) Handles Detail1.Format
     Try
       ' Set when any row is added; decides whether the section is shown.
-      Dim flag1 As Boolean = False
+      Dim hasOtherLoads As Boolean = False
 
       Dim itemTable1 As ItemTableReport = New ItemTableReport(1.3F, 1.0F, 0.5F)
       With itemTable1
 
         ' The table is built only when either other load is above zero.
         If Me._building.HeatGain.OtherLoad > UnitPower.Zero Or Me._building.HeatLoss.OtherLoad > UnitPower.Zero Then
-          flag1 = True
+          hasOtherLoads = True
           .ReportItems.AddNew("<SPAN>", "<b>Heating</b>", "<b>Cooling</b>")
           ' Heating comes from HeatLoss and cooling from HeatGain, matching the header row.
           .ReportItems.AddNew("Other Loads:", App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueUnitsText(Me._building.HeatLoss.OtherLoad), App.AW.MeasureDisplayTemplates.HeatlossTemplate.ValueUnitsText(Me._building.HeatGain.OtherLoad))
@@ -35,7 +35,7 @@ Inherits DataDynamics.ActiveReports.ActiveReport
 
       End With
 
-      If flag1 Then
+      If hasOtherLoads Then
         Me.lblOtherLoadTitle.Visible = True
         Me.OtherLoadsSubReport.Height = 0.0!
         Me.OtherLoadsSubReport.Visible = True

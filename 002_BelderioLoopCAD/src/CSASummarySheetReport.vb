@@ -404,30 +404,30 @@ Partial Public Class CSASummarySheetReport
         Dim bldg As HeatLoss.CSA2012.CSABuilding = doc.Cached_CSABuilding
 
         Dim cnt As Integer = bldg.Rooms.CooledRooms.Windows.Count
-        Dim num As Integer = 0
-        Dim num2 As Integer = 0
-        Dim num3 As Integer = 0
+        Dim interiorBlindsCount As Integer = 0
+        Dim reflectiveBlindsCount As Integer = 0
+        Dim noShadingCount As Integer = 0
         Dim unitWindow As HeatLoss.CSA2012.Window
         For Each unitWindow In bldg.Rooms.CooledRooms.Windows
             Select Case unitWindow.InternalShading
                 Case GlazingInteriorShading.None
-                    num3 += 1
+                    noShadingCount += 1
                 Case GlazingInteriorShading.InteriorBlinds
-                    num += 1
+                    interiorBlindsCount += 1
                 Case GlazingInteriorShading.ReflectiveBlinds
-                    num2 += 1
+                    reflectiveBlindsCount += 1
             End Select
         Next unitWindow
         ' With no cooled-room windows, cnt and every counter are 0, so this first test matches and
         ' "Interior Blinds" is returned. A window whose shading is none of the three cases above
         ' adds to no counter, so one such window among several makes the result "Mixed".
-        If num = cnt Then
+        If interiorBlindsCount = cnt Then
             Return "Interior Blinds"
         End If
-        If num2 = cnt Then
+        If reflectiveBlindsCount = cnt Then
             Return "Reflective Blinds"
         End If
-        If num3 = cnt Then
+        If noShadingCount = cnt Then
             Return "None"
         End If
         Return "Mixed"
