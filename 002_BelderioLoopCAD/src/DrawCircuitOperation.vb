@@ -849,9 +849,9 @@ Friend Class DrawCircuitOperation
         If Me.m_DefinedPoints.Count > 0 And Me.m_circuitFill Is Nothing Then
             drawObjects.Add(Me.GetDragObjects(Me.m_DragEntities.LastVector.Point2, s))
             If Not My.Computer.Keyboard.ShiftKeyDown Then
-                Dim text1 As String = Me.GetVectorLengthText()
-                If text1 <> String.Empty Then
-                    drawObjects.Add(New DragText(text1, 12.0#, Me.m_DragEntities.LastVector.GetMidPoint()))
+                Dim lengthText As String = Me.GetVectorLengthText()
+                If lengthText <> String.Empty Then
+                    drawObjects.Add(New DragText(lengthText, 12.0#, Me.m_DragEntities.LastVector.GetMidPoint()))
                 End If
 
                 Try
@@ -995,26 +995,26 @@ Friend Class DrawCircuitOperation
     ''' <summary>
     ''' Paints in the operation
     ''' </summary>
-    ''' <param name="viewRenderer_0"></param>
-    Public Overrides Sub Paint(ByVal viewRenderer_0 As CAD.ViewRenderer)
+    ''' <param name="renderer"></param>
+    Public Overrides Sub Paint(ByVal renderer As CAD.ViewRenderer)
         Dim ptg As New PointCollection
         If Me.m_DefinedPoints.Count > 1 Then
             Dim v As VectorCollection = Me.m_DefinedPoints.SequentialVectorization
             ' Below-panel circuits draw dashed.
             If Me.DrawMode = CircuitDrawMode.BelowPanel Then
-                viewRenderer_0.SetPen(Me.m_rgbColour, 2, DashStyle.Dash)
+                renderer.SetPen(Me.m_rgbColour, 2, DashStyle.Dash)
             Else
-                viewRenderer_0.SetPen(Me.m_rgbColour, 2)
+                renderer.SetPen(Me.m_rgbColour, 2)
             End If
 
-            viewRenderer_0.DrawVectors(v)
+            renderer.DrawVectors(v)
         End If
         ' Debug overlay: with a debugger attached, holding Shift shows the apparent and secondary
         ' snap lines.
         If System.Diagnostics.Debugger.IsAttached And My.Computer.Keyboard.ShiftKeyDown Then
-            viewRenderer_0.SetPen(Color.Purple, 1)
-            viewRenderer_0.DrawVectors(Me.m_SnapData.ApparentVectors)
-            viewRenderer_0.DrawVectors(Me.m_SnapData.SecondaryVectors)
+            renderer.SetPen(Color.Purple, 1)
+            renderer.DrawVectors(Me.m_SnapData.ApparentVectors)
+            renderer.DrawVectors(Me.m_SnapData.SecondaryVectors)
         End If
     End Sub
 

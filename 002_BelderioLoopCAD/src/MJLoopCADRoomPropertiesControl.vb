@@ -415,10 +415,10 @@ Public Class MJLoopCADRoomPropertiesControl
 
 
                 Else
-                    Dim text1 As String = "One or more rooms do not have radiant heating.  To see the radiant properties tab please select rooms with radiant heating."
+                    Dim noPanelsText As String = "One or more rooms do not have radiant heating.  To see the radiant properties tab please select rooms with radiant heating."
                     Me.MjRadiantRoomsDlgControl1.FlowLayoutPanel2.Visible = False
                     MjRadiantRoomsDlgControl1.RadiantNotAvailableLabelX.Visible = False
-                    Me.MjRadiantRoomsDlgControl1.NoPanelsLabelX.Text = text1
+                    Me.MjRadiantRoomsDlgControl1.NoPanelsLabelX.Text = noPanelsText
                     MjRadiantRoomsDlgControl1.NoPanelsLabelX.Visible = True
                     Me.MjRadiantRoomsDlgControl1.NoPanelsLabelX.BringToFront()
                     Me.MjRadiantRoomsDlgControl1.NoPanelsLabelX.Location = New Point(15, 30)

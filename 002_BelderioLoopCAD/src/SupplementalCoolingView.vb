@@ -106,11 +106,11 @@ Public Class SupplementalCoolingView
                 ' its label point, including rooms without tubing areas.
                 Dim pt As PointG = listItem.Polygon.LabelPoint
 
-                Dim text1 As String = App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText((listItem.Cooling_Supplemental / listItem.InteriorArea))
+                Dim supplementalText As String = App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText((listItem.Cooling_Supplemental / listItem.InteriorArea))
 
                 renderlist.Add(New CADBrushStyle(Color.Black))
 
-                renderlist.Add(New CADText(pt.ToPointF, text1, 25, ContentAlignment.MiddleCenter, "ARIAL", FontStyle.Regular))
+                renderlist.Add(New CADText(pt.ToPointF, supplementalText, 25, ContentAlignment.MiddleCenter, "ARIAL", FontStyle.Regular))
             End If
         Next
 

@@ -128,11 +128,11 @@ Public Class UnderCooledRoomView
 
                 ' Each radiant-cooled room gets its panel output over the total area in large text
                 ' at its label point.
-                Dim text1 As String = App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText(listItem.FloorRadiantPanel.Cooling_ActualUnitOutputTotalArea)
+                Dim unitOutputText As String = App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText(listItem.FloorRadiantPanel.Cooling_ActualUnitOutputTotalArea)
 
                 renderlist.Add(New CADBrushStyle(Color.Black))
 
-                renderlist.Add(New CADText(pt.ToPointF, text1, 25, ContentAlignment.MiddleCenter, "ARIAL", FontStyle.Regular))
+                renderlist.Add(New CADText(pt.ToPointF, unitOutputText, 25, ContentAlignment.MiddleCenter, "ARIAL", FontStyle.Regular))
             End If
         Next
     End Sub
