@@ -241,26 +241,26 @@ Public Class AirDuctRiserEditor
         Return miCol
     End Function
 
-    Private Sub ChangeDuctSize(object_0 As Object)
+    Private Sub ChangeDuctSize(newSize As Object)
 
         App.AW.BeginTransaction("Change Duct Size")
 
-        If TypeOf object_0 Is Duct.DuctSize Then
+        If TypeOf newSize Is Duct.DuctSize Then
             m_origDuctRiser.OpenForWrite()
-            m_origDuctRiser.DuctSize_Up = CType(object_0, Duct.DuctSize)
+            m_origDuctRiser.DuctSize_Up = CType(newSize, Duct.DuctSize)
         End If
 
         App.AW.CommitTransaction()
 
     End Sub
 
-    Private Sub ChangeDuctSizeDown(object_0 As Object)
+    Private Sub ChangeDuctSizeDown(newSize As Object)
 
         App.AW.BeginTransaction("Change Duct Size")
 
-        If TypeOf object_0 Is Duct.DuctSize Then
+        If TypeOf newSize Is Duct.DuctSize Then
             m_origDuctRiser.OpenForWrite()
-            m_origDuctRiser.DuctSize_Down = CType(object_0, Duct.DuctSize)
+            m_origDuctRiser.DuctSize_Down = CType(newSize, Duct.DuctSize)
         End If
 
         App.AW.CommitTransaction()

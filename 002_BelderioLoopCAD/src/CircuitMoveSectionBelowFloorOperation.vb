@@ -154,16 +154,16 @@ Public Class CircuitMoveSectionBelowFloorOperation
 
 
     ''' <summary>
-    ''' Orients and truncates the circuit so that the start point is always pointG_0
+    ''' Orients and truncates the circuit so that it always starts at startPoint
     ''' </summary>
-    Private Function GetModifiedCircuitPolyline(pointG_0 As PointG, pointG_1 As PointG) As Polyline
+    Private Function GetModifiedCircuitPolyline(startPoint As PointG, endPoint As PointG) As Polyline
         Dim returnCircuit As Circuit = Nothing
 
         'Find the circuit that contains both points
-        If pointG_0.IsEqualTo(pointG_1, -1) Then Return Nothing
+        If startPoint.IsEqualTo(endPoint, -1) Then Return Nothing
 
-        Dim rCircuitsP0 As CircuitsCollection = m_Circuits.FindCircuitsAtPoint(pointG_0)
-        Dim rCircuitsP1 As CircuitsCollection = m_Circuits.FindCircuitsAtPoint(pointG_1)
+        Dim rCircuitsP0 As CircuitsCollection = m_Circuits.FindCircuitsAtPoint(startPoint)
+        Dim rCircuitsP1 As CircuitsCollection = m_Circuits.FindCircuitsAtPoint(endPoint)
         ' A circuit is chosen only when one pick hits exactly one circuit and the other pick's
         ' hits include that circuit. If both picks hit exactly one circuit, the second check
         ' wins. If both hit several circuits, Nothing is returned.
@@ -184,29 +184,29 @@ Public Class CircuitMoveSectionBelowFloorOperation
         End If
         If returnCircuit IsNot Nothing Then
             Dim rPline As Polyline = returnCircuit.Polyline.Clone
-            Dim ditP0 As Double = rPline.DistanceAlongLineToPoint(pointG_0)
-            Dim ditP1 As Double = rPline.DistanceAlongLineToPoint(pointG_1)
+            Dim ditP0 As Double = rPline.DistanceAlongLineToPoint(startPoint)
+            Dim ditP1 As Double = rPline.DistanceAlongLineToPoint(endPoint)
             ' The first two branches apply only when one pick is exactly at distance 0 and the
             ' other lies past half the length. Example: on a length of 100, picks at 0 and 70
             ' take the first branch; picks at 0 and 40 fall through to the general branches.
             If ditP0 = 0 And ditP1 > rPline.Length / 2 Then
                 rPline = rPline.Clone
                 rPline = rPline.ReversePoints
-                rPline.TruncateAtPoint(pointG_1)
+                rPline.TruncateAtPoint(endPoint)
             ElseIf ditP1 = 0 And ditP0 > rPline.Length / 2 Then
                 rPline = rPline.Clone
                 rPline = rPline.ReversePoints
-                rPline.TruncateAtPoint(pointG_0)
+                rPline.TruncateAtPoint(startPoint)
             ElseIf ditP0 > ditP1 Then
                 rPline = rPline.Clone
-                rPline.TruncateAtPoint(pointG_0)
+                rPline.TruncateAtPoint(startPoint)
                 rPline = rPline.ReversePoints
-                rPline.TruncateAtPoint(pointG_1)
+                rPline.TruncateAtPoint(endPoint)
             Else
                 rPline = rPline.Clone
-                rPline.TruncateAtPoint(pointG_1)
+                rPline.TruncateAtPoint(endPoint)
                 rPline = rPline.ReversePoints
-                rPline.TruncateAtPoint(pointG_0)
+                rPline.TruncateAtPoint(startPoint)
             End If
             ' Stored as a side effect; ApplyCircuitDepth and CircuitIsOffset act on whatever
             ' circuit was resolved last.

@@ -2,23 +2,23 @@ Imports Belderio.CAD.Application
 Imports Belderio.HeatLoss.ManualJ
 Public Class GControl1
 
-    Private jzoneLoad_0 As JZoneLoad
+    Private m_ZoneLoad As JZoneLoad
 
     ''' <summary>
     ''' Setting this does not redraw; call RefreshView afterward.
     ''' </summary>
     Public Property ZoneLoad As JZoneLoad
         Get
-            Return jzoneLoad_0
+            Return m_ZoneLoad
         End Get
         Set(value As JZoneLoad)
-            jzoneLoad_0 = value
+            m_ZoneLoad = value
         End Set
     End Property
 
     Public Sub RefreshView()
-        If jzoneLoad_0 IsNot Nothing Then
-            Dim aedolatorItem As JZoneLoadItem = jzoneLoad_0.PeakCoolingSeasonLoad
+        If m_ZoneLoad IsNot Nothing Then
+            Dim aedolatorItem As JZoneLoadItem = m_ZoneLoad.PeakCoolingSeasonLoad
             Dim loadPoints As New List(Of Double)
 
             MicroChart1.Visible = True
@@ -45,7 +45,7 @@ Public Class GControl1
             MicroChart1.LineChartStyle.ControlLine2EndValue = aedolatorItem.AED.ExcursionLimit.ConvertTo(Units.UnitPower.Btu_per_Hour)
 
             WebBrowser1.DocumentText =
-            Worksheets.Worksheets.GenerateHTML(Worksheets.Worksheets.MJSummaryTable(jzoneLoad_0, App.AW.MeasureDisplayTemplates.HeatlossTemplate, App.AW.MeasureDisplayTemplates.AreaTemplate))
+            Worksheets.Worksheets.GenerateHTML(Worksheets.Worksheets.MJSummaryTable(m_ZoneLoad, App.AW.MeasureDisplayTemplates.HeatlossTemplate, App.AW.MeasureDisplayTemplates.AreaTemplate))
         Else
             ' With no zone load the chart is hidden too.
             WebBrowser1.DocumentText = "Not Conditioned"

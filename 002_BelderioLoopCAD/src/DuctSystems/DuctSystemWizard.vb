@@ -33,10 +33,10 @@ Partial Friend Class DuctSystemWizard
     ''' </summary>
     Private _isLoading As Boolean = True
 
-    Public Sub New(ByVal documentFloorplanCollection_1 As DocumentFloorplanCollection, ByVal mjductSystemsCollection_1 As MJDuctSystemsCollection, ByVal mjductSystem_1 As MJDuctSystem)
-        _documentFloorplanCollection = documentFloorplanCollection_1
-        _mjductSystemsCollection = mjductSystemsCollection_1
-        _ductSystem = mjductSystem_1
+    Public Sub New(ByVal floorplans As DocumentFloorplanCollection, ByVal ductSystems As MJDuctSystemsCollection, ByVal ductSystem As MJDuctSystem)
+        _documentFloorplanCollection = floorplans
+        _mjductSystemsCollection = ductSystems
+        _ductSystem = ductSystem
         ' This call is required by the designer.
         InitializeComponent()
 
@@ -46,10 +46,10 @@ Partial Friend Class DuctSystemWizard
         ToolTipRiserDrops.SetToolTip(PictureBox4, EncapsulatedAtticTip)
     End Sub
 
-    Public Sub New(ByVal documentFloorplanCollection_1 As DocumentFloorplanCollection, ByVal mjductSystemsCollection_1 As MJDuctSystemsCollection)
+    Public Sub New(ByVal floorplans As DocumentFloorplanCollection, ByVal ductSystems As MJDuctSystemsCollection)
         ' This overload passes Nothing for the system, which makes Load take the branch without an
         ' existing system.
-        Me.New(documentFloorplanCollection_1, mjductSystemsCollection_1, Nothing)
+        Me.New(floorplans, ductSystems, Nothing)
     End Sub
 
     Private Sub DuctSystemWizard_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load

@@ -30,8 +30,8 @@ Namespace PropertyControls.BindingWrapperClasses
         ''' Both spacing flags start False. In this class only the constructor clears them, so once
         ''' set they stay set for the life of this view.
         ''' </summary>
-        Public Sub New(mjroomDlgPropertyValues_1 As MJRoomDlgPropertyValues)
-            _mjroomDlgPropertyValues = mjroomDlgPropertyValues_1
+        Public Sub New(propertyValues As MJRoomDlgPropertyValues)
+            _mjroomDlgPropertyValues = propertyValues
             QDSpacingChanged = False
             LayoutSpacingChanged = False
         End Sub
@@ -1146,9 +1146,9 @@ Namespace PropertyControls.BindingWrapperClasses
             Inherits EventArgs
             Public Property NewSpacing As Measure(Of UnitLength)
             Public Property NewSpacingTemplate As IMeasureInputTemplate
-            Public Sub New(ByVal spacing As Measure(Of UnitLength), ByVal imeasureInputTemplate_1 As IMeasureInputTemplate)
+            Public Sub New(ByVal spacing As Measure(Of UnitLength), ByVal spacingTemplate As IMeasureInputTemplate)
                 Me.NewSpacing = spacing
-                Me.NewSpacingTemplate = imeasureInputTemplate_1
+                Me.NewSpacingTemplate = spacingTemplate
             End Sub
 
         End Class

@@ -4,9 +4,9 @@ Namespace ManualD.Fittings.Defaults
 Public Class FlexDuctDefaultsControl
 
 
-    Private flexDuctSagCompressionSchemeList_0 As FlexDuctSagCompressionSchemeList = FlexDuctSagCompressionLists.GetFlexDuctUncompressedValues()
-    Private flexDuctSagCompressionSchemeList_1 As FlexDuctSagCompressionSchemeList = FlexDuctSagCompressionLists.GetFlexDuctCompressedValues()
-    Private flexDuctSettings_0 As FlexDuctSettings
+    Private uncompressedSchemes As FlexDuctSagCompressionSchemeList = FlexDuctSagCompressionLists.GetFlexDuctUncompressedValues()
+    Private compressedSchemes As FlexDuctSagCompressionSchemeList = FlexDuctSagCompressionLists.GetFlexDuctCompressedValues()
+    Private currentSettings As FlexDuctSettings
     Private isInitializing As Boolean
 
     Sub New()
@@ -21,12 +21,12 @@ Public Class FlexDuctDefaultsControl
     Sub Initialize(ByVal isolatedDefaults As FlexDuctSettings)
         ' Assigned first. Setting the check box below can raise CheckedChanged, whose handler
         ' is skipped while initializing so that the saved scheme is kept.
-        flexDuctSettings_0 = isolatedDefaults
+        currentSettings = isolatedDefaults
 
         ' Treated as compressed when the saved scheme is found in the compressed list.
         isInitializing = True
         Try
-            Me.IsCompressedCheckBoxX1.Checked = Me.flexDuctSagCompressionSchemeList_1.GetByEnum(isolatedDefaults.SagCompressionScheme) IsNot Nothing
+            Me.IsCompressedCheckBoxX1.Checked = Me.compressedSchemes.GetByEnum(isolatedDefaults.SagCompressionScheme) IsNot Nothing
         Finally
             isInitializing = False
         End Try
@@ -44,8 +44,8 @@ Public Class FlexDuctDefaultsControl
     End Sub
 
     Private Function GetCurrentSagCompressionDatasource() As Object
-        If IsCompressedCheckBoxX1.Checked Then Return flexDuctSagCompressionSchemeList_1
-        Return flexDuctSagCompressionSchemeList_0
+        If IsCompressedCheckBoxX1.Checked Then Return compressedSchemes
+        Return uncompressedSchemes
     End Function
 
 
@@ -53,7 +53,7 @@ Public Class FlexDuctDefaultsControl
         SagStyleComboBoxEx.DataSource = GetCurrentSagCompressionDatasource()
         ' Rebound after the data source changes so that SelectedValue follows the new list.
         SagStyleComboBoxEx.DataBindings.Clear()
-        SagStyleComboBoxEx.DataBindings.Add("SelectedValue", flexDuctSettings_0, "SagCompressionScheme")
+        SagStyleComboBoxEx.DataBindings.Add("SelectedValue", currentSettings, "SagCompressionScheme")
     End Sub
 
 
@@ -65,7 +65,7 @@ Public Class FlexDuctDefaultsControl
         ' The previous scheme may not exist in the swapped list, so the first entry is selected
         ' and written back. Each list needs at least one entry.
         Me.SagStyleComboBoxEx.SelectedIndex = 0
-        flexDuctSettings_0.SagCompressionScheme = Me.SagStyleComboBoxEx.SelectedValue
+        currentSettings.SagCompressionScheme = Me.SagStyleComboBoxEx.SelectedValue
 
     End Sub
 End Class
