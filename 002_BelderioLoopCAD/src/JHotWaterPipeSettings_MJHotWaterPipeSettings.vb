@@ -82,16 +82,16 @@ Public Class JHotWaterPipingCollection_MJHotWaterPipeSettingsView
         InnerJHotWaterPipingCollection = ExistingCollection
         ' The inner collection already holds these pipes, so the flag stops InsertItem from adding
         ' each one a second time while the view list is filled.
-        bool_0 = True
+        m_IsFilling = True
         For i As Integer = 0 To ExistingCollection.Count - 1
             Me.InsertItem(i, New JHotWaterPipe_MJHotWaterPipeSettingsView(InnerJHotWaterPipingCollection(i)))
         Next
-        bool_0 = False
+        m_IsFilling = False
     End Sub
 
 
 
-    Dim bool_0 As Boolean = False
+    Dim m_IsFilling As Boolean = False
     ''' <summary>
     ''' Both lists keep the same order, so an index here matches the same pipe in the inner
     ''' collection. The base call runs first, so a bad index throws before the inner collection
@@ -100,19 +100,19 @@ Public Class JHotWaterPipingCollection_MJHotWaterPipeSettingsView
     Protected Overrides Sub InsertItem(index As Integer, item As JHotWaterPipe_MJHotWaterPipeSettingsView)
         MyBase.InsertItem(index, item)
 
-        If Not bool_0 Then
+        If Not m_IsFilling Then
             InnerJHotWaterPipingCollection.Insert(index, item.InnerJHotWaterPipe)
         End If
     End Sub
     Protected Overrides Sub RemoveItem(index As Integer)
         MyBase.RemoveItem(index)
-        If Not bool_0 Then
+        If Not m_IsFilling Then
             InnerJHotWaterPipingCollection.RemoveAt(index)
         End If
     End Sub
     Protected Overrides Sub ClearItems()
         MyBase.ClearItems()
-        If Not bool_0 Then
+        If Not m_IsFilling Then
             InnerJHotWaterPipingCollection.Clear()
         End If
     End Sub
