@@ -15,7 +15,7 @@ Friend Class DrawJoistCircuitPairOperation
     Inherits DrawCircuitGroupOperation
 
     Public Sub New()
-        ' The base is built with 2. The snapping and start-joining steps below only run when int_0
+        ' The base is built with 2. The snapping and start-joining steps below only run when _count
         ' is 2.
         MyBase.New(2)
         m_SnapCircuits = New PointCollection
@@ -47,7 +47,7 @@ Friend Class DrawJoistCircuitPairOperation
     Protected Overrides Function GeneratePolylines(path As Polyline) As PolylineCollection
 
         Dim v As New PolylineCollection
-        ' The offsets are centred on the drawn path. With int_0 = 2 and SpacingEach = 6,
+        ' The offsets are centred on the drawn path. With _count = 2 and SpacingEach = 6,
         ' absoluteSpacing is 6 and the offsets are -3 and +3.
         Dim absoluteSpacing As Double = CDbl((_count - 1) * SpacingEach)
         For i As Integer = 0 To _count - 1

@@ -348,7 +348,7 @@ Friend Class MJRoomDlgViewGeneral
         Get
 
 
-            ' With manual load on, the stored value is shown; otherwise, when method_3 is False,
+            ' With manual load on, the stored value is shown; otherwise, when IsBacklossesVisible is False,
             ' the load is computed from all entities.
             If m_PropertyValues.GeneralTab.IsManualHeatingLoad.HasMultipleValues = False Then
 
@@ -604,13 +604,13 @@ Friend Class MJRoomDlgViewGeneral
     Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 
     Public Overrides Function HasChanged() As Boolean
-        ' method_0 feeds HasAnyChanged in the collection.
+        ' HasChanged feeds HasAnyChanged in the collection.
         Return m_PropertyValues.GeneralTab.HasChanged
     End Function
 
     Public Overrides Function IsHeatlossInvalidated() As Object
-        ' method_1 feeds the collection's heat loss check; IsGeneralTabInvalidated returns
-        ' method_5 instead.
+        ' IsHeatlossInvalidated feeds the collection's heat loss check; IsGeneralTabInvalidated returns
+        ' IsHeatingZoneDirty instead.
         Return m_PropertyValues.GeneralTab.IsHeatlossInvalidated()
     End Function
 
