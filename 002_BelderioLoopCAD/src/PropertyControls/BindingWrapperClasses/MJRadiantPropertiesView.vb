@@ -42,29 +42,29 @@ Namespace PropertyControls.BindingWrapperClasses
 
         Public Property QDSpacingChanged As Boolean
         Public Property LayoutSpacingChanged As Boolean
-        Public Sub EditPanelConstruction(iwin32Window_0 As IWin32Window)
+        Public Sub EditPanelConstruction(owner As IWin32Window)
             ' The panel dialog takes one floor structure type, so it is refused for a mixed
             ' selection.
             If Me._mjroomDlgPropertyValues.FloorTab.FloorplanStructureType.HasMultipleValues Then
                 MsgBox("This setting is not available when rooms with different construction settings are selected", MsgBoxStyle.OkOnly, "Panel Construction")
             Else
-                Dim panelConstructionDialogController1 As PanelConstructionDialogController = New PanelConstructionDialogController()
+                Dim dialogController As PanelConstructionDialogController = New PanelConstructionDialogController()
 
                 ' Rooms with different design spacings give the dialog no current spacing.
-                panelConstructionDialogController1.CurrentSpacing = If(Not Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.HasMultipleValues, Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.Value, Nothing)
+                dialogController.CurrentSpacing = If(Not Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.HasMultipleValues, Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.Value, Nothing)
                 ' Entities(0) supplies the document, so at least one room must be selected. The
                 ' dialog gets the single floor structure type, which the check above guarantees.
-                If panelConstructionDialogController1.ShowDialog(iwin32Window_0, Me._mjroomDlgPropertyValues.Entities.Item(0).Document, Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.Value, Me._mjroomDlgPropertyValues.FloorTab.FloorplanStructureType.Value, PanelConstructionDialog.PanelDialogCoolingMode.Standard) = System.Windows.Forms.DialogResult.OK Then
-                    Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.Value = panelConstructionDialogController1.SelectedPanelStructure
+                If dialogController.ShowDialog(owner, Me._mjroomDlgPropertyValues.Entities.Item(0).Document, Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.Value, Me._mjroomDlgPropertyValues.FloorTab.FloorplanStructureType.Value, PanelConstructionDialog.PanelDialogCoolingMode.Standard) = System.Windows.Forms.DialogResult.OK Then
+                    Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.Value = dialogController.SelectedPanelStructure
                     ' The non-short-circuit And evaluates every operand. The spacing is checked
                     ' only when one structure was picked and all rooms share a non-Nothing design
                     ' spacing.
-                    If panelConstructionDialogController1.SelectedPanelStructure IsNot Nothing And Not Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.HasMultipleValues And Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.Value IsNot Nothing Then
-                        Dim attachmentMethod As AttachmentMethod = LoopCAD.LoopCADAddOnBase.RadiantProvider.SafeGetAttachmentMethod(panelConstructionDialogController1.SelectedPanelStructure.AttachmentMethod)
+                    If dialogController.SelectedPanelStructure IsNot Nothing And Not Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.HasMultipleValues And Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.Value IsNot Nothing Then
+                        Dim attachmentMethod As AttachmentMethod = LoopCAD.LoopCADAddOnBase.RadiantProvider.SafeGetAttachmentMethod(dialogController.SelectedPanelStructure.AttachmentMethod)
                         ' A spacing the new attachment method does not accept is replaced by the
                         ' chosen structure's DefaultSpacing before listeners are told.
                         If Not attachmentMethod.IsSpacingValid(Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.Value) Then
-                            Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.Value = panelConstructionDialogController1.SelectedPanelStructure.DefaultSpacing
+                            Me._mjroomDlgPropertyValues.RadiantTab.DesignSpacing.Value = dialogController.SelectedPanelStructure.DefaultSpacing
                         End If
                         Dim imeasureInputTemplate As IMeasureInputTemplate
                         ' The template follows the current document's design units.
@@ -1047,7 +1047,7 @@ Namespace PropertyControls.BindingWrapperClasses
             End Get
         End Property
 
-        Public Sub EditCircuitLayout(iwin32Window_0 As IWin32Window)
+        Public Sub EditCircuitLayout(owner As IWin32Window)
             Dim circuitLayoutSettingsDialog As CircuitLayoutSettingsDialog = New CircuitLayoutSettingsDialog()
             ' The guard is IsCircuitSettingsVisible, so HeatCAD and quick-design documents are
             ' also blocked, with this same message.
@@ -1056,7 +1056,7 @@ Namespace PropertyControls.BindingWrapperClasses
             Else
                 Dim room As Room = CType(Me._mjroomDlgPropertyValues.Entities(0), Room)
 
-                If circuitLayoutSettingsDialog.ShowDialog(iwin32Window_0, room.LayoutSettings, room) = Windows.Forms.DialogResult.OK Then
+                If circuitLayoutSettingsDialog.ShowDialog(owner, room.LayoutSettings, room) = Windows.Forms.DialogResult.OK Then
                     Dim deletedCircuits As CircuitsCollection
 
                     ' Rooms with a circuit entry get their circuits rebuilt. Others only receive
