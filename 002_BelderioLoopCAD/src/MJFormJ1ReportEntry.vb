@@ -33,9 +33,9 @@ Public Class MJFormJ1ReportEntry
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
                         ' The load is recalculated from the current document each time this
                         ' property is read.
-                        Dim jbuilding2 As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
-						result = New FormJ1RoomsReport(jbuilding2.AllRooms)
-						result.Building = jbuilding2
+                        Dim jbuilding As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
+						result = New FormJ1RoomsReport(jbuilding.AllRooms)
+						result.Building = jbuilding
 						result.Project = App.AW.CurrentDocument
 						' The disclaimer is built in a fixed order: the document's text, then the
 						' add-on's report text, then the bundled resource text. Every part but the
@@ -60,8 +60,8 @@ Public Class MJFormJ1ReportEntry
 					Dim buildingReport As New MJFormJ1Report()
 
 					If App.ApplicationWorkspace.CurrentDocument IsNot Nothing AndAlso LoopCADAddOnBase.Instance.IsManualJ Then
-						Dim jbuilding3 As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
-						buildingReport.Building = jbuilding3
+						Dim jbuilding As HeatLoss.ManualJ.JBuilding = ManualJLoadCalculation.CalculateLoad(App.AW.CurrentDocument)
+						buildingReport.Building = jbuilding
 						buildingReport.Project = App.AW.CurrentDocument
 						If LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer <> String.Empty Then
 							buildingReport.Disclaimer = LoopCADAddOnBase.SafeGetHeatlossMethod(App.AW.CurrentDocument).Disclaimer + ControlChars.CrLf + ControlChars.CrLf
