@@ -283,8 +283,7 @@ Partial Public Class RadiantCalculations
         Dim minTank As Measure(Of UnitPowerFlux) = Nothing
         'first take all floor panels of heated rooms
         For Each fp As FloorplanDrawing In Application.App.AW.CurrentDocument.Floorplans
-            For Each room_loopVariable As Room In fp.Rooms()
-                Dim room As Room = room_loopVariable
+            For Each room As Room In fp.Rooms()
                 If room.FloorRadiantPanel.RadiantTubingAreas.Count > 0 Then
                     tubedRooms.Add(room)
                 End If
@@ -295,8 +294,7 @@ Partial Public Class RadiantCalculations
             minTank = Nothing
             Dim zoneRooms As New RoomCollection
             zoneRooms.Clear()
-            For Each room_loopVariable As Room In tubedRooms
-                Dim room As Room = room_loopVariable
+            For Each room As Room In tubedRooms
                 ' Rooms are grouped by zone ID, and each room is checked against its own zone
                 ' only.
                 If room.Zone.ID = z.ID Then
@@ -305,8 +303,7 @@ Partial Public Class RadiantCalculations
             Next
 
             'find the smallest differential and then show the rooms that are exceeding that differential by more than 1 
-            For Each room_loopVariable As Room In zoneRooms
-                Dim room As Room = room_loopVariable
+            For Each room As Room In zoneRooms
                 Dim unitLoad = room.FloorRadiantPanel.HeatingDifferential
                 ' Zero and negative differentials never set the minimum.
                 If minTank IsNot Nothing Then
@@ -320,8 +317,7 @@ Partial Public Class RadiantCalculations
             ' A zone with no positive differential adds no rooms.
             If minTank IsNot Nothing AndAlso minTank > 0 * UnitPowerFlux.Btu_per_Hour_per_ft2 Then
                 'gather all rooms that have a load that exceeds the minimum by more than 1 btu/h/ft2
-                For Each room_loopVariable As Room In zoneRooms
-                    Dim room As Room = room_loopVariable
+                For Each room As Room In zoneRooms
                     Dim unitLoad = room.FloorRadiantPanel.HeatingDifferential
                     If unitLoad - minTank > (1 * UnitPowerFlux.Btu_per_Hour_per_ft2) Then
                         List.Add(room)
@@ -340,8 +336,7 @@ Partial Public Class RadiantCalculations
         Dim minTank As Measure(Of UnitPowerFlux) = Nothing
         'first take all floor panels of heated rooms
         For Each fp As FloorplanDrawing In Application.App.AW.CurrentDocument.Floorplans
-            For Each room_loopVariable As Room In fp.Rooms()
-                Dim room As Room = room_loopVariable
+            For Each room As Room In fp.Rooms()
                 If room.FloorRadiantPanel.RadiantTubingAreas.Count > 0 Then
                     tubedRooms.Add(room)
                 End If
@@ -352,16 +347,14 @@ Partial Public Class RadiantCalculations
             minTank = Nothing
             Dim zoneRooms As New RoomCollection
             zoneRooms.Clear()
-            For Each room_loopVariable As Room In tubedRooms
-                Dim room As Room = room_loopVariable
+            For Each room As Room In tubedRooms
                 If room.Zone.ID = z.ID Then
                     zoneRooms.Add(room)
                 End If
             Next
 
             'find the smallest differential and then show the rooms that are exceeding that differential by more than 1 
-            For Each room_loopVariable As Room In zoneRooms
-                Dim room As Room = room_loopVariable
+            For Each room As Room In zoneRooms
                 Dim unitLoad = room.FloorRadiantPanel.CoolingDifferential
                 If minTank IsNot Nothing Then
                     If unitLoad > 0 * UnitPowerFlux.Btu_per_Hour_per_ft2 AndAlso unitLoad < minTank Then
@@ -373,8 +366,7 @@ Partial Public Class RadiantCalculations
             Next
             If minTank IsNot Nothing AndAlso minTank > 0 * UnitPowerFlux.Btu_per_Hour_per_ft2 Then
                 'gather all rooms that have a load that exceeds the minimum by more than 1 btu/h/ft2
-                For Each room_loopVariable As Room In zoneRooms
-                    Dim room As Room = room_loopVariable
+                For Each room As Room In zoneRooms
                     Dim unitLoad = room.FloorRadiantPanel.CoolingDifferential
                     If unitLoad - minTank > (1 * UnitPowerFlux.Btu_per_Hour_per_ft2) Then
                         List.Add(room)
