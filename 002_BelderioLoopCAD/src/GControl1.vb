@@ -1,6 +1,6 @@
 Imports Belderio.CAD.Application
 Imports Belderio.HeatLoss.ManualJ
-Public Class GControl1
+Public Class MJZoneSummaryControl
 
     Private m_ZoneLoad As JZoneLoad
 
