@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class GControl2
+Partial Class MJDuctloadSettings
     Inherits System.Windows.Forms.UserControl
 
     'UserControl overrides dispose to clean up the component list.

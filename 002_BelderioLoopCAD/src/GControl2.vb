@@ -2,7 +2,7 @@ Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
 Imports Belderio.LoopCAD.DuctSystems
 
-Public Class GControl2
+Public Class MJDuctloadSettings
     Implements CAD.Application.ISettingsTab
 
     Private Enum DuctSystemOperation

@@ -131,7 +131,7 @@ Partial Public MustInherit Class LoopCADAddOnBase
         settingsStep.AddSettingTab(Function() New SnowMeltSettingsControl)
         settingsStep.AddSettingTab(Function() New FloorplansControl)
         settingsStep.AddSettingTab(Function() New ManualDFittingSettingsControl)
-        settingsStep.AddSettingTab(Function() New GControl2)
+        settingsStep.AddSettingTab(Function() New MJDuctloadSettings)
         settingsStep.AddSettingTab(Function() New UnitOptionsControl)
         settingsStep.AddSettingTab(Function() New OtherOptionsControl)
     End Sub

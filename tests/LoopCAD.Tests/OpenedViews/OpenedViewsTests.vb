@@ -71,7 +71,7 @@ Namespace OpenedViews
                 Sub(form, addOn)
                     Assert.True(form.NewDocument())
                     Dim settings = Assert.IsType(Of SettingsStep)(form.CurrentView)
-                    Dim tab = Assert.Single(settings.Tabs.OfType(Of GControl2)())
+                    Dim tab = Assert.Single(settings.Tabs.OfType(Of MJDuctloadSettings)())
                     Dim add = tab.AddDuctSystemButton2
                     WhenShown(Of DuctSystemWizard)(
                         Sub() GetType(Button).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(add, {EventArgs.Empty}),
