@@ -48,58 +48,58 @@ Public Class ConstructionRenderer
         If Not m_textures.Contains(textureName) Then
             Select Case textureName.ToUpper
                 Case "PLYWOOD"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.plywood, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.plywood, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "BRICK"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.brick, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.brick, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "PAVERS"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.pavers, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.pavers, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "ROCK"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.rock, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.rock, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "SAND"
                     ' Sand reuses the rock image at a finer scale.
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.rock, 0.02)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.rock, 0.02)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "CONCRETE"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.concrete2, 1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.concrete2, 1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "WOOD"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.wood, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.wood, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "OSB"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.OSB, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.OSB, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "HARDWOOD"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.hardwood, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.hardwood, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "CARPET"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.carpet, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.carpet, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "ASPHALT"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.asphalt, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.asphalt, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "INSULATION"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.insulation2, 0.3)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.insulation2, 0.3)
+                    m_textures.Add(texture)
+                    Return texture
                 Case "FOIL"
-                    Dim text As New Entities3D.Texture(textureName, My.Resources.Textures.FoilTexture, 0.1)
-                    m_textures.Add(text)
-                    Return text
+                    Dim texture As New Entities3D.Texture(textureName, My.Resources.Textures.FoilTexture, 0.1)
+                    m_textures.Add(texture)
+                    Return texture
             End Select
             Return Nothing
         Else
