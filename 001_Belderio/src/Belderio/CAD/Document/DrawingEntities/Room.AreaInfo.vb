@@ -5,7 +5,7 @@ Namespace Belderio.CAD.Document.DrawingEntities
 
     Partial Public Class Room
 
-#Region "Quick design panel (grids)"
+#Region "Quick design panel"
         Private ReadOnly Property QuickDesignPanelName As String Implements IQuickDrawingDesignPanelInfo.Name
             Get
                 Return Name
