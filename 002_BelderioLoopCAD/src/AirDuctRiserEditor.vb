@@ -305,8 +305,7 @@ Public Class AirDuctRiserEditor
 
         ' The snap result is returned and m_duct keeps the unsnapped point. Translate later sets
         ' the final point.
-        Dim result = Snap.SnapCalculator.SnapPoint(Me.m_snapData, m_duct.Point)
-        Return result
+        Return Snap.SnapCalculator.SnapPoint(Me.m_snapData, m_duct.Point)
     End Function
 
     Public Overrides Sub Render(renderer As ViewRenderer)

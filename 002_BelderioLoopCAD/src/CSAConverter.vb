@@ -55,8 +55,7 @@ Public Class CSAConverter
         ' Each step in the Exposure value is 45 degrees. For example, a reference of 1 and a
         ' current value of 3 give (3 - 1) * 360 / 8 = 90. A negative difference gives a negative
         ' rotation, and the result is not wrapped into 0 to 360.
-        Dim rotation As Double = (currentIndex - refIndex) * 360 / 8
-        Return rotation
+        Return (currentIndex - refIndex) * 360 / 8
     End Function
 
     Public Shared Function AssertBuildingLoad(build As CSABuilding) As Boolean

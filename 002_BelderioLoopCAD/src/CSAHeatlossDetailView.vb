@@ -96,8 +96,7 @@ Public Class CSAHeatlossDetailView
         Using ms As New MemoryStream
             image.Save(ms, ImageFormat.Jpeg)
             Dim bytes = ms.ToArray()
-            Dim theReturning = Convert.ToBase64String(bytes)
-            Return theReturning
+            Return Convert.ToBase64String(bytes)
         End Using
     End Function
 

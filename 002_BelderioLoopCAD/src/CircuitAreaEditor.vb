@@ -240,8 +240,7 @@ Public Class CircuitAreaEditor
 
     Public Overrides ReadOnly Property GripPoints As EditorThingCollection
         Get
-            Dim grips = MyBase.GripPoints
-            Return grips
+            Return MyBase.GripPoints
         End Get
     End Property
 

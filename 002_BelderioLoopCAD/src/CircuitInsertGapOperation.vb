@@ -131,8 +131,7 @@ Public Class CircuitInsertGapOperation
     Protected Overridable ReadOnly Property SpacingWorld() As Double
         Get
             ' Converts the document's draw spacing into floorplan world units.
-            Dim SpacingOut As Double = App.AW.CurrentDocument.CurrentFloorplan.ConvertToWorld(App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing)
-            Return SpacingOut
+            Return App.AW.CurrentDocument.CurrentFloorplan.ConvertToWorld(App.AW.CurrentDocument.RadiantDesignDefaults.DrawCircuitSpacing)
         End Get
     End Property
 

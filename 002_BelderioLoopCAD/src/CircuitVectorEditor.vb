@@ -214,8 +214,7 @@ Public Class CircuitVectorEditor
 
     Protected Function GetAllSelectedCircuitVectors() As CircuitVectorCollection
         Dim result = App.AW.CurrentDocument.SelectedObjects.FilterByType(GetType(CAD.Document.CircuitVector))
-        Dim returnCollection = New CAD.Document.CircuitVectorCollection(result)
-        Return returnCollection
+        Return New CAD.Document.CircuitVectorCollection(result)
     End Function
 
     Public Overrides Sub Delete()

@@ -300,8 +300,7 @@ Public Class ConvertHeatLossMethod
         'caddocument should be set to whatever document we are currently converting
         'Needs to display CSA location converts to the correct table locations
         caddocument.DesignSettings.DesignLocation = CSA2012.CSA2012Converter.LocationSettings(caddocument.DesignSettings.DesignLocation)
-        Dim designLocationHTML As String = MatchedLocationHTML(designLocation, caddocument.DesignSettings.DesignLocation, True)
-        Return designLocationHTML
+        Return MatchedLocationHTML(designLocation, caddocument.DesignSettings.DesignLocation, True)
     End Function
 
     Private Function ConvertCSAWindows() As String
@@ -398,8 +397,7 @@ Public Class ConvertHeatLossMethod
 
     Private Function Convert_ManualJDesignLocationAndHeader(designLocation As DesignLocation) As String
         caddocument.DesignSettings.DesignLocation = ManualJ.ManualJConverter.LocationSettings(caddocument.DesignSettings.DesignLocation)
-        Dim designLocationHTML As String = MatchedLocationHTML(designLocation, caddocument.DesignSettings.DesignLocation, True)
-        Return designLocationHTML
+        Return MatchedLocationHTML(designLocation, caddocument.DesignSettings.DesignLocation, True)
     End Function
 
     Private Function MatchedLocationHTML(oldLocation As DesignLocation, newLocation As DesignLocation, showCooling As Boolean) As String

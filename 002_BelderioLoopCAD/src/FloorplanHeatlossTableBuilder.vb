@@ -147,7 +147,6 @@ Public Class FloorplanHeatlossTableBuilder
     ''' Every field here has an empty category, so no marker is ever added.
     ''' </summary>
     Protected Overrides Function GetDisplayNameSuffixForCategory(category As String) As String
-        Dim suffix As String = String.Empty
-        Return suffix
+        Return String.Empty
     End Function
 End Class

@@ -30,8 +30,7 @@ Public Class ManualJLoadCalculation
     Private Shared Function ConvertExposureToDegrees(ByVal exposure1 As Fenestration.Exposure, ByVal exposure2 As Fenestration.Exposure) As Double
         Dim fromIndex As Integer = CInt(exposure1)
         Dim toIndex As Integer = CInt(exposure2)
-        Dim degrees As Double = (toIndex - fromIndex) * 360 / 8
-        Return degrees
+        Return (toIndex - fromIndex) * 360 / 8
     End Function
 
 

@@ -137,16 +137,14 @@ Public Class InfiltrationManualJFreshAirController
 	Private Function ConvertFromAchToCfm(ByVal airChanges As Measure(Of UnitRate)) As Measure(Of UnitVolumetricFlowRate)
 		'===== ===== Get total ventilation
 		Dim totalVolume = _project.CalculateVolumeAboveGrade()
-		Dim cfm = totalVolume * airChanges
-		Return cfm
+		Return totalVolume * airChanges
 	End Function
 	Private Function ConvertFromCfmToAch(ByVal cfm As Measure(Of UnitVolumetricFlowRate)) As Measure(Of UnitRate)
 		'===== ===== Get total ventilation
 		Dim totalVolume = _project.CalculateVolumeAboveGrade()
 		' A zero above-grade volume gives zero air changes instead of a division by zero.
 		If totalVolume <> (0 * UnitVolume.Feet3) Then
-			Dim airchanges = cfm / totalVolume
-			Return airchanges
+			Return cfm / totalVolume
 		End If
 		Return (0 * UnitRate.PerHour)
 	End Function

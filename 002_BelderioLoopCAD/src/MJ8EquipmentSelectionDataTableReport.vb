@@ -18,8 +18,7 @@ Partial Public Class MJ8EquipmentSelectionDataTableReport
 
     Public Shared Function GenerateHTML(ByVal building As JBuilding) As String
         Dim builder = MJEquipmentSelectionData.BuildText(building, building.ZoneLoad.PeakCoolingSeason)
-        Dim s As String = Worksheets.GenerateHTML(builder)
-        Return s
+        Return Worksheets.GenerateHTML(builder)
     End Function
 
     ''' <summary>

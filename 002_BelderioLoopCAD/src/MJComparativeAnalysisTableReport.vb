@@ -18,8 +18,7 @@ Partial Public Class MJComparativeAnalysisTableReport
 
     Public Shared Function GenerateHTML(ByVal building As JBuilding, rooms As JRoomCollection) As String
         Dim builder = MJComparativeAnalysis.BuildText(building, rooms, building.ZoneLoad.PeakCoolingSeason)
-        Dim s As String = Worksheets.GenerateHTML(builder)
-        Return s
+        Return Worksheets.GenerateHTML(builder)
     End Function
 
     Private Sub Detail1_Format(sender As Object, e As EventArgs) Handles Detail1.Format

@@ -202,8 +202,7 @@ Public Class PanelCalculationReportItem
             'make height 2/3 of width
             Dim imageHeight As Integer = CInt(width * 2 / 3)
             ' With the 300 passed in by GenerateReport, this renders a 300 by 200 image.
-            Dim img As Image = EyeshotBitmapRenderer3D.RenderToImage(constructedObject, imageWidth, imageHeight, String.Empty)
-            Return img
+            Return EyeshotBitmapRenderer3D.RenderToImage(constructedObject, imageWidth, imageHeight, String.Empty)
         Catch
             Return Nothing
         End Try

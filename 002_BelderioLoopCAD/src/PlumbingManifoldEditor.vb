@@ -209,8 +209,7 @@ Public Class PlumbingManifoldEditor
         mPlumbingManifoldEditor.Point.Translate(deltaX, deltaY, deltaZ)
         mPlumbingManifoldEditor.Rotation = mAngle
         ' Every connector point is tested, so any connector can snap to a pipe end.
-        Dim SnapResult As SnapResult = SnapCalculator.SnapMultiplePoints(mSnapData, mPlumbingManifoldEditor.Connectors.AllPoints)
-        Return SnapResult
+        Return SnapCalculator.SnapMultiplePoints(mSnapData, mPlumbingManifoldEditor.Connectors.AllPoints)
     End Function
 
     Public Overrides Sub Render(ByVal renderer As Belderio.CAD.ViewRenderer)

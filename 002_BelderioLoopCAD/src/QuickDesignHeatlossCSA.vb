@@ -50,8 +50,7 @@ Public Class QuickDesignHeatlossCSA
         Dim settings = caddocument.InfiltrationSettings.CSA
         Dim area = caddocument.CalculateConditionedSpace
         Dim deltaT = caddocument.DesignSettings.RoomTempAboveGrade - caddocument.DesignSettings.DesignLocation.OutdoorHeatingDesignTemp
-        Dim total = CSAInfiltration.InfiltrationLoss(area, settings.BuildingCategory, settings.ExposureCategory, settings.StoreyCategory, settings.BuildingType, deltaT)
-        Return total
+        Return CSAInfiltration.InfiltrationLoss(area, settings.BuildingCategory, settings.ExposureCategory, settings.StoreyCategory, settings.BuildingType, deltaT)
     End Function
     ''' <summary>
     ''' Only a conditioned basement or heated space counts as room temperature. Every other

@@ -31,8 +31,7 @@ Public Class SearchProjectsDialog
     Private Function GetHTGFiles(ByVal directory As String) As FileInfo()
         Dim di As New DirectoryInfo(directory)
         Dim allFiles = di.GetFiles("*.htg", System.IO.SearchOption.AllDirectories)
-        Dim fileList = allFiles.Where(Function(x) x.Length > 1024 * 1024 * 2).ToArray
-        Return fileList
+        Return allFiles.Where(Function(x) x.Length > 1024 * 1024 * 2).ToArray
     End Function
 
     ''' <summary>

@@ -23,8 +23,7 @@ Public Class SetAllPipeToAutoSizeCommand
         Get
             ' Reads the family name, so the tube family passed to the constructor must not be
             ' Nothing.
-            Dim txt As String = "Auto Size - " & _tubeFamily.Name
-            Return txt
+            Return "Auto Size - " & _tubeFamily.Name
         End Get
     End Property
 

@@ -537,8 +537,7 @@ End Sub
         Get
             If _sModel.Floorplan IsNot Nothing Then
                 Dim ttID As String = _sModel.FloorHeatingPanel.TubeTypeID
-                Dim foundType As TubeType = RadiantProvider.SafeGetTubeType(ttID)
-                Return foundType
+                Return RadiantProvider.SafeGetTubeType(ttID)
             Else
                 Return Nothing
             End If

@@ -687,8 +687,7 @@ Public Class ConstructionCodeItemCollection
             Get
                 If TypeOf m_construction Is BuildingConstruction Then
                     Dim buildingConstruction = DirectCast(m_construction, BuildingConstruction)
-                    Dim rvtext As String = LoopCADAddOnBase.MeasureInputTemplates.InsulationInputTemplate.ValueText(buildingConstruction.Rv)
-                    Return rvtext
+                    Return LoopCADAddOnBase.MeasureInputTemplates.InsulationInputTemplate.ValueText(buildingConstruction.Rv)
                 ElseIf TypeOf m_construction Is BasementConstructionAdapter Then
                     Dim basement As BasementConstructionAdapter = DirectCast(m_construction, BasementConstructionAdapter)
                     Return LoopCADAddOnBase.MeasureInputTemplates.InsulationInputTemplate.ValueText(basement.FloorInsulationRv) &

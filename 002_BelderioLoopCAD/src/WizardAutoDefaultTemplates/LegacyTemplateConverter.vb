@@ -163,8 +163,7 @@ Namespace WizardAutoDefaultTemplates
         End Sub
 
         Private Shared Function GetAddonName() As String
-            Dim addonName = "HeatCAD"
-            Return addonName
+            Return "HeatCAD"
         End Function
     End Class
     ''' <summary>
