@@ -29,7 +29,7 @@ Public Class ActualSurfaceTempView
                 ' The value is (90 − T°F) × 10. For example, 90 °F gives 0, 80 °F gives 100 and 70
                 ' °F gives 200. Anything above 90 °F is negative and is clamped to 0 on the next
                 ' line.
-                Dim value = 0 + (90.0 - CDbl(ActualSurfaceTemp.ConvertTo(Belderio.Units.UnitTemperature.Fahernheit))) * 10
+                Dim value = 0 + (90.0 - ActualSurfaceTemp.ConvertTo(Belderio.Units.UnitTemperature.Fahernheit)) * 10
                 Dim r As Integer = Math.Min(255, Math.Max(0, value))
                 ' A room with no circuit segments is drawn white, whatever its temperature.
                 If currentRoom.RadiantPanel.CircuitSegments.Count > 0 Then
@@ -45,19 +45,19 @@ Public Class ActualSurfaceTempView
 
                 ' The label is rebuilt from scratch on every render, so earlier appends do not
                 ' pile up.
-                CType(currentRoom, Room).Label.Text = currentRoom.Name & vbCrLf & _
-                                    "Unit Load: " & LoopCADAddOnBase.MeasureInputTemplates.UnitLoadTemplate.ValueUnitsText(CType(currentRoom, Room).HeatingUnitLoad) + vbCrLf & _
+                currentRoom.Label.Text = currentRoom.Name & vbCrLf & _
+                                    "Unit Load: " & LoopCADAddOnBase.MeasureInputTemplates.UnitLoadTemplate.ValueUnitsText(currentRoom.HeatingUnitLoad) + vbCrLf & _
                                     "Req Surface Temp: " & LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate.ValueUnitsText(currentRoom.FloorRadiantPanel.Heating_RequiredSurfaceTemp) + vbCrLf
 
 
                 ' This line reads the actual temperature directly, without the fallback used for
                 ' the colour.
-                If currentRoom.RadiantPanel.CircuitSegments.Count > 0 Then CType(currentRoom, Room).Label.Text += "Act Surface Temp: " & LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate.ValueUnitsText(currentRoom.FloorRadiantPanel.Heating_ActualSurfaceTemp)
+                If currentRoom.RadiantPanel.CircuitSegments.Count > 0 Then currentRoom.Label.Text += "Act Surface Temp: " & LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate.ValueUnitsText(currentRoom.FloorRadiantPanel.Heating_ActualSurfaceTemp)
 
 
                 ' Supplemental heat is shown per unit of interior area.
-                If CType(currentRoom, Room).SupplementalHeat > Units.UnitPower.Zero Then
-                    CType(currentRoom, Room).Label.Text += vbCrLf + "Supplemental: " & LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(CType(currentRoom, Room).SupplementalHeat / CType(currentRoom, Room).InteriorArea)
+                If currentRoom.SupplementalHeat > Units.UnitPower.Zero Then
+                    currentRoom.Label.Text += vbCrLf + "Supplemental: " & LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(currentRoom.SupplementalHeat / currentRoom.InteriorArea)
                 End If
 
 

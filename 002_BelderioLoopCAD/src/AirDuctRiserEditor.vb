@@ -33,7 +33,7 @@ Public Class AirDuctRiserEditor
 
         ' Every riser on this floor, the edited one included, gives its XY directions as snap
         ' vectors and is kept for the duplicate check in IsEditValid.
-        For Each dR As DuctRiser In CType(App.AW.CurrentDocument.CurrentFloorplan, FloorplanDrawing).Entities.EntitiesByType(GetType(DuctRiser))
+        For Each dR As DuctRiser In App.AW.CurrentDocument.CurrentFloorplan.Entities.EntitiesByType(GetType(DuctRiser))
             m_snapData.ApparentVectors.Add(dR.Point.GetXYUnitVectorsAtPoint)
             Me._EntityCollection.Add(dR)
         Next
@@ -73,7 +73,7 @@ Public Class AirDuctRiserEditor
 
         Dim lst As New EntityCollection
         ' A riser not yet in a drawing has no floor plan, so the current floor plan is used.
-        Dim floor = CType(m_origDuctRiser.Floorplan, FloorplanDrawing)
+        Dim floor = m_origDuctRiser.Floorplan
         If floor Is Nothing Then floor = App.AW.CurrentDocument.CurrentFloorplan
         Dim entco As New EntityCollection
         ' With no floor below, an empty collection is returned, never Nothing.
@@ -89,7 +89,7 @@ Public Class AirDuctRiserEditor
     Private Function DefAboveFloorCollection() As EntityCollection
 
         Dim lst As New EntityCollection
-        Dim floor = CType(m_origDuctRiser.Floorplan, FloorplanDrawing)
+        Dim floor = m_origDuctRiser.Floorplan
         If floor Is Nothing Then floor = App.AW.CurrentDocument.CurrentFloorplan
         Dim entco As New EntityCollection
         If floor.FloorplanAbove IsNot Nothing Then

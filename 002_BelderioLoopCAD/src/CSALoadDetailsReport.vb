@@ -377,7 +377,7 @@ Public Class CSALoadDetailsReport
         GroupHeader1.Visible = False
 
         Dim flagFooter As Boolean = False
-        If CBool(Me.Project.DesignSettings.DesignLocation.IsCustomLocation) Then
+        If Me.Project.DesignSettings.DesignLocation.IsCustomLocation Then
             flagFooter = True
             Me.DesignLocationSubReport.Report = New DesignLocationSubReport(Me.Project.DesignSettings.DesignLocation, {150.0F, 150.0F}, 8.0F)
         Else

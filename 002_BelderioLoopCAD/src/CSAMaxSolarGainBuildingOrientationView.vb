@@ -78,13 +78,13 @@ Public Class CSAMaxSolarGainBuildingOrientationView
         t.Cell(0, 1).Text = "North Direction"
         Dim maxload As Measure(Of UnitPower) = UnitPower.Zero
         Dim maxRow As Integer
-        Dim homeIcon As EntityList2D = CType(Shapes2D.RoundedSquare, EntityList2D).Transform(3, 0, New PointF)
+        Dim homeIcon As EntityList2D = Shapes2D.RoundedSquare.Transform(3, 0, New PointF)
         For r As Integer = 1 To 8
             ' Each row turns the arrow 45 degrees less than the row before. With
             ' NorthAngleDegrees 0, rows 1, 2 and 3 get 90, 45 and 0 degrees.
             Dim arrowAngle As Angle = (App.AW.CurrentDocument.DesignSettings.NorthAngleDegrees + 90 - (r - 1) * 45) * Angle.OneDegree
             Dim symbol As EntityList2D = New EntityList2D
-            Dim arrow As EntityList2D = CType(Shapes2D.FilledArrow, EntityList2D).Transform(1, 0)
+            Dim arrow As EntityList2D = Shapes2D.FilledArrow.Transform(1, 0)
             arrow = arrow.Transform(1, arrowAngle.AsRadians, New PointF)
             symbol.AddRange(homeIcon)
             symbol.AddRange(arrow)

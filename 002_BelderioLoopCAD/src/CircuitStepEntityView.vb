@@ -20,14 +20,13 @@ Public Class CircuitStepEntityView
     End Sub
 
     ''' <summary>
-    ''' The base call runs first. Every branch below then casts the label to LeaderEntity, so the
-    ''' labels are expected to be leaders.
+    ''' The base call runs first.
     ''' </summary>
     Public Overrides Sub SetEntityLabelText(ByVal entity As CADEntity, ByVal context As EntityRenderingContext)
 
         MyBase.SetEntityLabelText(entity, context)
-        ' Entities without a label are left alone, which keeps the casts below from running on
-        ' Nothing.
+        ' Entities without a label are left alone, which keeps the label writes below from running
+        ' on Nothing.
         If entity.Label Is Nothing Then Exit Sub
 
         Dim returnToCaller As Boolean = True
@@ -82,7 +81,7 @@ Public Class CircuitStepEntityView
                 Case LabelDetail.Basic
                     txt = currentroom.Name
             End Select
-            CType(currentroom.Label, LeaderEntity).Text = txt
+            currentroom.Label.Text = txt
         ElseIf returnToCaller = (TypeOf entity Is Circuit) Then
             Dim circuit As Circuit = CType(entity, Circuit)
             Dim sb As New System.Text.StringBuilder
@@ -96,7 +95,7 @@ Public Class CircuitStepEntityView
                     Else
                         SpacingString = MeasureInputTemplates.CircuitLengthTemplate.ValueUnitsText(circuit.Length)
                     End If
-                    CType(circuit.Label, LeaderEntity).Text = SpacingString
+                    circuit.Label.Text = SpacingString
 
                     Exit Sub
 
@@ -155,9 +154,9 @@ Public Class CircuitStepEntityView
                     End If
                 End If
             End If
-            CType(circuit.Label, LeaderEntity).Text = sb.ToString
+            circuit.Label.Text = sb.ToString
             ' Clearing the table leaves the text as the only label content.
-            CType(circuit.Label, LeaderEntity).Table = Nothing
+            circuit.Label.Table = Nothing
         ElseIf TypeOf entity Is Manifold Then
             Dim manifold As Manifold = CType(entity, Manifold)
             If Not manifold.Document.DesignSettings.DrawingOnly Then
@@ -179,20 +178,20 @@ Public Class CircuitStepEntityView
                         End If
 
                         If manifold.FlowRate IsNot Nothing Then
-                            CType(manifold.Label, LeaderEntity).Text = manifold.Name & vbCrLf &
+                            manifold.Label.Text = manifold.Name & vbCrLf &
                                      "(" & supplytmps & ", " & MeasureInputTemplates.CircuitFlowTemplate.ValueUnitsText(manifold.FlowRate) & ")"
                         Else
-                            CType(manifold.Label, LeaderEntity).Text = manifold.Name & vbCrLf &
+                            manifold.Label.Text = manifold.Name & vbCrLf &
                                      "(" & supplytmps & ")"
                         End If
                     Else
-                        CType(manifold.Label, LeaderEntity).Text = manifold.Name
+                        manifold.Label.Text = manifold.Name
                     End If
                 Else
-                    CType(manifold.Label, LeaderEntity).Text = manifold.Name
+                    manifold.Label.Text = manifold.Name
                 End If
             Else
-                CType(manifold.Label, LeaderEntity).Text = manifold.Name
+                manifold.Label.Text = manifold.Name
             End If
         ElseIf TypeOf entity Is SnowMeltArea Then
             Dim currentroom As SnowMeltArea = CType(entity, SnowMeltArea)
@@ -223,7 +222,7 @@ Public Class CircuitStepEntityView
                 txt = "Not Heated"
             End If
 
-            CType(currentroom.Label, LeaderEntity).Text = txt
+            currentroom.Label.Text = txt
         ElseIf TypeOf entity Is HydronicSource Then
             Dim src As HydronicSource = CType(entity, HydronicSource)
             Dim txt As String = src.Name
@@ -231,7 +230,7 @@ Public Class CircuitStepEntityView
                 txt = txt & vbCrLf
                 txt = txt & "Flow: " & MeasureInputTemplates.CircuitFlowTemplate.ValueUnitsText(src.TotalFlow)
             End If
-            CType(src.Label, LeaderEntity).Text = txt
+            src.Label.Text = txt
         End If
     End Sub
 

@@ -232,10 +232,10 @@ Public Class CoilViewTest
         If TypeOf entity Is Circuit Then
             ' Circuit labels are always blanked. Other labelled entities are blanked too, and
             ' only rooms keep their text.
-            CType(entity.Label, LeaderEntity).Text = String.Empty
+            entity.Label.Text = String.Empty
         ElseIf Not TypeOf entity Is Room Then
             If Not entity.Label Is Nothing Then
-                CType(entity.Label, LeaderEntity).Text = String.Empty
+                entity.Label.Text = String.Empty
             End If
 
         End If

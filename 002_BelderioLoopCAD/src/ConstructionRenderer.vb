@@ -408,14 +408,14 @@ Public Class ConstructionRenderer
         htpLength = Math.Min(htpLength, dBuildLength)
 
 
-        Dim lp1 = CType(point3D.Transform(Entities3D.MatrixTransform.TranslationMatrix(-1 - blockWidth, 0, 0.5)), Entities3D.Point3D)
+        Dim lp1 = point3D.Transform(Entities3D.MatrixTransform.TranslationMatrix(-1 - blockWidth, 0, 0.5))
         Dim lt1 As New Entities3D.Quad3D
         lt1.P1 = lp1
         lt1.P2 = lp1.Transform(Entities3D.MatrixTransform.TranslationMatrix(blockWidth, 0, 0))
         lt1.P3 = lp1.Transform(Entities3D.MatrixTransform.TranslationMatrix(blockWidth, htpLength, 0))
         lt1.P4 = lp1.Transform(Entities3D.MatrixTransform.TranslationMatrix(0, htpLength, 0))
 
-        Dim rp1 = CType(point3D.Transform(Entities3D.MatrixTransform.TranslationMatrix(1, 0, 0.5)), Entities3D.Point3D)
+        Dim rp1 = point3D.Transform(Entities3D.MatrixTransform.TranslationMatrix(1, 0, 0.5))
         Dim rt1 As New Entities3D.Quad3D
         rt1.P1 = rp1
         rt1.P2 = rp1.Transform(Entities3D.MatrixTransform.TranslationMatrix(blockWidth, 0, 0))
@@ -432,7 +432,7 @@ Public Class ConstructionRenderer
             If model Is Nothing Then
                 ' Falls back to the plate model loaded from resources when the add-on supplies
                 ' none.
-                model = CType(ObjImporter.LoadFromStream(New IO.MemoryStream(My.Resources.HeatTransferPlateModel)), EntityList3D)
+                model = ObjImporter.LoadFromStream(New IO.MemoryStream(My.Resources.HeatTransferPlateModel))
             End If
         End If
         ' The order of these transforms matters: rotate about X, mirror if flipped, rotate about

@@ -63,7 +63,7 @@ Public Class ConstructionSettingsCSA2012
         If ToolTip1 Is Nothing Then ToolTip1 = New ToolTip
 
         ' Edits go to a clone, so leaving the tab without applying discards them.
-        _constructionDefaults = CType(App.AW.CurrentDocument.ConstructionDefaults.Clone(), ConstructionDefaults)
+        _constructionDefaults = App.AW.CurrentDocument.ConstructionDefaults.Clone()
 
         ' This must follow the clone, because each visibility check reads _constructionDefaults.
         HideControls()
@@ -163,7 +163,7 @@ Public Class ConstructionSettingsCSA2012
     Private Sub SaveAsDefaultLabel_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles SaveAsDefaultLabel.LinkClicked
         ' A clone is stored, so later edits in this tab do not change the saved user defaults.
         FoundationFieldsSettingsControl.ApplyChanges()
-        LoopCADAddOnBase.Settings.ConstructionDefaults = CType(_constructionDefaults.Clone(), ConstructionDefaults)
+        LoopCADAddOnBase.Settings.ConstructionDefaults = _constructionDefaults.Clone()
         LoopCADAddOnBase.Settings.Save()
     End Sub
 

@@ -232,8 +232,7 @@ Public Class ConvertHeatLossMethod
 
         'Setup lists for the default basement and slab settings
         basementList.Add(caddocument.ConstructionDefaults.CSABasement, caddocument.ConstructionDefaults.CSABasement.BasementTable.TableName)
-        ' CType throws if the slab table is not a CSA.CSABasementTable.
-        slabsList.Add(caddocument.ConstructionDefaults.CSASlab, CType(caddocument.ConstructionDefaults.CSASlab.SlabTable, CSA.CSABasementTable).TableName)
+        slabsList.Add(caddocument.ConstructionDefaults.CSASlab, caddocument.ConstructionDefaults.CSASlab.SlabTable.TableName)
 
         'Add basements and slabs from Room Defaults
         'Tables that are already in the list are skipped
@@ -245,8 +244,8 @@ Public Class ConvertHeatLossMethod
                 If Not room.IsDefaultBasement AndAlso Not basementList.Contains(room.Basement.BasementTable.TableName) Then
                     basementList.Add(room.Basement, room.Basement.BasementTable.TableName)
                 End If
-                If Not room.IsDefaultSlab AndAlso Not slabsList.Contains(CType(room.Slab.SlabTable, CSA.CSABasementTable).TableName) Then
-                    slabsList.Add(room.Slab, CType(room.Slab.SlabTable, CSA.CSABasementTable).TableName)
+                If Not room.IsDefaultSlab AndAlso Not slabsList.Contains(room.Slab.SlabTable.TableName) Then
+                    slabsList.Add(room.Slab, room.Slab.SlabTable.TableName)
                 End If
             Next
         Next

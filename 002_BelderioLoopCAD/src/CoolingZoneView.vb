@@ -103,7 +103,7 @@ Public Class CoolingZoneView
                 renderlist.Add(filledpolygon)
 
                 ' The label is rewritten on every render so it shows the room's current zone.
-                CType(room.Label, LeaderEntity).Text = room.Name & vbCrLf & "Zone:" & zone
+                room.Label.Text = room.Name & vbCrLf & "Zone:" & zone
 
             Catch
             End Try

@@ -165,7 +165,7 @@ Public Class CopyMoveCircuitOperation : Inherits PickTwoPointOperation
         ProspectiveVector = (New Vector(Me.SelectedPoints(0), Me.SelectedPoints(1))).Clone()
         ' A zero-length vector with no rotation and no mirror changes nothing, so no
         ' transaction is opened.
-        If ProspectiveVector.Length > 0.0 Or CDbl(Me.AngleRotation) <> 0.0 Or CDbl(Me.MirrorX) <> 1.0 Or CDbl(Me.MirrorY) <> 1.0 Then
+        If ProspectiveVector.Length > 0.0 Or Me.AngleRotation <> 0.0 Or Me.MirrorX <> 1.0 Or Me.MirrorY <> 1.0 Then
             If Me.CopyMode Then
                 App.AW.BeginTransaction("Copy Circuits")
             Else

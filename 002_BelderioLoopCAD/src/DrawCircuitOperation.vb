@@ -117,7 +117,7 @@ Friend Class DrawCircuitOperation
         Dim LastPoint As PointG, LastVector As Vector, splitVectors As VectorCollection
         If dc.Count = 1 Then
             LastPoint = VectorFromPath.Point1
-            LastVector = DirectCast(dc(0).Polyline.Vectors.VectorAtPoint(LastPoint), Vector)
+            LastVector = dc(0).Polyline.Vectors.VectorAtPoint(LastPoint)
             If Not (LastVector Is Nothing) Then
                 splitVectors = LastVector.SplitAtPoint(LastPoint)
                 ' A piece of zero length occurs when the point falls on an end of the circuit
@@ -155,8 +155,8 @@ Friend Class DrawCircuitOperation
         seg.Add(PathVectorL)
 
         ' dc(0) is reached only when a piece exists, which implies dc.Count = 1.
-        If PathVectorR IsNot Nothing Then PathVectorR.Tag = CType(dc(0), Circuit)
-        If PathVectorL IsNot Nothing Then PathVectorL.Tag = CType(dc(0), Circuit)
+        If PathVectorR IsNot Nothing Then PathVectorR.Tag = dc(0)
+        If PathVectorL IsNot Nothing Then PathVectorL.Tag = dc(0)
 
         Return seg
     End Function

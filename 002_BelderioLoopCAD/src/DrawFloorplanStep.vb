@@ -151,9 +151,7 @@ Public Class DrawFloorplanStep
                         End If
                 End Select
 
-                ' A room's label is assumed to be a LeaderEntity, and CType throws if it is any
-                ' other type.
-                CType(entity.Label, LeaderEntity).Text = leaderMtext
+                entity.Label.Text = leaderMtext
 
             ElseIf TypeOf entity Is DimensionEntity Then
                 'don't show anything at the moment

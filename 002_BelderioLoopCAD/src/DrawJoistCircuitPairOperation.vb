@@ -49,7 +49,7 @@ Friend Class DrawJoistCircuitPairOperation
         Dim v As New PolylineCollection
         ' The offsets are centred on the drawn path. With _count = 2 and SpacingEach = 6,
         ' absoluteSpacing is 6 and the offsets are -3 and +3.
-        Dim absoluteSpacing As Double = CDbl((_count - 1) * SpacingEach)
+        Dim absoluteSpacing As Double = (_count - 1) * SpacingEach
         For i As Integer = 0 To _count - 1
             Dim pl As New Polyline(path.MiterPolylinePoints(-absoluteSpacing / 2.0 + i * SpacingEach, Vector.avVectorSide.Left))
             v.Add(pl)

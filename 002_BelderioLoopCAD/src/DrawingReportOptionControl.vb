@@ -317,7 +317,7 @@ Public Class DrawingReportOptionControl
     Private Sub NorthIndicatorCombo_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles NorthIndicatorCombo.SelectionChangeCommitted
 
         ' Key is read late-bound from the bound list entry, which needs Option Strict Off.
-        _reportOptions.NorthIndicatorLocation = CInt(CType(NorthIndicatorCombo.SelectedItem, Object).Key)
+        _reportOptions.NorthIndicatorLocation = CInt(NorthIndicatorCombo.SelectedItem.Key)
 
         RaiseEvent ReportOptionsChanged()
 

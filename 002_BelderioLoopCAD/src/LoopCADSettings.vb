@@ -65,7 +65,7 @@ Public Class LoopCADSettings
     Friend Function GetSettingsPath() As String
         ' The folder name ends with the main add-on's Info.Year, so each distinct value gets its
         ' own settings file.
-        Dim strSettingPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Belderio\HeatCAD" & CType(App.AW.MainAddOn, IApplicationAddOn).Info.Year
+        Dim strSettingPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Belderio\HeatCAD" & App.AW.MainAddOn.Info.Year
         Dim strSettingName As String = "\HeatCADSettings.dat"
         ' Creates the folder if it is missing, so Save and the migration copy always have a folder
         ' to write into.

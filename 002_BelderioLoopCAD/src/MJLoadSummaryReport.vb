@@ -174,7 +174,7 @@ Public Class MJLoadSummaryReport
             DisplayFooter = True
             Me.WarningsSubReport.Report = New WarningsFooterLandscape(JBuilding)
         End If
-        If CBool(Project.DesignSettings.DesignLocation.IsCustomLocation) Then
+        If Project.DesignSettings.DesignLocation.IsCustomLocation Then
             DisplayFooter = True
             Me.DesignLocationSubReport.Report = New DesignLocationSubReport(Project.DesignSettings.DesignLocation, {150.0F, 150.0F}, 8)
 

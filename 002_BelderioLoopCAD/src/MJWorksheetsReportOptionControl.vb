@@ -61,7 +61,7 @@ Public Class MJWorksheetsReportOptionControl
     ''' </summary>
     Private Sub cbSeason_SelectionChangeCommitted(sender As System.Object, e As System.EventArgs) Handles cbSeason.SelectionChangeCommitted
         Dim keyvaluepair As KeyValuePair(Of CoolingSeason, String) = CType(cbSeason.SelectedItem, KeyValuePair(Of CoolingSeason, String))
-        Dim season As CoolingSeason = CType(keyvaluepair.Key, CoolingSeason)
+        Dim season As CoolingSeason = keyvaluepair.Key
         _MJWorksheetReportItem.Season = season
         RaiseEvent ReportOptionsChanged()
     End Sub

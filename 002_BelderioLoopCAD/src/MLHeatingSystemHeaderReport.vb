@@ -88,9 +88,9 @@ Public Class MLHeatingSystemHeaderReport
         If materialsListProject.IsSnowMeltProject Then
             ' Snow-melt resets the first table's column widths after construction: Value 2, Name
             ' 1.2, Units 0.5.
-            CType(headerTable1.Columns("Units"), TableReport.TableColumn).Width = 0.5
-            CType(headerTable1.Columns("Value"), TableReport.TableColumn).Width = 2
-            CType(headerTable1.Columns("Name"), TableReport.TableColumn).Width = 1.2
+            headerTable1.Columns("Units").Width = 0.5
+            headerTable1.Columns("Value").Width = 2
+            headerTable1.Columns("Name").Width = 1.2
 
             With headerTable1
                 ' Drawing-only projects show just the total area here. The load tables also stay

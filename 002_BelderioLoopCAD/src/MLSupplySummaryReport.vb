@@ -98,7 +98,7 @@ Public Class MLSupplySummaryReport
                 .AddColumn("S/R" & vbCrLf & "Length¹", "SupplyReturnLengthText", TextAlignment.Right)
                 .AddColumn("S/R" & vbCrLf & "Pipe", "SupplyReturnTubeTypeName", TextAlignment.Right)
                 ' The lookup key must match the header text exactly, line break included.
-                CType(.Columns("S/R" & vbCrLf & "Pipe"), Belderio.Reports.TableReport.TableColumn).MaximumColumnWidth = 1
+                .Columns("S/R" & vbCrLf & "Pipe").MaximumColumnWidth = 1
             End If
 
             If ShowCalculations Then
@@ -114,13 +114,13 @@ Public Class MLSupplySummaryReport
             ' The name column takes up leftover width, capped at 3 by the line below.
             .VariableWidthColumn = .Columns("Manifold Name")
             .MinimumColumnWidth = 0.1
-            CType(.Columns("Manifold Name"), Belderio.Reports.TableReport.TableColumn).MaximumColumnWidth = 3
+            .Columns("Manifold Name").MaximumColumnWidth = 3
             ' The column exists only when it was added above, so a width set on a missing column
             ' is avoided.
             If materialsListProject.WaterTemperatures.HasMultipleFluidTypes And .Columns.Contains("Fluid Type") Then
-                CType(.Columns("Fluid Type"), Belderio.Reports.TableReport.TableColumn).MaximumColumnWidth = 0.8
+                .Columns("Fluid Type").MaximumColumnWidth = 0.8
             End If
-            CType(.Columns("Manifold Type"), Belderio.Reports.TableReport.TableColumn).MaximumColumnWidth = 1.3
+            .Columns("Manifold Type").MaximumColumnWidth = 1.3
 
             If Not showSR Then
                 ' Appends to the footnote left by FormatTableReport; the supply/return branch

@@ -316,7 +316,7 @@ Public Class ManifoldQuickDesignControl
 
         ' Drawing-only documents leave flow, load and head loss at zero, so the whole calculation
         ' panel is hidden.
-        If DirectCast(_EntityCollection.Item(0), Belderio.CAD.Document.DrawingEntities.CADEntity).Document.DesignSettings.DrawingOnly Then
+        If _EntityCollection.Item(0).Document.DesignSettings.DrawingOnly Then
             Me.RadiantCalcPanel.Visible = False
         End If
 

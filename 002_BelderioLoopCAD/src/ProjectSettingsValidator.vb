@@ -143,7 +143,7 @@ Public MustInherit Class ProjectSettingsValidator
             If replacementStructure.PanelType = originalStructure.PanelType Then
 
 
-                Dim cloned As RadiantPanelStructure = CType(replacementStructure.Clone, RadiantPanelStructure)
+                Dim cloned As RadiantPanelStructure = replacementStructure.Clone
                 ' Layer state is moved with SaveState/RestoreState, so the clone keeps the
                 ' user's insulation settings while every other layer comes from the catalogue
                 ' panel. This only happens when both structures have a layer named
@@ -1031,16 +1031,16 @@ Public MustInherit Class ProjectSettingsValidator
         'there is no iD in custom PS
         For Each ps As RadiantPanelStructure In availablePanelStructures
             If ps.PanelType = panelStructure.PanelType And ps.Category = panelStructure.Category Then
-                panelStructureReplacement = CType(ps.Clone, RadiantPanelStructure)
+                panelStructureReplacement = ps.Clone
                 Exit For
             End If
         Next
 
         If panelStructureReplacement Is Nothing Then
             'Just replace with something
-            Return CType(availablePanelStructures(0).Clone, RadiantPanelStructure)
+            Return availablePanelStructures(0).Clone
         Else
-            Return CType(panelStructureReplacement.Clone, RadiantPanelStructure)
+            Return panelStructureReplacement.Clone
         End If
 
     End Function

@@ -194,7 +194,7 @@ Partial Public Class QuickDesignAreaForm
         If result = Windows.Forms.DialogResult.OK Then
             ' Edits go into a clone, and the area's basement is replaced only after the dialog
             ' returns OK, so cancelling leaves the area unchanged.
-            Dim newbasement = DirectCast(Me.m_EditedArea.Constructions.CSABasement.Clone, Belderio.HeatLoss.CSA.CSABasement)
+            Dim newbasement = Me.m_EditedArea.Constructions.CSABasement.Clone
 
             newbasement.BasementTable = settingsdialog.SelectedSlabBelowGradeTable
 
@@ -220,7 +220,7 @@ Partial Public Class QuickDesignAreaForm
         Dim result As Windows.Forms.DialogResult = settingsdialog.ShowDialogSlabOnGrade(Me, Me.m_EditedArea.Constructions.CSASlab.SlabTable, Me.m_EditedArea.Constructions.CSASlab.Insulation, App.AW.MeasureInputTemplates.InsulationInputTemplateAllowZero)
 
         If result = Windows.Forms.DialogResult.OK Then
-            Dim s = DirectCast(Me.m_EditedArea.Constructions.CSASlab.Clone, Belderio.HeatLoss.CSA.CSASlab)
+            Dim s = Me.m_EditedArea.Constructions.CSASlab.Clone
             s.SlabTable = settingsdialog.SelectedSlabOnGradeTable
             s.Insulation = settingsdialog.SelectedFloorInsulation
             ' The Rebind below reads m_SlabInsulation through SlabInsulation, so it must be set first.

@@ -30,7 +30,7 @@ Partial Public Class QuickDesignAreaForm
         storage = roomArea.Save
         ' The dialog edits a clone of the panel structure. The live panel only takes it on OK, and
         ' only when its save state differs.
-        radiantPanelStructure = CType(quickDesignArea.FloorHeatingPanel.RadiantPanel.PanelStructure.Clone, RadiantPanelStructure)
+        radiantPanelStructure = quickDesignArea.FloorHeatingPanel.RadiantPanel.PanelStructure.Clone
         isApplied = False
         Initialize()
         Dim result As DialogResult = MyBase.ShowDialog()

@@ -107,7 +107,7 @@ Public Class QuickDesignStep
     End Sub
 
     Protected Overrides Sub SetLayerState()
-        Dim doc As FloorPlanDrawing = CType(App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan, FloorPlanDrawing)
+        Dim doc As FloorPlanDrawing = App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan
         'reset to default rendering order before allowing the enabling process starts in the next method
         doc.Layers.SetDefaultRenderOrder()
 

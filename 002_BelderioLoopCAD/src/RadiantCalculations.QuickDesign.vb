@@ -37,7 +37,7 @@ Partial Public Class RadiantCalculations
 
 
                     If TypeOf (r.QuickDesignManifold) Is Manifold Then
-                        Dim mfold As Manifold = CType(r.QuickDesignManifold, Manifold)
+                        Dim mfold As Manifold = r.QuickDesignManifold
                     End If
 
                     ' A custom design delta T on the manifold overrides the panel's own heating

@@ -50,15 +50,13 @@ Public Class RadiantDesignStep
                         newText &= "Not Heated"
                     End If
                 End If
-                ' Assumes room labels are LeaderEntity; DirectCast throws for any other label
-                ' type.
-                DirectCast(room.Label, LeaderEntity).Text = newText
+                room.Label.Text = newText
             ElseIf TypeOf entity Is SnowMeltArea Then
                 Dim snowMeltArea As SnowMeltArea = entity
                 Dim newText As String = snowMeltArea.Name
                 newText &= vbCrLf
                 newText &= LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(snowMeltArea.UnitLoad)
-                DirectCast(snowMeltArea.Label, LeaderEntity).Text = newText
+                snowMeltArea.Label.Text = newText
             ElseIf TypeOf entity Is Circuit Then
                 ' Circuit and manifold labels are not built here. Their text comes from the
                 ' default export view with the Display context.

@@ -399,7 +399,7 @@ Public Class RadiantModelConverter
 
             For Each radiantArea In floorplan.QuickDesignAreas
 
-                Dim area As Belderio.CAD.Document.QuickDesignArea = CType(radiantArea, Belderio.CAD.Document.QuickDesignArea)
+                Dim area As Belderio.CAD.Document.QuickDesignArea = radiantArea
 
                 If area.IsFloorHeated Then
 

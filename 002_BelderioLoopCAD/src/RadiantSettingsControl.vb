@@ -149,7 +149,7 @@ Public Class RadiantSettingsControl
                 FluidTypeComboBox.DataBindings.Clear()
 
                 FluidTypeComboBox.Items.Clear()
-                For Each fluidItem As Fluid In CType(LoopCADAddOnBase.Instance, LoopCADAddOnBase).FluidTypeList
+                For Each fluidItem As Fluid In LoopCADAddOnBase.Instance.FluidTypeList
                     FluidTypeComboBox.Items.Add(fluidItem)
                     ' The list holds its own Fluid instances, so the selection is matched by
                     ' IsEqualTo, not by reference. If no entry matches, nothing is selected.

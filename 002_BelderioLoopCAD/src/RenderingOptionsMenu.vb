@@ -17,10 +17,10 @@ Public Class RenderingOptionsMenu
             If m_RenderOptionsPopup Is Nothing Then
                 m_RenderOptionsPopup = New ButtonItem()
                 CType(m_RenderOptionsPopup, BaseItem).Visible = True
-                CType(m_RenderOptionsPopup, ButtonItem).Text = "Options"
-                CType(m_RenderOptionsPopup, ButtonItem).AutoExpandOnClick = True
+                m_RenderOptionsPopup.Text = "Options"
+                m_RenderOptionsPopup.AutoExpandOnClick = True
                 Dim ci As New ControlContainerItem
-                CType(m_RenderOptionsPopup, ButtonItem).SubItems.Add(ci)
+                m_RenderOptionsPopup.SubItems.Add(ci)
                 ci.Control = New RenderingOptionsControl
             End If
             Return m_RenderOptionsPopup

@@ -98,7 +98,7 @@ Public Class ResetCeilingsConstructionsToDefaultsCommand
             Else
                 For Each flrplan In App.AW.CurrentDocument.Floorplans
                     For Each d In flrplan.QuickDesignAreas
-                        If Not CType(d, QuickDesignArea).Constructions.Roof.IsEqualTo(construction) Then
+                        If Not d.Constructions.Roof.IsEqualTo(construction) Then
                             Return True
                         End If
                     Next
@@ -192,7 +192,7 @@ Public Class ResetFloorConstructionsToDefaultsCommand
             Else
                 For Each flrplan In App.AW.CurrentDocument.Floorplans
                     For Each d In flrplan.QuickDesignAreas
-                        If Not CType(d, QuickDesignArea).Constructions.UnheatedFloor.IsEqualTo(construction) Then
+                        If Not d.Constructions.UnheatedFloor.IsEqualTo(construction) Then
                             Return True
                         End If
                     Next
@@ -416,35 +416,35 @@ Public Class ResetSlabConstructionsToDefaultsCommand
                     For Each d In flrplan.QuickDesignAreas
                         Select Case App.AW.CurrentDocument.DesignSettings.HeatlossMethodID
                             Case ManualJHeatloss.MethodID
-                                If Not CType(d, QuickDesignArea).Constructions.JSlabInsulationConfig = construction.JSlabInsulationConfig Then
+                                If Not d.Constructions.JSlabInsulationConfig = construction.JSlabInsulationConfig Then
                                     Return True
                                 End If
                             Case ASHRAEHeatloss.MethodID
                                 If Not App.AW.CurrentDocument.DesignSettings.FoundationLossModel = FoundationLossModel.SlabOnGrade Then
-                                    If Not CType(d, QuickDesignArea).Constructions.CSASlabFoundation.SaveState.IsEqualTo(construction.CSASlabFoundation.SaveState) Then
+                                    If Not d.Constructions.CSASlabFoundation.SaveState.IsEqualTo(construction.CSASlabFoundation.SaveState) Then
                                         Return True
                                     End If
                                 Else
-                                    If Not CType(d, QuickDesignArea).Constructions.CSASlab.SaveState.IsEqualTo(construction.CSASlab.SaveState) Then
+                                    If Not d.Constructions.CSASlab.SaveState.IsEqualTo(construction.CSASlab.SaveState) Then
                                         Return True
                                     End If
                                 End If
                             Case CSA2012Heatloss.MethodID
-                                If Not CType(d, QuickDesignArea).Constructions.CSASlabFoundation.SaveState.IsEqualTo(construction.CSASlabFoundation.SaveState) Then
+                                If Not d.Constructions.CSASlabFoundation.SaveState.IsEqualTo(construction.CSASlabFoundation.SaveState) Then
                                     Return True
                                 End If
                             Case ManualHeatlossMethod.MethodID
                                 If Not App.AW.CurrentDocument.DesignSettings.FoundationLossModel = FoundationLossModel.SlabOnGrade Then
-                                    If Not CType(d, QuickDesignArea).Constructions.CSASlabFoundation.SaveState.IsEqualTo(construction.CSASlabFoundation.SaveState) Then
+                                    If Not d.Constructions.CSASlabFoundation.SaveState.IsEqualTo(construction.CSASlabFoundation.SaveState) Then
                                         Return True
                                     End If
                                 Else
-                                    If Not CType(d, QuickDesignArea).Constructions.CSASlab.SaveState.IsEqualTo(construction.CSASlab.SaveState) Then
+                                    If Not d.Constructions.CSASlab.SaveState.IsEqualTo(construction.CSASlab.SaveState) Then
                                         Return True
                                     End If
                                 End If
                             Case CSAHeatloss.MethodID
-                                If Not CType(d, QuickDesignArea).Constructions.CSASlab.SaveState.IsEqualTo(construction.CSASlab.SaveState) Then
+                                If Not d.Constructions.CSASlab.SaveState.IsEqualTo(construction.CSASlab.SaveState) Then
                                     Return True
                                 End If
                         End Select

@@ -19,9 +19,9 @@ Public Class ShowLocationsDialogCommand
     Public Function CanExecute() As Boolean Implements ICommand.CanExecute
         Select Case _HLM
             Case ManualJ.ClimateData.Source, ManualJ.ClimateData2014.Source
-                Return CType(LoopCADAddOnBase.Instance, LoopCADAddOnBase).IsManualJEnabled
+                Return LoopCADAddOnBase.Instance.IsManualJEnabled
             Case CSA2012.CSA2012Data.Source, ASHRAE.ClimateData.Source
-                Return ((CType(LoopCADAddOnBase.Instance, LoopCADAddOnBase).Edition = LoopCADEditions.HeatCAD) OrElse (CType(LoopCADAddOnBase.Instance, LoopCADAddOnBase).Edition = LoopCADEditions.Professional))
+                Return ((LoopCADAddOnBase.Instance.Edition = LoopCADEditions.HeatCAD) OrElse (LoopCADAddOnBase.Instance.Edition = LoopCADEditions.Professional))
             Case Else
                 Return True
         End Select

@@ -153,7 +153,7 @@ Public Class SnowMeltEditor
             Return
         End If
 
-        Dim edge As EdgeBase = CType(_selectedSnowMeltArea.BoundingEdges(0), EdgeBase)
+        Dim edge As EdgeBase = _selectedSnowMeltArea.BoundingEdges(0)
 
         If edge.Vector.Point1.DistancePointToPoint(_boundryVectors(0).Point1) < 0.5 Then
             Return

@@ -100,7 +100,7 @@ Public Class SnowMeltSettingsControl
 
             ' Work on a clone so that edits stay off the document until ApplyProperties, and
             ' discarding the tab leaves the document untouched.
-            radiantDesignDefaults = CType(App.ApplicationWorkspace.CurrentDocument.RadiantDesignDefaults.Clone, RadiantDesignDefaults)
+            radiantDesignDefaults = App.ApplicationWorkspace.CurrentDocument.RadiantDesignDefaults.Clone
 
 
             If Not radiantDesignDefaults Is Nothing Then

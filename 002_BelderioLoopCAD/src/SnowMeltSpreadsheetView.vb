@@ -685,7 +685,7 @@ Public Class SnowMeltSpreadsheetView
             If AreaView.SourceObject.Floorplan Is Nothing Then
                 'no floorplan?
             Else
-                Dim attachmentMethodID As String = CType(AreaView, SnowMeltAreaView).SourceObject.FloorHeatingPanel.RadiantPanel.PanelStructure.AttachmentMethod
+                Dim attachmentMethodID As String = AreaView.SourceObject.FloorHeatingPanel.RadiantPanel.PanelStructure.AttachmentMethod
                 allTubeTypes.Add(LoopCADAddOnBase.RadiantProvider.SafeGetAttachmentMethod(attachmentMethodID).CompatibleTubeTypes)
 
                 allTubeTypes.Sort()
@@ -719,7 +719,7 @@ Public Class SnowMeltSpreadsheetView
             If AreaView.SourceObject.Floorplan Is Nothing Then
                 'no floorplan?
             Else
-                Dim attachmentMethodID As String = CType(AreaView, SnowMeltAreaView).SourceObject.FloorHeatingPanel.RadiantPanel.PanelStructure.AttachmentMethod
+                Dim attachmentMethodID As String = AreaView.SourceObject.FloorHeatingPanel.RadiantPanel.PanelStructure.AttachmentMethod
                 Dim thisAttachmentMethod As AttachmentMethod = LoopCADAddOnBase.RadiantProvider.SafeGetAttachmentMethod(attachmentMethodID)
 
                 If thisAttachmentMethod Is Nothing Then

@@ -129,15 +129,15 @@ Public Class SnowMeltStep
                     labelText &= vbCrLf & App.AW.MeasureDisplayTemplates.AreaTemplate.ValueUnitsText(sm.Area)
                 End If
 
-                CType(sm.Label, Document.DrawingEntities.LeaderEntity).Text = labelText
+                sm.Label.Text = labelText
                 ' An unheated area's label is replaced entirely, even after the text above was
                 ' built.
                 If Not sm.IsHeated Then
-                    CType(sm.Label, Document.DrawingEntities.LeaderEntity).Text = "Not heated"
+                    sm.Label.Text = "Not heated"
                 End If
             ElseIf TypeOf entity Is Manifold Then
                 Dim mf = CType(entity, Manifold)
-                CType(mf.Label, Document.DrawingEntities.LeaderEntity).Text = mf.Name
+                mf.Label.Text = mf.Name
             ElseIf TypeOf entity Is Circuit Then
                 Dim cir = CType(entity, Circuit)
 
@@ -180,7 +180,7 @@ Public Class SnowMeltStep
                     End If
                 End If
 
-                CType(cir.Label, Document.DrawingEntities.LeaderEntity).Text = sb.ToString
+                cir.Label.Text = sb.ToString
             End If
         End If
     End Sub

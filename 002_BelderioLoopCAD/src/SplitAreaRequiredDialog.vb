@@ -138,7 +138,7 @@ Public Class SplitAreaRequiredDialog
     End Sub
 
     Private Shared Sub CheckBoxCheckedChanged_Evt(sender As DevComponents.DotNetBar.Controls.CheckBoxX, eventArgs As System.EventArgs)
-        If CType(sender, DevComponents.DotNetBar.Controls.CheckBoxX).Checked Then
+        If sender.Checked Then
             App.AW.Settings.PromptSplitRoomWarnings = False
         Else
             App.AW.Settings.PromptSplitRoomWarnings = True

@@ -91,7 +91,7 @@ Public Class SupplyReturnPipingPreferencesControl
                 ' A group with no saved preference gets the add-on's default entry, so the lookups
                 ' by group ID below and in the change handler always find a key.
                 If Not m_supplyReturnDefaults.SRFittingFamilyPrefs.Contains(fittingGroup.ID) Then
-                    m_supplyReturnDefaults.SRFittingFamilyPrefs.Add(CType(LoopCADAddOnBase.Instance().GetSupplyReturnDefaults().SRFittingFamilyPrefs(fittingGroup.ID), Radiant.SupplyReturn.FittingGroupFittingFamilyKey))
+                    m_supplyReturnDefaults.SRFittingFamilyPrefs.Add(LoopCADAddOnBase.Instance().GetSupplyReturnDefaults().SRFittingFamilyPrefs(fittingGroup.ID))
                 End If
 
 

@@ -65,8 +65,8 @@ Public Class TestCSA2012BasementWhole
 			' Average exposed wall height. Example: 60 m² of wall over 24 m of length gives 2.5 m.
 			Dim totallen As Measure(Of UnitLength) = walls / perlen
 
-			Dim floorTemp = CType(tempArea / (area.ConvertTo(UnitArea.Meters2)) * UnitTemperature.Kelvin, Measure(Of UnitTemperature))
-			Dim roomTemp = CType(tempK / (area.ConvertTo(UnitArea.Meters2)) * UnitTemperature.Kelvin, Measure(Of UnitTemperature))
+			Dim floorTemp = tempArea / (area.ConvertTo(UnitArea.Meters2)) * UnitTemperature.Kelvin
+			Dim roomTemp = tempK / (area.ConvertTo(UnitArea.Meters2)) * UnitTemperature.Kelvin
 
 			exposedDepth = flr.Walls().AverageDepthBelowGrade
 

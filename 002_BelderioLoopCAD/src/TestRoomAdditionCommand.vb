@@ -39,7 +39,7 @@ Public Class TestRoomAdditionCommand
             App.AW.CurrentDocument.Floorplans.CreateFloorplan("Main Floor", FloorplanStructureType.OnGradeSlab)
 
             App.AW.CurrentDocument.CurrentFloorplan = App.AW.CurrentDocument.Floorplans(0)
-            CType(App.AW.MainForm, Desktop).ShowDefaultStep()
+            App.AW.MainForm.ShowDefaultStep()
         End If
         ' The generated entities stay out of undo history. Tracking is switched back on at the end
         ' of Execute.

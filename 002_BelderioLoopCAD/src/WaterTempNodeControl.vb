@@ -183,7 +183,7 @@ Public Class WaterTempNodeControl
         Get
             ' The cooling maximum is 3°F below the room cooling temperature. For example, a room
             ' at 75°F gives 72°F.
-            Return CType(Me.m_Doc.DesignSettings.RoomCoolingTempAboveGrade - 3 * UnitTemperatureDiff.Fahernheit, Measure(Of UnitTemperature))
+            Return Me.m_Doc.DesignSettings.RoomCoolingTempAboveGrade - 3 * UnitTemperatureDiff.Fahernheit
         End Get
     End Property
 
@@ -316,7 +316,7 @@ Public Class WaterTempNodeControl
                 ' tree refresh.
                 m_WaterTemp.IsUserHeatingTemp = True
 
-                m_WaterTemp.Heating_Temperature = CType(Me.WaterTempSlider.Value * UnitTemperature.Fahernheit, Measure(Of UnitTemperature))
+                m_WaterTemp.Heating_Temperature = Me.WaterTempSlider.Value * UnitTemperature.Fahernheit
                 ' Binding again makes the text box show the value just written.
                 Me.WaterTempInputBox.BindValue(m_WaterTemp, "Heating_Temperature", LoopCADAddOnBase.MeasureInputTemplates.WaterTemperatureTemplate)
                 If m_StartHeatingTransaction Then
@@ -342,7 +342,7 @@ Public Class WaterTempNodeControl
                     m_WaterTemp.OpenForWrite()
                 End If
                 m_WaterTemp.IsUserCoolingTemp = True
-                m_WaterTemp.Cooling_Temperature = CType(Me.RCWaterTempSlider.Value * UnitTemperature.Fahernheit, Measure(Of UnitTemperature))
+                m_WaterTemp.Cooling_Temperature = Me.RCWaterTempSlider.Value * UnitTemperature.Fahernheit
                 Me.RCWaterTempInputTextBox.BindValue(m_WaterTemp, "Cooling_Temperature", LoopCADAddOnBase.MeasureInputTemplates.CoolingWaterTemperatureTemplate)
                 If m_StartCoolingTransaction Then
                     'Commit transaction at the end of the value changing (first time)

@@ -86,7 +86,7 @@ Public Class ZoneTableBuilder
             ' A saved list that yields no fields falls back to the defaults, the same as
             ' having no config.
             If configData.Fields <> String.Empty Then
-                fields = DirectCast(OptionalFields.GetListFromString(configData.Fields), TableFieldCollection)
+                fields = OptionalFields.GetListFromString(configData.Fields)
                 If fields.Count = 0 Then fields = Nothing
             End If
         End If

@@ -16,9 +16,9 @@ Public Class DuctSystemLookupLists
     ''' Target return flows are stored in CFM, so GetTargetReturnCFMs yields 200, 400 and 1000 in
     ''' that order.
     ''' </summary>
-    Dim targetReturn_CFM_Summer_Low As Measure(Of UnitVolumetricFlowRate) = CType(200 * UnitVolumetricFlowRate.CFM, Measure(Of UnitVolumetricFlowRate))
-    Dim targetReturn_CFM_Summer_Medium As Measure(Of UnitVolumetricFlowRate) = CType(400 * UnitVolumetricFlowRate.CFM, Measure(Of UnitVolumetricFlowRate))
-    Dim targetReturn_CFM_Summer_High As Measure(Of UnitVolumetricFlowRate) = CType(1000 * UnitVolumetricFlowRate.CFM, Measure(Of UnitVolumetricFlowRate))
+    Dim targetReturn_CFM_Summer_Low As Measure(Of UnitVolumetricFlowRate) = 200 * UnitVolumetricFlowRate.CFM
+    Dim targetReturn_CFM_Summer_Medium As Measure(Of UnitVolumetricFlowRate) = 400 * UnitVolumetricFlowRate.CFM
+    Dim targetReturn_CFM_Summer_High As Measure(Of UnitVolumetricFlowRate) = 1000 * UnitVolumetricFlowRate.CFM
 
 
     ''' <summary>

@@ -106,8 +106,8 @@ Namespace EvenSplitColumn
                 .ColumnCount = 2
                 .GrowStyle = TableLayoutPanelGrowStyle.AddRows
                 .Margin = New Padding(0)
-                .ColumnStyles.Add(CType(New ColumnStyle(SizeType.Percent, 50), Windows.Forms.ColumnStyle))
-                .ColumnStyles.Add(CType(New ColumnStyle(SizeType.Percent, 50), Windows.Forms.ColumnStyle))
+                .ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 50))
+                .ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 50))
             End With
 
             For i As Integer = 0 To fieldList.Count - 1
@@ -136,9 +136,9 @@ Namespace EvenSplitColumn
 
             With newLabelX
                 If textType = FieldTextType.Label Then
-                    .Anchor = CType(AnchorStyles.Top Or AnchorStyles.Right, AnchorStyles)
+                    .Anchor = AnchorStyles.Top Or AnchorStyles.Right
                 Else
-                    .Anchor = CType(AnchorStyles.Top Or AnchorStyles.Left, AnchorStyles)
+                    .Anchor = AnchorStyles.Top Or AnchorStyles.Left
                 End If
                 .AutoSize = True
                 .BackgroundStyle.Class = ""

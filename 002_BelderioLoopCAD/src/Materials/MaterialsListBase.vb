@@ -75,7 +75,7 @@ Public MustInherit Class MaterialsListBase
 
             ' Currency and pricing version are stamped on the quotation before any calculation
             ' runs.
-            document.Quotation.Currency = CType(App.AW.MainAddOn, IApplicationAddOn).Info.CurrencyID
+            document.Quotation.Currency = App.AW.MainAddOn.Info.CurrencyID
 
             Dim mlAddon As IMaterialsList = CType(App.AW.MainAddOn, IMaterialsList)
             document.Quotation.PricingVersion = mlAddon.ComponentData.CurrentPricingVersion
@@ -102,7 +102,7 @@ Public MustInherit Class MaterialsListBase
             CalcMaterials(materialsCalcResult, document, materialsListProject)
 
             RaiseProgressStatusDescriptionChangedEvent("Materials List Calculations Finished...")
-            materialsCalcResult.Products.QuoteVersion = CType(App.AW.MainAddOn, IApplicationAddOn).Info.FullVersionText
+            materialsCalcResult.Products.QuoteVersion = App.AW.MainAddOn.Info.FullVersionText
 
             If document.DesignSettings.DrawingOnly Or document.RadiantQuickDesign Then
                 ' The combined case is tested first; otherwise the DrawingOnly branch would take

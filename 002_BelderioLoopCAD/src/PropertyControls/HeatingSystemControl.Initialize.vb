@@ -17,8 +17,8 @@ Partial Class HeatingSystemControl
         ' _RadiantSettings, while the _Original copies keep the starting values.
         _DesignSettings = DirectCast(project.DesignSettings.Clone(), DesignDefaults)
         _OriginalDesignSettings = DirectCast(project.DesignSettings.Clone(), DesignDefaults)
-        _RadiantSettings = DirectCast(project.RadiantDesignDefaults.Clone(), RadiantDesignDefaults)
-        _OriginalRadiantSettings = DirectCast(project.RadiantDesignDefaults.Clone(), RadiantDesignDefaults)
+        _RadiantSettings = project.RadiantDesignDefaults.Clone()
+        _OriginalRadiantSettings = project.RadiantDesignDefaults.Clone()
         _SimpleMode = simpleMode
         _HeatlossMethodID = _DesignSettings.HeatlossMethodID
         Dim heatlossMethod As IHeatlossMethod = LoopCADAddOnBase.SafeGetHeatlossMethod(_HeatlossMethodID)

@@ -60,7 +60,7 @@ Friend Class MJSkylightRoomsDlgControl
             ' selected entity. The current document is used only when nothing is selected.
             Skylight.Construction = CType(_roomProps.Entities(0), CADObjectBase).Document.ConstructionDefaults.Skylight
         Else
-            Skylight.Construction = CType(App.AW.CurrentDocument.ConstructionDefaults.Skylight, Belderio.HeatLoss.BuildingConstruction)
+            Skylight.Construction = App.AW.CurrentDocument.ConstructionDefaults.Skylight
         End If
 
         Skylight.Length = 0 * UnitLength.Feet
@@ -114,7 +114,7 @@ Friend Class MJSkylightRoomsDlgControl
         ' Matching is by reference to the same Skylight object. If nothing matches, the lists are
         ' unchanged but SkylightDeleted is still raised.
         For Each Skylight As MJRoomDlgPropertyValues.SkylightTabProperties In _roomProps.SkylightTabs
-            If CType(Skylight, MJRoomDlgPropertyValues.SkylightTabProperties).Skylight Is e.SkylightBinder.Skylight Then
+            If Skylight.Skylight Is e.SkylightBinder.Skylight Then
                 SkylightWrapper = Skylight
             End If
         Next

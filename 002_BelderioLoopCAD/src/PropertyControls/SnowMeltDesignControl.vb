@@ -49,7 +49,7 @@ Public Class SnowMeltDesignControl
 
         ' Works on a copy so the page's edits stay off the project until FinalizeProject copies
         ' them back. HasChanges compares this copy with the document.
-        radiantDesignDefaults = DirectCast(project.RadiantDesignDefaults.Clone, RadiantDesignDefaults)
+        radiantDesignDefaults = project.RadiantDesignDefaults.Clone
 
         'clear floorplans
         Dim loader As New NewProject.SnowMeltProjectInitializer
@@ -197,7 +197,7 @@ Public Class SnowMeltDesignControl
 
                     snowMeltPropertyControl.Initialize(caddocument, applicationConfiguration, False)
 
-                    propertyUserControl = DirectCast(snowMeltPropertyControl, IProjectPropertyUserControl)
+                    propertyUserControl = snowMeltPropertyControl
                 End With
 
                 checkedChanged.Checked = True

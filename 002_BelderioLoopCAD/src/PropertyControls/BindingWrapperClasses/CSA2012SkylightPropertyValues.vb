@@ -105,12 +105,12 @@ Class CSA2012SkylightPropertyValues
     Public Function IsAttic() As Boolean
         If m_entityColl.Count > 0 Then
             Try
-                Dim fpDrawing As FloorplanDrawing = CType(CType(m_entityColl(0), DrawingEntities.CADEntity).ParentDrawing, FloorplanDrawing)
+                Dim fpDrawing As FloorplanDrawing = CType(m_entityColl(0).ParentDrawing, FloorplanDrawing)
                 If Not fpDrawing.FloorplanBelow Is Nothing Then ' if this has a floorplan below (must not have ceilingheight) 
                     Return True
                 End If
             Catch
-                ' A failed cast of the entity or of its parent drawing is treated as not an attic.
+                ' A failed cast of the parent drawing is treated as not an attic.
                 Return False
             End Try
         End If

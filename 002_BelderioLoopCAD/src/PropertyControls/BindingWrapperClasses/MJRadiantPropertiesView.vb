@@ -113,10 +113,9 @@ Namespace PropertyControls.BindingWrapperClasses
             Get
                 If Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty IsNot Nothing Then
                     ' The name is shown only when there is one structure, the floor type is
-                    ' unchanged in this dialog and the heating type is Radiant. The Value is cast
-                    ' to PanelStructure, so it must hold one.
+                    ' unchanged in this dialog and the heating type is Radiant.
                     If Not Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.HasMultipleValues And Not Me._mjroomDlgPropertyValues.FloorTab.FloorplanStructureType.IsValueChanged And Me._mjroomDlgPropertyValues.GeneralTab.HeatingTypeProperty.Value Is HeatingType.[Radiant] Then
-                        Return CType(Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.Value, RadiantPanelStructure).Name
+                        Return Me._mjroomDlgPropertyValues.RadiantTab.PanelStructureProperty.Value.Name
                     Else
                         Return String.Empty
                     End If

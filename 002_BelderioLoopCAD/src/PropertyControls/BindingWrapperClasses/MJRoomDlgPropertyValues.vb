@@ -2622,7 +2622,7 @@ Namespace PropertyControls.BindingWrapperClasses
                         ' room, so this block must run before that call. If the structure has no
                         ' primary insulation layer, the insulation edit is dropped.
                         If Me.PanelStructureProperty.HasMultipleValues = False Then
-                            Dim panelStructure As RadiantPanelStructure = CType(Me.PanelStructureProperty.Value.Clone, RadiantPanelStructure)
+                            Dim panelStructure As RadiantPanelStructure = Me.PanelStructureProperty.Value.Clone
 
                             If panelStructure.PrimaryInsulationLayer IsNot Nothing Then
 
@@ -2640,7 +2640,7 @@ Namespace PropertyControls.BindingWrapperClasses
 
                             For Each r As Room In Me.m_EntityCollection
 
-                                Dim theClonedPanelStructure As RadiantPanelStructure = CType(r.RadiantPanel.RadiantPanel.PanelStructure.Clone, RadiantPanelStructure)
+                                Dim theClonedPanelStructure As RadiantPanelStructure = r.RadiantPanel.RadiantPanel.PanelStructure.Clone
                                 theClonedPanelStructure.PrimaryInsulationLayer.Rv = Me.SuspendedFloorInsulation.Value
                                 r.RadiantPanel.RadiantPanel.PanelStructure = theClonedPanelStructure
 
@@ -2657,7 +2657,7 @@ Namespace PropertyControls.BindingWrapperClasses
                     If Me.InsulationSlabPanelProperty.IsValueChanged = True Then
 
                         If Me.PanelStructureProperty.HasMultipleValues = False Then
-                            Dim panelStructure As RadiantPanelStructure = CType(Me.PanelStructureProperty.Value.Clone, RadiantPanelStructure)
+                            Dim panelStructure As RadiantPanelStructure = Me.PanelStructureProperty.Value.Clone
 
                             If panelStructure.PrimaryInsulationLayer IsNot Nothing Then
 
@@ -2669,7 +2669,7 @@ Namespace PropertyControls.BindingWrapperClasses
 
                             For Each r As Room In Me.m_EntityCollection
 
-                                Dim theClonedPanelStructure As RadiantPanelStructure = CType(r.RadiantPanel.RadiantPanel.PanelStructure.Clone, RadiantPanelStructure)
+                                Dim theClonedPanelStructure As RadiantPanelStructure = r.RadiantPanel.RadiantPanel.PanelStructure.Clone
                                 theClonedPanelStructure.PrimaryInsulationLayer.Rv = Me.InsulationSlabPanelProperty.Value
                                 r.RadiantPanel.RadiantPanel.PanelStructure = theClonedPanelStructure
 

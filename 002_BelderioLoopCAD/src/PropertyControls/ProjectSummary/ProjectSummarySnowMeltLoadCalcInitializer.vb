@@ -95,7 +95,7 @@ Public Class ProjectSummarySnowMeltLoadCalcInitializer
     Private Function AddFieldNameLabel(ByVal item As ReportItem) As LabelX
 
         Dim fieldLabel = InitBaseLabel()
-        fieldLabel.Anchor = (CType(AnchorStyles.Top Or AnchorStyles.Right, AnchorStyles))
+        fieldLabel.Anchor = (AnchorStyles.Top Or AnchorStyles.Right)
         ' Control names are built from the item name, so two items with the same name give two
         ' controls with the same name.
         fieldLabel.Name = "LabelField" + item.Name
@@ -108,7 +108,7 @@ Public Class ProjectSummarySnowMeltLoadCalcInitializer
     Private Function AddFieldValueLabel(ByVal item As ReportItem) As LabelX
 
         Dim labelValue = InitBaseLabel()
-        labelValue.Anchor = (CType(AnchorStyles.Top Or AnchorStyles.Left, AnchorStyles))
+        labelValue.Anchor = (AnchorStyles.Top Or AnchorStyles.Left)
         labelValue.Name = "LabelValue" + item.Name
         labelValue.Text = item.Value & " " & item.Suffix
 
@@ -130,7 +130,7 @@ Public Class ProjectSummarySnowMeltLoadCalcInitializer
     Private Sub AddSnowMeltFields(ByVal snowMeltMethod As ISnowMeltMethod, ByVal rowIndex As Integer)
 
         Dim lblValueUnitLoad = InitBaseLabel()
-        lblValueUnitLoad.Anchor = (CType(AnchorStyles.Top Or AnchorStyles.Right, AnchorStyles))
+        lblValueUnitLoad.Anchor = (AnchorStyles.Top Or AnchorStyles.Right)
         lblValueUnitLoad.Name = "LabelValueUnitLoad"
         lblValueUnitLoad.Text = "Unit Load:"
 

@@ -38,7 +38,7 @@ Public Class SnowMeltMethodManual
         _project = project
         ' Edits are bound to a clone, so the project is untouched until
         ' ApplyMethodPropertiesToProject. HasChanges compares the clone with the project.
-        _radiantDesignDefaults = CType(project.RadiantDesignDefaults.Clone, RadiantDesignDefaults)
+        _radiantDesignDefaults = project.RadiantDesignDefaults.Clone
 
         'initialize manual method values
         LabelUnits.Text = LoopCADAddOnBase.MeasureInputTemplates.SnowMeltUnitLoadTemplate.MeasureTemplate.UnitsText
