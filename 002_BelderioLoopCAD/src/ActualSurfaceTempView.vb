@@ -88,7 +88,7 @@ Public Class ActualSurfaceTempView
     Public Sub AfterPaint(renderer As ViewRenderer) Implements IRenderView.AfterPaint
 
         ' Only the legend box width is scaled for DPI; the height stays at 220.
-        Dim displayScaling As Double = UI.HighDPITools.DPIRatio(CType(App.AW.MainForm, Control))
+        Dim displayScaling As Double = UI.HighDPITools.DPIRatio(App.AW.MainForm)
 
         Using rend = renderer.GetScreenRenderer()
             rend.FillRectangle(Color.White, New Rectangle(10, 10, 100 * displayScaling, 220))

@@ -39,12 +39,11 @@ Public Class BuildingDataFloorplanView
 
     Public Property Name As String Implements IBuildingDataObjectView.Name
         Get
-            ' Throws InvalidCastException if the floorplan is not a CADObjectBase. The name lives
-            ' on the drawing object itself, so renaming a row renames the floorplan.
-            Return DirectCast(Floorplan, CADObjectBase).Name
+            ' The name lives on the drawing object itself, so renaming a row renames the floorplan.
+            Return Floorplan.Name
         End Get
         Set(value As String)
-            DirectCast(Floorplan, CADObjectBase).Name = value
+            Floorplan.Name = value
         End Set
     End Property
     Public ReadOnly Property Heating As String Implements IBuildingDataObjectView.Heating

@@ -21,7 +21,7 @@ Public Class CSAInternalLoadsControl
         _doc = App.AW.CurrentDocument
         ' Edits bind to this clone, so the document is untouched until ApplyProperties compares
         ' its SaveState with the live settings and copies the values across.
-        _designDefaults = CType(_doc.DesignSettings.Clone, DesignDefaults)
+        _designDefaults = _doc.DesignSettings.Clone
         SetPropertiesBinding(_designDefaults.CSASettings)
 
         'Initialize data

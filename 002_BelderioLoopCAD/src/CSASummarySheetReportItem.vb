@@ -86,7 +86,7 @@ Public Class CSASummarySheetReportItem
                 End If
                 ' The symbol comes from the Btu per hour unit definition, so the legend
                 ' follows whatever symbol that unit defines.
-                N.Legend = "All load values shown in " & CType(Units.UnitPower.Btu_per_Hour, Units.Unit).Symbol
+                N.Legend = "All load values shown in " & Units.UnitPower.Btu_per_Hour.Symbol
                 N.AdditionalFooter = String.Empty
             End If
             Return N

@@ -18,7 +18,7 @@ Public Class CircuitColorMenu
             If m_ColorMenu Is Nothing Then
                 m_ColorMenu = New ColorPickerDropDown()
                 m_ColorMenu.DisplayThemeColors = False
-                With CType(m_ColorMenu, ButtonItem)
+                With m_ColorMenu
                     .Text = "Change Color"
                 End With
             End If
@@ -29,38 +29,38 @@ Public Class CircuitColorMenu
     Private Sub ColorMenu_PopupOpen(ByVal sender As Object, ByVal e As PopupOpenEventArgs) Handles m_ColorMenu.PopupOpen
         ' Guarded by the sub-item count, so once four or more sub-items exist, later opens stop
         ' inserting copies.
-        If CType(m_ColorMenu, ButtonItem).SubItems.Count < 4 Then
+        If m_ColorMenu.SubItems.Count < 4 Then
             ' Copies the item at index 1 into index 2. The colors below are written into the item
             ' at index 1, so the inserted copy keeps its original colors.
-            CType(m_ColorMenu, ButtonItem).SubItems.Insert(2, CType(m_ColorMenu, ButtonItem).SubItems(1).Clone)
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(0), ColorItem)
+            m_ColorMenu.SubItems.Insert(2, m_ColorMenu.SubItems(1).Clone)
+            With CType(m_ColorMenu.SubItems(1).SubItems(0), ColorItem)
                 .Color = System.Drawing.Color.Red
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(1), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(1), ColorItem)
                 .Color = System.Drawing.Color.Green
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(2), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(2), ColorItem)
                 .Color = System.Drawing.Color.Blue
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(3), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(3), ColorItem)
                 .Color = System.Drawing.Color.Yellow
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(4), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(4), ColorItem)
                 .Color = System.Drawing.Color.Purple
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(5), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(5), ColorItem)
                 .Color = System.Drawing.Color.DarkOrange
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(6), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(6), ColorItem)
                 .Color = System.Drawing.Color.DarkGreen
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(7), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(7), ColorItem)
                 .Color = System.Drawing.Color.DarkRed
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(8), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(8), ColorItem)
                 .Color = System.Drawing.Color.Magenta
             End With
-            With CType(CType(m_ColorMenu, ButtonItem).SubItems(1).SubItems(9), ColorItem)
+            With CType(m_ColorMenu.SubItems(1).SubItems(9), ColorItem)
                 .Color = System.Drawing.Color.DarkSlateBlue
             End With
         End If

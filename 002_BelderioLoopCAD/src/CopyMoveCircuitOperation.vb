@@ -253,7 +253,7 @@ Public Class CopyMoveCircuitOperation : Inherits PickTwoPointOperation
                     If CopyMode Then
                         ' Only copies are added, since a moved circuit is already in the
                         ' floorplan.
-                        App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(CType(MovingCircuit, CADEntity))
+                        App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(MovingCircuit)
 
                     End If
 

@@ -169,14 +169,14 @@ Public Class FloorplanPropertiesDialog
 
     Private Function GetDefaultCircuitOffset(ByVal floorplan As FloorplanDrawing) As Measure(Of UnitLength)
         If floorplan.Settings.DefaultCircuitOffset Is Nothing Then
-            Return CType(Me._drawing, CADObjectBase).Document.RadiantDesignDefaults.DefaultCircuitLayoutSettings.OffsetFromWalls
+            Return Me._drawing.Document.RadiantDesignDefaults.DefaultCircuitLayoutSettings.OffsetFromWalls
         End If
         Return floorplan.Settings.DefaultCircuitOffset
     End Function
 
     Private Function GetDefaultCircuitLayoutPatternID(ByVal floorplan As FloorplanDrawing) As String
         If String.IsNullOrEmpty(floorplan.Settings.DefaultCircuitLayoutPatternID) Then
-            Return CType(Me._drawing, CADObjectBase).Document.RadiantDesignDefaults.DefaultCircuitLayoutSettings.LayoutPatternID
+            Return Me._drawing.Document.RadiantDesignDefaults.DefaultCircuitLayoutSettings.LayoutPatternID
         End If
         Return floorplan.Settings.DefaultCircuitLayoutPatternID
     End Function

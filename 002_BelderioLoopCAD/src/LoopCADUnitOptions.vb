@@ -13,7 +13,7 @@ Public Class LoopCADUnitOptions
     ''' new instance.
     ''' </summary>
     Public Property SICircuitFlowrateUnit As String = String.Empty
-    Public Property SIBlowerCapacityUnit As String = CType(UnitVolumetricFlowRate.Liters_Per_s, Units.Unit).UnitSymbol
+    Public Property SIBlowerCapacityUnit As String = UnitVolumetricFlowRate.Liters_Per_s.UnitSymbol
 
 #End Region
 
@@ -23,7 +23,7 @@ Public Class LoopCADUnitOptions
         With storage
             SICircuitFlowrateUnit = .ReadString("SICircuitFlowrateUnit", String.Empty)
             ' Stored under "SIAirFlowRateUnit". Renaming the key would lose saved choices.
-            SIBlowerCapacityUnit = .ReadString("SIAirFlowRateUnit", CType(UnitVolumetricFlowRate.Liters_Per_s, Units.Unit).UnitSymbol)
+            SIBlowerCapacityUnit = .ReadString("SIAirFlowRateUnit", UnitVolumetricFlowRate.Liters_Per_s.UnitSymbol)
         End With
     End Sub
 

@@ -402,7 +402,7 @@ Public Class MJFenestrationStep
             Get
                 ' Assumes the room has a floorplan; there is no Nothing check as in
                 ' GlazingViewWindow.
-                Return DirectCast(m_Room, FloorplanEntity).Floorplan.Name
+                Return m_Room.Floorplan.Name
             End Get
         End Property
 

@@ -1,7 +1,7 @@
 Module MJInternalLoadsFunctions
     Friend Sub UpdateDataGridView(dataGridView As DataGridView)
         Dim temperatureUnit As String = String.Empty
-        temperatureUnit = CType(Belderio.CAD.Application.App.AW.MeasureDisplayTemplates.HeatlossTemplate.Unit, Belderio.Units.Unit).UnitName
+        temperatureUnit = Belderio.CAD.Application.App.AW.MeasureDisplayTemplates.HeatlossTemplate.Unit.UnitName
 
         ' Any casing of "Btu/hour" is shortened to "Btuh"; every other unit name is shown as it
         ' comes.

@@ -59,7 +59,7 @@ Public Class MJLoopCADRoomPropertiesControl
     Private Function _GetHeatlossMethodId() As String
         Try
             If Me.m_entities.Count > 0 Then
-                Return CType(Me.m_entities(0), CADObjectBase).Document.DesignSettings.HeatlossMethodID
+                Return Me.m_entities(0).Document.DesignSettings.HeatlossMethodID
             Else
                 Return CAD.Application.App.AW.CurrentDocument.DesignSettings.HeatlossMethodID
             End If

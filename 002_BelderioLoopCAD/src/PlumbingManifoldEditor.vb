@@ -34,10 +34,10 @@ Public Class PlumbingManifoldEditor
         mAngle = mPlumbingManifold.Rotation
         ' Snap data is collected once, here. Manifolds and pipes added later are not included.
         ' Other manifolds give X/Y alignment vectors, and each pipe gives both of its ends.
-        For Each k As PlumbingManifold In CType(App.AW.CurrentDocument.CurrentFloorplan, CADDrawing).Entities.EntitiesByType(GetType(PlumbingManifold))
+        For Each k As PlumbingManifold In App.AW.CurrentDocument.CurrentFloorplan.Entities.EntitiesByType(GetType(PlumbingManifold))
             mSnapData.ApparentVectors.Add(k.Point.GetXYUnitVectorsAtPoint)
         Next
-        For Each pipeItem As Pipe In CType(App.AW.CurrentDocument.CurrentFloorplan, CADDrawing).Entities.EntitiesByType(GetType(Pipe))
+        For Each pipeItem As Pipe In App.AW.CurrentDocument.CurrentFloorplan.Entities.EntitiesByType(GetType(Pipe))
             mSnapData.SnapPoints.Add(pipeItem.Path.StartPoint)
             mSnapData.SnapPoints.Add(pipeItem.Path.EndPoint)
         Next
@@ -64,7 +64,7 @@ Public Class PlumbingManifoldEditor
             ' Cloned so the entity does not share a point object with the preview.
             mPlumbingManifold.Point = mPlumbingManifoldEditor.Point.Clone
             mPlumbingManifold.Rotation = mAngle
-            CType(App.AW.CurrentDocument.CurrentFloorplan, CADDrawing).Entities.Add(mPlumbingManifold)
+            App.AW.CurrentDocument.CurrentFloorplan.Entities.Add(mPlumbingManifold)
             ' Set after Add, inside the same transaction, so adding and offsetting undo as one
             ' step.
             mPlumbingManifold.FloorOffset = App.AW.CurrentDocument.CurrentFloorplan.Settings.WallHeight

@@ -156,8 +156,8 @@ Partial Public Class RadiantCalculations
                     ' The required mean water temperature is floored at room temperature plus
                     ' half of the floorplan's default panel delta T. For example, 20 °C and 10
                     ' K give a floor of 25 °C.
-                    If rr.HeatingDesignTemperature + DirectCast(rr, FloorplanEntity).Floorplan.DefaultRadiantPanel.Heating_DeltaT / 2 > a.Heating_TemperatureAverageRequired Then
-                        a.Heating_TemperatureAverageRequired = rr.HeatingDesignTemperature + (DirectCast(rr, FloorplanEntity).Floorplan.DefaultRadiantPanel.Heating_DeltaT / 2)
+                    If rr.HeatingDesignTemperature + rr.Floorplan.DefaultRadiantPanel.Heating_DeltaT / 2 > a.Heating_TemperatureAverageRequired Then
+                        a.Heating_TemperatureAverageRequired = rr.HeatingDesignTemperature + (rr.Floorplan.DefaultRadiantPanel.Heating_DeltaT / 2)
                     End If
                 Next a
             Next rr
@@ -387,7 +387,7 @@ Partial Public Class RadiantCalculations
                 Else
                     ' Quick design uses the panel's actual output, and full design uses its
                     ' required output.
-                    If DirectCast(rr, CADObjectBase).Document.RadiantQuickDesign Then
+                    If rr.Document.RadiantQuickDesign Then
                         ' No supplemental for rooms that are not heated!
                         rr.AutoSupplementalHeat = rr.Heatloss + -1 * rr.FloorRadiantPanel.Heating_ActualOutput
                     Else

@@ -48,7 +48,7 @@ Public Class RenderingOptionsControl
         Handles ShowBackgroundCheckbox.CheckedChangedEx
         If e.EventSource = DevComponents.DotNetBar.eEventSource.Code Then Exit Sub
 
-        CType( App.AW.CurrentDocument.CurrentFloorplan, CADDrawing).BackgroundSettings.Visible = ShowBackgroundCheckbox.Checked
+        App.AW.CurrentDocument.CurrentFloorplan.BackgroundSettings.Visible = ShowBackgroundCheckbox.Checked
         ' A DWG background updates its colors through the viewport; other types are only flagged
         ' to rebuild on the next refresh.
         If  App.AW.CurrentDocument.CurrentDrawing.BackgroundSettings.BackgroundType = BackgroundType.DWG Then
@@ -62,8 +62,8 @@ Public Class RenderingOptionsControl
     Private Sub RenderingOptionsControl_VisibleChanged(sender As Object, e As EventArgs) _
         Handles Me.VisibleChanged
         If Not (App.AW.CurrentDocument Is Nothing) And Me.Visible Then
-            ShowBackgroundCheckbox.Checked = CType(App.AW.CurrentDocument.CurrentFloorplan, CADDrawing).BackgroundSettings.Visible
-            ShowBackgroundCheckbox.Enabled = CType(App.AW.CurrentDocument.CurrentFloorplan, CADDrawing).BackgroundSettings.IsBackgroundSet
+            ShowBackgroundCheckbox.Checked = App.AW.CurrentDocument.CurrentFloorplan.BackgroundSettings.Visible
+            ShowBackgroundCheckbox.Enabled = App.AW.CurrentDocument.CurrentFloorplan.BackgroundSettings.IsBackgroundSet
 
             ' Only these three levels select an item; any other stored value leaves the combo
             ' unchanged.

@@ -16,7 +16,7 @@ Public Class RenderingOptionsMenu
         Get
             If m_RenderOptionsPopup Is Nothing Then
                 m_RenderOptionsPopup = New ButtonItem()
-                CType(m_RenderOptionsPopup, BaseItem).Visible = True
+                m_RenderOptionsPopup.Visible = True
                 m_RenderOptionsPopup.Text = "Options"
                 m_RenderOptionsPopup.AutoExpandOnClick = True
                 Dim ci As New ControlContainerItem

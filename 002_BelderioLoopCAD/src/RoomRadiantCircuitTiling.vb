@@ -79,8 +79,8 @@ Public Class TestExteriorWallRenderView
     Public Sub AfterPaint(renderer As ViewRenderer) Implements IRenderView.AfterPaint
         Dim radiantPolygons As New PolygonCollection
         ' This reads from the application's current floorplan, not from the drawing being
-        ' rendered. The DirectCast throws if that floorplan is not a FloorplanDrawing.
-        Dim radiantEntities As EntityCollection = DirectCast(App.AW.CurrentDocument.CurrentFloorplan, Document.FloorplanDrawing).Entities.EntitiesByInterface(GetType(IRadiantArea))
+        ' rendered.
+        Dim radiantEntities As EntityCollection = App.AW.CurrentDocument.CurrentFloorplan.Entities.EntitiesByInterface(GetType(IRadiantArea))
         For Each irad As IRadiantArea In radiantEntities
             ' Inflating each area by 12 closes gaps of up to 24 units between neighbours, so
             ' nearby areas merge into one boundary.

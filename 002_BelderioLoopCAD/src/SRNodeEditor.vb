@@ -81,8 +81,8 @@ Public Class SRNodeEditor
             App.AW.BeginTransaction("Delete Coupler")
 
             Dim sel As New EntityCollection
-            sel.Add(DirectCast(entity.AllPaths(0), CADEntity))
-            sel.Add(DirectCast(entity.AllPaths(1), CADEntity))
+            sel.Add(entity.AllPaths(0))
+            sel.Add(entity.AllPaths(1))
 
             Dim cmd As New JoinTwoPipeSegments(sel)
             If cmd.CanExecute Then

@@ -29,7 +29,7 @@ Public Class ShowSupplyReturnPropertiesCommand
 
     Public Overrides Sub Execute()
         Using roomPropDlg As New EntityPropertiesDialog
-            Dim propctrl As IEntityPropertyControl = App.AW.GetEntityPropertiesControl(CType(_manifold, CADEntity))
+            Dim propctrl As IEntityPropertyControl = App.AW.GetEntityPropertiesControl(_manifold)
             If Not propctrl Is Nothing Then
                 Dim bPass As Boolean = True
                 ' Select Case True runs the first Case whose type test holds. Other control types
@@ -44,7 +44,7 @@ Public Class ShowSupplyReturnPropertiesCommand
                             .TabControl1.SelectedTab = .SupplyReturnPage 'this is tab page to show
                         End With
                 End Select
-                roomPropDlg.ShowDialog(propctrl, CType(_manifold, CADEntity))
+                roomPropDlg.ShowDialog(propctrl, _manifold)
             Else
                 ' Without a dedicated control, the manifold goes into a one-item collection for
                 ' the generic dialog.

@@ -54,16 +54,16 @@ Public Class SnowMeltSettingsControl
 
             ' Serialize both copies and compare them, so an undo step and a document reload happen
             ' only when a default really changed.
-            Dim defaultRadiantPanelXML = CType(radiantDesignDefaults, CADObjectBase).Save
-            Dim viewXML = CType(App.AW.CurrentDocument.RadiantDesignDefaults, CADObjectBase).Save
+            Dim defaultRadiantPanelXML = radiantDesignDefaults.Save
+            Dim viewXML = App.AW.CurrentDocument.RadiantDesignDefaults.Save
             If Not defaultRadiantPanelXML.IsEqualTo(viewXML) Then
                 isRadiantDesignDefaultsChange = True
 
                 App.AW.BeginTransaction("Edit Snow Melt Settings")
-                App.AW.CurrentDocument.UndoManager.PushObjectToUndoStack(CType(App.AW.CurrentDocument.RadiantDesignDefaults, IUndoSupport))
+                App.AW.CurrentDocument.UndoManager.PushObjectToUndoStack(App.AW.CurrentDocument.RadiantDesignDefaults)
                 ' The document keeps its own instance and reloads from the working copy's XML, so
                 ' later edits to the working copy don't reach it.
-                App.AW.CurrentDocument.RadiantDesignDefaults.Load(CType(radiantDesignDefaults, CADObjectBase).Save)
+                App.AW.CurrentDocument.RadiantDesignDefaults.Load(radiantDesignDefaults.Save)
 
                 App.AW.CommitTransaction()
             End If

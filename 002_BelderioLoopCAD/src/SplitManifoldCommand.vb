@@ -84,7 +84,7 @@ Public Class SplitManifoldCommand : Inherits CommandBase
         ' Because (numberOfManifolds - 1) * max is below the count, circuits(0) always exists.
         For i As Integer = 1 To numberOfManifolds - 1   ' create new manifolds
             newManifold = manifoldToSplit.Copy()
-            CType(manifoldToSplit.Floorplan, CADDrawing).Entities.Add(newManifold)
+            manifoldToSplit.Floorplan.Entities.Add(newManifold)
             newManifolds.Add(newManifold)
 
             For x As Integer = 0 To maxCircuitsOnManifold - 1

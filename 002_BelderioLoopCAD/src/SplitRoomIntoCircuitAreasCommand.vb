@@ -108,7 +108,7 @@ Friend Class SplitRoomIntoCircuitAreasOperation : Inherits DrawPolygon
                 ' The length is converted from world units before it is formatted with the
                 ' long-length template.
                 Dim dimensionTextAndSuffix As String = _
-                    App.AW.MeasureDisplayTemplates.LongLengthTemplate.ValueText(CType(App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan, CADDrawing).ConvertFromWorld(CurrentVector.Length))
+                    App.AW.MeasureDisplayTemplates.LongLengthTemplate.ValueText(App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan.ConvertFromWorld(CurrentVector.Length))
                 dragObjects.Add(New DragDimension(CurrentVector, dimensionTextAndSuffix, False))
             End If
         Catch ex As Exception
@@ -139,7 +139,7 @@ Friend Class SplitRoomIntoCircuitAreasOperation : Inherits DrawPolygon
                 Dim circuitArea As New CircuitArea
 
                 circuitArea.Polygon = polygon
-                CType(App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan, CADDrawing).Entities.Add(circuitArea)
+                App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan.Entities.Add(circuitArea)
 
                 ' Called after the Add, so any existing area equal to the new one is removed.
                 CopyMoveCircuitAreaOperation.RemoveEqualCircuitAreas(App.AW.CurrentDocument.CurrentFloorplan, circuitArea)
@@ -279,7 +279,7 @@ Friend Class SplitRoomIntoCircuitAreasOperation : Inherits DrawPolygon
                                         ' share one.
                                         newCircuitArea.ID = System.Guid.NewGuid() 'Create a new ID for the area
                                         newCircuitArea.Polygon = polygonCollection(1).Clone()
-                                        CType(circuitArea.Floorplan, CADDrawing).Entities.Add(newCircuitArea)
+                                        circuitArea.Floorplan.Entities.Add(newCircuitArea)
 
                                         ' Both halves are checked against existing areas, since
                                         ' either may now equal one.

@@ -120,7 +120,7 @@ Public Class TestJoistSRCommand
             Dim room As CAD.Document.IRadiantArea = DirectCast(se.Room, CAD.Document.IRadiantArea)
             ' Uses the joist area under the midpoint of the entry's vector.
             Dim ja As CAD.Document.DrawingEntities.JoistArea = App.AW.CurrentDocument.CurrentFloorplan.JoistAreas.FindJoistAreaAtPoint(se.Vector.GetMidPoint)
-            Dim lpoly As CAD.Geometry.GeneralPolygon = LoopLayout.CircuitLayout.GetLoopPolygon(DirectCast(room, CAD.Document.ICircuitLayoutArea), se)
+            Dim lpoly As CAD.Geometry.GeneralPolygon = LoopLayout.CircuitLayout.GetLoopPolygon(room, se)
             ' The loop outline is shrunk by 6.0 before the boundary lines are picked.
             lpoly.OuterPolygon = lpoly.OuterPolygon.ShrinkPolygon(6.0)
             ' The rectangle is aligned perpendicular to the joists, at the joist angle plus

@@ -265,7 +265,7 @@ Namespace Materials
                 FormPipeNetworkNodes(floorplanML, floorplan.GetPathNetworkNodes(Belderio.CAD.Document.ConnectorSystemDomain.Radiant))
 
                 ' RADIANT AREAS
-                For Each radiantArea As CAD.Document.IRadiantArea In CType(floorplan, CAD.Document.CADDrawing).Entities.EntitiesByInterface(GetType(CAD.Document.IRadiantArea))
+                For Each radiantArea As CAD.Document.IRadiantArea In floorplan.Entities.EntitiesByInterface(GetType(CAD.Document.IRadiantArea))
 
                     Dim newMLRadiantArea As MLRadiantArea
 
@@ -640,7 +640,7 @@ Namespace Materials
                     FormPipeNetworkNodes(floorplanML, floorplan.GetPathNetworkNodes(Belderio.CAD.Document.ConnectorSystemDomain.Radiant))
 
                     ' Radiant Areas
-                    For Each radiantArea As CAD.Document.IRadiantArea In CType(floorplan, CAD.Document.CADDrawing).Entities.EntitiesByInterface(GetType(CAD.Document.IRadiantArea))
+                    For Each radiantArea As CAD.Document.IRadiantArea In floorplan.Entities.EntitiesByInterface(GetType(CAD.Document.IRadiantArea))
                         Dim newMLRadiantArea As MLRadiantArea
                         ' Every radiant area on the floorplan must implement
                         ' IQuickDrawingDesignPanelInfo; otherwise CType throws

@@ -43,7 +43,7 @@ Public Class DesignConditionsControl
 
         ' Edits go to a clone so the project is untouched until FinalizeProject or ApplyProperties
         ' copies the state back. Cancelling just drops the clone.
-        Me.designDefaults = DirectCast(project.DesignSettings.Clone(), DesignDefaults)
+        Me.designDefaults = project.DesignSettings.Clone()
         buildingOrientationPropertyAndUIController = New BuildingOrientationPropertyAndUIController(designDefaults, LabelBuildingOrientation, ComboBoxBuildingOrientation)
 
         SetDisplayConfig(designDefaults.HeatlossMethodID, designDefaults.IsCommercialMode)

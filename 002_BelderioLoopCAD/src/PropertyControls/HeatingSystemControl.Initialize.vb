@@ -15,8 +15,8 @@ Partial Class HeatingSystemControl
         _Config = config
         ' Two clones are taken of each settings object. The controls bind to _DesignSettings and
         ' _RadiantSettings, while the _Original copies keep the starting values.
-        _DesignSettings = DirectCast(project.DesignSettings.Clone(), DesignDefaults)
-        _OriginalDesignSettings = DirectCast(project.DesignSettings.Clone(), DesignDefaults)
+        _DesignSettings = project.DesignSettings.Clone()
+        _OriginalDesignSettings = project.DesignSettings.Clone()
         _RadiantSettings = project.RadiantDesignDefaults.Clone()
         _OriginalRadiantSettings = project.RadiantDesignDefaults.Clone()
         _SimpleMode = simpleMode

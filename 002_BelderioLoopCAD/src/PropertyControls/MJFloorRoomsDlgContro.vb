@@ -215,7 +215,7 @@ Partial Class MJFloorRoomsDlgContro
         Dim heatlossMethod_ As IHeatlossMethod = heatlossMethods(viewname)
 
         uIBuildingConstructionInputTextBox.SelectConstruction(
-                DirectCast(uIBuildingConstructionInputTextBox, Windows.Forms.IWin32Window),
+                uIBuildingConstructionInputTextBox,
                 App.AW.MeasureDisplayTemplates,
                 heatlossMethod_.ConstructionSelectionControls,
                 App.AW.MainAddOn.SettingsPath)

@@ -184,13 +184,13 @@ Friend Class MJGeneralRoomsDlgControl
         ' The binder is set first, and then the text box is set directly so the new value shows
         ' without waiting for a binding refresh.
         m_Binder.UnHeatedTemp = temp
-        Me.UnHeatedMeasureInputTextBox.SetValue(DirectCast(temp, MeasureBase))
+        Me.UnHeatedMeasureInputTextBox.SetValue(temp)
         Me.UnHeatedMeasureInputTextBox.Update()
         Me.UnHeatedMeasureInputTextBox.Refresh()
     End Sub
     Private Sub CoolingCustomizeLinkLabel_Click(temp As Measure(Of UnitTemperature))
         m_Binder.UnCooledTemp = temp
-        Me.UnCooledDesignTempMeasureInputTextBox.SetValue(DirectCast(temp, MeasureBase))
+        Me.UnCooledDesignTempMeasureInputTextBox.SetValue(temp)
         Me.UnCooledDesignTempMeasureInputTextBox.Update()
         Me.UnCooledDesignTempMeasureInputTextBox.Refresh()
     End Sub

@@ -58,7 +58,7 @@ Friend Class MJSkylightRoomsDlgControl
         If _roomProps.Entities.Count > 0 Then
             ' New skylights take the default construction of the document that owns the first
             ' selected entity. The current document is used only when nothing is selected.
-            Skylight.Construction = CType(_roomProps.Entities(0), CADObjectBase).Document.ConstructionDefaults.Skylight
+            Skylight.Construction = _roomProps.Entities(0).Document.ConstructionDefaults.Skylight
         Else
             Skylight.Construction = App.AW.CurrentDocument.ConstructionDefaults.Skylight
         End If

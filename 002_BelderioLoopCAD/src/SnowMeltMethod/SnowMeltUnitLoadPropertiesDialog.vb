@@ -22,11 +22,11 @@ Public Class SnowMeltUnitLoadPropertiesDialog
 
     Public Sub InitializeUI()
         m_methodSpecificFieldControl.Initialize(m_snowmelt)
-        ' The interface is cast through Object to Control, so every implementation must be a
+        ' The interface is cast to Control, so every implementation must be a
         ' Control or this cast fails at run time.
-        Me.Controls.Add(CType(CObj(m_methodSpecificFieldControl), Control))
-        PositionMethodSpecificControl(CType(CObj(m_methodSpecificFieldControl), Control))
-        PositionRoomFields(CType(CObj(m_methodSpecificFieldControl), Control))
+        Me.Controls.Add(CType(m_methodSpecificFieldControl, Control))
+        PositionMethodSpecificControl(CType(m_methodSpecificFieldControl, Control))
+        PositionRoomFields(CType(m_methodSpecificFieldControl, Control))
         ' Order matters: the static panel's position depends on the method control's position and
         ' height, and the command panel depends on the static panel.
         PositionDialogCommands()

@@ -197,7 +197,7 @@ Friend Class MJCeilingPropertiesView
             ' With no entities, the cloned limits are kept.
             If _rPropertyValues.Entities.Count > 0 Then
 
-                template.Min = CType(_rPropertyValues.Entities(0), CADObjectBase).Document.DesignSettings.RoomCoolingTempAboveGrade
+                template.Min = _rPropertyValues.Entities(0).Document.DesignSettings.RoomCoolingTempAboveGrade
                 template.Max = 150 * UnitTemperature.Fahernheit
 
             End If
@@ -214,7 +214,7 @@ Friend Class MJCeilingPropertiesView
             ' temperature.
             If _rPropertyValues.Entities.Count > 0 Then
                 template.Min = -75 * UnitTemperature.Fahernheit
-                template.Max = CType(_rPropertyValues.Entities(0), CADObjectBase).Document.DesignSettings.RoomTempAboveGrade
+                template.Max = _rPropertyValues.Entities(0).Document.DesignSettings.RoomTempAboveGrade
             End If
 
             Return template

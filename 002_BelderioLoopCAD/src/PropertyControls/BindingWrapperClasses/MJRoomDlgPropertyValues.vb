@@ -68,7 +68,7 @@ Namespace PropertyControls.BindingWrapperClasses
             ' The General tab must be stored in m_GeneralTabProperties before the Floor tab below
             ' is built. The Floor tab reads GeneralTab.HeatingTypeProperty through this parent to
             ' sort floor properties into the back-loss or heat-loss set.
-            AllTabs.Add(CType(Me.m_GeneralTabProperties, RoomTabProperties))
+            AllTabs.Add(Me.m_GeneralTabProperties)
 
             'Floor Tab
             Me.m_FloorTabProperties = New FloorTabProperties(entities, Me)
@@ -90,7 +90,7 @@ Namespace PropertyControls.BindingWrapperClasses
             m_AggrPropertiesAffectingWaterTempCalcs.Add(m_FloorTabProperties.PropertiesAffectingWaterTempCalcs)
             m_FloorTabProperties.PropertiesAffectingWaterTempCalcs = m_AggrPropertiesAffectingWaterTempCalcs
 
-            AllTabs.Add(CType(Me.m_FloorTabProperties, RoomTabProperties))
+            AllTabs.Add(Me.m_FloorTabProperties)
 
             'Ceiling Tab
             Me.m_CeilingTabProperties = New CeilingTabProperties(entities)
@@ -112,7 +112,7 @@ Namespace PropertyControls.BindingWrapperClasses
             m_AggrPropertiesAffectingWaterTempCalcs.Add(m_CeilingTabProperties.PropertiesAffectingWaterTempCalcs)
             m_CeilingTabProperties.PropertiesAffectingWaterTempCalcs = m_AggrPropertiesAffectingWaterTempCalcs
 
-            AllTabs.Add(CType(Me.m_CeilingTabProperties, RoomTabProperties))
+            AllTabs.Add(Me.m_CeilingTabProperties)
 
             'Skylight Tab
             Me.m_SkylightTabs = New SkylightTabProperties.SkylightTabPropertiesCollection
@@ -178,7 +178,7 @@ Namespace PropertyControls.BindingWrapperClasses
             ' The Radiant tab below must be built after the General and Floor tabs. Its
             ' constructor reads GeneralTab.HeatingTypeProperty and FloorTab.FloorplanStructureType
             ' from this parent.
-            AllTabs.Add(CType(Me.m_WallsTabProperties, RoomTabProperties))
+            AllTabs.Add(Me.m_WallsTabProperties)
 
 
             'Radiant Tab
@@ -201,7 +201,7 @@ Namespace PropertyControls.BindingWrapperClasses
             m_AggrPropertiesAffectingWaterTempCalcs.Add(m_RadiantTabProperties.PropertiesAffectingWaterTempCalcs)
             m_RadiantTabProperties.PropertiesAffectingWaterTempCalcs = m_AggrPropertiesAffectingWaterTempCalcs
 
-            AllTabs.Add(CType(Me.m_RadiantTabProperties, RoomTabProperties))
+            AllTabs.Add(Me.m_RadiantTabProperties)
         End Sub
 
 #End Region
@@ -239,7 +239,7 @@ Namespace PropertyControls.BindingWrapperClasses
             ' aggregates.
             Me.m_SkylightTabs.Add(skylightTabProperties)
 
-            AllTabs.Add(CType(skylightTabProperties, RoomTabProperties))
+            AllTabs.Add(skylightTabProperties)
         End Sub
 
         ''' <summary>
