@@ -16,8 +16,7 @@ Public Class CSARoomDetailsReportItem
 
       ' With no open document the report is returned with no building, project or disclaimer set.
       If ApplicationWorkspace.CurrentDocument IsNot Nothing Then
-        Dim b = CSA2012Heatloss.GetCSAResults
-        csaHL.Building = b
+        csaHL.Building = CSA2012Heatloss.GetCSAResults
         csaHL.Project = AW.CurrentDocument
         ' The project disclaimer replaces any existing text. The add-on, commercial-mode and
         ' resource parts below append in that order, and each of the first three is followed by a

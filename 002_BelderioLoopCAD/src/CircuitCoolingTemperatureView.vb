@@ -85,8 +85,7 @@ Public Class CircuitCoolingTemperatureView
                 ' cooling circuits and differ only in colour.
                 clr = System.Drawing.Color.LightGray
                 renderlist.Add(New CAD.Rendering.Entities2D.CADPenStyle(clr, 4))
-                Dim TurnType As Boolean = True
-                Select Case TurnType
+                Select Case True
                     Case TypeOf fpts Is CAD.Geometry.Arc
                         Dim v = CType(fpts, CAD.Geometry.Arc)
                         renderlist.Add(New CAD.Rendering.Entities2D.CADArc(v.Center.ToPointF, v.Radius, v.startangle / 180 * Math.PI, v.SweepAngleDegrees / 180 * Math.PI))

@@ -153,8 +153,7 @@ Public Class DrawPipeOperation : Inherits DrawPolyline
         'see if pipe being drawn has an intersection 
         If m_DefinedPoints.Count > 0 Then
             If m_SnapData.TerminationPoints.Contains(point) Then Return True
-            Dim b As Boolean = m_SnapData.SnapVectors.IsPointOnVectors(point)
-            If b Then Return True
+            If m_SnapData.SnapVectors.IsPointOnVectors(point) Then Return True
 
         End If
         Return False

@@ -104,8 +104,7 @@ Public Class OverHeatedRoomsView
 		Next
 
 		If mindiff IsNot Nothing AndAlso mindiff >= 0 * UnitPowerFlux.Btu_per_Hour_per_ft2 Then
-			Dim dif = rm.FloorRadiantPanel.CoolingDifferential
-			Return (dif)
+			Return rm.FloorRadiantPanel.CoolingDifferential
 		End If
 
 		Return 0 * UnitPowerFlux.Btu_per_Hour_per_ft2

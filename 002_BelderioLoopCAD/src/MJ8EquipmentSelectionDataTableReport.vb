@@ -26,8 +26,7 @@ Partial Public Class MJ8EquipmentSelectionDataTableReport
     ''' the building's current loads.
     ''' </summary>
     Private Sub Detail1_Format(sender As Object, e As EventArgs) Handles Detail1.Format
-        Dim s = GenerateHTML(_building)
-        BuildDocument(s)
+        BuildDocument(GenerateHTML(_building))
     End Sub
 
     Private Sub BuildDocument(s As String)

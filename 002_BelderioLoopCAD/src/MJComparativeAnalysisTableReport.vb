@@ -24,8 +24,7 @@ Partial Public Class MJComparativeAnalysisTableReport
     Private Sub Detail1_Format(sender As Object, e As EventArgs) Handles Detail1.Format
         ' All rooms of the building are compared. The building must have been passed to the
         ' constructor before the section formats.
-        Dim s = GenerateHTML(_building, _building.AllRooms)
-        BuildDocument(s)
+        BuildDocument(GenerateHTML(_building, _building.AllRooms))
     End Sub
 
     Private Sub BuildDocument(s As String)

@@ -110,8 +110,7 @@ Public Class ManualJCoolingLoadRenderView
                 currentManifold.Label.Text = currentManifold.Name
             ElseIf TypeOf entity Is SnowMeltArea Then
                 Dim area As SnowMeltArea = entity
-                Dim s = area.Name
-                area.Label.Text = s
+                area.Label.Text = area.Name
             End If
         End If
 

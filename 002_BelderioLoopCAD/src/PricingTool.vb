@@ -128,8 +128,7 @@ Public Class ExportComponentsToClipboardCommand
 
         ' The rendered HTML goes on the clipboard as plain Unicode text, so pasting gives the
         ' markup rather than a formatted table.
-        Dim s As String = Units.HTMLReportRenderer.Render(rg)
-        Clipboard.SetText(s)
+        Clipboard.SetText(Units.HTMLReportRenderer.Render(rg))
 
     End Sub
 

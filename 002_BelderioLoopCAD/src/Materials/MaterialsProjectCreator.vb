@@ -1209,8 +1209,7 @@ Namespace Materials
                     newsmML.Heating_RecoveredBackloss = UnitPower.Zero
                     newsmML.Heating_RequiredPanelOutput = smarea.SnowMeltLoad
                     newsmML.Heating_ActualPanelOutput = UnitPower.Zero
-                    Dim smML = newsmML
-                    With smML
+                    With newsmML
                         ' The snow-melt method is looked up from each area's own document.
                         Dim gInterface = LoopCADAddOnBase.Instance.SafeGetSnowMeltMethod(smarea.Document.RadiantDesignDefaults.SnowMeltMethodID)
                         .SnowMeltSettings = (gInterface.ReportSummary(smarea))
