@@ -115,7 +115,7 @@ Public Class MJDuctLoadsReport
             ' If either area is overridden, both the supply and return areas are labelled
             ' "(Manual)".
             If ductSystem.DuctSettings.IsReturnAreaOverridden Or ductSystem.DuctSettings.IsSupplyAreaOverridden Then
-                If _coolingSeason = 0 Then
+                If _coolingSeason = CoolingSeason.Summer Then
                     .ReportItems.AddNew("Supply Area (Manual): ", SafeFormatArea(ductSystem.SummerResults.SupplySurfaceArea, False), "<SPAN>")
 
                     .ReportItems.AddNew("Return Area (Manual): ", SafeFormatArea(ductSystem.SummerResults.ReturnSurfaceArea, False), "<SPAN>")
@@ -127,7 +127,7 @@ Public Class MJDuctLoadsReport
 
                 End If
             Else
-                If _coolingSeason = 0 Then
+                If _coolingSeason = CoolingSeason.Summer Then
 
                     .ReportItems.AddNew("Supply Area: ", SafeFormatArea(ductSystem.SummerResults.SupplySurfaceArea, False), "<SPAN>")
 
@@ -159,7 +159,7 @@ Public Class MJDuctLoadsReport
         With tableReportLoads
 
 
-            If Me._coolingSeason = 0 Then
+            If Me._coolingSeason = CoolingSeason.Summer Then
                 .ReportItems.AddNew("Kr: ", FormatEmptyReportValue(ductSystem.SummerResults.Kr, "0.000"), "<SPAN>")
 
                 .ReportItems.AddNew("Ks: ", FormatEmptyReportValue(ductSystem.SummerResults.Ks, "0.000"), "<SPAN>")
@@ -184,7 +184,7 @@ Public Class MJDuctLoadsReport
             ' The heating factor always comes from WinterResults, whatever the peak cooling season
             ' is.
             .ReportItems.AddNew("Heating Factor: ", ductSystem.WinterResults.HeatLossFactor.ToString("0.000"), "<SPAN>")
-            If Me._coolingSeason = 0 Then
+            If Me._coolingSeason = CoolingSeason.Summer Then
 
 
                 .ReportItems.AddNew("Cooling Factor: ", ductSystem.SummerResults.SensibleFactor.ToString("0.000"), "<SPAN>")

@@ -40,7 +40,7 @@ Public Class MJLoadBreakdownTableReport
 
 
         ' The following code updates the report caption.
-        If _building.ZoneLoad.PeakCoolingSeason = 1 Then
+        If _building.ZoneLoad.PeakCoolingSeason = Fenestration.CoolingSeason.Fall Then
 
             lblTableCaption.Text = "*Average Load Procedure (" & Belderio.EnumHelper.EnumHelper.GetDescription(_building.ZoneLoad.PeakCoolingSeason) & ")"
         Else

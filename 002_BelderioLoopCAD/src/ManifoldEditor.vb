@@ -138,7 +138,7 @@ Public Class ManifoldEditor
   End Sub
 
   Private Sub RenderCircuitPerimeter(ByVal circuit As Circuit, ByVal viewRenderer As ViewRenderer)
-    viewRenderer.SetPen(Color.Yellow, 1, 1)
+    viewRenderer.SetPen(Color.Yellow, 1, Drawing2D.DashStyle.Dash)
     viewRenderer.SetFillBrush(Color.FromArgb(128, Color.LightBlue), 3)
     viewRenderer.FillPolygon(circuit.PermimeterPolygon)
     viewRenderer.DrawPolygon(circuit.PermimeterPolygon)

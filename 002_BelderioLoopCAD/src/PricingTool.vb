@@ -53,7 +53,7 @@ Public Class ImportPriceListCommand
                 Dim result = Pricing.ManualImportPriceList(New FileInfo(dialog.FileName))
 
                 ' Success
-                If result = 0 Then
+                If result = PriceListFilterMatch.Match Then
                     ' Refresh Heatcad app
                     CadApp.AW.CurrentView.RefreshView()
                     ' Set only on success; after a failed import it keeps its previous value.

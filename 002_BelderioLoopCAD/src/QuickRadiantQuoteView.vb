@@ -143,7 +143,7 @@ Public Class QuickRadiantQuoteView
                             ' Other contexts get a black 3-wide outline, and the screen gets a
                             ' pale violet red 2-wide one. Hole outlines use the same pen.
                             If context <> EntityRenderingContext.Undefined Then
-                                renderList.Add(New CADPenStyle(Color.Black, 3, 1))
+                                renderList.Add(New CADPenStyle(Color.Black, 3, Drawing2D.DashStyle.Dash))
                             Else
                                 renderList.Add(New CADPenStyle(Color.PaleVioletRed, 2))
                             End If

@@ -296,8 +296,8 @@ Partial Public Class RadiantCalculations
             Dim backLosspercent As Boolean = False
             For Each floorplan In cadDoc.Floorplans
                 For Each roomItem In floorplan.Rooms()
-                    ' One room with a nonzero backloss mode or percent skips the whole check.
-                    If roomItem.BacklossMode <> 0 OrElse roomItem.BacklossPercent <> 0 Then
+                    ' One room with a backloss mode other than None or a nonzero percent skips the whole check.
+                    If roomItem.BacklossMode <> BackLossMode.None OrElse roomItem.BacklossPercent <> 0 Then
                         backLosspercent = True
                     End If
                 Next
@@ -376,7 +376,7 @@ Partial Public Class RadiantCalculations
             'check cadDocument is calculable
             Dim backLosspercent As Boolean = False
             For Each floorplan In cadDoc.Floorplans
-                If floorplan.Settings.BacklossMode <> 0 OrElse floorplan.Settings.BacklossPercent <> 0 Then
+                If floorplan.Settings.BacklossMode <> BackLossMode.None OrElse floorplan.Settings.BacklossPercent <> 0 Then
                     backLosspercent = True
                 End If
             Next

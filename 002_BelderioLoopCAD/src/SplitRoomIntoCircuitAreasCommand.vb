@@ -72,8 +72,8 @@ Friend Class SplitRoomIntoCircuitAreasOperation : Inherits DrawPolygon
 
         Dim wall As Document.DrawingEntities.Wall
 
-        ' Wall faces are snap targets except when StructureType is 4.
-        If Not App.AW.CurrentDocument.CurrentFloorplan.StructureType = 4 Then
+        ' Wall faces are snap targets except on a snow melt floorplan.
+        If Not App.AW.CurrentDocument.CurrentFloorplan.StructureType = HeatLoss.FloorplanStructureType.SnowMelt Then
 
              For Each wall In App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan.walls
                 m_SnapData.SnapVectors.Add(wall.LeftVectors)

@@ -99,7 +99,7 @@ Partial Public Class WaterTempPalette
 
                 bg.AutoExpand = True
                 bg.BackStyle.BackColor = Color.White
-                bg.BackStyle.Border = 1
+                bg.BackStyle.Border = eStyleBorderType.Solid
                 bg.BackStyle.BorderWidth = 1
                 bg.BackStyle.BorderColor = Color.LightGray
                 bg.StockStyle = eExplorerBarStockStyle.Custom
@@ -133,7 +133,7 @@ Partial Public Class WaterTempPalette
 
             bg.AutoExpand = True
             bg.BackStyle.BackColor = Color.White
-            bg.BackStyle.Border = 1
+            bg.BackStyle.Border = eStyleBorderType.Solid
             bg.BackStyle.BorderWidth = 1
             bg.BackStyle.BorderColor = Color.LightGray
             bg.StockStyle = eExplorerBarStockStyle.Custom

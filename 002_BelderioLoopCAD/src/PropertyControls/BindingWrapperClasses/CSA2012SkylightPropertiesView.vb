@@ -108,7 +108,7 @@ Namespace PropertyControls.BindingWrapperClasses
                 ' Empty text stands for mixed values or no shading. Otherwise the fraction is
                 ' shown times 100, so 0.5 becomes "50%".
                 If (m_SkylightTabProperties.InternalShadingCoverage.HasMultipleValues = False) Then
-                    If (m_SkylightTabProperties.InternalShading.Value = 0) Then
+                    If (m_SkylightTabProperties.InternalShading.Value = ManualJ.Fenestration.InternalShading.None) Then
                         Return String.Empty
                     End If
                     Return (m_SkylightTabProperties.InternalShadingCoverage.Value * 100).ToString() & "%"
@@ -137,7 +137,7 @@ Namespace PropertyControls.BindingWrapperClasses
 
         Public ReadOnly Property IsInternalShadingCoverageEnabled As Boolean
             Get
-                Return InternalShading <> 0
+                Return InternalShading <> ManualJ.Fenestration.InternalShading.None
             End Get
         End Property
 

@@ -115,7 +115,7 @@ Namespace PropertyControls.BindingWrapperClasses
                 ' Blank when HasMultipleValues is set or there is no shading. Otherwise the stored
                 ' fraction is shown as a percent, so 0.25 becomes "25%".
                 If (m_SkylightTabProperties.InternalShadingCoverage.HasMultipleValues = False) Then
-                    If (m_SkylightTabProperties.InternalShading.Value = 0) Then
+                    If (m_SkylightTabProperties.InternalShading.Value = ManualJ.Fenestration.InternalShading.None) Then
                         Return String.Empty
                     End If
                     Return (m_SkylightTabProperties.InternalShadingCoverage.Value * 100).ToString() & "%"
@@ -144,7 +144,7 @@ Namespace PropertyControls.BindingWrapperClasses
 
         Public ReadOnly Property IsInternalShadingCoverageEnabled As Boolean
             Get
-                Return InternalShading <> 0
+                Return InternalShading <> ManualJ.Fenestration.InternalShading.None
             End Get
         End Property
 
