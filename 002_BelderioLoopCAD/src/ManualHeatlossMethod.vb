@@ -27,7 +27,7 @@ Public Class ManualHeatlossMethod
     End Property
     Public ReadOnly Property ID() As String Implements IHeatlossMethod.ID
         Get
-            Return Me.MethodID
+            Return MethodID
         End Get
     End Property
     Public ReadOnly Property Name() As String Implements IHeatlossMethod.Name
