@@ -90,8 +90,8 @@ Public Class MJDoorPropertyControl
         For Each dentity As CADEntity In entities
             If TypeOf dentity Is DrawingEntities.Door Then
                 doorEntities.Add(dentity)
-                Dim window As DrawingEntities.Door = dentity
-                If TypeOf window.Construction Is JWindowConstruction Then
+                Dim door As DrawingEntities.Door = dentity
+                If TypeOf door.Construction Is JWindowConstruction Then
                     'We have windows
                     bHasWindow = True
                 End If

@@ -107,20 +107,20 @@ Public Class QuickDesignStep
     End Sub
 
     Protected Overrides Sub SetLayerState()
-        Dim doc As FloorPlanDrawing = App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan
+        Dim floorplan As FloorPlanDrawing = App.ApplicationWorkspace.CurrentDocument.CurrentFloorplan
         'reset to default rendering order before allowing the enabling process starts in the next method
-        doc.Layers.SetDefaultRenderOrder()
+        floorplan.Layers.SetDefaultRenderOrder()
 
-        doc.Layers.EnableLayerGroup(LayerIDs.GENERAL)
-        doc.Layers.EnableLayerGroup(LayerIDs.RADIANT)
-        doc.Layers.EnableLayerGroup(LayerIDs.BUILDING)
+        floorplan.Layers.EnableLayerGroup(LayerIDs.GENERAL)
+        floorplan.Layers.EnableLayerGroup(LayerIDs.RADIANT)
+        floorplan.Layers.EnableLayerGroup(LayerIDs.BUILDING)
 
         ' This comes after the building group is enabled, so this layer stays off.
-        doc.Layers.SafeGetLayer(LayerIDs.BUILDING_JOISTS).Enabled = False
+        floorplan.Layers.SafeGetLayer(LayerIDs.BUILDING_JOISTS).Enabled = False
         ' Building layers stay shown but cannot be selected.
-        doc.Layers.Filter(LayerIDs.BUILDING).SetSelectionMode(EnititySelectionMode.None)
-        doc.Layers.Filter(LayerIDs.HYDRONIC).SetLayerState(False, True, EnititySelectionMode.All)
-        doc = Nothing
+        floorplan.Layers.Filter(LayerIDs.BUILDING).SetSelectionMode(EnititySelectionMode.None)
+        floorplan.Layers.Filter(LayerIDs.HYDRONIC).SetLayerState(False, True, EnititySelectionMode.All)
+        floorplan = Nothing
     End Sub
 
     Public Overrides ReadOnly Property ToolPalettes As ToolPaletteCollection

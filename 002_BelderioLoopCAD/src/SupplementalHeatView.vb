@@ -78,8 +78,8 @@ Public Class SupplementalHeatView
     End Property
 
     Public Sub AfterRenderDrawing(drawing As CADDrawing, renderlist As EntityList2D) Implements IRenderView.AfterRenderDrawing
-        Dim doc As FloorplanDrawing = DirectCast(drawing, FloorplanDrawing)
-        For Each currentRoom In doc.Rooms()
+        Dim floorplan As FloorplanDrawing = DirectCast(drawing, FloorplanDrawing)
+        For Each currentRoom In floorplan.Rooms()
             If currentRoom.HeatingType = HeatingType.Radiant Then
                 Dim pnt As PointG = currentRoom.Polygon.LabelPoint
                 ' Shows supplemental heat per unit of interior area at each room's label

@@ -97,8 +97,8 @@ Friend Class TubingAreaCalculator
 						' A two-point piece shorter than one foot, outside every radiant area, is
 						' merged into the previous segment and does not become a segment of its
 						' own. This happens only once a segment exists.
-						Dim lessThanOneInch As Boolean = ((radiantArea Is Nothing) And (polyline.Points.Count = 2) And (circuit.Floorplan.ConvertFromWorld(polyline.Length) < 1.0 * UnitLength.Feet) And (circuitSegments.Count > 0))
-						If lessThanOneInch Then
+						Dim lessThanOneFoot As Boolean = ((radiantArea Is Nothing) And (polyline.Points.Count = 2) And (circuit.Floorplan.ConvertFromWorld(polyline.Length) < 1.0 * UnitLength.Feet) And (circuitSegments.Count > 0))
+						If lessThanOneFoot Then
 							' The split point is appended to the last segment. The new polyline
 							' below still starts at this point.
 							circuitSegments(circuitSegments.Count - 1).Polyline.Points.Add(ip)
