@@ -80,9 +80,9 @@ Partial Public Class CSAGlazingReport
 
   Private Sub GroupHeader1_Format(sender As Object, e As EventArgs) Handles GroupHeader1.Format
     Try
-      ' Starts a new page when the header would begin within 2.0 of the page height, keeping it
-      ' off the page bottom.
-      If Me.GroupHeader1.CurrentLocation.Y > Belderio.Reports.ReportFunctions.GetCurrentPageHeight(Me) - 2.0 Then
+      ' Starts a new page when the header would begin within PageBreakMargin of the page height,
+      ' keeping it off the page bottom.
+      If Me.GroupHeader1.CurrentLocation.Y > Belderio.Reports.ReportFunctions.GetCurrentPageHeight(Me) - PageBreakMargin Then
         Me.GroupHeader1.NewPage = DataDynamics.ActiveReports.NewPage.Before
       Else
         Me.GroupHeader1.NewPage = DataDynamics.ActiveReports.NewPage.None

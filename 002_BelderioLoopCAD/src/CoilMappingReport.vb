@@ -42,10 +42,10 @@ Partial Public Class CoilMappingReport
 
     Private Sub StockSummary_Format(sender As Object, e As System.EventArgs) Handles StockSummary.Format
         Try
-            ' Forces this section onto a new page when it would start within 2 of the height from
-            ' GetCurrentPageHeight. If that check throws, the section is left without a forced
-            ' break so the report still renders.
-            If StockSummary.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - 2 Then
+            ' Forces this section onto a new page when it would start within PageBreakMargin of the
+            ' height from GetCurrentPageHeight. If that check throws, the section is left without a
+            ' forced break so the report still renders.
+            If StockSummary.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - PageBreakMargin Then
                 Me.StockSummary.NewPage = DataDynamics.ActiveReports.NewPage.Before
             Else
                 Me.StockSummary.NewPage = DataDynamics.ActiveReports.NewPage.None
@@ -82,7 +82,7 @@ Partial Public Class CoilMappingReport
 
     Private Sub CoilSummary_Format(sender As Object, e As System.EventArgs) Handles CoilSummary.Format
         Try
-            If CoilSummary.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - 2 Then
+            If CoilSummary.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - PageBreakMargin Then
                 Me.CoilSummary.NewPage = DataDynamics.ActiveReports.NewPage.Before
             Else
                 Me.CoilSummary.NewPage = DataDynamics.ActiveReports.NewPage.None
@@ -120,7 +120,7 @@ Partial Public Class CoilMappingReport
         ' Used to force the page break only when other headers do not trigger
         Try
 
-            If Detail1.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - 2 Then
+            If Detail1.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - PageBreakMargin Then
                 Me.Detail1.NewPage = DataDynamics.ActiveReports.NewPage.Before
             Else
                 Me.Detail1.NewPage = DataDynamics.ActiveReports.NewPage.None
@@ -146,7 +146,7 @@ Partial Public Class CoilMappingReport
         If _document.Quotation.StockMappingResult.MappingErrors.Count > 0 Then
 
             Try
-                If CircuitCutScheduleFooter.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - 2 Then
+                If CircuitCutScheduleFooter.CurrentLocation.Y > ReportFunctions.GetCurrentPageHeight(Me) - PageBreakMargin Then
                     Me.CircuitCutScheduleFooter.NewPage = DataDynamics.ActiveReports.NewPage.Before
                 Else
                     Me.CircuitCutScheduleFooter.NewPage = DataDynamics.ActiveReports.NewPage.None
