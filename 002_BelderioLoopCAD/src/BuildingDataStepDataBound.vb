@@ -734,8 +734,7 @@ Public Class BuildingDataStepDataBound
         ' For ArgumentOutOfRangeException only ParamName is shown, titled with the column header.
         ' Any other exception shows its full text.
         If ArgEx IsNot Nothing Then
-            Dim str As String = ArgEx.ParamName
-            MsgBox(str, MsgBoxStyle.OkOnly, ColTitle)
+            MsgBox(ArgEx.ParamName, MsgBoxStyle.OkOnly, ColTitle)
         Else
             MsgBox(e.Exception.ToString(), MsgBoxStyle.OkOnly, ColTitle)
         End If

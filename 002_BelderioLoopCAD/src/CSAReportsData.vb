@@ -69,10 +69,8 @@ Public Class CSAReportsData
 	''' </summary>
 	Private Shared Function DataPoint(pointName As String, pointValue As Double, pointColor As Color) As DataDynamics.ActiveReports.Chart.DataPoint
 		Try
-			Dim name As String = pointName
-			Dim value As Double = pointValue
-			Dim dp As New DataDynamics.ActiveReports.Chart.DataPoint(name, New DoubleArray(New Double() {value}), False)
-			dp.LegendText = name
+			Dim dp As New DataDynamics.ActiveReports.Chart.DataPoint(pointName, New DoubleArray(New Double() {pointValue}), False)
+			dp.LegendText = pointName
 			dp.Backdrop = New BackdropItem(pointColor)
 			Return dp
 		Catch

@@ -844,8 +844,7 @@ Public Class CircuitGridStepSS
     ''' Subclasses can change the default name through m_WaterTempName.
     ''' </summary>
     Protected Overridable Function CreateNewWaterTemperature() As WaterTemperatureSupply
-        Dim name As String = m_WaterTempName
-        Return New WaterTemperatureSupply(name)
+        Return New WaterTemperatureSupply(m_WaterTempName)
     End Function
 
     ''' <summary>

@@ -328,8 +328,7 @@ Public Class MJDoorPropertyControl
     ''' a window construction.
     ''' </summary>
     Private Sub afterOps()
-        Dim value As Boolean = pConstruction.Value IsNot Nothing AndAlso TypeOf pConstruction.Value Is JWindowConstruction
-        bHasWindow = value
+        bHasWindow = pConstruction.Value IsNot Nothing AndAlso TypeOf pConstruction.Value Is JWindowConstruction
         SetControlState()
 
     End Sub
