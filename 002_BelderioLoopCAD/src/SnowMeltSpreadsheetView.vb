@@ -457,7 +457,7 @@ Public Class SnowMeltSpreadsheetView
         ' are not columns, so neither is greyed by this loop.
         For Each column In grid.Columns
             If column.ReadOnly = True Then
-                column.DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+                column.DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(255, 240, 240, 240)
             End If
         Next
 
