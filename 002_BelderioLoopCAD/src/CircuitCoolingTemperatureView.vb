@@ -60,10 +60,9 @@ Public Class CircuitCoolingTemperatureView
                 Else
                     renderlist.Add(New CAD.Rendering.Entities2D.CADPenStyle(clr, 4))
                 End If
-                Dim TurnType As Boolean = True
                 ' Select Case True runs the first Case whose TypeOf test holds. An object that
                 ' is neither an Arc nor a Vector adds no geometry, only its pen style.
-                Select Case TurnType
+                Select Case True
                     Case TypeOf fpts Is CAD.Geometry.Arc
                         Dim v = CType(fpts, CAD.Geometry.Arc)
                         ' Arc angles are converted from degrees to radians; for example, 90°

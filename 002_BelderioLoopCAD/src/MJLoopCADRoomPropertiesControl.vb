@@ -355,10 +355,9 @@ Public Class MJLoopCADRoomPropertiesControl
 
     End Sub
     Private Sub TabControl1_Selected(sender As Object, e As System.Windows.Forms.TabControlEventArgs) Handles TabControl1.Selected
-        Dim dirty As Boolean = True
         ' Select Case True: the first Case whose test is True runs, so the order of the Cases
         ' matters. Cases with an empty body still match their tab and stop the later tests.
-        Select Case dirty
+        Select Case True
             Case e.TabPage Is Me.GeneralTab
                 Me.MjGeneralRoomsDlgControl.UpdateTab()
             Case e.TabPage Is Me.FloorTab

@@ -31,10 +31,9 @@ Public Class ShowSupplyReturnPropertiesCommand
         Using roomPropDlg As New EntityPropertiesDialog
             Dim propctrl As IEntityPropertyControl = App.AW.GetEntityPropertiesControl(_manifold)
             If Not propctrl Is Nothing Then
-                Dim bPass As Boolean = True
                 ' Select Case True runs the first Case whose type test holds. Other control types
                 ' open on their default tab.
-                Select Case bPass
+                Select Case True
                     Case TypeOf propctrl Is ManifoldPropertyControl
                         With CType(propctrl, ManifoldPropertyControl)
                             .TabControl1.SelectedTab = .SupplyReturnPage
