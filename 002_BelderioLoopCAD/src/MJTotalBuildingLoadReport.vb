@@ -62,10 +62,8 @@ Partial Public Class MJTotalBuildingLoadReport
     Private Shared Function GetADataPoint(lstring As String, dvalue As Double, color As Color) As DataPoint
 
         Try
-            Dim __label As String = lstring
-            Dim value As Double = dvalue
-            Dim point As New DataPoint(__label, New DoubleArray(New Double() {value}), False)
-            point.LegendText = __label
+            Dim point As New DataPoint(lstring, New DoubleArray(New Double() {dvalue}), False)
+            point.LegendText = lstring
             point.Backdrop = New BackdropItem(color)
             Return point
         Catch

@@ -184,14 +184,12 @@ Partial Public Class RadiantCalculations
                 Dim candidateTube As Belderio.Radiant.TubeType
                 For Each candidateTube In collection
                     If CheckSupplyReturnFittingAvailability(candidateTube, manifoldsettings, supplyReturnDefaults, OEMProjectSettings) Then
-                        Dim tube0 As Belderio.Radiant.TubeType = candidateTube
-                        Return tube0
+                        Return candidateTube
                     End If
                 Next
                 ' No size in the family has fittings, so the velocity-sized tube is returned
                 ' unchanged instead of Nothing.
-                Dim tube1 As Belderio.Radiant.TubeType = tube
-                Return tube1
+                Return tube
             End If
         Else
             Return tube
