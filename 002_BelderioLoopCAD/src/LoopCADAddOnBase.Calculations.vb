@@ -6,8 +6,7 @@ Imports Belderio.Quotation
 Imports Belderio.LoopCAD.Configuration
 Imports Belderio.LoopCAD.PropertyControls
 
-' The part of the add-on base that needs the program's calculation classes; it waits outside
-' the build (.wip) until they compile.
+' The part of the add-on base that needs the program's calculation classes.
 Partial Public MustInherit Class LoopCADAddOnBase
 
 #Region "Fields"

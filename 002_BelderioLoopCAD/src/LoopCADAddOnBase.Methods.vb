@@ -5,8 +5,7 @@ Imports Belderio.Radiant
 Imports Belderio.LoopCAD.Configuration
 Imports Belderio.LoopCAD.PropertyControls
 
-' The part of the add-on base that holds its heat loss and snow melt methods; it waits outside
-' the build (.wip) until the method classes compile.
+' The part of the add-on base that holds its heat loss and snow melt methods.
 Partial Public MustInherit Class LoopCADAddOnBase
 
 #Region "Fields"

@@ -1,8 +1,7 @@
 Imports Belderio.CAD.Application
 Imports Belderio.CAD.Document
 
-' The part of the add-on base that opens the new-project wizard for File > New; waits as .wip
-' until NewProjectDialog and its WizardStepController build.
+' The part of the add-on base that opens the new-project wizard for File > New.
 Partial Public MustInherit Class LoopCADAddOnBase
 
 #Region "New project"

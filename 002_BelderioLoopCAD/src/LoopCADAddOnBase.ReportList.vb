@@ -1,8 +1,7 @@
 Imports Belderio.CAD.Application
 Imports Belderio.Quotation
 
-' The part of the add-on base that adds the reports to the workspace's report list; it waits
-' outside the build until the report items compile.
+' The part of the add-on base that adds the reports to the workspace's report list.
 Partial Public MustInherit Class LoopCADAddOnBase
 
 #Region "Reports"

@@ -1,7 +1,7 @@
 Imports Belderio.CAD.Document
 
-' The snow melt method whose disclaimer heads the snow melt design report; it waits with
-' LoopCADAddOnBase.Methods.vb, which holds the add-on's snow melt methods.
+' The snow melt method whose disclaimer heads the snow melt design report; the add-on's snow melt
+' methods are in LoopCADAddOnBase.Methods.vb.
 Partial Public MustInherit Class LoopCADAddOnBase
 
     ''' <summary>

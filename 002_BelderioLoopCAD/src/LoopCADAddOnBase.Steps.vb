@@ -1,8 +1,7 @@
 Imports Belderio.CAD.Application
 Imports Belderio.Quotation
 
-' The part of the add-on base that adds the design steps to the main window; it waits outside
-' the build until the steps compile.
+' The part of the add-on base that adds the design steps to the main window.
 Partial Public MustInherit Class LoopCADAddOnBase
 
 #Region "Views"

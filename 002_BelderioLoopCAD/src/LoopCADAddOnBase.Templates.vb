@@ -6,8 +6,7 @@ Imports Belderio.LoopCAD.Configuration
 Imports Belderio.LoopCAD.PropertyControls
 
 ' The part of the add-on base that holds the program's input templates and the user's
-' preferences; it waits outside the build (.wip) until LoopCADInputTemplates and LoopCADSettings
-' compile.
+' preferences.
 Partial Public MustInherit Class LoopCADAddOnBase
 
 #Region "Fields"

@@ -1,7 +1,6 @@
 Imports Belderio.CAD.Application
 
-' The part of the add-on base that needs the drawing views; it waits outside the build (.wip)
-' until CircuitStepEntityView compiles (its base EntityViewBase is the document part's).
+' The part of the add-on base that needs the drawing views.
 Partial Public MustInherit Class LoopCADAddOnBase
 
 #Region "Fields"

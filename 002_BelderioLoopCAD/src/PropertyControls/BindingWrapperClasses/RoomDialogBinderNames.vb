@@ -1,5 +1,5 @@
 ' The room and wall dialogs' names for the binders of MJRoomDlgViewGeneral and
-' WallSummaryTabControl; they wait outside the build (.wip) until those binders compile.
+' WallSummaryTabControl.
 
 Namespace PropertyControls.BindingWrapperClasses
 
