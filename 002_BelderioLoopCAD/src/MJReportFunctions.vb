@@ -203,7 +203,7 @@ Public Class MJReportFunctions
             ' 0.5 gives " (50%)".
             description += ", " & jwindow.Adjustments.InternalShading.ToString & " (" & jwindow.Adjustments.InternalShadingCoverage.ToString("#0%)")
         End If
-        If jwindow.Adjustments.InsectScreen <> Fenestration.InternalShading.None Then
+        If jwindow.Adjustments.InsectScreen <> Fenestration.InsectScreen.None Then
             description += ", " & jwindow.Adjustments.InsectScreen.ToString & " (" & jwindow.Adjustments.InsectScreenCoverage.ToString("#0%)")
         End If
         ' Added only when a screen covers part of the window and reduces gain. A factor of 0.75
