@@ -22,11 +22,9 @@ Public Class ResetPanelsCommand
                     area.OpenForWrite()
                     area.SnowMeltPanel.ResetPanelToDefault()
                 Next
-                ' This loop sits inside the floorplan loop, so it runs once for each
-                ' floorplan.
-                For Each qhp In App.AW.CurrentDocument.AllQuickDesignPanels
-                    qhp.ResetPanelToDefault()
-                Next
+            Next
+            For Each qhp In App.AW.CurrentDocument.AllQuickDesignPanels
+                qhp.ResetPanelToDefault()
             Next
             App.AW.CommitTransaction()
         End If
