@@ -128,11 +128,12 @@ Public Class BuildingDataFloorplanView
     ''' </summary>
     Private Property ManualUnitCoolingLoss As String Implements IBuildingDataObjectView.ManualUnitCoolingLoss
         Get
-            ' Adds each room's per-area value without weighting by room area. A floorplan with no
-            ' rooms shows a formatted zero.
+            ' Adds each room's cooling load over the floorplan's interior area, so each room counts
+            ' by its area. A floorplan with no rooms shows a formatted zero.
             Dim totloss As Measure(Of UnitPowerFlux) = UnitPowerFlux.Zero
+            Dim area As Measure(Of UnitArea) = HeatlossSummary.InteriorArea
             For Each myroom As Room In Floorplan.Rooms
-                totloss += myroom.ManualUnitCoolingLoss
+                totloss += myroom.ManualCoolingLossTotal / area
             Next
             Return App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText(totloss)
         End Get

@@ -32,6 +32,24 @@ Namespace BuildingDataPrint
                 End Sub, connect:=False)
         End Sub
 
+        ''' <summary>
+        ''' Two rooms of one size given cooling loads of 10 and 20 Btu/h per ft2: in Building Data
+        ''' their floor plan's row shows the floor plan's cooling load per area, 15.
+        ''' </summary>
+        <Fact>
+        Public Sub The_floor_plan_row_shows_its_cooling_load_per_area()
+            RadiantRunTests.WithTwoRoomDesign(
+                Sub(form, doc)
+                    Dim rooms = doc.CurrentFloorplan.Rooms.Cast(Of Room)().ToList()
+                    rooms(0).ManualUnitCoolingLoss = 10 * Belderio.Units.UnitPowerFlux.Btu_per_Hour_per_ft2
+                    rooms(1).ManualUnitCoolingLoss = 20 * Belderio.Units.UnitPowerFlux.Btu_per_Hour_per_ft2
+                    Assert.True(form.ShowViewByName(Desktop.BuildingDataViewID))
+                    Dim grid = form.Views.OfType(Of BuildingDataStepDataBound)().Single().DataGridViewX
+                    Dim row = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) TypeOf r.DataBoundItem Is BuildingDataFloorplanView)
+                    Assert.Equal(App.AW.MeasureDisplayTemplates.UnitHeatLossTemplate.ValueText(15 * Belderio.Units.UnitPowerFlux.Btu_per_Hour_per_ft2), CStr(row.Cells("ManualUnitCoolingLoss").Value))
+                End Sub, connect:=False)
+        End Sub
+
     End Class
 
 End Namespace
