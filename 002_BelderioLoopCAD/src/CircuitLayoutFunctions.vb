@@ -357,6 +357,10 @@ Public Class CircuitLayoutFunctions
             m_CurrentPattern = Nothing
 
         Catch ex As Exception
+            ' The caller's transaction is cancelled, which brings back the circuits cleared above,
+            ' and the error goes on to the caller.
+            App.AW.CancelTransaction()
+            Throw
         Finally
             m_IsGeneratingCircuits = False
             If progressWindowWithCancel IsNot Nothing Then

@@ -56,6 +56,31 @@ Namespace CircuitDrawing
         End Sub
 
         ''' <summary>
+        ''' A layout of the room's circuits that fails after the old circuits were cleared (here
+        ''' given no list of old leaders) ends in the error, its transaction cancelled: the room keeps
+        ''' its circuits.
+        ''' </summary>
+        <Fact>
+        Public Sub A_failed_layout_ends_in_its_error_and_the_room_keeps_its_circuits()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim input = ShowCircuitStep(form, host)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        form.StartDrawingOperation(New DragEntityBase(New RoomEntryEditor(New CircuitEntry()), Nothing))
+                        input.MouseMove(MouseButtons.None, 0, 0, 110, 0)
+                        Click(input, 120, 0)
+                        Dim entry = fp.Entities.OfType(Of CircuitEntry)().Single()
+                        Dim before = fp.Circuits.Cast(Of Circuit)().ToList()
+                        App.AW.BeginTransaction("Refresh Circuits")
+                        Assert.Throws(Of NullReferenceException)(Sub() CircuitLayoutFunctions.GenerateCircuits(Nothing, entry))
+                        Assert.False(App.AW.CurrentDocument.IsTransactionOpen)
+                        Assert.Equal(before, fp.Circuits.Cast(Of Circuit)().ToList())
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>
         ''' The manifold's Auto Connect with a circle that holds the whole room (its entry of two
         ''' circuits far from the manifold) joins the entry's circuits to the manifold and keeps their
         ''' tubing.
