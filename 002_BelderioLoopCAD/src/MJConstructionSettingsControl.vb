@@ -49,7 +49,7 @@ Public Class MJConstructionSettingsControl
 
         SetupResetLinkLabels()
         WallConstructionInput.BindValue(_BuildingConstructionSettingsCopy, "Wall", CAD.Application.App.AW.MeasureInputTemplates.InsulationInputTemplate)
-        WallConstructionInput.StructureType = StructureConstructionTypes.InteriorWall
+        WallConstructionInput.StructureType = StructureConstructionTypes.Wall
         WindowConstructionInput.BindValue(_BuildingConstructionSettingsCopy, "Window", CAD.Application.App.AW.MeasureInputTemplates.InsulationInputTemplate)
         WindowConstructionInput.StructureType = StructureConstructionTypes.Window
         DoorConstructionInput.BindValue(_BuildingConstructionSettingsCopy, "Door", CAD.Application.App.AW.MeasureInputTemplates.InsulationInputTemplate)

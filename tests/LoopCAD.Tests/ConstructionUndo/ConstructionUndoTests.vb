@@ -11,8 +11,9 @@ Namespace ConstructionUndo
 
         ''' <summary>
         ''' File > New, a room drawn, Project Settings > Construction: Walls "..." -> 2x6 R-19 picked
-        ''' alone and applied (as File > Print applies it): the room's load follows at once, and one
-        ''' Edit > Undo takes the wall and the load back; Redo brings them again.
+        ''' alone and applied (as File > Print applies it): it is kept as a wall, the room's load
+        ''' follows at once, and one Edit > Undo takes the wall and the load back; Redo brings them
+        ''' again.
         ''' </summary>
         <Fact>
         Public Sub A_wall_construction_picked_alone_is_one_undo_step()
@@ -24,6 +25,7 @@ Namespace ConstructionUndo
                     Dim pick As New RoomHeatLoss.RoomHeatLossTests.PickedConstruction With {.Pick = New Belderio.HeatLoss.BuildingRv("2x6 wood frame, R-19 batt", 19.5 * UnitRValue.R)}
                     Assert.True(walls.SelectConstruction(Nothing, App.AW.MeasureDisplayTemplates, pick, ""))
                     Assert.True(form.CurrentView.ValidateStep())
+                    Assert.Equal(Belderio.HeatLoss.StructureConstructionTypes.Wall, doc.ConstructionDefaults.Wall.StructureType)
                     Dim changed = room.HeatLoss.ToString()
                     Assert.NotEqual(load, changed)
                     Assert.True(form.Undo())
