@@ -57,7 +57,7 @@ Namespace ProjectTemplates
                 .WriteValue(KeyDescription, projectTemplate.Description)
                 .WriteValue(KeyOemID, projectTemplate.OemID)
                 .WriteValue(KeyBuildCreatedIn, projectTemplate.BuildCreatedIn)
-                .WriteValue(KeyDateCreated, projectTemplate.DateCreated.ToString)
+                .WriteValue(KeyDateCreated, projectTemplate.DateCreated)
                 ' Only Major and Minor are stored, so any Build or Revision part is lost: 1.23.4
                 ' comes back as 1.23.
                 .WriteValue(KeyVersionMajor, projectTemplate.TemplateVersion.Major)
@@ -141,7 +141,9 @@ Namespace ProjectTemplates
                 If storage.ContainsKey(KeyDescription) Then .Description = storage.ReadString(KeyDescription)
                 If storage.ContainsKey(KeyOemID) Then .OemID = storage.ReadString(KeyOemID)
                 If storage.ContainsKey(KeyBuildCreatedIn) Then .BuildCreatedIn = storage.ReadString(KeyBuildCreatedIn)
-                If storage.ContainsKey(KeyDateCreated) Then .DateCreated = DateTime.Parse(storage.ReadString(KeyDateCreated))
+                ' A template written before the date was stored as a date holds it as text in the
+                ' form of the culture that wrote it.
+                If storage.ContainsKey(KeyDateCreated) Then .DateCreated = CDate(storage.ReadValue(KeyDateCreated))
 
                 ' The version is set only when both parts exist. Otherwise the template keeps its
                 ' previous TemplateVersion.

@@ -263,6 +263,33 @@ Namespace SettingsState
         End Sub
 
         <Fact>
+        Public Sub A_template_saved_under_one_date_format_keeps_its_date_under_another_as_do_templates_of_the_text_form()
+            WithFolder(
+                Sub(folder)
+                    WithStartedProgram(Of NoSaveDesktop)(
+                        Sub(form, addOn)
+                            Assert.True(form.NewDocument())
+                            Dim template = New ProjectTemplateFactory().CreateProjectTemplate(ApplicationWorkspaceClass.Instance().CurrentDocument, ProjectTemplateSettings.CurrentApplicationTemplateVersion)
+                            template.DateCreated = New Date(2026, 12, 15, 9, 31, 2)
+                            Dim file = Path.Combine(folder, "t.r.htgt")
+                            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                            Try
+                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                                template.SaveToFile(file)
+                                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+                                Assert.Equal(template.DateCreated, New ProjectTemplatePersistanceHandler().RestoreProjectTemplate(file).DateCreated)
+                                ' A template written with the date as text, in the culture of the machine reading it.
+                                Dim older As New Belderio.Library.Storage
+                                older.WriteValue("DateCreated", template.DateCreated.ToString())
+                                Assert.Equal(template.DateCreated, New ProjectTemplatePersistanceHandler().RestoreProjectTemplate(older).DateCreated)
+                            Finally
+                                Threading.Thread.CurrentThread.CurrentCulture = culture
+                            End Try
+                        End Sub)
+                End Sub)
+        End Sub
+
+        <Fact>
         Public Sub A_heat_loss_method_clicked_on_Design_Settings_is_the_projects_after_the_step_is_left()
             WithStartedProgram(Of NoSaveDesktop)(
                 Sub(form, addOn)
