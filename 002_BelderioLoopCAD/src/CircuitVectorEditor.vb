@@ -524,7 +524,7 @@ Public Class CircuitVectorEditor
         Dim tmpDialog = New CircuitLayoutSettingsDialog()
 
         If radiantArea IsNot Nothing Then
-            Dim testRoom As Room = CType(radiantArea, Room)
+            Dim testRoom As IRadiantArea = radiantArea
             Dim newCollection As CircuitsCollection
 
             If tmpDialog.ShowDialog(App.AW.MainForm, testRoom.CircuitEntry.LayoutSettings, testRoom) = Windows.Forms.DialogResult.OK Then

@@ -267,6 +267,29 @@ Namespace RadiantRun
                 End Sub)
         End Sub
 
+        ''' <summary>
+        ''' Circuit Settings from the editor of a segment of a snow melt area's circuit shows the
+        ''' area's settings, and OK lays the area's circuits out again as one undo step.
+        ''' </summary>
+        <Fact>
+        Public Sub Circuit_settings_from_a_snow_melt_circuits_segment_lay_out_the_area_again()
+            WithSnowMeltArea(
+                Sub(form, doc)
+                    Dim circuitStep = form.Views.OfType(Of CircuitStep)().Single(Function(v) v.GetType() Is GetType(CircuitStep))
+                    Assert.True(form.ShowView(circuitStep))
+                    Dim input = circuitStep.CADTool.InputHandler
+                    DirectCast(circuitStep.ToolPalettes.OfType(Of CircuitDrawingTools)().Single(), IToolPalette).Control.Controls.OfType(Of DevComponents.DotNetBar.ItemPanel)().SelectMany(Function(p) p.Items.OfType(Of DevComponents.DotNetBar.ButtonItem)()).Single(Function(b) b.Text = "Circuit Entry").RaiseClick()
+                    input.MouseMove(MouseButtons.None, 0, 0, 59, 1)
+                    input.MouseMove(MouseButtons.None, 0, 0, 60, 0)
+                    input.MouseDown(MouseButtons.Left, 0, 0, 60, 0)
+                    input.MouseUp(MouseButtons.Left, 0, 0, 60, 0)
+                    Dim circuit = doc.CurrentFloorplan.Circuits.Cast(Of Circuit)().First()
+                    Dim editor As New CircuitVectorEditor(New CircuitVector(circuit.Polyline.SequentialVectorization.Item(0), circuit), doc.AllSnowMeltAreas.Single())
+                    WhenShown(Of CircuitLayoutSettingsDialog)(AddressOf editor.ShowCircuitSettings, Sub(dialog) dialog.DialogResult = DialogResult.OK)
+                    Assert.Equal("Edit Circuits", doc.UndoManager.UndoName)
+                End Sub)
+        End Sub
+
         ''' <summary>A new project's default supply/return tube family and its default manifolds are ones the generic data has, so validation keeps them.</summary>
         <Fact>
         Public Sub A_new_projects_supply_return_and_manifold_defaults_pass_validation()
