@@ -342,6 +342,7 @@ Public Class RoomEntryEditor
                 'fix the spacing...
                 If Room.RadiantPanelSettings IsNot Nothing Then
                     RoomEntry.LayoutSpacing = Room.RadiantPanelSettings.DefaultSpacing
+                Else
                     RoomEntry.LayoutSpacing = DirectCast(Room, IDrawingEntity).Document.RadiantDesignDefaults.DefaultPanelBelowGrade.DefaultSpacing
                 End If
                 If RoomEntry.LayoutSpacing IsNot Nothing Then

@@ -56,6 +56,26 @@ Namespace CircuitDrawing
         End Sub
 
         ''' <summary>
+        ''' An entry placed in a room whose panel has its own default spacing takes that spacing, not
+        ''' the project's below-grade default.
+        ''' </summary>
+        <Fact>
+        Public Sub A_placed_entry_takes_its_rooms_panel_spacing()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Dim input = ShowCircuitStep(form, host)
+                        Dim fp = App.AW.CurrentDocument.CurrentFloorplan
+                        fp.Rooms.Cast(Of Room)().Single().RadiantPanelSettings.DefaultSpacing = 7 * Belderio.Units.UnitLength.Inches
+                        form.StartDrawingOperation(New DragEntityBase(New RoomEntryEditor(New CircuitEntry()), Nothing))
+                        input.MouseMove(MouseButtons.None, 0, 0, 110, 0)
+                        Click(input, 120, 0)
+                        Assert.Equal(7.0, fp.Entities.OfType(Of CircuitEntry)().Single().LayoutSpacing.ConvertTo(Belderio.Units.UnitLength.Inches), 6)
+                    End Using
+                End Sub)
+        End Sub
+
+        ''' <summary>
         ''' A layout of the room's circuits that fails after the old circuits were cleared (here
         ''' given no list of old leaders) ends in the error, its transaction cancelled: the room keeps
         ''' its circuits.
