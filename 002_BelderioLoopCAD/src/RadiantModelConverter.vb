@@ -272,8 +272,9 @@ Public Class RadiantModelConverter
 
                         manifold = drawingRoom.QuickDesignManifold
 
-                        'same logic as the spreadsheet
-                        If manifold IsNot Nothing Then
+                        'same logic as the spreadsheet; a manifold no water temperature feeds yet
+                        'is left out with its circuits, as the materials list leaves it out
+                        If manifold IsNot Nothing AndAlso manifold.WaterTemperatureSupply IsNot Nothing Then
 
                             Dim watersupply As RadiantModel.RadiantWaterSupply = Nothing
                             ' Water supplies are cached by the string form of the manifold's water

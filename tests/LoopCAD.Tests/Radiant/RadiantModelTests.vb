@@ -78,6 +78,29 @@ Namespace Radiant
             Assert.Equal(2, Assert.Single(sys.WaterSupplyTemperatures).Manifolds.Count)
         End Sub
 
+        ''' <summary>
+        ''' A quick design room joined to a manifold that no water temperature feeds yet: the model
+        ''' holds the room, and leaves that manifold out with its circuits, as the materials list does.
+        ''' </summary>
+        <Fact>
+        Public Sub AQuickDesignRoomWhoseManifoldHasNoWaterTemperatureIsConverted()
+            Global.LoopCAD.Tests.LoopCAD.WithStartedProgram(Of Global.LoopCAD.Tests.LoopCAD.NoSaveDesktop)(
+                Sub(form, addOn)
+                    Assert.True(form.NewDocument())
+                    Dim doc = Belderio.CAD.Application.App.AW.CurrentDocument
+                    doc.RadiantQuickDesign = True
+                    Dim manifold As New Belderio.CAD.Document.DrawingEntities.Manifold("M1", New Belderio.CAD.Geometry.PointG(0, 0))
+                    Dim room As New Belderio.CAD.Document.DrawingEntities.Room("Kitchen", New Belderio.CAD.Geometry.RectangleG(0, 0, 120, 120).Polygon) With {
+                        .HeatingType = Belderio.HeatLoss.HeatingType.Radiant, .Zone = New Belderio.CAD.Document.Zone("Zone 1"), .QuickDesignManifold = manifold}
+                    doc.CurrentFloorplan.Entities.Add(manifold)
+                    doc.CurrentFloorplan.Entities.Add(room)
+                    room.LayoutSettings.NumCircuits = 1
+                    Dim sys = Belderio.LoopCAD.RadiantModelConverter.ConvertToRadiantModel(doc, Belderio.LoopCAD.LoopCADAddOnBase.RadiantProvider)
+                    Assert.Equal("Kitchen", Assert.Single(Assert.Single(sys.Floorplans).Rooms).Name)
+                    Assert.Empty(sys.Manifolds)
+                End Sub)
+        End Sub
+
     End Class
 
 End Namespace
