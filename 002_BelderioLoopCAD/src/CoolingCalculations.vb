@@ -82,9 +82,9 @@ Public Class CoolingCalculations
                     Dim tubeType As TubeType = LoopCADAddOnBase.RadiantProvider.SafeGetTubeType(room.FloorRadiantPanel.RadiantPanel.TubeTypeID)
                     Dim tempRoom = room.CoolingDesignTemperature
                     If tempRoom Is Nothing Then tempRoom = project.DesignSettings.RoomCoolingTempAboveGrade
-                    'The maximum output is also limited by the minimum surface temp.
+                    'The maximum output is also limited by the minimum surface temp (the project's where the room has none).
                     'Also if unit output is negative, set it to 0 or else the calcs will go overboard :
-                    Dim UnitLoadMaxFromMinSurfaceTemp = MaxLoadCoolingFromSurfaceTemp(room.FloorRadiantPanel.Cooling_MinSurfaceTemp, tempRoom)
+                    Dim UnitLoadMaxFromMinSurfaceTemp = MaxLoadCoolingFromSurfaceTemp(If(room.FloorRadiantPanel.Cooling_MinSurfaceTemp, project.RadiantDesignDefaults.MinCoolingFloorSurfaceTemp), tempRoom)
                     ' The surface-temperature limit caps the unit output before any supply
                     ' temperature is worked out.
                     If UnitLoadMaxFromMinSurfaceTemp < unitOutputCooling Then unitOutputCooling = UnitLoadMaxFromMinSurfaceTemp
