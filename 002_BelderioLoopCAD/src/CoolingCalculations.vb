@@ -357,9 +357,10 @@ Public Class CoolingCalculations
         Dim Tmean As Double = Troom.ConvertTo(UnitTemperature.Celcius)
         Dim tin As Double = Tsupply.ConvertTo(UnitTemperature.Celcius)
         Dim T As Double = tin + dt
-        ' The outlet is supply plus deltaT, capped at room temperature because cooling water can't
-        ' leave warmer than the room.
-        If T > Tmean Then T = Tmean
+        ' The outlet is supply plus deltaT. Cooling water can't leave warmer than the room, and
+        ' as the outlet nears room temperature the log-mean difference below falls to zero, so an
+        ' outlet at or above room temperature gives no output.
+        If T >= Tmean Then Return UnitPowerFlux.Zero
         Dim KH As Double = calc.KH_Cooling(panelStructure, tubeType, spacing, covering).ConvertTo(UnitUValue.USI)
         ' Log-mean difference between the water and the room. Both ends sit below room
         ' temperature, so lmtd is negative and the output below is positive. Example: tin 16, dt 4

@@ -83,6 +83,32 @@ Namespace RadiantRun
                               End Sub)
         End Sub
 
+        ''' <summary>
+        ''' The project calculation (run after each change) of a drawn room cooled by radiant floor at
+        ''' 40 W/m², whose minimum supply of 72 °F plus the design ΔT of 5 °F passes the room's 75 °F:
+        ''' the supply is held at 72 °F, where water warming by that ΔT takes no heat from the room,
+        ''' so the floor's required output is zero, not NaN.
+        ''' </summary>
+        <Fact>
+        Public Sub A_cooled_room_whose_minimum_supply_plus_delta_T_passes_the_room_needs_no_floor_output()
+            WithStartedProgram(Of NoSaveDesktop)(
+                Sub(form, addOn)
+                    Using host As New Form
+                        Assert.True(form.NewDocument())
+                        DrawRoomInFloorplanStep(form, host)
+                        Dim doc = App.AW.CurrentDocument
+                        doc.RadiantDesignDefaults.IsCoolingEnabled = True
+                        doc.RadiantDesignDefaults.MinCoolingSupplyWaterTemp = 72 * UnitTemperature.Fahernheit
+                        Dim room = doc.CurrentFloorplan.Rooms.Single()
+                        room.IsCooled = True
+                        room.ManualUnitCoolingLoss = 40 * UnitPowerFlux.Watts_Per_m2
+                        LoopCADAddOnBase.RadiantCalculations.CalculateProject()
+                        Assert.Equal(72.0, room.FloorRadiantPanel.Cooling_RequiredWaterTemperature.ConvertTo(UnitTemperature.Fahernheit), 6)
+                        Assert.Equal(0.0, room.FloorRadiantPanel.Cooling_RequiredUnitOutput.RawValue)
+                    End Using
+                End Sub)
+        End Sub
+
         ''' <summary>The text of the PDF that the Print dialog's Save as PDF writes for the report of that name (laid out as its Preview lays it out).</summary>
         Friend Shared Function SavedPdf(name As String) As String
             Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".pdf")
