@@ -59,7 +59,6 @@ Public Class CoolingSurfaceTemperatureView
                 If r.SupplementalHeat > Units.UnitPower.Zero Then
                     r.Label.Text &= vbCrLf & "Supplemental: " & LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(r.Cooling_Supplemental / r.InteriorArea)
                 End If
-                r.Label.Text = String.Empty
             End If
         End If
         ' In this view circuits are labelled with their name only.

@@ -417,6 +417,19 @@ Namespace RadiantRun
                               End Sub)
         End Sub
 
+        ''' <summary>With radiant cooling on and a cooled room's minimum surface temperature set, the Cooling Surface Temperature view labels the room with its name and cooling unit load.</summary>
+        <Fact>
+        Public Sub The_cooling_surface_temperature_view_labels_a_radiant_cooled_room_with_its_load()
+            WithTwoRoomDesign(Sub(form, doc)
+                                  doc.RadiantDesignDefaults.IsCoolingEnabled = True
+                                  Dim room = doc.CurrentFloorplan.Rooms(0)
+                                  room.IsCooled = True
+                                  room.FloorRadiantPanel.Cooling_MinSurfaceTemp = 66 * UnitTemperature.Fahernheit
+                                  Call New CoolingSurfaceTemperatureView().BeforeRenderEntity(room, New Belderio.CAD.Rendering.EntityList2D)
+                                  Assert.StartsWith(room.Name & vbCrLf & "Unit Load: ", room.Label.Text)
+                              End Sub)
+        End Sub
+
         ''' <summary>With the circuits on no manifold, the drawing title block's circuit summary warns of them rather than saying there are none.</summary>
         <Fact>
         Public Sub The_title_block_warns_of_circuits_on_no_manifold()
