@@ -56,7 +56,7 @@ Public Class CoolingSurfaceTemperatureView
                 pf.FillColor = Color.FromArgb(255, vv, vv, 255)
                 renderlist.Add(pf)
                 r.Label.Text = r.Name & vbCrLf & "Unit Load: " & LoopCADAddOnBase.MeasureInputTemplates.UnitLoadTemplate.ValueUnitsText(r.FloorRadiantPanel.Cooling_ActualUnitOutput) & vbCrLf & "Surface Temp: " & LoopCADAddOnBase.MeasureInputTemplates.RoomHeatingTemperatureInputTemplate.ValueUnitsText(r.FloorRadiantPanel.Cooling_AverageSurfaceTemp)
-                If r.SupplementalHeat > Units.UnitPower.Zero Then
+                If r.Cooling_Supplemental > Units.UnitPower.Zero Then
                     r.Label.Text &= vbCrLf & "Supplemental: " & LoopCADAddOnBase.UnitTemplates.UnitHeatLossTemplate.ValueUnitsText(r.Cooling_Supplemental / r.InteriorArea)
                 End If
             End If

@@ -417,7 +417,7 @@ Namespace RadiantRun
                               End Sub)
         End Sub
 
-        ''' <summary>With radiant cooling on and a cooled room's minimum surface temperature set, the Cooling Surface Temperature view labels the room with its name and cooling unit load.</summary>
+        ''' <summary>With radiant cooling on and a cooled room's minimum surface temperature set, the Cooling Surface Temperature view labels the room with its name, cooling unit load and supplemental cooling.</summary>
         <Fact>
         Public Sub The_cooling_surface_temperature_view_labels_a_radiant_cooled_room_with_its_load()
             WithTwoRoomDesign(Sub(form, doc)
@@ -425,8 +425,10 @@ Namespace RadiantRun
                                   Dim room = doc.CurrentFloorplan.Rooms(0)
                                   room.IsCooled = True
                                   room.FloorRadiantPanel.Cooling_MinSurfaceTemp = 66 * UnitTemperature.Fahernheit
+                                  room.Cooling_Supplemental = 500 * UnitPower.Btu_per_Hour
                                   Call New CoolingSurfaceTemperatureView().BeforeRenderEntity(room, New Belderio.CAD.Rendering.EntityList2D)
                                   Assert.StartsWith(room.Name & vbCrLf & "Unit Load: ", room.Label.Text)
+                                  Assert.Contains(vbCrLf & "Supplemental: ", room.Label.Text)
                               End Sub)
         End Sub
 
